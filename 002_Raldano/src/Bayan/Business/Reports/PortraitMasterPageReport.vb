@@ -1,0 +1,124 @@
+Imports Raldano.Bayan.Base
+Imports Raldano.Bayan.Entities.Extensions
+Imports Raldano.Bayan.Business
+Imports Raldano.Bayan.Business.Reports.ReportViews
+Imports Utilities = Raldano.Bayan.Base.Utilities
+Imports Raldano.Bayan.Reports
+Imports System.Collections.Generic
+Imports Raldano.Bayan.Business.Reports
+
+Namespace Bayan.Business.Reports
+''' <summary>
+''' Blank portrait master page. It matches the landscape one except for the template orientation,
+''' and it supplies only the shared header variables.
+''' </summary>
+Public Class PortraitMasterPageReport
+    Inherits ReportBaseNew
+
+#Region "Constructors"
+    Public Sub New(ConnectionString As String, Source As SourceEnum)
+        MyBase.New(ConnectionString, Source)
+    End Sub
+
+#End Region
+
+#Region "Global Overrides"
+
+    Public Overrides Sub ApplyDefaults()
+    End Sub
+    ''' <summary>
+    ''' Returns an empty list because the page shows only the variables filled in GetCommonVariables
+    ''' and binds no rows.
+    ''' </summary>
+    Public Overrides Function getDatasource() As System.Collections.Generic.List(Of System.Collections.IEnumerable)
+        Return New System.Collections.Generic.List(Of System.Collections.IEnumerable)
+    End Function
+
+    ''' <summary>
+    ''' Returns False because this class is itself the master page that other reports load.
+    ''' </summary>
+    Public Overrides ReadOnly Property LoadMasterPage As Boolean
+        Get
+            Return False
+        End Get
+    End Property
+
+
+    Public Overrides Function LoadReport() As Byte()
+        Return Functions.GetReportTemplates(ReportOrientation.Portrait)
+    End Function
+
+    Public Overrides ReadOnly Property LoadStyles As Boolean
+        Get
+            Return False
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property ProcessMethod As BaseProcessingMethod
+        Get
+            Return Nothing
+        End Get
+    End Property
+#End Region
+
+#Region "Filter Criteria Registration"
+    ''' <summary>
+    ''' These hooks are intentionally empty, so no filter of any kind is offered for the master
+    ''' page.
+    ''' </summary>
+    Public Overrides Sub RegisterDateOptions()
+    End Sub
+
+    Public Overrides Sub RegisterGroupingOptions()
+    End Sub
+    Public Overrides Sub RegisterMultiSelectionOptions()
+    End Sub
+    
+    Public Overrides Sub RegisterOptions()
+    End Sub
+    
+    Public Overrides Sub RegisterOtherOptions()
+    End Sub
+    
+    Public Overrides Sub RegisterPrintOptions()
+    End Sub
+
+    Public Overrides Sub RegisterSortGroupOptions()
+    End Sub
+
+    Public Overrides Sub RegisterSortingOptions()
+    End Sub
+#End Region
+
+#Region "Getting Data"
+    ''' <summary>
+    ''' The variable names must match those in the portrait template, and the values come from the
+    ''' common filter values.
+    ''' </summary>
+    Public Overrides Sub GetCommonVariables()
+        Dim GetMasterPageVariables As MasterPageVariablesView = Helper.GetMasterPageVariables(DataContext, FilterCriteiraObj.CommonVeriables.ClusterCode, FilterCriteiraObj.CommonVeriables.PropertyCode, FilterCriteiraObj.CommonVeriables.UserID, FilterCriteiraObj.CommonVeriables.DisplayAlternateNames)
+        ReportVariables.Add("ReportLogoVariable", GetMasterPageVariables.ReportLogoVariable)
+        ReportVariables.Add("CompanyNameVariable", GetMasterPageVariables.CompanyNameVariable)
+        ReportVariables.Add("UserNameVariable", GetMasterPageVariables.UserNameVariable)
+
+    End Sub
+
+#End Region
+
+#Region "Validation "
+    ''' <summary>
+    ''' Requires a non-empty cluster code and property code. Other common values are not validated
+    ''' here.
+    ''' </summary>
+    Public Overrides ReadOnly Property ValidFilters As Boolean
+        Get
+            If (String.IsNullOrEmpty(FilterCriteiraObj.CommonVeriables.ClusterCode)) OrElse (String.IsNullOrEmpty(FilterCriteiraObj.CommonVeriables.PropertyCode)) Then
+                Return False
+            Else
+                Return True
+            End If
+        End Get
+    End Property
+#End Region
+End Class
+End Namespace

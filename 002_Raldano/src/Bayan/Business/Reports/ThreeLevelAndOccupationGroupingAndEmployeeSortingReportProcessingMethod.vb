@@ -1,0 +1,32 @@
+Imports System.Drawing.Printing
+Imports Raldano.Bayan.Reports.Reports
+Imports Stimulsoft.Report
+Imports Stimulsoft.Report.Components
+Imports EntityFramework.Extensions
+Imports Raldano.Bayan.Entities
+Imports Stimulsoft.Report.Components.ShapeTypes
+Imports Raldano.Bayan.Reports
+Imports Raldano.Bayan.Resources
+Imports System.Globalization.CultureInfo
+Namespace Bayan.Business.Reports
+''' <summary>
+''' Three organisation levels followed by occupation as a fourth grouping band, with employee rows.
+''' </summary>
+Public Class ThreeLevelAndOccupationGroupingAndEmployeeSortingReportProcessingMethod
+    Inherits BaseReportProcessingDataBandMethod
+
+    'Fields Initialization
+    Public Sub New(ByRef ControlDependOnReportTypeParameter As Dictionary(Of ReportControlType, List(Of String)))
+        MyBase.New(ControlDependOnReportTypeParameter)
+        GroupBandList.Add(New Level1GroupBand)
+        GroupBandList.Add(New Level2GroupBand)
+        GroupBandList.Add(New Level3GroupBand)
+        ' Occupation is added after Level3, so it is last in GroupBandList.
+        GroupBandList.Add(New OccupationGroupBand)
+
+        DataCellList.Add(New EmployeeDataCell())
+
+    End Sub
+
+End Class
+End Namespace

@@ -1,0 +1,14 @@
+Namespace Bayan.Business.Reports
+Public Class ThreeLevelGroupingReportProcessingMethod
+    Inherits BaseReportProcessingDataBandMethod
+
+    'Fields Initialization
+    Public Sub New(ByRef ControlDependOnReportTypeParameter As Dictionary(Of ReportControlType, List(Of String)))
+        MyBase.New(ControlDependOnReportTypeParameter)
+        GroupBandList.Add(New Level1GroupBand)
+        GroupBandList.Add(New Level2GroupBand)
+        GroupBandList.Add(New Level3GroupBand)
+    End Sub
+
+End Class
+End Namespace

@@ -1,0 +1,45 @@
+Imports Stimulsoft.Base.Drawing
+Namespace Daltedex.Business.Reports
+''' <summary>
+''' Groups by employee, the same as EmployeeNumberGroupTab, but shows the employee name in the group
+''' header.
+''' </summary>
+Public Class EmployeeNameGroupTab : Inherits GroupTab
+
+    Sub New(ByVal _TabTitle As String, ByVal _TotalTabTitle As String, ByVal _ShowTotal As Boolean)
+        MyBase.New(_TabTitle, _TotalTabTitle, _ShowTotal)
+    End Sub
+    Public Overrides ReadOnly Property FieldType() As ReportProcessingMethod.FieldType
+        Get
+            Return ReportProcessingMethod.FieldType.EmployeeName
+        End Get
+    End Property
+    Public Overrides Function GetDispalyValueField() As ReportProcessingMethod.FieldName
+        Return ReportProcessingMethod.FieldName.EmployeeName
+    End Function
+    ''' <summary>
+    ''' Uses the same option-to-field mapping as EmployeeNumberGroupTab. Options not listed return
+    ''' Nothing.
+    ''' </summary>
+    Public Overrides Function GetFieldNameSortOrder(ByVal SortOrder As GroupBySortingOptions) As String
+        Select Case SortOrder
+            Case GroupBySortingOptions.EmpName
+                Return ReportProcessingMethod.FieldName.EmployeeNumber.ToString
+            Case GroupBySortingOptions.EmpNo
+                Return ReportProcessingMethod.FieldName.EmployeeName.ToString
+            Case GroupBySortingOptions.ValueAsc
+                Return ReportProcessingMethod.FieldName.EmployeeNumber.ToString
+        End Select
+        Return Nothing
+    End Function
+    Public Overrides ReadOnly Property GroupBy() As GroupByOptions
+        Get
+            Return Reports.GroupByOptions.Employee
+        End Get
+    End Property
+    Public Overrides Function GetHorAlignment() As Stimulsoft.Base.Drawing.StiTextHorAlignment
+        Return StiTextHorAlignment.Left
+    End Function
+
+End Class
+End Namespace

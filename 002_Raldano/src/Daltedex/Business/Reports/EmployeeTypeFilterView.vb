@@ -1,0 +1,11 @@
+Namespace Daltedex.Business.Reports
+Public Class EmployeeTypeFilterView
+    Public Property ClusterCode() As String
+    Public Property PropertyCode() As String
+    Public Property EmployeeTypeCode() As String
+    ''' <summary>
+    ''' A Boolean defaults to False, so a type built without this set reports no salary access.
+    ''' </summary>
+    Public Property CanViewSalaries() As Boolean
+End Class
+End Namespace

@@ -1,0 +1,19 @@
+Imports Raldano.Daltedex.Business.HR
+Imports Raldano.Daltedex.Entities
+
+Namespace Daltedex.Business.Reports
+''' <summary>
+''' Plain report row; no property validates its value.
+''' </summary>
+Public Class ExemptionView
+    ''' <summary>
+    ''' Stored as text, so no month format is enforced.
+    ''' </summary>
+    Public Property PayMonth As String
+    Public Property EmployeeNumber As String
+    Public Property FamilyExemptionAmount As Decimal
+    Public Property AllowanceExemptionAmount As Decimal
+    Public Property TRNExemptionAmount As Decimal
+    Public Property NonAllowanceExemptionAmount As Decimal
+End Class
+End Namespace

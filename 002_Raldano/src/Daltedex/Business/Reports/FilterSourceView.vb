@@ -1,0 +1,9 @@
+Namespace Daltedex.Business.Reports
+''' <summary>
+''' Key and Value are Object, so callers must cast them; FilterSource is the typed form.
+''' </summary>
+Public Class FilterSourceView
+    Public Property Key() As Object
+    Public Property Value() As Object
+End Class
+End Namespace

@@ -1,0 +1,13 @@
+Imports System.Drawing
+
+Namespace Daltedex.Business.Reports
+Public Class MasterPageVariablesView
+    ''' <summary>
+    ''' Every header value is Nothing until a caller sets it, the logo included.
+    ''' </summary>
+    Public Property ReportLogoVariable() As Image
+    Public Property CompanyNameVariable() As String
+    Public Property PropertyNameVariable() As String
+    Public Property UserNameVariable() As String
+End Class
+End Namespace

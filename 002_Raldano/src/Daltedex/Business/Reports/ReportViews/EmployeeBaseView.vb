@@ -1,0 +1,10 @@
+Namespace Daltedex.Business.Reports.ReportViews
+    ''' <summary>
+    ''' Minimal employee row, holding only cluster, property and employee number.
+    ''' </summary>
+    Public Class EmployeeBaseView
+        Public Property ClusterCode As String
+        Public Property PropertyCode As String
+        Public Property EmployeeNumber As String
+    End Class
+End Namespace

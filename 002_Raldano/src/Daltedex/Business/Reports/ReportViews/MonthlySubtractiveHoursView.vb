@@ -1,0 +1,16 @@
+Imports System.Linq.Expressions
+
+Namespace Daltedex.Business.Reports.ReportViews
+Public Class MonthlySubtractiveHoursView
+    Inherits EmployeeView
+    Public Property TotalLateArrivalHours As Decimal
+    Public Property TotalSkipHours As Decimal
+    Public Property TotalEarlyDeparture As Decimal
+    Public Property TotalDeductedHours As Decimal
+    Public Property TotalSubtractiveHours As Decimal
+    ''' <summary>
+    ''' Stored, not computed: e.g. 10.5 subtractive less 2 deducted should give 8.5.
+    ''' </summary>
+    Public Property ActualTotalSubtractiveHours As Decimal 'TotalSubtractiveHours - TotalDeductedHours
+End Class
+End Namespace

@@ -1,0 +1,14 @@
+Namespace Daltedex.Business.Reports.Views.BuiltIn.Workflow
+Public Class PublicHolidayWorkedRequest
+    Public Property ClusterCode As String
+    Public Property PropertyCode As String
+    Public Property RequestID As Integer
+    Public Property EmployeeNumber As String
+    ''' <summary>
+    ''' Either date may be Nothing, so reports must not assume a range.
+    ''' </summary>
+    Public Property DateFrom As DateTime?
+    Public Property DateTo As DateTime?
+    Public Property Description As String
+End Class
+End Namespace

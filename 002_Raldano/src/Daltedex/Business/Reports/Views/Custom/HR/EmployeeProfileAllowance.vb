@@ -1,0 +1,16 @@
+Imports Raldano.Daltedex.Business.Reports.Views.Custom.Workflow.NewHire
+
+Namespace Daltedex.Business.Reports.Views.Custom.HR
+
+Public Class EmployeeProfileAllowance
+    Inherits EmployeePropertyAllowance
+
+    ''' <summary>
+    ''' Not nullable, so an unset start or end date reads as DateTime.MinValue rather than Nothing.
+    ''' </summary>
+    Public Property StartDate As DateTime
+    Public Property EndDate As DateTime
+
+End Class
+
+End Namespace

@@ -1,0 +1,32 @@
+Imports Raldano.Bayan.Entities
+
+Namespace Bayan.Business.PR
+    Partial Public Class PR
+
+#Region "Calculate Vacation End Of Service"
+
+        ' Methods
+        Private Function CalculateVacationEndOfService(employee As Employee, vacationDaysAccrual As VacationDaysAccrual, vacationDaysBalance As VacationDaysBalance, grossSalaryEarnings As Decimal, vacationlevelGroupDetails As List(Of VacationLevelGroupDetail), salariesDecimals As Integer, roundingMethod As MidpointRounding) As Decimal
+
+            ' Math.Floor cuts whatever GetVacationEndOfService returns to a whole amount, toward
+            ' negative infinity: 1234.56 becomes 1234 and -10.5 becomes -11. Accrual and
+            ' used-to-date come from the passed accrual and balance records.
+            Return Math.Floor(GetVacationEndOfService(employee.EmployeeNumber,
+                                         employee.ClusterCode,
+                                         employee.PropertyCode,
+                                         employee.TerminationDate,
+                                         employee.ContractEndDate,
+                                         grossSalaryEarnings,
+                                         vacationlevelGroupDetails,
+                                         employee.Terminated,
+                                         vacationDaysAccrual.AccrualAmount,
+                                         vacationDaysBalance.UsedToDate,
+                                         salariesDecimals,
+                                         roundingMethod))
+
+        End Function
+
+#End Region
+
+    End Class
+End Namespace

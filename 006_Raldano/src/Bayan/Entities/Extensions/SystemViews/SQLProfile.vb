@@ -1,0 +1,5 @@
+Namespace Bayan.Entities.Extensions.SystemViews
+Public Class SQLProfile
+    Public Property ProfileName As String
+End Class
+End Namespace

@@ -1,0 +1,10 @@
+Namespace Daltedex.Entities.Extensions.Views.HR.Notification
+
+    Public Class Employee
+        Inherits General
+        ''' <summary>
+        ''' Stays Nothing until assigned; every other field comes from General.
+        ''' </summary>
+        Public Property EmployeeSummarizedMainDetails As Raldano.Daltedex.Entities.Extensions.Views.HR.EmployeeProfile.SummarizedMainDetails
+    End Class
+End Namespace

@@ -1,0 +1,7 @@
+Namespace Daltedex.Business.TK
+
+    Partial Public Class ProcedureOption
+
+    End Class
+
+End Namespace

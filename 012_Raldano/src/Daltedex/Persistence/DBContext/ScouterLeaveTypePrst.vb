@@ -1,0 +1,45 @@
+Imports Raldano.Core.Framework.Persistence.DbCxt
+Imports Raldano.Daltedex.EntityFramework
+
+Namespace Daltedex.Persistence.DBContext
+    ''' <summary>
+    ''' Data access for ScouterLeaveTypes. A record matches on ClusterCode alone.
+    ''' </summary>
+    Public Class ScouterLeaveTypePrst
+        Inherits PersistenceBase(Of Entities.ScouterLeaveType)
+#Region "Psd"
+
+        ''' <summary>
+        ''' pmCxt must be a DaltedexEntities. The cast happens in EntitySet on each use, so a wrong
+        ''' context type fails there, not here.
+        ''' </summary>
+        Public Sub New(pmCxt As Data.Entity.DbContext)
+            Me.DataContext = pmCxt
+        End Sub
+#End Region
+        Protected Overrides ReadOnly Property EntitySet As System.Linq.IQueryable(Of Entities.ScouterLeaveType)
+            Get
+                Return CType(Me.DataContext, DaltedexEntities).ScouterLeaveTypes
+            End Get
+        End Property
+
+        Protected Overrides Function FindMatchedEntity(Entity As Entities.ScouterLeaveType) As Entities.ScouterLeaveType
+            ' Only ClusterCode is compared, so several leave types in one cluster all match. First
+            ' takes one of them, and with no order set the pick is not fixed.
+            FindMatchedEntity = (From X In EntitySet.DefaultIfEmpty()
+                                 Where X.ClusterCode = Entity.ClusterCode _
+                                 Select X).First
+            Return FindMatchedEntity
+        End Function
+
+        Protected Overrides Sub ValidateDelete(ByRef Entity As Entities.ScouterLeaveType)
+        End Sub
+
+        Protected Overrides Sub ValidateInsert(ByRef Entity As Entities.ScouterLeaveType)
+        End Sub
+
+        Protected Overrides Sub ValidateUpdate(ByRef Entity As Entities.ScouterLeaveType)
+        End Sub
+
+    End Class
+End Namespace

@@ -1,0 +1,20 @@
+Namespace Bayan.Entities
+Public Class UserEmployeeType
+    Public Property ClusterCode As String
+    Public Property UserID As Integer
+    Public Property PropertyCode As String
+    Public Property EmployeeTypeCode As String
+    ''' <summary>
+    ''' False is only the default for new objects; loaded values can still be Nothing.
+    ''' </summary>
+    Public Property CanViewSalaries As System.Nullable(Of Boolean) = False
+    Public Property CanModifySalaries As System.Nullable(Of Boolean) = False
+    ''' <summary>
+    ''' Unlike the two flags above, this one is never Nothing.
+    ''' </summary>
+    Public Property CanAddSalaries As Boolean = False
+
+    Public Overridable Property EmployeeType As EmployeeType
+    Public Overridable Property UserProperty As UserProperty
+End Class
+End Namespace
