@@ -262,7 +262,7 @@ Public MustInherit Class PersistenceBase(Of T)
 #Region "DB"
     Public Function GetPrimaryKeyNames() As String()
         Dim objectSet = GetObjectSet()
-        Dim keys As IEnumerable(Of System.Data.Metadata.Edm.EdmMember) = objectSet.EntitySet.ElementType.KeyMembers
+        Dim keys As IEnumerable(Of System.Data.Entity.Core.Metadata.Edm.EdmMember) = objectSet.EntitySet.ElementType.KeyMembers
         Dim keyNames = (From k In keys
                         Select KeyName = k.Name.ToString).ToArray()
         Return keyNames
@@ -290,12 +290,12 @@ Public MustInherit Class PersistenceBase(Of T)
     ''' </summary>
     Public Function GetTableColumnNames() As String()
         Dim objectSet = GetObjectSet()
-        Dim properties As IEnumerable(Of System.Data.Metadata.Edm.EdmMember) = objectSet.EntitySet.ElementType.Properties
+        Dim properties As IEnumerable(Of System.Data.Entity.Core.Metadata.Edm.EdmMember) = objectSet.EntitySet.ElementType.Properties
         Dim aI = (From k In properties
                   Select ColumnName = k.Name.ToString).ToArray
         Return aI
     End Function
-    Protected Function GetPrimaryKeyMembers() As IEnumerable(Of System.Data.Metadata.Edm.EdmMember)
+    Protected Function GetPrimaryKeyMembers() As IEnumerable(Of System.Data.Entity.Core.Metadata.Edm.EdmMember)
         Dim objectSet = GetObjectSet()
         Dim keys = objectSet.EntitySet.ElementType.KeyMembers
         Return keys
