@@ -103,6 +103,29 @@ Public Enum ResourceType
     CalendarTypes
     NotificationStates
     TimekeepingInterfaces
+    ' The names that the views and reports use for the same resources.
+    ReportSortingOption = ReportSortingOptions
+    EmployeeStatus = EmployeeStatuses
+    ReportOption = ReportOptions
+    OptionsEnum = Options
+    SalaryOption = SalaryOptions
+    Status = States
+    CellOption = CellOptions
+    AttendanceSheetMode = AttendanceSheetModes
+    TicketOption = TicketOptions
+    AllowanceType = AllowanceTypes
+    BankTransferType = BankTransferTypes
+    ReportType = ReportTypes
+    OvertimeOption = OvertimeOptions
+    VacationsOption = VacationsOptions
+    VacationViewOption = VacationViewOptions
+    ReportModeEnum = ReportModes
+    ViewOptions = ReportViewOptions
+    Country = Countries
+    Nationality = Nationalities
+    BOVouchType = BOVouchTypes
+    CalendarType = CalendarTypes
+    Exception = Exceptions
 End Enum
 
 ''' <summary>

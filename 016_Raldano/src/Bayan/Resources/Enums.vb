@@ -1,0 +1,159 @@
+Namespace Bayan.Resources
+''' <summary>
+''' Kinds of resource that ResourceManager.GetResourceManagerObject maps to a generated resource class.
+''' </summary>
+Public Enum ResourceType
+    Lexicon
+    Exceptions
+    SystemLanguages
+    ClusterFlagGroups
+    ClusterFlags
+    PropertyFlagGroups
+    PropertyFlags
+    Messages
+    EntityTypes
+    Menus
+    OffDays
+    AttendenceSheetViews
+    EmployeeStates
+    GroupBy
+    SortBy
+    OvertimeTypes
+    MonthNames
+    ReportHeaderPositions
+    AgeGroups
+    Flags
+    Currencies
+    Countries
+    Nationalities
+    TKShiftModes
+    BayanSystems
+    BOVouchTypes
+    DependantRelations
+    Genders
+    DependantTypes
+    Designations
+    DiscrepancyTypes
+    Domains
+    ExternalInterfaceTypes
+    IncomeTaxExemptionTypes
+    MonthDaysModes
+    PayrollCalculationModes
+    MaritalStatesM
+    MaritalStatesF
+    InputMasks
+    MovementTypes
+    OvertimeCompensationMethods
+    PaymentDurations
+    SignificantAllowances
+    SignificantDeductions
+    AdminUnitLevels
+    SystemCollectionTypes
+    TKErrors
+    TKDeviceTypes
+    TKDirections
+    TKTransTypes
+    VacationCostModes
+    WFRequestActors
+    WFRequestEventTypes
+    WFRequestStates
+    WFRequestTypes
+    WFRequestCategories
+    LogTables
+    LogFields
+    InterfaceLineTypes
+    AuditLogActionTypes
+    EventCategories
+    PayrollLogStates
+    WFRequestTypeImpacts
+    WFRequestTypeClosingAgents
+    TCodeSources
+    VacationViewOptions
+    VacationsOptions
+    ReportOptions
+    MultiSelectionArrays
+    PrintOptions
+    Options
+    GroupByOptions
+    GroupBySortingOptions
+    ReportSortingOptions
+    EmployeeStatuses
+    SalaryOptions
+    ReportTypes
+    BankTransferTypes
+    AllowanceTypes
+    OvertimeOptions
+    TicketOptions
+    States
+    CellOptions
+    AttendanceSheetModes
+    ReportMode
+    DateMode
+    ReportViewOptions
+    SignatureOptions
+    HumanResourcesStatisticsRowTypes
+    HumanResourcesStatisticsGroupTypes
+    HumanResourcesStatisticsSubGroupTypes
+    PersonnelActionFormTypes
+    NotificationMethods
+    TextEncodingTypes
+    ServiceYearsTypes
+    CalendarTypes
+    NotificationStates
+    TimekeepingInterfaces
+    ' The names that the views and reports use for the same resources.
+    AdminUnitLevel = AdminUnitLevels
+    AgeGroup = AgeGroups
+    AllowanceType = AllowanceTypes
+    AllowanceDescription = SignificantAllowances
+    DeductionDescription = SignificantDeductions
+    BayanSystem = BayanSystems
+    DeviceTypes = TKDeviceTypes
+    TKDeviceType = TKDeviceTypes
+    Gender = Genders
+    IncomeTaxExemptionType = IncomeTaxExemptionTypes
+    InputMask = InputMasks
+    InterfaceLineType = InterfaceLineTypes
+    Language = SystemLanguages
+    LookupTable = TCodeSources
+    MaritalStateF = MaritalStatesF
+    MaritalStateM = MaritalStatesM
+    Menu = Menus
+    Month = MonthNames
+    MonthName = MonthNames
+    MonthDaysModeArb = MonthDaysModes
+    MovementType = MovementTypes
+    ServiceYearsTypeName = ServiceYearsTypes
+    ShiftModeCode = TKShiftModes
+    SystemCollectionTypeName = SystemCollectionTypes
+    SystemLookupsResource = EventCategories
+    TCDirectionCode = TKDirections
+    TKCostMode = VacationCostModes
+    TKErrorCode = TKErrors
+    TextEncodingTypeName = TextEncodingTypes
+    TimekeepingInterface = TimekeepingInterfaces
+    TransTypeCode = TKTransTypes
+    UserMessages = Messages
+    WFReqActorID = WFRequestActors
+    WFReqCategory = WFRequestCategories
+    WFReqEventTypeID = WFRequestEventTypes
+    AuditLogField = LogFields
+    AuditLogTables = LogTables
+    Entities = EntityTypes
+    PersonnelActionFormOptions = PersonnelActionFormTypes
+End Enum
+
+''' <summary>
+''' Embedded XML documents that ResourceManager.GetXmlFileTextReader returns.
+''' </summary>
+Public Enum XmlType
+    DefaultPageMenu
+    HomePageMenu
+    ClusterFlagGroupsData
+    PropertyFlagGroupsData
+    ClusterFlagsData
+    PropertyFlagsData
+    UserFlags
+    LogTablesData
+End Enum
+End Namespace
