@@ -35,5 +35,13 @@ Public Class BOVoucherDetail
     Public Overridable Property MonthlyPayroll As MonthlyPayroll
     Public Overridable Property VacationType As VacationType
     Public Overridable Property Currency As Currency
+    ''' <summary>
+    ''' The employee number under the name payroll code reads.
+    ''' </summary>
+    Public ReadOnly Property EmployeeCode As String
+        Get
+            Return EmployeeNumber
+        End Get
+    End Property
 End Class
 End Namespace

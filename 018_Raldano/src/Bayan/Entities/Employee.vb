@@ -518,5 +518,21 @@ Public Class Employee
     End Property
 #End Region ' end Shifts
 
+    ''' <summary>
+    ''' The full name, read from EmployeeFullName.
+    ''' </summary>
+    Public ReadOnly Property FullName As String
+        Get
+            Return EmployeeFullName
+        End Get
+    End Property
+    ''' <summary>
+    ''' The alternate full name, read from EmployeeFullNameAlternate.
+    ''' </summary>
+    Public ReadOnly Property FullNameAlternate As String
+        Get
+            Return EmployeeFullNameAlternate
+        End Get
+    End Property
 End Class
 End Namespace

@@ -53,5 +53,13 @@ Public Class EmployeeDependant
 
     Public Overridable Property Events As ICollection(Of [Event]) = New HashSet(Of [Event])
 
+    ''' <summary>
+    ''' The relation code of this dependant's type.
+    ''' </summary>
+    Public ReadOnly Property DependantRelationCode As String
+        Get
+            Return DependantType.DependantRelationCode
+        End Get
+    End Property
 End Class
 End Namespace

@@ -55,6 +55,14 @@ Namespace Bayan.Entities
         Public Overridable Property EmployeeMovementUnit As EmployeeMovementUnit
 #End Region
 
+        ''' <summary>
+        ''' The date the movement takes effect, read from MovementDate.
+        ''' </summary>
+        Public ReadOnly Property StartDate As Date
+            Get
+                Return MovementDate
+            End Get
+        End Property
     End Class
 
 End Namespace

@@ -21,5 +21,13 @@ Partial Public Class EventType
     Public Overridable Property [Property] As [Property]
     Public Overridable Property VacationType As VacationType
     Public Overridable Property EmploymentCheckList As EmploymentCheckList
+    ''' <summary>
+    ''' The event type id, read from EventTypeID.
+    ''' </summary>
+    Public ReadOnly Property ID As Integer
+        Get
+            Return EventTypeID
+        End Get
+    End Property
 End Class
 End Namespace

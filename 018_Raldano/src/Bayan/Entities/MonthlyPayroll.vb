@@ -157,5 +157,13 @@ Public Class MonthlyPayroll
 
     Public Overridable Property BOVoucherDetails As ICollection(Of BOVoucherDetail) = New HashSet(Of BOVoucherDetail)
 
+    ''' <summary>
+    ''' The last date of this payroll line's pay month.
+    ''' </summary>
+    Public ReadOnly Property LastDate As Date
+        Get
+            Return PayrollMonth.LastDate
+        End Get
+    End Property
 End Class
 End Namespace

@@ -34,6 +34,22 @@ Public Class Overtime
     Public Overridable Property PayrollMonth As PayrollMonth
     Public Overridable Property TKPosting As TKPosting
 
+    ''' <summary>
+    ''' The overtime type of this record (OTTypeCode).
+    ''' </summary>
+    Public ReadOnly Property OTType As OvertimeType
+        Get
+            Return OvertimeType
+        End Get
+    End Property
+    ''' <summary>
+    ''' The time keeping posting that added this overtime, read from TKPostingID.
+    ''' </summary>
+    Public ReadOnly Property TimeKeepingPostingID As Nullable(Of Integer)
+        Get
+            Return TKPostingID
+        End Get
+    End Property
 End Class
 
 End Namespace

@@ -65,5 +65,12 @@ Public Class Allowance
 
     Public Overridable Property BOVoucherDetails As ICollection(Of BOVoucherDetail) = New HashSet(Of BOVoucherDetail)
 
+
+    ''' <summary>
+    ''' Read and written by payroll code; not a column of the store table.
+    ''' </summary>
+    Public Property AllowanceID As Integer
+    Public Property AllowanceType As Nullable(Of Integer)
+    Public Property TaxRuleNumber As Nullable(Of Integer)
 End Class
 End Namespace

@@ -52,5 +52,10 @@ Public Class Deduction
     Public Overridable Property BOVoucherDetails As ICollection(Of BOVoucherDetail) = New HashSet(Of BOVoucherDetail)
 
 #End Region
+
+    ''' <summary>
+    ''' Read and written by income tax code; not a column of the store table.
+    ''' </summary>
+    Public Property TaxRuleNumber As Nullable(Of Integer)
 End Class
 End Namespace

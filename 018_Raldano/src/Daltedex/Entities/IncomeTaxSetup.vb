@@ -28,5 +28,11 @@ Public Class IncomeTaxSetup
 
     Public Overridable Property [Property] As [Property]
 
+
+    ''' <summary>
+    ''' Read and written by income tax code; not a column of the store table.
+    ''' </summary>
+    Public Property Rule1409IncludedAllowanceRuleNumber As Nullable(Of Integer)
+    Public Property Rule1409IncludedDeductionRuleNumber As Nullable(Of Integer)
 End Class
 End Namespace

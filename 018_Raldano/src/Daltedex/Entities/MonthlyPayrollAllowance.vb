@@ -25,6 +25,20 @@ Public Class MonthlyPayrollAllowance
     Public Overridable Property Allowance As Allowance
     Public Overridable Property MonthlyPayroll As MonthlyPayroll
     Public Overridable Property PayrollMonth As PayrollMonth
+
+    ''' <summary>
+    ''' The payroll amount of this allowance line, read from AllowanceAmount.
+    ''' </summary>
+    Public ReadOnly Property Amount As Nullable(Of Decimal)
+        Get
+            Return AllowanceAmount
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' Read and written by payroll code; not a column of the store table.
+    ''' </summary>
+    Public Property AllowanceID As Integer
 End Class
 
 End Namespace

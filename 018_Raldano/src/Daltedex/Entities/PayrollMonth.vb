@@ -72,5 +72,19 @@ Public Class PayrollMonth
     Public Overridable Property PayrollLogs As ICollection(Of PayrollLog) = New HashSet(Of PayrollLog)
     Public Overridable Property BOVouchers As ICollection(Of BOVoucher) = New HashSet(Of BOVoucher) '   byv+
 
+
+    ''' <summary>
+    ''' Read and written by payroll code; not a column of the store table.
+    ''' </summary>
+    Public Property ContractEndDate As Date
+
+    ''' <summary>
+    ''' The calendar year of the payroll month, taken from FirstDate.
+    ''' </summary>
+    Public ReadOnly Property RecordYear As Integer
+        Get
+            Return FirstDate.Year
+        End Get
+    End Property
 End Class
 End Namespace

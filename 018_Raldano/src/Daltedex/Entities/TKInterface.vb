@@ -59,6 +59,11 @@ Public Class TKInterface
 
     Public Overridable Property TKInterfaceLeaves As ICollection(Of TKInterfaceLeaf) = New HashSet(Of TKInterfaceLeaf)
 
+
+    ''' <summary>
+    ''' Read and written by timekeeping code; not a column of the store table.
+    ''' </summary>
+    Public Property UserBuidIn As Boolean
 End Class
 
 Public Class TKInterfaceDetail
@@ -106,6 +111,12 @@ Public Class TKInterfaceLeaf
 
     Public Overridable Property VacationType As VacationType
 
+
+    ''' <summary>
+    ''' Read and written by timekeeping code; not a column of the store table.
+    ''' </summary>
+    Public Property OTInRecord As String
+    Public Property OTOutRecord As String
 End Class
 
 End Namespace

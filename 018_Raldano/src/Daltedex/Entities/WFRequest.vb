@@ -78,5 +78,10 @@ Public Class WFRequest
 
     Public Overridable Property Loans As ICollection(Of Loan) = New HashSet(Of Loan)
 
+
+    ''' <summary>
+    ''' Read and written by month closing; not a column of the store table.
+    ''' </summary>
+    Public Property LastOperProcessingDate As Nullable(Of Date)
 End Class
 End Namespace

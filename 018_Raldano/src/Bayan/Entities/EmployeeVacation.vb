@@ -1,0 +1,53 @@
+Namespace Bayan.Entities
+Public Class EmployeeVacation
+    Public Property ClusterCode As String
+    Public Property PropertyCode As String
+    Public Property EmployeeNumber As String
+    Public Property VacationTypeCode As String
+    Public Property AdjustmentFlag As String
+    Public Property StartDate As Date
+    ''' <summary>
+    ''' Nothing means the leave has no end date recorded, so date arithmetic must handle a missing
+    ''' EndDate.
+    ''' </summary>
+    Public Property EndDate As Nullable(Of Date)
+    Public Property VacationDays As Decimal
+    Public Property VacationDescription As String
+    ''' <summary>
+    ''' Flags start False on new instances, so a new record is neither credited nor posted until
+    ''' set.
+    ''' </summary>
+    Public Property Credit As Boolean = False
+    Public Property DocumentNumber As String
+    Public Property AddedBySystem As Boolean = False
+    Public Property AddedByTK As Boolean = False
+    Public Property TKPostingID As Nullable(Of Integer)
+    Public Property Posted As Boolean = False
+    Public Property PayMonth As String
+    ''' <summary>
+    ''' Nullable ids mean these links are optional; Nothing leaves the related record unset.
+    ''' </summary>
+    Public Property WFRequestID As Nullable(Of Long)
+    Public Property PrepaymentID As Nullable(Of Integer)
+    Public Property VacationAmount As Nullable(Of Decimal)
+
+    ''' <summary>
+    ''' Navigations are Overridable so Entity Framework can lazy-load them through proxies.
+    ''' </summary>
+    Public Overridable Property Employee As Employee
+    Public Overridable Property VacationType As VacationType
+    Public Overridable Property WFRequest As WFRequest
+    Public Overridable Property PayrollMonth As PayrollMonth
+    Public Overridable Property TKPosting As TKPosting
+    Public Overridable Property EmployeePrepayment As EmployeePrepayment
+    Public Overridable Property VacationAdjustmentFlag As VacationAdjustmentFlag
+    ''' <summary>
+    ''' The time keeping posting that added this vacation, read from TKPostingID.
+    ''' </summary>
+    Public ReadOnly Property TimeKeepingPostingID As Nullable(Of Integer)
+        Get
+            Return TKPostingID
+        End Get
+    End Property
+End Class
+End Namespace

@@ -1,0 +1,23 @@
+Namespace Bayan.Entities
+Public Class EmployeeVacationEntitlement
+    Public Property ClusterCode As String
+    Public Property PropertyCode As String
+    Public Property EmployeeNumber As String
+    Public Property VacationTypeCode As String
+    Public Property EntitlementDays As Decimal
+    ''' <summary>
+    ''' New entitlements start with Fixed False unless it is set explicitly.
+    ''' </summary>
+    Public Property Fixed As Boolean = False
+    Public Overridable Property Employee As Employee
+    Public Overridable Property VacationType As VacationType
+    ''' <summary>
+    ''' The employee number under the name payroll code reads.
+    ''' </summary>
+    Public ReadOnly Property EmployeeCode As String
+        Get
+            Return EmployeeNumber
+        End Get
+    End Property
+End Class
+End Namespace

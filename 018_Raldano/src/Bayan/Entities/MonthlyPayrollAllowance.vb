@@ -1,0 +1,30 @@
+Namespace Bayan.Entities
+Public Class MonthlyPayrollAllowance
+
+    Public Property ClusterCode As String
+    Public Property PropertyCode As String
+    Public Property PayMonth As String
+    Public Property EmployeeNumber As String
+    Public Property AllowanceCode As String
+
+    Public Property AllowanceDays As Nullable(Of Decimal)
+    ''' <summary>
+    ''' New records start at 0 rather than Nothing; loaded rows keep whatever the database holds.
+    ''' </summary>
+    Public Property AllowanceAmount As Nullable(Of Decimal) = 0
+
+    ''' <summary>
+    ''' Calculated days and amount sit beside the entered pair, so both stay available.
+    ''' </summary>
+    Public Property CalculatedAllowanceDays As Nullable(Of Decimal)
+    Public Property CalculatedAmount As Nullable(Of Decimal) = 0
+    Public Property TotalAmount As Nullable(Of Decimal)
+    Public Property OriginalAmount As Nullable(Of Decimal)
+    Public Property ForMonth As String
+
+    Public Overridable Property Allowance As Allowance
+    Public Overridable Property MonthlyPayroll As MonthlyPayroll
+    Public Overridable Property PayrollMonth As PayrollMonth
+End Class
+
+End Namespace

@@ -1,0 +1,28 @@
+Imports System.Collections.Generic
+Imports System.ComponentModel.DataAnnotations
+
+Namespace Bayan.Entities
+    Public Class TerminationReason
+        ''' <summary>
+        ''' Starts empty so a new reason can collect CareerTerminations at once, before it is saved.
+        ''' </summary>
+        Public Sub New()
+            Me.CareerTerminations = New HashSet(Of CareerTermination)
+        End Sub
+
+        Public Property ClusterCode As String
+        Public Property PropertyCode As String
+        Public Property TerminationReasonCode As String
+        Public Property TerminationReasonName As String
+        Public Property TerminationReasonNameAlternate As String
+        Public Property SSTerminationCode As String
+        Public Property InterfaceCode As String
+
+        Public Overridable Property CareerTerminations As ICollection(Of CareerTermination)
+        ''' <summary>
+        ''' Bracketed because Property is a Visual Basic keyword; the type name needs the same
+        ''' escape.
+        ''' </summary>
+        Public Overridable Property [Property] As [Property]
+    End Class
+End Namespace

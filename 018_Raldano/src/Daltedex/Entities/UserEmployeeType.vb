@@ -1,0 +1,25 @@
+Namespace Daltedex.Entities
+Public Class UserEmployeeType
+    Public Property ClusterCode As String
+    Public Property UserID As Integer
+    Public Property PropertyCode As String
+    Public Property EmployeeTypeCode As String
+    ''' <summary>
+    ''' False is only the default for new objects; loaded values can still be Nothing.
+    ''' </summary>
+    Public Property CanViewSalaries As System.Nullable(Of Boolean) = False
+    Public Property CanModifySalaries As System.Nullable(Of Boolean) = False
+    ''' <summary>
+    ''' Unlike the two flags above, this one is never Nothing.
+    ''' </summary>
+    Public Property CanAddSalaries As Boolean = False
+
+    Public Overridable Property EmployeeType As EmployeeType
+    Public Overridable Property UserProperty As UserProperty
+
+    ''' <summary>
+    ''' Read and written by timekeeping code; not a column of the store table.
+    ''' </summary>
+    Public Property EmployeeTypeID As Integer
+End Class
+End Namespace
