@@ -101,6 +101,8 @@ Public Enum ResourceType
     CalendarTypes
     NotificationStates
     TimekeepingInterfaces
+    ' Report has no resource class of its own.
+    Report
     ' The names that the views and reports use for the same resources.
     AdminUnitLevel = AdminUnitLevels
     AgeGroup = AgeGroups
@@ -141,6 +143,17 @@ Public Enum ResourceType
     AuditLogTables = LogTables
     Entities = EntityTypes
     PersonnelActionFormOptions = PersonnelActionFormTypes
+    Country = Countries
+    Nationality = Nationalities
+    Intial_Notification_State = NotificationStates
+    OverTimeCompensationMethod = OvertimeCompensationMethods
+    Overtime_Type = OvertimeTypes
+    Payment_Duration = PaymentDurations
+    PayrollLog_State = PayrollLogStates
+    Payroll_Calculation_Mode = PayrollCalculationModes
+    ReportHeaderPosition = ReportHeaderPositions
+    StringResource = Lexicon
+    HardCodedTextResources = Lexicon
 End Enum
 
 ''' <summary>
@@ -155,5 +168,13 @@ Public Enum XmlType
     PropertyFlagsData
     UserFlags
     LogTablesData
+    ' Reports has no document of its own: its look-ups fail.
+    Reports
+    ' The names that the views use for the same documents.
+    SystemTable = DefaultPageMenu
+    Menus = DefaultPageMenu
+    Flags = UserFlags
+    AuditLogTables = LogTablesData
+    Entities = LogTablesData
 End Enum
 End Namespace

@@ -126,6 +126,8 @@ Public Enum ResourceType
     BOVouchType = BOVouchTypes
     CalendarType = CalendarTypes
     Exception = Exceptions
+    InterfaceLineType = InterfaceLineTypes
+    StringResource = Lexicon
 End Enum
 
 ''' <summary>

@@ -26,8 +26,8 @@ Namespace Bayan.Entities.Extensions
 				Me.NotificationStateID = NotificationStateID
 				' Resource key is "I" plus the ID left-padded to two digits, e.g. ID 3 gives "I03"
 				' and ID 12 gives "I12"; three-digit IDs are not padded.
-				Me.NotificationStateName = Resources.GetResourceValue(ResourceType, "I" & NotificationStateID.ToString.PadLeft(2, "0"), DefaultLanguageCultureCode)
-				Me.NotificationStateNameAlternate = Resources.GetResourceValue(ResourceType, "I" & NotificationStateID.ToString.PadLeft(2, "0"), AlternateLanguageCultureCode)
+				Me.NotificationStateName = Resources.ResourceManager.GetResourceValue(ResourceType, "I" & NotificationStateID.ToString.PadLeft(2, "0"), DefaultLanguageCultureCode)
+				Me.NotificationStateNameAlternate = Resources.ResourceManager.GetResourceValue(ResourceType, "I" & NotificationStateID.ToString.PadLeft(2, "0"), AlternateLanguageCultureCode)
 			End Sub
 
 			Public Shared Function GetAll(ByVal DefaultLanguageCultureCode As String, ByVal AlternateLanguageCultureCode As String) As List(Of NotificationState)
@@ -56,8 +56,8 @@ Namespace Bayan.Entities.Extensions
 				Const ResourceType = Resources.ResourceType.OverTimeCompensationMethod
 
 				Me.CompensationMethodID = CompensationMethodID
-				Me.CompensationMethodName = Resources.GetResourceValue(ResourceType, "I" & CompensationMethodID.ToString.PadLeft(2, "0"), DefaultLanguageCultureCode)
-				Me.CompensationMethodNameAlternate = Resources.GetResourceValue(ResourceType, "I" & CompensationMethodID.ToString.PadLeft(2, "0"), AlternateLanguageCultureCode)
+				Me.CompensationMethodName = Resources.ResourceManager.GetResourceValue(ResourceType, "I" & CompensationMethodID.ToString.PadLeft(2, "0"), DefaultLanguageCultureCode)
+				Me.CompensationMethodNameAlternate = Resources.ResourceManager.GetResourceValue(ResourceType, "I" & CompensationMethodID.ToString.PadLeft(2, "0"), AlternateLanguageCultureCode)
 			End Sub
 
 			Public Shared Function GetAll(ByVal DefaultLanguageCultureCode As String, ByVal AlternateLanguageCultureCode As String) As List(Of OvertimeCompensationMethod)
@@ -85,8 +85,8 @@ Namespace Bayan.Entities.Extensions
 				Const ResourceType = Resources.ResourceType.Overtime_Type
 
 				Me.OvertimeTypeCode = OvertimeTypeCode
-				Me.OvertimeTypeName = Resources.GetResourceValue(ResourceType, OvertimeTypeCode, DefaultLanguageCultureCode)
-				Me.OvertimeTypeNameAlternate = Resources.GetResourceValue(ResourceType, OvertimeTypeCode, AlternateLanguageCultureCode)
+				Me.OvertimeTypeName = Resources.ResourceManager.GetResourceValue(ResourceType, OvertimeTypeCode, DefaultLanguageCultureCode)
+				Me.OvertimeTypeNameAlternate = Resources.ResourceManager.GetResourceValue(ResourceType, OvertimeTypeCode, AlternateLanguageCultureCode)
 			End Sub
 
 			Public Shared Function GetAll(ByVal DefaultLanguageCode As String, ByVal AlternateLanguageCode As String) As List(Of OvertimeType)
@@ -122,8 +122,8 @@ Namespace Bayan.Entities.Extensions
 				Const ResourceType = Resources.ResourceType.Payment_Duration
 
 				Me.PaymentDurationCode = PaymentDurationCode
-				Me.PaymentDurationName = Resources.GetResourceValue(ResourceType, PaymentDurationCode, DefaultLanguageCultureCode)
-				Me.PaymentDurationNameALternate = Resources.GetResourceValue(ResourceType, PaymentDurationCode, AlternateLanguageCultureCode)
+				Me.PaymentDurationName = Resources.ResourceManager.GetResourceValue(ResourceType, PaymentDurationCode, DefaultLanguageCultureCode)
+				Me.PaymentDurationNameALternate = Resources.ResourceManager.GetResourceValue(ResourceType, PaymentDurationCode, AlternateLanguageCultureCode)
 			End Sub
 
 			Public Shared Function GetAll(ByVal DefaultLanguageCultureCode As String, ByVal AlternateLanguageCultureCode As String) As List(Of PaymentDuration)
@@ -156,8 +156,8 @@ Namespace Bayan.Entities.Extensions
 
 				Me.CalculationModeID = CalculationModeID
 				' Unlike the other lists, the key here is not padded: ID 1 gives "M_1".
-				Me.CalculationModeName = Resources.GetResourceValue(ResourceType, "M_" & CalculationModeID, DefaultLanguageCultureCode)
-				Me.CalculationModeNameAlternate = Resources.GetResourceValue(ResourceType, "M_" & CalculationModeID, AlternateLanguageCultureCode)
+				Me.CalculationModeName = Resources.ResourceManager.GetResourceValue(ResourceType, "M_" & CalculationModeID, DefaultLanguageCultureCode)
+				Me.CalculationModeNameAlternate = Resources.ResourceManager.GetResourceValue(ResourceType, "M_" & CalculationModeID, AlternateLanguageCultureCode)
 			End Sub
 
 			Public Shared Function GetAll(ByVal DefaultLanguageCultureCode As String, ByVal AlternateLanguageCultureCode As String) As List(Of PayrollCalculationMode)
@@ -185,8 +185,8 @@ Namespace Bayan.Entities.Extensions
 
 				Me.StateID = StateID
 				' Same key rule as NotificationState: state 2 gives "I02".
-				Me.StateName = Resources.GetResourceValue(ResourceType, "I" & CStr(StateID).PadLeft(2, "0"), DefaultLanguageCultureCode)
-				Me.StateNameAlternate = Resources.GetResourceValue(ResourceType, "I" & CStr(StateID).PadLeft(2, "0"), AlternateLanguageCultureCode)
+				Me.StateName = Resources.ResourceManager.GetResourceValue(ResourceType, "I" & CStr(StateID).PadLeft(2, "0"), DefaultLanguageCultureCode)
+				Me.StateNameAlternate = Resources.ResourceManager.GetResourceValue(ResourceType, "I" & CStr(StateID).PadLeft(2, "0"), AlternateLanguageCultureCode)
 			End Sub
 
 			Public Shared Function GetAll(ByVal DefaultLanguageCultureCode As String, ByVal AlternateLanguageCultureCode As String) As List(Of PayrollLogState)
@@ -224,7 +224,7 @@ Namespace Bayan.Entities.Extensions
 					' Reads the Index attribute of the Reports record whose ReportID matches; any
 					' failure is reported as CustomReportIndexDoseNotExistException carrying the
 					' ID.
-					ReportIndex = Resources.GetXMLAttribute(Resources.XmlType.Reports, "Index", "ReportID", ReportID)
+					ReportIndex = Resources.ResourceManager.GetXMLAttribute(Resources.XmlType.Reports, "Index", "ReportID", ReportID)
 				Catch ex As Exception
 					Throw New CustomReportIndexDoseNotExistException(ReportID)
 				End Try
@@ -243,7 +243,7 @@ Namespace Bayan.Entities.Extensions
 				Try
 					' Reverse of GetReportByReportID: the index is passed as a string, and the ID
 					' comes from the record whose Index matches.
-					ReportID = Resources.GetXMLAttribute(Resources.XmlType.Reports, "ReportID", "Index", CType(ReportIndex, String))
+					ReportID = Resources.ResourceManager.GetXMLAttribute(Resources.XmlType.Reports, "ReportID", "Index", CType(ReportIndex, String))
 				Catch ex As Exception
 					Throw New CustomReportIndexDoseNotExistException(ReportIndex)
 				End Try
@@ -258,7 +258,7 @@ Namespace Bayan.Entities.Extensions
 			Public Shared Function GetCustomizableReports() As List(Of Report)
 
 				Dim ResourceType = Resources.XmlType.Reports
-				Dim Root = Resources.GetXMLRecords(ResourceType)
+				Dim Root = Resources.ResourceManager.GetXMLRecords(ResourceType)
 
 				' Takes the grandchildren of every ItemGroup named "Reports", skipping one level
 				' of nesting, so reports placed directly under the group are not picked up.
@@ -283,7 +283,7 @@ Namespace Bayan.Entities.Extensions
 						With Report
 							.ReportID = CType(Item.Attribute("ReportID").Value, Constants.ReportType)
 							.ReportIndex = CType(Item.Attribute("Index").Value, Integer)
-							.ReportName = Resources.GetResourceManagerObject(Resources.ResourceType.Report).GetString(Item.Attribute("Name").Value)
+							.ReportName = Resources.ResourceManager.GetResourceManagerObject(Resources.ResourceType.Report).GetString(Item.Attribute("Name").Value)
 						End With
 						Result.Add(Report)
 					End If
@@ -362,7 +362,7 @@ Namespace Bayan.Entities.Extensions
 				Me.PositionCode = PositionCode
 				' Passes no culture, so each position gets a single name instead of a default and
 				' alternate pair.
-				Me.PositionName = Resources.GetResourceValue(ResourceType, PositionCode, Nothing)
+				Me.PositionName = Resources.ResourceManager.GetResourceValue(ResourceType, PositionCode, Nothing)
 			End Sub
 
 			Public Shared Function GetAll() As List(Of ReportHeaderPosition)

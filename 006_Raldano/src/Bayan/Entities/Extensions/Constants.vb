@@ -580,6 +580,28 @@ Public Class Constants
         TicketRequest = 158
 
         TrainingCourseAttendance = 160
+        Payroll_Log_Report = 161
+        Employee_Product_Report = 162
+        Payroll_Cost_Report_ByHierarchy = 163
+        Payroll_Calculation_List_Report = 164
+        Loan_List_Report = 165
+        Loan_Details_Report = 166
+        New_Employee_Loans_List_Report = 167
+        Employee_Loans_Summary_Report = 168
+        Transferred_Employees_List_Report = 169
+        Employee_Strength_Report = 170
+        Summary_Payroll_By_Hierarchy_Report = 171
+        Secondment_To_Department_Report = 172
+        Secondment_From_Department_Report = 173
+        Ending_Secondment_Details_Report = 174
+        IncomingEmployeesToDepartment_Report = 175
+        Transferred_To_Department_of_Employee_List_Report = 176
+        Employee_Job_Data_Payroll_History_List_Report = 177
+        EmployeeSalaryList_Report = 178
+        Slamat_Guards_Report = 179
+        Order_Details = 180
+        Transportation_Requests_Report_By_Employee = 181
+        Transportation_Requests_Report_By_Organizational_Unit = 182
     End Enum
     Public Enum ReportOrientation
         LandScapeMasterPage = 1

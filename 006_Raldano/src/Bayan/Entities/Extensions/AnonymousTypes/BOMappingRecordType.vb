@@ -1,5 +1,5 @@
 Imports System.Runtime.CompilerServices
-Imports Raldano.Bayan.Entities.Constants
+Imports Raldano.Bayan.Entities.Extensions.Constants
 Namespace Bayan.Entities.Extensions.AnonymousTypes
     Public Class BOMappingRecordType
 

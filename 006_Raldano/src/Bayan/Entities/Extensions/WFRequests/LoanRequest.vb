@@ -58,7 +58,7 @@ Public Class LoanRequest : Inherits Request
         If lvXMLNode IsNot Nothing Then MonthlyPayment = lvXMLNode.InnerText
 
         ' get custom fields data
-        lvXMLNode = lvXMLDoc.GetElementsByTagName(GetPropertyName(Of LoanRequest, List(Of Raldano.Bayan.Entities.CustomField))(Function(X) X.CustomFields))(0)
+        lvXMLNode = lvXMLDoc.GetElementsByTagName(GetPropertyName(Of LoanRequest, List(Of CustomField))(Function(X) X.CustomFields))(0)
         If lvXMLNode IsNot Nothing Then
 
             ' Each child is a category carrying Text and ColCount attributes. Its children are
@@ -126,7 +126,7 @@ Public Class LoanRequest : Inherits Request
         lvXMLNodeMain.AppendChild(lvXMLNode)
 
         ' set custom fields
-        lvXMLNode = lvXMLDoc.CreateNode(XmlNodeType.Element, GetPropertyName(Of LoanRequest, List(Of Raldano.Bayan.Entities.CustomField))(Function(X) X.CustomFields), "")
+        lvXMLNode = lvXMLDoc.CreateNode(XmlNodeType.Element, GetPropertyName(Of LoanRequest, List(Of CustomField))(Function(X) X.CustomFields), "")
         ' The element is always written, even with no fields, so reading finds it and loops zero
         ' times.
         lvXMLNode.InnerText = ""
@@ -161,7 +161,7 @@ Public Class LoanRequest : Inherits Request
 
     Public Overrides ReadOnly Property RequestTypeID As Integer
         Get
-            Return Request.RequestTypes.Loan
+            Return Constants.RequestTypesEnum.LoanRequest
         End Get
     End Property
 

@@ -175,7 +175,7 @@ Namespace Bayan.Entities.Extensions.WFRequests
 #Region "RequestType"
     Public Overrides ReadOnly Property RequestTypeID As Integer
       Get
-        Return WFRequestType.OverTime
+        Return Constants.RequestTypesEnum.OverTimeRequest
       End Get
     End Property
 

@@ -47,16 +47,16 @@ Public Class ChangePersonalInformationsRequest
     ''' These start as new instances, so by default GetXML writes their fields. Nothing is only
     ''' reached by assignment.
     ''' </summary>
-    Public Property OfficialDocument As New Entities.OfficialDocuments
-    Public Property DependantOfficialDocument As New Entities.DependantOfficialDocuments
+    Public Property OfficialDocument As New OfficialDocuments
+    Public Property DependantOfficialDocument As New DependantOfficialDocuments
     ''' <summary>
     ''' The lists start empty. GetXML iterates them without a Nothing check, so they must not be set
     ''' to Nothing.
     ''' </summary>
-    Public Property EmployeeDependants As New List(Of Entities.EmployeeDependants)
-    Public Property EmployeeDegrees As New List(Of Entities.EmployeeDegrees)
-    Public Property EmployeeLanguages As New List(Of Entities.EmployeeLanguages)
-    Public Property EmployeePrevJobs As New List(Of Entities.EmployeePrevJobs)
+    Public Property EmployeeDependants As New List(Of EmployeeDependants)
+    Public Property EmployeeDegrees As New List(Of EmployeeDegrees)
+    Public Property EmployeeLanguages As New List(Of EmployeeLanguages)
+    Public Property EmployeePrevJobs As New List(Of EmployeePrevJobs)
 
     Public Property Photo As String
     Public Property ChangeType As String
@@ -198,7 +198,7 @@ Public Class ChangePersonalInformationsRequest
         End If
         node = xmldoc.GetElementsByTagName(GetPropertyName(Of ChangePersonalInformationsRequest, OfficialDocuments)(Function(X) X.OfficialDocument))(0)
         If Not node Is Nothing Then
-            Dim D As New Entities.OfficialDocuments
+            Dim D As New OfficialDocuments
             Dim subnode As XmlElement
             ' ChildNodes(0) is the SubRequestElementName wrapper that GetXML always writes. The
             ' name indexer returns only a direct child of that wrapper, or Nothing. LoadXml drops
@@ -236,7 +236,7 @@ Public Class ChangePersonalInformationsRequest
         End If
         node = xmldoc.GetElementsByTagName(GetPropertyName(Of ChangePersonalInformationsRequest, DependantOfficialDocuments)(Function(X) X.DependantOfficialDocument))(0)
         If Not node Is Nothing Then
-            Dim D As New Entities.DependantOfficialDocuments
+            Dim D As New DependantOfficialDocuments
             Dim subnode As XmlElement
             subnode = node.ChildNodes(0)(GetPropertyName(Of DependantOfficialDocuments, String)(Function(X) X.DocumentNumber))
             If Not subnode Is Nothing Then
@@ -277,7 +277,7 @@ Public Class ChangePersonalInformationsRequest
             ' twice on the same instance duplicates them, and the same holds for degrees,
             ' languages, previous jobs and custom fields.
             For Each snode As XmlNode In node.ChildNodes
-                Dim D As New Entities.EmployeeDependants
+                Dim D As New EmployeeDependants
                 Dim subnode As XmlElement
                 ' The indexer only looks at this wrapper's direct children, so the dependant's
                 ' BirthDate never collides with the root one. The element must be present; empty
@@ -317,7 +317,7 @@ Public Class ChangePersonalInformationsRequest
         node = xmldoc.GetElementsByTagName(GetPropertyName(Of ChangePersonalInformationsRequest, List(Of EmployeeDegrees))(Function(X) X.EmployeeDegrees))(0)
         If Not node Is Nothing Then
             For Each snode As XmlNode In node.ChildNodes
-                Dim D As New Entities.EmployeeDegrees
+                Dim D As New EmployeeDegrees
                 Dim subnode As XmlElement
                 subnode = snode(GetPropertyName(Of EmployeeDegrees, String)(Function(X) X.CountryCode))
                 If Not subnode Is Nothing Then
@@ -348,7 +348,7 @@ Public Class ChangePersonalInformationsRequest
         node = xmldoc.GetElementsByTagName(GetPropertyName(Of ChangePersonalInformationsRequest, List(Of EmployeeLanguages))(Function(X) X.EmployeeLanguages))(0)
         If Not node Is Nothing Then
             For Each snode As XmlNode In node.ChildNodes
-                Dim D As New Entities.EmployeeLanguages
+                Dim D As New EmployeeLanguages
                 Dim subnode As XmlElement
                 subnode = snode(GetPropertyName(Of EmployeeLanguages, String)(Function(X) X.LanguageCode))
                 If Not subnode Is Nothing Then
@@ -361,7 +361,7 @@ Public Class ChangePersonalInformationsRequest
         node = xmldoc.GetElementsByTagName(GetPropertyName(Of ChangePersonalInformationsRequest, List(Of EmployeePrevJobs))(Function(X) X.EmployeePrevJobs))(0)
         If Not node Is Nothing Then
             For Each snode As XmlNode In node.ChildNodes
-                Dim D As New Entities.EmployeePrevJobs
+                Dim D As New EmployeePrevJobs
                 Dim subnode As XmlElement
                 subnode = snode(GetPropertyName(Of EmployeePrevJobs, String)(Function(X) X.TerminationReason))
                 If Not subnode Is Nothing Then

@@ -138,6 +138,61 @@ Public Class SalaryTransferRequest
     End Sub
 
 
+    ''' <summary>
+    ''' Writes the elements that FillDetails reads: Description, one SubRequest element per transfer
+    ''' line holding its fields, and the custom fields grouped by category.
+    ''' </summary>
+    Public Overrides Function GetXML() As String
+        Dim LoXmlDoc As New XmlDocument
+        Dim LoRoot As XmlNode = LoXmlDoc.CreateNode(XmlNodeType.Element, RootElementName, "")
+        Dim LoXml As XmlNode
+
+        LoXml = LoXmlDoc.CreateNode(XmlNodeType.Element, Core.MainHelper.GetPropertyName(Function(X As SalaryTransferRequest) X.Description), "")
+        LoXml.InnerText = Me.Description
+        LoRoot.AppendChild(LoXml)
+
+        LoXml = LoXmlDoc.CreateNode(XmlNodeType.Element, Core.MainHelper.GetPropertyName(Function(X As SalaryTransferRequest) X.SalaryTransferDetails), "")
+        For Each Line In Me.SalaryTransferDetails
+            Dim LoLine As XmlNode = LoXmlDoc.CreateNode(XmlNodeType.Element, SubRequestElementName, "")
+            For Each Field In {New KeyValuePair(Of String, Object)(NameOf(Line.Bank), Line.Bank),
+                               New KeyValuePair(Of String, Object)(NameOf(Line.BankBranch), Line.BankBranch),
+                               New KeyValuePair(Of String, Object)(NameOf(Line.Beneficiary), Line.Beneficiary),
+                               New KeyValuePair(Of String, Object)(NameOf(Line.AccountNumber), Line.AccountNumber),
+                               New KeyValuePair(Of String, Object)(NameOf(Line.IBAN), Line.IBAN),
+                               New KeyValuePair(Of String, Object)(NameOf(Line.SwiftCode), Line.SwiftCode),
+                               New KeyValuePair(Of String, Object)(NameOf(Line.TransferAmount), Line.TransferAmount),
+                               New KeyValuePair(Of String, Object)(NameOf(Line.State), Line.State),
+                               New KeyValuePair(Of String, Object)(NameOf(Line.OriginalAccountNumber), Line.OriginalAccountNumber),
+                               New KeyValuePair(Of String, Object)(NameOf(Line.OriginalBank), Line.OriginalBank),
+                               New KeyValuePair(Of String, Object)(NameOf(Line.OriginalBankBranch), Line.OriginalBankBranch),
+                               New KeyValuePair(Of String, Object)(NameOf(Line.OriginalBeneficiary), Line.OriginalBeneficiary),
+                               New KeyValuePair(Of String, Object)(NameOf(Line.OriginalIBAN), Line.OriginalIBAN),
+                               New KeyValuePair(Of String, Object)(NameOf(Line.OriginalSwiftCode), Line.OriginalSwiftCode),
+                               New KeyValuePair(Of String, Object)(NameOf(Line.OriginalTransferAmount), Line.OriginalTransferAmount)}
+                Dim LoField As XmlNode = LoXmlDoc.CreateNode(XmlNodeType.Element, Field.Key, "")
+                ' A missing amount is written as an empty element, which FillDetails reads back as Nothing.
+                LoField.InnerText = If(Field.Value Is Nothing, String.Empty, CStr(Field.Value))
+                LoLine.AppendChild(LoField)
+            Next
+            LoXml.AppendChild(LoLine)
+        Next
+        LoRoot.AppendChild(LoXml)
+
+        LoXml = LoXmlDoc.CreateNode(XmlNodeType.Element, Core.MainHelper.GetPropertyName(Function(X As SalaryTransferRequest) X.CustomFields), "")
+        Dim LoGroupFields = From LoCustomField In Me.CustomFields Group By LoCustomField.CategoryName, LoCustomField.CategoryColCount Into Group Select CategoryName, CustomFields = Group, CategoryColCount
+        For Each X In LoGroupFields
+            Dim LoXCategory As XmlNode = CreateCategory(LoXmlDoc, X.CategoryName, X.CategoryColCount)
+            For Each CF In X.CustomFields
+                LoXCategory.AppendChild(CreateItem(LoXmlDoc, CF.ControlID, CF.ControlType, CF.FieldName, CF.FieldValue, CStr(CF.RequiredField)))
+            Next
+            LoXml.AppendChild(LoXCategory)
+        Next
+        LoRoot.AppendChild(LoXml)
+
+        LoXmlDoc.AppendChild(LoRoot)
+        Return LoXmlDoc.InnerXml
+    End Function
+
     Public Overrides ReadOnly Property RequestTypeID As Integer
         Get
             ' Every salary-transfer request reports this same type number.

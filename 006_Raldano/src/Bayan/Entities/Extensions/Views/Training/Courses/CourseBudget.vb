@@ -1,4 +1,4 @@
-Imports Raldano.Bayan.Entities.Constants
+Imports Raldano.Bayan.Entities.Extensions.Constants
 
 Namespace Bayan.Entities.Extensions.Views.Training.Courses
 

@@ -1,0 +1,13 @@
+Namespace Bayan.Entities.Extensions.Views.Payroll.Calculation.Employee
+Public Class VacationDetails
+  Public Property ForMonth As String
+  Public Property VacationTypeCode As String
+  Public Property VacationTypeName As String
+  Public Property VacationTypeNameAlternate As String
+  ''' <summary>
+  ''' Decimal, so a vacation entry can cover part of a day.
+  ''' </summary>
+  Public Property VacationDays As Decimal
+  Public Property VacationAmount As Decimal
+End Class
+End Namespace

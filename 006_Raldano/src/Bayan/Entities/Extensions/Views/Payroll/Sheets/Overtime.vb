@@ -1,0 +1,62 @@
+Imports Raldano.Bayan.Entities.Extensions.Views.HR.EmployeeProfile
+
+Namespace Bayan.Entities.Extensions.Views.Payroll.Sheets
+    Public Class Overtime
+        Inherits BasicDetails
+
+        Public Property OTDate As DateTime
+        Public Property DocumentNumber As String
+        Public Property Accrued As Boolean
+        Public Property OTTypeCode As String
+        Public Property OTRate As Decimal
+        Public Property OTHours As Decimal
+        Public Property OTDays As Decimal
+        Public Property OTRateHours As Decimal
+        Public Property RecordID As Integer?
+        Public Property OTSalary As Decimal
+        Public Property PayRate As Decimal
+        Public Property AddedByTK As Boolean
+        Public Property CompensationMethodID As Integer
+        ''' <summary>
+        ''' Computed on each read from PayRate and OTHours only; OTRate, OTDays, OTRateHours and
+        ''' OTSalary do not enter it. For example, PayRate 12.50 and OTHours 4 give 50.00.
+        ''' </summary>
+        Public ReadOnly Property OTAmount As Decimal
+            Get
+                Return Me.PayRate * Me.OTHours
+            End Get
+        End Property
+
+    End Class
+    Public Class OvertimeSheetWithAssignedRate
+        Inherits BasicDetails
+
+        Public Property OTDate As DateTime
+        Public Property DocumentNumber As String
+        Public Property OTHours As Decimal
+        Public Property RecordID As Integer?
+        Public Property PayRate As Decimal
+        ''' <summary>
+        ''' Same rule as Overtime.OTAmount: PayRate 20 times OTHours 2.5 gives 50.
+        ''' </summary>
+        Public ReadOnly Property OTAmount As Decimal
+            Get
+                Return Me.PayRate * Me.OTHours
+            End Get
+        End Property
+
+    End Class
+
+    Public Class SalaryIncrease
+        Inherits BasicDetails
+        Public Property IncreaseDate As Date?
+        Public Property OldSalary As Decimal
+        Public Property IncreaseAmount As Decimal
+        ''' <summary>
+        ''' Stored separately, so nothing here keeps it equal to OldSalary plus IncreaseAmount.
+        ''' </summary>
+        Public Property NewSalary As Decimal
+        Public Property MovementID As Integer?
+        Public Property RecordID As Integer?
+    End Class
+End Namespace

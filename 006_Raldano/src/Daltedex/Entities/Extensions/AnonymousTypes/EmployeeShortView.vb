@@ -1,0 +1,18 @@
+Namespace Daltedex.Entities.Extensions.AnonymousTypes
+
+    ''' <summary>
+    ''' Carries the same first nine properties as EmployeesView, so keep the names in step.
+    ''' </summary>
+    Public Class EmployeeShortView
+        Public Property ClusterCode As String
+        Public Property PropertyCode As String
+        Public Property EmployeeNumber As String
+        Public Property EmployeeShortName As String
+        Public Property EmployeeStandardName As String
+        Public Property EmployeeFullName As String
+        Public Property EmployeeShortNameAlternate As String
+        Public Property EmployeeStandardNameAlternate As String
+        Public Property EmployeeFullNameAlternate As String
+    End Class
+
+End Namespace

@@ -1,0 +1,31 @@
+Namespace Daltedex.Entities.Extensions.Views.HR.EmployeeProfile
+''' <summary>
+''' Bank names and branch names each come in a main and an alternate form, like the other display
+''' fields in this model.
+''' </summary>
+Public Class SalaryTransfer
+    Public Property ClusterCode As String
+    Public Property PropertyCode As String
+    Public Property TransferID As Integer
+    Public Property EmployeeNumber As String
+    Public Property BankCode As String
+    Public Property BankName As String
+    Public Property BankNameAlternate As String
+    Public Property BankBranchCode As String
+    Public Property BankBranchName As String
+    Public Property BankBranchNameAlternate As String
+    Public Property BankAccountNumber As String
+    Public Property BeneficiaryName As String
+    Public Property SwiftCode As String
+    ''' <summary>
+    ''' Nullable, so a transfer may carry no amount; Nothing is not the same as zero.
+    ''' </summary>
+    Public Property TransferAmount As Nullable(Of Decimal)
+    Public Property WFRequestID As Nullable(Of Integer)
+    Public Property IBAN As String
+    ''' <summary>
+    ''' Defaults to False, so a new instance is inactive until this is set.
+    ''' </summary>
+    Public Property Active As Boolean
+End Class
+End Namespace

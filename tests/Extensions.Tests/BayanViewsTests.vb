@@ -1,0 +1,49 @@
+Imports Xunit
+Imports Raldano.Bayan.Entities.Extensions.SystemViews.Rights
+Imports Monitor = Raldano.Bayan.Entities.Extensions.Views.Attendance.Monitor
+
+' Bayan: the computed members of the attendance monitor view and the rights bit-string rules.
+Public Class BayanViewsTests
+
+    <Fact>
+    Public Sub MonitorHoursCountIsCheckOutMinusCheckIn()
+        Dim row As New Monitor.MainDetails With {.CheckInDate = #2016-01-10 08:00#, .CheckOutDate = #2016-01-10 16:30#}
+        Assert.Equal(New TimeSpan(8, 30, 0), row.HoursCount)
+    End Sub
+
+    <Fact>
+    Public Sub MonitorHoursCountIsZeroWithoutCheckOut()
+        Dim row As New Monitor.MainDetails With {.CheckInDate = #2016-01-10 08:00#}
+        Assert.Equal(TimeSpan.Zero, row.HoursCount)
+    End Sub
+
+    <Fact>
+    Public Sub MenuRightsOrPadsTheShorterStringAndOrsEachDigit()
+        ' "12" OR "4": the second string pads to "40"; 1 OR 4 = 5, 2 OR 0 = 2.
+        Assert.Equal("52", MenuRights.ORLogicOperation("12", "4"))
+    End Sub
+
+    <Fact>
+    Public Sub MenuRightsOrViewOnlyGivesWayToTheOtherRightAndNineWins()
+        ' 8 (view only) with 0 stays 8 and with 3 becomes 3; 9 wins over anything.
+        Assert.Equal("839", MenuRights.ORLogicOperation("809", "030"))
+        Assert.Equal("3", MenuRights.ORLogicOperation("8", "3"))
+    End Sub
+
+    <Fact>
+    Public Sub UserFlagsReadsTheCharacterAtTheIndexAndPastTheEndIsFalse()
+        Assert.True(UserFlags.GetFlagValueByFlagIndex(1, "010"))
+        Assert.False(UserFlags.GetFlagValueByFlagIndex(0, "010"))
+        Assert.False(UserFlags.GetFlagValueByFlagIndex(7, "010"))
+    End Sub
+
+    <Fact>
+    Public Sub UserFlagsSetPadsWithZerosThenReplaces()
+        Dim bits As String = "01"
+        UserFlags.SetFlagValue(4, 1, bits)
+        Assert.Equal("01001", bits)
+        UserFlags.SetFlagValue(1, -1, bits)
+        Assert.Equal("01001", bits)
+    End Sub
+
+End Class
