@@ -40,6 +40,7 @@ Partial Public Class DaltedexEntities
     Public Property ContractTypes() As DbSet(Of ContractType)
     Public Property Countries() As DbSet(Of Country)
     Public Property CourseTitles() As DbSet(Of CourseTitle)
+    Public Property TagObjects() As DbSet(Of TagObject)
     Public Property Currencies() As DbSet(Of Currency)
     Public Property CustodyItems() As DbSet(Of CustodyItem)
     Public Property DependantTypes() As DbSet(Of DependantType)

@@ -14,7 +14,7 @@ Public Class AgeGroupPrst
     ''' <summary>
     ''' pmCxt must be a BayanEntities, since EntitySet casts it to that type.
     ''' </summary>
-    Public Sub New(ByVal pmCxt As DbContext)
+    Public Sub New(ByVal pmCxt As Data.Entity.DbContext)
         MyBase.New()
         DataContext = pmCxt
     End Sub

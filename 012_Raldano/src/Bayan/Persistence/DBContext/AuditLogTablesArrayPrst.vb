@@ -7,7 +7,7 @@ Imports Raldano.Bayan.Entities
 Namespace Bayan.Persistence.DBContext
 Public Class AuditLogTablesArrayPrst
     Inherits PersistenceBase(Of AuditLogTablesArray)
-   Sub New(ByVal pmCxt As DbContext)
+   Sub New(ByVal pmCxt As Data.Entity.DbContext)
         DataContext = pmCxt
     End Sub
 

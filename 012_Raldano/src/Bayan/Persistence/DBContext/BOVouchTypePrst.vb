@@ -6,7 +6,7 @@ Namespace Bayan.Persistence.DBContext
 Public Class BOVouchTypePrst : Inherits PersistenceBase(Of BOVouchType)
 
 #Region " Base Class Interface "
-    Public Sub New(ByVal pmCxt As DbContext)
+    Public Sub New(ByVal pmCxt As Data.Entity.DbContext)
         DataContext = pmCxt
     End Sub
     Protected Overrides ReadOnly Property EntitySet() As IQueryable(Of BOVouchType)

@@ -22,7 +22,7 @@ Namespace Bayan.Persistence.DBContext
 		'Entity FindMetchedObject
 		Protected Overrides Function FindMatchedEntity(Entity As CustodyItemsArray) As CustodyItemsArray
 			' First raises an exception when no row matches all three keys.
-			Dim res = (From X In MyBase.EntitySet.DefaultIfEmpty
+			Dim res = (From X In Me.EntitySet.DefaultIfEmpty
 					Where (X.ClusterCode = Entity.ClusterCode) AndAlso
 					(X.SessionID = Entity.SessionID) AndAlso
 					(X.CustItemCode = Entity.CustItemCode)).First

@@ -21,7 +21,7 @@ Namespace Bayan.Persistence.DBContext
 		'Entity FindMetchedObject
 		Protected Overrides Function FindMatchedEntity(Entity As DBSchema) As DBSchema
 			' Only ClusterCode is compared, and First raises an exception when no row has it.
-			Dim res = (From X In MyBase.EntitySet.DefaultIfEmpty
+			Dim res = (From X In Me.EntitySet.DefaultIfEmpty
 					Where (X.ClusterCode = Entity.ClusterCode)).First
 
 			Return res

@@ -21,7 +21,7 @@ Namespace Bayan.Persistence.DBContext
 		Protected Overrides Function FindMatchedEntity(Entity As Deduction) As Deduction
 			' All three codes must match, and First raises an exception rather than returning
 			' Nothing when none does.
-			Dim res = (From X In MyBase.EntitySet.DefaultIfEmpty
+			Dim res = (From X In Me.EntitySet.DefaultIfEmpty
 					Where (X.ClusterCode = Entity.ClusterCode) AndAlso
 					(X.PropertyCode = Entity.PropertyCode) AndAlso
 					(X.DeductionCode = Entity.DeductionCode)).First

@@ -8,7 +8,7 @@ Namespace Bayan.Persistence.DBContext
     Public Class EmployeeStatePrst
 		Inherits PersistenceBase(Of EmployeeState)
 
-		Public Sub New(ByVal pmCxt As DbContext)
+		Public Sub New(ByVal pmCxt As Data.Entity.DbContext)
             MyBase.New()
             Me.DataContext = pmCxt
         End Sub

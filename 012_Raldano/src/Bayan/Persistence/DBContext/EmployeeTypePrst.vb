@@ -10,7 +10,7 @@ Public Class EmployeeTypePrst
     ''' <summary>
     ''' The caller supplies the context this persistence object uses.
     ''' </summary>
-    Public Sub New(ByVal pmCxt As DbContext)
+    Public Sub New(ByVal pmCxt As Data.Entity.DbContext)
         MyBase.New()
 
         Me.DataContext = pmCxt

@@ -12,7 +12,7 @@ Public Class GradePrst : Inherits PersistenceBase(Of Grade)
     ''' Must be a BayanEntities; any other DbContext is accepted here but makes EntitySet throw
     ''' InvalidCastException.
     ''' </summary>
-    Public Sub New(ByVal pmCxt As DbContext)
+    Public Sub New(ByVal pmCxt As Data.Entity.DbContext)
         MyBase.New()
         Me.DataContext = pmCxt
     End Sub

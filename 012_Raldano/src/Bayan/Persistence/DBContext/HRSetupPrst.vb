@@ -9,7 +9,7 @@ Public Class HRSetupPrst
 
 #Region "Ctor"
 
-    Public Sub New(pmCxt As DbContext)
+    Public Sub New(pmCxt As Data.Entity.DbContext)
         MyBase.New
         ' The context must be a BayanEntities, since EntitySet casts it on every read.
         Me.DataContext = pmCxt

@@ -11,7 +11,7 @@ Namespace Bayan.Persistence.DBContext
         ''' The context must be a BayanEntities instance, or reading EntitySet throws
         ''' InvalidCastException.
         ''' </summary>
-        Sub New(ByVal pmCxt As DbContext)
+        Sub New(ByVal pmCxt As Data.Entity.DbContext)
             DataContext = pmCxt
         End Sub
 

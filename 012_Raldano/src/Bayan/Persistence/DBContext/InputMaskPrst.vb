@@ -11,7 +11,7 @@ Namespace Bayan.Persistence.DBContext
         ''' EntitySet casts this context to BayanEntities, so passing any other DbContext type fails
         ''' there with InvalidCastException.
         ''' </summary>
-        Sub New(ByVal pmCxt As DbContext)
+        Sub New(ByVal pmCxt As Data.Entity.DbContext)
             DataContext = pmCxt
         End Sub
 

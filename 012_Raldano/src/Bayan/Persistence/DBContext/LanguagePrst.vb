@@ -11,7 +11,7 @@ Namespace Bayan.Persistence.DBContext
         ''' EntitySet casts this context to BayanEntities; any other DbContext type throws
         ''' InvalidCastException there.
         ''' </summary>
-        Sub New(ByVal pmCxt As DbContext)
+        Sub New(ByVal pmCxt As Data.Entity.DbContext)
             DataContext = pmCxt
         End Sub
 

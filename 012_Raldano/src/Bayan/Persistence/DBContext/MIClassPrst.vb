@@ -7,7 +7,7 @@ Namespace Bayan.Persistence.DBContext
     Public Class MIClassPrst
         Inherits PersistenceBase(Of MIClass)
 
-        Public Sub New(ByVal pmCxt As DbContext)
+        Public Sub New(ByVal pmCxt As Data.Entity.DbContext)
             DataContext = pmCxt
         End Sub
 

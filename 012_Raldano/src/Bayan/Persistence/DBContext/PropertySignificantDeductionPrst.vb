@@ -10,7 +10,7 @@ Public Class PropertySignificantDeductionPrst
     ''' pmCxt must be a BayanEntities, because EntitySet casts it to that type and the cast fails
     ''' otherwise.
     ''' </summary>
-    Public Sub New(ByVal pmCxt As DbContext)
+    Public Sub New(ByVal pmCxt As Data.Entity.DbContext)
         MyBase.New()
         DataContext = pmCxt
     End Sub

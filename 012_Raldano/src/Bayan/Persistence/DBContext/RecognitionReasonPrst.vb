@@ -16,7 +16,7 @@ Namespace Bayan.Persistence.DBContext
         ''' The context passed in must be a BayanEntities instance. Any other DbContext is accepted
         ''' here, but every read of EntitySet then fails with an invalid cast.
         ''' </summary>
-        Sub New(pmCxt As DbContext)
+        Sub New(pmCxt As Data.Entity.DbContext)
             DataContext = pmCxt
         End Sub
 #End Region

@@ -11,7 +11,7 @@ Public  Class SponserPrst : Inherits PersistenceBase(Of Sponser)
     ''' The context passed in must be a BayanEntities, because EntitySet casts DataContext to that
     ''' type.
     ''' </summary>
-    Sub New(ByVal pmCxt As DbContext)
+    Sub New(ByVal pmCxt As Data.Entity.DbContext)
         MyBase.New()
         DataContext = pmCxt
     End Sub

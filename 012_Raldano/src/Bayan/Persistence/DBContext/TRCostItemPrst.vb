@@ -7,7 +7,7 @@ Namespace Bayan.Persistence.DBContext
 Public Class TRCostItemPrst
     Inherits PersistenceBase(Of TRCostItem)
 
-    Public Sub New(ByVal pmCxt As DbContext)
+    Public Sub New(ByVal pmCxt As Data.Entity.DbContext)
         Me.DataContext = pmCxt
     End Sub
 

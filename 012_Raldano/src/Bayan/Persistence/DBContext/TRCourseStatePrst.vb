@@ -6,7 +6,7 @@ Namespace Bayan.Persistence.DBContext
 Public Class TRCourseStatePrst
     Inherits PersistenceBase(Of TRCourseState)
 
-    Public Sub New(pmCxt As DbContext)
+    Public Sub New(pmCxt As Data.Entity.DbContext)
         DataContext = pmCxt
     End Sub
 

@@ -6,7 +6,7 @@ Imports Raldano.Core.Framework.Persistence.DbCxt
 Namespace Bayan.Persistence.DBContext
     Public Class TRPropertyTrainingNeedPrst
         Inherits PersistenceBase(Of TRPropertyTrainingNeed)
-        Sub New(pmCxt As DbContext)
+        Sub New(pmCxt As Data.Entity.DbContext)
             MyBase.DataContext = pmCxt
         End Sub
 

@@ -6,7 +6,7 @@ Imports System.Data.Entity
 Namespace Bayan.Persistence.DBContext
     Public Class TRTutorPrst
         Inherits PersistenceBase(Of TRTutor)
-        Sub New(pmCxt As DbContext)
+        Sub New(pmCxt As Data.Entity.DbContext)
             MyBase.DataContext = pmCxt
         End Sub
         Protected Overrides ReadOnly Property EntitySet As IQueryable(Of Entities.TRTutor)

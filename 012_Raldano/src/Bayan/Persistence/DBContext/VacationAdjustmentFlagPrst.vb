@@ -11,7 +11,7 @@ Namespace Bayan.Persistence.DBContext
         ''' pmCxt must be a BayanEntities, because EntitySet casts DataContext to that type with
         ''' DirectCast and fails on any other context.
         ''' </summary>
-        Sub New(pmCxt As DbContext)
+        Sub New(pmCxt As Data.Entity.DbContext)
 
             Me.DataContext = pmCxt
 

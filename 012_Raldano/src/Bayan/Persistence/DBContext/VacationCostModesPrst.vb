@@ -10,7 +10,7 @@ Namespace Bayan.Persistence.DBContext
         ''' <summary>
         ''' The context must be a BayanEntities, because EntitySet casts it with DirectCast.
         ''' </summary>
-        Sub New(pmCxt As DbContext)
+        Sub New(pmCxt As Data.Entity.DbContext)
 
             Me.DataContext = pmCxt
 

@@ -8,7 +8,7 @@ Namespace Bayan.Persistence.DBContext
 #Region "Shared Definitions"
 #End Region
 #Region "Constructor(s)"
-        Public Sub New(ByVal pmCxt As DbContext)
+        Public Sub New(ByVal pmCxt As Data.Entity.DbContext)
             DataContext = pmCxt
         End Sub
 

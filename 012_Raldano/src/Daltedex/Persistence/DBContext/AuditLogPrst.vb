@@ -15,7 +15,7 @@ Namespace Daltedex.Persistence.DBContext
         ''' Must be a DaltedexEntities context, because any other DbContext fails the cast in
         ''' EntitySet.
         ''' </summary>
-        Public Sub New(ByVal pmCxt As DbContext)
+        Public Sub New(ByVal pmCxt As Data.Entity.DbContext)
             Me.DataContext = pmCxt
         End Sub
 

@@ -14,7 +14,7 @@ Namespace Daltedex.Persistence.DBContext
         ''' <summary>
         ''' Must be a DaltedexEntities context, since EntitySet casts to it whenever it is read.
         ''' </summary>
-        Public Sub New(ByVal pmCxt As DbContext)
+        Public Sub New(ByVal pmCxt As Data.Entity.DbContext)
             Me.DataContext = pmCxt
         End Sub
 

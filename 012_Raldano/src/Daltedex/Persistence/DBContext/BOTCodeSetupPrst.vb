@@ -10,7 +10,7 @@ Namespace Daltedex.Persistence.DBContext
     Public Class BOTCodeSetupPrst
         Inherits PersistenceBase(Of BOTCodeSetup)
 
-        Public Sub New(ByVal pmCxt As DbContext)
+        Public Sub New(ByVal pmCxt As Data.Entity.DbContext)
             MyBase.DataContext = pmCxt
         End Sub
 

@@ -13,7 +13,7 @@ Namespace Daltedex.Persistence.DBContext
         ''' The context must be a DaltedexEntities, because EntitySet casts it and throws
         ''' InvalidCastException otherwise.
         ''' </summary>
-        Public Sub New(pmCxt As DbContext)
+        Public Sub New(pmCxt As Data.Entity.DbContext)
 
             MyBase.DataContext = pmCxt
 
@@ -53,7 +53,7 @@ Namespace Daltedex.Persistence.DBContext
         ''' <summary>
         ''' The context must likewise be a DaltedexEntities.
         ''' </summary>
-        Public Sub New(pmCxt As DbContext)
+        Public Sub New(pmCxt As Data.Entity.DbContext)
 
             MyBase.DataContext = pmCxt
 

@@ -12,7 +12,7 @@ Namespace Daltedex.Persistence.DBContext
 Public Class ContractTypePrst
     Inherits PersistenceBase(Of ContractType)
 
-    Public Sub New(ByVal pmCxt As DbContext)
+    Public Sub New(ByVal pmCxt As Data.Entity.DbContext)
         MyBase.New()
         DataContext = pmCxt
     End Sub

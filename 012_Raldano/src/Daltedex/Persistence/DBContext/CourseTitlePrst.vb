@@ -11,7 +11,7 @@ Public Class CourseTitlePrst
     Inherits PersistenceBase(Of Entities.CourseTitle)
 
 
-    Public Sub New(ByVal pmCxt As DbContext)
+    Public Sub New(ByVal pmCxt As Data.Entity.DbContext)
         MyBase.New()
         DataContext = pmCxt
     End Sub
@@ -34,19 +34,12 @@ Public Class CourseTitlePrst
     End Function
 
     Protected Overrides Sub ValidateDelete(ByRef Entity As Entities.CourseTitle)
-        ' The base class checks run first, so any local rule added below runs after them.
-        MyBase.ValidateDelete(Entity)
-
         'Validate Delete Business Rules
     End Sub
     Protected Overrides Sub ValidateInsert(ByRef Entity As Entities.CourseTitle)
-        MyBase.ValidateInsert(Entity)
-
         'Validate Insert Business Rules
     End Sub
     Protected Overrides Sub ValidateUpdate(ByRef Entity As Entities.CourseTitle)
-        MyBase.ValidateUpdate(Entity)
-
         'Validate Update Business Rules
     End Sub
 End Class

@@ -12,7 +12,7 @@ Namespace Daltedex.Persistence.DBContext
 Public Class CustodyItemPrst
     Inherits PersistenceBase(Of CustodyItem)
 
-    Public Sub New(ByVal pmCxt As DbContext)
+    Public Sub New(ByVal pmCxt As Data.Entity.DbContext)
         MyBase.New()
         DataContext = pmCxt
     End Sub

@@ -15,7 +15,7 @@ Public Class DependantTypeArrayPrst
     ''' pmCxt must be a DaltedexEntities, because EntitySet casts DataContext to that type and the
     ''' cast throws otherwise.
     ''' </summary>
-    Public Sub New(ByVal pmCxt As DbContext)
+    Public Sub New(ByVal pmCxt As Data.Entity.DbContext)
         MyBase.new()
         Me.DataContext = pmCxt
     End Sub

@@ -12,7 +12,7 @@ Namespace Daltedex.Persistence.DBContext
         ''' <summary>
         ''' pmCxt must be a DaltedexEntities.
         ''' </summary>
-        Public Sub New(pmCxt As DbContext)
+        Public Sub New(pmCxt As Data.Entity.DbContext)
             DataContext = pmCxt
         End Sub
 

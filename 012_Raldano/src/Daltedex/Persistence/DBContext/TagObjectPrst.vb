@@ -12,7 +12,7 @@ Namespace Daltedex.Persistence.DBContext
 Public Class TagObjectPrst
     Inherits PersistenceBase(Of TagObject)
 
-    Public Sub New(ByVal pmCxt As DbContext)
+    Public Sub New(ByVal pmCxt As Data.Entity.DbContext)
         MyBase.New()
         DataContext = pmCxt
     End Sub
@@ -31,20 +31,14 @@ Public Class TagObjectPrst
     End Function
 
     Protected Overrides Sub ValidateDelete(ByRef Entity As TagObject)
-        ' The base class checks run first, so any local rule added below runs after them.
-        MyBase.ValidateDelete(Entity)
-
         'Validate Delete Business Rules
     End Sub
 
     Protected Overrides Sub ValidateInsert(ByRef Entity As TagObject)
-        MyBase.ValidateInsert(Entity)
-
         'Validate Insert Business Rules
     End Sub
 
     Protected Overrides Sub ValidateUpdate(ByRef Entity As TagObject)
-        MyBase.ValidateUpdate(Entity)
         'Validate Update Business Rules
     End Sub
 End Class

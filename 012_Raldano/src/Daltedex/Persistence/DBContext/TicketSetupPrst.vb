@@ -7,7 +7,7 @@ Namespace Daltedex.Persistence.DBContext
     Public Class TicketSetupPrst
         Inherits PersistenceBase(Of TicketSetup)
 
-        Public Sub New(pmCxt As DbContext)
+        Public Sub New(pmCxt As Data.Entity.DbContext)
             DataContext = pmCxt
         End Sub
         Protected Overrides ReadOnly Property EntitySet As System.Linq.IQueryable(Of TicketSetup)

@@ -1,0 +1,46 @@
+Imports Raldano.Core.Framework.Persistence.DbCxt
+Imports Raldano.Bayan.Entities
+Imports Raldano.Bayan.EntityFramework
+
+Namespace Bayan.Persistence.DBContext
+
+''' <summary>
+''' Persistence for Currency records. The context passed to New must be a BayanEntities, as EntitySet casts to it.
+''' </summary>
+Public Class CurrencyPrst
+    Inherits PersistenceBase(Of Currency)
+
+    Public Sub New(ByVal pmCxt As Data.Entity.DbContext)
+        MyBase.New()
+        DataContext = pmCxt
+    End Sub
+
+    Protected Overrides ReadOnly Property EntitySet() As System.Linq.IQueryable(Of Currency)
+        Get
+            Return CType(DataContext, BayanEntities).Currencies
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' A stored record matches when ClusterCode and CurrencyCode all equal the given entity's;
+    ''' returns Nothing if none does.
+    ''' </summary>
+    Protected Overrides Function FindMatchedEntity(Entity As Currency) As Currency
+        Return EntitySet.DefaultIfEmpty.FirstOrDefault(Function(X) X.ClusterCode = Entity.ClusterCode AndAlso
+                                                               X.CurrencyCode = Entity.CurrencyCode)
+    End Function
+
+    Protected Overrides Sub ValidateDelete(ByRef Entity As Currency)
+        'Validate Delete Business Rules
+    End Sub
+
+    Protected Overrides Sub ValidateInsert(ByRef Entity As Currency)
+        'Validate Insert Business Rules
+    End Sub
+
+    Protected Overrides Sub ValidateUpdate(ByRef Entity As Currency)
+        'Validate Update Business Rules
+    End Sub
+End Class
+
+End Namespace

@@ -1,0 +1,49 @@
+Imports Raldano.Core.Framework.Persistence.DbCxt
+Imports Raldano.Bayan.Entities
+Imports Raldano.Bayan.EntityFramework
+
+Namespace Bayan.Persistence.DBContext
+
+''' <summary>
+''' Persistence for MonthlyPayrollVacation records. The context passed to New must be a BayanEntities, as EntitySet casts to it.
+''' </summary>
+Public Class MonthlyPayrollVacationPrst
+    Inherits PersistenceBase(Of MonthlyPayrollVacation)
+
+    Public Sub New(ByVal pmCxt As Data.Entity.DbContext)
+        MyBase.New()
+        DataContext = pmCxt
+    End Sub
+
+    Protected Overrides ReadOnly Property EntitySet() As System.Linq.IQueryable(Of MonthlyPayrollVacation)
+        Get
+            Return CType(DataContext, BayanEntities).MonthlyPayrollVacations
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' A stored record matches when ClusterCode, PropertyCode, PayMonth, EmployeeNumber and
+    ''' VacationTypeCode all equal the given entity's; returns Nothing if none does.
+    ''' </summary>
+    Protected Overrides Function FindMatchedEntity(Entity As MonthlyPayrollVacation) As MonthlyPayrollVacation
+        Return EntitySet.DefaultIfEmpty.FirstOrDefault(Function(X) X.ClusterCode = Entity.ClusterCode AndAlso
+                                                               X.PropertyCode = Entity.PropertyCode AndAlso
+                                                               X.PayMonth = Entity.PayMonth AndAlso
+                                                               X.EmployeeNumber = Entity.EmployeeNumber AndAlso
+                                                               X.VacationTypeCode = Entity.VacationTypeCode)
+    End Function
+
+    Protected Overrides Sub ValidateDelete(ByRef Entity As MonthlyPayrollVacation)
+        'Validate Delete Business Rules
+    End Sub
+
+    Protected Overrides Sub ValidateInsert(ByRef Entity As MonthlyPayrollVacation)
+        'Validate Insert Business Rules
+    End Sub
+
+    Protected Overrides Sub ValidateUpdate(ByRef Entity As MonthlyPayrollVacation)
+        'Validate Update Business Rules
+    End Sub
+End Class
+
+End Namespace

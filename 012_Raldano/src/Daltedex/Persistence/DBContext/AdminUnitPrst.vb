@@ -1,0 +1,47 @@
+Imports Raldano.Core.Framework.Persistence.DbCxt
+Imports Raldano.Daltedex.Entities
+Imports Raldano.Daltedex.EntityFramework
+
+Namespace Daltedex.Persistence.DBContext
+
+''' <summary>
+''' Persistence for AdminUnit records. The context passed to New must be a DaltedexEntities.
+''' </summary>
+Public Class AdminUnitPrst
+    Inherits PersistenceBase(Of AdminUnit)
+
+    Public Sub New(ByVal pmCxt As Data.Entity.DbContext)
+        MyBase.New()
+        DataContext = pmCxt
+    End Sub
+
+    Protected Overrides ReadOnly Property EntitySet() As System.Linq.IQueryable(Of AdminUnit)
+        Get
+            Return DataContext.Set(Of AdminUnit)()
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' A stored record matches when ClusterCode, PropertyCode and UnitID all equal the given
+    ''' entity's; returns Nothing if none does.
+    ''' </summary>
+    Protected Overrides Function FindMatchedEntity(Entity As AdminUnit) As AdminUnit
+        Return EntitySet.DefaultIfEmpty.FirstOrDefault(Function(X) X.ClusterCode = Entity.ClusterCode AndAlso
+                                                               X.PropertyCode = Entity.PropertyCode AndAlso
+                                                               X.UnitID = Entity.UnitID)
+    End Function
+
+    Protected Overrides Sub ValidateDelete(ByRef Entity As AdminUnit)
+        'Validate Delete Business Rules
+    End Sub
+
+    Protected Overrides Sub ValidateInsert(ByRef Entity As AdminUnit)
+        'Validate Insert Business Rules
+    End Sub
+
+    Protected Overrides Sub ValidateUpdate(ByRef Entity As AdminUnit)
+        'Validate Update Business Rules
+    End Sub
+End Class
+
+End Namespace

@@ -1,0 +1,46 @@
+Imports Raldano.Core.Framework.Persistence.DbCxt
+Imports Raldano.Daltedex.Entities
+Imports Raldano.Daltedex.EntityFramework
+
+Namespace Daltedex.Persistence.DBContext
+
+''' <summary>
+''' Persistence for Property records. The context passed to New must be a DaltedexEntities.
+''' </summary>
+Public Class PropertyPrst
+    Inherits PersistenceBase(Of [Property])
+
+    Public Sub New(ByVal pmCxt As Data.Entity.DbContext)
+        MyBase.New()
+        DataContext = pmCxt
+    End Sub
+
+    Protected Overrides ReadOnly Property EntitySet() As System.Linq.IQueryable(Of [Property])
+        Get
+            Return DataContext.Set(Of [Property])()
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' A stored record matches when ClusterCode and PropertyCode all equal the given entity's;
+    ''' returns Nothing if none does.
+    ''' </summary>
+    Protected Overrides Function FindMatchedEntity(Entity As [Property]) As [Property]
+        Return EntitySet.DefaultIfEmpty.FirstOrDefault(Function(X) X.ClusterCode = Entity.ClusterCode AndAlso
+                                                               X.PropertyCode = Entity.PropertyCode)
+    End Function
+
+    Protected Overrides Sub ValidateDelete(ByRef Entity As [Property])
+        'Validate Delete Business Rules
+    End Sub
+
+    Protected Overrides Sub ValidateInsert(ByRef Entity As [Property])
+        'Validate Insert Business Rules
+    End Sub
+
+    Protected Overrides Sub ValidateUpdate(ByRef Entity As [Property])
+        'Validate Update Business Rules
+    End Sub
+End Class
+
+End Namespace
