@@ -1111,14 +1111,14 @@ Public Interface IHR
     ''' built.
     ''' </summary>
     <OperationContract()>
-    Sub InsertEmployee(ByRef pmEmployee As Raldano.Daltedex.Entities.Employee, pmModuleName As String, pmValidateSalary As Boolean, pmCommit As Boolean)
+    Sub InsertEmployee(ByRef pmEmployee As Raldano.Daltedex.Entities.Employee, pmModuleName As String, Optional pmValidateSalary As Boolean = True, Optional pmCommit As Boolean = False)
 
     ''' <summary>
     ''' ByRef like InsertEmployee: the reply carries the employee as updated by the service.
     ''' DataSource tells the service which profile source the change came from.
     ''' </summary>
     <OperationContract()>
-    Sub UpdateEmployee(ByRef pmEmployee As Raldano.Daltedex.Entities.Employee, pmModuleName As String, DataSource As EmployeeProfileDataSourceEnum, pmValidateSalary As Boolean, pmCommit As Boolean)
+    Sub UpdateEmployee(ByRef pmEmployee As Raldano.Daltedex.Entities.Employee, pmModuleName As String, DataSource As EmployeeProfileDataSourceEnum, Optional pmValidateSalary As Boolean = True, Optional pmCommit As Boolean = False)
 
     ''' <summary>
     ''' Differs from SalaryIsUnderMinimumWage by also taking a CountryCode.
@@ -1277,6 +1277,19 @@ Public Interface IHR
     <OperationContract()>
     Sub UpdateEmployeeVacationEntitlement(EmployeeVacationEntitlement As Entities.EmployeeVacationEntitlement, Commit As Boolean)
 
+
+#End Region
+
+#Region "Implemented by the business class, missing in the first commit"
+
+    <OperationContract()>
+    Function GetEmployeeDependantOfficialDocuments(pmClusterCode As String, pmPropertyCode As String, pmEmployeeNumber As String, pmDependantNumber As Integer) As IQueryable(Of Entities.EmployeeDependantOfficialDocument)
+
+    <OperationContract()>
+    Sub DeleteEmployeeDependantOfficialDocument(ByRef EmployeeDependantOfficialDocument As Entities.EmployeeDependantOfficialDocument, Commit As Boolean)
+
+    <OperationContract()>
+    Function GetPossibleAgeEvents(ByVal ClusterCode As String, ByVal PropertyCode As String) As List(Of Entities.Extensions.Views.HR.Event.Event)
 
 #End Region
 

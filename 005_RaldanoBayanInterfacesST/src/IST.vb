@@ -5,16 +5,13 @@ Imports Raldano.Bayan.Entities.Extensions.Views.HR
 Imports Raldano.Bayan.Entities.Extensions.Views.Setup
 Imports Raldano.Bayan.Entities.Extensions.Views.Setup.Benefits
 Imports Raldano.Bayan.Entities.Extensions.Views.Payroll
-Imports Raldano.Bayan.Entities.Extensions.Views.Setup.Scouter
 Imports Raldano.Bayan.Entities.Extensions.Views.Setup.ExternalInterface
 Imports Raldano.Bayan.Entities.Extensions.Views.Setup.Workflow
 Imports Raldano.Bayan.Entities.Extensions.Views.Setup.Report.Custom
 Imports Raldano.Bayan.Entities.Extensions.Views.Setup.Training
-Imports Raldano.Bayan.Entities.Extensions.SystemViews
 Imports Raldano.Bayan.Entities.Extensions.AnonymousTypes
 Imports Raldano.Bayan.Entities.Extensions
 Imports Raldano.Bayan.Entities.Extensions.Views.Setup.BackOffice
-Imports Raldano.Bayan.Entities.Extensions.Views.Setup.BackOffice.Mapping
 Imports Raldano.Bayan.Entities.Extensions.Views.Setup.Cluster.TimeKeeping
 
 ''' <summary>
@@ -384,7 +381,7 @@ Public Interface IST
     Sub UpdateExtraHoursRules(ByVal DiscrepancyRulesView As List(Of Views.Setup.Attendance.ExtraHoursRule))
 
     <OperationContract()>
-    Function GetPropertyWeekendDaysView(ByVal ClusterCode As String, ByVal PropertyCode As String) As List(Of WeekDay)
+    Function GetPropertyWeekendDaysView(ByVal ClusterCode As String, ByVal PropertyCode As String) As List(Of Entities.Extensions.SystemViews.WeekDay)
 
     ''' <summary>
     ''' Weekend days are sent as a list of WeekDay views for the property in one call.
@@ -1993,10 +1990,10 @@ Public Interface IST
 #Region "Reports"
 
     <OperationContract()>
-    Function GetSqlProfilesView(ByVal ClusterCode As String) As List(Of SQLProfile)
+    Function GetSqlProfilesView(ByVal ClusterCode As String) As List(Of Entities.Extensions.SystemViews.SQLProfile)
 
     <OperationContract()>
-    Function GetSqlProfilesView() As List(Of SQLProfile)
+    Function GetSqlProfilesView() As List(Of Entities.Extensions.SystemViews.SQLProfile)
 
     <OperationContract()>
     Function GetReportSetup(ByVal ClusterCode As String, ByVal PropertyCode As String) As ReportSetup
@@ -2053,10 +2050,10 @@ Public Interface IST
     Function GetHRSetupView(ByVal ClusterCode As String, ByVal PropertyCode As String) As Views.Setup.Miscellaneous.HRSetup
 
     <OperationContract()>
-    Function GetWarningCustomReportsView(ByVal ClusterCode As String) As List(Of Report)
+    Function GetWarningCustomReportsView(ByVal ClusterCode As String) As List(Of Views.Setup.Report.Custom.Report)
 
     <OperationContract()>
-    Function GetRecognitionCustomReportsView(ByVal ClusterCode As String) As List(Of Report)
+    Function GetRecognitionCustomReportsView(ByVal ClusterCode As String) As List(Of Views.Setup.Report.Custom.Report)
 
     <OperationContract()>
     Sub UpdateHRSetup(ByVal HRSetupView As Views.Setup.Miscellaneous.HRSetup)
@@ -2072,10 +2069,10 @@ Public Interface IST
     Function GetPayrollSetupView(ByVal ClusterCode As String, ByVal PropertyCode As String) As Views.Setup.Miscellaneous.PayrollSetup
 
     <OperationContract()>
-    Function GetPayslipCustomReportsView(ByVal ClusterCode As String) As List(Of Report)
+    Function GetPayslipCustomReportsView(ByVal ClusterCode As String) As List(Of Views.Setup.Report.Custom.Report)
 
     <OperationContract()>
-    Function GetVacationAdvancePaymentCustomReportsView(ByVal ClusterCode As String) As List(Of Report)
+    Function GetVacationAdvancePaymentCustomReportsView(ByVal ClusterCode As String) As List(Of Views.Setup.Report.Custom.Report)
 
     <OperationContract()>
     Sub UpdatePayrollSetup(ByVal PayrollSetupView As Views.Setup.Miscellaneous.PayrollSetup)
@@ -2102,19 +2099,19 @@ Public Interface IST
     Sub UpdatePasswordPolicySetup(ByVal PasswordPolicySetup As PasswordPolicySetup)
 
     <OperationContract()>
-    Function GetSystemLexiconList(ByVal ClusterCode As String, ByVal LanguageCode As String) As List(Of SystemLexicon)
+    Function GetSystemLexiconList(ByVal ClusterCode As String, ByVal LanguageCode As String) As List(Of Entities.Extensions.AnonymousTypes.SystemLexicon)
 
     ''' <summary>
     ''' No ClusterCode: LexiconID alone addresses the entry.
     ''' </summary>
     <OperationContract()>
-    Function GetSystemLexiconItem(ByVal LexiconID As Integer) As SystemLexicon
+    Function GetSystemLexiconItem(ByVal LexiconID As Integer) As Entities.SystemLexicon
 
     <OperationContract()>
-    Sub InsertSystemLexicon(ByVal SystemLexicon As SystemLexicon, ByVal Commit As Boolean)
+    Sub InsertSystemLexicon(ByVal SystemLexicon As Entities.SystemLexicon, ByVal Commit As Boolean)
 
     <OperationContract()>
-    Sub UpdateSystemLexicon(ByVal SystemLexicon As SystemLexicon, ByVal Commit As Boolean)
+    Sub UpdateSystemLexicon(ByVal SystemLexicon As Entities.SystemLexicon, ByVal Commit As Boolean)
 
     ''' <summary>
     ''' Only LexiconID is passed, so the ID must be unique across clusters for this delete to stay
@@ -2145,10 +2142,10 @@ Public Interface IST
     ''' Timekeeping interfaces are cluster-level; no property code appears in these calls.
     ''' </summary>
     <OperationContract()>
-    Function GetTimeKeepingInterfacesView(ByVal ClusterCode As String) As List(Of TimeKeepingInterface)
+    Function GetTimeKeepingInterfacesView(ByVal ClusterCode As String) As List(Of Entities.Extensions.SystemViews.TimeKeepingInterface)
 
     <OperationContract()>
-    Function GetTimeKeepingInterfaceView(ByVal ClusterCode As String, ByVal InterfaceID As Integer) As TimeKeepingInterface
+    Function GetTimeKeepingInterfaceView(ByVal ClusterCode As String, ByVal InterfaceID As Integer) As Entities.Extensions.SystemViews.TimeKeepingInterface
 
     <OperationContract()>
     Function GetTimeKeepingInterfaceDetailsView(ByVal ClusterCode As String, ByVal InterfaceID As Integer) As List(Of TimeKeepingInterfaceDetails)
@@ -2160,12 +2157,12 @@ Public Interface IST
     ''' The interface, its details and its leaves are written in one call.
     ''' </summary>
     <OperationContract>
-    Sub InsertTimeKeepingInterface(ByVal TKInterfaceView As TimeKeepingInterface,
+    Sub InsertTimeKeepingInterface(ByVal TKInterfaceView As Entities.Extensions.SystemViews.TimeKeepingInterface,
                                    ByVal TKInterfaceDetails As List(Of TimeKeepingInterfaceDetails),
                                    ByVal TKInterfaceLeaves As List(Of TimeKeepingInterfaceLeave))
 
     <OperationContract>
-    Sub UpdateTimeKeepingInterface(ByVal TKInterfaceView As TimeKeepingInterface,
+    Sub UpdateTimeKeepingInterface(ByVal TKInterfaceView As Entities.Extensions.SystemViews.TimeKeepingInterface,
                                    ByVal TKInterfaceDetails As List(Of TimeKeepingInterfaceDetails),
                                    ByVal TKInterfaceLeaves As List(Of TimeKeepingInterfaceLeave))
 
@@ -2502,7 +2499,7 @@ Public Interface IST
     ''' compiles.
     ''' </summary>
     <OperationContract()>
-    Function GetNonAuthorizedEmployees(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal EmployeePropertyCode As String) As List(Of HR.EmployeeProfile.BasicDetails)
+    Function GetNonAuthorizedEmployees(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal EmployeePropertyCode As String) As List(Of Views.HR.EmployeeProfile.BasicDetails)
 
     <OperationContract()>
     Function GetAuthorizedEmployeesMainDetailsView(ByVal ClusterCode As String, ByVal PropertyCode As String) As List(Of Views.Setup.Security.AuthorizedEmployee.MainDetails)
@@ -2709,10 +2706,10 @@ Public Interface IST
     Function GetWFReqeustType(ByVal ClusterCode As String, ByVal RequestTypeID As Integer) As WFRequestType
 
     <OperationContract()>
-    Function GetServiceYearsTypesView(ByVal ClusterCode As String) As List(Of ServiceYearsType)
+    Function GetServiceYearsTypesView(ByVal ClusterCode As String) As List(Of Entities.Extensions.SystemViews.ServiceYearsType)
 
     <OperationContract()>
-    Function GetTextEncodingTypesView(ByVal ClusterCode As String) As List(Of TextEncodingType)
+    Function GetTextEncodingTypesView(ByVal ClusterCode As String) As List(Of Entities.Extensions.SystemViews.TextEncodingType)
 
     <OperationContract()>
     Function GetCalendarTypesView(ByVal ClusterCode As String) As List(Of CalendarType)
@@ -2977,7 +2974,7 @@ Public Interface IST
     Function GetNewLinePosition(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal InterfaceCode As String, ByVal LineType As String) As Integer
 
     <OperationContract()>
-    Function GetInterfaceLineTypes(ByVal ClusterCode As String) As List(Of InterfaceLineType)
+    Function GetInterfaceLineTypes(ByVal ClusterCode As String) As List(Of Entities.Extensions.SystemViews.InterfaceLineType)
 
     ''' <summary>
     ''' Takes no arguments, so the returned string cannot vary by cluster or property.
@@ -3284,7 +3281,7 @@ Public Interface IST
     Function EmployeeIsBlocked(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal EmployeeNumber As String) As Boolean
 
     <OperationContract()>
-    Function CreateEmployeeBasicView(ByVal Employee As Employee) As HR.EmployeeProfile.BasicDetails
+    Function CreateEmployeeBasicView(ByVal Employee As Employee) As Views.HR.EmployeeProfile.BasicDetails
 
     <OperationContract()>
     Function CreateEmployeeSummarizedMainDetailsView(ByVal Employee As Employee) As Views.HR.EmployeeProfile.SummarizedMainDetails
@@ -3341,22 +3338,22 @@ Public Interface IST
 #Region "Custom Report"
 
     <OperationContract()>
-    Function GetCustomReportsView(ByVal ClusterCode As String) As List(Of Report)
+    Function GetCustomReportsView(ByVal ClusterCode As String) As List(Of Views.Setup.Report.Custom.Report)
 
     <OperationContract()>
-    Function GetCustomReportsViewByReportOrientation(ByVal ClusterCode As String, ByVal Orientation As Constants.ReportOrientation) As List(Of Report)
+    Function GetCustomReportsViewByReportOrientation(ByVal ClusterCode As String, ByVal Orientation As Constants.ReportOrientation) As List(Of Views.Setup.Report.Custom.Report)
 
     <OperationContract()>
-    Function GetCustomReportsViewByRequestType(ByVal ClusterCode As String, ByVal RequestTypeID As Integer) As List(Of Report)
+    Function GetCustomReportsViewByRequestType(ByVal ClusterCode As String, ByVal RequestTypeID As Integer) As List(Of Views.Setup.Report.Custom.Report)
 
     <OperationContract()>
-    Function GetCustomReportsViewByTemplateReportIndex(ByVal ClusterCode As String, ByVal TemplateReportIndex As Integer) As List(Of Report)
+    Function GetCustomReportsViewByTemplateReportIndex(ByVal ClusterCode As String, ByVal TemplateReportIndex As Integer) As List(Of Views.Setup.Report.Custom.Report)
 
     <OperationContract()>
-    Function GetCustomReportViewByReportIndex(ByVal ClusterCode As String, ByVal ReportIndex As Integer) As Report
+    Function GetCustomReportViewByReportIndex(ByVal ClusterCode As String, ByVal ReportIndex As Integer) As Views.Setup.Report.Custom.Report
 
     <OperationContract()>
-    Function GetCustomReportView(ByVal ClusterCode As String, ByVal ReportID As Integer) As Report
+    Function GetCustomReportView(ByVal ClusterCode As String, ByVal ReportID As Integer) As Views.Setup.Report.Custom.Report
 
     ''' <summary>
     ''' The report layout travels as a Byte array inside the message, so its size counts against the
@@ -3539,20 +3536,20 @@ Public Interface IST
 #Region "System Lexicon"
 
     <OperationContract()>
-    Function GetSystemLexicons(ByVal ClusterCode As String, ByVal LanguageCode As String) As IQueryable(Of SystemLexicon)
+    Function GetSystemLexicons(ByVal ClusterCode As String, ByVal LanguageCode As String) As IQueryable(Of Entities.SystemLexicon)
 
     ''' <summary>
     ''' In this lookup LexiconID is a String, while GetSystemLexiconItem and the Integer
     ''' DeleteSystemLexicon take an Integer.
     ''' </summary>
     <OperationContract()>
-    Function GetSystemLexicon(ByVal ClusterCode As String, ByVal LanguageCode As String, ByVal LexiconID As String) As SystemLexicon
+    Function GetSystemLexicon(ByVal ClusterCode As String, ByVal LanguageCode As String, ByVal LexiconID As String) As Entities.SystemLexicon
 
     ''' <summary>
     ''' ByRef on a delete: the caller's reference is replaced by whatever comes back in the reply.
     ''' </summary>
     <OperationContract()>
-    Sub DeleteSystemLexicon(ByRef SystemLexicon As SystemLexicon, ByVal Commit As Boolean)
+    Sub DeleteSystemLexicon(ByRef SystemLexicon As Entities.SystemLexicon, ByVal Commit As Boolean)
 #End Region
 
 #Region "System Security"
@@ -3693,7 +3690,7 @@ Public Interface IST
     ''' Two-string overload without EmployeePropertyCode. The three-string overload shares the name.
     ''' </summary>
     <OperationContract()>
-    Function GetNonAuthorizedEmployees(ByVal ClusterCode As String, ByVal PropertyCode As String) As List(Of HR.EmployeeProfile.BasicDetails)
+    Function GetNonAuthorizedEmployees(ByVal ClusterCode As String, ByVal PropertyCode As String) As List(Of Views.HR.EmployeeProfile.BasicDetails)
 
 #End Region
 

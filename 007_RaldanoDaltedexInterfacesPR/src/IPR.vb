@@ -947,4 +947,44 @@ Public Interface IPR
     Function PayrollMonthIsClosed(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal PayMonth As String) As Boolean
     '------------------------------------------------
 
+#Region "Implemented by the business class, missing in the first commit"
+
+    <OperationContract()>
+    Function GetPaidEmployeeVacations(EmployeeVacations As List(Of Entities.EmployeeVacation)) As Decimal
+
+    <OperationContract()>
+    Function GetAdjustmentEmployeeVacations(EmployeeVacations As List(Of Entities.EmployeeVacation)) As Decimal
+
+    <OperationContract()>
+    Sub CalculatePaidVacationsAmount(ByVal Employee As Entities.Employee, ByVal PayrollMonth As Entities.PayrollMonth, ByVal EmployeeMonthlyPayroll As Entities.MonthlyPayroll, ByVal AccrualPaymentsList As List(Of Entities.Extensions.Views.Payroll.Sheets.AccuralPayment), ByVal Commit As Boolean)
+
+    <OperationContract()>
+    Sub CalculateDeductedVacationsAmount(ByVal Employee As Entities.Employee, ByVal PayrollMonth As Entities.PayrollMonth, ByVal EmployeeMonthlyPayroll As Entities.MonthlyPayroll, ByVal AccrualPaymentsList As List(Of Entities.Extensions.Views.Payroll.Sheets.AccuralPayment), ByVal Commit As Boolean)
+
+    <OperationContract()>
+    Sub ClearEmployeeVacationBalances(ByVal Employee As Entities.Employee, ByVal PayrollMonth As Entities.PayrollMonth, ByVal Commit As Boolean)
+
+    <OperationContract()>
+    Function GetEmployeeRecurringAllowancesViewByPayrollMonth(ClusterCode As String, PropertyCode As String, EmployeeNumber As String, PayMonth As String, IgnoreDateRange As Boolean, AllowanceMode As String, EmployeeUnitID As Integer, EmployeeOccupationCode As String, EmployeeGradeCode As String) As List(Of Entities.Extensions.Views.Payroll.Calculation.EmployeeRecurringAllowance)
+
+    <OperationContract()>
+    Sub CalculateEmployeeBonusSalaryAllowance(ByVal Employee As Entities.Employee, ByVal PayrollMonth As Entities.PayrollMonth, ByVal MonthlyPayroll As Entities.MonthlyPayroll, ByVal MonthDaysMode As String, ByVal AccruedVacationsOnOffDaysPaid As Boolean, ByVal PayrollCalulationMode As String, ByVal BonusSalarySetup As Entities.BonusSalarySetup, ByVal BonusSalaryAllowance As Entities.Allowance, ByVal BonusSalaryRules As IQueryable(Of Entities.BonusSalaryRule), ByVal Commit As Boolean)
+
+    <OperationContract()>
+    Sub ValidateDeleteMonthlyPayrollCasualSheet(MonthlyPayrollCasualSheet As Entities.MonthlyPayrollCasualSheet)
+
+    <OperationContract()>
+    Function GetMonthlyPayrollDeduction(ClusterCode As String, Propertycode As String, PayMonth As String, ForMonth As String, DeductionCode As String, EmployeeNumber As String) As Entities.MonthlyPayrollDeduction
+
+    <OperationContract()>
+    Function GetEmployeesBasicViewForSheets(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal UserID As String, ByVal PayMonth As String, ByVal CurrencyCode As String, ByVal EmployeeTypes As String, ByVal EmployeeStateCode As String) As List(Of Global.Raldano.Daltedex.Entities.Extensions.Views.HR.EmployeeProfile.BasicDetails)
+
+    <OperationContract()>
+    Sub CalculateEmployeeDays(Employee As Entities.Employee, PayrollMonth As Entities.PayrollMonth, MonthlyPayroll As Entities.MonthlyPayroll, EmployeeHiredInClosedMonth As Boolean, EmployeeHiredInClosedMonthRetroactiveMonths As List(Of Entities.PayrollMonth), EmployeeHasFutureTerminationCalculation As Boolean, FutureTerminationEmployeeExtraDays As Integer, MonthDaysModeCode As String, AccruedVacationOnOffDaysPaid As Boolean, Commit As Boolean)
+
+    <OperationContract()>
+    Function GetEmployeePropertyAllowancesViewBeforeCalculation(ByVal Employee As Entities.Employee, ByVal PayrollMonth As Entities.PayrollMonth, ByVal AllowanceMode As String, ByVal PayrollSetup As Entities.PayrollSetup, ByVal EmployeeunitID As Integer, ByVal EmployeeOccupationCode As String, ByVal EmployeeGradeCode As String) As List(Of Entities.Extensions.Views.Payroll.Calculation.EmployeeRecurringAllowance)
+
+#End Region
+
 End Interface
