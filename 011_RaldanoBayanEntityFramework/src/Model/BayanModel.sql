@@ -328,10 +328,10 @@ CREATE TABLE [BOStatisticMappings] (
 CREATE TABLE [BOTCodeSetup] (
   [ClusterCode] nvarchar NOT NULL,
   [PropertyCode] nvarchar NOT NULL,
-  [TCode] nvarchar,
+  [TCode] nvarchar NOT NULL,
   [TCodeSourceID] int,
   [AdminUnitLevelNumber] int,
-  PRIMARY KEY ([ClusterCode], [PropertyCode])
+  PRIMARY KEY ([ClusterCode], [PropertyCode], [TCode])
 );
 CREATE TABLE [BOTCodeSources] (
   [ClusterCode] nvarchar NOT NULL,
@@ -423,10 +423,10 @@ CREATE TABLE [BOVoucherDetails] (
 CREATE TABLE [BOVoucherTypeSetup] (
   [ClusterCode] nvarchar NOT NULL,
   [PropertyCode] nvarchar NOT NULL,
-  [VoucherTypeCode] nvarchar,
+  [VoucherTypeCode] nvarchar NOT NULL,
   [InterfaceCode] nvarchar,
   [ExcludeTerminatedEmployees] bit NOT NULL,
-  PRIMARY KEY ([ClusterCode], [PropertyCode])
+  PRIMARY KEY ([ClusterCode], [PropertyCode], [VoucherTypeCode])
 );
 CREATE TABLE [Banks] (
   [ClusterCode] nvarchar NOT NULL,
@@ -528,7 +528,7 @@ CREATE TABLE [CareerTerminations] (
   [Posted] bit NOT NULL,
   [WFRequestID] integer,
   [TerminationCalculationDate] datetime,
-  PRIMARY KEY ([ClusterCode], [PropertyCode], [EmployeeNumber])
+  PRIMARY KEY ([ClusterCode], [PropertyCode], [EmployeeNumber], [MovementDate])
 );
 CREATE TABLE [Clusters] (
   [ClusterCode] nvarchar NOT NULL,
@@ -1222,7 +1222,7 @@ CREATE TABLE [EmployeePasswords] (
   [EmployeeNumber] nvarchar(6) NOT NULL,
   [ChangeDate] datetime NOT NULL,
   [Password] nvarchar,
-  PRIMARY KEY ([ClusterCode], [PropertyCode], [EmployeeNumber])
+  PRIMARY KEY ([ClusterCode], [PropertyCode], [EmployeeNumber], [ChangeDate])
 );
 CREATE TABLE [EmployeePrepayments] (
   [ClusterCode] nvarchar NOT NULL,
@@ -1251,7 +1251,7 @@ CREATE TABLE [EmployeePrevJobs] (
   [TerminationReason] nvarchar,
   [PrevJobDocument] blob,
   [PrevJobDocumentType] nvarchar,
-  PRIMARY KEY ([ClusterCode], [PropertyCode], [EmployeeNumber])
+  PRIMARY KEY ([ClusterCode], [PropertyCode], [EmployeeNumber], [StartDate])
 );
 CREATE TABLE [EmployeeProperties] (
   [ClusterCode] nvarchar NOT NULL,
@@ -1327,7 +1327,7 @@ CREATE TABLE [EmployeeTickets] (
   [Posted] bit NOT NULL,
   [AddedBySystem] bit NOT NULL,
   [WFRequestID] integer,
-  PRIMARY KEY ([ClusterCode], [PropertyCode], [EmployeeNumber])
+  PRIMARY KEY ([ClusterCode], [PropertyCode], [EmployeeNumber], [TicketDate])
 );
 CREATE TABLE [EmployeeTicketBalances] (
   [ClusterCode] nvarchar NOT NULL,
@@ -1530,7 +1530,7 @@ CREATE TABLE [ExternalInterfaceDetails] (
   [FieldFormat] nvarchar,
   [PaddingChar] nvarchar,
   [IsPaddingRight] bit NOT NULL,
-  PRIMARY KEY ([ClusterCode], [PropertyCode], [InterfaceCode])
+  PRIMARY KEY ([ClusterCode], [PropertyCode], [InterfaceCode], [LinePosition], [FieldPosition])
 );
 CREATE TABLE [ExternalInterfaceTypes] (
   [ClusterCode] nvarchar NOT NULL,
@@ -1829,7 +1829,7 @@ CREATE TABLE [MIClassAges] (
   [DIEmployerShare] decimal NOT NULL,
   [OIEmployeeShare] decimal NOT NULL,
   [OIEmployerShare] decimal NOT NULL,
-  PRIMARY KEY ([ClusterCode], [PropertyCode], [MIClassCode])
+  PRIMARY KEY ([ClusterCode], [PropertyCode], [MIClassCode], [AgeLimit], [ServiceYears])
 );
 CREATE TABLE [MIClassDependants] (
   [ClusterCode] nvarchar NOT NULL,
@@ -1951,10 +1951,10 @@ CREATE TABLE [MonthlyPayroll] (
   [PropertyCode] nvarchar NOT NULL,
   [PayMonth] nvarchar(7) NOT NULL,
   [EmployeeNumber] nvarchar(6) NOT NULL,
-  [UnitID] int NOT NULL,
-  [EmployeeTypeCode] nvarchar NOT NULL,
-  [OccupationCode] nvarchar NOT NULL,
-  [GradeCode] nvarchar NOT NULL,
+  [UnitID] int,
+  [EmployeeTypeCode] nvarchar,
+  [OccupationCode] nvarchar,
+  [GradeCode] nvarchar,
   [TotalDays] decimal,
   [PaidVacationDays] decimal,
   [PaidDays] decimal,
@@ -1991,7 +1991,7 @@ CREATE TABLE [MonthlyPayroll] (
   [APVOFDays] decimal,
   [UPVOFDays] decimal,
   [Precalculated] bit NOT NULL,
-  PRIMARY KEY ([ClusterCode], [PropertyCode], [PayMonth], [EmployeeNumber], [UnitID], [EmployeeTypeCode], [OccupationCode], [GradeCode])
+  PRIMARY KEY ([ClusterCode], [PropertyCode], [PayMonth], [EmployeeNumber])
 );
 CREATE TABLE [MonthlyPayrollAccrualPayments] (
   [ClusterCode] nvarchar NOT NULL,
@@ -2215,7 +2215,7 @@ CREATE TABLE [Overtime] (
   [PropertyCode] nvarchar NOT NULL,
   [EmployeeNumber] nvarchar(6) NOT NULL,
   [OTDate] datetime NOT NULL,
-  [DocumentNumber] nvarchar,
+  [DocumentNumber] nvarchar NOT NULL,
   [PayMonth] nvarchar(7),
   [OTTypeCode] nvarchar,
   [OTRate] decimal,
@@ -2230,7 +2230,7 @@ CREATE TABLE [Overtime] (
   [Posted] bit NOT NULL,
   [OTSalary] decimal,
   [Fixed] bit NOT NULL,
-  PRIMARY KEY ([ClusterCode], [PropertyCode], [EmployeeNumber])
+  PRIMARY KEY ([ClusterCode], [PropertyCode], [EmployeeNumber], [OTDate], [DocumentNumber])
 );
 CREATE TABLE [OvertimeCompensationMethods] (
   [ClusterCode] nvarchar NOT NULL,
@@ -2287,16 +2287,16 @@ CREATE TABLE [PayrollCalculationModes] (
 );
 CREATE TABLE [PayrollLog] (
   [LogID] int NOT NULL,
-  [ClusterCode] nvarchar NOT NULL,
-  [PropertyCode] nvarchar NOT NULL,
-  [PayMonth] nvarchar(7) NOT NULL,
-  [EmployeeNumber] nvarchar(6) NOT NULL,
+  [ClusterCode] nvarchar,
+  [PropertyCode] nvarchar,
+  [PayMonth] nvarchar(7),
+  [EmployeeNumber] nvarchar(6),
   [StartTime] datetime,
   [EndTime] datetime,
   [Comments] nvarchar,
   [CalculateSocialSecuritySalary] bit NOT NULL,
   [CalculateSocialSecuritySalaryForNewHires] bit NOT NULL,
-  PRIMARY KEY ([LogID], [ClusterCode], [PropertyCode], [PayMonth], [EmployeeNumber])
+  PRIMARY KEY ([LogID])
 );
 CREATE TABLE [PayrollLogEmployees] (
   [LogID] int NOT NULL,
@@ -2419,7 +2419,7 @@ CREATE TABLE [PropertyAllowances] (
   [ClusterCode] nvarchar NOT NULL,
   [PropertyCode] nvarchar NOT NULL,
   [RuleNumber] int NOT NULL,
-  [AllowanceCode] nvarchar NOT NULL,
+  [AllowanceCode] nvarchar,
   [OccupationCode] nvarchar,
   [GradeCode] nvarchar,
   [Foreigner] bit NOT NULL,
@@ -2438,7 +2438,7 @@ CREATE TABLE [PropertyAllowances] (
   [MaritalStateCode] nvarchar,
   [SchoolTypeCode] nvarchar,
   [UnitID] int,
-  PRIMARY KEY ([ClusterCode], [PropertyCode], [RuleNumber], [AllowanceCode])
+  PRIMARY KEY ([ClusterCode], [PropertyCode], [RuleNumber])
 );
 CREATE TABLE [PropertyAllowanceExclusions] (
   [ClusterCode] nvarchar NOT NULL,
@@ -2511,7 +2511,7 @@ CREATE TABLE [PropertyWeekendDays] (
   [ClusterCode] nvarchar NOT NULL,
   [PropertyCode] nvarchar NOT NULL,
   [WeekendDay] int NOT NULL,
-  PRIMARY KEY ([ClusterCode], [PropertyCode])
+  PRIMARY KEY ([ClusterCode], [PropertyCode], [WeekendDay])
 );
 CREATE TABLE [PublicHolidays] (
   [ClusterCode] nvarchar NOT NULL,
@@ -2520,7 +2520,7 @@ CREATE TABLE [PublicHolidays] (
   [EndDate] datetime NOT NULL,
   [Description] nvarchar,
   [DescriptionAlternate] nvarchar,
-  PRIMARY KEY ([ClusterCode], [PropertyCode])
+  PRIMARY KEY ([ClusterCode], [PropertyCode], [StartDate])
 );
 CREATE TABLE [RecognitionReasons] (
   [ClusterCode] nvarchar NOT NULL,
@@ -2583,7 +2583,7 @@ CREATE TABLE [SCPointRules] (
   [StartBasicSalary] decimal NOT NULL,
   [EndBasicSalary] decimal NOT NULL,
   [SCPoints] decimal NOT NULL,
-  PRIMARY KEY ([ClusterCode], [PropertyCode])
+  PRIMARY KEY ([ClusterCode], [PropertyCode], [StartBasicSalary])
 );
 CREATE TABLE [SSShareRules] (
   [ClusterCode] nvarchar NOT NULL,
@@ -2851,7 +2851,7 @@ CREATE TABLE [TKDailySheet] (
   [VacationAddedByHR] bit NOT NULL,
   [LastModifiedBy] nvarchar,
   [LastModifiedOn] datetime,
-  PRIMARY KEY ([ClusterCode], [PropertyCode], [EmployeeNumber])
+  PRIMARY KEY ([ClusterCode], [PropertyCode], [EmployeeNumber], [TKDate])
 );
 CREATE TABLE [TKDevices] (
   [ClusterCode] nvarchar NOT NULL,
@@ -2921,7 +2921,7 @@ CREATE TABLE [TKEmployeeMeals] (
   [EmployeeNumber] nvarchar(6) NOT NULL,
   [MealTime] datetime NOT NULL,
   [Successful] bit,
-  PRIMARY KEY ([ClusterCode], [PropertyCode], [EmployeeNumber])
+  PRIMARY KEY ([ClusterCode], [PropertyCode], [EmployeeNumber], [MealTime])
 );
 CREATE TABLE [TKErrors] (
   [ClusterCode] nvarchar NOT NULL,
@@ -2989,7 +2989,7 @@ CREATE TABLE [TKInterfaceDetails] (
   [FieldValue] nvarchar,
   [FieldSize] int,
   [FieldFormat] nvarchar,
-  PRIMARY KEY ([ClusterCode], [InterfaceID])
+  PRIMARY KEY ([ClusterCode], [InterfaceID], [FieldPosition])
 );
 CREATE TABLE [TKInterfaceLeaves] (
   [ClusterCode] nvarchar NOT NULL,
@@ -3158,8 +3158,8 @@ CREATE TABLE [TRCourseCalendar] (
   [ClusterCode] nvarchar NOT NULL,
   [PropertyCode] nvarchar NOT NULL,
   [CourseCalendarID] int NOT NULL,
-  [CourseCode] nvarchar NOT NULL,
-  [InstituteCode] nvarchar NOT NULL,
+  [CourseCode] nvarchar,
+  [InstituteCode] nvarchar,
   [StartDate] datetime NOT NULL,
   [EndDate] datetime,
   [Duration] decimal,
@@ -3170,7 +3170,7 @@ CREATE TABLE [TRCourseCalendar] (
   [Notes] nvarchar,
   [StateCode] nvarchar,
   [StatusReason] nvarchar,
-  PRIMARY KEY ([ClusterCode], [PropertyCode], [CourseCalendarID], [CourseCode], [InstituteCode])
+  PRIMARY KEY ([ClusterCode], [PropertyCode], [CourseCalendarID])
 );
 CREATE TABLE [TRCourseCalendarCostDetails] (
   [ClusterCode] nvarchar NOT NULL,
@@ -3406,7 +3406,7 @@ CREATE TABLE [UserPasswords] (
   [UserID] int NOT NULL,
   [ChangeDate] datetime NOT NULL,
   [Password] nvarchar,
-  PRIMARY KEY ([ClusterCode], [UserID])
+  PRIMARY KEY ([ClusterCode], [UserID], [ChangeDate])
 );
 CREATE TABLE [UserProperties] (
   [ClusterCode] nvarchar NOT NULL,
@@ -3415,7 +3415,7 @@ CREATE TABLE [UserProperties] (
   [GroupID] int NOT NULL,
   [UserFlags] nvarchar,
   [UserMenuRights] nvarchar,
-  PRIMARY KEY ([ClusterCode], [UserID], [PropertyCode], [GroupID])
+  PRIMARY KEY ([ClusterCode], [UserID], [PropertyCode])
 );
 CREATE TABLE [UserPropertyRoles] (
   [ClusterCode] nvarchar NOT NULL,
@@ -3684,7 +3684,7 @@ CREATE TABLE [WFRequestIndirectActors] (
   [IndirectActorID] int NOT NULL,
   [ActorID] int NOT NULL,
   [DesignationID] int NOT NULL,
-  PRIMARY KEY ([ClusterCode], [IndirectActorID], [ActorID])
+  PRIMARY KEY ([ClusterCode], [IndirectActorID])
 );
 CREATE TABLE [WFRequestSignatures] (
   [ClusterCode] nvarchar NOT NULL,

@@ -178,8 +178,8 @@ CREATE TABLE [AuditLogTables] (
 CREATE TABLE [AuditLogTablesArray] (
   [ClusterCode] nvarchar NOT NULL,
   [TableName] nvarchar NOT NULL,
-  [SessionID] nvarchar,
-  PRIMARY KEY ([ClusterCode], [TableName])
+  [SessionID] nvarchar NOT NULL,
+  PRIMARY KEY ([ClusterCode], [TableName], [SessionID])
 );
 CREATE TABLE [BOAccounts] (
   [ClusterCode] nvarchar NOT NULL,
@@ -423,10 +423,10 @@ CREATE TABLE [BOVoucherDetails] (
 CREATE TABLE [BOVoucherTypeSetup] (
   [ClusterCode] nvarchar NOT NULL,
   [PropertyCode] nvarchar NOT NULL,
-  [VoucherTypeCode] nvarchar,
+  [VoucherTypeCode] nvarchar NOT NULL,
   [InterfaceCode] nvarchar,
   [ExcludeTerminatedEmployees] bit NOT NULL,
-  PRIMARY KEY ([ClusterCode], [PropertyCode])
+  PRIMARY KEY ([ClusterCode], [PropertyCode], [VoucherTypeCode])
 );
 CREATE TABLE [Banks] (
   [ClusterCode] nvarchar NOT NULL,
@@ -520,7 +520,7 @@ CREATE TABLE [CareerTerminations] (
   [Posted] bit NOT NULL,
   [WFRequestID] integer,
   [TerminationCalculationDate] datetime,
-  PRIMARY KEY ([ClusterCode], [PropertyCode], [EmployeeNumber])
+  PRIMARY KEY ([ClusterCode], [PropertyCode], [EmployeeNumber], [MovementDate])
 );
 CREATE TABLE [Clusters] (
   [ClusterCode] nvarchar NOT NULL,
@@ -621,15 +621,15 @@ CREATE TABLE [CustomReportComputedFields] (
 );
 CREATE TABLE [DBSchemas] (
   [ClusterCode] nvarchar NOT NULL,
-  [ServerName] nvarchar NOT NULL,
-  [DBName] nvarchar NOT NULL,
-  [DBSchemaName] nvarchar NOT NULL,
+  [ServerName] nvarchar,
+  [DBName] nvarchar,
+  [DBSchemaName] nvarchar,
   [DBLoginName] nvarchar,
   [DBLoginPassword] nvarchar,
   [DatabaseVersion] nvarchar,
   [WorkflowLoginName] nvarchar,
   [WorkflowLoginPassword] nvarchar,
-  PRIMARY KEY ([ClusterCode], [ServerName], [DBName], [DBSchemaName])
+  PRIMARY KEY ([ClusterCode])
 );
 CREATE TABLE [DaltedexSystems] (
   [ClusterCode] nvarchar NOT NULL,
@@ -1226,7 +1226,7 @@ CREATE TABLE [EmployeePasswords] (
   [EmployeeNumber] nvarchar(6) NOT NULL,
   [ChangeDate] datetime NOT NULL,
   [Password] nvarchar,
-  PRIMARY KEY ([ClusterCode], [PropertyCode], [EmployeeNumber])
+  PRIMARY KEY ([ClusterCode], [PropertyCode], [EmployeeNumber], [ChangeDate])
 );
 CREATE TABLE [EmployeePrepayments] (
   [ClusterCode] nvarchar NOT NULL,
@@ -1255,7 +1255,7 @@ CREATE TABLE [EmployeePrevJobs] (
   [TerminationReason] nvarchar,
   [PrevJobDocument] blob,
   [PrevJobDocumentType] nvarchar,
-  PRIMARY KEY ([ClusterCode], [PropertyCode], [EmployeeNumber])
+  PRIMARY KEY ([ClusterCode], [PropertyCode], [EmployeeNumber], [StartDate])
 );
 CREATE TABLE [EmployeeProperties] (
   [ClusterCode] nvarchar NOT NULL,
@@ -1331,7 +1331,7 @@ CREATE TABLE [EmployeeTickets] (
   [Posted] bit NOT NULL,
   [AddedBySystem] bit NOT NULL,
   [WFRequestID] integer,
-  PRIMARY KEY ([ClusterCode], [PropertyCode], [EmployeeNumber])
+  PRIMARY KEY ([ClusterCode], [PropertyCode], [EmployeeNumber], [TicketDate])
 );
 CREATE TABLE [EmployeeTicketBalances] (
   [ClusterCode] nvarchar NOT NULL,
@@ -1534,7 +1534,7 @@ CREATE TABLE [ExternalInterfaceDetails] (
   [FieldFormat] nvarchar,
   [PaddingChar] nvarchar,
   [IsPaddingRight] bit NOT NULL,
-  PRIMARY KEY ([ClusterCode], [PropertyCode], [InterfaceCode])
+  PRIMARY KEY ([ClusterCode], [PropertyCode], [InterfaceCode], [LinePosition], [FieldPosition])
 );
 CREATE TABLE [ExternalInterfaceTypes] (
   [ClusterCode] nvarchar NOT NULL,
@@ -1833,7 +1833,7 @@ CREATE TABLE [MIClassAges] (
   [DIEmployerShare] decimal NOT NULL,
   [OIEmployeeShare] decimal NOT NULL,
   [OIEmployerShare] decimal NOT NULL,
-  PRIMARY KEY ([ClusterCode], [PropertyCode], [MIClassCode])
+  PRIMARY KEY ([ClusterCode], [PropertyCode], [MIClassCode], [AgeLimit], [ServiceYears])
 );
 CREATE TABLE [MIClassDependants] (
   [ClusterCode] nvarchar NOT NULL,
@@ -1955,10 +1955,10 @@ CREATE TABLE [MonthlyPayroll] (
   [PropertyCode] nvarchar NOT NULL,
   [PayMonth] nvarchar(7) NOT NULL,
   [EmployeeNumber] nvarchar(6) NOT NULL,
-  [UnitID] int NOT NULL,
-  [EmployeeTypeCode] nvarchar NOT NULL,
-  [OccupationCode] nvarchar NOT NULL,
-  [GradeCode] nvarchar NOT NULL,
+  [UnitID] int,
+  [EmployeeTypeCode] nvarchar,
+  [OccupationCode] nvarchar,
+  [GradeCode] nvarchar,
   [TotalDays] decimal,
   [PaidVacationDays] decimal,
   [PaidDays] decimal,
@@ -1995,7 +1995,7 @@ CREATE TABLE [MonthlyPayroll] (
   [APVOFDays] decimal,
   [UPVOFDays] decimal,
   [Precalculated] bit NOT NULL,
-  PRIMARY KEY ([ClusterCode], [PropertyCode], [PayMonth], [EmployeeNumber], [UnitID], [EmployeeTypeCode], [OccupationCode], [GradeCode])
+  PRIMARY KEY ([ClusterCode], [PropertyCode], [PayMonth], [EmployeeNumber])
 );
 CREATE TABLE [MonthlyPayrollAccrualPayments] (
   [ClusterCode] nvarchar NOT NULL,
@@ -2219,7 +2219,7 @@ CREATE TABLE [Overtime] (
   [PropertyCode] nvarchar NOT NULL,
   [EmployeeNumber] nvarchar(6) NOT NULL,
   [OTDate] datetime NOT NULL,
-  [DocumentNumber] nvarchar,
+  [DocumentNumber] nvarchar NOT NULL,
   [PayMonth] nvarchar(7),
   [OTTypeCode] nvarchar,
   [OTRate] decimal,
@@ -2234,7 +2234,7 @@ CREATE TABLE [Overtime] (
   [Posted] bit NOT NULL,
   [OTSalary] decimal,
   [Fixed] bit NOT NULL,
-  PRIMARY KEY ([ClusterCode], [PropertyCode], [EmployeeNumber])
+  PRIMARY KEY ([ClusterCode], [PropertyCode], [EmployeeNumber], [OTDate], [DocumentNumber])
 );
 CREATE TABLE [OvertimeCompensationMethods] (
   [ClusterCode] nvarchar NOT NULL,
@@ -2291,16 +2291,16 @@ CREATE TABLE [PayrollCalculationModes] (
 );
 CREATE TABLE [PayrollLog] (
   [LogID] int NOT NULL,
-  [ClusterCode] nvarchar NOT NULL,
-  [PropertyCode] nvarchar NOT NULL,
-  [PayMonth] nvarchar(7) NOT NULL,
-  [EmployeeNumber] nvarchar(6) NOT NULL,
+  [ClusterCode] nvarchar,
+  [PropertyCode] nvarchar,
+  [PayMonth] nvarchar(7),
+  [EmployeeNumber] nvarchar(6),
   [StartTime] datetime,
   [EndTime] datetime,
   [Comments] nvarchar,
   [CalculateSocialSecuritySalary] bit NOT NULL,
   [CalculateSocialSecuritySalaryForNewHires] bit NOT NULL,
-  PRIMARY KEY ([LogID], [ClusterCode], [PropertyCode], [PayMonth], [EmployeeNumber])
+  PRIMARY KEY ([LogID])
 );
 CREATE TABLE [PayrollLogEmployees] (
   [LogID] int NOT NULL,
@@ -2423,7 +2423,7 @@ CREATE TABLE [PropertyAllowances] (
   [ClusterCode] nvarchar NOT NULL,
   [PropertyCode] nvarchar NOT NULL,
   [RuleNumber] int NOT NULL,
-  [AllowanceCode] nvarchar NOT NULL,
+  [AllowanceCode] nvarchar,
   [OccupationCode] nvarchar,
   [GradeCode] nvarchar,
   [Foreigner] bit NOT NULL,
@@ -2442,7 +2442,7 @@ CREATE TABLE [PropertyAllowances] (
   [MaritalStateCode] nvarchar,
   [SchoolTypeCode] nvarchar,
   [UnitID] int,
-  PRIMARY KEY ([ClusterCode], [PropertyCode], [RuleNumber], [AllowanceCode])
+  PRIMARY KEY ([ClusterCode], [PropertyCode], [RuleNumber])
 );
 CREATE TABLE [PropertyAllowanceExclusions] (
   [ClusterCode] nvarchar NOT NULL,
@@ -2515,7 +2515,7 @@ CREATE TABLE [PropertyWeekendDays] (
   [ClusterCode] nvarchar NOT NULL,
   [PropertyCode] nvarchar NOT NULL,
   [WeekendDay] int NOT NULL,
-  PRIMARY KEY ([ClusterCode], [PropertyCode])
+  PRIMARY KEY ([ClusterCode], [PropertyCode], [WeekendDay])
 );
 CREATE TABLE [PublicHolidays] (
   [ClusterCode] nvarchar NOT NULL,
@@ -2524,7 +2524,7 @@ CREATE TABLE [PublicHolidays] (
   [EndDate] datetime NOT NULL,
   [Description] nvarchar,
   [DescriptionAlternate] nvarchar,
-  PRIMARY KEY ([ClusterCode], [PropertyCode])
+  PRIMARY KEY ([ClusterCode], [PropertyCode], [StartDate])
 );
 CREATE TABLE [RecognitionReasons] (
   [ClusterCode] nvarchar NOT NULL,
@@ -2587,7 +2587,7 @@ CREATE TABLE [SCPointRules] (
   [StartBasicSalary] decimal NOT NULL,
   [EndBasicSalary] decimal NOT NULL,
   [SCPoints] decimal NOT NULL,
-  PRIMARY KEY ([ClusterCode], [PropertyCode])
+  PRIMARY KEY ([ClusterCode], [PropertyCode], [StartBasicSalary])
 );
 CREATE TABLE [SSShareRules] (
   [ClusterCode] nvarchar NOT NULL,
@@ -2630,7 +2630,7 @@ CREATE TABLE [ScouterLeaveTypes] (
   [ClusterCode] nvarchar NOT NULL,
   [LeaveTypeID] int NOT NULL,
   [LeaveTypeName] nvarchar,
-  PRIMARY KEY ([ClusterCode])
+  PRIMARY KEY ([ClusterCode], [LeaveTypeID])
 );
 CREATE TABLE [ScouterSetup] (
   [ClusterCode] nvarchar NOT NULL,
@@ -2804,20 +2804,20 @@ CREATE TABLE [SystemCollectionWFRequestIndirectActors] (
   PRIMARY KEY ([ClusterCode], [CollectionID], [IndirectActorID])
 );
 CREATE TABLE [SystemLanguages] (
-  [ClusterCode] nvarchar,
-  [LanguageCode] nvarchar,
+  [ClusterCode] nvarchar NOT NULL,
+  [LanguageCode] nvarchar NOT NULL,
   [LanguageName] nvarchar,
   [UICultureCode] nvarchar,
   [RightToLeft] bit NOT NULL,
-  PRIMARY KEY ()
+  PRIMARY KEY ([ClusterCode], [LanguageCode])
 );
 CREATE TABLE [SystemLexicon] (
   [LexiconID] int NOT NULL,
-  [ClusterCode] nvarchar,
-  [LanguageCode] nvarchar,
+  [ClusterCode] nvarchar NOT NULL,
+  [LanguageCode] nvarchar NOT NULL,
   [OriginalText] nvarchar,
   [LexiconText] nvarchar,
-  PRIMARY KEY ()
+  PRIMARY KEY ([LexiconID], [ClusterCode], [LanguageCode])
 );
 CREATE TABLE [TKDailySheet] (
   [ClusterCode] nvarchar NOT NULL,
@@ -2855,7 +2855,7 @@ CREATE TABLE [TKDailySheet] (
   [VacationAddedByHR] bit NOT NULL,
   [LastModifiedBy] nvarchar,
   [LastModifiedOn] datetime,
-  PRIMARY KEY ([ClusterCode], [PropertyCode], [EmployeeNumber])
+  PRIMARY KEY ([ClusterCode], [PropertyCode], [EmployeeNumber], [TKDate])
 );
 CREATE TABLE [TKDevices] (
   [ClusterCode] nvarchar NOT NULL,
@@ -2925,7 +2925,7 @@ CREATE TABLE [TKEmployeeMeals] (
   [EmployeeNumber] nvarchar(6) NOT NULL,
   [MealTime] datetime NOT NULL,
   [Successful] bit,
-  PRIMARY KEY ([ClusterCode], [PropertyCode], [EmployeeNumber])
+  PRIMARY KEY ([ClusterCode], [PropertyCode], [EmployeeNumber], [MealTime])
 );
 CREATE TABLE [TKErrors] (
   [ClusterCode] nvarchar NOT NULL,
@@ -2981,7 +2981,7 @@ CREATE TABLE [TKInterfaceDetails] (
   [FieldValue] nvarchar,
   [FieldSize] int,
   [FieldFormat] nvarchar,
-  PRIMARY KEY ([ClusterCode], [InterfaceID])
+  PRIMARY KEY ([ClusterCode], [InterfaceID], [FieldPosition])
 );
 CREATE TABLE [TKInterfaceLeaves] (
   [ClusterCode] nvarchar NOT NULL,
@@ -3129,8 +3129,8 @@ CREATE TABLE [TRCourseCalendar] (
   [ClusterCode] nvarchar NOT NULL,
   [PropertyCode] nvarchar NOT NULL,
   [CourseCalendarID] int NOT NULL,
-  [CourseCode] nvarchar NOT NULL,
-  [InstituteCode] nvarchar NOT NULL,
+  [CourseCode] nvarchar,
+  [InstituteCode] nvarchar,
   [StartDate] datetime NOT NULL,
   [EndDate] datetime,
   [Duration] decimal,
@@ -3141,7 +3141,7 @@ CREATE TABLE [TRCourseCalendar] (
   [Notes] nvarchar,
   [StateCode] nvarchar,
   [StatusReason] nvarchar,
-  PRIMARY KEY ([ClusterCode], [PropertyCode], [CourseCalendarID], [CourseCode], [InstituteCode])
+  PRIMARY KEY ([ClusterCode], [PropertyCode], [CourseCalendarID])
 );
 CREATE TABLE [TRCourseCalendarCostDetails] (
   [ClusterCode] nvarchar NOT NULL,
@@ -3264,15 +3264,19 @@ CREATE TABLE [TRUnitTrainingNeeds] (
   [CourseCode] nvarchar NOT NULL,
   PRIMARY KEY ([ClusterCode], [PropertyCode], [UnitID], [CourseCode])
 );
+CREATE TABLE [TagObjects] (
+  [Progressive] int NOT NULL,
+  PRIMARY KEY ([Progressive])
+);
 CREATE TABLE [TerminationReasons] (
-  [ClusterCode] nvarchar,
-  [PropertyCode] nvarchar,
-  [TerminationReasonCode] nvarchar,
+  [ClusterCode] nvarchar NOT NULL,
+  [PropertyCode] nvarchar NOT NULL,
+  [TerminationReasonCode] nvarchar NOT NULL,
   [TerminationReasonName] nvarchar,
   [TerminationReasonNameAlternate] nvarchar,
   [SSTerminationCode] nvarchar,
   [InterfaceCode] nvarchar,
-  PRIMARY KEY ()
+  PRIMARY KEY ([ClusterCode], [PropertyCode], [TerminationReasonCode])
 );
 CREATE TABLE [TextEncodingTypes] (
   [ClusterCode] nvarchar NOT NULL,
@@ -3281,12 +3285,12 @@ CREATE TABLE [TextEncodingTypes] (
   PRIMARY KEY ([ClusterCode], [EncodingTypeID])
 );
 CREATE TABLE [TicketClasses] (
-  [ClusterCode] nvarchar,
-  [PropertyCode] nvarchar,
-  [ClassCode] nvarchar,
+  [ClusterCode] nvarchar NOT NULL,
+  [PropertyCode] nvarchar NOT NULL,
+  [ClassCode] nvarchar NOT NULL,
   [ClassName] nvarchar,
   [ClassNameAlternate] nvarchar,
-  PRIMARY KEY ()
+  PRIMARY KEY ([ClusterCode], [PropertyCode], [ClassCode])
 );
 CREATE TABLE [TicketCosts] (
   [ClusterCode] nvarchar NOT NULL,
@@ -3363,7 +3367,7 @@ CREATE TABLE [UserPasswords] (
   [UserID] int NOT NULL,
   [ChangeDate] datetime NOT NULL,
   [Password] nvarchar,
-  PRIMARY KEY ([ClusterCode], [UserID])
+  PRIMARY KEY ([ClusterCode], [UserID], [ChangeDate])
 );
 CREATE TABLE [UserProperties] (
   [ClusterCode] nvarchar NOT NULL,
@@ -3372,7 +3376,7 @@ CREATE TABLE [UserProperties] (
   [GroupID] int NOT NULL,
   [UserFlags] nvarchar,
   [UserMenuRights] nvarchar,
-  PRIMARY KEY ([ClusterCode], [UserID], [PropertyCode], [GroupID])
+  PRIMARY KEY ([ClusterCode], [UserID], [PropertyCode])
 );
 CREATE TABLE [UserPropertyRoles] (
   [ClusterCode] nvarchar NOT NULL,
@@ -3399,10 +3403,10 @@ CREATE TABLE [UserUnits] (
 );
 CREATE TABLE [VacationAdjustmentFlags] (
   [ClusterCode] nvarchar NOT NULL,
-  [AdjustmentFlag] nvarchar,
+  [AdjustmentFlag] nvarchar NOT NULL,
   [FlagDescription] nvarchar,
   [Source] nvarchar,
-  PRIMARY KEY ([ClusterCode])
+  PRIMARY KEY ([ClusterCode], [AdjustmentFlag])
 );
 CREATE TABLE [VacationCostModes] (
   [ClusterCode] nvarchar NOT NULL,
@@ -3641,7 +3645,7 @@ CREATE TABLE [WFRequestIndirectActors] (
   [IndirectActorID] int NOT NULL,
   [ActorID] int NOT NULL,
   [DesignationID] int NOT NULL,
-  PRIMARY KEY ([ClusterCode], [IndirectActorID], [ActorID])
+  PRIMARY KEY ([ClusterCode], [IndirectActorID])
 );
 CREATE TABLE [WFRequestSignatures] (
   [ClusterCode] nvarchar NOT NULL,
