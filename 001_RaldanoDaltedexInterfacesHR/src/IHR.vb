@@ -247,7 +247,7 @@ Public Interface IHR
     <OperationContract()>
     Sub UpdateEmployeeSalaryTransfers(ClusterCode As String, PropertyCode As String, EmployeeNumber As String, SalaryTransfers As List(Of Raldano.Daltedex.Entities.Extensions.Views.HR.EmployeeProfile.SalaryTransfer), UserID As Integer)
 
-    <OperationContract()>
+    <OperationContract(Name:="UpdateEmployeeSalaryTransfers2")>
     Sub UpdateEmployeeSalaryTransfers(ClusterCode As String, PropertyCode As String, EmployeeNumber As String, SalaryTransfers As List(Of Raldano.Daltedex.Entities.Extensions.Views.HR.EmployeeProfile.SalaryTransfer), UserID As Integer, ApplyUserValidation As Boolean)
 
     <OperationContract()>
@@ -393,7 +393,7 @@ Public Interface IHR
     ''' compiled against this interface who omit the last two send Nothing for the login
     ''' property code and employee number.
     ''' </summary>
-    <OperationContract()>
+    <OperationContract(Name:="InsertEmployeeAllowance2")>
     Sub InsertEmployeeAllowance(ClusterCode As String, PropertyCode As String, EmployeeNumber As String, AllowanceCode As String, AllowanceAmount As Decimal, StartDate As Date, EndDate As Date?, ApplyValidation As Boolean, Commit As Boolean, Optional LoginEmployeePropertyCode As String = Nothing, Optional LoginEmployeeNumber As String = Nothing)
 
     ''' <summary>
@@ -407,7 +407,7 @@ Public Interface IHR
     ''' The trailing login parameters default to Nothing only for callers compiled against this
     ''' interface.
     ''' </summary>
-    <OperationContract()>
+    <OperationContract(Name:="UpdateEmployeeAllowance2")>
     Sub UpdateEmployeeAllowance(ClusterCode As String, PropertyCode As String, EmployeeNumber As String, AllowanceCode As String, StartDate As Date, EndDate As Date?, AllowanceAmount As Decimal, OriginalAllowanceCode As String, ApplyValidation As Boolean, Commit As Boolean, Optional LoginEmployeePropertyCode As String = Nothing, Optional LoginEmployeeNumber As String = Nothing)
 
     <OperationContract()>
@@ -417,7 +417,7 @@ Public Interface IHR
     ''' The Optional defaults of Nothing reach only callers built against this interface, not
     ''' proxies generated from metadata.
     ''' </summary>
-    <OperationContract()>
+    <OperationContract(Name:="DeleteEmployeeAllowance2")>
     Sub DeleteEmployeeAllowance(ClusterCode As String, PropertyCode As String, EmployeeNumber As String, AllowanceCode As String, ApplyValidation As Boolean, Commit As Boolean, Optional LoginEmployeePropertyCode As String = Nothing, Optional LoginEmployeeNumber As String = Nothing)
 
 #End Region
@@ -510,7 +510,7 @@ Public Interface IHR
     ''' UserID is Integer?, so Nothing is a legal value for this overload, unlike the Integer
     ''' UserID of the other InsertEmployeeTicket.
     ''' </summary>
-    <OperationContract()>
+    <OperationContract(Name:="InsertEmployeeTicket2")>
     Sub InsertEmployeeTicket(EmployeeTicket As Entities.EmployeeTicket, UserID As Integer?, ApplyValidation As Boolean, Commit As Boolean)
 
     <OperationContract()>
@@ -635,7 +635,7 @@ Public Interface IHR
     ''' <summary>
     ''' UserID is Integer? here, so Nothing is accepted.
     ''' </summary>
-    <OperationContract()>
+    <OperationContract(Name:="DeleteEmployeeVacation2")>
     Sub DeleteEmployeeVacation(EmployeeVacation As Entities.EmployeeVacation, UserID As Integer?, ApplyValidation As Boolean, Commit As Boolean)
 
     ''' <summary>
@@ -899,13 +899,13 @@ Public Interface IHR
     Function GetUsedMovementTypesByLoginEmployeeNumber(ClusterCode As String, PropertyCode As String, EmployeePropertyCode As String,
                                                        LoginEmployeeNumber As String, EmployeeNumber As String) As IQueryable(Of Entities.MovementType)
 
-    <OperationContract()>
+    <OperationContract(Name:="InsertEmployeeMovement2")>
     Sub InsertEmployeeMovement(EmployeeMovement As Entities.EmployeeMovement, UserID As Integer, Commit As Boolean)
 
-    <OperationContract()>
+    <OperationContract(Name:="UpdateEmployeeMovement2")>
     Sub UpdateEmployeeMovement(EmployeeMovement As Entities.EmployeeMovement, UserID As Integer, Commit As Boolean)
 
-    <OperationContract()>
+    <OperationContract(Name:="DeleteEmployeeMovement2")>
     Sub DeleteEmployeeMovement(ClusterCode As String, MovementID As Integer, UserID As Integer, Commit As Boolean)
 
     <OperationContract()>
@@ -1057,14 +1057,14 @@ Public Interface IHR
     ''' ByRef, so the vacation as the service left it after the insert is returned to the caller
     ''' in the reply.
     ''' </summary>
-    <OperationContract()>
+    <OperationContract(Name:="InsertEmployeeVacation2")>
     Sub InsertEmployeeVacation(ByRef EmployeeVacation As Entities.EmployeeVacation, Commit As Boolean)
 
     ''' <summary>
     ''' ByRef, so the caller receives the vacation back in the reply even though the record is
     ''' being deleted.
     ''' </summary>
-    <OperationContract()>
+    <OperationContract(Name:="DeleteEmployeeVacation3")>
     Sub DeleteEmployeeVacation(ByRef EmployeeVacation As Entities.EmployeeVacation, Commit As Boolean)
 
 #End Region
@@ -1192,19 +1192,19 @@ Public Interface IHR
     ''' <summary>
     ''' ByRef: the custody record comes back in the reply as the service left it.
     ''' </summary>
-    <OperationContract()>
+    <OperationContract(Name:="UpdateEmployeeCustody2")>
     Sub UpdateEmployeeCustody(ByRef pmEmployeeCustody As Entities.EmployeeCustody, Commit As Boolean)
 
     ''' <summary>
     ''' ByRef: the caller receives the inserted custody record back in the reply.
     ''' </summary>
-    <OperationContract()>
+    <OperationContract(Name:="InsertEmployeeCustody2")>
     Sub InsertEmployeeCustody(ByRef pmEmployeeCustody As Entities.EmployeeCustody, Commit As Boolean)
 
     ''' <summary>
     ''' ByRef, like the other custody operations in this region.
     ''' </summary>
-    <OperationContract()>
+    <OperationContract(Name:="DeleteEmployeeCustody2")>
     Sub DeleteEmployeeCustody(ByRef pmEmployeeCustody As Entities.EmployeeCustody, Commit As Boolean)
 
 #End Region
@@ -1262,19 +1262,19 @@ Public Interface IHR
     ''' CreditSheet holds at most one entry per date, as in the overload that also takes
     ''' ModuleName.
     ''' </summary>
-    <OperationContract()>
+    <OperationContract(Name:="SaveCreditVacationSheet2")>
     Sub SaveCreditVacationSheet(ClusterCode As String, PropertyCode As String, PayMonth As String, StartDate As Date, EndDate As Date, EmployeeNumber As String, CreditSheet As Dictionary(Of Date, String), UserID As Integer, Commit As Boolean)
 
     ''' <summary>
     ''' Unlike the overload above, this takes no login property code or employee number.
     ''' </summary>
-    <OperationContract()>
+    <OperationContract(Name:="UpdateEmployeeMedicalInsuranceDetails2")>
     Sub UpdateEmployeeMedicalInsuranceDetails(EmployeeMedicalInsuranceDetails As Raldano.Daltedex.Entities.Extensions.Views.HR.EmployeeProfile.MedicalInsuranceDetails)
 
     <OperationContract()>
     Sub UpdateEmployeeDependant(EmployeeDependant As Entities.EmployeeDependant, Commit As Boolean)
 
-    <OperationContract()>
+    <OperationContract(Name:="UpdateEmployeeVacationEntitlement2")>
     Sub UpdateEmployeeVacationEntitlement(EmployeeVacationEntitlement As Entities.EmployeeVacationEntitlement, Commit As Boolean)
 
 
@@ -1285,7 +1285,7 @@ Public Interface IHR
     <OperationContract()>
     Function GetEmployeeDependantOfficialDocuments(pmClusterCode As String, pmPropertyCode As String, pmEmployeeNumber As String, pmDependantNumber As Integer) As IQueryable(Of Entities.EmployeeDependantOfficialDocument)
 
-    <OperationContract()>
+    <OperationContract(Name:="DeleteEmployeeDependantOfficialDocument2")>
     Sub DeleteEmployeeDependantOfficialDocument(ByRef EmployeeDependantOfficialDocument As Entities.EmployeeDependantOfficialDocument, Commit As Boolean)
 
     <OperationContract()>

@@ -116,7 +116,7 @@ Public Interface IST
     ''' <summary>
     ''' Entity overload of GetParentAdminUnits. The code overload above shares the name.
     ''' </summary>
-    <OperationContract()>
+    <OperationContract(Name:="GetParentAdminUnits2")>
     Function GetParentAdminUnits(ByVal AdminUnit As AdminUnit) As IQueryable(Of AdminUnit)
 
     <OperationContract()>
@@ -494,7 +494,7 @@ Public Interface IST
     ''' <summary>
     ''' Same name as the two-argument GetAllowances. The AllowanceType enum picks this overload.
     ''' </summary>
-    <OperationContract()>
+    <OperationContract(Name:="GetAllowances2")>
     Function GetAllowances(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal AllowanceType As Constants.AllowanceTypes) As IQueryable(Of Allowance)
 
     <OperationContract()>
@@ -1472,10 +1472,10 @@ Public Interface IST
     ''' Property-scoped overloads sit beside cluster-scoped ones with the same names. The argument
     ''' count picks which scope is queried.
     ''' </summary>
-    <OperationContract()>
+    <OperationContract(Name:="GetCustodyItems2")>
     Function GetCustodyItems(ByVal ClusterCode As String, ByVal PropertyCode As String) As IQueryable(Of CustodyItem)
 
-    <OperationContract()>
+    <OperationContract(Name:="GetCustodyItem2")>
     Function GetCustodyItem(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal CustItemCode As String) As CustodyItem
 
     <OperationContract()>
@@ -1521,7 +1521,7 @@ Public Interface IST
     ''' <summary>
     ''' Shares its name with the two-argument GetBanksView. The extra Boolean picks this overload.
     ''' </summary>
-    <OperationContract()>
+    <OperationContract(Name:="GetBanksView2")>
     Function GetBanksView(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal IncludeBanksWithoutBraches As Boolean) As List(Of Views.Setup.Employee.Bank.HirarchicalBank)
 
     <OperationContract()>
@@ -1992,7 +1992,7 @@ Public Interface IST
     <OperationContract()>
     Function GetSqlProfilesView(ByVal ClusterCode As String) As List(Of Entities.Extensions.SystemViews.SQLProfile)
 
-    <OperationContract()>
+    <OperationContract(Name:="GetSqlProfilesView2")>
     Function GetSqlProfilesView() As List(Of Entities.Extensions.SystemViews.SQLProfile)
 
     <OperationContract()>
@@ -2433,7 +2433,7 @@ Public Interface IST
     ''' Property-scoped overload of the same check, with the same rule: a normal return is the only
     ''' success signal.
     ''' </summary>
-    <OperationContract()>
+    <OperationContract(Name:="ValidateUserForLogin2")>
     Sub ValidateUserForLogin(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal LoginName As String, ByVal LoginPassword As String)
 
     <OperationContract()>
@@ -2593,7 +2593,7 @@ Public Interface IST
     <OperationContract>
     Sub DeleteAuthorizedEmployee(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal EmployeePropertyCode As String, ByVal EmployeeNumber As String)
 
-    <OperationContract()>
+    <OperationContract(Name:="UpdateAuthorizedEmployeeMainDetails2")>
     Sub UpdateAuthorizedEmployeeMainDetails(ByVal MainDetailsView As Views.Setup.Security.AuthorizedEmployee.MainDetails)
 
 #End Region
@@ -3277,7 +3277,7 @@ Public Interface IST
     <OperationContract>
     Function GetBlockedEmployees(ByVal ClusterCode As String, ByVal PropertyCode As String) As IQueryable(Of Employee)
 
-    <OperationContract()>
+    <OperationContract(Name:="EmployeeIsBlocked2")>
     Function EmployeeIsBlocked(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal EmployeeNumber As String) As Boolean
 
     <OperationContract()>
@@ -3514,7 +3514,7 @@ Public Interface IST
     ''' Entity overload of UpdateAgeGroup. The code-and-limit overload shares the name, and the
     ''' argument list picks between them.
     ''' </summary>
-    <OperationContract()>
+    <OperationContract(Name:="UpdateAgeGroup2")>
     Sub UpdateAgeGroup(ByVal AgeGroup As AgeGroup)
 
     ''' <summary>
@@ -3548,7 +3548,7 @@ Public Interface IST
     ''' <summary>
     ''' ByRef on a delete: the caller's reference is replaced by whatever comes back in the reply.
     ''' </summary>
-    <OperationContract()>
+    <OperationContract(Name:="DeleteSystemLexicon2")>
     Sub DeleteSystemLexicon(ByRef SystemLexicon As Entities.SystemLexicon, ByVal Commit As Boolean)
 #End Region
 
@@ -3564,19 +3564,19 @@ Public Interface IST
     ''' <summary>
     ''' These lookups take no cluster, unlike GetCountries(ClusterCode) in System Views.
     ''' </summary>
-    <OperationContract()>
+    <OperationContract(Name:="GetCountries2")>
     Function GetCountries() As IQueryable(Of Country)
 
-    <OperationContract()>
+    <OperationContract(Name:="GetCountry2")>
     Function GetCountry(ByVal CountryCode As String) As Country
 
     <OperationContract()>
     Function GetCountriesByClusterCode(ByVal ClusterCode As String) As IQueryable(Of Country)
 
-    <OperationContract()>
+    <OperationContract(Name:="GetCurrencies2")>
     Function GetCurrencies() As IQueryable(Of Currency)
 
-    <OperationContract()>
+    <OperationContract(Name:="GetCurrency2")>
     Function GetCurrency(ByVal CurrencyCode As String) As Currency
 
 #End Region
@@ -3587,21 +3587,21 @@ Public Interface IST
     ''' Carries a properties list beside the main details. The one-argument overload in System
     ''' Security shares the name.
     ''' </summary>
-    <OperationContract()>
+    <OperationContract(Name:="InsertAuthorizedEmployeeMainDetails2")>
     Sub InsertAuthorizedEmployeeMainDetails(ByVal MainDetailsView As Views.Setup.Security.AuthorizedEmployee.MainDetails, ByVal PropertiesList As List(Of Views.Setup.Security.AuthorizedEmployee.Property))
 
     ''' <summary>
     ''' Properties-list overload of UpdateAuthorizedEmployeeMainDetails. The argument count picks
     ''' it.
     ''' </summary>
-    <OperationContract()>
+    <OperationContract(Name:="UpdateAuthorizedEmployeeMainDetails3")>
     Sub UpdateAuthorizedEmployeeMainDetails(ByVal MainDetailsView As Views.Setup.Security.AuthorizedEmployee.MainDetails, ByVal PropertiesList As List(Of Views.Setup.Security.AuthorizedEmployee.Property))
 
     ''' <summary>
     ''' Three-string overload without PropertyCode. The four-string overload in System Security
     ''' shares the name.
     ''' </summary>
-    <OperationContract()>
+    <OperationContract(Name:="DeleteAuthorizedEmployee2")>
     Sub DeleteAuthorizedEmployee(ByVal ClusterCode As String, ByVal EmployeePropertyCode As String, ByVal EmployeeNumber As String)
 
 #End Region
@@ -3614,70 +3614,70 @@ Public Interface IST
     ''' Entity overloads of the mapping writes. The view overloads in the Mapping region share these
     ''' names, and the argument type picks between them.
     ''' </summary>
-    <OperationContract()>
+    <OperationContract(Name:="InsertBOAllowanceMapping2")>
     Sub InsertBOAllowanceMapping(ByVal BOAllowanceMapping As BOAllowanceMapping)
 
-    <OperationContract()>
+    <OperationContract(Name:="UpdateBOAllowanceMapping2")>
     Sub UpdateBOAllowanceMapping(ByVal BOAllowanceMapping As BOAllowanceMapping)
 
 #End Region
 
 #Region "Deduction Mapping"
 
-    <OperationContract()>
+    <OperationContract(Name:="InsertBODeductionMapping2")>
     Sub InsertBODeductionMapping(ByVal BODeductionMapping As BODeductionMapping)
 
-    <OperationContract()>
+    <OperationContract(Name:="UpdateBODeductionMapping2")>
     Sub UpdateBODeductionMapping(ByVal BODeductionMapping As BODeductionMapping)
 
 #End Region
 
 #Region "Due Salary Mapping"
 
-    <OperationContract()>
+    <OperationContract(Name:="InsertBODueSalaryMapping2")>
     Sub InsertBODueSalaryMapping(ByVal BODueSalaryMapping As BODueSalaryMapping)
 
-    <OperationContract()>
+    <OperationContract(Name:="UpdateBODueSalaryMapping2")>
     Sub UpdateBODueSalaryMapping(ByVal BODueSalaryMapping As BODueSalaryMapping)
 
 #End Region
 
 #Region "Indemnity Mapping"
 
-    <OperationContract()>
+    <OperationContract(Name:="InsertBOIndemnityMapping2")>
     Sub InsertBOIndemnityMapping(ByVal BOIndemnityMapping As BOIndemnityMapping)
 
-    <OperationContract()>
+    <OperationContract(Name:="UpdateBOIndemnityMapping2")>
     Sub UpdateBOIndemnityMapping(ByVal BOIndemnityMapping As BOIndemnityMapping)
 
 #End Region
 
 #Region "Statistic Mapping"
 
-    <OperationContract()>
+    <OperationContract(Name:="InsertBOStatisticMapping2")>
     Sub InsertBOStatisticMapping(ByVal BOStatisticMapping As BOStatisticMapping)
 
-    <OperationContract()>
+    <OperationContract(Name:="UpdateBOStatisticMapping2")>
     Sub UpdateBOStatisticMapping(ByVal BOStatisticMapping As BOStatisticMapping)
 
 #End Region
 
 #Region "Ticket Mapping"
 
-    <OperationContract()>
+    <OperationContract(Name:="InsertBOTicketMapping2")>
     Sub InsertBOTicketMapping(ByVal BOTicketMapping As BOTicketMapping)
 
-    <OperationContract()>
+    <OperationContract(Name:="UpdateBOTicketMapping2")>
     Sub UpdateBOTicketMapping(ByVal BOTicketMapping As BOTicketMapping)
 
 #End Region
 
 #Region "Vacation Type Mapping"
 
-    <OperationContract()>
+    <OperationContract(Name:="InsertBOVacationTypeMapping2")>
     Sub InsertBOVacationTypeMapping(ByVal BOVacationTypeMapping As BOVacationTypeMapping)
 
-    <OperationContract()>
+    <OperationContract(Name:="UpdateBOVacationTypeMapping2")>
     Sub UpdateBOVacationTypeMapping(ByVal BOVacationTypeMapping As BOVacationTypeMapping)
 
 #End Region
@@ -3689,7 +3689,7 @@ Public Interface IST
     ''' <summary>
     ''' Two-string overload without EmployeePropertyCode. The three-string overload shares the name.
     ''' </summary>
-    <OperationContract()>
+    <OperationContract(Name:="GetNonAuthorizedEmployees2")>
     Function GetNonAuthorizedEmployees(ByVal ClusterCode As String, ByVal PropertyCode As String) As List(Of Views.HR.EmployeeProfile.BasicDetails)
 
 #End Region
@@ -3699,7 +3699,7 @@ Public Interface IST
     ''' <summary>
     ''' Entity overload of UpdateMainSetup. The view overload in Main Setup shares the name.
     ''' </summary>
-    <OperationContract()>
+    <OperationContract(Name:="UpdateMainSetup2")>
     Sub UpdateMainSetup(ByVal MainSetup As MainSetup)
 
 #End Region
@@ -3710,13 +3710,13 @@ Public Interface IST
     ''' Identifies the acting user by an integer ID. The other InsertProperty identifies the acting
     ''' employee by property code and number.
     ''' </summary>
-    <OperationContract>
+    <OperationContract(Name:="InsertProperty2")>
     Sub InsertProperty(ByRef TheProperty As Entities.Property, ByVal LoginUserID As Integer)
 
     ''' <summary>
     ''' No EmployeePropertyCode, unlike the four-argument overload in System Security.
     ''' </summary>
-    <OperationContract>
+    <OperationContract(Name:="GetAuthorizedEmployeeMainDetailsView2")>
     Function GetAuthorizedEmployeeMainDetailsView(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal EmployeeNumber As String) As Views.Setup.Security.AuthorizedEmployee.MainDetails
 
 #End Region
@@ -3729,7 +3729,7 @@ Public Interface IST
     ''' Overload without PropertyCode. The three-argument form in External Interfaces shares the
     ''' name.
     ''' </summary>
-    <OperationContract()>
+    <OperationContract(Name:="GetOutboundInterfaceDataSources2")>
     Function GetOutboundInterfaceDataSources(ByVal ClusterCode As String, ByVal InterfaceTypeCode As String) As List(Of Views.Setup.General.TemplateDataSource)
 
 #End Region
@@ -3741,7 +3741,7 @@ Public Interface IST
     ''' <summary>
     ''' Overload without PropertyCode. The two-argument form in the Workflow region shares the name.
     ''' </summary>
-    <OperationContract()>
+    <OperationContract(Name:="GetWFEmailTemplateDataSources2")>
     Function GetWFEmailTemplateDataSources(ByVal ClusterCode As String) As List(Of Views.Setup.General.TemplateDataSource)
 
 #End Region
@@ -3755,23 +3755,23 @@ Public Interface IST
     ''' Entity overload of UpdateWorkflowSetup. The view overload shares the name, and the
     ''' argument's type picks between them.
     ''' </summary>
-    <OperationContract()>
+    <OperationContract(Name:="UpdateWorkflowSetup2")>
     Sub UpdateWorkflowSetup(ByVal WFSetup As WFSetup)
 
     ''' <summary>
     ''' No entitlement lists: the three-argument overloads in Attendance take those lists as well.
     ''' </summary>
-    <OperationContract()>
+    <OperationContract(Name:="InsertVacationType2")>
     Sub InsertVacationType(ByVal VacationType As VacationType)
 
-    <OperationContract()>
+    <OperationContract(Name:="UpdateVacationType2")>
     Sub UpdateVacationType(ByVal VacationType As VacationType)
 
     ''' <summary>
     ''' Two-argument overload of GetNewEventRuleNumber, without an event category. The argument
     ''' count alone decides which one a call reaches.
     ''' </summary>
-    <OperationContract()>
+    <OperationContract(Name:="GetNewEventRuleNumber2")>
     Function GetNewEventRuleNumber(ByVal ClusterCode As String, ByVal PropertyCode As String) As Integer
 
 #End Region

@@ -11,6 +11,7 @@ Imports Raldano.Daltedex.Entities.Extensions
 ''' contract and cannot be called through a service proxy. Many single-row operations take a
 ''' Commit flag, the same flag SaveChanges takes on its own.
 ''' </summary>
+<ServiceContract()>
 Public Interface IPR
 
     '------------------------------------------------
@@ -699,7 +700,7 @@ Public Interface IPR
     <OperationContract()>
     Function EmployeeHasMonthlyPayrollInClosedMonth(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal EmployeeNumber As String) As Boolean
 
-    <OperationContract()>
+    <OperationContract(Name:="EmployeeHasMonthlyPayrollInClosedMonth2")>
     Function EmployeeHasMonthlyPayrollInClosedMonth(ByVal Employee As Employee) As Boolean
 
     ''' <summary>
@@ -976,7 +977,7 @@ Public Interface IPR
     <OperationContract()>
     Function GetMonthlyPayrollDeduction(ClusterCode As String, Propertycode As String, PayMonth As String, ForMonth As String, DeductionCode As String, EmployeeNumber As String) As Entities.MonthlyPayrollDeduction
 
-    <OperationContract()>
+    <OperationContract(Name:="GetEmployeesBasicViewForSheets2")>
     Function GetEmployeesBasicViewForSheets(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal UserID As String, ByVal PayMonth As String, ByVal CurrencyCode As String, ByVal EmployeeTypes As String, ByVal EmployeeStateCode As String) As List(Of Global.Raldano.Daltedex.Entities.Extensions.Views.HR.EmployeeProfile.BasicDetails)
 
     <OperationContract()>

@@ -11,6 +11,7 @@ Imports Raldano.Bayan.Entities.Extensions.AnonymousTypes
 ''' per-session report filters. Only the members that carry OperationContract are service
 ''' operations.
 ''' </summary>
+<ServiceContract()> _
 Public Interface ITK
     ''' <summary>
     ''' This overload takes the LoginUserID; the one below takes only cluster and property.
@@ -19,7 +20,7 @@ Public Interface ITK
     <OperationContract()> _
     Function TKBlocked(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal LoginUserID As Integer) As Boolean
 
-    <OperationContract()> _
+    <OperationContract(Name:="TKBlocked2")> _
     Function TKBlocked(ByVal ClusterCode As String, ByVal PropertyCode As String) As Boolean
 
     <OperationContract()> _
@@ -75,7 +76,7 @@ Public Interface ITK
     ''' arguments of the ones above. The same applies to EmployeeHasScheduledOffDay and the
     ''' count member below.
     ''' </summary>
-    <OperationContract()> _
+    <OperationContract(Name:="GetEmployeeScheduledOffDaysOnPeriod2")> _
     Function GetEmployeeScheduledOffDaysOnPeriod(ByVal Employee As Employee, _
                                                 ByVal PeriodStartDate As Date, _
                                                 ByVal PeriodEndDate As Date) As List(Of Date)
@@ -84,7 +85,7 @@ Public Interface ITK
     Function EmployeeHasScheduledOffDay(ByVal ClusterCode As String, ByVal PropertyCode As String, _
                                                 ByVal EmployeeNumber As String, ByVal TargetDate As Date) As Boolean
 
-    <OperationContract()> _
+    <OperationContract(Name:="EmployeeHasScheduledOffDay2")> _
     Function EmployeeHasScheduledOffDay(ByVal Employee As Employee, ByVal TargetDate As Date) As Boolean
 
     ''' <summary>

@@ -9,7 +9,7 @@ Imports System.Xml.Linq
 
 Namespace Stimulsoft.Report
 
-    Public Class StiReport
+    Partial Public Class StiReport
 
         Private _template As Byte()
 
@@ -18,7 +18,7 @@ Namespace Stimulsoft.Report
         End Sub
 
         ''' <summary>Name of the report as its template gives it.</summary>
-        Public ReadOnly Property ReportName As String = ""
+        Public Property ReportName As String = ""
 
         ''' <summary>Path of the report's file; the designer sets it from the name the user saves under.</summary>
         Public Property ReportFile As String = ""

@@ -5,7 +5,7 @@ Imports System.Xml.Linq
 
 Namespace Stimulsoft.Report.Dictionary
 
-    Public Class StiDictionary
+    Partial Public Class StiDictionary
 
         Public ReadOnly Property Relations As New StiDataRelationsCollection
 

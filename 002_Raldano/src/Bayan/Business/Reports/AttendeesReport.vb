@@ -25,9 +25,9 @@ Partial Public Class AttendeesReport
     End Property
 
 
-    Public Overrides ReadOnly Property FilterMode As BusinessEnums.FilterModeEnum
+    Public Overrides ReadOnly Property FilterMode As FilterModeEnum
         Get
-            Return BusinessEnums.FilterModeEnum.HR
+            Return FilterModeEnum.HR
 
         End Get
     End Property
@@ -59,7 +59,7 @@ Partial Public Class AttendeesReport
             Return True
         End Get
     End Property
-    Sub New(ConnectionString As String, Source As BusinessEnums.SourceEnum)
+    Sub New(ConnectionString As String, Source As SourceEnum)
         MyBase.New(ConnectionString, Source)
     End Sub
     Public Overrides ReadOnly Property LoadMasterPage As Boolean

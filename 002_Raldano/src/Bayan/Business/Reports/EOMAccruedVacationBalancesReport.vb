@@ -75,7 +75,7 @@ End Property
 #End Region
 
 #Region "Processing Method"
-Public Overrides Function GetProcessMethod() As Raldano.Bayan.Base.BaseProcessingMethod
+Public Overrides Function GetProcessMethod() As BaseProcessingMethod
     Const __NumbericFormatExp As Integer = 1
     Const __WatermarkFormatExp As Integer = 1
     Dim __CmnColsToHide As New List(Of String())

@@ -156,9 +156,9 @@ Public Class EmployeeBadgeReport : Inherits BayanReportBase
         End Get
     End Property
 
-    Protected Overrides ReadOnly Property GetCustomDatasource As List(Of Base)
+    Protected Overrides ReadOnly Property GetCustomDatasource As List(Of CustomReport.DataSource.Base.Base)
         Get
-            Dim result As New List(Of Base)
+            Dim result As New List(Of CustomReport.DataSource.Base.Base)
 
             Dim EmployeeBadgeObj As EmployeeBadge
             Dim OfficalDocumentObj As EmployeeOfficalDocument

@@ -30,7 +30,7 @@ Partial Public Class EmployeeCertificateReprot
         Return ListObjs
     End Function
 
-    Sub New(ConnectionString As String, Source As Entities.SourceEnum)
+    Sub New(ConnectionString As String, Source As SourceEnum)
         MyBase.New(ConnectionString, Source)
 
 

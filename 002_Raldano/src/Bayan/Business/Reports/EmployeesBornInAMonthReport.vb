@@ -40,7 +40,7 @@ Namespace Bayan.Business.Reports
 
 
 #Region "FilterMode"
-        Public Overrides ReadOnly Property FilterMode() As Raldano.Bayan.Reports.FilterModeEnum
+        Public Overrides ReadOnly Property FilterMode() As FilterModeEnum
             Get
                 Return FilterModeEnum.HR
             End Get

@@ -25,9 +25,9 @@ Namespace Bayan.Business.Reports
             End Get
         End Property
 
-        Public Overrides ReadOnly Property FilterMode As ReportEnums.FilterModeEnum
+        Public Overrides ReadOnly Property FilterMode As FilterModeEnum
             Get
-                Return ReportEnums.FilterModeEnum.HR
+                Return FilterModeEnum.HR
             End Get
         End Property
 

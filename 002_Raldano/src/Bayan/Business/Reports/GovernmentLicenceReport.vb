@@ -28,7 +28,7 @@ Partial Public Class GovernmentLicenceReport
 
     End Function
 
-    Sub New(ConnectionString As String, Source As Entities.SourceEnum)
+    Sub New(ConnectionString As String, Source As SourceEnum)
         MyBase.New(ConnectionString, Source)
 
 

@@ -160,7 +160,7 @@ Namespace Bayan.Business.Reports
             ' below.
             Helper.RegisterMultiSelectionOptions(FilterCriteiraObj, MultiSelectionArrays.EmployeeTypes Or MultiSelectionArrays.AdminUnits Or MultiSelectionArrays.DynamicFields)
             'register dynamic fields
-            FilterCriteiraObj.MultiSelectionList.Add(New DataSourceSelection(Of MultiSelectionArrays, Entities.BaseRunTimeDataCell)(MultiSelectionArrays.DynamicFields, Nothing, FillDynamicFields(), Nothing, Nothing, GetType(Integer)))
+            FilterCriteiraObj.MultiSelectionList.Add(New DataSourceSelection(Of MultiSelectionArrays, BaseRunTimeDataCell)(MultiSelectionArrays.DynamicFields, Nothing, FillDynamicFields(), Nothing, Nothing, GetType(Integer)))
         End Sub
 
         Public Overrides Sub RegisterOptions()
@@ -205,8 +205,8 @@ Namespace Bayan.Business.Reports
         ''' Builds the full list of fields the user can choose as report columns. A new list is
         ''' created on each call.
         ''' </summary>
-        Protected Overrides Function FillDynamicFields() As System.Collections.Generic.List(Of Entities.BaseRunTimeDataCell)
-            Dim DynamicFieldsObj As New List(Of Entities.BaseRunTimeDataCell) From {
+        Protected Overrides Function FillDynamicFields() As System.Collections.Generic.List(Of BaseRunTimeDataCell)
+            Dim DynamicFieldsObj As New List(Of BaseRunTimeDataCell) From {
                 New EmployeeStartDateRunTimeDataCell,
                 New EmployeeCurrentBasicSalryRunTimeDataCell,
                 New EmployeeTypeRunTimeDataCell,

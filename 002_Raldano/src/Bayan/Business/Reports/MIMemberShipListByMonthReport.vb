@@ -5,9 +5,9 @@ Namespace Bayan.Business.Reports
 Partial Public Class MIMemberShipListByMonthReport
     Inherits BayanReportBase
 
-    Public Overrides ReadOnly Property FilterMode As Raldano.Bayan.Entities.Extensions.FilterModeEnum
+    Public Overrides ReadOnly Property FilterMode As FilterModeEnum
         Get
-            Return Raldano.Bayan.Entities.Extensions.FilterModeEnum.HR
+            Return FilterModeEnum.HR
         End Get
 
     End Property
@@ -57,7 +57,7 @@ Partial Public Class MIMemberShipListByMonthReport
         End Get
     End Property
 
-    Public Overrides Function GetProcessMethod() As Raldano.Bayan.Business.BaseProcessingMethod
+    Public Overrides Function GetProcessMethod() As BaseProcessingMethod
         ' The three-level grouping here pairs with the three administrative unit levels registered
         ' in RegisterGroupingOptions.
         Return New ThreeLevelGroupingAndEmployeeSortingReportProcessingMethod()

@@ -25,7 +25,7 @@ Partial Public Class MOLReport
         MyBase.New(ConnectionString, Source)
     End Sub
 
-    Public Overrides Function GetProcessMethod() As Helper.BaseProcessingMethod
+    Public Overrides Function GetProcessMethod() As BaseProcessingMethod
         Return Nothing
     End Function
 

@@ -87,7 +87,7 @@ Namespace Bayan.Business.Reports
         ''' <summary>
         ''' the process method is used to set the report structure and to reprocess the report data
         ''' </summary>
-        Public Overrides Function GetProcessMethod() As Raldano.Bayan.Business.Framework.BaseProcessingMethod
+        Public Overrides Function GetProcessMethod() As BaseProcessingMethod
             Dim aggretionList As New List(Of String())
             ' Each entry is a string array whose meaning is carried by position. The order is
             ' field name, format type, aggregation and format expression, so keep it.

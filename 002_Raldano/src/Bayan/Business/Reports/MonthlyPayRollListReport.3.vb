@@ -135,9 +135,9 @@ Namespace Bayan.Business.Reports
 
 #Region "Custom DataSource Properties"
 
-        Protected Overrides ReadOnly Property GetCustomDatasource() As List(Of Base)
+        Protected Overrides ReadOnly Property GetCustomDatasource() As List(Of CustomReport.DataSource.Base.Base)
             Get
-                Dim Temp As New List(Of Base)
+                Dim Temp As New List(Of CustomReport.DataSource.Base.Base)
 
                 'To Create Month List Datasource
                 CreatePayMonthList(PeriodEnum.ByPayMonth)

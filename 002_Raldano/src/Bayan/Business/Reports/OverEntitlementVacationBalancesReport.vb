@@ -106,7 +106,7 @@ Namespace Bayan.Business.Reports
         ''' <summary>
         ''' the process method is used to set the report structure and to reprocess the report data
         ''' </summary>
-        Public Overrides Function GetProcessMethod() As Framework.BaseProcessingMethod
+        Public Overrides Function GetProcessMethod() As BaseProcessingMethod
             ' Each control type gets one panel name. There is no SummarizedData entry, so only the
             ' summarized header panel is registered for the summarized view.
             Dim CompnentsDict As New Dictionary(Of ReportControlType, List(Of String))

@@ -67,7 +67,7 @@ Namespace Bayan.Business.Reports
             Return data
         End Function
 
-        Private Function GetAllownacesDataSource() As List(Of Allowance)
+        Private Function GetAllownacesDataSource() As List(Of Views.BuiltIn.Payroll.Payslip.Allowance)
 
             ' This list has no IsInkind check, so in-kind allowances appear here as well as in
             ' GetInKindAllowancesDataSource.

@@ -9,7 +9,7 @@ Namespace Bayan.Business.Reports
         ''' Builds one payslip row per payroll record whose payroll month starts within
         ''' BeginDate..EndDate. The bank name follows DisplayAlternateNames.
         ''' </summary>
-        Private Function GetPayslip(context As Entities.RaldanoBayanEntitiesExtended) As IEnumerable(Of Payslip.Payslip)
+        Private Function GetPayslip(context As EntityFramework.BayanEntities) As IEnumerable(Of Payslip.Payslip)
             ' All payroll rows are loaded into memory here, so both joins and the filter below run
             ' in memory rather than in the database. The group joins with DefaultIfEmpty keep a
             ' payroll row that has no bank transfer or no branch; its bank fields then come out as
@@ -61,7 +61,7 @@ Namespace Bayan.Business.Reports
         ''' The vacation type name is resolved here to the display language chosen by
         ''' DisplayAlternateNames.
         ''' </summary>
-        Private Function GetPaidVacation(context As Entities.RaldanoBayanEntitiesExtended) As IEnumerable(Of Payslip.PaidVacation)
+        Private Function GetPaidVacation(context As EntityFramework.BayanEntities) As IEnumerable(Of Payslip.PaidVacation)
             ' Vacation rows are matched to payroll on employee number and pay month only, without
             ' cluster or property codes. Only adjustment flags "N" and "L" are taken, and only for
             ' payroll months starting within BeginDate..EndDate.
@@ -101,7 +101,7 @@ Namespace Bayan.Business.Reports
         ''' Returns every cash allowance (InKind = False) with no date-range filter, so callers must
         ''' pair allowances with payslips by cluster, property, employee number and pay month.
         ''' </summary>
-        Private Function GetAllowancePayroll(context As Entities.RaldanoBayanEntitiesExtended) As IEnumerable(Of Payslip.Allowance)
+        Private Function GetAllowancePayroll(context As EntityFramework.BayanEntities) As IEnumerable(Of Payslip.Allowance)
             ' This query has no AsEnumerable, so Entity Framework runs the InKind filter in the
             ' database.
             Return context.Set(Of MonthlyPayrollAllowance)() _

@@ -533,9 +533,9 @@ Partial Public Class PersonnelActionForm
     End Sub
 
 
-    Protected Overrides ReadOnly Property GetCustomDatasource As List(Of Base)
+    Protected Overrides ReadOnly Property GetCustomDatasource As List(Of CustomReport.DataSource.Base.Base)
         Get
-            Dim list As New List(Of Base)
+            Dim list As New List(Of CustomReport.DataSource.Base.Base)
             ' GetFilterView(True) is called afresh here instead of using the cached FilterView
             ' property, which comes from GetFilterView(). This local name hides that property
             ' inside the block.

@@ -42,7 +42,7 @@ Public Class PoliceReport
         Me.SecurityReport.FilterCriteiraObj = Me.FilterCriteiraObj
     End Sub
 
-    Public Overrides Function GetProcessMethod() As Helper.BaseProcessingMethod
+    Public Overrides Function GetProcessMethod() As BaseProcessingMethod
         Return Nothing
     End Function
 

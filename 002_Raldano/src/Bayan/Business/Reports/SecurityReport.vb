@@ -28,7 +28,7 @@ Partial Public Class SecurityReport
         MyBase.New(ConnectionString, Source)
     End Sub
 
-    Public Overrides Function GetProcessMethod() As Helper.BaseProcessingMethod
+    Public Overrides Function GetProcessMethod() As BaseProcessingMethod
         Return Nothing
     End Function
 

@@ -43,7 +43,7 @@ Partial Public Class TKEmployeeFreeSelectionReport : Inherits BaseReportBuilder
 
         ' The DynamicFields entry carries the column list from FillDynamicFields. That list is
         ' what the user picks columns from.
-        FilterCriteiraObj.MultiSelectionList.Add(New DataSourceSelection(Of MultiSelectionArrays, Design.BaseRunTimeDataCell)(MultiSelectionArrays.DynamicFields, Nothing, FillDynamicFields, Nothing, Nothing, GetType(Int32)))
+        FilterCriteiraObj.MultiSelectionList.Add(New DataSourceSelection(Of MultiSelectionArrays, BaseRunTimeDataCell)(MultiSelectionArrays.DynamicFields, Nothing, FillDynamicFields, Nothing, Nothing, GetType(Int32)))
 
 
     End Sub
@@ -107,8 +107,8 @@ Partial Public Class TKEmployeeFreeSelectionReport : Inherits BaseReportBuilder
     ''' Only the cells marked Selected start out chosen: the three unit level names and the
     ''' occupation name. Codes and the other fields appear only when the user adds them.
     ''' </summary>
-    Protected Overrides Function FillDynamicFields() As List(Of Design.BaseRunTimeDataCell)
-        Dim result As New List(Of Design.BaseRunTimeDataCell)
+    Protected Overrides Function FillDynamicFields() As List(Of BaseRunTimeDataCell)
+        Dim result As New List(Of BaseRunTimeDataCell)
         result.Add(New Design.EmployeeStartDateRunTimeDataCell)
         result.Add(New Design.EmployeeTypeRunTimeDataCell)
         result.Add(New Design.EmployeeStatusRunTimeDataCell)

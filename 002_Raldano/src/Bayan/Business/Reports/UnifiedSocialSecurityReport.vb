@@ -9,9 +9,9 @@ Namespace Bayan.Business.Reports
 Partial Public Class UnifiedSocialSecurityReport
     Inherits Raldano.Bayan.Business.Reports.BayanReportBase
 
-    Public Overrides ReadOnly Property FilterMode As BayanReportsEnum.FilterModeEnum
+    Public Overrides ReadOnly Property FilterMode As FilterModeEnum
         Get
-            Return BayanReportsEnum.FilterModeEnum.Payroll
+            Return FilterModeEnum.Payroll
         End Get
     End Property
 
@@ -66,7 +66,7 @@ Partial Public Class UnifiedSocialSecurityReport
             Return True
         End Get
     End Property
-    Sub New(ByVal ConnectionString As String, ByVal Source As BayanReportsEnum.SourceEnum)
+    Sub New(ByVal ConnectionString As String, ByVal Source As SourceEnum)
         MyBase.New(ConnectionString, Source)
     End Sub
 
@@ -86,7 +86,7 @@ Partial Public Class UnifiedSocialSecurityReport
         End Get
     End Property
 
-    Public Overrides Function GetProcessMethod() As BusinessFacade.BaseProcessingMethod
+    Public Overrides Function GetProcessMethod() As BaseProcessingMethod
         Return Nothing
     End Function
 

@@ -110,9 +110,9 @@ Namespace Bayan.Business.Reports
             Return datasource
         End Function
 
-        Public Overrides ReadOnly Property FilterMode As Helper.FilterModeEnum
+        Public Overrides ReadOnly Property FilterMode As FilterModeEnum
             Get
-                Return Helper.FilterModeEnum.Payroll
+                Return FilterModeEnum.Payroll
             End Get
         End Property
 
@@ -202,7 +202,7 @@ Namespace Bayan.Business.Reports
             End Get
         End Property
 
-        Public Overrides Function GetProcessMethod() As Base.BaseProcessingMethod
+        Public Overrides Function GetProcessMethod() As BaseProcessingMethod
             Dim list = New List(Of String())
             ' Reading NumberOfDecimals here triggers its one-time lookup, so the currency format
             ' follows the decimals option chosen for this run.

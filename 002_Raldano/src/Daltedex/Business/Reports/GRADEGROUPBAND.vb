@@ -23,7 +23,7 @@ Public Class GradeGroupBand
     ''' Code and RecordOrder both group on GradeCode, so they produce the same groups. Any other
     ''' value returns the enum default.
     ''' </summary>
-    Public Overrides Function GetGroupCondition(ByVal SortOrder As Raldano.Daltedex.Resources.GroupBySortingOptions) As Raldano.Daltedex.Business.Reports.ReportProcessingMethod.FieldName
+    Public Overrides Function GetGroupCondition(ByVal SortOrder As GroupBySortingOptions) As Raldano.Daltedex.Business.Reports.ReportProcessingMethod.FieldName
         Select Case SortOrder
             Case GroupBySortingOptions.Code
                 Return FieldName.GradeCode
@@ -38,7 +38,7 @@ Public Class GradeGroupBand
     ''' This must name the field GetGroupCondition returns for each option. For example, Code gives
     ''' "GradeCode". Any other value returns Nothing.
     ''' </summary>
-    Public Overrides Function GetGroupSortOrder(ByVal SortOrder As Raldano.Daltedex.Resources.GroupBySortingOptions) As String
+    Public Overrides Function GetGroupSortOrder(ByVal SortOrder As GroupBySortingOptions) As String
         Select Case SortOrder
             Case GroupBySortingOptions.Code
                 Return FieldName.GradeCode.ToString
@@ -49,7 +49,7 @@ Public Class GradeGroupBand
         End Select
     End Function
 
-    Public Overrides ReadOnly Property GroupBy() As Raldano.Daltedex.Resources.GroupByOptions
+    Public Overrides ReadOnly Property GroupBy() As GroupByOptions
         Get
             Return GroupByOptions.Grade
         End Get

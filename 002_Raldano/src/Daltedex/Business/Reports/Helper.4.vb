@@ -10,7 +10,7 @@ Namespace Daltedex.Business.Reports
 Partial Public Module Helper
 
 #Region "Exchange Rates"
-    Public Function GetConvertedExchangeRates(ByVal PR As PR, ByRef DataContext As DaltedexEntities, ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal MasterCurrencyCode As String, ByVal PayMonths As List(Of String)) As List(Of ExchangeRateView)
+    Public Function GetConvertedExchangeRates(ByVal PR As PR.PR, ByRef DataContext As DaltedexEntities, ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal MasterCurrencyCode As String, ByVal PayMonths As List(Of String)) As List(Of ExchangeRateView)
         ' Distinct keeps one row per currency even if the property lists a currency more than
         ' once.
         Dim Currencies As List(Of String) = New PropertyCurrencyPrst(DataContext).GetAll().Where(Function(E) E.ClusterCode = ClusterCode And E.PropertyCode = PropertyCode).Select(Function(E) New With {.CurrencyCode = E.CurrencyCode}.CurrencyCode).Distinct().ToList()
@@ -33,7 +33,7 @@ Partial Public Module Helper
     ''' <summary>
     ''' Single-month form: one row per distinct currency of the property.
     ''' </summary>
-    Public Function GetConvertedExchangeRates(ByVal PR As PR, ByRef DataContext As DaltedexEntities, ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal MasterCurrencyCode As String, ByVal PayMonth As String) As List(Of ExchangeRateView)
+    Public Function GetConvertedExchangeRates(ByVal PR As PR.PR, ByRef DataContext As DaltedexEntities, ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal MasterCurrencyCode As String, ByVal PayMonth As String) As List(Of ExchangeRateView)
         Dim Currencies As List(Of String) = New PropertyCurrencyPrst(DataContext).GetAll().Where(Function(E) E.ClusterCode = ClusterCode And E.PropertyCode = PropertyCode).Select(Function(E) New With {.CurrencyCode = E.CurrencyCode}.CurrencyCode).Distinct().ToList()
         Dim ConvertedExchangeRates =
                 From CurrencyCode As String In Currencies

@@ -120,7 +120,7 @@ Namespace Daltedex.Business.Reports
             End Get
         End Property
 
-        Protected Overrides ReadOnly Property GetCustomDatasource As System.Collections.Generic.List(Of Base)
+        Protected Overrides ReadOnly Property GetCustomDatasource As System.Collections.Generic.List(Of CustomReport.DataSource.Base.Base)
             Get
                 Dim Result = New List(Of Base)
                 ' The request and signature sources share RequestIDList, so signatures line up

@@ -56,7 +56,7 @@ Partial Public Class MenuRightsByUserReport
         Return src
 
     End Function
-    Public Overrides Function GetProcessMethod() As Business.BaseProcessingMethod
+    Public Overrides Function GetProcessMethod() As BaseProcessingMethod
         ' Any view other than HierarchicalView gets cross-tab processing. For the hierarchical
         ' view the function ends without a Return, so it returns Nothing.
         If ViewOption <> ViewOptions.HierarchicalView Then

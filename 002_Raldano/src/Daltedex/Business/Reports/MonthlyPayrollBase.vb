@@ -247,7 +247,7 @@ Namespace Daltedex.Business.Reports
 
         End Function
 
-        Public Overrides ReadOnly Property FilterMode As SharedEnumeratorModule.FilterModeEnum
+        Public Overrides ReadOnly Property FilterMode As FilterModeEnum
 
             Get
                 Return FilterModeEnum.Payroll

@@ -27,7 +27,7 @@ Public Class PropertyGroupBand
     ''' RecordOrder groups by code exactly like Code, so those two options give the same groups. Any
     ''' other value returns the enum default.
     ''' </summary>
-    Public Overrides Function GetGroupCondition(ByVal SortOrder As Raldano.Daltedex.Resources.GroupBySortingOptions) As Raldano.Daltedex.Business.Reports.ReportProcessingMethod.FieldName
+    Public Overrides Function GetGroupCondition(ByVal SortOrder As GroupBySortingOptions) As Raldano.Daltedex.Business.Reports.ReportProcessingMethod.FieldName
         Select Case SortOrder
             Case GroupBySortingOptions.Code
                 Return FieldName.PropertyCode
@@ -43,7 +43,7 @@ Public Class PropertyGroupBand
     ''' group's rows adjacent. For example, Name gives "PropertyName". Any other value returns
     ''' Nothing.
     ''' </summary>
-    Public Overrides Function GetGroupSortOrder(ByVal SortOrder As Raldano.Daltedex.Resources.GroupBySortingOptions) As String
+    Public Overrides Function GetGroupSortOrder(ByVal SortOrder As GroupBySortingOptions) As String
         Select Case SortOrder
             Case GroupBySortingOptions.Code
                 Return FieldName.PropertyCode.ToString
@@ -54,7 +54,7 @@ Public Class PropertyGroupBand
         End Select
     End Function
 
-    Public Overrides ReadOnly Property GroupBy() As Raldano.Daltedex.Resources.GroupByOptions
+    Public Overrides ReadOnly Property GroupBy() As GroupByOptions
         Get
             Return GroupByOptions.PropertyGroup
         End Get

@@ -379,7 +379,7 @@ Namespace Daltedex.Business.Reports
             End Get
         End Property
 
-        Public Overrides Function GetProcessMethod() As Raldano.Daltedex.Business.BaseProcessingMethod
+        Public Overrides Function GetProcessMethod() As BaseProcessingMethod
             Return Nothing
         End Function
 

@@ -11,9 +11,9 @@ Public Class Pre_EmploymentCheckListReoprt : Inherits DaltedexReportBase
 
 #Region "FilterMode"
 
-    Public Overrides ReadOnly Property FilterMode() As BaseEnums.FilterModeEnum
+    Public Overrides ReadOnly Property FilterMode() As FilterModeEnum
         Get
-            Return BaseEnums.FilterModeEnum.HR
+            Return FilterModeEnum.HR
         End Get
     End Property
 
@@ -109,7 +109,7 @@ Public Class Pre_EmploymentCheckListReoprt : Inherits DaltedexReportBase
 
 #Region "Constructors"
 
-    Sub New(ByVal ConnectionString As String, ByVal Source As BaseEnums.SourceEnum)
+    Sub New(ByVal ConnectionString As String, ByVal Source As SourceEnum)
         MyBase.New(ConnectionString, Source)
 
     End Sub

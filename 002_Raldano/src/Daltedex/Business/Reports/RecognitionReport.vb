@@ -18,9 +18,9 @@ Namespace Daltedex.Business.Reports
             MyBase.New(ConnectionString, Source)
         End Sub
 
-        Public Overrides ReadOnly Property ReportID() As ReportType
+        Public Overrides ReadOnly Property ReportID() As Constants.ReportType
             Get
-                Return ReportType.Recognition
+                Return Constants.ReportType.Recognition
             End Get
         End Property
 

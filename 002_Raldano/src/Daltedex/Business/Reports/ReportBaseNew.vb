@@ -82,9 +82,9 @@ Public MustInherit Class ReportBaseNew
         End Get
     End Property
 
-    Public Overridable ReadOnly Property ReportID As ReportType
+    Public Overridable ReadOnly Property ReportID As Raldano.Daltedex.Entities.Extensions.Constants.ReportType
         Get
-            Return ReportType.None
+            Return Nothing
         End Get
     End Property
 

@@ -177,7 +177,7 @@ Namespace Daltedex.Business.Reports
         ''' RequestIDList, employees limited to requesters, and signers limited to requesters plus
         ''' signers.
         ''' </summary>
-        Protected Overrides ReadOnly Property GetCustomDatasource As System.Collections.Generic.List(Of Base.Base)
+        Protected Overrides ReadOnly Property GetCustomDatasource As System.Collections.Generic.List(Of CustomReport.DataSource.Base.Base)
             Get
                 Dim DataSource As New List(Of CustomReport.DataSource.Base.Base)
 
@@ -208,38 +208,38 @@ Namespace Daltedex.Business.Reports
         ''' "SalaryAdvanceRequest", "RequestSignatures", "Employee", "EmployeeSignature" and
         ''' "PropertyView". Otherwise a layout cannot navigate between them.
         ''' </summary>
-        Protected Overrides ReadOnly Property GetCustomRelationList As System.Collections.Generic.List(Of Base.Relation)
+        Protected Overrides ReadOnly Property GetCustomRelationList As System.Collections.Generic.List(Of CustomReport.DataSource.Base.Relation)
             Get
-                Dim RelationList As New List(Of Base.Relation)
+                Dim RelationList As New List(Of CustomReport.DataSource.Base.Relation)
                 ' Signatures are linked to their request by the workflow request key columns.
-                RelationList.Add(New Base.Relation With {.ParentName = "SalaryAdvanceRequest",
-                                                         .ParentColumns = Base.Relation.GetWFRequestKeyColumns,
+                RelationList.Add(New CustomReport.DataSource.Base.Relation With {.ParentName = "SalaryAdvanceRequest",
+                                                         .ParentColumns = CustomReport.DataSource.Base.Relation.GetWFRequestKeyColumns,
                                                          .ChildName = "RequestSignatures",
-                                                         .ChildColumns = Base.Relation.GetWFRequestKeyColumns})
+                                                         .ChildColumns = CustomReport.DataSource.Base.Relation.GetWFRequestKeyColumns})
                 ' Each signature row is linked to the signer's employee details by the employee
                 ' key columns.
-                RelationList.Add(New Base.Relation With {.ParentName = "EmployeeSignature",
-                                                         .ParentColumns = Base.Relation.GetEmployeeKeyColumns,
+                RelationList.Add(New CustomReport.DataSource.Base.Relation With {.ParentName = "EmployeeSignature",
+                                                         .ParentColumns = CustomReport.DataSource.Base.Relation.GetEmployeeKeyColumns,
                                                          .ChildName = "RequestSignatures",
-                                                         .ChildColumns = Base.Relation.GetEmployeeKeyColumns})
+                                                         .ChildColumns = CustomReport.DataSource.Base.Relation.GetEmployeeKeyColumns})
                 ' The requester's basic details are linked to each request by the employee key
                 ' columns.
-                RelationList.Add(New Base.Relation With {.ParentName = "Employee",
-                                                         .ParentColumns = Base.Relation.GetEmployeeKeyColumns,
+                RelationList.Add(New CustomReport.DataSource.Base.Relation With {.ParentName = "Employee",
+                                                         .ParentColumns = CustomReport.DataSource.Base.Relation.GetEmployeeKeyColumns,
                                                          .ChildName = "SalaryAdvanceRequest",
-                                                         .ChildColumns = Base.Relation.GetEmployeeKeyColumns})
-                RelationList.Add(New Base.Relation With {.ParentName = "EmployeeSignature",
-                                                        .ParentColumns = Base.Relation.GetEmployeeKeyColumns,
+                                                         .ChildColumns = CustomReport.DataSource.Base.Relation.GetEmployeeKeyColumns})
+                RelationList.Add(New CustomReport.DataSource.Base.Relation With {.ParentName = "EmployeeSignature",
+                                                        .ParentColumns = CustomReport.DataSource.Base.Relation.GetEmployeeKeyColumns,
                                                         .ChildName = "SalaryAdvanceRequest",
-                                                         .ChildColumns = Base.Relation.GetEmployeeKeyColumns})
-                RelationList.Add(New Base.Relation With {.ParentName = "SalaryAdvanceRequest",
-                                                         .ParentColumns = Base.Relation.GetWFRequestKeyColumns,
+                                                         .ChildColumns = CustomReport.DataSource.Base.Relation.GetEmployeeKeyColumns})
+                RelationList.Add(New CustomReport.DataSource.Base.Relation With {.ParentName = "SalaryAdvanceRequest",
+                                                         .ParentColumns = CustomReport.DataSource.Base.Relation.GetWFRequestKeyColumns,
                                                          .ChildName = "RequestSignatures",
-                                                         .ChildColumns = Base.Relation.GetWFRequestKeyColumns})
+                                                         .ChildColumns = CustomReport.DataSource.Base.Relation.GetWFRequestKeyColumns})
 
                 ' Property details are linked to each request by cluster and property code
                 ' together.
-                RelationList.Add(New Base.Relation With {.ParentName = "PropertyView",
+                RelationList.Add(New CustomReport.DataSource.Base.Relation With {.ParentName = "PropertyView",
                                                          .ParentColumns = {"ClusterCode", "PropertyCode"},
                                                          .ChildName = "SalaryAdvanceRequest",
                                                          .ChildColumns = {"ClusterCode", "PropertyCode"}})

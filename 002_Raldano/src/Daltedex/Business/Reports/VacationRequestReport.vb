@@ -162,7 +162,7 @@ Partial Public Class VacationRequestReport : Inherits WFRequestReportBase
         Next Request
     End Sub
 
-    Public Function GetEmployeeBasicDetailsDataSource() As List(Of Employee)
+    Public Function GetEmployeeBasicDetailsDataSource() As List(Of Views.BuiltIn.HR.Employee)
 
         Dim Employees = Me.HR.GetEmployees(ClusterCode, PropertyCode, True)
         Dim Occupations = ST.GetOccupations(ClusterCode, PropertyCode)
@@ -189,7 +189,7 @@ Partial Public Class VacationRequestReport : Inherits WFRequestReportBase
 
 
 
-    Public Function GetEmployeeTicketBalancesDataSource() As List(Of EmployeeTicketBalance)
+    Public Function GetEmployeeTicketBalancesDataSource() As List(Of Views.BuiltIn.HR.EmployeeTicketBalance)
         Dim Tickets = Me.HR.GetEmployeeTicketsByPropertyCode(ClusterCode, PropertyCode)
         Dim Employees = Me.HR.GetEmployees(ClusterCode, PropertyCode, True)
         Dim AgeGroups = Me.ST.GetAgeGroups(ClusterCode, PropertyCode)
@@ -205,14 +205,14 @@ Partial Public Class VacationRequestReport : Inherits WFRequestReportBase
         ' it for every age group.
         Dim Col = New List(Of FilterView)(RequestFilterView)
 
-        Dim Result = New List(Of EmployeeTicketBalance)
+        Dim Result = New List(Of Views.BuiltIn.HR.EmployeeTicketBalance)
 
         ' One row per filtered employee per age group, whether or not tickets exist. For example,
         ' 2 employees and 3 age groups give 6 rows.
         For Each FI In Col
             For Each G In GroupList
 
-                Dim Empitem As New EmployeeTicketBalance
+                Dim Empitem As New Views.BuiltIn.HR.EmployeeTicketBalance
 
                 With Empitem
                     ' Cluster and property come from the report's own codes, not from the filter

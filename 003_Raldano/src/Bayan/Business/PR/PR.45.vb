@@ -1,4 +1,4 @@
-Imports Raldano.Bayan.Business.ST
+﻿Imports Raldano.Bayan.Business.ST
 Imports Raldano.Core
 Imports Raldano.Bayan.Interfaces.ST
 Imports Raldano.Bayan.Interfaces.HR
@@ -31,8 +31,8 @@ Partial Public Class PR
                                      ByRef BOVoucher As BOVoucher,
                                      ByVal VacationTypeCode As String,
                                      ByVal BOTCodeSources As List(Of BOTCodeSource),
-                                     ByVal DeductionCode As String,
-                                     ByVal AllowanceCode As String,
+                                     Optional ByVal DeductionCode As String = Nothing,
+                                     Optional ByVal AllowanceCode As String = Nothing,
                                      Optional ByVal WorkingHours As Decimal? = Nothing,
                                      Optional ByVal IsDeductionEmployerShare As Boolean = False)
         ' The counter is advanced before use and returned ByRef. Detail lines get consecutive

@@ -70,7 +70,7 @@ Partial Public Class PR
             ' Any failure, including validation, is rethrown as PayrollCalculationException. It
             ' carries the inner exception's message when there is one, otherwise the exception's
             ' own message.
-            Throw New PayrollCalculationException(New SystemLexicon("CalculateTerminatedEmployeeLoanDeduction").LexiconValue,
+            Throw New PayrollCalculationException(New AnonymousTypes.SystemLexicon("CalculateTerminatedEmployeeLoanDeduction").LexiconValue,
                                                   If(ex.InnerException IsNot Nothing, ex.InnerException.Message, ex.Message))
         End Try
 

@@ -98,7 +98,7 @@ Partial Public Class PR
         Catch ex As Exception
             ' Only one message level is kept: the inner exception's message if there is one,
             ' otherwise the exception's own.
-            Throw New PayrollCalculationException(New SystemLexicon("CalculateEmployeeVacationCurrentBalances").LexiconValue, If(ex.InnerException IsNot Nothing, ex.InnerException.Message, ex.Message))
+            Throw New PayrollCalculationException(New AnonymousTypes.SystemLexicon("CalculateEmployeeVacationCurrentBalances").LexiconValue, If(ex.InnerException IsNot Nothing, ex.InnerException.Message, ex.Message))
         End Try
     End Sub
 
@@ -213,7 +213,7 @@ Partial Public Class PR
         Catch ex As Exception
             ' Any failure for this employee is rethrown with the same single message level, so its
             ' movements do not reach the shared save.
-            Throw New PayrollCalculationException(New SystemLexicon("ApplyEmployeeMovements").LexiconValue, If(ex.InnerException IsNot Nothing, ex.InnerException.Message, ex.Message))
+            Throw New PayrollCalculationException(New AnonymousTypes.SystemLexicon("ApplyEmployeeMovements").LexiconValue, If(ex.InnerException IsNot Nothing, ex.InnerException.Message, ex.Message))
         End Try
     End Sub
 

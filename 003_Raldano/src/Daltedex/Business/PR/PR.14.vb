@@ -54,7 +54,7 @@ Namespace Daltedex.Business.PR
             Catch ex As Exception
                 ' Any failure is rethrown as PayrollCalculationException, carrying the inner
                 ' exception's message when there is one.
-                Throw New PayrollCalculationException(New SystemLexicon("ApplyEmployeeMovementIncreases").LexiconValue, If(ex.InnerException IsNot Nothing, ex.InnerException.Message, ex.Message))
+                Throw New PayrollCalculationException(New AnonymousTypes.SystemLexicon("ApplyEmployeeMovementIncreases").LexiconValue, If(ex.InnerException IsNot Nothing, ex.InnerException.Message, ex.Message))
             End Try
         End Sub
 
@@ -230,7 +230,7 @@ Namespace Daltedex.Business.PR
 
                 SaveChanges(Commit)
             Catch ex As Exception
-                Throw New PayrollCalculationException(New SystemLexicon("CalculateEmployeeOvertimeAllowance").LexiconValue, If(ex.InnerException IsNot Nothing, ex.InnerException.Message, ex.Message))
+                Throw New PayrollCalculationException(New AnonymousTypes.SystemLexicon("CalculateEmployeeOvertimeAllowance").LexiconValue, If(ex.InnerException IsNot Nothing, ex.InnerException.Message, ex.Message))
             End Try
         End Sub
 

@@ -35,7 +35,7 @@ Namespace Daltedex.Business.PR
                 UpdateEmployeeSocialSecuritySalary(Employee, NewSocialSecuritySalary, Commit)
             Catch ex As Exception
                 ' The inner exception's message is preferred when there is one.
-                Throw New PayrollCalculationException(New SystemLexicon("RecalculateEmployeeSocialSecuritySalary").LexiconValue, If(ex.InnerException IsNot Nothing, ex.InnerException.Message, ex.Message))
+                Throw New PayrollCalculationException(New AnonymousTypes.SystemLexicon("RecalculateEmployeeSocialSecuritySalary").LexiconValue, If(ex.InnerException IsNot Nothing, ex.InnerException.Message, ex.Message))
             End Try
         End Sub
 

@@ -282,7 +282,7 @@ Namespace Daltedex.Business.PR
                 ' Every failure, including one raised while reading the setup, is rethrown as a
                 ' payroll calculation error. Only message text is passed on, taken from the first
                 ' inner exception when one exists, otherwise from the caught exception.
-                Throw New PayrollCalculationException(New SystemLexicon("CalculateEmployeeBonusSalaryAllowance").LexiconValue,
+                Throw New PayrollCalculationException(New AnonymousTypes.SystemLexicon("CalculateEmployeeBonusSalaryAllowance").LexiconValue,
                                                       If(ex.InnerException IsNot Nothing, ex.InnerException.Message, ex.Message))
             End Try
 

@@ -24,7 +24,7 @@ Namespace Daltedex.Business.PR
 		''' <param name="UserID"></param>
 		''' <returns></returns>
 		''' <remarks></remarks>
-		Public Function GetEmployeesForAccuralPaymentsSheet(ClusterCode As String, PropertyCode As String, VacationTypeCode As String, CurrencyCode As String, EmployeeStateCode As String, EmployeeTypes As String, PayMonth As String, UserID As Integer) As List(Of BasicDetails) Implements Interfaces.PR.IPR.GetEmployeesForAccuralPaymentsSheet
+		Public Function GetEmployeesForAccuralPaymentsSheet(ClusterCode As String, PropertyCode As String, VacationTypeCode As String, CurrencyCode As String, EmployeeStateCode As String, EmployeeTypes As String, PayMonth As String, UserID As Integer) As List(Of Entities.Extensions.Views.HR.EmployeeProfile.BasicDetails) Implements Interfaces.PR.IPR.GetEmployeesForAccuralPaymentsSheet
 
 			Dim EmployeeTypesList As List(Of String)
 			' A null or empty string gives an empty type list. Items are split on commas without

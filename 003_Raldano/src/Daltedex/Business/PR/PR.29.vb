@@ -32,7 +32,7 @@ Namespace Daltedex.Business.PR
             Return MonthlyDeductionPrst.GetAll.Where(Function(Deduction) Deduction.ClusterCode = ClusterCode AndAlso Deduction.PropertyCode = PropertyCode AndAlso Deduction.PayMonth = PayMonth)
         End Function
 
-        Private Function CreateDeductionSheet(DeductionsQry As IQueryable(Of MonthlyPayrollDeduction)) As List(Of Deduction)
+        Private Function CreateDeductionSheet(DeductionsQry As IQueryable(Of MonthlyPayrollDeduction)) As List(Of Payroll.Sheets.Deduction)
             ' Grouping runs in memory after the filtered rows are fetched. Every column is a
             ' grouping key, so identical rows collapse into one sheet line. A null DeductionAmount
             ' becomes 0, and EnableSheet is always False.

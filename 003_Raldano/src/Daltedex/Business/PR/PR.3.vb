@@ -80,7 +80,7 @@ Partial Public Class PR
     End Function
 
     Private Function GetPayrollMonths(ByVal ClusterCode As String, ByVal PropertyCode As String) As IQueryable(Of PayrollMonth)
-        Return (New DBContext.PayrollMonthPrst(DataContext)).GetAll.Where( _
+        Return (New Persistence.DBContext.PayrollMonthPrst(DataContext)).GetAll.Where( _
             Function(P) P.ClusterCode = ClusterCode AndAlso P.PropertyCode = PropertyCode)
     End Function
 

@@ -26,7 +26,7 @@ Namespace Daltedex.Business.PR
 
 #Region "Helper Methods"
 
-        Private Sub UpdateEmployeeMonthlyPayrollTotalDeductions(ByVal MonthlyDeductionSheet As Deduction,
+        Private Sub UpdateEmployeeMonthlyPayrollTotalDeductions(ByVal MonthlyDeductionSheet As Sheets.Deduction,
                                                                 ByVal Commit As Boolean)
 
             ' This payroll row's TotalDeductions is overwritten, not added to, so running the

@@ -20,7 +20,7 @@ Partial Public Class PR
 
 #Region "Private Methods"
 
-    Private Sub CalculateOvertimesheet(Overtime As Overtime, EmployeeMonthlyPayroll As MonthlyPayroll)
+    Private Sub CalculateOvertimesheet(Overtime As Entities.Overtime, EmployeeMonthlyPayroll As MonthlyPayroll)
         Dim HR = GetHR()
         Dim ST = GetST()
         Dim Property1 = ST.GetProperty(Overtime.ClusterCode, Overtime.PropertyCode)

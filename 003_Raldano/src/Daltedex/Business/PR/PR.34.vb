@@ -36,7 +36,7 @@ Namespace Daltedex.Business.PR
         ''' ByRef into every call, so any change made there carries on to the next line and back to
         ''' the caller.
         ''' </summary>
-        Private Sub CreateAccrualVacationTakenCostReconciliationDetailsForPartialIncreases(ByVal STManager As ST.IST,
+        Private Sub CreateAccrualVacationTakenCostReconciliationDetailsForPartialIncreases(ByVal STManager As Interfaces.ST.IST,
                                                                                            ByVal MonthlyPayrollsVacation As List(Of MonthlyPayrollVacation),
                                                                                            ByRef BOVoucher As BOVoucher,
                                                                                            ByVal BOTCodeSources As List(Of BOTCodeSource),
@@ -248,7 +248,7 @@ Namespace Daltedex.Business.PR
         ''' and the error handling are the same, but the isCrAccountType flags are mirrored for each
         ''' sign. The same ByRef counters are threaded through every call.
         ''' </summary>
-        Private Sub CreateAccrualVacationTakenCostReconciliationDetailsForPartialDecreases(ByVal STManager As ST.IST,
+        Private Sub CreateAccrualVacationTakenCostReconciliationDetailsForPartialDecreases(ByVal STManager As Interfaces.ST.IST,
                                                                                            ByVal MonthlyPayrollsVacation As List(Of MonthlyPayrollVacation),
                                                                                            ByRef BOVoucher As BOVoucher,
                                                                                            ByVal BOTCodeSources As List(Of BOTCodeSource),

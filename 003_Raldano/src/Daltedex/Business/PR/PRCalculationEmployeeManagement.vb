@@ -160,7 +160,7 @@ Namespace Daltedex.Business.PR
                             .AddedBySystem = True,
                            .AddedByTK = False,
                            .PayMonth = PayrollMonth.PayMonth,
-                           .VacationDescription = New SystemLexicon("SubtarctiveHours").LexiconValue
+                           .VacationDescription = New AnonymousTypes.SystemLexicon("SubtarctiveHours").LexiconValue
                         }
 
                     Employee.EmployeeVacations.Add(EmployeeVacation)

@@ -41,7 +41,7 @@ Partial Public Class TK
 
 #End Region
 
-    Function PublicHolidayExists(ByVal ClusterCode As String, PropertyCode As String, ByVal TargetDate As Date) As Boolean
+    Function PublicHolidayExists(ByVal ClusterCode As String, PropertyCode As String, ByVal TargetDate As Date) As Boolean Implements Interfaces.TK.ITK.PublicHolidayExists
         Dim Prop = GetST.GetProperty(ClusterCode, PropertyCode)
         ' Start and end are both TargetDate, so only that single day is checked.
         Return GetST.GetPublicHoildaysOnPeriod(ClusterCode, PropertyCode, TargetDate, TargetDate).Count > 0

@@ -74,7 +74,7 @@ Namespace Bayan.Business.TK
         ''' </summary>
         Public Function ImportAttendanceData(ClusterCode As String,
                                             LocationID As Integer,
-                                          TKSummaryList As List(Of TKSummary)) As List(Of TKRecords) Implements ITK.ImportAttendanceData
+                                          TKSummaryList As List(Of TKSummary)) As List(Of TKRecords)
             Dim TKRecordsList As New List(Of TKRecords)
             Dim TKDeviceList As New List(Of TKDevice)
             Dim TKInterfaceList As New List(Of TKInterface)

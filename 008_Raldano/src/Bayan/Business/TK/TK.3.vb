@@ -21,7 +21,7 @@ Namespace Bayan.Business.TK
         ''' Returns at most Count error log entries for every property of the location. Count of
         ''' zero or less gives an empty list, and a Count above the total gives every entry.
         ''' </summary>
-        Public Function GetAttendanceMonitorErrorLogView(ClusterCode As String, LocationID As Integer, ByVal CurrentDate As Date, Count As Integer) As List(Of ErrorLog)
+        Public Function GetAttendanceMonitorErrorLogView(ClusterCode As String, LocationID As Integer, ByVal CurrentDate As Date, Count As Integer) As List(Of ErrorLog) Implements Interfaces.TK.ITK.GetAttendanceMonitorErrorLogView
             Dim Result As List(Of ErrorLog)
 
             ' Every property code of the location goes to the list overload in one call instead of
@@ -34,7 +34,7 @@ Namespace Bayan.Business.TK
             Return Result.Take(Count).ToList
         End Function
 
-        Public Function GetOnLeaveEmployeesView(ByVal ClusterCode As String, ByVal LocationID As Integer, ByVal CurrentDate As Date) As List(Of MainDetails)
+        Public Function GetOnLeaveEmployeesView(ByVal ClusterCode As String, ByVal LocationID As Integer, ByVal CurrentDate As Date) As List(Of Entities.Extensions.Views.Attendance.Monitor.MainDetails) Implements Interfaces.TK.ITK.GetOnLeaveEmployeesView
             Dim FullPropertyList As List(Of TKLocationProperty) = GetLocationProperties(ClusterCode, LocationID)
 
             Dim Result As New List(Of MainDetails)
@@ -53,7 +53,7 @@ Namespace Bayan.Business.TK
         ''' Rows are appended per property in location order. Their IDs are left as the per-property
         ''' call produced them.
         ''' </summary>
-        Public Function GetOnVacationEmployeesView(ByVal ClusterCode As String, ByVal LocationID As Integer, ByVal CurrentDate As Date) As List(Of OnVacation)
+        Public Function GetOnVacationEmployeesView(ByVal ClusterCode As String, ByVal LocationID As Integer, ByVal CurrentDate As Date) As List(Of OnVacation) Implements Interfaces.TK.ITK.GetOnVacationEmployeesView
             Dim FullPropertyList As List(Of TKLocationProperty) = GetLocationProperties(ClusterCode, LocationID)
 
             Dim Result As New List(Of OnVacation)
@@ -65,7 +65,7 @@ Namespace Bayan.Business.TK
         ''' <summary>
         ''' Rows keep the IDs produced per property; no renumbering is done here.
         ''' </summary>
-        Public Function GetAbsetneesEmployeesView(ByVal ClusterCode As String, ByVal LocationID As Integer, ByVal CurrentDate As Date) As List(Of SummarizedMainDetails)
+        Public Function GetAbsetneesEmployeesView(ByVal ClusterCode As String, ByVal LocationID As Integer, ByVal CurrentDate As Date) As List(Of SummarizedMainDetails) Implements Interfaces.TK.ITK.GetAbsetneesEmployeesView
             Dim FullPropertyList As List(Of TKLocationProperty) = GetLocationProperties(ClusterCode, LocationID)
 
             Dim Result As New List(Of SummarizedMainDetails)
@@ -74,7 +74,7 @@ Namespace Bayan.Business.TK
             Next
             Return Result
         End Function
-        Public Function GetattendeesView(ByVal ClusterCode As String, ByVal LocationID As Integer, ByVal CurrentDate As Date) As List(Of MainDetails)
+        Public Function GetattendeesView(ByVal ClusterCode As String, ByVal LocationID As Integer, ByVal CurrentDate As Date) As List(Of Entities.Extensions.Views.Attendance.Monitor.MainDetails) Implements Interfaces.TK.ITK.GetattendeesView
             Dim FullPropertyList As List(Of TKLocationProperty) = GetLocationProperties(ClusterCode, LocationID)
 
             Dim Result As New List(Of MainDetails)
@@ -89,7 +89,7 @@ Namespace Bayan.Business.TK
         ''' <summary>
         ''' Rows keep the IDs produced per property; no renumbering is done here.
         ''' </summary>
-        Public Function GetOffDutyView(ByVal ClusterCode As String, ByVal LocationID As Integer, ByVal CurrentDate As Date) As List(Of SummarizedMainDetails)
+        Public Function GetOffDutyView(ByVal ClusterCode As String, ByVal LocationID As Integer, ByVal CurrentDate As Date) As List(Of SummarizedMainDetails) Implements Interfaces.TK.ITK.GetOffDutyView
             Dim FullPropertyList As List(Of TKLocationProperty) = GetLocationProperties(ClusterCode, LocationID)
 
             Dim Result As New List(Of SummarizedMainDetails)
@@ -103,7 +103,7 @@ Namespace Bayan.Business.TK
         ''' Sums per-property counts. It builds each property's full on-leave list only to count it,
         ''' and a location with no properties gives 0.
         ''' </summary>
-        Public Function GetOnLeaveCount(ByVal ClusterCode As String, ByVal LocationID As Integer, ByVal CurrentDate As Date) As Integer
+        Public Function GetOnLeaveCount(ByVal ClusterCode As String, ByVal LocationID As Integer, ByVal CurrentDate As Date) As Integer Implements Interfaces.TK.ITK.GetOnLeaveCount
             Dim Result As Integer
             Dim FullPropertyList As List(Of TKLocationProperty) = GetLocationProperties(ClusterCode, LocationID)
             Result = 0
@@ -112,7 +112,7 @@ Namespace Bayan.Business.TK
             Next
             Return Result
         End Function
-        Public Function GetOnVacationCount(ByVal ClusterCode As String, ByVal LocationID As Integer, ByVal CurrentDate As Date) As Integer
+        Public Function GetOnVacationCount(ByVal ClusterCode As String, ByVal LocationID As Integer, ByVal CurrentDate As Date) As Integer Implements Interfaces.TK.ITK.GetOnVacationCount
             Dim Result As Integer
             Dim FullPropertyList As List(Of TKLocationProperty) = GetLocationProperties(ClusterCode, LocationID)
             ' The time of day is dropped here, so each per-property lookup receives midnight of
@@ -124,7 +124,7 @@ Namespace Bayan.Business.TK
             Next
             Return Result
         End Function
-        Public Function GetAbsetneesCount(ByVal ClusterCode As String, ByVal LocationID As Integer, ByVal CurrentDate As Date) As Integer
+        Public Function GetAbsetneesCount(ByVal ClusterCode As String, ByVal LocationID As Integer, ByVal CurrentDate As Date) As Integer Implements Interfaces.TK.ITK.GetAbsetneesCount
             Dim Result As Integer
             Dim FullPropertyList As List(Of TKLocationProperty) = GetLocationProperties(ClusterCode, LocationID)
             Result = 0
@@ -133,7 +133,7 @@ Namespace Bayan.Business.TK
             Next
             Return Result
         End Function
-        Public Function GetAttendeesCount(ByVal ClusterCode As String, ByVal LocationID As Integer, ByVal CurrentDate As Date) As Integer
+        Public Function GetAttendeesCount(ByVal ClusterCode As String, ByVal LocationID As Integer, ByVal CurrentDate As Date) As Integer Implements Interfaces.TK.ITK.GetAttendeesCount
             Dim Result As Integer
             Dim FullPropertyList As List(Of TKLocationProperty) = GetLocationProperties(ClusterCode, LocationID)
             Result = 0
@@ -142,7 +142,7 @@ Namespace Bayan.Business.TK
             Next
             Return Result
         End Function
-        Public Function GetOffDutyCount(ByVal ClusterCode As String, ByVal LocationID As Integer, ByVal CurrentDate As Date) As Integer
+        Public Function GetOffDutyCount(ByVal ClusterCode As String, ByVal LocationID As Integer, ByVal CurrentDate As Date) As Integer Implements Interfaces.TK.ITK.GetOffDutyCount
             Dim Result As Integer
             Dim FullPropertyList As List(Of TKLocationProperty) = GetLocationProperties(ClusterCode, LocationID)
             Result = 0
@@ -155,7 +155,7 @@ Namespace Bayan.Business.TK
         ''' Counts error logs over all of the location's properties in a single call on the whole
         ''' code list.
         ''' </summary>
-        Public Function GetTKErrorLogsCount(ByVal ClusterCode As String, ByVal LocationID As Integer, ByVal CurrentDate As Date) As Integer
+        Public Function GetTKErrorLogsCount(ByVal ClusterCode As String, ByVal LocationID As Integer, ByVal CurrentDate As Date) As Integer Implements Interfaces.TK.ITK.GetTKErrorLogsCount
             Dim Result As Integer
             Dim FullPropertyCodeList = GetLocationProperties(ClusterCode, LocationID).Select(Function(P) P.PropertyCode).ToList
 
@@ -166,7 +166,7 @@ Namespace Bayan.Business.TK
         ''' Merges early departures from every property of the location and numbers them 1..n in
         ''' property order.
         ''' </summary>
-        Public Function GetEarlyDepartureEmployeesView(ByVal ClusterCode As String, ByVal LocationID As Integer, ByVal CurrentDate As Date) As List(Of EarlyDeparture)
+        Public Function GetEarlyDepartureEmployeesView(ByVal ClusterCode As String, ByVal LocationID As Integer, ByVal CurrentDate As Date) As List(Of EarlyDeparture) Implements Interfaces.TK.ITK.GetEarlyDepartureEmployeesView
             Dim FullPropertyCodeList = GetLocationProperties(ClusterCode, LocationID).Select(Function(P) P.PropertyCode).ToList
             Dim Result As New List(Of EarlyDeparture)
             For Each PropertyCode As String In FullPropertyCodeList
@@ -181,7 +181,7 @@ Namespace Bayan.Business.TK
         ''' Merges late arrivals from every property of the location and numbers them 1..n in
         ''' property order.
         ''' </summary>
-        Public Function GetLateArrivalEmployeesView(ByVal ClusterCode As String, ByVal LocationID As Integer, ByVal CurrentDate As Date) As List(Of LateArrival)
+        Public Function GetLateArrivalEmployeesView(ByVal ClusterCode As String, ByVal LocationID As Integer, ByVal CurrentDate As Date) As List(Of LateArrival) Implements Interfaces.TK.ITK.GetLateArrivalEmployeesView
             Dim FullPropertyCodeList = GetLocationProperties(ClusterCode, LocationID).Select(Function(P) P.PropertyCode).ToList
             Dim Result As New List(Of LateArrival)
             For Each PropertyCode As String In FullPropertyCodeList
@@ -196,7 +196,7 @@ Namespace Bayan.Business.TK
         ''' Uses the per-property count call rather than building the late-arrival lists. A location
         ''' with no properties gives 0.
         ''' </summary>
-        Public Function GetLateArrivalEmployeesCount(ByVal ClusterCode As String, ByVal LocationID As Integer, ByVal CurrentDate As Date) As Integer
+        Public Function GetLateArrivalEmployeesCount(ByVal ClusterCode As String, ByVal LocationID As Integer, ByVal CurrentDate As Date) As Integer Implements Interfaces.TK.ITK.GetLateArrivalEmployeesCount
             Dim FullPropertyCodeList = GetLocationProperties(ClusterCode, LocationID).Select(Function(P) P.PropertyCode).ToList
             Dim Result As Integer = 0
             For Each PropertyCode As String In FullPropertyCodeList
@@ -208,7 +208,7 @@ Namespace Bayan.Business.TK
         ''' Uses the per-property count call rather than building the early-departure lists. A
         ''' location with no properties gives 0.
         ''' </summary>
-        Public Function GetEarlyDepartureEmployeesCount(ByVal ClusterCode As String, ByVal LocationID As Integer, ByVal CurrentDate As Date) As Integer
+        Public Function GetEarlyDepartureEmployeesCount(ByVal ClusterCode As String, ByVal LocationID As Integer, ByVal CurrentDate As Date) As Integer Implements Interfaces.TK.ITK.GetEarlyDepartureEmployeesCount
             Dim FullPropertyCodeList = GetLocationProperties(ClusterCode, LocationID).Select(Function(P) P.PropertyCode).ToList
             Dim Result As Integer = 0
             For Each PropertyCode As String In FullPropertyCodeList
@@ -221,7 +221,7 @@ Namespace Bayan.Business.TK
         ''' Builds one employee's attendance details for a single date at one property. It combines
         ''' the employee profile with the day's timekeeping record when one exists.
         ''' </summary>
-        Public Function GetEmployeeAttendanceInformationView(ByVal Clustercode As String, ByVal PropertyCode As String, ByVal EmployeeNumber As String, ByVal CurrentDate As Date) As MainDetails
+        Public Function GetEmployeeAttendanceInformationView(ByVal Clustercode As String, ByVal PropertyCode As String, ByVal EmployeeNumber As String, ByVal CurrentDate As Date) As Entities.Extensions.Views.Attendance.Monitor.MainDetails Implements Interfaces.TK.ITK.GetEmployeeAttendanceInformationView
             ' Status is "C" when the employee is on leave for the date and "A" otherwise. It
             ' selects which kind of timekeeping record GetTKRecordByEmployeeNumber looks up.
             Dim Status As String = If(IsOnLeaveByEmployeeNumberView(Clustercode, PropertyCode, EmployeeNumber, CurrentDate), "C", "A")

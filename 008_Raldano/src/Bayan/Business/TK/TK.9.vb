@@ -40,7 +40,7 @@ Partial Class TK
                                              DateFrom As Date, DateTo As Date,
                                              Optional EmployeeNumber As String = Nothing,
                                              Optional EmployeeList As List(Of String) = Nothing,
-                                             Optional Commit As Boolean = True)
+                                             Optional Commit As Boolean = True) Implements Interfaces.TK.ITK.SetAttendenceSheetProperities
         Dim Now As Date = Date.Now
         ' SingleOrDefault yields Nothing when no property matches and throws when more than one
         ' does.

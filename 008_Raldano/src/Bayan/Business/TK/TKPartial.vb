@@ -16,7 +16,7 @@ Namespace Bayan.Business.TK
         Implements ITK
 
 #Region "Declaration"
-        Dim DB As DBContext.MonthlyPayrollPrst
+        Dim DB As Persistence.DBContext.MonthlyPayrollPrst
 #End Region
 
 #Region "Helper"

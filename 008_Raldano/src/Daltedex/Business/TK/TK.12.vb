@@ -37,7 +37,7 @@ Partial Public Class TK
     'Get all employees on leave during the specified date
     Private Function GetRegularVacationsByDate(ClusterCode As String, PropertyCode As String, TargetDate As Date) As IQueryable(Of EmployeeVacation)
 
-        Dim EmployeeVacationPrst As EntityFramework.IPersistence(Of EmployeeVacation) = New EmployeeVacationPrst(DataContext)
+        Dim EmployeeVacationPrst As Core.Framework.Persistence.IPersistence(Of EmployeeVacation) = New EmployeeVacationPrst(DataContext)
         Dim Vacations As IQueryable(Of EmployeeVacation) = EmployeeVacationPrst.GetAll()
 
         ' Only non-credit vacations with adjustment flag "N" whose range includes the target date,
@@ -366,7 +366,7 @@ Partial Public Class TK
     ''' </summary>
     Public Function GetEmployeeByTKNumber(ClusterCode As String, TKNumber As String) As Employee
 
-        Dim EmployeePrst As EntityFramework.IPersistence(Of Employee) = New EmployeePrst(DataContext)
+        Dim EmployeePrst As Core.Framework.Persistence.IPersistence(Of Employee) = New EmployeePrst(DataContext)
         Dim AllEmployees As IQueryable(Of Employee) = EmployeePrst.GetAll()
 
         Dim FilteredEmployees =

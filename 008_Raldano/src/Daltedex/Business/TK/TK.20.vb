@@ -110,7 +110,7 @@ Partial Public Class TK
 
     Private Function GetST() As Interfaces.ST.IST
         ' Each call builds a new ST on this instance's DataContext.
-        Return New ST.ST(DataContext)
+        Return New Business.ST.ST(DataContext)
     End Function
 
     Public Sub SaveChanges()

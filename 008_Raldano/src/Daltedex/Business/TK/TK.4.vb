@@ -36,7 +36,7 @@ Partial Public Class TK
 
 
         If UnitID = 0 Then
-            Dim objectST As New ST.ST(DataContext)
+            Dim objectST As New Business.ST.ST(DataContext)
             Dim AdminUnitsIDsList As List(Of Integer) = (From i In objectST.GetAdminUnitsByUserID(ClusterCode, PropertyCode, UserID)
                                  Select AdminUnitID = i.UnitID).ToList()
 

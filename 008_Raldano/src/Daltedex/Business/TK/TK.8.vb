@@ -66,9 +66,9 @@ Namespace Daltedex.Business.TK
                           .BasicDetails = BasicDetails.Create(x.Employee)}).ToList
         End Function
 
-        Private Function CreateAbsetneesEmployeesView(ClusterCode As String, PropertyCode As String, CurrentDate As Date) As List(Of HR.EmployeeProfile.SummarizedMainDetails)
+        Private Function CreateAbsetneesEmployeesView(ClusterCode As String, PropertyCode As String, CurrentDate As Date) As List(Of Views.HR.EmployeeProfile.SummarizedMainDetails)
             Return (From Employee In GetAbsetneesEmployees(ClusterCode, PropertyCode, CurrentDate)
-                    Select New HR.EmployeeProfile.SummarizedMainDetails With {.EmployeeNumber = Employee.EmployeeNumber,
+                    Select New Views.HR.EmployeeProfile.SummarizedMainDetails With {.EmployeeNumber = Employee.EmployeeNumber,
                          .BasicDetails = BasicDetails.Create(Employee)}).ToList
         End Function
 
@@ -83,9 +83,9 @@ Namespace Daltedex.Business.TK
                         .BasicDetails = BasicDetails.Create(x.Employee)}).ToList
         End Function
 
-        Private Function CreateOffDutyEmployeesView(ClusterCode As String, PropertyCode As String, CurrentDate As Date) As List(Of HR.EmployeeProfile.SummarizedMainDetails)
+        Private Function CreateOffDutyEmployeesView(ClusterCode As String, PropertyCode As String, CurrentDate As Date) As List(Of Views.HR.EmployeeProfile.SummarizedMainDetails)
             Return (From Employee In GetOffdutyEmployees(ClusterCode, PropertyCode, CurrentDate)
-                    Select New HR.EmployeeProfile.SummarizedMainDetails With {.EmployeeNumber = Employee.EmployeeNumber,
+                    Select New Views.HR.EmployeeProfile.SummarizedMainDetails With {.EmployeeNumber = Employee.EmployeeNumber,
                          .BasicDetails = BasicDetails.Create(Employee)}).ToList
         End Function
 

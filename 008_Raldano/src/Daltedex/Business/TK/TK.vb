@@ -76,7 +76,7 @@ Namespace Daltedex.Business.TK
         ''' Returns an unexecuted query for every employee's daily sheet in the property, so callers
         ''' can filter further before it runs. Both date bounds are inclusive.
         ''' </summary>
-        Public Function GetTKDailySheetByPeriod(ClusterCode As String, PropertyCode As String, FromDate As Date, ToDate As Date) As IQueryable(Of TKDailySheet)
+        Public Function GetTKDailySheetByPeriod(ClusterCode As String, PropertyCode As String, FromDate As Date, ToDate As Date) As IQueryable(Of TKDailySheet) Implements ITK.GetTKDailySheetByPeriod
 
             Dim SheetDb As New TKDailySheetPrst(DataContext)
             Return SheetDb.GetAll.Where(Function(Record) Record.ClusterCode = ClusterCode And Record.PropertyCode = PropertyCode And Record.TKDate >= FromDate And Record.TKDate <= ToDate)

@@ -17,7 +17,7 @@ Partial Public Class HR
     ''' Builds events for one cluster and property from the configured rules, and returns them with
     ''' no repeated IDs.
     ''' </summary>
-    Public Function GetPossibleEvents(ByVal ClusterCode As String, ByVal PropertyCode As String) As List(Of [Event]) Implements Interfaces.HR.IHR.GetPossibleEvents
+    Public Function GetPossibleEvents(ByVal ClusterCode As String, ByVal PropertyCode As String) As List(Of Entities.Extensions.Views.HR.Event.Event) Implements Interfaces.HR.IHR.GetPossibleEvents
 
         Dim Manager As IST = GetST()
 
@@ -114,7 +114,7 @@ Partial Public Class HR
         ' calls above decides which copy survives. For example, a birthday event is kept over a
         ' later event with the same ID. Each item is checked against the whole result list, so the
         ' cost grows with the square of the event count.
-        Dim DistinctEvents As New List(Of [Event])
+        Dim DistinctEvents As New List(Of Entities.Extensions.Views.HR.Event.Event)
         For Each Item In PossibleEvents
             If Not DistinctEvents.Any(Function(x) x.ID = Item.ID) Then DistinctEvents.Add(Item)
         Next

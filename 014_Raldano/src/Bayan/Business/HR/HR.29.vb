@@ -140,7 +140,7 @@ Namespace Bayan.Business.HR
       Return Employee.CurrentBasicSalary
     End Function
 
-    Public Function GetLastEmployeeContractMaritalState(ClusterCode As String, Propertycode As String, EmployeeNumber As String) As MaritalState Implements IHR.GetLastEmployeeContractMaritalState
+    Public Function GetLastEmployeeContractMaritalState(ClusterCode As String, Propertycode As String, EmployeeNumber As String) As Entities.MaritalState Implements IHR.GetLastEmployeeContractMaritalState
       Dim EmployeeMovements As IQueryable(Of EmployeeMovement) = GetEmployeeMovements(ClusterCode, Propertycode, EmployeeNumber)
       ' The latest contract marital-state change wins. Otherwise the marital state stored on the
       ' employee is returned.

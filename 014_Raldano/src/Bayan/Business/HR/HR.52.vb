@@ -136,7 +136,7 @@ Namespace Bayan.Business.HR
         ''' scheduled off days. Suspensions are removed only on request and only when some days were
         ''' counted.
         ''' </summary>
-        Public Function GetEmployeeTotalDaysByPayrollMonth(Employee As Employee, PayrollMonth As PayrollMonth, PeriodStartDate As Date, PeriodEndDate As Date?, ExcludeSuspensions As Boolean) As Decimal
+        Public Function GetEmployeeTotalDaysByPayrollMonth(Employee As Employee, PayrollMonth As PayrollMonth, PeriodStartDate As Date, PeriodEndDate As Date?, ExcludeSuspensions As Boolean) As Decimal Implements IHR.GetEmployeeTotalDaysByPayrollMonth
             Dim mainSetup As MainSetup = GetST().GetMainSetup(Employee.ClusterCode, Employee.PropertyCode)
             Dim monthDaysModeCode As String = mainSetup.MonthDaysModeCode
             Dim totalDays As Decimal

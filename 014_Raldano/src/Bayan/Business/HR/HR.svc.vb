@@ -16,7 +16,7 @@ Imports Raldano.Core.Framework.Persistence.DbCxt
 
 Namespace Bayan.Business.HR
     Partial Public Class HR
-        Inherits BusinessManagerBase
+        Inherits Base.BusinessManagerBase
         Implements IHR
 
 #Region "EmployeePreviousJob"

@@ -50,7 +50,7 @@ Namespace Bayan.Business.HR
         ''' <param name="PrepaymentVacation"></param>
         ''' <param name="Commit"></param>
         ''' <remarks></remarks>
-        Public Shadows Sub InsertEmployeeVacation(ByVal Employee As Entities.Employee, _
+        Public Sub InsertEmployeeVacation(ByVal Employee As Entities.Employee, _
                                                   ByVal EmployeeVacation As EmployeeVacation,
                                                   ByVal UserID As Integer?,
                                                   ByVal PrepaymentVacation As Boolean,

@@ -126,7 +126,7 @@ Namespace Bayan.Business.HR
         ''' comes from GetEmployeeVacationDays over the date range, not from the VacationDays
         ''' argument.
         ''' </summary>
-        Public Sub InsertEmployeePrepaymentVacation(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal EmployeeNumber As String, ByVal VacationTypeCode As String, ByVal StartDate As Date, ByVal EndDate As Date, ByVal VacationDays As Decimal, ByVal Description As String, ByVal PrepaymentID As Integer, ByVal UserID As Integer, ByVal Commit As Boolean)
+        Public Sub InsertEmployeePrepaymentVacation(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal EmployeeNumber As String, ByVal VacationTypeCode As String, ByVal StartDate As Date, ByVal EndDate As Date, ByVal VacationDays As Decimal, ByVal Description As String, ByVal PrepaymentID As Integer, ByVal UserID As Integer, ByVal Commit As Boolean) Implements IHR.InsertEmployeePrepaymentVacation
 
             Dim Employee As Employee
             Dim Vacation As New EmployeeVacation
@@ -177,7 +177,7 @@ Namespace Bayan.Business.HR
         ''' Only the ordinary ("N") entry with this start date is targeted. No match raises
         ''' EntityNotExistException.
         ''' </summary>
-        Public Sub DeleteEmployeePrepaymentVacation(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal EmployeeNumber As String, ByVal VacationTypeCode As String, ByVal StartDate As Date, ByVal UserID As Integer, ByVal Commit As Boolean)
+        Public Sub DeleteEmployeePrepaymentVacation(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal EmployeeNumber As String, ByVal VacationTypeCode As String, ByVal StartDate As Date, ByVal UserID As Integer, ByVal Commit As Boolean) Implements IHR.DeleteEmployeePrepaymentVacation
 
             Dim Vacation As EmployeeVacation = GetEmployeeVacation(ClusterCode, PropertyCode, EmployeeNumber, VacationTypeCode, "N", StartDate)
 

@@ -284,7 +284,7 @@ Namespace Daltedex.Business.HR
                                                                      ByVal VacationStartDate As Date) As Decimal
 
             Dim ExpectedVacationBalance As Decimal, CurrentPayrollMonth As Entities.PayrollMonth
-            Dim STManager As st.IST, ExpectedStartDatePayrollMonth As Entities.PayrollMonth
+            Dim STManager As Interfaces.ST.IST, ExpectedStartDatePayrollMonth As Entities.PayrollMonth
 
             ExpectedVacationBalance = 0
 

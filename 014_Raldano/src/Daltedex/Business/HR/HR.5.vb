@@ -44,8 +44,8 @@ Namespace Daltedex.Business.HR
 #End Region
 
 #Region "Function GetPreEmploymentChecklistEvents"
-        Private Function GetPreEmploymentChecklistEvents(EventRulesView As List(Of EventRule)) As List(Of [Event])
-            Dim EventsList As New List(Of [Event])
+        Private Function GetPreEmploymentChecklistEvents(EventRulesView As List(Of Views.HR.Event.EventRule)) As List(Of Views.HR.Event.Event)
+            Dim EventsList As New List(Of Views.HR.Event.Event)
             ' Throws on an empty rule list. Every rule is assumed to share the first rule's
             ' cluster and property, and each rule's EventTypeID doubles as the checklist code it
             ' watches.
@@ -55,7 +55,7 @@ Namespace Daltedex.Business.HR
                 For Each EventRules In EventRulesView
                     ' The filter below runs at once through ToList, so the lambda sees this
                     ' iteration's rule.
-                    Dim EventRuleObject As EventRule = EventRules
+                    Dim EventRuleObject As Views.HR.Event.EventRule = EventRules
                     Dim Checklist As List(Of PreEmploymentChecklist) = ListChecklist.Where(
                                                        Function(C) C.CLCode = EventRuleObject.EventTypeID).ToList
                     ' Rules with no unticked items add no events.
@@ -74,10 +74,10 @@ Namespace Daltedex.Business.HR
         ''' Builds one event per row, so repeated rows for the same employee give repeated events.
         ''' Cluster, property, type and interval come from the rule, not from the row.
         ''' </summary>
-        Private Function GetPossibleMissingPreEmploymentChecklistByRule(EventRule As EventRule, ByRef Employees As List(Of PreEmploymentChecklist)) As List(Of [Event])
-            Dim EventList As New List(Of [Event])
+        Private Function GetPossibleMissingPreEmploymentChecklistByRule(EventRule As Views.HR.Event.EventRule, ByRef Employees As List(Of PreEmploymentChecklist)) As List(Of Views.HR.Event.Event)
+            Dim EventList As New List(Of Views.HR.Event.Event)
             For Each E As PreEmploymentChecklist In Employees
-                EventList.Add(New [Event] With {
+                EventList.Add(New Views.HR.Event.Event With {
                                      .ClusterCode = EventRule.ClusterCode,
                                      .PropertyCode = EventRule.PropertyCode,
                                      .EventTypeID = EventRule.EventTypeID,

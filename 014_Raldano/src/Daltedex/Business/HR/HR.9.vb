@@ -19,7 +19,7 @@ Partial Public Class HR
 #Region "EmployeeRecognition"
 
     Public Function GetEmployeeRecognition(ByVal ClusterCode As String, ByVal RecognitionID As Integer) As EmployeeRecognition Implements IHR.GetEmployeeRecognition
-        Dim query = (New DBContext.EmployeeRecognitionPrst(Me.DataContext)).GetAll().Where(Function(Recognition) Recognition.ClusterCode = ClusterCode AndAlso Recognition.RecognitionID = RecognitionID)
+        Dim query = (New Persistence.DBContext.EmployeeRecognitionPrst(Me.DataContext)).GetAll().Where(Function(Recognition) Recognition.ClusterCode = ClusterCode AndAlso Recognition.RecognitionID = RecognitionID)
         ' Returns Nothing when no recognition matches. SingleOrDefault throws if more than one row
         ' has the same cluster and ID.
         Return query.SingleOrDefault()
@@ -71,7 +71,7 @@ Partial Public Class HR
     End Sub
 
     Private Function GetEmployeeRecognitionsByPropertyCode(ByVal ClusterCode As String, ByVal PropertyCode As String) As IQueryable(Of EmployeeRecognition)
-        Dim query = (New DBContext.EmployeeRecognitionPrst(Me.DataContext)).GetAll().Where(Function(Recognition) Recognition.ClusterCode = ClusterCode AndAlso Recognition.PropertyCode = PropertyCode)
+        Dim query = (New Persistence.DBContext.EmployeeRecognitionPrst(Me.DataContext)).GetAll().Where(Function(Recognition) Recognition.ClusterCode = ClusterCode AndAlso Recognition.PropertyCode = PropertyCode)
         Return query
     End Function
 
@@ -134,13 +134,13 @@ Partial Public Class HR
         ' handed to the store.
         ValidateInsertEmployeeRecognition(EmployeeRecognition)
 
-        Call (New DBContext.EmployeeRecognitionPrst(Me.DataContext)).Insert(EmployeeRecognition, Commit)
+        Call (New Persistence.DBContext.EmployeeRecognitionPrst(Me.DataContext)).Insert(EmployeeRecognition, Commit)
     End Sub
 
     Private Sub UpdateEmployeeRecognition(ByVal EmployeeRecognition As EmployeeRecognition, ByVal Commit As Boolean)
         ValidateUpdateEmployeeRecognition(EmployeeRecognition)
 
-        Call (New DBContext.EmployeeRecognitionPrst(Me.DataContext)).Update(EmployeeRecognition, Commit)
+        Call (New Persistence.DBContext.EmployeeRecognitionPrst(Me.DataContext)).Update(EmployeeRecognition, Commit)
     End Sub
 
     Private Sub DeleteEmployeeRecognition(ByVal EmployeeRecognition As EmployeeRecognition)
@@ -148,7 +148,7 @@ Partial Public Class HR
 
         ' A delete is always committed at once. Unlike insert and update, no Commit flag is passed
         ' through.
-        Call (New DBContext.EmployeeRecognitionPrst(Me.DataContext)).Delete(EmployeeRecognition, True)
+        Call (New Persistence.DBContext.EmployeeRecognitionPrst(Me.DataContext)).Delete(EmployeeRecognition, True)
     End Sub
 
     Public Function GetEmployeeRecognitionsByEmployeeNumber(pmClusterCode As String, pmPropertyCode As String, _
@@ -156,7 +156,7 @@ Partial Public Class HR
                                                             Implements IHR.GetEmployeeRecognitionsByEmployeeNumber
         ' The result stays a deferred query. Reason names are read through the RecognitionReason
         ' navigation inside the same query, and the document bytes come with every row.
-        Return (From R In (New DBContext.EmployeeRecognitionPrst(Me.DataContext)).GetAll()
+        Return (From R In (New Persistence.DBContext.EmployeeRecognitionPrst(Me.DataContext)).GetAll()
                 Where R.ClusterCode = pmClusterCode AndAlso _
                       R.PropertyCode = pmPropertyCode AndAlso R.EmployeeNumber = pmEmployeeNumber
                 Select R.ClusterCode, R.PropertyCode, R.EmployeeNumber, R.RecognitionDate, RecognitionNumber = 1, R.RecognitionReasonCode, _

@@ -61,10 +61,10 @@ Namespace Daltedex.Business.HR
         End Function
 
         'Create Missing Events for Social Security Not Deducted Event
-        Private Function GetPossibleSocialSecurityNotDeductedEvents(ByVal EventRulesView As List(Of [Event].EventRule), ByVal STManager As Interfaces.ST.IST) As List(Of [Event].Event)
+        Private Function GetPossibleSocialSecurityNotDeductedEvents(ByVal EventRulesView As List(Of Entities.Extensions.Views.HR.Event.EventRule), ByVal STManager As Interfaces.ST.IST) As List(Of Entities.Extensions.Views.HR.Event.Event)
 
             ' First throws on an empty list, so callers must pass at least one rule.
-            Dim EventsView As New List(Of [Event].Event)
+            Dim EventsView As New List(Of Entities.Extensions.Views.HR.Event.Event)
             'Events View
             Dim Employees As List(Of EmployeeProfile.MainDetails) = Nothing
             Dim PayMonth As String = Nothing
@@ -79,7 +79,7 @@ Namespace Daltedex.Business.HR
 
                 ' The employee list comes only from the first rule's cluster and property and is
                 ' shared by every rule, so all rules passed in are expected to share that pair.
-                For Each EventRuleView As [Event].EventRule In EventRulesView
+                For Each EventRuleView As Entities.Extensions.Views.HR.Event.EventRule In EventRulesView
                     EventsView.AddRange(GetPossibleSocialSecurityNotDeductedEventsByRule(EventRuleView, Employees, PayMonth))
                 Next
 
@@ -91,14 +91,14 @@ Namespace Daltedex.Business.HR
         End Function
 
         'Create Missing Events for Social Security Not Deducted Event
-        Private Function GetPossibleSocialSecurityNotDeductedEventsByRule(ByVal EventRuleView As [Event].EventRule, ByVal Employees As List(Of EmployeeProfile.MainDetails), ByVal PayMonth As String) As List(Of [Event].Event)
+        Private Function GetPossibleSocialSecurityNotDeductedEventsByRule(ByVal EventRuleView As Entities.Extensions.Views.HR.Event.EventRule, ByVal Employees As List(Of EmployeeProfile.MainDetails), ByVal PayMonth As String) As List(Of Entities.Extensions.Views.HR.Event.Event)
             'Events View
-            Dim EventsView As New List(Of [Event].Event)
-            Dim EventView As [Event].Event = Nothing
+            Dim EventsView As New List(Of Entities.Extensions.Views.HR.Event.Event)
+            Dim EventView As Entities.Extensions.Views.HR.Event.Event = Nothing
 
             For Each EmployeeViewModelVariable In Employees
 
-                EventView = New [Event].Event
+                EventView = New Entities.Extensions.Views.HR.Event.Event
                 With EventView
                     ' These events carry no expiry date or event details, unlike the age events.
                     .ClusterCode = EventRuleView.ClusterCode
@@ -118,12 +118,12 @@ Namespace Daltedex.Business.HR
         ''' <summary>
         ''' A rule marked as both an employee and a dependant event produces both kinds of events.
         ''' </summary>
-        Private Function GetPossibleAgeEvents(ByVal EventRulesView As List(Of [Event].EventRule), ByVal Employees As List(Of EmployeeProfile.MainDetails)) As List(Of [Event].Event)
+        Private Function GetPossibleAgeEvents(ByVal EventRulesView As List(Of Entities.Extensions.Views.HR.Event.EventRule), ByVal Employees As List(Of EmployeeProfile.MainDetails)) As List(Of Entities.Extensions.Views.HR.Event.Event)
 
-            Dim EventsView As New List(Of [Event].Event)
+            Dim EventsView As New List(Of Entities.Extensions.Views.HR.Event.Event)
 
             'Employees
-            Dim EventRules = (From EventRuleView As [Event].EventRule In EventRulesView Where EventRuleView.IsEmployeeEvent = True).ToList
+            Dim EventRules = (From EventRuleView As Entities.Extensions.Views.HR.Event.EventRule In EventRulesView Where EventRuleView.IsEmployeeEvent = True).ToList
 
             ' The empty check matters for dependants because GetPossibleDependantAgeEvents calls
             ' First on the rule list.
@@ -132,7 +132,7 @@ Namespace Daltedex.Business.HR
             End If
 
             'Dependants
-            EventRules = (From EventRuleView As [Event].EventRule In EventRulesView Where EventRuleView.IsDependantEvent = True).ToList
+            EventRules = (From EventRuleView As Entities.Extensions.Views.HR.Event.EventRule In EventRulesView Where EventRuleView.IsDependantEvent = True).ToList
 
             If EventRules.Count > 0 Then
                 EventsView.AddRange(GetPossibleDependantAgeEvents(EventRules))
@@ -143,10 +143,10 @@ Namespace Daltedex.Business.HR
         End Function
 
         'Employee (Male - Female) Age Events
-        Private Function GetPossibleEmployeeAgeEvents(ByVal EventRulesView As List(Of [Event].EventRule), ByVal Employees As List(Of EmployeeProfile.MainDetails)) As List(Of [Event].Event)
+        Private Function GetPossibleEmployeeAgeEvents(ByVal EventRulesView As List(Of Entities.Extensions.Views.HR.Event.EventRule), ByVal Employees As List(Of EmployeeProfile.MainDetails)) As List(Of Entities.Extensions.Views.HR.Event.Event)
 
             'Events View
-            Dim EventsView As New List(Of [Event].Event)
+            Dim EventsView As New List(Of Entities.Extensions.Views.HR.Event.Event)
 
             For Each EventRuleView In EventRulesView
                 EventsView.AddRange(GetPossibleEmployeeAgeEventsByRule(EventRuleView, Employees))
@@ -157,11 +157,11 @@ Namespace Daltedex.Business.HR
         End Function
 
         'Employee (Male - Female) Age Events
-        Private Function GetPossibleEmployeeAgeEventsByRule(ByVal EventRuleView As [Event].EventRule, ByVal Employees As List(Of EmployeeProfile.MainDetails)) As List(Of [Event].Event)
+        Private Function GetPossibleEmployeeAgeEventsByRule(ByVal EventRuleView As Entities.Extensions.Views.HR.Event.EventRule, ByVal Employees As List(Of EmployeeProfile.MainDetails)) As List(Of Entities.Extensions.Views.HR.Event.Event)
 
             'Events View
-            Dim EventsView As New List(Of [Event].Event)
-            Dim EventView As [Event].Event = Nothing
+            Dim EventsView As New List(Of Entities.Extensions.Views.HR.Event.Event)
+            Dim EventView As Entities.Extensions.Views.HR.Event.Event = Nothing
             ' The window runs from today to today plus EventDays, both ends inclusive. With
             ' EventDays 30, an age reached 30 days from now is kept and one reached 31 days from
             ' now is not. A negative EventDays leaves no date inside the window, so the rule
@@ -189,7 +189,7 @@ Namespace Daltedex.Business.HR
                 'Event Exceeds Expiration Date
                 If Age_Date > ExpirationDate Then Continue For
 
-                EventView = New [Event].Event
+                EventView = New Entities.Extensions.Views.HR.Event.Event
                 With EventView
                     .ClusterCode = EventRuleView.ClusterCode
                     .PropertyCode = EventRuleView.PropertyCode
@@ -211,10 +211,10 @@ Namespace Daltedex.Business.HR
         End Function
 
         'Dependant (Male - Female) Age Events
-        Private Function GetPossibleDependantAgeEvents(ByVal EventRulesView As List(Of [Event].EventRule)) As List(Of [Event].Event)
+        Private Function GetPossibleDependantAgeEvents(ByVal EventRulesView As List(Of Entities.Extensions.Views.HR.Event.EventRule)) As List(Of Entities.Extensions.Views.HR.Event.Event)
 
             'Events View
-            Dim EventsView As New List(Of [Event].Event)
+            Dim EventsView As New List(Of Entities.Extensions.Views.HR.Event.Event)
             ' Dependants are loaded once for the first rule's cluster and property and reused for
             ' every rule. There is no gender filter for dependants.
             Dim Dependants As List(Of EmployeeProfile.DependantMainDetails)
@@ -232,11 +232,11 @@ Namespace Daltedex.Business.HR
         End Function
 
         'Dependant (Male - Female) Age Events
-        Private Function GetPossibleDependantAgeEventsByRule(ByVal EventRuleView As [Event].EventRule, ByVal Dependant As List(Of EmployeeProfile.DependantMainDetails)) As List(Of [Event].Event)
+        Private Function GetPossibleDependantAgeEventsByRule(ByVal EventRuleView As Entities.Extensions.Views.HR.Event.EventRule, ByVal Dependant As List(Of EmployeeProfile.DependantMainDetails)) As List(Of Entities.Extensions.Views.HR.Event.Event)
 
             'Events View
-            Dim EventsView As New List(Of [Event].Event)
-            Dim EventView As [Event].Event = Nothing
+            Dim EventsView As New List(Of Entities.Extensions.Views.HR.Event.Event)
+            Dim EventView As Entities.Extensions.Views.HR.Event.Event = Nothing
             Dim ExpirationDate As Date
             Dim Age_Date As Date
 
@@ -255,7 +255,7 @@ Namespace Daltedex.Business.HR
                 'Event Exceeds Expiration Date
                 If Age_Date > ExpirationDate Then Continue For
 
-                EventView = New [Event].Event
+                EventView = New Entities.Extensions.Views.HR.Event.Event
                 With EventView
                     .ClusterCode = EventRuleView.ClusterCode
                     .PropertyCode = EventRuleView.PropertyCode

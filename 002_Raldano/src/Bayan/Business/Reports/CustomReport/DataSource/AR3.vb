@@ -5,7 +5,7 @@ Imports Raldano.Bayan.Business.Reports.CustomReport.DataSource.Base
 
 Namespace Bayan.Business.Reports.CustomReport.DataSource
     Partial Public Class AR3
-        Inherits MonthlyPayroll
+        Inherits Base.MonthlyPayroll
         ''' <summary>
         ''' Always True for this report; the base class exposes this flag so the report can be
         ''' handled as year-to-date rather than as a single pay month.

@@ -9,7 +9,7 @@ Imports Raldano.Bayan.Business.Reports.CustomReport.DataSource.Base
 Namespace Bayan.Business.Reports.CustomReport.DataSource
 
     Public Class BankPayrollList
-        Inherits MonthlyPayroll
+        Inherits Base.MonthlyPayroll
 
 
 #Region " Properties"

@@ -12,7 +12,7 @@ Namespace Bayan.Business.Reports.CustomReport.DataSource
     ''' </summary>
     Public Class GradeEmployeeMovement
         Inherits Base.Bayan
-        Public Sub New(ByRef DataContextParameter As EntityFramework.BayanEntities, ByRef CommonVeriablesParameter As CommonVeriables, ByRef Lexicon As Raldano.Bayan.Persistence.Lexicon)
+        Public Sub New(ByRef DataContextParameter As EntityFramework.BayanEntities, ByRef CommonVeriablesParameter As CommonVeriables, ByRef Lexicon As Lexicon)
             MyBase.New(DataContextParameter, CommonVeriablesParameter, Lexicon)
 
         End Sub

@@ -12,9 +12,9 @@ Namespace Bayan.Business.Reports.CustomReport.DataSource
         ''' <summary>
         ''' Gets the computed records.
         ''' </summary>
-        Public Function GetComputedRecords() As List(Of Views.Custom.Payroll.MonthlyPayrollList.Payroll)
+        Public Function GetComputedRecords() As List(Of Reports.Views.Custom.Payroll.MonthlyPayrollList.Payroll)
 
-            Dim Records As New List(Of Views.Custom.Payroll.MonthlyPayrollList.Payroll)
+            Dim Records As New List(Of Reports.Views.Custom.Payroll.MonthlyPayrollList.Payroll)
 
             If ReportIndex >= 900 Then
 
@@ -31,7 +31,7 @@ Namespace Bayan.Business.Reports.CustomReport.DataSource
 
                     For Each Row As DataRow In GetComputedRecords(ClusterCode, PropertyCode, PayMonth, DesginView, YTD, ST,
                                                                   ComputedFields).Rows
-                        Dim Record As New Views.Custom.Payroll.MonthlyPayrollList.Payroll With {
+                        Dim Record As New Reports.Views.Custom.Payroll.MonthlyPayrollList.Payroll With {
                             .ClusterCode = Row("ClusterCode"),
                             .PropertyCode = Row("PropertyCode"),
                             .PayMonth = Row("PayMonth"),

@@ -4,7 +4,7 @@ Imports Raldano.Bayan.Business.Reports.CustomReport.DataSource.Base
 Namespace Bayan.Business.Reports.CustomReport.DataSource
 
 	Partial Public Class MonthlyPayrollList
-		Inherits MonthlyPayroll
+		Inherits Base.MonthlyPayroll
 
 
 #Region "Declare"

@@ -11,7 +11,7 @@ Namespace Bayan.Business.Reports.CustomReport.DataSource
     ''' Amount holding the sum of the group. The source is typed as IEnumerable, so the grouping and
     ''' summing run in memory over whatever the source yields, not in the database.
     ''' </summary>
-    Private Function GetAllowances(AllowanceView As IEnumerable(Of Views.Custom.Payroll.MonthlyPayrollList.Payroll)) As IEnumerable(Of Views.Custom.Payroll.MonthlyPayrollList.Payroll)
+    Private Function GetAllowances(AllowanceView As IEnumerable(Of Reports.Views.Custom.Payroll.MonthlyPayrollList.Payroll)) As IEnumerable(Of Reports.Views.Custom.Payroll.MonthlyPayrollList.Payroll)
       ' Two lines merge only when every column in this key matches, so the descriptive fields
       ' split groups just as the codes do. Two housing lines of 300 and 200 for one employee and
       ' month give one row of 500. If their CurrentBasicSalary or one of their alternate names
@@ -60,7 +60,7 @@ Namespace Bayan.Business.Reports.CustomReport.DataSource
                                               Allowance.DetailName,
                                               Allowance.DetailNameAlternate
                              Into Group
-                             Select New Views.Custom.Payroll.MonthlyPayrollList.Payroll With
+                             Select New Reports.Views.Custom.Payroll.MonthlyPayrollList.Payroll With
                                           {
                                             .ClusterCode = ClusterCode,
                                             .PropertyCode = PropertyCode,
@@ -116,7 +116,7 @@ Namespace Bayan.Business.Reports.CustomReport.DataSource
     ''' Applies the same grouping and summing as GetAllowances to payroll lines. Because the key
     ''' includes the detail columns, each detail keeps its own total per employee and month.
     ''' </summary>
-    Private Function GetPayroll(PayrollView As IEnumerable(Of Views.Custom.Payroll.MonthlyPayrollList.Payroll)) As IEnumerable(Of Views.Custom.Payroll.MonthlyPayrollList.Payroll)
+    Private Function GetPayroll(PayrollView As IEnumerable(Of Reports.Views.Custom.Payroll.MonthlyPayrollList.Payroll)) As IEnumerable(Of Reports.Views.Custom.Payroll.MonthlyPayrollList.Payroll)
 
       ' Keep this key list and the object initializer below in step. After Group By ... Into, only
       ' the key columns and the group are in scope in the Select. A column left out of the key
@@ -164,7 +164,7 @@ Namespace Bayan.Business.Reports.CustomReport.DataSource
                                             Payroll.DetailName,
                                             Payroll.DetailNameAlternate
                              Into Group
-                             Select New Views.Custom.Payroll.MonthlyPayrollList.Payroll With
+                             Select New Reports.Views.Custom.Payroll.MonthlyPayrollList.Payroll With
                                           {
                                             .ClusterCode = ClusterCode,
                                             .PropertyCode = PropertyCode,
@@ -218,7 +218,7 @@ Namespace Bayan.Business.Reports.CustomReport.DataSource
     ''' Sums deduction lines per employee, month and record type. Lines with different details still
     ''' merge, because the key leaves out the detail columns.
     ''' </summary>
-    Private Function GetDeductions(DeductionView As IEnumerable(Of Views.Custom.Payroll.MonthlyPayrollList.Payroll)) As IEnumerable(Of Views.Custom.Payroll.MonthlyPayrollList.Payroll)
+    Private Function GetDeductions(DeductionView As IEnumerable(Of Reports.Views.Custom.Payroll.MonthlyPayrollList.Payroll)) As IEnumerable(Of Reports.Views.Custom.Payroll.MonthlyPayrollList.Payroll)
       ' Unlike the other three queries, this key has no DetailCode, DetailName or
       ' DetailNameAlternate. Every deduction line of one record type for an employee and month
       ' therefore folds into one row, and those three fields keep their default values on the
@@ -263,7 +263,7 @@ Namespace Bayan.Business.Reports.CustomReport.DataSource
                                                  Deduction.RecordTypeName,
                                                  Deduction.RecordTypeNameAlternate
                               Into Group
-                              Select New Views.Custom.Payroll.MonthlyPayrollList.Payroll With
+                              Select New Reports.Views.Custom.Payroll.MonthlyPayrollList.Payroll With
                                            {
                                              .ClusterCode = ClusterCode,
                                              .PropertyCode = PropertyCode,
@@ -314,7 +314,7 @@ Namespace Bayan.Business.Reports.CustomReport.DataSource
     ''' Sums employer lines with the same key as allowances and payroll, detail columns included, so
     ''' each detail keeps its own total per employee and month.
     ''' </summary>
-    Private Function GetEmployer(EmployerView As IEnumerable(Of Views.Custom.Payroll.MonthlyPayrollList.Payroll)) As IEnumerable(Of Views.Custom.Payroll.MonthlyPayrollList.Payroll)
+    Private Function GetEmployer(EmployerView As IEnumerable(Of Reports.Views.Custom.Payroll.MonthlyPayrollList.Payroll)) As IEnumerable(Of Reports.Views.Custom.Payroll.MonthlyPayrollList.Payroll)
       ' Beyond the shared key, this query sets EmployerRecords to Nothing on every summed row, so
       ' none of them carries a nested employer list. The other three queries leave that property
       ' as the type's constructor sets it.
@@ -360,7 +360,7 @@ Namespace Bayan.Business.Reports.CustomReport.DataSource
                                          Employer.DetailName,
                                          Employer.DetailNameAlternate
                        Into EmployerGroup = Group
-                       Select New Views.Custom.Payroll.MonthlyPayrollList.Payroll With
+                       Select New Reports.Views.Custom.Payroll.MonthlyPayrollList.Payroll With
                                     {
                                       .ClusterCode = ClusterCode,
                                       .PropertyCode = PropertyCode,

@@ -6,7 +6,7 @@ Imports System.Data.Entity
 Imports System.Linq.Expressions
 Namespace Bayan.Business.Reports.CustomReport.DataSource
 Partial Public Class Recognition
-    Inherits Bayan
+    Inherits Base.Bayan
 #Region "Parameters"
     ''' <summary>
     ''' IDs of the recognition records this data source is limited to, held for the lifetime of the

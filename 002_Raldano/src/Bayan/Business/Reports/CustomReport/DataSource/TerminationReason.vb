@@ -7,7 +7,7 @@ Namespace Bayan.Business.Reports.CustomReport.DataSource
     ''' Report data source listing employee termination reasons.
     ''' </summary>
     Public Class TerminationReason
-        Inherits Bayan
+        Inherits Base.Bayan
 
 #Region "Ctor"
         Public Sub New(ByRef DataContextParameter As BayanEntities, ByRef CommonVeriablesParameter As CommonVeriables, ByRef Lexicon As Lexicon)

@@ -8,7 +8,7 @@ Imports System.Data.Entity
 Imports Raldano.Bayan.Business.ST
 Namespace Bayan.Business.Reports.CustomReport.DataSource
 Public Class VacationCurrentBalance
-    Inherits Bayan
+    Inherits Base.Bayan
 #Region "Parameters"
     Private _FilterCriteriaObj As FilterCriteira
     Private _DesignView As Boolean

@@ -5,7 +5,7 @@ Namespace Daltedex.Business.Reports.Custom.ProcessingMethod
     ''' CurrencyNameAlternate, left-aligned.
     ''' </summary>
     Public Class CurrencyGroupTab
-        Inherits GroupTab
+        Inherits Base.GroupTab
 
         Public Sub New(_TabTitle As String, _TotalTabTitle As String, _ShowTotal As Boolean)
             MyBase.New(_TabTitle, _TotalTabTitle, _ShowTotal)

@@ -6,7 +6,7 @@ Namespace Daltedex.Business.Reports.Custom.ProcessingMethod
     ''' </summary>
     Public Class EmployeeNumberGroupDetailTab
 
-        Inherits GroupDetailTab
+        Inherits Base.GroupDetailTab
 
         ''' <summary>
         ''' Takes summary, detail and total titles; unlike GroupTab there is no flag to hide the

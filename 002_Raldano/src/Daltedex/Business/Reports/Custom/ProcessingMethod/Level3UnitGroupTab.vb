@@ -5,7 +5,7 @@ Namespace Daltedex.Business.Reports.Custom.ProcessingMethod
     ''' Level3UnitName or its alternate.
     ''' </summary>
     Public Class Level3UnitGroupTab
-        Inherits GroupTab
+        Inherits Base.GroupTab
 
         Public Sub New(_TabTitle As String, _TotalTabTitle As String, _ShowTotal As Boolean)
             MyBase.New(_TabTitle, _TotalTabTitle, _ShowTotal)

@@ -11,9 +11,9 @@ Namespace Daltedex.Business.Reports.CustomReport.DataSource
         Private _YTD As Boolean
 
         Public Sub New(ByRef DataContextParameter As Raldano.Daltedex.EntityFramework.DaltedexEntities, _
-                       ByRef CommonVeriablesParameter As Raldano.Daltedex.Business.Reports.CustomReport.CommonVeriables, _
-                       ByRef Lexicon As Raldano.Daltedex.Business.Lexicon, _
-                                           ByRef FilterCriteiraObjParameter As Raldano.Daltedex.Business.Reports.CustomReport.FilterCriteira, _
+                       ByRef CommonVeriablesParameter As Raldano.Daltedex.Business.Reports.CommonVeriables, _
+                       ByRef Lexicon As Raldano.Daltedex.Business.Reports.Lexicon, _
+                                           ByRef FilterCriteiraObjParameter As Raldano.Daltedex.Business.Reports.FilterCriteira, _
                                            ByVal DesginViewParameter As Boolean, ByVal YTDParameter As Boolean)
 
             MyBase.New(DataContextParameter, CommonVeriablesParameter, Lexicon, FilterCriteiraObjParameter, DesginViewParameter)

@@ -3,7 +3,7 @@ Imports Raldano.Bayan.Business.Reports.CustomReport.DataSource.Base
 
 Namespace Bayan.Business.Reports.CustomReport.DataSource.Payslip
     Partial Public Class BankTransfer
-        Inherits MonthlyPayroll
+        Inherits Base.MonthlyPayroll
 
 #Region "ToPayMonth,FromPayMonth"
         ''' <summary>

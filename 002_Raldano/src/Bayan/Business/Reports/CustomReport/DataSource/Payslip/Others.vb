@@ -7,7 +7,7 @@ Namespace Bayan.Business.Reports.CustomReport.DataSource.Payslip
     ''' Adds no behaviour of its own; its data source is whatever MonthlyPayroll supplies.
     ''' </summary>
     Public Class InkindAllowance
-        Inherits MonthlyPayroll
+        Inherits Base.MonthlyPayroll
 
         Public Sub New(ByRef DataContextParameter As EntityFramework.BayanEntities, ByRef CommonVeriablesParameter As CommonVeriables, ByRef LexiconParameter As Lexicon, ByRef FilterCriteiraObjParameter As FilterCriteira, ByVal DesginViewParameter As Boolean)
             MyBase.New(DataContextParameter, CommonVeriablesParameter, LexiconParameter, FilterCriteiraObjParameter, DesginViewParameter)
@@ -19,7 +19,7 @@ Namespace Bayan.Business.Reports.CustomReport.DataSource.Payslip
     ''' employees and months present in the filter.
     ''' </summary>
     Public Class Overtime
-        Inherits MonthlyPayroll
+        Inherits Base.MonthlyPayroll
 
         Dim FromPayMonthFirstDate As Date
         Dim ToPayMonthFirstDate As Date

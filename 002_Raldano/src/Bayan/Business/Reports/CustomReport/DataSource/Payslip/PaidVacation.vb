@@ -10,7 +10,7 @@ Imports Raldano.Bayan.Business.TK.Gregorian
 Namespace Bayan.Business.Reports.CustomReport.DataSource.Payslip
 
     Public Class PaidVacation
-        Inherits MonthlyPayroll
+        Inherits Base.MonthlyPayroll
 
         Sub New(ByRef DataContextParameter As BayanEntities, ByRef CommonVeriablesParameter As CommonVeriables, ByRef LexiconParameter As Lexicon, ByRef FilterCriteiraObjParameter As FilterCriteira, DesginViewParameter As Boolean)
             MyBase.New(DataContextParameter, CommonVeriablesParameter, LexiconParameter, FilterCriteiraObjParameter, DesginViewParameter)

@@ -9,7 +9,7 @@ Namespace Bayan.Business.Reports.CustomReport.DataSource.WFRequest
 ''' </summary>
 Public Class RequestSignatures : Inherits Base.WFRequest
 
-    Public Sub New(ByRef DataContextParameter As BayanEntities, ByRef CommonVeriablesParameter As CommonVeriables, ByRef Lexicon As Lexicon.Lexicon, RequestIDListParameter As List(Of Long))
+    Public Sub New(ByRef DataContextParameter As BayanEntities, ByRef CommonVeriablesParameter As CommonVeriables, ByRef Lexicon As Lexicon, RequestIDListParameter As List(Of Long))
         MyBase.New(DataContextParameter, CommonVeriablesParameter, Lexicon, RequestIDListParameter)
     End Sub
 

@@ -10,7 +10,7 @@ Namespace Daltedex.Business.Reports.CustomReport.DataSource.Payslip
     ''' vacation record, with ClusterCode and PropertyCode as the scope.
     ''' </summary>
     Public Class AnnualVacation
-        Inherits MonthlyPayroll
+        Inherits Base.MonthlyPayroll
 
 #Region "Declaration"
 

@@ -1,0 +1,134 @@
+' The base of Bayan's business reports (missing from the first commit): what the reports override and
+' read from it, on top of ReportBaseNew (registered options, data sources, variables).
+Imports Raldano.Bayan.EntityFramework
+
+Namespace Bayan.Business.Reports
+
+    Public MustInherit Class BayanReportBase
+        Inherits ReportBaseNew
+
+        Public Sub New(ByVal pmEFConnStr As String)
+            MyBase.New(pmEFConnStr)
+        End Sub
+
+        Public Sub New(ByVal pmEFConnStr As String, ByVal SourceParameter As SourceEnum)
+            MyBase.New(pmEFConnStr, SourceParameter)
+        End Sub
+
+        Public Sub New(ByVal pmDataContext As BayanEntities)
+            MyBase.New(pmDataContext)
+        End Sub
+
+        ''' <summary>How the report's employees are filtered (HR, payroll, timekeeping, ...); None where a report names none.</summary>
+        Public Overridable ReadOnly Property FilterMode() As FilterModeEnum
+            Get
+                Return FilterModeEnum.None
+            End Get
+        End Property
+
+        ''' <summary>The method that lays the report out before it is compiled; Nothing keeps the template as designed.</summary>
+        Public MustOverride Function GetProcessMethod() As BaseProcessingMethod
+
+        Public Overrides ReadOnly Property ProcessMethod As BaseProcessingMethod
+            Get
+                Return GetProcessMethod()
+            End Get
+        End Property
+
+        Public Overridable ReadOnly Property ReportMainTitle() As String
+            Get
+                Return Nothing
+            End Get
+        End Property
+
+        Public Overridable ReadOnly Property ReportSubTitle1() As String
+            Get
+                Return Nothing
+            End Get
+        End Property
+
+        Public Overridable ReadOnly Property ReportSubTitle2() As String
+            Get
+                Return Nothing
+            End Get
+        End Property
+
+        ''' <summary>Year-to-date reports select a payroll year rather than a period.</summary>
+        Public Overridable ReadOnly Property YTDBehavior() As Boolean
+            Get
+                Return False
+            End Get
+        End Property
+
+        ''' <summary>True where a payroll report lists every pay month between its from and to months.</summary>
+        Public Overridable ReadOnly Property ShowPayMonthsInBetween() As Boolean
+            Get
+                Return False
+            End Get
+        End Property
+
+        ''' <summary>Number of records shown in design view.</summary>
+        Public Overridable ReadOnly Property NumberOfRecordInDesignView() As Integer
+            Get
+                Return 100
+            End Get
+        End Property
+
+        ''' <summary>The start date the report counts from; Nothing takes the filter's dates.</summary>
+        Public Overridable ReadOnly Property ConsideredStartDate() As Date?
+            Get
+                Return Nothing
+            End Get
+        End Property
+
+        Public Overrides Sub ApplyDefaults()
+        End Sub
+
+#Region "Option groups a report offers (none unless it registers them)"
+        Public Overrides Sub RegisterPrintOptions()
+        End Sub
+        Public Overrides Sub RegisterOptions()
+        End Sub
+        Public Overrides Sub RegisterDateOptions()
+        End Sub
+        Public Overrides Sub RegisterGroupingOptions()
+        End Sub
+        Public Overrides Sub RegisterSortingOptions()
+        End Sub
+        Public Overrides Sub RegisterSortGroupOptions()
+        End Sub
+        Public Overrides Sub RegisterOtherOptions()
+        End Sub
+        Public Overrides Sub RegisterMultiSelectionOptions()
+        End Sub
+#End Region
+
+#Region "Common variables"
+        Public ReadOnly Property ClusterCode() As String
+            Get
+                Return FilterCriteiraObj.CommonVeriables.ClusterCode
+            End Get
+        End Property
+
+        Public ReadOnly Property PropertyCode() As String
+            Get
+                Return FilterCriteiraObj.CommonVeriables.PropertyCode
+            End Get
+        End Property
+
+        Public ReadOnly Property UserID() As Integer
+            Get
+                Return FilterCriteiraObj.CommonVeriables.UserID
+            End Get
+        End Property
+
+        Public ReadOnly Property SessionID() As String
+            Get
+                Return FilterCriteiraObj.CommonVeriables.SessionID
+            End Get
+        End Property
+#End Region
+
+    End Class
+
+End Namespace

@@ -1,0 +1,77 @@
+' Bayan copy of the Daltedex report file Daltedex/Business/Reports/EmployeeActualBasicSalaryRunTimeDataCell.vb (the sibling line's report base), in the Bayan types.
+Imports Stimulsoft.Report.Components
+
+Namespace Bayan.Business.Reports
+''' <summary>
+''' Currency column for the actual basic salary. It is right-aligned with a currency format, and it
+''' can be totalled.
+''' </summary>
+Public Class EmployeeActualBasicSalaryRunTimeDataCell
+    Inherits RunTimeDataCell
+
+    Public Overrides ReadOnly Property FieldValue As ReportProcessingMethod.FieldName
+        Get
+            Return ReportProcessingMethod.FieldName.ActualBasicSalary
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property FormatCellType As ReportProcessingMethod.FormatCellTypeEnum
+        Get
+            Return ReportProcessingMethod.FormatCellTypeEnum.FixedOnValue
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' The format is re-evaluated on every read from CurrencyDecimals, not captured once.
+    ''' </summary>
+    Public Overrides ReadOnly Property FormatString As String
+        Get
+            Return Helper.GetStringFormatExpression(Helper.StringFormatEnum.CurrenyFormat, CurrencyDecimals)
+        End Get
+    End Property
+
+
+    Public Overrides ReadOnly Property GetCellSize As CellSize
+        Get
+            ' The currency width of 2.4 is set only when the cached size is first built.
+            If _CellSize Is Nothing Then
+                _CellSize = CellSize.GetDefualt(Raldano.Bayan.Reports.ReportStyle.Font)
+                _CellSize.Width = 2.4
+            End If
+            Return _CellSize
+        End Get
+    End Property
+
+    Protected Overrides ReadOnly Property HeaderCaption As HeaderCaption
+        Get
+            Return HeaderCaption.ActualBasicSalary
+        End Get
+    End Property
+
+
+    Public Overrides ReadOnly Property HorAlignment As Stimulsoft.Base.Drawing.StiTextHorAlignment
+        Get
+            Return Stimulsoft.Base.Drawing.StiTextHorAlignment.Right
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' Must remain True for the summary types below to apply to this column.
+    ''' </summary>
+    Public Overrides ReadOnly Property HaveSummary As Boolean
+        Get
+            Return True
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' Adds Sum, Avg, Max and Min without clearing the list, so each call appends them again.
+    ''' </summary>
+    Public Overrides Sub SetValidSummaryTypeList()
+        _ValidSummaryTypeList.Add(StiGroupSummaryType.Sum)
+        _ValidSummaryTypeList.Add(StiGroupSummaryType.Avg)
+        _ValidSummaryTypeList.Add(StiGroupSummaryType.Max)
+        _ValidSummaryTypeList.Add(StiGroupSummaryType.Min)
+    End Sub
+End Class
+End Namespace

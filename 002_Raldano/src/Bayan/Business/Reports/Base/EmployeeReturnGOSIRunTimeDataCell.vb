@@ -1,0 +1,50 @@
+' Bayan copy of the Daltedex report file Daltedex/Business/Reports/EmployeeReturnGOSIRunTimeDataCell.vb (the sibling line's report base), in the Bayan types.
+Imports Raldano.Bayan.Reports
+
+Namespace Bayan.Business.Reports
+    ''' <summary>
+    ''' Checkbox column bound to the ReturnSS field and caption. Format and summary settings come
+    ''' from RunTimeDataCell.
+    ''' </summary>
+    Public Class EmployeeReturnGOSIRunTimeDataCell
+        Inherits RunTimeDataCell
+
+        Public Overrides ReadOnly Property FieldValue() As ReportProcessingMethod.FieldName
+            Get
+                Return ReportProcessingMethod.FieldName.ReturnSS
+            End Get
+        End Property
+
+        Public Overrides ReadOnly Property GetCellSize() As CellSize
+            Get
+                ' Cached on first read. Width 1.5 matches the GOSIMember checkbox.
+                If _CellSize Is Nothing Then
+                    _CellSize = CellSize.GetDefualt(ReportStyle.FoxTime)
+                    _CellSize.Width = 1.5
+                End If
+                Return _CellSize
+            End Get
+        End Property
+
+        Protected Overrides ReadOnly Property HeaderCaption() As HeaderCaption
+            Get
+                Return Business.Reports.HeaderCaption.ReturnSS
+            End Get
+        End Property
+
+        Public Overrides ReadOnly Property HorAlignment() As Stimulsoft.Base.Drawing.StiTextHorAlignment
+            Get
+                Return Stimulsoft.Base.Drawing.StiTextHorAlignment.Left
+            End Get
+        End Property
+
+        ''' <summary>
+        ''' Shows the field as a checked or unchecked box rather than as text.
+        ''' </summary>
+        Public Overrides ReadOnly Property ComponentID() As Stimulsoft.Report.StiComponentId
+            Get
+                Return Stimulsoft.Report.StiComponentId.StiCheckBox
+            End Get
+        End Property
+    End Class
+End Namespace

@@ -1,0 +1,78 @@
+' Bayan copy of the Daltedex report file Daltedex/Business/Reports/EmployeeTotalInKindAllowancesRunTimeDataCell.vb (the sibling line's report base), in the Bayan types.
+Imports Stimulsoft.Report.Components
+
+Namespace Bayan.Business.Reports
+''' <summary>
+''' Currency column for total in-kind allowances. It is right-aligned with a currency format, and it
+''' can be totalled.
+''' </summary>
+Public Class EmployeeTotalInKindAllowancesRunTimeDataCell
+    Inherits RunTimeDataCell
+
+    Public Overrides ReadOnly Property FieldValue As ReportProcessingMethod.FieldName
+        Get
+            Return ReportProcessingMethod.FieldName.TotalInKindAllowances
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property FormatCellType As ReportProcessingMethod.FormatCellTypeEnum
+        Get
+            Return ReportProcessingMethod.FormatCellTypeEnum.FixedOnValue
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' Rebuilt on each read, so the decimals track the current CurrencyDecimals value.
+    ''' </summary>
+    Public Overrides ReadOnly Property FormatString As String
+        Get
+            Return Helper.GetStringFormatExpression(Helper.StringFormatEnum.CurrenyFormat, CurrencyDecimals)
+        End Get
+    End Property
+
+
+    Public Overrides ReadOnly Property GetCellSize As CellSize
+        Get
+            ' The width of 2.4 matches the other amount columns. It is applied once, when
+            ' _CellSize is first created.
+            If _CellSize Is Nothing Then
+                _CellSize = CellSize.GetDefualt(Raldano.Bayan.Reports.ReportStyle.Font)
+                _CellSize.Width = 2.4
+            End If
+            Return _CellSize
+        End Get
+    End Property
+
+    Protected Overrides ReadOnly Property HeaderCaption As HeaderCaption
+        Get
+            Return HeaderCaption.TotalInKindAllowances
+        End Get
+    End Property
+
+
+    Public Overrides ReadOnly Property HorAlignment As Stimulsoft.Base.Drawing.StiTextHorAlignment
+        Get
+            Return Stimulsoft.Base.Drawing.StiTextHorAlignment.Right
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' Required for the summary list below to apply to this column.
+    ''' </summary>
+    Public Overrides ReadOnly Property HaveSummary As Boolean
+        Get
+            Return True
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' Appends Sum, Avg, Max and Min without clearing the list, so repeated calls duplicate them.
+    ''' </summary>
+    Public Overrides Sub SetValidSummaryTypeList()
+        _ValidSummaryTypeList.Add(StiGroupSummaryType.Sum)
+        _ValidSummaryTypeList.Add(StiGroupSummaryType.Avg)
+        _ValidSummaryTypeList.Add(StiGroupSummaryType.Max)
+        _ValidSummaryTypeList.Add(StiGroupSummaryType.Min)
+    End Sub
+End Class
+End Namespace

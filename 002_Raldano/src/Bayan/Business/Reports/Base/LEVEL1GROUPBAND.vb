@@ -1,0 +1,57 @@
+' Bayan copy of the Daltedex report file Daltedex/Business/Reports/LEVEL1GROUPBAND.vb (the sibling line's report base), in the Bayan types.
+Imports Raldano.Bayan.Business.Reports.ReportProcessingMethod
+Imports Raldano.Bayan.Resources
+Namespace Bayan.Business.Reports
+Public Class Level1GroupBand
+    Inherits GroupBand
+
+    ''' <summary>
+    ''' RecordOrder builds a two-key string, "Level1RecordOrder|ASCLevel1UnitCode": record order
+    ''' first, then unit code to order units that share a record order. Any other value returns
+    ''' Nothing.
+    ''' </summary>
+    Public Overrides Function GetGroupSortOrder(ByVal SortOrder As GroupBySortingOptions) As String
+        Select Case SortOrder
+            Case GroupBySortingOptions.Code
+                Return FieldName.Level1UnitCode.ToString
+            Case GroupBySortingOptions.Name
+                Return FieldName.Level1UnitName.ToString
+            Case GroupBySortingOptions.RecordOrder
+                Return FieldName.Level1RecordOrder.ToString & "|ASC" & FieldName.Level1UnitCode.ToString
+        End Select
+    End Function
+
+    ''' <summary>
+    ''' For RecordOrder the group key is the record-order field alone. Units with equal record order
+    ''' therefore share one group, even though the sort also uses the code.
+    ''' </summary>
+    Public Overrides Function GetGroupCondition(ByVal SortOrder As GroupBySortingOptions) As FieldName
+        Select Case SortOrder
+            Case GroupBySortingOptions.Code
+                Return FieldName.Level1UnitCode
+            Case GroupBySortingOptions.Name
+                Return FieldName.Level1UnitName
+            Case GroupBySortingOptions.RecordOrder
+                Return FieldName.Level1RecordOrder
+        End Select
+    End Function
+
+    Public Overrides ReadOnly Property FieldName() As FieldName
+        Get
+            Return FieldName.Level1UnitName
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property FieldType() As FieldType
+        Get
+            Return FieldType.Level1Unit
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property GroupBy() As GroupByOptions
+        Get
+            Return GroupByOptions.AdminUnitFirstLevel
+        End Get
+    End Property
+End Class
+End Namespace

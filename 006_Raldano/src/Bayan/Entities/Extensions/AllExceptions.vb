@@ -1,0 +1,229 @@
+Imports Raldano.Core
+
+Namespace Bayan.Entities.Extensions
+''' <summary>
+''' Collects the allowance and deduction names that have no mapping into one keyword string for
+''' I00192.
+''' </summary>
+Public Class UnMappedSignificantData
+  Inherits Raldano.Core.ExceptionsBase
+
+  ''' <summary>
+  ''' Both lists must be non-null, because ConcatenateSignificantData reads Count on each. Passing
+  ''' Nothing throws NullReferenceException while the exception is being built. Empty lists are
+  ''' accepted and add no text.
+  ''' </summary>
+  Sub New(ByVal SiginificantAllowances As List(Of String), ByVal SiginificantDeductions As List(Of String))
+    Dim SignificantData As String = ConcatenateSignificantData(SiginificantAllowances, SiginificantDeductions)
+    ExceptionKeyWords.Add(New ExceptionKeyWord(SignificantData, True))
+  End Sub
+
+  Public Overrides ReadOnly Property ErrorNo As String
+    Get
+      Return "I00192"
+    End Get
+  End Property
+
+  ''' <summary>
+  ''' Allowances {Housing} and deductions {Loan} give "Housing Allowance,Loan Deduction". Two
+  ''' empty lists give an empty string.
+  ''' </summary>
+  Private Function ConcatenateSignificantData(ByVal SiginificantAllowances As List(Of String), ByVal SiginificantDeductions As List(Of String)) As String
+    Dim AllowancesString, DeductionsString, CommaString As String
+    AllowancesString = String.Empty
+    DeductionsString = String.Empty
+    ' A list adds text only when it has items, so an empty list leaves its part empty.
+    If SiginificantAllowances.Count > 0 Then
+      ' With names A, B and lexicon word W, this gives "A W,B Allowance". The lexicon word
+      ' follows every name except the last, and the last name gets the fixed suffix. A single
+      ' name never uses the separator.
+      AllowancesString = String.Join(" " & New AnonymousTypes.SystemLexicon("Allowance").LexiconValue & ",", SiginificantAllowances) & " Allowance"
+    End If
+    If SiginificantDeductions.Count > 0 Then
+      DeductionsString = String.Join(" " & New AnonymousTypes.SystemLexicon("Deduction").LexiconValue & ",", SiginificantDeductions) & " Deduction"
+    End If
+    ' The joining comma is added only when both parts have text, so the result never begins or
+    ' ends with a lone comma.
+    If SiginificantAllowances.Count > 0 AndAlso SiginificantDeductions.Count > 0 Then
+      CommaString = ","
+    Else
+      CommaString = String.Empty
+    End If
+    Return AllowancesString & CommaString & DeductionsString
+  End Function
+End Class
+
+''' <summary>
+''' Wraps a failure inside a payroll calculation step. Both the method name and the message text
+''' reach the I00274 message as keywords.
+''' </summary>
+Public Class PayrollCalculationException
+  Inherits Raldano.Core.ExceptionsBase
+
+  Public Property MethodName As String
+  Public Property ExceptionMessage As String
+  Public Sub New(ByVal MethodName As String, ByVal ExceptionMessage As String)
+    Me.MethodName = MethodName
+    Me.ExceptionMessage = ExceptionMessage
+    ' MethodName is added before ExceptionMessage. Swapping these two Add calls swaps which
+    ' value fills each keyword slot in the message.
+    Me.ExceptionKeyWords.Add(New ExceptionKeyWord(MethodName, False))
+    Me.ExceptionKeyWords.Add(New ExceptionKeyWord(ExceptionMessage, False))
+  End Sub
+
+  Public Overrides ReadOnly Property ErrorNo As String
+    Get
+      Return "I00274"
+    End Get
+  End Property
+End Class
+
+Public Class TransactionInClosedMonthException
+  Inherits Raldano.Core.ExceptionsBase
+
+  Public Overrides ReadOnly Property ErrorNo As String
+    Get
+      Return "I00122"
+    End Get
+  End Property
+
+End Class
+
+Public Class TransactionOutsideEmployeeworkInterval
+  Inherits Raldano.Core.ExceptionsBase
+
+  Public Overrides ReadOnly Property ErrorNo As String
+    Get
+      Return "I00133"
+    End Get
+  End Property
+End Class
+
+Public Class CreateVoucherForClosedMonthException
+  Inherits Raldano.Core.ExceptionsBase
+
+  Public Overrides ReadOnly Property ErrorNo As String
+    Get
+      Return "I00314"
+    End Get
+  End Property
+End Class
+
+Public Class CreateVoucherForUnCalculatedMonthException
+  Inherits Raldano.Core.ExceptionsBase
+
+  Public Overrides ReadOnly Property ErrorNo As String
+    Get
+      Return "I00315"
+    End Get
+  End Property
+End Class
+
+Public Class TherearenotapprovedrecordsinthisperiodException
+  Inherits Raldano.Core.ExceptionsBase
+
+  Public Overrides ReadOnly Property ErrorNo As String
+    Get
+      Return "I00114"
+    End Get
+  End Property
+End Class
+
+Public Class InvalidworkinghoursvalueException
+  Inherits Raldano.Core.ExceptionsBase
+
+  Public Overrides ReadOnly Property ErrorNo As String
+    Get
+      Return "I00115"
+    End Get
+  End Property
+End Class
+
+Public Class ThereisAlreadyOvertimeRecordonthisDateException
+  Inherits Raldano.Core.ExceptionsBase
+
+  Public Overrides ReadOnly Property ErrorNo As String
+    Get
+      Return "I00116"
+    End Get
+  End Property
+End Class
+
+Public Class NoRecordsToPerformThisOperation
+  Inherits Raldano.Core.ExceptionsBase
+
+  Public Overrides ReadOnly Property ErrorNo As String
+    Get
+      Return "I00293"
+    End Get
+  End Property
+End Class
+
+Public Class UserCantPostOverTimeException
+  Inherits Raldano.Core.ExceptionsBase
+
+  Public Overrides ReadOnly Property ErrorNo As String
+    Get
+      Return "I00319"
+    End Get
+  End Property
+End Class
+
+Public Class PostingAttendanceSheetInFutureMonthAllowedOnlyForTerminatedEmployeesException
+  Inherits Raldano.Core.ExceptionsBase
+
+  Public Overrides ReadOnly Property ErrorNo As String
+    Get
+      Return "I00328"
+    End Get
+  End Property
+End Class
+
+Public Class InvalidSalaryAdvanceRequestDateException
+  Inherits Raldano.Core.ExceptionsBase
+
+  Public Overrides ReadOnly Property ErrorNo As String
+    Get
+      Return "I00312"
+    End Get
+  End Property
+End Class
+
+Public Class MultipeOpenedTKRecordsException
+  Inherits Raldano.Core.ExceptionsBase
+
+  Public ParameterName As String
+  Sub New(ParameterName As String)
+    Me.ParameterName = ParameterName
+    ExceptionKeyWords.Add(New ExceptionKeyWord(ParameterName, False))
+  End Sub
+
+  Public Overrides ReadOnly Property ErrorNo As String
+    Get
+      Return "I00265"
+    End Get
+  End Property
+End Class
+
+Public Class OffDaysCanNotBeTheSameException
+  Inherits Raldano.Core.ExceptionsBase
+  Public Overrides ReadOnly Property ErrorNo As String
+    Get
+      Return "I00043"
+    End Get
+  End Property
+End Class
+
+''' <summary>
+''' Returns I00129, the same code as TicketCurrentBalanceExceededException, so both show the same
+''' catalogue message.
+''' </summary>
+Public Class EmployeeIsNotEntitledForTicketsException
+  Inherits Raldano.Core.ExceptionsBase
+  Public Overrides ReadOnly Property ErrorNo As String
+    Get
+      Return "I00129"
+    End Get
+  End Property
+End Class
+End Namespace

@@ -1,0 +1,41 @@
+Imports Raldano.Bayan.Entities
+Imports Raldano.Bayan.Interfaces.PR
+
+Namespace Bayan.Business.PR
+
+    ''' <summary>
+    ''' IPR members that PR calls through GetPR() and that the first commit's PR files do not hold.
+    ''' </summary>
+    Partial Public Class PR
+
+#Region "Called, not yet written (open: see the helper's report)"
+
+        Public Function GetAdditionalTCodes() As List(Of Entities.Extensions.Views.Setup.BackOffice.Mapping.TCode) Implements IPR.GetAdditionalTCodes
+            Throw New NotImplementedException()
+        End Function
+
+        Public Function GetBOVoucherDetails() As IQueryable(Of BOVoucherDetail) Implements IPR.GetBOVoucherDetails
+            Throw New NotImplementedException()
+        End Function
+
+        Public Function GetClustersCodesbyCompanyGrouping(CompanyGrouping As Guid) As List(Of String) Implements IPR.GetClustersCodesbyCompanyGrouping
+            Throw New NotImplementedException()
+        End Function
+
+        Public Function GetPropertiesCodesbyCompanyGrouping(CompanyGrouping As Guid) As List(Of String) Implements IPR.GetPropertiesCodesbyCompanyGrouping
+            Throw New NotImplementedException()
+        End Function
+
+        Public Function GetResharingDetails() As IQueryable(Of BOVoucherDetail) Implements IPR.GetResharingDetails
+            Throw New NotImplementedException()
+        End Function
+
+        Public Function GetSalaryOvertimeDocumentsByPayrollMonth(PayrollMonth As String) As List(Of String) Implements IPR.GetSalaryOvertimeDocumentsByPayrollMonth
+            Throw New NotImplementedException()
+        End Function
+
+#End Region
+
+    End Class
+
+End Namespace

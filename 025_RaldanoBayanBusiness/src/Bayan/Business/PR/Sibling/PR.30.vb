@@ -1,0 +1,122 @@
+' The Bayan PR's own helpers that the first commit's Bayan files call and do not hold, following the
+' Daltedex line's PR (PR.30.vb) in Bayan's types.
+Imports System.Transactions
+Imports Raldano.Bayan.Base
+Imports Raldano.Bayan.Entities
+Imports Raldano.Bayan.Entities.Extensions
+Imports Raldano.Bayan.Entities.Extensions.Views.HR
+Imports Raldano.Bayan.Entities.Extensions.Views.Payroll
+Imports Raldano.Bayan.Entities.Extensions.Views.Payroll.Sheets
+Imports Raldano.Bayan.Interfaces.PR
+Imports Raldano.Bayan.Business.ST
+Imports Raldano.Bayan.Business.TK
+Imports Raldano.Bayan.Business.HR
+Imports System.Data.Entity
+
+Namespace Bayan.Business.PR
+
+    Partial Public Class PR
+
+        Private Sub UpdateEmployeeMonthlyPayrollTotalDeductions(ByVal MonthlyDeductionSheet As Sheets.Deduction,
+                                                                ByVal Commit As Boolean)
+
+            ' This payroll row's TotalDeductions is overwritten, not added to, so running the
+            ' method again gives the same total.
+            Dim EmployeeMonthlyPayroll As MonthlyPayroll = GetEmployeeMonthlyPayroll(MonthlyDeductionSheet.ClusterCode,
+                                                                                     MonthlyDeductionSheet.PropertyCode,
+                                                                                     MonthlyDeductionSheet.PayMonth,
+                                                                                     MonthlyDeductionSheet.EmployeeNumber)
+            ' The sheet's codes split the employee's stored deductions into this sheet and other
+            ' sheets.
+            Dim sheetDeductionCodes As List(Of String) = (From Deduction In MonthlyDeductionSheet.DeductionList
+                                                         Select Deduction.Key).ToList()
+
+            ' For codes on this sheet only CalculatedAmount is taken from the stored rows, because
+            ' the entered part comes from the sheet values. An empty result or null sum becomes 0.
+            Dim totalMonthlyDeductionForCurrentSheet = (From Deduction In GetMonthlyPayrollDeductionsByEmployee(MonthlyDeductionSheet.ClusterCode,
+                                                                                                                MonthlyDeductionSheet.PropertyCode,
+                                                                                                                MonthlyDeductionSheet.PayMonth,
+                                                                                                                MonthlyDeductionSheet.EmployeeNumber)
+                                                       Where sheetDeductionCodes.Contains(Deduction.DeductionCode)
+                                                       Select Deduction.CalculatedAmount).Sum().GetValueOrDefault()
+
+            ' Codes not on this sheet contribute their full stored TotalAmount. An empty result
+            ' becomes 0.
+            Dim totalMonthlyDeductionForOtherSheets = (From Deduction In GetMonthlyPayrollDeductionsByEmployee(MonthlyDeductionSheet.ClusterCode,
+                                                                                                                MonthlyDeductionSheet.PropertyCode,
+                                                                                                                MonthlyDeductionSheet.PayMonth,
+                                                                                                                MonthlyDeductionSheet.EmployeeNumber)
+                                                      Where Not sheetDeductionCodes.Contains(Deduction.DeductionCode)
+                                                      Select Deduction.TotalAmount).Sum().GetValueOrDefault()
+
+            ' The total is rebuilt from three parts. Other sheets' codes count at their stored
+            ' TotalAmount. This sheet's codes count at their new entered values plus their stored
+            ' CalculatedAmount. For example, others 100, sheet values 40 + 10, stored calculated
+            ' 20 gives 170.
+            EmployeeMonthlyPayroll.TotalDeductions = totalMonthlyDeductionForOtherSheets + (From Deduction In MonthlyDeductionSheet.DeductionList
+                                                                                            Select Deduction.Value).Sum() + totalMonthlyDeductionForCurrentSheet
+
+            ' The recalculated total is saved only through this call, using the caller's Commit
+            ' flag.
+            Me.SaveChanges(Commit)
+
+        End Sub
+        ''' <summary>
+        ''' Validates the given transaction for the given employee is not in a closed month
+        ''' </summary>
+        Private Sub ValidatePayrollMonth(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal PayMonth As String)
+
+            ' An open month returns without effect. Only a closed month stops the transaction.
+            If PayrollMonthIsClosed(ClusterCode, PropertyCode, PayMonth) Then
+
+                Throw New TransactionInClosedMonthException()
+
+            End If
+
+        End Sub
+        ''' <summary>
+        ''' Validates the given transaction for the given employee
+        ''' </summary>
+        Private Sub ValidatePayrollMonthTransaction(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal PayMonth As String, ByVal EmployeeNumber As String)
+
+            ' The closed-month check runs before the blocked check, so a blocked employee in a
+            ' closed month gets TransactionInClosedMonthException.
+            ValidatePayrollMonth(ClusterCode, PropertyCode, PayMonth)
+
+            If Me.GetST().EmployeeIsBlocked(ClusterCode, PropertyCode, EmployeeNumber) Then
+
+                Throw New EmployeeIsBlockedException(EmployeeNumber)
+
+            End If
+
+        End Sub
+        ''' <summary>
+        ''' Validates the given transaction for the given employee.
+        ''' Throws an exception if the transaction date is outside the month boundaries setted in payroll
+        ''' </summary>
+        Private Sub ValidatePayrollMonthTransactionByDate(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal PayMonth As String, ByVal TransactionDate As Date, ByVal EmployeeNumber As String)
+
+            'First we need to validate that the month is opened and the employee is not blocked
+            ValidatePayrollMonthTransaction(ClusterCode, PropertyCode, PayMonth, EmployeeNumber)
+
+            ' The month and blocked checks have already passed at this point.
+            Dim PayrollMonth As PayrollMonth = Me.GetPayrollMonth(ClusterCode, PropertyCode, PayMonth)
+
+            ' Both month bounds are inclusive, so dates equal to StartDate or EndDate are
+            ' accepted. The work-interval check only runs for dates inside the month. It receives
+            ' the date as a string made by CStr, which formats with the current culture.
+            If TransactionDate < PayrollMonth.StartDate OrElse TransactionDate > PayrollMonth.EndDate Then
+
+                Throw New ArgumentOutOfRangeException()
+
+            ElseIf Not Me.TransactionwithinEmployeeWorkInterval(ClusterCode, PropertyCode, CStr(TransactionDate), EmployeeNumber) Then
+
+                Throw New TransactionOutsideEmployeeworkInterval()
+
+            End If
+
+        End Sub
+
+    End Class
+
+End Namespace

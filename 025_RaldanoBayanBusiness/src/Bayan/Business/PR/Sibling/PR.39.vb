@@ -1,0 +1,156 @@
+' The Bayan PR's own helpers that the first commit's Bayan files call and do not hold, following the
+' Daltedex line's PR (PR.39.vb) in Bayan's types.
+Imports Raldano.Bayan.Entities
+Imports Raldano.Bayan.Entities.Extensions
+Imports Raldano.Bayan.Entities.Extensions.Views
+Imports Raldano.Bayan.Interfaces.PR
+Imports Raldano.Bayan.Interfaces.ST
+Imports Raldano.Bayan.Interfaces.TK
+Imports Raldano.Core
+Imports Raldano.Bayan.Interfaces.HR
+Imports System.Data.Entity
+Imports System.Transactions
+Imports Raldano.Bayan.Persistence
+
+Namespace Bayan.Business.PR
+
+    Partial Public Class PR
+
+        Private Sub CalculatePayrollVoucherDifference(Clustercode As String, PropertyCode As String, PayMonth As String, MonthlyPayrolls As IQueryable(Of MonthlyPayroll), BOSetup As BOSetup, ByRef BOVOucher As BOVoucher, ByRef RecordNumber As Integer, ByRef ErrorRecordNumber As Integer)
+            ' One difference line is added per currency present in the payrolls, not per employee.
+            Dim CurrencyCodes = MonthlyPayrolls.Select(Function(M) M.CurrencyCode).Distinct()
+
+            For Each CurrencyCode In CurrencyCodes
+                Dim EmployeeNumbers = MonthlyPayrolls.Where(Function(M) M.CurrencyCode = CurrencyCode).Select(Function(M) M.EmployeeNumber)
+
+                ' Sums run over every voucher row in this currency, including rows of employees
+                ' outside MonthlyPayrolls.
+                Dim DBAmount As Decimal = BOVOucher.BOVoucherDetails.Where(Function(X) X.CurrencyCode = CurrencyCode AndAlso X.DBAmount <> 0 AndAlso X.AccountNumber <> BOSetup.VouchDifferenceAccountNumber).Sum(Function(DB) DB.DBAmount)
+                Dim CrAmount As Decimal = BOVOucher.BOVoucherDetails.Where(Function(X) X.CurrencyCode = CurrencyCode AndAlso X.CRAmount <> 0 AndAlso X.AccountNumber <> BOSetup.VouchDifferenceAccountNumber).Sum(Function(C) C.CRAmount)
+
+
+                Dim CR As Boolean = False
+                Dim DifferenceAmount As Decimal = 0
+
+                ' When the totals are equal this branch gives zero, and the check below skips the
+                ' row.
+                If DBAmount > CrAmount Then
+                    DifferenceAmount = DBAmount - CrAmount
+                    CR = False
+                Else
+                    DifferenceAmount = CrAmount - DBAmount
+                    CR = True
+                End If
+
+                If DifferenceAmount <> 0 Then
+                    RecordNumber += 1
+                    Dim Row As New BOVoucherDetail
+                    Row.ClusterCode = Clustercode
+                    Row.PropertyCode = PropertyCode
+                    Row.RecordNumber = RecordNumber
+                    Row.PayMonth = PayMonth
+
+                    Row.VoucherTypeCode = BOVOucher.VoucherTypeCode
+                    Row.AccountNumber = BOSetup.VouchDifferenceAccountNumber
+                    Row.CurrencyCode = CurrencyCode
+                    If CR Then Row.CRAmount = DifferenceAmount Else Row.DBAmount = DifferenceAmount
+                    Row.RecordDescription = "Difference Amount"
+
+                    BOVOucher.BOVoucherDetails.Add(Row)
+                End If
+            Next
+
+
+        End Sub
+        Private Function GetTKDailySheetForPayrollVoucher(ClusterCode As String, PropertyCode As String, PayMonth As String) As IQueryable(Of TKDailySheet)
+            Dim payrollmonth = GetPayrollMonth(ClusterCode, PropertyCode, PayMonth)
+            ' Only the date parts of the payroll month bounds are passed, so any time of day on
+            ' them is dropped.
+            Dim TkDailySheets = GetTK().GetTKDailySheetByPeriod(ClusterCode, PropertyCode, payrollmonth.StartDate.Date, payrollmonth.EndDate.Date)
+
+
+            ' Days without a vacation type are kept. Vacation days are kept only when their type
+            ' does not deduct from timesheet hours.
+            Return TkDailySheets.Where(Function(D) D.Approved = True _
+                                     AndAlso D.ApprovedHours > 0 _
+                                    AndAlso (String.IsNullOrEmpty(D.VacationTypeCode) OrElse D.VacationType.DeductFromTKHours = False))
+
+        End Function
+        ''' <summary>
+        ''' Parses the cost-code string into its parts, fills each part from the payroll's
+        ''' organisational data and serialises it back. Parts with no source ID, no matching source
+        ''' or a blank code keep the value they were read with.
+        ''' </summary>
+        Private Function GetTcodeString(STManager As IST, ClusterCode As String, PropertyCode As String, Values As String, BOTcodeSources As List(Of BOTCodeSource), MonthlyPayroll As MonthlyPayroll) As String
+            Dim TCodes = STManager.GetTCodesFromXML(ClusterCode, PropertyCode, Values)
+            For Each dl In TCodes
+
+                If dl.TCodeSourceID IsNot Nothing Then
+
+                    ' SingleOrDefault throws if two sources share one TCodeSourceID, so source IDs
+                    ' must be unique in the list.
+                    Dim entity = BOTcodeSources.Where(Function(x) x.TCodeSourceID = dl.TCodeSourceID).SingleOrDefault
+
+                    If entity IsNot Nothing Then
+
+                        Select Case dl.TCodeSourceID
+                            Case 1
+                                ' Without a unit on the payroll the admin-unit part is left as
+                                ' read, not cleared.
+                                If MonthlyPayroll.UnitID IsNot Nothing Then
+
+                                    Dim TCodeSetup = entity.BOTCodeSetups.Where(Function(x) x.AdminUnitLevelNumber = dl.SetupLevelNumber).SingleOrDefault
+                                    If TCodeSetup IsNot Nothing AndAlso TCodeSetup.AdminUnitLevelNumber IsNot Nothing Then
+
+                                        Dim PAdminUnits = STManager.GetParentAdminUnits(MonthlyPayroll.AdminUnit)
+                                        Dim AdminUnit = PAdminUnits.Where(Function(x) x.UnitLevel = TCodeSetup.AdminUnitLevelNumber).SingleOrDefault
+                                        ' The payroll's own unit sits one level below its last
+                                        ' parent. With 3 parents, a setup level of 4 selects the
+                                        ' payroll's own unit rather than a parent.
+                                        If PAdminUnits.Count + 1 = TCodeSetup.AdminUnitLevelNumber Then AdminUnit = MonthlyPayroll.AdminUnit
+
+                                        If AdminUnit IsNot Nothing Then
+                                            dl.TCodeValue = AdminUnit.BOTCodeValue
+                                        Else
+                                            ' A configured level that matches neither a parent nor
+                                            ' the unit itself clears the part.
+                                            dl.TCodeValue = Nothing
+                                        End If
+                                    Else
+                                        ' With no setup for this level, the payroll's own unit
+                                        ' value is used.
+                                        dl.TCodeValue = MonthlyPayroll.AdminUnit.BOTCodeValue
+                                    End If
+                                End If
+                            Case 2
+                                If Not String.IsNullOrWhiteSpace(MonthlyPayroll.OccupationCode) Then
+                                    dl.TCodeValue = MonthlyPayroll.Occupation.BOTCodeValue
+                                End If
+
+                            Case 3
+                                If Not String.IsNullOrWhiteSpace(MonthlyPayroll.GradeCode) Then
+                                    dl.TCodeValue = MonthlyPayroll.Grade.BOTCodeValue
+                                End If
+                            Case 4
+                                If Not String.IsNullOrWhiteSpace(MonthlyPayroll.EmployeeTypeCode) Then
+                                    dl.TCodeValue = MonthlyPayroll.EmployeeType.BOTCodeValue
+                                End If
+                            Case 5
+                                If Not String.IsNullOrWhiteSpace(MonthlyPayroll.EmployeeNumber) Then
+                                    dl.TCodeValue = MonthlyPayroll.Employee.BOTCodeValue
+                                End If
+
+                        End Select
+
+                    End If
+
+                End If
+
+            Next
+
+            Return STManager.GetXMLFromTCodes(ClusterCode, TCodes)
+        End Function
+
+    End Class
+
+End Namespace

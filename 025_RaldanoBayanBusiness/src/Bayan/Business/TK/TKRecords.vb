@@ -1,0 +1,38 @@
+Namespace Bayan.Business.TK
+    ''' <summary>
+    ''' One clock-in and clock-out record for an employee, as the attendance interfaces build it before
+    ''' it is written as a TKRecord.
+    ''' </summary>
+    Public Class TKRecords
+        Public Property ClusterCode As String
+        Public Property PropertyCode As String
+        Public Property EmployeeNumber As String
+        Public Property TKNumber As String
+        Public Property StartDate As Date
+        Public Property EndDate As Nullable(Of Date)
+        Public Property StartDeviceNumber As String
+        Public Property EndDeviceNumber As String
+        Public Property RecordType As String
+        Public Property TransTypeCode As String
+        Public Property VacationTypeCode As String
+        Public Property AutoClosed As Boolean
+        Public Property Closed As Boolean
+        Public Property ChangeType As String
+
+        ''' <summary>
+        ''' The record's in or out code is kept in RecordType (GetTkNewRecord sets it from the in or
+        ''' out code that matched); the leave look-ups read it under these names.
+        ''' </summary>
+        Public ReadOnly Property InRecordCode As String
+            Get
+                Return RecordType
+            End Get
+        End Property
+
+        Public ReadOnly Property OutRecordCode As String
+            Get
+                Return RecordType
+            End Get
+        End Property
+    End Class
+End Namespace
