@@ -154,5 +154,51 @@ Public Enum ReportEnum
     EmployeeWarning
     TrainingCourseAttendance
     EmployeeRecognition
+    ' Names the reports use for the layouts above (same values, so GetReprot hands out the same
+    ' layout).
+    TerminatedEmployeesReport = TerminatedEmployees
+    Pre_EmployeeCheckList = PreEmployementChecklist
+    TickeStatement = TicketStatement
+    EmployeesLastIncreaseReport = EmployeesLastIncrease
+    RPT1019 = EmployeeServiceYears
+    VacationCurrentBalance = VacationCurrentBalances
+    EmployeesWithoutAttendanceReport = EmployeesWithoutAttendance
+    MonthlyOvertimeHoursReport = MonthlyOvertimeHours
+    MonthlyEmployerSharesReport = MonthlyEmployerShares
+    Payroll_CashPayrollList = CashPayrollList
+    MonthlyAllowances = MonthlyAllow
+    MonthlyAllowancesReport = MonthlyAllow
+    Payroll_DeductionEmployerShare = DeductionEmployerShares
+    PayrollAllowancesAndDeductionCrossTab = Allow_and_Deduct_By_Month
+    EmployeesEligibleForAllowance = EmployeesEligibleForAllowanc
+    MonthlyOvertimeReport = Overtime
+    EmployeeVacationDetailsReport = EmployeeVacationDetails
+    EOMTicketCostReport = EOMTicketsCost
+    SummaryEOMVacationCostByMonthReport = SummaryVacationCostByMonth
+    DiscrepancyByMonthReport = DiscrepancyByMonth
+    Objects7 = AR2
+    SocialSubscriptionForm = SocialSecuritySubscriptionForm
+    MonthlyPayroll06_PayrollReconciliationReport = MonthlyPayrollReconciliation
+    PaySlipReport = PaySlip
+    PaySlipReport_Custom = PaySlipD
+    RP_TK_AttendanceErrorLog = AttendanceErrorLog
+    ClientMenuRights_CS = UserRights
+    ClientMenuRights_CT = UserRightsCrossTab
+    IncomeTaxByPeriodReport = IncomeTaxByPeriod
+    EmployeesMovement = NewEmployees
+    StmLoan = LoanRequest
+    submit_salaryadvancerequest = SalaryAdvanceRequest
+    WorkflowRequests_SalaryTransferRequest = SalaryTransferRequest
+    R_HR_Warning = EmployeeWarning
+    Recognition = EmployeeRecognition
+    TrainingCourseAttendanceReport = TrainingCourseAttendance
+    TrainingCourseAttendanceReportR = TrainingCourseAttendance
+    ' Names the reports use that have no layout of their own here (GetReprot gives Nothing).
+    CPAMonthlyAllowancesBySection = 1000
+    LBANK03_Payroll_Reconciliation
+    SalaryDetailByAdminUnitAndEmployeeOtherCurrency
+    SalaryDetailByAdminUnitAndEmployeeOtherCurrencyByAdminUnitLastLevelCode
+    SalaryDetailStep1ReportEGYOtherCurrency
+    SalaryDetailStep1ReportEGYOtherCurrencyByLastLevelCode
 End Enum
 End Namespace

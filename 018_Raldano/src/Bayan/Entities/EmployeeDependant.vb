@@ -61,5 +61,11 @@ Public Class EmployeeDependant
             Return DependantType.DependantRelationCode
         End Get
     End Property
+
+    Public ReadOnly Property RelationCode As String
+        Get
+            Return DependantRelationCode
+        End Get
+    End Property
 End Class
 End Namespace

@@ -49,5 +49,29 @@ Public Class EmployeeVacation
             Return TKPostingID
         End Get
     End Property
+
+    ''' <summary>
+    ''' Days is VacationDays and MovementDate is StartDate under the names payroll code reads.
+    ''' </summary>
+    Public ReadOnly Property Days As Decimal
+        Get
+            Return VacationDays
+        End Get
+    End Property
+
+    Public ReadOnly Property MovementDate As Date
+        Get
+            Return StartDate
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' The allowance links of this vacation's type.
+    ''' </summary>
+    Public ReadOnly Property AllowanceVacationTypes As ICollection(Of AllowanceVacationType)
+        Get
+            Return VacationType.AllowanceVacationTypes
+        End Get
+    End Property
 End Class
 End Namespace

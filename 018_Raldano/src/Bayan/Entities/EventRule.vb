@@ -51,5 +51,14 @@ Public Class EventRule
 
     Public Overridable Property VacationType As VacationType
 
+
+    ''' <summary>
+    ''' The official document type this rule watches, read from OfficialDocumentTypeCode.
+    ''' </summary>
+    Public ReadOnly Property DocumentTypeID As Nullable(Of Integer)
+        Get
+            Return OfficialDocumentTypeCode
+        End Get
+    End Property
 End Class
 End Namespace

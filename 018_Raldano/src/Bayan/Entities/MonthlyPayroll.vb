@@ -165,5 +165,14 @@ Public Class MonthlyPayroll
             Return PayrollMonth.LastDate
         End Get
     End Property
+
+    ''' <summary>
+    ''' True once this payroll line's month is closed, that is posted.
+    ''' </summary>
+    Public ReadOnly Property Closed As Boolean
+        Get
+            Return PayrollMonth IsNot Nothing AndAlso PayrollMonth.Posted
+        End Get
+    End Property
 End Class
 End Namespace

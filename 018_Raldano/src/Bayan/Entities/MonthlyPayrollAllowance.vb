@@ -25,6 +25,15 @@ Public Class MonthlyPayrollAllowance
     Public Overridable Property Allowance As Allowance
     Public Overridable Property MonthlyPayroll As MonthlyPayroll
     Public Overridable Property PayrollMonth As PayrollMonth
+
+    ''' <summary>
+    ''' The payroll amount of this allowance line, read from AllowanceAmount.
+    ''' </summary>
+    Public ReadOnly Property Amount As Nullable(Of Decimal)
+        Get
+            Return AllowanceAmount
+        End Get
+    End Property
 End Class
 
 End Namespace

@@ -40,5 +40,14 @@ Public Class MonthlyPayrollDeduction
 
     Public Overridable Property PayrollMonth As PayrollMonth
 
+
+    ''' <summary>
+    ''' The payroll amount of this deduction line, read from DeductionAmount.
+    ''' </summary>
+    Public ReadOnly Property Amount As Nullable(Of Decimal)
+        Get
+            Return DeductionAmount
+        End Get
+    End Property
 End Class
 End Namespace

@@ -56,6 +56,15 @@ Public Class PropertyAllowance
     Public Overridable Property MaritalState As MaritalState
     Public Overridable Property DependantType As DependantType
 
+
+    ''' <summary>
+    ''' The flat amount of this rule, read from AllowanceAmount.
+    ''' </summary>
+    Public ReadOnly Property Amount As Decimal
+        Get
+            Return AllowanceAmount
+        End Get
+    End Property
 End Class
 
 

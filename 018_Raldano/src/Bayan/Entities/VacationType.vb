@@ -101,5 +101,11 @@ Public Class VacationType
     Public Overridable Property BOVoucherDetails As ICollection(Of BOVoucherDetail) = New HashSet(Of BOVoucherDetail)
     Public Overridable Property TKInterfaceLeaves As ICollection(Of TKInterfaceLeaf) = New HashSet(Of TKInterfaceLeaf)
 
+
+    Public ReadOnly Property VacationName As String
+        Get
+            Return VacationTypeName
+        End Get
+    End Property
 End Class
 End Namespace

@@ -292,21 +292,21 @@ Partial Public Class AttendanceSheetReport
         ' option decide it, and an unknown cell option returns Nothing.
         If PageBreak Then
             If ShowSummeryPanel Then
-                Return Functions.GetReprot(ReportEnum.AttendanceSheetWithSymbolsPageBreak)
+                Return Raldano.Bayan.Reports.Functions.GetReprot(ReportEnum.AttendanceSheetWithSymbolsPageBreak)
             ElseIf WithBalance Then
-                Return Functions.GetReprot(ReportEnum.AttendanceSheetWithBalancesPageBreak)
+                Return Raldano.Bayan.Reports.Functions.GetReprot(ReportEnum.AttendanceSheetWithBalancesPageBreak)
             Else
-                Return Functions.GetReprot(ReportEnum.AttendanceSheetPageBreak)
+                Return Raldano.Bayan.Reports.Functions.GetReprot(ReportEnum.AttendanceSheetPageBreak)
             End If
         Else
             If WithBalance Then
-                Return Functions.GetReprot(ReportEnum.AttendanceSheetWithBalances)
+                Return Raldano.Bayan.Reports.Functions.GetReprot(ReportEnum.AttendanceSheetWithBalances)
             Else
                 Select Case Helper.GetCellOption(FilterCriteiraObj)
                     Case CellOption.OneCell
-                        Return Functions.GetReprot(ReportEnum.AttendanceSheet1Cell)
+                        Return Raldano.Bayan.Reports.Functions.GetReprot(ReportEnum.AttendanceSheet1Cell)
                     Case CellOption.TwoCells
-                        Return Functions.GetReprot(ReportEnum.AttendanceSheet2Cell)
+                        Return Raldano.Bayan.Reports.Functions.GetReprot(ReportEnum.AttendanceSheet2Cell)
                     Case Else
                         Return Nothing
                 End Select

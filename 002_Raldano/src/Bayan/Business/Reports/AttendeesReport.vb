@@ -68,7 +68,7 @@ Partial Public Class AttendeesReport
         End Get
     End Property
     Public Overrides Function LoadReport() As Byte()
-        Return Functions.GetReprot(ReportEnum.AttendeesReport)
+        Return Raldano.Bayan.Reports.Functions.GetReprot(ReportEnum.AttendeesReport)
     End Function
     Public Overrides ReadOnly Property LoadStyles As Boolean
         Get

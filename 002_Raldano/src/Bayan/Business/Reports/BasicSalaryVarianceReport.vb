@@ -75,7 +75,7 @@ Namespace Bayan.Business.Reports
 
 
         Public Overrides Function LoadReport() As Byte()
-            Return Functions.GetReprot(ReportEnum.BasicSalaryVarianceReport)
+            Return Raldano.Bayan.Reports.Functions.GetReprot(ReportEnum.BasicSalaryVarianceReport)
         End Function
 
         Public Overrides ReadOnly Property LoadStyles As Boolean

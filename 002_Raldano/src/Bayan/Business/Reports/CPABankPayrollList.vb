@@ -27,7 +27,7 @@ Partial Public Class CPABankPayrollList
   End Property
 
   Public Overrides Function LoadReport() As Byte()
-    Return Functions.GetReprot(ReportEnum.CPABankPayrollReport)
+    Return Raldano.Bayan.Reports.Functions.GetReprot(ReportEnum.CPABankPayrollReport)
   End Function
 
   Public Overrides ReadOnly Property LoadStyles() As Boolean

@@ -57,7 +57,7 @@ Namespace Bayan.Business.Reports
         End Property
 
         Public Overrides Function LoadReport() As Byte()
-            Return Functions.GetReprot(Reports.ReportEnum.EmployeeVacationEntitlementsReport)
+            Return Raldano.Bayan.Reports.Functions.GetReprot(Reports.ReportEnum.EmployeeVacationEntitlementsReport)
         End Function
 
         Public Overrides ReadOnly Property LoadStyles As Boolean

@@ -46,7 +46,7 @@ Public Class LandscapeMasterPageReport
 
 
     Public Overrides Function LoadReport() As Byte()
-        Return Functions.GetReportTemplates(ReportOrientation.Landscape)
+        Return Raldano.Bayan.Reports.Functions.GetReportTemplates(ReportOrientation.Landscape)
     End Function
 
     Public Overrides ReadOnly Property LoadStyles As Boolean

@@ -52,7 +52,7 @@ Partial Public Class LoanStatusReport
     End Property
 
     Public Overrides Function LoadReport() As Byte()
-        Return Functions.GetReprot(ReportEnum.LoanStatusReport)
+        Return Raldano.Bayan.Reports.Functions.GetReprot(ReportEnum.LoanStatusReport)
     End Function
 
     Public Overrides ReadOnly Property ReportMainTitle As String

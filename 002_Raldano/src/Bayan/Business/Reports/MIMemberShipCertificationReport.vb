@@ -50,7 +50,7 @@ Partial Public Class MIMemberShipCertificationReport
 
 
     Public Overrides Function LoadReport() As Byte()
-        Return Functions.GetReprot(ReportEnum.MIMemberShipCertificationReport)
+        Return Raldano.Bayan.Reports.Functions.GetReprot(ReportEnum.MIMemberShipCertificationReport)
     End Function
 
     Public Overrides ReadOnly Property LoadStyles As Boolean

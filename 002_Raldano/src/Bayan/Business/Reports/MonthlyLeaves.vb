@@ -62,7 +62,7 @@ Namespace Bayan.Business.Reports
         End Property
 
         Public Overrides Function LoadReport() As Byte()
-            Return Functions.GetReprot(ReportEnum.MonthlyLeaves_rpt)
+            Return Raldano.Bayan.Reports.Functions.GetReprot(ReportEnum.MonthlyLeaves_rpt)
         End Function
 
         Public Overrides ReadOnly Property LoadStyles() As Boolean

@@ -76,7 +76,7 @@ Namespace Bayan.Business.Reports
         End Property
 
         Public Overrides Function LoadReport() As System.Byte()
-            Return Functions.GetReprot(ReportEnum.MonthlySubtractiveHours)
+            Return Raldano.Bayan.Reports.Functions.GetReprot(ReportEnum.MonthlySubtractiveHours)
         End Function
 
         Public Overrides ReadOnly Property LoadStyles As Boolean

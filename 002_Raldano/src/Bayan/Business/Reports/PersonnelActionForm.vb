@@ -428,7 +428,7 @@ Partial Public Class PersonnelActionForm
         End Get
     End Property
     Public Overrides Function LoadReport() As Byte()
-        Return Functions.GetReprot(ReportEnum.PersonnelActionForm)
+        Return Raldano.Bayan.Reports.Functions.GetReprot(ReportEnum.PersonnelActionForm)
     End Function
 
     Public Overrides ReadOnly Property LoadStyles() As Boolean

@@ -45,7 +45,7 @@ Public Class PortraitMasterPageReport
 
 
     Public Overrides Function LoadReport() As Byte()
-        Return Functions.GetReportTemplates(ReportOrientation.Portrait)
+        Return Raldano.Bayan.Reports.Functions.GetReportTemplates(ReportOrientation.Portrait)
     End Function
 
     Public Overrides ReadOnly Property LoadStyles As Boolean

@@ -37,7 +37,7 @@ Public Class PostPayrollCalculationReport
         End Get
     End Property
     Public Overrides Function LoadReport() As Byte()
-        Return Functions.GetReprot(ReportEnum.PostPayrollCalculation)
+        Return Raldano.Bayan.Reports.Functions.GetReprot(ReportEnum.PostPayrollCalculation)
     End Function
     Public Overrides ReadOnly Property LoadStyles As Boolean
         Get

@@ -54,7 +54,7 @@ Public Class SalaryReviewReport
     End Property
 
     Public Overrides Function LoadReport() As Byte()
-        Return Functions.GetReprot(ReportEnum.SalaryReviewReport)
+        Return Raldano.Bayan.Reports.Functions.GetReprot(ReportEnum.SalaryReviewReport)
     End Function
 
     Public Overrides ReadOnly Property LoadStyles() As Boolean

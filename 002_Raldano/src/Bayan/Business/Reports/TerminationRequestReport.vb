@@ -169,7 +169,7 @@ Public Class TerminationRequestReport : Inherits WFRequestReportBase
     End Function
 
     Overrides Function LoadReport() As Byte()
-        Return Functions.GetReprot(ReportEnum.TerminationRequestPDF)
+        Return Raldano.Bayan.Reports.Functions.GetReprot(ReportEnum.TerminationRequestPDF)
     End Function
 
     Public Overrides ReadOnly Property ReportMainTitle As String

@@ -77,7 +77,7 @@ Partial Public Class UnifiedSocialSecurityReport
     End Property
 
     Public Overrides Function LoadReport() As Byte()
-        Return Functions.GetReprot(ReportEnum.UnifiedSocialSecurityReport)
+        Return Raldano.Bayan.Reports.Functions.GetReprot(ReportEnum.UnifiedSocialSecurityReport)
     End Function
 
     Public Overrides ReadOnly Property LoadStyles As Boolean

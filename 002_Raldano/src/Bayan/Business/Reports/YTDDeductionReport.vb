@@ -158,7 +158,7 @@ Namespace Bayan.Business.Reports
         End Property
 
         Public Overrides Function LoadReport() As Byte()
-            Return Functions.GetReprot(ReportEnum.YTDDeductionReport)
+            Return Raldano.Bayan.Reports.Functions.GetReprot(ReportEnum.YTDDeductionReport)
         End Function
 
         Public Overrides ReadOnly Property LoadStyles As Boolean

@@ -129,7 +129,7 @@ Namespace Daltedex.Business.Reports
         End Property
 
         Public Overrides Function LoadReport() As Byte()
-            Return Functions.GetReprot(ReportEnum.Objects7)
+            Return Raldano.Daltedex.Reports.Functions.GetReprot(ReportEnum.Objects7)
         End Function
 
         Public Overrides ReadOnly Property LoadStyles() As Boolean

@@ -6,7 +6,7 @@ Namespace Daltedex.Business.Reports
 ''' Base of the Daltedex business reports: the report's filter mode, titles and the processing
 ''' method that prepares its layout, on top of the registered options of ReportBaseNew.
 ''' </summary>
-Public MustInherit Class DaltedexReportBase
+Partial Public MustInherit Class DaltedexReportBase
     Inherits ReportBaseNew
 
     Public Sub New(ByVal pmEFConnStr As String)
@@ -90,6 +90,75 @@ Public MustInherit Class DaltedexReportBase
 
     Public Overrides Sub ApplyDefaults()
     End Sub
+
+#Region "Common variables"
+    Public ReadOnly Property ClusterCode() As String
+        Get
+            Return FilterCriteiraObj.CommonVeriables.ClusterCode
+        End Get
+    End Property
+
+    Public ReadOnly Property PropertyCode() As String
+        Get
+            Return FilterCriteiraObj.CommonVeriables.PropertyCode
+        End Get
+    End Property
+
+    Public ReadOnly Property UserID() As Integer
+        Get
+            Return FilterCriteiraObj.CommonVeriables.UserID
+        End Get
+    End Property
+
+    Public ReadOnly Property SessionID() As String
+        Get
+            Return FilterCriteiraObj.CommonVeriables.SessionID
+        End Get
+    End Property
+
+    Private _Lexicon As Lexicon
+    Public ReadOnly Property Lexicon As Lexicon
+        Get
+            If _Lexicon Is Nothing Then _Lexicon = New Lexicon()
+            Return _Lexicon
+        End Get
+    End Property
+#End Region
+
+#Region "Business managers"
+    ' Each is created on first use and shares this report's DataContext, as in the custom data sources.
+    Private _HR As Global.Raldano.Daltedex.Business.HR.HR
+    Public ReadOnly Property HR As Global.Raldano.Daltedex.Business.HR.HR
+        Get
+            If _HR Is Nothing Then _HR = New Global.Raldano.Daltedex.Business.HR.HR(DataContext)
+            Return _HR
+        End Get
+    End Property
+
+    Private _ST As Global.Raldano.Daltedex.Business.ST.ST
+    Public ReadOnly Property ST As Global.Raldano.Daltedex.Business.ST.ST
+        Get
+            If _ST Is Nothing Then _ST = New Global.Raldano.Daltedex.Business.ST.ST(DataContext)
+            Return _ST
+        End Get
+    End Property
+
+    Private _PR As Global.Raldano.Daltedex.Business.PR.PR
+    Public ReadOnly Property PR As Global.Raldano.Daltedex.Business.PR.PR
+        Get
+            If _PR Is Nothing Then _PR = New Global.Raldano.Daltedex.Business.PR.PR(DataContext)
+            Return _PR
+        End Get
+    End Property
+
+    Private _TK As Global.Raldano.Daltedex.Business.TK.TK
+    Public ReadOnly Property TK As Global.Raldano.Daltedex.Business.TK.TK
+        Get
+            If _TK Is Nothing Then _TK = New Global.Raldano.Daltedex.Business.TK.TK(DataContext)
+            Return _TK
+        End Get
+    End Property
+#End Region
 
 End Class
 End Namespace

@@ -136,7 +136,7 @@ Namespace Daltedex.Business.Reports
         End Property
 
         Public Overrides Function LoadReport() As Byte()
-            Return Functions.GetReprot(ReportEnum.DiscrepancyByMonthReport)
+            Return Raldano.Daltedex.Reports.Functions.GetReprot(ReportEnum.DiscrepancyByMonthReport)
         End Function
 
         Public Overrides ReadOnly Property LoadStyles As Boolean

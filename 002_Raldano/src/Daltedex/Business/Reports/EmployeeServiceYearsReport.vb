@@ -30,9 +30,9 @@ Public Class EmployeeServiceYearsReport
     Private Function GetEmployeeServiceYearsDS() As List(Of EmployeeServiceYearsView)
         Dim Employees = HR.GetEmployees(ClusterCode, PropertyCode, True)
         Dim ASD As IEnumerable(Of EmployeeServiceYearsView)
-        Dim UpToDate = DaltedexReportBase.Helper.GetUpToDate(FilterCriteiraObj)
-        Dim UseCorporateDate = DaltedexReportBase.Helper.GetUseCorporateDate(FilterCriteiraObj)
-        Dim EmployeeStatus = DaltedexReportBase.Helper.GetEmployeeStatus(FilterCriteiraObj)
+        Dim UpToDate = Helper.GetUpToDate(FilterCriteiraObj)
+        Dim UseCorporateDate = Helper.GetUseCorporateDate(FilterCriteiraObj)
+        Dim EmployeeStatus = Helper.GetEmployeeStatus(FilterCriteiraObj)
         ' Service is counted in days up to two days before the chosen date, then divided by a flat
         ' 365. For example, a start of 2020-01-01 with an up-to date of 2025-01-03 counts 1827
         ' days, giving 5.005 years. With a RankStep of 5 that is Rank 2, LowerLimit 5 and
@@ -84,7 +84,7 @@ Public Class EmployeeServiceYearsReport
         Get
             ' A RankStep of zero or less is rejected because the band figures divide by it.
             ' Reading RankStep here also fixes its cached value.
-            If String.IsNullOrEmpty(ClusterCode) OrElse String.IsNullOrEmpty(PropertyCode) OrElse String.IsNullOrEmpty(SessionID) OrElse DaltedexReportBase.Helper.GetUpToDate(FilterCriteiraObj) = Nothing OrElse RankStep <= 0 Then Return False
+            If String.IsNullOrEmpty(ClusterCode) OrElse String.IsNullOrEmpty(PropertyCode) OrElse String.IsNullOrEmpty(SessionID) OrElse Helper.GetUpToDate(FilterCriteiraObj) = Nothing OrElse RankStep <= 0 Then Return False
             Return True
         End Get
     End Property
@@ -105,11 +105,11 @@ Public Class EmployeeServiceYearsReport
         End Get
     End Property
     Public Overrides Function GetProcessMethod() As BaseProcessingMethod
-        Dim DateFormat = DaltedexReportBase.Helper.GetStringFormatExpression(DaltedexReportBase.Helper.StringFormatEnum.DateFormat, Nothing)
+        Dim DateFormat = Helper.GetStringFormatExpression(Helper.StringFormatEnum.DateFormat, Nothing)
         Dim FilterCriteira As New List(Of String())
         ' The detailed view cross-tabs ServiceYear per employee. Any other view sums Amount, which
         ' is 1 for each employee, so it yields head counts per band.
-        If DaltedexReportBase.Helper.GetReportView(FilterCriteiraObj) = Entities.ReportType.Detailed Then
+        If Helper.GetReportView(FilterCriteiraObj) = Entities.ReportType.Detailed Then
             FilterCriteira.Add(New String() {"ServiceYear", 0.ToString, 3.ToString, Nothing})
         Else
             FilterCriteira.Add(New String() {"Amount", 5.ToString, 1.ToString, "D"})
@@ -124,28 +124,28 @@ Public Class EmployeeServiceYearsReport
         Me.RegisterGroupOptions(FilterCriteiraObj, GroupByOptions.AdminUnitFirstLevel Or GroupByOptions.AdminUnitSecondLevel Or GroupByOptions.AdminUnitThirdLevel Or GroupByOptions.Employee)
     End Sub
     Public Overrides Sub RegisterMultiSelectionOptions()
-        DaltedexReportBase.Helper.RegisterMultiSelectionOptions(FilterCriteiraObj, MultiSelectionArrays.Employees Or MultiSelectionArrays.EmployeeTypes Or MultiSelectionArrays.AdminUnits Or MultiSelectionArrays.Occupations)
+        Helper.RegisterMultiSelectionOptions(FilterCriteiraObj, MultiSelectionArrays.Employees Or MultiSelectionArrays.EmployeeTypes Or MultiSelectionArrays.AdminUnits Or MultiSelectionArrays.Occupations)
     End Sub
     Public Overrides Sub RegisterOptions()
-        DaltedexReportBase.Helper.AddToFilterCriteiraObj(FilterCriteiraObj, OptionsEnum.PageBreak)
-        DaltedexReportBase.Helper.AddToFilterCriteiraObj(FilterCriteiraObj, OptionsEnum.HijriDates)
-        DaltedexReportBase.Helper.AddToFilterCriteiraObj(FilterCriteiraObj, OptionsEnum.UseCorporateDate)
+        Helper.AddToFilterCriteiraObj(FilterCriteiraObj, OptionsEnum.PageBreak)
+        Helper.AddToFilterCriteiraObj(FilterCriteiraObj, OptionsEnum.HijriDates)
+        Helper.AddToFilterCriteiraObj(FilterCriteiraObj, OptionsEnum.UseCorporateDate)
     End Sub
     Public Overrides Sub RegisterOtherOptions()
-        DaltedexReportBase.Helper.AddOtherOptionsToFilterCriteiraObj(Of ReportType)(FilterCriteiraObj, OtherOptionsEnum.ReportView)
+        Helper.AddOtherOptionsToFilterCriteiraObj(Of ReportType)(FilterCriteiraObj, OtherOptionsEnum.ReportView)
         AddEmployeeStatusOption()
         ' RankStep defaults to one-year bands and is entered as an integer.
         FilterCriteiraObj.OtherOptionsSelectionList.Add(New FilterSelection(Of OtherOptionsEnum)(OtherOptionsEnum.RankStep, 1, New ReportAttributes With {.Enable = True, .SpinNumberType = SpinNumberType.Integer}, Lexicon.GetLexiconText("RankStep")))
     End Sub
     Public Overrides Sub RegisterPrintOptions()
-        DaltedexReportBase.Helper.RegisterDefaultPrintOptions(FilterCriteiraObj)
+        Helper.RegisterDefaultPrintOptions(FilterCriteiraObj)
     End Sub
     Public Overrides Sub RegisterSortGroupOptions()
-        DaltedexReportBase.Helper.RegisterDefaultSortGroupOptions(FilterCriteiraObj)
+        Helper.RegisterDefaultSortGroupOptions(FilterCriteiraObj)
     End Sub
     Public Overrides Sub RegisterSortingOptions()
-        DaltedexReportBase.Helper.AddToFilterCriteiraObj(FilterCriteiraObj, ReportSortingOption.EmployeeNumber)
-        DaltedexReportBase.Helper.AddToFilterCriteiraObj(FilterCriteiraObj, ReportSortingOption.EmployeeName)
+        Helper.AddToFilterCriteiraObj(FilterCriteiraObj, ReportSortingOption.EmployeeNumber)
+        Helper.AddToFilterCriteiraObj(FilterCriteiraObj, ReportSortingOption.EmployeeName)
     End Sub
     Public Overrides ReadOnly Property ReportMainTitle As String
         Get

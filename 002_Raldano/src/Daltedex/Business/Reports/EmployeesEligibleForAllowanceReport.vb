@@ -170,7 +170,7 @@ Public Class EmployeesEligibleForAllowanceReport
         End Get
     End Property
     Public Overrides Function LoadReport() As Byte()
-        Return Functions.GetReprot(Raldano.Daltedex.Reports.ReportEnum.EmployeesEligibleForAllowance)
+        Return Raldano.Daltedex.Reports.Functions.GetReprot(Raldano.Daltedex.Reports.ReportEnum.EmployeesEligibleForAllowance)
     End Function
     Public Overrides ReadOnly Property LoadStyles As Boolean
         Get

@@ -47,7 +47,7 @@ Namespace Daltedex.Business.Reports
         End Property
 
         Public Overrides Function LoadReport() As Byte()
-            Return Functions.GetReprot(ReportEnum.EmployeesLastIncreaseReport)
+            Return Raldano.Daltedex.Reports.Functions.GetReprot(ReportEnum.EmployeesLastIncreaseReport)
 
         End Function
 

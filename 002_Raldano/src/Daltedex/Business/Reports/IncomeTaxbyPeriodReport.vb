@@ -111,7 +111,7 @@ Namespace Daltedex.Business.Reports
         End Property
 
         Public Overrides Function LoadReport() As Byte()
-            Return Functions.GetReprot(ReportEnum.IncomeTaxByPeriodReport)
+            Return Raldano.Daltedex.Reports.Functions.GetReprot(ReportEnum.IncomeTaxByPeriodReport)
         End Function
 
         Public Overrides ReadOnly Property LoadStyles As Boolean

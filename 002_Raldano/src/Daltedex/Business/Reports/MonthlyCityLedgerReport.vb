@@ -67,7 +67,7 @@ Public Class MonthlyCityLedgerReport
         End Get
     End Property
     Public Overrides Function LoadReport() As System.Byte()
-        Return Functions.GetReprot(MonthlyCityLedgerReportHTML)
+        Return Raldano.Daltedex.Reports.Functions.GetReprot(MonthlyCityLedgerReportHTML)
     End Function
 
     Public Overrides ReadOnly Property LoadStyles() As Boolean

@@ -64,7 +64,7 @@ Partial Public Class MonthlyEmployerSharesReport
     End Property
 
     Public Overrides Function LoadReport() As Byte()
-        Return Functions.GetReprot(ReportEnum.MonthlyEmployerSharesReport)
+        Return Raldano.Daltedex.Reports.Functions.GetReprot(ReportEnum.MonthlyEmployerSharesReport)
     End Function
 
     Public Overrides ReadOnly Property LoadStyles As Boolean

@@ -62,7 +62,7 @@ Namespace Daltedex.Business.Reports
         End Property
 
         Public Overrides Function LoadReport() As Byte()
-            Return Functions.GetReprot(ReportEnum.MonthlyOvertimeHoursReport)
+            Return Raldano.Daltedex.Reports.Functions.GetReprot(ReportEnum.MonthlyOvertimeHoursReport)
         End Function
 
         Public Overrides ReadOnly Property LoadStyles As Boolean

@@ -294,7 +294,7 @@ Partial Public Class MonthlyPaidVacationsReport
     End Property
 
     Public Overrides Function LoadReport() As Byte()
-        Return Functions.GetReprot(ReportEnum.MonthlyPaidVacations)
+        Return Raldano.Daltedex.Reports.Functions.GetReprot(ReportEnum.MonthlyPaidVacations)
     End Function
 
     Public Overrides ReadOnly Property LoadStyles As Boolean

@@ -110,7 +110,7 @@ Partial Public Class MonthlyPayRollManagementReport
     End Property
 
     Public Overrides Function LoadReport() As Byte()
-        Return Functions.GetReprot(ReportEnum.MonthlyPayrollManagment)
+        Return Raldano.Daltedex.Reports.Functions.GetReprot(ReportEnum.MonthlyPayrollManagment)
     End Function
 
     Public Overrides ReadOnly Property LoadStyles As Boolean

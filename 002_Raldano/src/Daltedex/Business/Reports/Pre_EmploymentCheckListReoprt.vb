@@ -130,7 +130,7 @@ Public Class Pre_EmploymentCheckListReoprt : Inherits DaltedexReportBase
 
     Public Overrides Function LoadReport() As Byte()
         ' The layout is read as bytes from the stored template for this report.
-        Return Functions.GetReprot(ReportEnum.Pre_EmployeeCheckList)
+        Return Raldano.Daltedex.Reports.Functions.GetReprot(ReportEnum.Pre_EmployeeCheckList)
 
     End Function
 

@@ -41,6 +41,10 @@ Namespace Daltedex.Business.Reports
         Code = 1
         Name = 2
         RecordOrder = 3
+        ' The names the group and detail tabs sort by: the same three choices.
+        EmpName = Code
+        EmpNo = Name
+        ValueAsc = RecordOrder
     End Enum
 
     Public Enum PayrollReportRecordType
@@ -257,6 +261,9 @@ Namespace Daltedex.Business.Reports
         BirthDate = 5
         DateIn = 6
         TimeIn = 7
+        ' The names the employee tabs sort by.
+        EmpNo = EmployeeNumber
+        EmpName = EmployeeName
     End Enum
     Public Enum VacationViewOption
         ByDays = 1

@@ -173,7 +173,7 @@ Namespace Daltedex.Business.Reports
             Return List
         End Function
         Public Overrides Function LoadReport() As Byte()
-            Return Functions.GetReprot(ReportEnum.WorkflowRequests_SalaryTransferRequest)
+            Return Raldano.Daltedex.Reports.Functions.GetReprot(ReportEnum.WorkflowRequests_SalaryTransferRequest)
         End Function
         Public Overrides ReadOnly Property ReportMainTitle() As String
             Get

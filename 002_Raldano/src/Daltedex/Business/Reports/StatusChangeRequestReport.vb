@@ -298,7 +298,7 @@ Public Class StatusChangeRequestReport
 
 #Region "Base Report"
     Public Overrides Function LoadReport() As Byte()
-        Return Functions.GetReprot(ReportEnum.StatusChangeRequest)
+        Return Raldano.Daltedex.Reports.Functions.GetReprot(ReportEnum.StatusChangeRequest)
     End Function
     Public Overrides ReadOnly Property ReportMainTitle() As String
         Get

@@ -70,7 +70,7 @@ Namespace Daltedex.Business.Reports
         End Property
 
         Public Overrides Function LoadReport() As Byte()
-            Return Functions.GetReprot(ReportEnum.SummaryEOMVacationCostByMonthReport)
+            Return Raldano.Daltedex.Reports.Functions.GetReprot(ReportEnum.SummaryEOMVacationCostByMonthReport)
         End Function
 
         Public Overrides ReadOnly Property LoadStyles() As Boolean

@@ -68,7 +68,7 @@ Partial Public Class TerminatedEmployeesReport : Inherits DaltedexReportBase
         End Get
     End Property
     Public Overrides Function LoadReport() As Byte()
-        Return Functions.GetReprot(ReportEnum.TerminatedEmployeesReport)
+        Return Raldano.Daltedex.Reports.Functions.GetReprot(ReportEnum.TerminatedEmployeesReport)
     End Function
     Public Overrides ReadOnly Property LoadStyles As Boolean
         Get

@@ -69,7 +69,7 @@ Namespace Bayan.Business.PR
         Private Sub InsertMonthlyPayrollTaxCalculationForTaxSlice(ByVal EmployeeMonthlyPayroll As MonthlyPayroll,
                                       ByVal IncomeTax As Decimal, ByVal SliceTaxPercent As Decimal, ByVal ExemptionAmount As Decimal, ByVal Commit As Boolean)
 
-            Dim IncomeTaxDescription As String = New SystemLexicon("IncomeTax").LexiconValue
+            Dim IncomeTaxDescription As String = New AnonymousTypes.SystemLexicon("IncomeTax").LexiconValue
 
             ' The description is the lexicon text, a space, the percent and "%", as in "<text>
             ' 15%". The percent uses Decimal.ToString with the current culture.

@@ -73,7 +73,7 @@ Namespace Bayan.Business.PR
             Catch ex As Exception
                 ' Only the message text survives here: the inner exception's message if there is
                 ' one, otherwise the outer one. The original exception type is not kept.
-                Throw New PayrollCalculationException(New SystemLexicon("CalculateEmployeeMonthlyPayrollVacations").LexiconValue, If(ex.InnerException Is Nothing, ex.Message, ex.InnerException.Message))
+                Throw New PayrollCalculationException(New AnonymousTypes.SystemLexicon("CalculateEmployeeMonthlyPayrollVacations").LexiconValue, If(ex.InnerException Is Nothing, ex.Message, ex.InnerException.Message))
             End Try
 
         End Sub

@@ -72,7 +72,7 @@ Namespace Bayan.Business.PR
                 ' Only message text reaches the new exception: the inner exception's message if
                 ' there is one, otherwise the caught one's. The original exception object and its
                 ' stack trace are not kept.
-                Throw New PayrollCalculationException(New SystemLexicon("CalculateEmployeeActualBasicSalary").LexiconValue,
+                Throw New PayrollCalculationException(New AnonymousTypes.SystemLexicon("CalculateEmployeeActualBasicSalary").LexiconValue,
                                                       If(ex.InnerException Is Nothing,
                                                          ex.Message,
                                                          ex.InnerException.Message))
@@ -127,7 +127,7 @@ Namespace Bayan.Business.PR
 
                 Me.SaveChanges(Commit)
             Catch ex As Exception
-                Throw New PayrollCalculationException(New SystemLexicon("CalculateEmployeeDueSalary").LexiconValue,
+                Throw New PayrollCalculationException(New AnonymousTypes.SystemLexicon("CalculateEmployeeDueSalary").LexiconValue,
                                                       If(ex.InnerException Is Nothing,
                                                          ex.Message,
                                                          ex.InnerException.Message))
@@ -172,7 +172,7 @@ Namespace Bayan.Business.PR
                                        Employee.PropertyCode,
                                        Employee.EmployeeNumber,
                                        "N",
-                                       New SystemLexicon("NegativeSalarynotTransferred").LexiconValue,
+                                       New AnonymousTypes.SystemLexicon("NegativeSalarynotTransferred").LexiconValue,
                                        False)
             End If
         End Sub
@@ -293,7 +293,7 @@ Namespace Bayan.Business.PR
 
                 Me.SaveChanges(Commit)
             Catch ex As Exception
-                Throw New PayrollCalculationException(New SystemLexicon(
+                Throw New PayrollCalculationException(New AnonymousTypes.SystemLexicon(
                                         "CalculateCurrentEmployeeSalaryTransfers").LexiconValue,
                                                   If(ex.InnerException Is Nothing,
                                                      ex.Message,
@@ -344,7 +344,7 @@ Namespace Bayan.Business.PR
 
                 Me.SaveChanges(Commit)
             Catch ex As Exception
-                Throw New PayrollCalculationException(New SystemLexicon(
+                Throw New PayrollCalculationException(New AnonymousTypes.SystemLexicon(
                           "CalculateTerminatedEmployeeSalaryTransfers").LexiconValue,
                                                   If(ex.InnerException Is Nothing,
                                                      ex.Message,
@@ -484,7 +484,7 @@ Namespace Bayan.Business.PR
                     End If
                 End If
             Catch ex As Exception
-                Throw New PayrollCalculationException(New SystemLexicon(
+                Throw New PayrollCalculationException(New AnonymousTypes.SystemLexicon(
                             "CalculateSocialSecurityDeduction").LexiconValue,
                                                       If(ex.InnerException Is Nothing,
                                                          ex.Message,

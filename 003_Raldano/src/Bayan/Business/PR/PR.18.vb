@@ -67,7 +67,7 @@ Namespace Bayan.Business.PR
             Catch ex As Exception
                 ' The inner exception's message is preferred because Entity Framework wraps
                 ' database errors inside an outer exception.
-                Throw New PayrollCalculationException(New SystemLexicon("RecalculateEmployeeSocialSecurityShares").LexiconValue, If(ex.InnerException IsNot Nothing, ex.InnerException.Message, ex.Message))
+                Throw New PayrollCalculationException(New AnonymousTypes.SystemLexicon("RecalculateEmployeeSocialSecurityShares").LexiconValue, If(ex.InnerException IsNot Nothing, ex.InnerException.Message, ex.Message))
             End Try
 
         End Sub

@@ -30,10 +30,10 @@ Partial Public Class PR
 
         'Delete EmployeeVacations
         For Each EmployeeVacation In EmployeePrepayment.EmployeeVacations.ToList()
-            GetHR.DeleteEmployeePrepaymentVacation(ClusterCode, PropertyCode, EmployeeVacation.EmployeeNumber, EmployeeVacation.VacationTypeCode, EmployeeVacation.StartDate, UserID)
+            GetHR.DeleteEmployeePrepaymentVacation(ClusterCode, PropertyCode, EmployeeVacation.EmployeeNumber, EmployeeVacation.VacationTypeCode, EmployeeVacation.StartDate, UserID, False)
         Next
 
-        EmployeePrepaymentPrst.Delete(EmployeePrepayment)
+        EmployeePrepaymentPrst.Delete(EmployeePrepayment, True)
 
     End Sub
 

@@ -160,7 +160,7 @@ Namespace Bayan.Business.PR
 
             Catch ex As Exception
                 ' Only the message is passed on, from the inner exception when there is one.
-                Throw New PayrollCalculationException(New SystemLexicon("CalculateAutoCreditVacationDeduction").LexiconValue, If(ex.InnerException Is Nothing, ex.Message, ex.InnerException.Message))
+                Throw New PayrollCalculationException(New AnonymousTypes.SystemLexicon("CalculateAutoCreditVacationDeduction").LexiconValue, If(ex.InnerException Is Nothing, ex.Message, ex.InnerException.Message))
             End Try
         End Sub
 
@@ -231,7 +231,7 @@ Namespace Bayan.Business.PR
                     UpdateEmployeeMonthlyPayrollAllowance(Employee, MonthlyPayroll, PayrollMonth.PayMonth, PayrollMonth.PayMonth, IndemnityAllowance.AllowanceCode, 0, IndemnityAmount, 0, IndemnityRemunerating, Commit)
                 End If
             Catch ex As Exception
-                Throw New PayrollCalculationException(New SystemLexicon("CalculateIndemnity").LexiconValue, If(ex.InnerException Is Nothing, ex.Message, ex.InnerException.Message))
+                Throw New PayrollCalculationException(New AnonymousTypes.SystemLexicon("CalculateIndemnity").LexiconValue, If(ex.InnerException Is Nothing, ex.Message, ex.InnerException.Message))
             End Try
         End Sub
 

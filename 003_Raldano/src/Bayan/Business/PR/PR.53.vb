@@ -39,7 +39,7 @@ Namespace Bayan.Business.PR
             ' A row must match one of the month's document numbers and have both its cluster code
             ' and its property code in the group's lists. The two codes are checked separately,
             ' not as a pair. A document number listed twice yields the row twice.
-            Overtimes = (From Overtime1 In Context.GetQuery(Of Entities.Overtime)()
+            Overtimes = (From Overtime1 In DataContext.Set(Of Entities.Overtime)()
                         Join OvertimeNumber In OvertimeDocumentNumbers On OvertimeNumber Equals Overtime1.DocumentNumber
                         Where ClustersCodes.Contains(Overtime1.ClusterCode) AndAlso PropertyCodes.Contains(Overtime1.PropertyCode) AndAlso
                         (Overtime1.CompansationMethodID = 2)
@@ -102,7 +102,7 @@ Namespace Bayan.Business.PR
             PropertyCodes = GetPR().GetPropertiesCodesbyCompanyGrouping(CompanyGrouping)
             OvertimeDocumentNumbers = GetPR.GetSalaryOvertimeDocumentsByPayrollMonth(PayrollMonth)
 
-            Overtimes = (From Overtime1 In Context.GetQuery(Of Entities.Overtime)()
+            Overtimes = (From Overtime1 In DataContext.Set(Of Entities.Overtime)()
                         Join OvertimeNumber In OvertimeDocumentNumbers On OvertimeNumber Equals Overtime1.DocumentNumber
                         Where ClustersCodes.Contains(Overtime1.ClusterCode) AndAlso PropertyCodes.Contains(Overtime1.PropertyCode) AndAlso
                         (Overtime1.CompansationMethodID = 3)
@@ -232,7 +232,7 @@ Namespace Bayan.Business.PR
             PropertiesCodes = GetPR().GetPropertiesCodesbyCompanyGrouping(CompanyGrouping)
             ' All loans of the group are loaded into memory, and the date cut is applied
             ' afterwards in memory, so the cost grows with the group's whole loan history.
-            Loans = (From Loan1 In Context.GetQuery(Of Loan)()
+            Loans = (From Loan1 In DataContext.Set(Of Loan)()
                      Where ClusterCodes.Contains(Loan1.ClusterCode) AndAlso PropertiesCodes.Contains(Loan1.PropertyCode)
                      Select Loan1).ToList
 
@@ -275,7 +275,7 @@ Namespace Bayan.Business.PR
 
             ClusterCodes = GetPR().GetClustersCodesbyCompanyGrouping(CompanyGrouping)
             PropertiesCodes = GetPR().GetPropertiesCodesbyCompanyGrouping(CompanyGrouping)
-            Loans = (From Loan1 In Context.GetQuery(Of Loan)()
+            Loans = (From Loan1 In DataContext.Set(Of Loan)()
                          Where ClusterCodes.Contains(Loan1.ClusterCode) AndAlso PropertiesCodes.Contains(Loan1.PropertyCode)
                          Select Loan1).ToList
 

@@ -86,7 +86,7 @@ Partial Public Class PR
         Catch ex As Exception
             ' Only the message text is passed on: the inner exception's message when there is one,
             ' otherwise the exception's own.
-            Throw New PayrollCalculationException(New SystemLexicon("CalculateEmployeeRecurringDeductions").LexiconValue, If(ex.InnerException Is Nothing, ex.Message, ex.InnerException.Message))
+            Throw New PayrollCalculationException(New AnonymousTypes.SystemLexicon("CalculateEmployeeRecurringDeductions").LexiconValue, If(ex.InnerException Is Nothing, ex.Message, ex.InnerException.Message))
         End Try
     End Sub
 
@@ -166,7 +166,7 @@ Partial Public Class PR
             Next
             SaveChanges(Commit)
         Catch ex As Exception
-            Throw New PayrollCalculationException(New SystemLexicon("CalculateFundsDeduction").LexiconValue, If(ex.InnerException Is Nothing, ex.Message, ex.InnerException.Message))
+            Throw New PayrollCalculationException(New AnonymousTypes.SystemLexicon("CalculateFundsDeduction").LexiconValue, If(ex.InnerException Is Nothing, ex.Message, ex.InnerException.Message))
         End Try
     End Sub
 
@@ -224,7 +224,7 @@ Partial Public Class PR
             End If
             SaveChanges(Commit)
         Catch ex As Exception
-            Throw New PayrollCalculationException(New SystemLexicon("CalculateEmployeeIncomeTaxDeduction").LexiconValue, If(ex.InnerException Is Nothing, ex.Message, ex.InnerException.Message))
+            Throw New PayrollCalculationException(New AnonymousTypes.SystemLexicon("CalculateEmployeeIncomeTaxDeduction").LexiconValue, If(ex.InnerException Is Nothing, ex.Message, ex.InnerException.Message))
         End Try
     End Sub
 
@@ -270,7 +270,7 @@ Partial Public Class PR
             TaxableAmount = Convert.ToDouble(TaxableAmount) * _
                 EmployeeMonthlyPayroll.ExchangeRate.GetValueOrDefault()
             InsertMonthlyPayrollTaxCalculation(EmployeeMonthlyPayroll, _
-                                               New SystemLexicon("TaxableIncomeBeforeExemptions").LexiconValue, _
+                                               New AnonymousTypes.SystemLexicon("TaxableIncomeBeforeExemptions").LexiconValue, _
                                                Decimal.Zero, TaxableAmount, "T", Nothing, Nothing, Nothing, False)
             EmployeeMonthlyPayroll.TaxableIncome = TaxableAmount
         Else

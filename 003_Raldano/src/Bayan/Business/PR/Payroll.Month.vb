@@ -107,7 +107,7 @@ Namespace Bayan.Business.PR
             O.MonthlyExchangeRates = MonthlyExchangeRatesList
 
             Dim PRS As Persistence.DBContext.PayrollMonthPrst = New Persistence.DBContext.PayrollMonthPrst(DataContext)
-            PRS.Update(O)
+            PRS.Update(O, True)
 
         End Sub
 

@@ -61,7 +61,7 @@ Namespace Daltedex.Business.PR
             Dim retroactivePayrollMonths As List(Of PayrollMonth)
 
             Dim serviceChargeSetup As ServiceChargeSetup
-            Dim serviceChargeAllowance As Allowance
+            Dim serviceChargeAllowance As Entities.Allowance
             Dim serviceChargeAllowanceAmount As Decimal
             Dim serviceChargeAllowancePoints As Decimal
             Dim exchangeRate As Decimal
@@ -246,20 +246,20 @@ Namespace Daltedex.Business.PR
             ' "OVT" is read without a Nothing check, so the property must define it. The other
             ' significant allowances and deductions may be missing, and Nothing is passed on.
             Dim overtimeAllowance = GetST().GetPropertySignificantAllowance(ClusterCode, PropertyCode, "OVT").Allowance
-            Dim bonusSalaryAllowance As Allowance = Nothing
+            Dim bonusSalaryAllowance As Entities.Allowance = Nothing
             Dim bonusSalaryPropertySignificantAllowance = GetST().GetPropertySignificantAllowance(payrollMonth.ClusterCode, payrollMonth.PropertyCode, "BON")
 
             If bonusSalaryPropertySignificantAllowance IsNot Nothing Then
                 bonusSalaryAllowance = bonusSalaryPropertySignificantAllowance.Allowance
             End If
 
-            Dim serviceChargeAllowance As Allowance = Nothing
+            Dim serviceChargeAllowance As Entities.Allowance = Nothing
             Dim serviceChargePropertySignificantAllowance = GetST().GetPropertySignificantAllowance(ClusterCode, PropertyCode, "SCH")
             If serviceChargePropertySignificantAllowance IsNot Nothing Then
                 serviceChargeAllowance = serviceChargePropertySignificantAllowance.Allowance
             End If
 
-            Dim ticketAllowance As Allowance = Nothing
+            Dim ticketAllowance As Entities.Allowance = Nothing
             Dim ticketPropertySignificantAllowance = GetST().GetPropertySignificantAllowance(payrollMonth.ClusterCode, payrollMonth.PropertyCode, "TKT")
 
             If ticketPropertySignificantAllowance IsNot Nothing Then
@@ -267,7 +267,7 @@ Namespace Daltedex.Business.PR
             End If
 
 
-            Dim indemnityAllowance As Allowance = Nothing
+            Dim indemnityAllowance As Entities.Allowance = Nothing
             Dim indemnityPropertySignificantAllowance = GetST().GetPropertySignificantAllowance(payrollMonth.ClusterCode, payrollMonth.PropertyCode, "IND")
 
             If indemnityPropertySignificantAllowance IsNot Nothing Then

@@ -43,7 +43,7 @@ Namespace Daltedex.Business.PR
                                 DeductionCode = ven.DeductionCode, FullName = ven.FullName, EmployeeGroup = ven.EmployeeGroup, Occupation = ven.EmployeeOccupationDesc, Nationality = ven.EmployeeNationality, _
                                 HireDate = ven.EmployeeHireDate, UnpaidLeave = ven.EmployeeUnpaidLeave, Title = ven.DeductionTitle, Description = ven.DeductionDesc, _
                                 DeductionAmount = ven.DeductionAmount.GetValueOrDefault, EnableSheet, AddToPayroll = ven.AddToPayroll, StopSalary = ven.StopSalary Into Leaves = Group _
-                       Select New Deduction With {.ClusterCode = ClusterCode, .PropertyCode = PropertyCode, .PayMonth = PayMonth, .ForMonth = ForMonth, .EmployeeNumber = EmployeeNumber, _
+                       Select New Entities.Extensions.Views.Payroll.Sheets.Deduction With {.ClusterCode = ClusterCode, .PropertyCode = PropertyCode, .PayMonth = PayMonth, .ForMonth = ForMonth, .EmployeeNumber = EmployeeNumber, _
                                                   .FullName = FullName, .DeductionCode = DeductionCode, .DeductionAmount = DeductionAmount, .EnableSheet = EnableSheet, _
                                                   .AddToPayroll = AddToPayroll, .StopSalary = StopSalary, .EmployeeGroup = EmployeeGroup, _
                                                   .Occupation = Occupation, .Nationality = Nationality, .HireDate = HireDate, _

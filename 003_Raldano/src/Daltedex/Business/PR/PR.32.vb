@@ -104,24 +104,24 @@ Partial Public Class PR
         ' AsEnumerable moves the projection into memory. Entity Framework cannot translate the
         ' GetST.EmployeeIsBlocked call, which runs once per row.
         Return (From T In TimeSheetQuery.AsEnumerable Select New OvertimeSheetWithAssignedRate() With
-                                {.ClusterCode = T.Employee.EmployeeProfile.ClusterCode,
-                                 .PropertyCode = T.Employee.EmployeeProfile.PropertyCode,
+                                {.ClusterCode = T.Employee.ClusterCode,
+                                 .PropertyCode = T.Employee.PropertyCode,
                                  .PayMonth = PayMonth,
                                  .OTDate = OTDate,
                                  .DocumentNumber = DocumentNumber,
                                 .EmployeeNumber = T.EmployeeNumber,
-                                .EmployeeFullName = T.Employee.EmployeeProfile.BasicDetails.EmployeeFullName,
-                                .EmployeeFullNameAlternate = T.Employee.EmployeeProfile.BasicDetails.EmployeeFullNameAlternate,
-                                .EmployeeShortName = T.Employee.EmployeeProfile.BasicDetails.EmployeeShortName,
-                                .EmployeeStandardName = T.Employee.EmployeeProfile.BasicDetails.EmployeeStandardName,
+                                .EmployeeFullName = T.Employee.EmployeeFullName,
+                                .EmployeeFullNameAlternate = T.Employee.EmployeeFullNameAlternate,
+                                .EmployeeShortName = T.Employee.EmployeeShortName,
+                                .EmployeeStandardName = T.Employee.EmployeeStandardName,
                                     .UnitID = T.Employee.UnitOccupation.UnitID,
                                     .UnitName = T.Employee.UnitOccupation.AdminUnit.UnitName,
                                     .UnitNameAlternate = T.Employee.UnitOccupation.AdminUnit.UnitNameAlternate,
                                     .EmployeeStateCode = T.Employee.EmployeeStateCode,
                                     .OnVacation = T.Employee.OnVacation,
                                     .Blocked = GetST.EmployeeIsBlocked(ClusterCode, Propertycode, T.EmployeeNumber),
-                                .EmployeeShortNameAlternate = T.Employee.EmployeeProfile.BasicDetails.EmployeeShortNameAlternate,
-                                .EmployeeStandardNameAlternate = T.Employee.EmployeeProfile.BasicDetails.EmployeeStandardNameAlternate,
+                                .EmployeeShortNameAlternate = T.Employee.EmployeeShortNameAlternate,
+                                .EmployeeStandardNameAlternate = T.Employee.EmployeeStandardNameAlternate,
                                 .OTHours = T.OTHours,
                                 .PayRate = T.PayRate}).ToList
     End Function
@@ -142,15 +142,15 @@ Partial Public Class PR
                                  .OTDate = T.OTDate,
                                  .DocumentNumber = T.DocumentNumber,
                                 .EmployeeNumber = T.EmployeeNumber,
-                                .EmployeeFullName = T.Employee.EmployeeProfile.BasicDetails.EmployeeFullName,
-                                .EmployeeFullNameAlternate = T.Employee.EmployeeProfile.BasicDetails.EmployeeFullNameAlternate,
-                                .EmployeeShortName = T.Employee.EmployeeProfile.BasicDetails.EmployeeShortName,
-                                .EmployeeStandardName = T.Employee.EmployeeProfile.BasicDetails.EmployeeStandardName,
+                                .EmployeeFullName = T.Employee.EmployeeFullName,
+                                .EmployeeFullNameAlternate = T.Employee.EmployeeFullNameAlternate,
+                                .EmployeeShortName = T.Employee.EmployeeShortName,
+                                .EmployeeStandardName = T.Employee.EmployeeStandardName,
                                     .UnitID = T.Employee.UnitOccupation.UnitID,
                                     .UnitName = T.Employee.UnitOccupation.AdminUnit.UnitName,
                                     .UnitNameAlternate = T.Employee.UnitOccupation.AdminUnit.UnitNameAlternate,
-                                .EmployeeShortNameAlternate = T.Employee.EmployeeProfile.BasicDetails.EmployeeShortNameAlternate,
-                                .EmployeeStandardNameAlternate = T.Employee.EmployeeProfile.BasicDetails.EmployeeStandardNameAlternate,
+                                .EmployeeShortNameAlternate = T.Employee.EmployeeShortNameAlternate,
+                                .EmployeeStandardNameAlternate = T.Employee.EmployeeStandardNameAlternate,
                                  .OTHours = T.OTHours,
                                  .PayRate = T.PayRate}).ToList
     End Function
@@ -162,7 +162,7 @@ Partial Public Class PR
     ''' </summary>
     Public Function GetOvertimeDocumentSheetWithAssignedRateViewByEmployeeNumber(ClusterCode As String, PropertyCode As String, PayMonth As String, OTDate As Date, DocumentNumber As String, EmployeeNumber As String) As OvertimeSheetWithAssignedRate _
         Implements IPR.GetOvertimeDocumentSheetWithAssignedRateViewByEmployeeNumber
-        Dim Overtime As Overtime = GetOvertime(ClusterCode, PropertyCode, OTDate, DocumentNumber, EmployeeNumber)
+        Dim Overtime As Entities.Overtime = GetOvertime(ClusterCode, PropertyCode, OTDate, DocumentNumber, EmployeeNumber)
         If Not Overtime Is Nothing Then
             If Not Overtime.Fixed Then
                 Overtime = Nothing
@@ -212,7 +212,7 @@ Partial Public Class PR
     End Function
 
     Public Sub InsertOvertimeWithAssignedRate(ClusterCode As String, PropertyCode As String, PayMonth As String, OTDate As Date, DocumentNumber As String, EmployeeNumber As String, PayRate As Decimal, OTHours As Decimal, OTAmount As Decimal, Commit As Boolean) Implements IPR.InsertOvertimeWithAssignedRate
-        Dim entityOvertime As New Overtime With {.ClusterCode = ClusterCode,
+        Dim entityOvertime As New Entities.Overtime With {.ClusterCode = ClusterCode,
                                                  .PropertyCode = PropertyCode,
                                                  .OTDate = OTDate,
                                                  .PayMonth = PayMonth,
@@ -231,7 +231,7 @@ Partial Public Class PR
     ''' the data setter along with the new hours, rate and amount.
     ''' </summary>
     Public Sub UpdateOvertimeWithAssignedRate(ClusterCode As String, PropertyCode As String, PayMonth As String, OTDate As Date, DocumentNumber As String, EmployeeNumber As String, PayRate As Decimal, OTHours As Decimal, OTAmount As Decimal, Commit As Boolean) Implements IPR.UpdateOvertimeWithAssignedRate
-        Dim entityOvertime As Overtime = GetOvertime(ClusterCode, PropertyCode, OTDate, DocumentNumber, EmployeeNumber)
+        Dim entityOvertime As Entities.Overtime = GetOvertime(ClusterCode, PropertyCode, OTDate, DocumentNumber, EmployeeNumber)
         SetOvertimeWithAssignedRateEntityData(entityOvertime, PayMonth, OTHours, PayRate, OTAmount)
         ValidateOvertimeWithAssignedRate(entityOvertime)
         Dim OvertimePrst As New DBContext.OvertimePrst(DataContext)
@@ -246,7 +246,7 @@ Partial Public Class PR
     ''' the row.
     ''' </summary>
     Public Sub DeleteOvertimeWithAssignedRate(ClusterCode As String, PropertyCode As String, OTDate As Date, DocumentNumber As String, EmployeeNumber As String, Commit As Boolean) Implements IPR.DeleteOvertimeWithAssignedRate
-        Dim entityOvertime As Overtime = GetOvertime(ClusterCode, PropertyCode, OTDate, DocumentNumber, EmployeeNumber)
+        Dim entityOvertime As Entities.Overtime = GetOvertime(ClusterCode, PropertyCode, OTDate, DocumentNumber, EmployeeNumber)
         Dim OvertimePrst As New DBContext.OvertimePrst(DataContext)
         OvertimePrst.Delete(entityOvertime, Commit)
     End Sub

@@ -226,4 +226,70 @@ Public Class EmployeeIsNotEntitledForTicketsException
     End Get
   End Property
 End Class
+
+''' <summary>
+''' Carries the employee number as its only keyword under I00311. It is a separate type and code
+''' from EmployeeIsNotEntitledForTicketsException, which carries no value.
+''' </summary>
+Public Class EmployeeNotEntitledForTicketException
+  Inherits Raldano.Core.ExceptionsBase
+
+  ''' <summary>
+  ''' Declared without As, so this property is typed Object. The constructor stores the String it
+  ''' receives.
+  ''' </summary>
+  Public Property EmployeeNumber
+
+  Sub New(EmployeeNumber As String)
+    Me.EmployeeNumber = EmployeeNumber
+    Me.ExceptionKeyWords.Add(New ExceptionKeyWord(EmployeeNumber, False))
+  End Sub
+
+  Public Overrides ReadOnly Property ErrorNo As String
+    Get
+      Return "I00311"
+    End Get
+  End Property
+End Class
+
+Public Class MulipleEmployeesWithSameTKNumberException
+  Inherits Raldano.Core.ExceptionsBase
+
+  ''' <summary>
+  ''' Declared without As, so TKNumber is Object. The constructor stores a String and passes that
+  ''' same value on as the keyword.
+  ''' </summary>
+  Public Property TKNumber
+  Sub New(TKNumber As String)
+    Me.TKNumber = TKNumber
+    ExceptionKeyWords.Add(New ExceptionKeyWord(TKNumber, False))
+  End Sub
+
+  Public Overrides ReadOnly Property ErrorNo As String
+    Get
+      Return "I00268"
+    End Get
+  End Property
+End Class
+
+''' <summary>
+''' Keywords are added with the ticket class first and the ticket sector second. Keep this order
+''' in step with the I00197 message.
+''' </summary>
+Public Class TheirIsNoTicketCostForThisTicketClassAndTicketSector
+  Inherits Raldano.Core.ExceptionsBase
+  Public Property TicketClass As String
+  Public Property TicketSector As String
+  Sub New(TicketClass As String, TicketSector As String)
+    Me.TicketClass = TicketClass
+    Me.TicketSector = TicketSector
+    ExceptionKeyWords.Add(New ExceptionKeyWord(TicketClass, False))
+    ExceptionKeyWords.Add(New ExceptionKeyWord(TicketSector, False))
+  End Sub
+  Public Overrides ReadOnly Property ErrorNo As String
+    Get
+      Return "I00197"
+    End Get
+  End Property
+End Class
 End Namespace

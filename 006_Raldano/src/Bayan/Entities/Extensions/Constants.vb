@@ -71,6 +71,12 @@ Public Class Constants
         None = 1
         AgainstEmployee = 2
         AgainstVacation = 3
+        ''' <summary>
+        ''' The answer of PayrollVoucherDifferenceExist: ZeroDecimal is None (no difference of 0.01 or
+        ''' more), OneDecimal a difference of 0.01 or more against either view.
+        ''' </summary>
+        ZeroDecimal = None
+        OneDecimal = 4
     End Enum
     ''' <summary>
     ''' BOMappingTypes and BOVoucherMappingModes share member names but not values. Allowance is 1
@@ -96,6 +102,15 @@ Public Class Constants
         VacationType = 4
         'VacationType'
         DeductionEmployerShare = 5
+        EmployerDeduction = DeductionEmployerShare
+        ''' <summary>
+        ''' The modes below are passed by the voucher builders: AllowanceDefinition maps each allowance
+        ''' row on its own; the other three map one rule per employee.
+        ''' </summary>
+        AllowanceDefinition = 6
+        PayrollTransaction = 7
+        PayrollDetailsByEmployeeMapping = 8
+        OneToOneEmployeeMapping = 9
     End Enum
 
     Public Enum WFRequestActorsTypes As Integer
@@ -157,6 +172,13 @@ Public Class Constants
         AccessDeniedForThisEmployee = 6
         EmployeeNotAllowedToSwipeIn = 7
         AutoClosedRecord = 8
+        ''' <summary>
+        ''' The names the attendance import uses, each the code of the message it logs.
+        ''' </summary>
+        OldInRecord = UnclosedInRecord
+        EmployeeHasNoInRecord = EmployeeHasNoInRecordOutRecordDiscarded
+        OutRecordLessThanInRecord = OutRecordLessThanInRecordRecordDiscarded
+        InvalidDoubleSwipe = EmployeeNotAllowedToSwipeIn
 
     End Enum
     Public Enum DiscrepancyTypes As Integer
@@ -737,6 +759,11 @@ Public Class Constants
     Public Enum TransTypeEnum As Integer
         Add = 1
         Edit = 2
+        Insert = Add
+        AddNew = Add
+        NewTransaction = Add
+        Update = Edit
+        EditTransaction = Edit
     End Enum
     ''' <summary>
     ''' None is 0, so a newly created value reads as None until it is set.
@@ -746,12 +773,20 @@ Public Class Constants
         Insert = 1
         Update = 2
         Delete = 3
+        Added = Insert
+        Modified = Update
     End Enum
 
     Public Enum ShiftMode As Integer
         IgnoreShiftBoundaries = 1
         FloatingShift = 2
         FixedShift = 3
+        NoShift = 4
+        DayShift = 5
+        NightShift = 6
+        Day = DayShift
+        OverNight = NightShift
+        Flex = FloatingShift
     End Enum
     Public Enum CurrentEmployeeStatus As Integer
         OnVacation = 1
@@ -788,6 +823,18 @@ Public Class Constants
         TerminatedEmployee = 3
         ArchivedEmployee = 4
         RehiredEmployee = 5
+        ''' <summary>
+        ''' The names GetEmployeeState answers with. NotInsurranceYet is a new employee, one that
+        ''' movements may not yet change.
+        ''' </summary>
+        Unassigned = None
+        NewlyHired = NewEmployee
+        New_Employee = NewEmployee
+        NotInsurranceYet = NewEmployee
+        Current = CurrentEmployee
+        Terminated = TerminatedEmployee
+        Archived = ArchivedEmployee
+        UnPostedRehireTransaction = RehiredEmployee
     End Enum
     ''' <summary>
     ''' The none member is 3, not 0, so an unassigned value of this type is not none and matches no
@@ -815,6 +862,10 @@ Public Class Constants
     Public Enum PayrollCalculationModes As Integer
         AbsentDays = 1
         WorkingDays = 2
+        ''' <summary>
+        ''' The amount per payroll day times the entitled days, as WorkingDays.
+        ''' </summary>
+        ByPayrollDays = WorkingDays
     End Enum
     Public Enum PayrollCalculationVacationModes As Integer
         AffectBenefits = 1
@@ -823,6 +874,24 @@ Public Class Constants
         Due = 4
         AccruedPaidOnOff = 5
         UnpaidOnOff = 6
+        PaymentMethod2VacationDays = 7
+        PaymentMethod3VacationDays = 8
+        PaymentMethod4VacationDays = 9
+        SocialSecurityVacationDays = 10
+        AccruedPaidVacationOnOffDays = 11
+        UnPaidVacationOnOffDays = 12
+        OnClosedMonth = 13
+        PaidOnCurrentMonth = 14
+        UnpaidOnCurrentMonth = 15
+        ''' <summary>
+        ''' The names the vacation day count for payroll calculation selects by.
+        ''' </summary>
+        BenefitDays = AffectBenefits
+        PaidDays = Paid
+        UnPaidDays = Unpaid
+        DueDays = Due
+        AccruedPaidOnOffDays = AccruedPaidOnOff
+        UnpaidOnOffDays = UnpaidOnOff
     End Enum
 
 

@@ -496,4 +496,24 @@ Public Class CurrentEmployeeDoesntHasClosedMonthException
         End Get
     End Property
 End Class
+
+Public Class OldGradeMustBeSameAsLastMovementNewGradeException
+    Inherits Raldano.Core.ExceptionsBase
+
+    Public Overrides ReadOnly Property ErrorNo() As String
+        Get
+            Return "I00251"
+        End Get
+    End Property
+End Class
+
+Public Class OldOccupationMustBeSameAsLastMovementNewOccupationException
+    Inherits Raldano.Core.ExceptionsBase
+
+    Public Overrides ReadOnly Property ErrorNo() As String
+        Get
+            Return "I00093"
+        End Get
+    End Property
+End Class
 End Namespace

@@ -103,4 +103,12 @@ Public Class InvalidPayRateValue
     End Property
     Public Property Value() As Object
 End Class
+Public Class TimeKeepingIsBlockedException
+    Inherits Raldano.Core.ExceptionsBase
+    Public Overrides ReadOnly Property ErrorNo As String
+        Get
+            Return "I00206"
+        End Get
+    End Property
+End Class
 End Namespace

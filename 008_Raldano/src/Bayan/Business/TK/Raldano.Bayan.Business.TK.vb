@@ -85,7 +85,7 @@ Partial Public Class TK
             TypeArray.PropertyCode = PropertyCode
             TypeArray.VacationTypeCode = ToInsert(i)
             TypeArray.SessionID = SessionID
-            InsertVactionTypeArray(TypeArray, False)
+            InsertVacationTypeArray(TypeArray, False)
         Next
 
         For i = 0 To ToDelete.Count - 1

@@ -37,7 +37,7 @@ Namespace Bayan.Business.TK
         Public Function GetOnLeaveEmployeesView(ByVal ClusterCode As String, ByVal LocationID As Integer, ByVal CurrentDate As Date) As List(Of Entities.Extensions.Views.Attendance.Monitor.MainDetails) Implements Interfaces.TK.ITK.GetOnLeaveEmployeesView
             Dim FullPropertyList As List(Of TKLocationProperty) = GetLocationProperties(ClusterCode, LocationID)
 
-            Dim Result As New List(Of MainDetails)
+            Dim Result As New List(Of Monitor.MainDetails)
             For Each [Property] As TKLocationProperty In FullPropertyList
                 Result.AddRange(CreateOnLeaveEmployeesView(ClusterCode, [Property].PropertyCode, CurrentDate).ToList)
             Next
@@ -77,7 +77,7 @@ Namespace Bayan.Business.TK
         Public Function GetattendeesView(ByVal ClusterCode As String, ByVal LocationID As Integer, ByVal CurrentDate As Date) As List(Of Entities.Extensions.Views.Attendance.Monitor.MainDetails) Implements Interfaces.TK.ITK.GetattendeesView
             Dim FullPropertyList As List(Of TKLocationProperty) = GetLocationProperties(ClusterCode, LocationID)
 
-            Dim Result As New List(Of MainDetails)
+            Dim Result As New List(Of Monitor.MainDetails)
             For Each [Property] As TKLocationProperty In FullPropertyList
                 Result.AddRange(CreateAttendeesEmployeesView(ClusterCode, [Property].PropertyCode, CurrentDate).ToList)
             Next
@@ -232,7 +232,7 @@ Namespace Bayan.Business.TK
             ' With no record for the date, only profile data is filled. Closed is False, the leave
             ' names are Nothing, and the check-in and check-out fields keep their defaults.
             If TKRecord Is Nothing Then
-                Return New MainDetails() With {.EmployeeBasicDetails = New BasicDetails() With {.ClusterCode = Clustercode, .PropertyCode = PropertyCode,
+                Return New Monitor.MainDetails() With {.EmployeeBasicDetails = New BasicDetails() With {.ClusterCode = Clustercode, .PropertyCode = PropertyCode,
                                                              .EmployeeNumber = Employee.EmployeeNumber, .EmployeeShortName = Employee.EmployeeShortName,
                                                              .EmployeeShortNameAlternate = Employee.EmployeeShortNameAlternate, .EmployeeStandardName = Employee.EmployeeStandardName,
                                                              .EmployeeStandardNameAlternate = Employee.EmployeeStandardNameAlternate, .EmployeeFullName = Employee.EmployeeFullName,
@@ -247,7 +247,7 @@ Namespace Bayan.Business.TK
                 ' device name only when its device number is set. This keeps the related
                 ' VacationType, StartDevice or EndDevice navigation from being touched when it has
                 ' nothing to point at.
-                Return New MainDetails() With {.EmployeeBasicDetails = New BasicDetails() With {.ClusterCode = Clustercode, .PropertyCode = PropertyCode,
+                Return New Monitor.MainDetails() With {.EmployeeBasicDetails = New BasicDetails() With {.ClusterCode = Clustercode, .PropertyCode = PropertyCode,
                                                              .EmployeeNumber = Employee.EmployeeNumber, .EmployeeShortName = Employee.EmployeeShortName,
                                                              .EmployeeShortNameAlternate = Employee.EmployeeShortNameAlternate, .EmployeeStandardName = Employee.EmployeeStandardName,
                                                              .EmployeeStandardNameAlternate = Employee.EmployeeStandardNameAlternate, .EmployeeFullName = Employee.EmployeeFullName,

@@ -40,7 +40,7 @@ Namespace Bayan.Business.TK
             ' returned once per match.
             Dim EmployeesIntime = (From Employee In Employees.AsEnumerable
                              Join DailySheet In GetTKDailySheetByDate_ On Employee.EmployeeNumber Equals DailySheet.EmployeeNumber
-                             Join Shift In GetTKShiftByDate On DailySheet.TKShiftCode Equals Shift.Code
+                             Join Shift In GetTKShiftByDate(ClusterCode, PropertyCode, CurrentDate) On DailySheet.ShiftCode Equals Shift.Code
                              Where CurrentDate.IsBetween(Shift.StartTime, Shift.EndTime, True)
                              Select Employee)
 
@@ -63,7 +63,7 @@ Namespace Bayan.Business.TK
             ' One row is yielded for each "A" record, so repeated records repeat the employee.
             Dim EmployeesAttendanceFalse = From Employee In (ST.GetEmployees(ClusterCode, PropertyCode, False)).AsEnumerable
                                            Join DailySheet In GetTKDailySheetByDate_ On Employee.EmployeeNumber Equals DailySheet.EmployeeNumber
-                                           Join Shift In GetTKShiftByDate On DailySheet.TKShiftCode Equals Shift.Code
+                                           Join Shift In GetTKShiftByDate(ClusterCode, PropertyCode, CurrentDate) On DailySheet.ShiftCode Equals Shift.Code
                                            Join TKRecord In GetTKRecordsByDate_ On Employee.EmployeeNumber Equals TKRecord.EmployeeNumber
                                            Where Employee.AttendanceRecord = False _
                                             AndAlso CurrentDate.IsBetween(Shift.StartTime, Shift.EndTime, True) _

@@ -28,12 +28,12 @@ Partial Public Class TK
             AllowancesArray.SessionID = SessionID
             AllowancesArray.ClusterCode = ClusterCode
             AllowancesArray.PropertyCode = PropertyCode
-            pst.Insert(AllowancesArray)
+            pst.Insert(AllowancesArray, False)
         Next
         For AllowancesIndex = 0 To DeletedAllowances.Count - 1
             Dim DeletedCode = DeletedAllowances(AllowancesIndex)
             Dim AllowancesArray2 = pst.GetAll.Where(Function(R) R.SessionID = SessionID AndAlso R.AllowanceCode = DeletedCode AndAlso R.ClusterCode = ClusterCode).SingleOrDefault
-            pst.Delete(AllowancesArray2)
+            pst.Delete(AllowancesArray2, False)
         Next
 
         SaveChanges()
@@ -60,12 +60,12 @@ Partial Public Class TK
             DeductionsArray.SessionID = SessionID
             DeductionsArray.ClusterCode = ClusterCode
             DeductionsArray.PropertyCode = PropertyCode
-            pst.Insert(DeductionsArray)
+            pst.Insert(DeductionsArray, False)
         Next
         For DeductionsIndex = 0 To DeletedDeductions.Count - 1
             Dim DeletedCode = DeletedDeductions(DeductionsIndex)
             Dim DeductionsArray2 = pst.GetAll.Where(Function(R) R.SessionID = SessionID AndAlso R.DeductionCode = DeletedCode AndAlso R.ClusterCode = ClusterCode).SingleOrDefault
-            pst.Delete(DeductionsArray2)
+            pst.Delete(DeductionsArray2, False)
         Next
 
         SaveChanges()

@@ -66,7 +66,7 @@ Partial Public Class TK
             .PropertyCode = PropertyCode
             .SessionID = SessionID
         End With
-        Pst.Insert(rst)
+        Pst.Insert(rst, False)
     End Sub
 
     Public Sub RemoveAdminUnitArray(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal SessionID As String, ByVal UnitID As Integer) Implements ITK.RemoveAdminUnitArray
@@ -74,7 +74,7 @@ Partial Public Class TK
         Dim rst As Entities.AdminUnitsArray
         ' These four keys must match at most one row, or SingleOrDefault throws.
         rst = (From i In Pst.GetAll() Where i.ClusterCode = ClusterCode AndAlso i.PropertyCode = PropertyCode AndAlso i.SessionID = SessionID AndAlso i.UnitID = UnitID Select i).SingleOrDefault
-        Pst.Delete(rst)
+        Pst.Delete(rst, False)
     End Sub
 End Class
 

@@ -60,7 +60,7 @@ Namespace Daltedex.Business.TK
                 .SessionID = SessionID
             }
 
-            PersistObj.Insert(obj)
+            PersistObj.Insert(obj, False)
         End Sub
 
         Public Sub RemoveEmployeeArray(ClusterCode As String, PropertyCode As String, SessionID As String, EmployeeNumber As String) Implements ITK.RemoveEmployeeArray
@@ -72,7 +72,7 @@ Namespace Daltedex.Business.TK
             ' row.
             Dim obj As EmployeesArray = (From i In objLis Where (i.ClusterCode = ClusterCode AndAlso i.PropertyCode = PropertyCode AndAlso i.SessionID = SessionID AndAlso i.EmployeeNumber = EmployeeNumber)).Select(Function(i) i).SingleOrDefault
 
-            PersistObj.Delete(obj)
+            PersistObj.Delete(obj, False)
         End Sub
 
         Public Function GetEmployeeTypeArrays(ClusterCode As String, PropertyCode As String, SessionID As String) As IQueryable(Of EmployeeTypesArray) Implements ITK.GetEmployeeTypeArrays

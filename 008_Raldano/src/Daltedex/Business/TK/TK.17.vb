@@ -95,13 +95,13 @@ Namespace Daltedex.Business.TK
                 NEW2.DependantTypeCode = toadd(i)
                 NEW2.SessionID = SessionID
                 NEW2.ClusterCode = ClusterCode
-                prst.Insert(NEW2)
+                prst.Insert(NEW2, False)
             Next
 
             For i = 0 To todelete.Count - 1
                 Dim toremovecode = todelete(i)
                 Dim ToRemove = (From R In prst.GetAll Where R.SessionID = SessionID AndAlso R.DependantTypeCode = toremovecode AndAlso R.ClusterCode = ClusterCode).SingleOrDefault
-                prst.Delete(ToRemove)
+                prst.Delete(ToRemove, False)
             Next
 
 

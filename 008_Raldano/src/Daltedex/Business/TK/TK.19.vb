@@ -28,7 +28,7 @@ Namespace Daltedex.Business.TK
             ' enumerated.
             For Each i As AdminUnitsArray In (From p In _AdminUnitsArrayPrst.GetAll _
                                           Where p.SessionID = SeesionID).ToList
-                _AdminUnitsArrayPrst.Delete(i)
+                _AdminUnitsArrayPrst.Delete(i, False)
             Next
 
             'EmployeeTypesArray
@@ -36,7 +36,7 @@ Namespace Daltedex.Business.TK
             ' Same snapshot-then-delete pattern and the same session key as the units loop.
             For Each i As EmployeeTypesArray In (From p In _EmployeeTypesArrayPrst.GetAll _
                                           Where p.SessionID = SeesionID).ToList
-                _EmployeeTypesArrayPrst.Delete(i)
+                _EmployeeTypesArrayPrst.Delete(i, False)
             Next
 
 
@@ -44,7 +44,7 @@ Namespace Daltedex.Business.TK
             Dim _VacationTypesArrayPrst As New VacationTypesArrayPrst(DataContext)
             For Each i As VacationTypesArray In (From p In _VacationTypesArrayPrst.GetAll _
                                           Where p.SessionID = SeesionID).ToList
-                _VacationTypesArrayPrst.Delete(i)
+                _VacationTypesArrayPrst.Delete(i, False)
             Next
 
             'EmployeesArray
@@ -52,21 +52,21 @@ Namespace Daltedex.Business.TK
             ' Selected employees for this session are removed like the other filter tables.
             For Each i As EmployeesArray In (From p In _EmployeesArrayPrst.GetAll _
                                           Where p.SessionID = SeesionID).ToList
-                _EmployeesArrayPrst.Delete(i)
+                _EmployeesArrayPrst.Delete(i, False)
             Next
 
             'DependantTypesArray
             Dim _DependantTypeArrayPrst As New DependantTypeArrayPrst(DataContext)
             For Each i As DependantTypesArray In (From p In _DependantTypeArrayPrst.GetAll _
                                           Where p.SessionID = SeesionID).ToList
-                _DependantTypeArrayPrst.Delete(i)
+                _DependantTypeArrayPrst.Delete(i, False)
             Next
 
             'BankBranchesArray
             Dim _BankBranchesArrayPrst As New BankBranchesArrayPrst(DataContext)
             For Each i As BankBranchesArray In (From p In _BankBranchesArrayPrst.GetAll _
                                           Where p.SessionID = SeesionID).ToList
-                _BankBranchesArrayPrst.Delete(i)
+                _BankBranchesArrayPrst.Delete(i, False)
             Next
 
             'AuditLogTablesArray
@@ -74,7 +74,7 @@ Namespace Daltedex.Business.TK
             ' The audit-table selections are the last of the seven tables cleared before saving.
             For Each i As AuditLogTablesArray In (From p In _AuditLogTablesArrayPrst.GetAll _
                                           Where p.SessionID = SeesionID).ToList
-                _AuditLogTablesArrayPrst.Delete(i)
+                _AuditLogTablesArrayPrst.Delete(i, False)
             Next
 
             ' SaveChanges is called once, after all seven loops, so an exception in any loop skips

@@ -24,13 +24,13 @@ Namespace Bayan.Business.HR
             If pmEmployee.TicketEntitlement Then
 
                 If String.IsNullOrEmpty(pmEmployee.TicketClassCode) Then
-                    Throw New RequiredFieldException(MainHelper.GetPropertyName(Of Employee)(Function(T) T.TicketClassCode))
+                    Throw New RequiredFieldException(MainHelper.GetPropertyName(Of Employee, String)(Function(T) T.TicketClassCode))
 
                 ElseIf String.IsNullOrEmpty(pmEmployee.TicketSectorCode) Then
-                    Throw New RequiredFieldException(MainHelper.GetPropertyName(Of Employee)(Function(T) T.TicketSectorCode))
+                    Throw New RequiredFieldException(MainHelper.GetPropertyName(Of Employee, String)(Function(T) T.TicketSectorCode))
 
                 ElseIf Not pmEmployee.MonthsPerTicketEntitlement.HasValue OrElse pmEmployee.MonthsPerTicketEntitlement = 0 Then
-                    Throw New RequiredFieldException(MainHelper.GetPropertyName(Of Employee)(Function(T) T.MonthsPerTicketEntitlement))
+                    Throw New RequiredFieldException(MainHelper.GetPropertyName(Of Employee, Integer?)(Function(T) T.MonthsPerTicketEntitlement))
 
                 End If
 
@@ -45,14 +45,14 @@ Namespace Bayan.Business.HR
         Private Sub ValidateIndemnityPreviousUnpaidDays(pmEmployee As Employee)
 
             If Not pmEmployee.IndemnityPreviousUnpaidDays.HasValue Then
-                Throw New RequiredFieldException(MainHelper.GetPropertyName(Of Employee)(
+                Throw New RequiredFieldException(MainHelper.GetPropertyName(Of Employee, Decimal?)(
                 Function(T) T.IndemnityPreviousUnpaidDays))
 
             ElseIf pmEmployee.IndemnityPreviousUnpaidDays.HasValue AndAlso
                                    pmEmployee.IndemnityPreviousUnpaidDays.Value < 0 Then
 
                 Throw New InvalidValueException(MainHelper.GetPropertyName(Of
-                                                Employee)(Function(T) T.IndemnityPreviousUnpaidDays))
+                                                Employee, Decimal?)(Function(T) T.IndemnityPreviousUnpaidDays))
             End If
 
         End Sub

@@ -60,14 +60,15 @@ Namespace Bayan.Business.HR
                 End If
             End If
 
+            Dim OfficialDocumentType = GetST.GetOfficialDocumentType(pmOfficialDocument.ClusterCode, pmOfficialDocument.PropertyCode, pmOfficialDocument.DocumentTypeCode)
+
             ' Document number is required only when the document type demands it. Both Nothing and
             ' "" count as missing.
-            If String.IsNullOrEmpty(pmOfficialDocument.DocumentNumber) AndAlso pmOfficialDocument.OfficialDocumentType.DocumentNumberRequired Then
+            If String.IsNullOrEmpty(pmOfficialDocument.DocumentNumber) AndAlso OfficialDocumentType.DocumentNumberRequired Then
                 'required field validation - document number
                 Throw New RequiredFieldException(MainHelper.GetPropertyName(Of EmployeeOfficialDocument, String)(Function(T As EmployeeOfficialDocument) T.DocumentNumber))
             End If
 
-            Dim OfficialDocumentType = GetST.GetOfficialDocumentType(pmOfficialDocument.ClusterCode, pmOfficialDocument.PropertyCode, pmOfficialDocument.DocumentTypeCode)
             ' dknull is the default DateTime, 01/01/0001 00:00. An expiry date equal to it counts
             ' as not entered.
             Dim dknull As New DateTime
@@ -99,7 +100,7 @@ Namespace Bayan.Business.HR
             ' documents returned for these keys.
             If pmTransType = Constants.TransTypeEnum.Insert Then
                 'check duplicate
-                If GetEmployeeDependantOfficialDocuments(pmOfficialDocument.ClusterCode, pmOfficialDocument.PropertyCode, pmOfficialDocument.EmployeeNumber, CInt(pmOfficialDocument.DocumentNumber)).Any(Function(x) x.DocumentTypeCode = pmOfficialDocument.DocumentTypeCode) Then
+                If GetEmployeeDependantOfficialDocuments(pmOfficialDocument.ClusterCode, pmOfficialDocument.PropertyCode, pmOfficialDocument.EmployeeNumber, pmOfficialDocument.DependantNumber).Any(Function(x) x.DocumentTypeCode = pmOfficialDocument.DocumentTypeCode) Then
                     Throw New DuplicateKeyException(MainHelper.GetPropertyName(Of EmployeeDependantOfficialDocument, Integer)(Function(T As EmployeeDependantOfficialDocument) T.DocumentTypeCode))
                 End If
             End If
@@ -108,7 +109,7 @@ Namespace Bayan.Business.HR
             ' decides the expiry check below.
             Dim OfficialDocumentType = GetST.GetOfficialDocumentType(pmOfficialDocument.ClusterCode, pmOfficialDocument.PropertyCode, pmOfficialDocument.DocumentTypeCode)
 
-            If String.IsNullOrEmpty(pmOfficialDocument.DocumentNumber) AndAlso pmOfficialDocument.OfficialDocumentType.DocumentNumberRequired Then
+            If String.IsNullOrEmpty(pmOfficialDocument.DocumentNumber) AndAlso OfficialDocumentType.DocumentNumberRequired Then
                 'required field validation - document number
                 Throw New RequiredFieldException(MainHelper.GetPropertyName(Of EmployeeDependantOfficialDocument, String)(Function(T As EmployeeDependantOfficialDocument) T.DocumentNumber))
             End If

@@ -25,28 +25,28 @@ Partial Public Class HR
         ' DescriptionAlternate right after the Let for the same row has set it through ByRef. This
         ' holds only while the query streams one row at a time.
         Return (From Notification In GetEmployeeNotificationsForEmployee(ClusterCode, PropertyCode, EmployeeNumber, IsRead).AsEnumerable()
-                Let Description = GetNotificationDescription(Notification.EventType, Notification.EventDetails, Notification.DependantNumber, DescriptionAlternate)
+                Let Description = GetNotificationDescription(Notification.Event.EventType, Notification.Event.EventDetails, Notification.Event.DependantNumber, DescriptionAlternate)
                 Let EmployeeProfileView = GetEmployeeProfileSummarizedMainDetailsView(Notification.ClusterCode, Notification.PropertyCode, Notification.EmployeeNumber)
                 Select New Entities.Extensions.Views.HR.Notification.Employee With
                      {.ClusterCode = Notification.ClusterCode, .ClusterName = Notification.Property.Cluster.ClusterName,
                       .PropertyCode = Notification.PropertyCode, .PropertyName = Notification.Property.PropertyName,
                       .EmployeeNumber = Notification.EmployeeNumber, .EmployeeName = Notification.Employee.FullName, .EmployeeNameAlternate = Notification.Employee.FullNameAlternate, .EmployeePictureUrl = Notification.Employee.PictureUrl,
-                      .EventID = Notification.EventID, .EventTypeID = Notification.EventTypeID,
+                      .EventID = Notification.EventID, .EventTypeID = Notification.Event.EventTypeID,
                       .Description = Description, .DescriptionAlternate = DescriptionAlternate,
-                      .EventDetails = Notification.EventDetails, .NotificationTypeID = Notification.NotificationTypeID}).ToList()
+                      .EventDetails = Notification.Event.EventDetails, .NotificationTypeID = Notification.NotificationTypeID}).ToList()
     End Function
 
     Public Function GetGeneralNotificationsView(ClusterCode As String, PropertyCode As String, EmployeeNumber As String, IsRead As Boolean?) As List(Of General) Implements IHR.GetGeneralNotificationsView
         Dim Description As String = ""
         Dim DescriptionAlternate As String = ""
         Return (From Notification In GetEmployeeNotificationsForEmployee(ClusterCode, PropertyCode, EmployeeNumber, IsRead).AsEnumerable()
-                Let NotificationDescription = GetNotificationDescription(Notification.EventType, Notification.EventDetails, Notification.DependantNumber, DescriptionAlternate)
+                Let NotificationDescription = GetNotificationDescription(Notification.Event.EventType, Notification.Event.EventDetails, Notification.Event.DependantNumber, DescriptionAlternate)
                 Select New General With
                      {.ClusterCode = Notification.ClusterCode, .ClusterName = Notification.Property.Cluster.ClusterName,
                       .PropertyCode = Notification.PropertyCode, .PropertyName = Notification.Property.PropertyName,
                       .EmployeeNumber = Notification.EmployeeNumber, .EmployeeName = Notification.Employee.FullName, .EmployeeNameAlternate = Notification.Employee.FullNameAlternate,
-                      .EventID = Notification.EventID, .EventTypeID = Notification.EventTypeID, .NotificationTypeID = Notification.NotificationTypeID,
-                      .Description = NotificationDescription, .DescriptionAlternate = DescriptionAlternate, .EventDetails = Notification.EventDetails}).ToList()
+                      .EventID = Notification.EventID, .EventTypeID = Notification.Event.EventTypeID, .NotificationTypeID = Notification.NotificationTypeID,
+                      .Description = NotificationDescription, .DescriptionAlternate = DescriptionAlternate, .EventDetails = Notification.Event.EventDetails}).ToList()
     End Function
 
     Public Sub DismissEmployeeNotifications(EmployeeNotifications As List(Of Entities.Extensions.Views.HR.Notification.Employee)) Implements IHR.DismissEmployeeNotifications

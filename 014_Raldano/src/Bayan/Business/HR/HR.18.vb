@@ -38,7 +38,7 @@ Partial Public Class HR
             Log.WriteEntry("filter  employees roles by recipient propertyCode of notification rule")
             ' Only roles held at the rule's recipient property are passed on, so the same
             ' employee's roles at other properties are ignored for this rule.
-            RuleEmployeesRoles = EmployeesRoles.Where(Function(empRole) empRole.PropertyCode = Rule.RecipientPropertyCode).ToList()
+            RuleEmployeesRoles = EmployeesRoles.Where(Function(empRole) empRole.RolePropertyCode = Rule.RecipientPropertyCode).ToList()
             Log.WriteEntry("Number of employees roles by recipient propertyCode of notification rule is : " & RuleEmployeesRoles.Count.ToString())
 
             ' New lists are made for every rule so that one rule's collections never carry into
@@ -155,7 +155,7 @@ Partial Public Class HR
         Dim PublicHoliday As PublicHoliday
         Dim RecordDescription = ""
         ' Events outside the public holiday category always get an empty description.
-        If (EventEntity.EventType.EventCategoryID = EVENTCATEGORY.PublicHolidays) Then
+        If (EventEntity.EventType.EventCategoryID = Constants.EventCategories.PublicHoliday) Then
 
             xmlDoc.LoadXml(EventEntity.EventDetails)
             ' Only the first EventDate element is read. If it is missing or has no text, no
@@ -198,7 +198,7 @@ Partial Public Class HR
     Private Function GetNotClosedEmployeeNotifications(ClusterCode As String, PropertyCode As String) As IQueryable(Of EmployeeNotification)
         ' This returns a deferred query. The state filter runs in the database only when the
         ' result is enumerated.
-        Return Me.GetEmployeeNotifications(ClusterCode, PropertyCode).Where(Function(Employee) Employee.NotificationStateID <> NotificationState.Closed)
+        Return Me.GetEmployeeNotifications(ClusterCode, PropertyCode).Where(Function(Employee) Employee.NotificationStateID <> Constants.NotificationStates.Closed)
     End Function
 
     ''' <summary>

@@ -153,7 +153,7 @@ Namespace Bayan.Business.HR
             For Each r As EventRule In EventRulesView
 
                 ' Each rule sees only documents whose DocumentTypeCode equals its DocumentTypeID.
-                EventList.AddRange(GetPossibleEmployeeDocumentExpiryEventsByRule(r, Documents.Where(Function(E) E.DocumentTypeCode = r.DocumentTypeID).ToList))
+                EventList.AddRange(GetPossibleEmployeeDocumentExpiryEventsByRule(r, Documents.Where(Function(E) E.DocumentTypeCode = r.OfficialDocumentTypeCode).ToList))
 
 
             Next

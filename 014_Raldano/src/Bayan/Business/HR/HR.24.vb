@@ -128,8 +128,8 @@ Partial Public Class HR
                     '----------------------------------------------------------------------------------------------------------
                     Dim TypeRuleNotifications As List(Of EventRuleNotification) = EventsRuleNotification _
                                                                 .Where(Function(EvR As EventRuleNotification) _
-                                                                               EvR.EventTypeID = PossibleEvent.
-                                                                                                 EventTypeID
+                                                                               EvR.RuleID = PossibleEvent.
+                                                                                                 RuleID
                                                                       ).ToList()
                     '----------------------------------------------------------------------------------------------------------
                     .EmployeeNotifications = GetNotificationRecipients(Employees, OccupationLevel,

@@ -129,7 +129,7 @@ Namespace Bayan.Business.HR
                             ' StartDate..EndDate arguments. It runs only when the employee had
                             ' vacation rows.
                             If propertyMainSetup.MonthDaysModeCode = "4" Then
-                                Me.AdjustEmployeeVacationsForWorkingDaysMonthMode(Employee.ClusterCode, Employee.PropertyCode, Employee.EmployeeNumber, Employee, fakePayrollMonth.StartDate, fakePayrollMonth.EndDate, New SystemLexicon("MonthDaysAdjustment").LexiconValue)
+                                Me.AdjustEmployeeVacationsForWorkingDaysMonthMode(Employee.ClusterCode, Employee.PropertyCode, Employee.EmployeeNumber, Employee, fakePayrollMonth.StartDate, fakePayrollMonth.EndDate, New AnonymousTypes.SystemLexicon("MonthDaysAdjustment").LexiconValue)
                             End If
                         End If
                     End If
@@ -192,7 +192,7 @@ Namespace Bayan.Business.HR
                 If property_.MainSetup.MonthDaysModeCode = "4" Then
                     ' Retraction always applies this adjustment in month mode "4", using the
                     ' StartDate..EndDate arguments, whether or not vacations were involved.
-                    Me.AdjustEmployeeVacationsForWorkingDaysMonthMode(ClusterCode, PropertyCode, employeeNumber, Employee, StartDate.Date, EndDate.Date, New SystemLexicon("MonthDaysAdjustment").LexiconValue)
+                    Me.AdjustEmployeeVacationsForWorkingDaysMonthMode(ClusterCode, PropertyCode, employeeNumber, Employee, StartDate.Date, EndDate.Date, New AnonymousTypes.SystemLexicon("MonthDaysAdjustment").LexiconValue)
                 End If
                 CalculateEmployeeVacationCurrentBalances(Employee, currentPayrollMonth, Commit)
                 'CO-1570-End
@@ -236,7 +236,7 @@ Namespace Bayan.Business.HR
 
             Employee = New Employee
             Currency = std.GetProperty(ClusterCode, PropertyCode)
-            Dim CurrentDB As New DBContext.TKShiftPrst(Me.DataContext)
+            Dim CurrentDB As New Persistence.DBContext.TKShiftPrst(Me.DataContext)
 
             'Get new TK posting ID
             Dim TKPostingID As Integer = tkManager.GetNewTKPostingID(ClusterCode)

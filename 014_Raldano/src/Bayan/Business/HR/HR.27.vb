@@ -68,7 +68,7 @@ Namespace Bayan.Business.HR
             End If
 
             '------------------------Delete Non Post Records-------------------
-            DailySheet = DailySheet.Where(Function(S As TKDailySheet) S.Post = True).ToList
+            DailySheet = DailySheet.Where(Function(S As TKDailySheet) S.Posted = True).ToList
             If DailySheet.Count = 0 Then
                 Throw New NoRecordsToPerformThisOperation
             End If

@@ -381,7 +381,7 @@ Partial Public Class HR : Inherits BusinessManagerBase : Implements IHR
                     If CreditVac IsNot Nothing Then
 
                         CreditEmployeeVacation.EndDate = CreditVac.EndDate
-                        CreditEmployeeVacation.VacationDays = DateDiff(DateInterval.Day, CreditEmployeeVacation.StartDate, CreditEmployeeVacation.EndDate) + 1
+                        CreditEmployeeVacation.VacationDays = DateDiff(DateInterval.Day, CreditEmployeeVacation.StartDate, CreditEmployeeVacation.EndDate.Value) + 1
                         Employee.EmployeeVacations.Remove(CreditVac)
                     End If
 
@@ -391,7 +391,7 @@ Partial Public Class HR : Inherits BusinessManagerBase : Implements IHR
                     If DebitVac IsNot Nothing Then
 
                         CreditEmployeeVacation.StartDate = DebitVac.StartDate
-                        CreditEmployeeVacation.VacationDays = DateDiff(DateInterval.Day, CreditEmployeeVacation.StartDate, CreditEmployeeVacation.EndDate) + 1
+                        CreditEmployeeVacation.VacationDays = DateDiff(DateInterval.Day, CreditEmployeeVacation.StartDate, CreditEmployeeVacation.EndDate.Value) + 1
 
                         Employee.EmployeeVacations.Remove(DebitVac)
                     End If

@@ -176,7 +176,7 @@ Namespace Bayan.Business.HR
 
                 ' SingleOrDefault throws if the login employee has more than one entry for this
                 ' employee type.
-                Dim LoginEmployeeType As EmployeeEmployeeType = LoginEmployee.EmployeeEmployeeTypes.Where(Function(R) R.EmployeeTypeCode = Employee.EmployeeType).SingleOrDefault()
+                Dim LoginEmployeeType As EmployeeEmployeeType = LoginEmployee.EmployeeEmployeeTypes.Where(Function(R) R.EmployeeTypeCode = Employee.EmployeeTypeCode).SingleOrDefault()
 
                 If LoginEmployeeType IsNot Nothing Then
                     If LoginEmployeeType.CanModifySalaries = True Then

@@ -39,7 +39,7 @@ Namespace Bayan.Business.HR
 				End If
 			End If
 
-			For Each Dependant In Employee.EmployeeDependants.Where(Function(E) E.TicketEntitlement > 0)
+			For Each Dependant In Employee.EmployeeDependants.Where(Function(E) E.MonthsPerTicketEntitlement > 0)
 				Age = DateDiff(DateInterval.Day, Dependant.BirthDate, AccrualDate) / 365
 				' Dependants are grouped using the employee's cluster and property age groups.
 				AgeGroup = GetAgeGroupByAgeLimit(Employee.ClusterCode, Employee.PropertyCode, Age)

@@ -345,7 +345,7 @@ Partial Public Class HR
 
 		If Not EmployeeVacation.AddedBySystem Then
 
-			Dim VacationDayCount = (DateDiff(DateInterval.Day, EmployeeVacation.StartDate.Date, EmployeeVacation.EndDate))
+			Dim VacationDayCount = (DateDiff(DateInterval.Day, EmployeeVacation.StartDate.Date, EmployeeVacation.EndDate.Value))
 			For i As Integer = 0 To VacationDayCount
 
 				If EmployeeVacation.AdjustmentFlag = "N" Then
@@ -372,7 +372,7 @@ Partial Public Class HR
 			AdjustEmployeeVacationsForWorkingDaysMonthMode(EmployeeVacation.ClusterCode,
 		EmployeeVacation.PropertyCode, EmployeeVacation.EmployeeNumber, Employee,
 		PayrollMonth.StartDate, PayrollMonth.EndDate,
-		New SystemLexicon("MonthDaysAdjustment").LexiconValue)
+		New AnonymousTypes.SystemLexicon("MonthDaysAdjustment").LexiconValue)
 
 
 		Dim CurrentPayrollMonth = GetCurrentPayrollMonth(EmployeeVacation.ClusterCode,
@@ -405,12 +405,12 @@ Partial Public Class HR
 							 Select
 								 StartDate = If(Vacation.StartDate <= VacationPeriodStartDate,
 												VacationPeriodStartDate, Vacation.StartDate.Date),
-								 EndDate = If(Vacation.EndDate >= VacationPeriodEndDate, VacationPeriodEndDate, Vacation.EndDate.Date),
+								 EndDate = If(Vacation.EndDate >= VacationPeriodEndDate, VacationPeriodEndDate, Vacation.EndDate.Value.Date),
 							 DayDifference = DateDiff(DateInterval.Day,
 													  If(Vacation.StartDate <= VacationPeriodStartDate,
 														 VacationPeriodStartDate, Vacation.StartDate.Date),
 													  If(Vacation.EndDate >= VacationPeriodEndDate,
-														 VacationPeriodEndDate, Vacation.EndDate.Date))).ToList
+														 VacationPeriodEndDate, Vacation.EndDate.Value.Date))).ToList
 
 		Dim sum As Double = Vacationdates.Sum(Function(Vacation)
 												  Return Vacation.DayDifference + 1

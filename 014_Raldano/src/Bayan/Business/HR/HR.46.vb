@@ -134,7 +134,7 @@ Namespace Bayan.Business.HR
             ValidateDeleteEmployeeVacation(pmEmployeeVacation)
             lclPersistenceMgr.Delete(pmEmployeeVacation, pmCommit)
             If Not pmEmployeeVacation.EndDate = Nothing Then
-                Dim lclVacationDays As Integer = CInt(DateDiff(DateInterval.Day, pmEmployeeVacation.StartDate.Date, pmEmployeeVacation.EndDate))
+                Dim lclVacationDays As Integer = CInt(DateDiff(DateInterval.Day, pmEmployeeVacation.StartDate.Date, pmEmployeeVacation.EndDate.Value))
                 For i As Integer = 0 To lclVacationDays
                     If pmEmployeeVacation.Credit = True And Not pmEmployeeVacation.AdjustmentFlag = "A" Then
                     End If

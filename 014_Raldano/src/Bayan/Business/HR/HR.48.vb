@@ -169,7 +169,7 @@ Partial Public Class HR
                 dr("VacationTypeCode") = pmVacationTypeCode
                 dr("StartDate") = dtVacationStartDate
                 dr("EndDate") = dtVacationEndDate
-                dr("VacationDays") = DateDiff(DateInterval.Day, CDate(dt(Quarter)("StartDate")), CDate(dt(Quarter)("EndDate"))) + 1
+                dr("VacationDays") = DateDiff(DateInterval.Day, CDate(dt.DefaultView(Quarter)("StartDate")), CDate(dt.DefaultView(Quarter)("EndDate"))) + 1
                 dr("Stage") = "3"
                 dt.Rows.Add(dr)
             Else

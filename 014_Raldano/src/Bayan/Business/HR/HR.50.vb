@@ -124,14 +124,14 @@ Namespace Bayan.Business.HR
                     EmployeeVacation.AdjustmentFlag = "C"
                     EmployeeVacation.StartDate = PayrollMonth.EndDate
                     EmployeeVacation.VacationDays = AutoCr
-                    EmployeeVacation.VacationDescription = New SystemLexicon("MonthlyAutoCredit").LexiconValue
+                    EmployeeVacation.VacationDescription = New AnonymousTypes.SystemLexicon("MonthlyAutoCredit").LexiconValue
                     EmployeeVacation.Credit = True
                     EmployeeVacation.AddedBySystem = True
                     EmployeeVacation.AddedByTK = False
                     ' PayMonth is stored so GetEmployeeActualMonthlyAutoCreditByPayrollMonth can
                     ' find this entry again.
                     EmployeeVacation.PayMonth = PayrollMonth.PayMonth
-                    InsertEmployeeVacation(EmployeeVacation, False)
+                    InsertEmployeeVacation(Employee, EmployeeVacation, Nothing, False, False, False)
                 End If
             Next
 

@@ -35,7 +35,7 @@ Namespace Bayan.Business.HR
 
                 ' Both ends of the period count: DateFrom on the 1st and DateTo on the 3rd gives 3
                 ' days, and a single-day request gives 1.
-                Dim vacationDuration As Long = DateDiff(DateInterval.Day, EmployeeVacation.StartDate, EmployeeVacation.EndDate) + 1
+                Dim vacationDuration As Long = DateDiff(DateInterval.Day, EmployeeVacation.StartDate, EmployeeVacation.EndDate.Value) + 1
                 ' The credit factor is looked up with the request's cluster and property codes,
                 ' not the employee's own, and again for every employee. With a factor of 2, a
                 ' 3-day period credits 6 vacation days.

@@ -42,7 +42,7 @@ Namespace Bayan.Business.HR
 
       EmployeeUnitOccupation = Me.GetST().GetUnitOccupation(Employee.ClusterCode, Employee.PropertyCode, Employee.UnitID, Employee.OccupationCode)
 
-      If EmployeeUnitOccupation Is Nothing Then : Result = New List(Of Employee).AsQueryable
+      If EmployeeUnitOccupation Is Nothing Then : Result = (New List(Of Employee)).AsQueryable
 
       Else
         'Return All Employees with Occupation ParentUnitOccupation And ParentUnitID (In Property or Special Department)

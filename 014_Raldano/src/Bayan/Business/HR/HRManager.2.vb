@@ -77,7 +77,7 @@ Namespace Bayan.Business.HR
             ' returned for the vacation start date.
             If (GetST().GetProperty(EmployeeVacation.ClusterCode, EmployeeVacation.PropertyCode).MainSetup.MonthDaysModeCode = "4") Then
 
-                AdjustEmployeeVacationsForWorkingDaysMonthMode(EmployeeVacation.ClusterCode, EmployeeVacation.PropertyCode, EmployeeVacation.EmployeeNumber, Employee, fakePayMonth.StartDate, fakePayMonth.EndDate, New SystemLexicon("MonthDaysAdjustment").LexiconValue)
+                AdjustEmployeeVacationsForWorkingDaysMonthMode(EmployeeVacation.ClusterCode, EmployeeVacation.PropertyCode, EmployeeVacation.EmployeeNumber, Employee, fakePayMonth.StartDate, fakePayMonth.EndDate, New AnonymousTypes.SystemLexicon("MonthDaysAdjustment").LexiconValue)
 
             End If
 

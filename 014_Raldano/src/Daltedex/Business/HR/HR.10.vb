@@ -31,7 +31,7 @@ Partial Public Class HR
         If EmployeeSuspension.StartDate = Nothing Then
             ' A Date compared with Nothing means the default Date, so this catches an unset start
             ' date.
-            Throw New RequiredFieldException(Raldano.Core.GetPropertyName(Of EmployeeSuspension, Date)(Function(T) T.StartDate))
+            Throw New RequiredFieldException(Raldano.Core.MainHelper.GetPropertyName(Of EmployeeSuspension, Date)(Function(T) T.StartDate))
         End If
 
         'Get current payroll month
@@ -69,7 +69,7 @@ Partial Public Class HR
 
         ' A default Date end date is treated like no end date, so the order check is skipped.
         If EmployeeSuspension.EndDate.HasValue AndAlso EmployeeSuspension.EndDate <> New Date AndAlso EmployeeSuspension.StartDate > EmployeeSuspension.EndDate Then
-            Throw New InvalidValueException(Raldano.Core.GetPropertyName(Of EmployeeSuspension, Date?)(Function(T) T.EndDate))
+            Throw New InvalidValueException(Raldano.Core.MainHelper.GetPropertyName(Of EmployeeSuspension, Date?)(Function(T) T.EndDate))
         End If
 
         'Check if the employee suspension is already exist or not
@@ -78,7 +78,7 @@ Partial Public Class HR
         ' The suspension's own row is excluded, so saving an edit without changing the start date
         ' does not count as a duplicate.
         If EmployeeSuspensions.Count(Function(x) x.StartDate = EmployeeSuspension.StartDate AndAlso x.SuspensionID <> EmployeeSuspension.SuspensionID) > 0 Then
-            Throw New DuplicateKeyException(Raldano.Core.GetPropertyName(Of EmployeeSuspension, Date)(Function(T) T.StartDate))
+            Throw New DuplicateKeyException(Raldano.Core.MainHelper.GetPropertyName(Of EmployeeSuspension, Date)(Function(T) T.StartDate))
         End If
 
         'Check if the employee suspension overlaps another suspension or a vacation

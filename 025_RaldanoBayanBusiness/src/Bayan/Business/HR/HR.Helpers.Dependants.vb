@@ -13,7 +13,7 @@ Namespace Bayan.Business.HR
         Private Function GetEmployeeDependantOfficialDocumentAttachment(ClusterCode As String, PropertyCode As String, EmployeeNumber As String, DocumentTypeCode As String, DependantNumber As Integer, PageNumber As Integer) As EmployeeDependantOfficialDocumentAttachment
             ' The six values form the key of one attachment page. SingleOrDefault returns Nothing
             ' when no page matches and throws if more than one row matches.
-            Return (New Persistence.DBContext.EmployeeDependantOfficialDocumentAttachmentPrst(Me.DataContext)).GetAll.Where(Function(Attachment) Attachment.ClusterCode = ClusterCode AndAlso
+            Return DataContext.EmployeeDependantOfficialDocumentAttachments.Where(Function(Attachment) Attachment.ClusterCode = ClusterCode AndAlso
                                                                                                                                                       Attachment.PropertyCode = PropertyCode AndAlso
                                                                                                                                                       Attachment.EmployeeNumber = EmployeeNumber AndAlso
                                                                                                                                                       Attachment.DocumentTypeCode = DocumentTypeCode AndAlso
@@ -45,7 +45,7 @@ Namespace Bayan.Business.HR
     ''' enumerated.
     ''' </summary>
     Private Function GetEmployeeDependants(ClusterCode As String, PropertyCode As String, EmployeeNumber As String) As IQueryable(Of Entities.EmployeeDependant)
-        Dim EmployeeDependantPrst As New DBContext.EmployeeDependantPrst(DataContext)
+        Dim EmployeeDependantPrst As New EmployeeDependantPrst(DataContext)
         Return EmployeeDependantPrst.
                GetAll().
                Where(Function(D) D.ClusterCode = ClusterCode And D.PropertyCode = PropertyCode And D.EmployeeNumber = EmployeeNumber)
@@ -72,32 +72,32 @@ Namespace Bayan.Business.HR
         End If
 
         If (String.IsNullOrWhiteSpace(EmployeeDependant.ClusterCode)) Then
-            Throw New Raldano.Bayan.Entities.Extensions.RequiredFieldException(Raldano.Core.MainHelper.GetPropertyName(Of Entities.EmployeeDependant, String)(Function(T As Entities.EmployeeDependant) T.ClusterCode))
+            Throw New RequiredFieldException(Raldano.Core.MainHelper.GetPropertyName(Of Entities.EmployeeDependant, String)(Function(T As Entities.EmployeeDependant) T.ClusterCode))
         End If
         If (String.IsNullOrWhiteSpace(EmployeeDependant.PropertyCode)) Then
-            Throw New Raldano.Bayan.Entities.Extensions.RequiredFieldException(Raldano.Core.MainHelper.GetPropertyName(Of Entities.EmployeeDependant, String)(Function(T As Entities.EmployeeDependant) T.PropertyCode))
+            Throw New RequiredFieldException(Raldano.Core.MainHelper.GetPropertyName(Of Entities.EmployeeDependant, String)(Function(T As Entities.EmployeeDependant) T.PropertyCode))
         End If
         If (String.IsNullOrWhiteSpace(EmployeeDependant.EmployeeNumber)) Then
-            Throw New Raldano.Bayan.Entities.Extensions.RequiredFieldException(Raldano.Core.MainHelper.GetPropertyName(Of Entities.EmployeeDependant, String)(Function(T As Entities.EmployeeDependant) T.EmployeeNumber))
+            Throw New RequiredFieldException(Raldano.Core.MainHelper.GetPropertyName(Of Entities.EmployeeDependant, String)(Function(T As Entities.EmployeeDependant) T.EmployeeNumber))
         End If
         If (EmployeeDependant.DependantNumber = Nothing) Then
-            Throw New Raldano.Bayan.Entities.Extensions.RequiredFieldException(Raldano.Core.MainHelper.GetPropertyName(Of Entities.EmployeeDependant, Integer)(Function(T As Entities.EmployeeDependant) T.DependantNumber))
+            Throw New RequiredFieldException(Raldano.Core.MainHelper.GetPropertyName(Of Entities.EmployeeDependant, Integer)(Function(T As Entities.EmployeeDependant) T.DependantNumber))
         End If
         If (String.IsNullOrEmpty(EmployeeDependant.DependantName)) Then
-            Throw New Raldano.Bayan.Entities.Extensions.RequiredFieldException(Raldano.Core.MainHelper.GetPropertyName(Of Entities.EmployeeDependant, String)(Function(T As Entities.EmployeeDependant) T.DependantName))
+            Throw New RequiredFieldException(Raldano.Core.MainHelper.GetPropertyName(Of Entities.EmployeeDependant, String)(Function(T As Entities.EmployeeDependant) T.DependantName))
         End If
         Dim Dependants As IQueryable(Of Entities.EmployeeDependant) = GetEmployeeDependants(EmployeeDependant.ClusterCode, EmployeeDependant.PropertyCode, EmployeeDependant.EmployeeNumber)
         ' The dependant's own stored row is excluded by its number. A row can keep its name, but
         ' another row cannot take that name. For example, dependant 3 named "Ann" passes if only
         ' row 3 is "Ann", and fails if row 4 is also "Ann".
         If (Dependants.Count(Function(x) x.DependantName.Trim() = EmployeeDependant.DependantName.Trim() AndAlso EmployeeDependant.DependantNumber <> x.DependantNumber) > 0) Then
-            Throw New Raldano.Bayan.Entities.Extensions.DuplicateNameException()
+            Throw New DuplicateNameException()
         End If
         If (String.IsNullOrEmpty(EmployeeDependant.DependantTypeCode)) Then
-            Throw New Raldano.Bayan.Entities.Extensions.RequiredFieldException(Raldano.Core.MainHelper.GetPropertyName(Of Entities.EmployeeDependant, String)(Function(T As Entities.EmployeeDependant) T.DependantTypeCode))
+            Throw New RequiredFieldException(Raldano.Core.MainHelper.GetPropertyName(Of Entities.EmployeeDependant, String)(Function(T As Entities.EmployeeDependant) T.DependantTypeCode))
         End If
         If (EmployeeDependant.BirthDate = Nothing) Then
-            Throw New Raldano.Bayan.Entities.Extensions.RequiredFieldException(Raldano.Core.MainHelper.GetPropertyName(Of Entities.EmployeeDependant, DateTime)(Function(T As Entities.EmployeeDependant) T.BirthDate))
+            Throw New RequiredFieldException(Raldano.Core.MainHelper.GetPropertyName(Of Entities.EmployeeDependant, DateTime)(Function(T As Entities.EmployeeDependant) T.BirthDate))
         End If
     End Sub
 

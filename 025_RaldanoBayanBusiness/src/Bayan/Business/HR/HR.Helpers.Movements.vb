@@ -1,5 +1,6 @@
 Imports Raldano.Bayan.Entities
 Imports Raldano.Bayan.Entities.Extensions
+Imports Raldano.Bayan.Entities.Extensions.AnonymousTypes
 Imports Raldano.Bayan.Persistence.DBContext
 
 Namespace Bayan.Business.HR
@@ -116,7 +117,7 @@ Namespace Bayan.Business.HR
         ' as no change.
         If EmployeeMovementOccupation.OldOccupationCode = EmployeeMovementOccupation.NewOccupationCode Then
 
-            Throw New ThereisNoChangesException(EntityName, MainHelper.GetPropertyName(Of EmployeeMovementOccupation, String)(Function(x) x.NewOccupationCode))
+            Throw New ThereisNoChangesException(EntityName, Raldano.Core.MainHelper.GetPropertyName(Of EmployeeMovementOccupation, String)(Function(x) x.NewOccupationCode))
         End If
 
         '//Check If unitcode,occupation code have unit occupation link
@@ -176,7 +177,7 @@ Namespace Bayan.Business.HR
         Dim EntityName As String = New EntityType(GetType(EmployeeMovementGrade).Name).EntityName
         If EmployeeMovementGrade.OldGradeCode = EmployeeMovementGrade.NewGradeCode Then
 
-            Throw New ThereisNoChangesException(EntityName, MainHelper.GetPropertyName(Of EmployeeMovementGrade, String)(Function(x) x.NewGradeCode))
+            Throw New ThereisNoChangesException(EntityName, Raldano.Core.MainHelper.GetPropertyName(Of EmployeeMovementGrade, String)(Function(x) x.NewGradeCode))
         End If
 
         '//Check if occupation code,grade code have occupation grade link
@@ -210,24 +211,24 @@ Namespace Bayan.Business.HR
 
         If String.IsNullOrEmpty(EmployeeMovementGrade.ClusterCode) Then
 
-            Throw New RequiredFieldException(MainHelper.GetPropertyName(Of EmployeeMovementGrade, String)(Function(T) T.ClusterCode))
+            Throw New RequiredFieldException(Raldano.Core.MainHelper.GetPropertyName(Of EmployeeMovementGrade, String)(Function(T) T.ClusterCode))
         End If
         ' Date is a value type, so an unset StartDate holds the default 01/01/0001 00:00. That
         ' default is what Nothing compares equal to here.
         If EmployeeMovementGrade.StartDate = Nothing Then
 
-            Throw New RequiredFieldException(MainHelper.GetPropertyName(Of EmployeeMovementGrade, Date)(Function(T) T.StartDate))
+            Throw New RequiredFieldException(Raldano.Core.MainHelper.GetPropertyName(Of EmployeeMovementGrade, Date)(Function(T) T.StartDate))
         End If
 
         If String.IsNullOrEmpty(EmployeeMovementGrade.OldGradeCode) Then
 
-            Throw New RequiredFieldException(MainHelper.GetPropertyName(Of EmployeeMovementGrade, String)(Function(T) T.OldGradeCode))
+            Throw New RequiredFieldException(Raldano.Core.MainHelper.GetPropertyName(Of EmployeeMovementGrade, String)(Function(T) T.OldGradeCode))
         End If
 
 
         If String.IsNullOrEmpty(EmployeeMovementGrade.NewGradeCode) Then
 
-            Throw New RequiredFieldException(MainHelper.GetPropertyName(Of EmployeeMovementGrade, String)(Function(T) T.NewGradeCode))
+            Throw New RequiredFieldException(Raldano.Core.MainHelper.GetPropertyName(Of EmployeeMovementGrade, String)(Function(T) T.NewGradeCode))
         End If
     End Sub
 
@@ -256,7 +257,7 @@ Namespace Bayan.Business.HR
         If EmployeeSuspension.StartDate = Nothing Then
             ' A Date compared with Nothing means the default Date, so this catches an unset start
             ' date.
-            Throw New RequiredFieldException(Raldano.Core.GetPropertyName(Of EmployeeSuspension, Date)(Function(T) T.StartDate))
+            Throw New RequiredFieldException(Raldano.Core.MainHelper.GetPropertyName(Of EmployeeSuspension, Date)(Function(T) T.StartDate))
         End If
 
         'Get current payroll month
@@ -269,7 +270,7 @@ Namespace Bayan.Business.HR
         Dim Employee As Employee = GetEmployee(EmployeeSuspension.ClusterCode, EmployeeSuspension.PropertyCode, EmployeeSuspension.EmployeeNumber)
 
         'Get user flags
-        Dim UserFlags_ As UserFlags = GetST().GetUserFlags(EmployeeSuspension.ClusterCode, EmployeeSuspension.PropertyCode, UserID)
+        Dim UserFlags_ As SystemViews.Rights.UserFlags = GetST().GetUserFlags(EmployeeSuspension.ClusterCode, EmployeeSuspension.PropertyCode, UserID)
 
         ' The HR block stops only users without the CanBlockHumanResources flag.
         If Property_.HRBlocked And Not UserFlags_.CanBlockHumanResources Then
@@ -294,7 +295,7 @@ Namespace Bayan.Business.HR
 
         ' A default Date end date is treated like no end date, so the order check is skipped.
         If EmployeeSuspension.EndDate.HasValue AndAlso EmployeeSuspension.EndDate <> New Date AndAlso EmployeeSuspension.StartDate > EmployeeSuspension.EndDate Then
-            Throw New InvalidValueException(Raldano.Core.GetPropertyName(Of EmployeeSuspension, Date?)(Function(T) T.EndDate))
+            Throw New InvalidValueException(Raldano.Core.MainHelper.GetPropertyName(Of EmployeeSuspension, Date?)(Function(T) T.EndDate))
         End If
 
         'Check if the employee suspension is already exist or not
@@ -303,7 +304,7 @@ Namespace Bayan.Business.HR
         ' The suspension's own row is excluded, so saving an edit without changing the start date
         ' does not count as a duplicate.
         If EmployeeSuspensions.Count(Function(x) x.StartDate = EmployeeSuspension.StartDate AndAlso x.SuspensionID <> EmployeeSuspension.SuspensionID) > 0 Then
-            Throw New DuplicateKeyException(Raldano.Core.GetPropertyName(Of EmployeeSuspension, Date)(Function(T) T.StartDate))
+            Throw New DuplicateKeyException(Raldano.Core.MainHelper.GetPropertyName(Of EmployeeSuspension, Date)(Function(T) T.StartDate))
         End If
 
         'Check if the employee suspension overlaps another suspension or a vacation
@@ -339,7 +340,8 @@ Namespace Bayan.Business.HR
             ValidateInsertEmployeeWarning(EmployeeWarning)
 
             ''Insert.
-            Call (New EmployeeWarningPrst(DataContext)).Insert(EmployeeWarning, Commit)
+            DataContext.EmployeeWarnings.Add(EmployeeWarning)
+            SaveChanges(Commit)
         End Sub
 
     Private Sub InsertEmployeeRecognition(ByVal EmployeeRecognition As EmployeeRecognition, ByVal Commit As Boolean)
@@ -347,7 +349,8 @@ Namespace Bayan.Business.HR
         ' handed to the store.
         ValidateInsertEmployeeRecognition(EmployeeRecognition)
 
-        Call (New Persistence.DBContext.EmployeeRecognitionPrst(Me.DataContext)).Insert(EmployeeRecognition, Commit)
+        DataContext.EmployeeRecognitions.Add(EmployeeRecognition)
+        SaveChanges(Commit)
     End Sub
 
         ''' <summary>
@@ -361,6 +364,77 @@ Namespace Bayan.Business.HR
     Private Sub ValidateInsertEmployeeRecognition(ByVal EmployeeRecognition As EmployeeRecognition)
         ValidateEmployeeRecognition(EmployeeRecognition)
     End Sub
+
+        Private Sub ValidateEmployeeWarning(EmployeeWarning As EmployeeWarning)
+
+
+            ' Fields are checked in this order, and only the first missing one is reported.
+            If String.IsNullOrEmpty(EmployeeWarning.PropertyCode) Then
+                Throw New RequiredFieldException(Raldano.Core.MainHelper.GetPropertyName(Of EmployeeWarning, String)(Function(T) T.PropertyCode))
+            End If
+            If String.IsNullOrEmpty(EmployeeWarning.EmployeeNumber) Then
+                Throw New RequiredFieldException(Raldano.Core.MainHelper.GetPropertyName(Of EmployeeWarning, String)(Function(T) T.EmployeeNumber))
+            End If
+            ' Nothing here means DateTime.MinValue, the default of an unset date, which counts as
+            ' missing.
+            If EmployeeWarning.WarningDate = Nothing Then
+                Throw New RequiredFieldException(Raldano.Core.MainHelper.GetPropertyName(Of EmployeeWarning, DateTime)(Function(T) T.WarningDate))
+            End If
+            If String.IsNullOrEmpty(EmployeeWarning.WarningTypeCode) Then
+                Throw New RequiredFieldException(Raldano.Core.MainHelper.GetPropertyName(Of EmployeeWarning, String)(Function(T) T.WarningTypeCode))
+            End If
+
+            ' This runs after the required-field checks, so the employee lookup always has a
+            ' property code and employee number.
+            Dim mEmployeeTerminationDate = GetEmployee(EmployeeWarning.ClusterCode, EmployeeWarning.PropertyCode, EmployeeWarning.EmployeeNumber).TerminationDate
+            ' A termination date equal to DateTime.MinValue is treated the same as no termination
+            ' date, so no limit applies.
+            If mEmployeeTerminationDate.HasValue AndAlso mEmployeeTerminationDate.Value <> Nothing Then
+                ' The comparison includes the time of day, so a warning at 10:00 on the
+                ' termination day is later than a termination stored at 00:00 and is rejected. A
+                ' warning exactly at the termination time passes.
+                If EmployeeWarning.WarningDate > mEmployeeTerminationDate Then
+                    Throw New EmployeeWarningDateGreaterThanEmployeeTerminationDateException()
+                End If
+            End If
+
+        End Sub
+
+    Private Sub ValidateEmployeeRecognition(ByVal EmployeeRecognition As EmployeeRecognition)
+        If String.IsNullOrEmpty(EmployeeRecognition.PropertyCode) Then
+            Throw New RequiredFieldException(Raldano.Core.MainHelper.GetPropertyName(Of EmployeeRecognition, String)(Function(T) T.PropertyCode))
+        End If
+
+        If String.IsNullOrEmpty(EmployeeRecognition.EmployeeNumber) Then
+            Throw New RequiredFieldException(Raldano.Core.MainHelper.GetPropertyName(Of EmployeeRecognition, String)(Function(T) T.EmployeeNumber))
+        End If
+
+        ' Date is a value type and cannot be null, so the default Date (Nothing) stands for a
+        ' missing recognition date.
+        If EmployeeRecognition.RecognitionDate = Nothing Then
+            Throw New RequiredFieldException(Raldano.Core.MainHelper.GetPropertyName(Of EmployeeRecognition, Date)(Function(T) T.RecognitionDate))
+        End If
+
+        ' The termination date is read from the employee identified by the record's own cluster,
+        ' property code and employee number. On update these come from the stored record, because
+        ' the public update never changes them.
+        Dim pmTerminationDate As Date? = GetEmployee(EmployeeRecognition.ClusterCode, EmployeeRecognition.PropertyCode, EmployeeRecognition.EmployeeNumber).TerminationDate
+        ' A termination date equal to the default Date (Nothing) counts as no termination, the
+        ' same as a null value, so the check is skipped.
+        If pmTerminationDate.HasValue AndAlso pmTerminationDate.Value <> Nothing Then
+            Dim pmRecognitionDate As Date = EmployeeRecognition.RecognitionDate
+
+            ' Comparing with the nullable termination date gives a Boolean?. The HasValue test
+            ' above means it always has a value here. A date equal to the termination date passes;
+            ' only a later date is rejected.
+            Dim pmRecognitionDateGreaterThanEmployeeTerminationDate As Boolean? = pmRecognitionDate > pmTerminationDate
+
+            If pmRecognitionDateGreaterThanEmployeeTerminationDate Then
+                Throw New EmployeeRecognitionDateGreaterThanEmployeeTerminationDateException
+            End If
+        End If
+    End Sub
+
 
     End Class
 

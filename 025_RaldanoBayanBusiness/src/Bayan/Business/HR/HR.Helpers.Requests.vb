@@ -19,7 +19,7 @@ Namespace Bayan.Business.HR
 
 
         'Validate HR Blocked
-        Dim UserFlags As UserFlags = GetST.GetUserFlags(Employee.ClusterCode, Employee.PropertyCode, UserID)
+        Dim UserFlags As SystemViews.Rights.UserFlags = GetST.GetUserFlags(Employee.ClusterCode, Employee.PropertyCode, UserID)
         ' Property and payroll month are both loaded before any field changes, so a blocked
         ' request leaves the entity untouched.
         Dim [Property] = GetST().GetProperty(Employee.ClusterCode, Employee.PropertyCode)
@@ -52,7 +52,7 @@ Namespace Bayan.Business.HR
         Employee.EmployeeName3Alternate = EmployeeNameAlternate3
         Employee.EmployeeName4Alternate = EmployeeNameAlternate4
 
-        ValidateUpdateEmployeeName(Employee)
+        ValidateUpdateEmployeePersonalInfo(Employee)
 
         UpdateEmployeePersonalInfo(Employee, Commit)
 
@@ -65,7 +65,7 @@ Namespace Bayan.Business.HR
         ' the in-memory entity keeps the value but the update below is not called.
         Employee.MaritalStateCode = MaritalStateCode
 
-        ValidateUpdateEmployeeMaritalState(Employee, UserID)
+        ValidateUpdateEmployeePersonalInfo(Employee)
 
         UpdateEmployeePersonalInfo(Employee, Commit)
 
@@ -77,7 +77,7 @@ Namespace Bayan.Business.HR
 
         Employee.NationalityCode = NationalityCode
 
-        ValidateUpdateEmployeeNationality(Employee)
+        ValidateUpdateEmployeePersonalInfo(Employee)
 
         UpdateEmployeePersonalInfo(Employee, Commit)
 
@@ -88,7 +88,7 @@ Namespace Bayan.Business.HR
 
         Employee.ReligionCode = ReligionCode
 
-        ValidateUpdateEmployeeReligion(Employee, UserID)
+        ValidateUpdateEmployeePersonalInfo(Employee)
 
         UpdateEmployeePersonalInfo(Employee, Commit)
     End Sub
@@ -97,7 +97,7 @@ Namespace Bayan.Business.HR
 
         Employee.BloodTypeCode = BloodTypeCode
 
-        ValidateUpdateEmployeeBlood(Employee)
+        ValidateUpdateEmployeePersonalInfo(Employee)
 
         UpdateEmployeePersonalInfo(Employee, Commit)
 
@@ -107,7 +107,7 @@ Namespace Bayan.Business.HR
 
 
         'Validate HR Blocked
-        Dim UserFlags As UserFlags = GetST.GetUserFlags(Employee.ClusterCode, Employee.PropertyCode, UserID)
+        Dim UserFlags As SystemViews.Rights.UserFlags = GetST.GetUserFlags(Employee.ClusterCode, Employee.PropertyCode, UserID)
         ' Same blocking checks as the name update, run before any birth field is assigned.
         Dim [Property] = GetST().GetProperty(Employee.ClusterCode, Employee.PropertyCode)
         Dim PayrollMonth As PayrollMonth = GetCurrentPayrollMonth(Employee.ClusterCode, Employee.PropertyCode)
@@ -134,7 +134,7 @@ Namespace Bayan.Business.HR
 
         End If
 
-        ValidateUpdateEmployeeBirthInformation(Employee)
+        ValidateUpdateEmployeePersonalInfo(Employee)
 
         UpdateEmployeePersonalInfo(Employee, Commit)
 
@@ -153,7 +153,7 @@ Namespace Bayan.Business.HR
 
         Employee.HomePhone = HomePhone
 
-        ValidateUpdateEmployeeAddress(Employee)
+        ValidateUpdateEmployeePersonalInfo(Employee)
 
         UpdateEmployeePersonalInfo(Employee, Commit)
 
@@ -163,7 +163,7 @@ Namespace Bayan.Business.HR
 
         Employee.MobileNumber = MobileNumber
 
-        ValidateUpdateEmployeeNumber(Employee)
+        ValidateUpdateEmployeePersonalInfo(Employee)
 
         UpdateEmployeePersonalInfo(Employee, Commit)
     End Sub
@@ -172,7 +172,7 @@ Namespace Bayan.Business.HR
 
         Employee.Email = Email
 
-        ValidateUpdateEmployeeEmail(Employee)
+        ValidateUpdateEmployeePersonalInfo(Employee)
 
         UpdateEmployeePersonalInfo(Employee, Commit)
     End Sub
@@ -181,7 +181,7 @@ Namespace Bayan.Business.HR
 
         Employee.NationalNumber = NationalNumber
 
-        ValidateUpdateEmployeeNationalNumber(Employee)
+        ValidateUpdateEmployeePersonalInfo(Employee)
 
         UpdateEmployeePersonalInfo(Employee, Commit)
     End Sub
@@ -208,7 +208,7 @@ Namespace Bayan.Business.HR
         EmployeeDependantDocument.IssuePlace = DependantOfficialDocument.IssuePlace
         EmployeeDependantDocument.ExpiryDate = DependantOfficialDocument.ExpiryDate
 
-        InsertEmployeeDependantOfficialDocument(EmployeeDependantDocument, Commit)
+        InsertEmployeeDependantOfficialDocument(EmployeeDependantDocument)
 
     End Sub
 
@@ -338,7 +338,7 @@ Namespace Bayan.Business.HR
             End If
 
             'Validate Emp Prev Job
-            ValidateInsertEmployeePreviousJob(Employee, NewEmployeePrevJob)
+            ValidateInsertEmployeePreviousJob(NewEmployeePrevJob)
 
             'Insert EmpPrevJob
             Employee.EmployeePrevJobs.Add(NewEmployeePrevJob)
@@ -389,6 +389,23 @@ Namespace Bayan.Business.HR
                 EmployeeMovement.EmployeeMovementDependantTicketEntitlements.Add(iEmployeeMovementDependantTicketEntitlement)
             Next
         End Sub
+    ''' <summary>
+    ''' All personal-info updates end here; Commit is passed through to the persistence layer.
+    ''' </summary>
+    Private Sub UpdateEmployeePersonalInfo(ByVal Employee As Employee, ByVal Commit As Boolean)
+        Dim EmployeePrst = New EmployeePrst(DataContext)
+        EmployeePrst.Update(Employee, Commit)
+    End Sub
+
+    ''' <summary>
+    ''' Compares against the employee's in-memory language list, so a code added earlier in the same
+    ''' request also counts as a duplicate.
+    ''' </summary>
+    Private Sub ValidateInsertEMployeeLanguage(ByVal Employee As Employee, ByVal LanguageCode As String)
+        If Employee.EmployeeLanguages.Any(Function(T) T.LanguageCode = LanguageCode) Then
+            Throw New DuplicateKeyException(Raldano.Core.MainHelper.GetPropertyName(Of EmployeeLanguage, String)(Function(T) T.LanguageCode))
+        End If
+    End Sub
 
     End Class
 

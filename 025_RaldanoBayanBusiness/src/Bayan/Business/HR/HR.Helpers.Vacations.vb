@@ -610,7 +610,7 @@ Namespace Bayan.Business.HR
 
                 ' Both ends are included, so a one-day vacation yields one date; an EndDate before
                 ' StartDate yields none.
-                For j As Integer = 0 To DateDiff(DateInterval.Day, EmployeeVacations(i).StartDate, EmployeeVacations(i).EndDate)
+                For j As Integer = 0 To DateDiff(DateInterval.Day, EmployeeVacations(i).StartDate, EmployeeVacations(i).EndDate.Value)
 
                     DatesList.Add(DateAdd(DateInterval.Day, j, EmployeeVacations(i).StartDate))
 
@@ -923,7 +923,7 @@ Namespace Bayan.Business.HR
     Private Function ValidBalanceForEmployee(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal EmployeeNumber As String, ByVal VacationType As VacationType, ByVal VacationDays As Decimal) As Boolean
         ' Types that are not accrued, or not checked against the balance, always pass.
         If VacationType.Accrued AndAlso VacationType.CheckAgainstVacationBalance Then
-            Dim ACCurrentBalance = GetEmployeeVacationCurrentBalances(ClusterCode, PropertyCode, EmployeeNumber).ToList.Find(Function(C) C.ClusterCode = ClusterCode AndAlso C.PropertyCode = PropertyCode And C.EmployeeNumber = EmployeeNumber AndAlso C.VacationTypeCode = VacationType.Code)
+            Dim ACCurrentBalance = DataContext.EmployeeVacationBalances.Where(Function(C) C.ClusterCode = ClusterCode AndAlso C.PropertyCode = PropertyCode AndAlso C.EmployeeNumber = EmployeeNumber AndAlso C.VacationTypeCode = VacationType.VacationTypeCode).FirstOrDefault
             Dim CurrentBalance As Decimal
             If Not ACCurrentBalance Is Nothing Then
                 CurrentBalance = ACCurrentBalance.CurrentBalance
@@ -970,8 +970,8 @@ Namespace Bayan.Business.HR
     Private Function CreateEmployeeVacationsView(ByVal EmployeeVacations As IQueryable(Of EmployeeVacation), Optional ByVal VacationYear As Integer? = Nothing) As List(Of Entities.Extensions.Views.HR.Transactions.Vacation)
         'create view
         Dim VacationsView As List(Of Entities.Extensions.Views.HR.Transactions.Vacation) = (From vacation In EmployeeVacations.AsEnumerable
-                                                                                           Where vacation.StartDate.Year = VacationYear
-                                                                                           Select New Entities.Extensions.Views.HR.Transactions.Vacation(vacation, vacation.VacationDays)).ToList
+                                                                                           Where Not VacationYear.HasValue OrElse vacation.StartDate.Year = VacationYear.Value
+                                                                                           Select CreateEmployeeVacationView(vacation)).ToList
         'Calculate balances
         VacationsView = (From vacation In VacationsView
                         Order By vacation.StartDate).ToList
@@ -991,7 +991,7 @@ Namespace Bayan.Business.HR
     Private Sub GetVacationBalances(ByRef EmployeeVacationsView As List(Of Entities.Extensions.Views.HR.Transactions.Vacation))
         For index = 0 To EmployeeVacationsView.Count - 1
             If index = 0 Then
-                EmployeeVacationsView(index).BalanceBefore = Me.GetBeforBalance(EmployeeVacationsView(index).ClusterCode, EmployeeVacationsView(index).PropertyCode, EmployeeVacationsView(index).EmployeeNumber, EmployeeVacationsView(index).VacationTypeCode, EmployeeVacationsView(index).StartDate)
+                EmployeeVacationsView(index).BalanceBefore = Me.GetEmployeeVacationBalanceBefore(EmployeeVacationsView(index).ClusterCode, EmployeeVacationsView(index).PropertyCode, EmployeeVacationsView(index).EmployeeNumber, EmployeeVacationsView(index).VacationTypeCode, EmployeeVacationsView(index).StartDate)
                 EmployeeVacationsView(index).BalanceAfter = EmployeeVacationsView(index).BalanceBefore + EmployeeVacationsView(index).VacationDays
             Else
                 EmployeeVacationsView(index).BalanceBefore = EmployeeVacationsView(index - 1).BalanceAfter
@@ -1004,16 +1004,14 @@ Namespace Bayan.Business.HR
         ''' Returns Nothing when no request matches and throws on more than one match.
         ''' </summary>
         Private Function GetWFRequest(ClusterCode As String, PropertyCode As String, RequestID As Integer) As WFRequest
-            Dim rSt = New WFRequestPrst(DataContext)
-            Dim iRequests = rSt.GetAll().Where(Function(Request) Request.ClusterCode = ClusterCode AndAlso Request.PropertyCode = PropertyCode AndAlso Request.RequestID = RequestID)
+            Dim iRequests = DataContext.WFRequests.Where(Function(Request) Request.ClusterCode = ClusterCode AndAlso Request.PropertyCode = PropertyCode AndAlso Request.RequestID = RequestID)
             Return iRequests.SingleOrDefault
         End Function
 
     Private Function GetRequestAttachment(ByVal ClusterCode As String, ByVal PropertyCode As String,
                                           ByVal RequestID As Integer) As WFRequestAttachment
 
-        Dim WFRequestAttachmentPrst = New Persistence.DBContext.WFRequestAttachmentPrst(DataContext)
-        Return WFRequestAttachmentPrst.GetAll().Where(Function(A) A.ClusterCode = ClusterCode AndAlso A.PropertyCode = PropertyCode AndAlso A.RequestID = RequestID).FirstOrDefault
+        Return DataContext.WFRequestAttachments.Where(Function(A) A.ClusterCode = ClusterCode AndAlso A.PropertyCode = PropertyCode AndAlso A.RequestID = RequestID).FirstOrDefault
 
     End Function
 

@@ -12,6 +12,7 @@ Namespace Bayan.Business.HR
         Private Enum SystemModules
             HR = 1
             TK = 2
+            TimeKeeping = TK
         End Enum
 
         Public Sub New(pmEFConnStr As String)

@@ -15,7 +15,7 @@ Namespace Bayan.Business.PR
         End Function
 
         Public Function GetBOVoucherDetails() As IQueryable(Of BOVoucherDetail) Implements IPR.GetBOVoucherDetails
-            Throw New NotImplementedException()
+            Return DataContext.Set(Of BOVoucherDetail)()
         End Function
 
         Public Function GetClustersCodesbyCompanyGrouping(CompanyGrouping As Guid) As List(Of String) Implements IPR.GetClustersCodesbyCompanyGrouping
@@ -30,8 +30,9 @@ Namespace Bayan.Business.PR
             Throw New NotImplementedException()
         End Function
 
+        ' The document numbers of the overtime entered for the pay month, each once.
         Public Function GetSalaryOvertimeDocumentsByPayrollMonth(PayrollMonth As String) As List(Of String) Implements IPR.GetSalaryOvertimeDocumentsByPayrollMonth
-            Throw New NotImplementedException()
+            Return DataContext.Set(Of Overtime)().Where(Function(O) O.PayMonth = PayrollMonth).Select(Function(O) O.DocumentNumber).Distinct().ToList()
         End Function
 
 #End Region

@@ -307,10 +307,6 @@ Namespace Daltedex.Business.HR
             Throw New NotImplementedException()
         End Sub
 
-        Public Function GetEmployeeVacationsEntitlmentViewForStatusChange(ClusterCode As String, PropertyCode As String, EmployeeNumber As String, GradeCode As String) As List(Of Raldano.Daltedex.Entities.Extensions.Views.HR.EmployeeProfile.VacationEntitlement) Implements IHR.GetEmployeeVacationsEntitlmentViewForStatusChange
-            Throw New NotImplementedException()
-        End Function
-
         Public Function GetEmployeeNotificationsView(ClusterCode As String, PropertyCode As String, EmployeeNumber As String, IsRead As Boolean?) As List(Of Views.HR.Notification.Employee) Implements IHR.GetEmployeeNotificationsView
             Throw New NotImplementedException()
         End Function
@@ -379,26 +375,6 @@ Namespace Daltedex.Business.HR
             Throw New NotImplementedException()
         End Function
 
-        Public Function EmployeeHasFutureTerminationCalculation(Employee As Entities.Employee, PayrollMonth As Entities.PayrollMonth) As Boolean Implements IHR.EmployeeHasFutureTerminationCalculation
-            Throw New NotImplementedException()
-        End Function
-
-        Public Function GetFutureTerminationEmployeeExtraDays(Employee As Entities.Employee, PayrollMonth As Entities.PayrollMonth, MonthDaysModeCode As String) As Integer Implements IHR.GetFutureTerminationEmployeeExtraDays
-            Throw New NotImplementedException()
-        End Function
-
-        Public Function GetEmployeeVacationsByPropertyCode(ClusterCode As String, PropertyCode As String) As IQueryable(Of Entities.EmployeeVacation) Implements IHR.GetEmployeeVacationsByPropertyCode
-            Throw New NotImplementedException()
-        End Function
-
-        Public Function GetEmployeeVacations(ClusterCode As String, PropertyCode As String, EmployeeNumber As String) As IQueryable(Of Entities.EmployeeVacation) Implements IHR.GetEmployeeVacations
-            Throw New NotImplementedException()
-        End Function
-
-        Public Function GetEmployeeVacation(ClusterCode As String, PropertyCode As String, EmployeeNumber As String, VacationTypeCode As String, AdjustmentFlag As String, StartDate As DateTime) As Entities.EmployeeVacation Implements IHR.GetEmployeeVacation
-            Throw New NotImplementedException()
-        End Function
-
         Public Function GetEmployeesForVacations(ClusterCode As String, PropertyCode As String, UserID As Integer) As List(Of Views.HR.EmployeeProfile.BasicDetails) Implements IHR.GetEmployeesForVacations
             Throw New NotImplementedException()
         End Function
@@ -415,47 +391,11 @@ Namespace Daltedex.Business.HR
             Throw New NotImplementedException()
         End Function
 
-        Public Function GetEmployeeVacationDays(ClusterCode As String, PropertyCode As String, EmployeeNumber As String, VacationTypeCode As String, VacationStartDate As Date, VacationEndDate As Date, Credit As Boolean) As Decimal Implements IHR.GetEmployeeVacationDays
-            Throw New NotImplementedException()
-        End Function
-
-        Public Function GetActualVacationDays(ClusterCode As String, PropertyCode As String, EmployeeNumber As String, VacationTypeCode As String, StartDate As DateTime, EndDate As DateTime) As Decimal Implements IHR.GetActualVacationDays
-            Throw New NotImplementedException()
-        End Function
-
-        Public Function GetSplittedEmployeeVacationsView(ClusterCode As String, PropertyCode As String, EmployeeNumber As String, VacationTypeCode As String, StartDate As DateTime, EndDate As DateTime, Adjustment As Boolean, Credit As Boolean) As List(Of Views.HR.Transactions.Vacation) Implements IHR.GetSplittedEmployeeVacationsView
-            Throw New NotImplementedException()
-        End Function
-
-        Public Function GetSplittedEmployeePrepaymentVacationsView(ClusterCode As String, PropertyCode As String, EmployeeNumber As String, VacationTypeCode As String, StartDate As DateTime, EndDate As DateTime, Adjustment As Boolean, Credit As Boolean, Description As String) As List(Of Views.HR.Transactions.Vacation) Implements IHR.GetSplittedEmployeePrepaymentVacationsView
-            Throw New NotImplementedException()
-        End Function
-
-        Public Function GetEmployeeVacationsWithinPeriodByAdjustmentFlag(ClusterCode As String, PropertyCode As String, EmployeeNumber As String, PeriodStartDate As Date, PeriodEndDate As Date, Adjustmentflag As String) As IQueryable(Of Entities.EmployeeVacation) Implements IHR.GetEmployeeVacationsWithinPeriodByAdjustmentFlag
-            Throw New NotImplementedException()
-        End Function
-
         Public Function GetEmployeeRegularVacations(ClusterCode As String, PropertyCode As String, EmployeeNumber As String) As IQueryable(Of Entities.EmployeeVacation) Implements IHR.GetEmployeeRegularVacations
             Throw New NotImplementedException()
         End Function
 
-        Public Sub InsertEmployeeVacation(ClusterCode As String, PropertyCode As String, EmployeeNumber As String, VacationTypeCode As String, StartDate As DateTime, EndDate As DateTime, Adjustment As Boolean, VacationDays As Decimal, Credit As Boolean, Description As String, UserID As Integer, Commit As Boolean) Implements IHR.InsertEmployeeVacation
-            Throw New NotImplementedException()
-        End Sub
-
         Public Sub UpdateEmployeeVacation(ClusterCode As String, PropertyCode As String, EmployeeNumber As String, VacationTypeCode As String, StartDate As DateTime, EndDate As DateTime, Adjustment As Boolean, Credit As Boolean, VacationDays As Decimal, Description As String, OriginalAdjustmentFlag As String, OriginalStartDate As Date, OriginalEndDate As Date, UserID As Integer, Commit As Boolean) Implements IHR.UpdateEmployeeVacation
-            Throw New NotImplementedException()
-        End Sub
-
-        Public Sub DeleteEmployeeVacation(ClusterCode As String, PropertyCode As String, EmployeeNumber As String, VacationTypeCode As String, StartDate As Date, AdjustmentFlag As String, UserID As Integer) Implements IHR.DeleteEmployeeVacation
-            Throw New NotImplementedException()
-        End Sub
-
-        Public Sub DeleteEmployeeVacation(EmployeeVacation As Entities.EmployeeVacation, UserID As Integer?, ApplyValidation As Boolean, Commit As Boolean) Implements IHR.DeleteEmployeeVacation
-            Throw New NotImplementedException()
-        End Sub
-
-        Public Sub InsertEmployeeVacation(Employee As Entities.Employee, EmployeeVacation As Entities.EmployeeVacation, UserID As Integer?, PrepaymentVacation As Boolean, ApplyValidation As Boolean, Commit As Boolean) Implements IHR.InsertEmployeeVacation
             Throw New NotImplementedException()
         End Sub
 
@@ -471,41 +411,9 @@ Namespace Daltedex.Business.HR
             Throw New NotImplementedException()
         End Sub
 
-        Public Sub GetEmployeeMonthVacationPeriod(Employee As Entities.Employee, PayMonth As Entities.PayrollMonth, ByRef VacationPeriodStartDate As DateTime, ByRef VacationPeriodEndDate As DateTime) Implements IHR.GetEmployeeMonthVacationPeriod
-            Throw New NotImplementedException()
-        End Sub
-
-        Public Function GetEmployeeVacationDaysCountForPayrollCalculation(Employee As Entities.Employee, PayrollMonth As Entities.PayrollMonth, PayrollCalculationVacationMode As PayrollCalculationVacationModes, MonthDaysModeCode As String, AccruedVacationOnOffDaysPaid As Boolean) As Decimal Implements IHR.GetEmployeeVacationDaysCountForPayrollCalculation
-            Throw New NotImplementedException()
-        End Function
-
-        Public Function GetEmployeeVacationsWithinPeriod(ClusterCode As String, PropertyCode As String, EmployeeNumber As String, PeriodStartDate As Date, PeriodEndDate As Date) As IQueryable(Of Entities.EmployeeVacation) Implements IHR.GetEmployeeVacationsWithinPeriod
-            Throw New NotImplementedException()
-        End Function
-
-        Public Function GetEmployeeCalculatedMonthlyAutoCreditByPayrollMonth(ClusterCode As String, PropertyCode As String, EmployeeNumber As String, VacationTypeCode As String, PayrollMonth As Entities.PayrollMonth) As Decimal Implements IHR.GetEmployeeCalculatedMonthlyAutoCreditByPayrollMonth
-            Throw New NotImplementedException()
-        End Function
-
-        Public Function GetEmployeeActualMonthlyAutoCreditByPayrollMonth(ClusterCode As String, PropertyCode As String, EmployeeNumber As String, PayMonth As String, VacationTypeCode As String) As Decimal Implements IHR.GetEmployeeActualMonthlyAutoCreditByPayrollMonth
-            Throw New NotImplementedException()
-        End Function
-
-        Public Sub CalculateEmployeeMonthlyAutoCreditByPayMonth(Employee As Entities.Employee, PayrollMonth As Entities.PayrollMonth, Commit As Boolean) Implements IHR.CalculateEmployeeMonthlyAutoCreditByPayMonth
-            Throw New NotImplementedException()
-        End Sub
-
-        Public Sub CalculateEmployeeVacationEntitlements(Employee As Entities.Employee, PayrollMonth As Entities.PayrollMonth, Commit As Boolean) Implements IHR.CalculateEmployeeVacationEntitlements
-            Throw New NotImplementedException()
-        End Sub
-
         Public Sub UpdateEmployeeVacationEntitlement(EmployeeVacationEntitlement As Entities.EmployeeVacationEntitlement, LoginEmployeePropertyCode As String, LoginEmployeeNumber As String, Commit As Boolean) Implements IHR.UpdateEmployeeVacationEntitlement
             Throw New NotImplementedException()
         End Sub
-
-        Public Function GetEmployeeVacationDays(EmployeeVacations As List(Of Entities.EmployeeVacation), VacationPeriodStartDate As DateTime, VacationPeriodEndDate As DateTime, MonthDaysModeCode As String, AccruedVacationsOnOffDaysPaid As Boolean) As Decimal Implements IHR.GetEmployeeVacationDays
-            Throw New NotImplementedException()
-        End Function
 
         Public Function GetEmployeeRecognitionsView(ClusterCode As String, PropertyCode As String, EmployeeNumber As String) As List(Of Views.HR.Transactions.Recognition) Implements IHR.GetEmployeeRecognitionsView
             Throw New NotImplementedException()
@@ -663,22 +571,6 @@ Namespace Daltedex.Business.HR
             Throw New NotImplementedException()
         End Function
 
-        Public Function GetOvertimeDocuments(ClusterCode As String, PropertyCode As String, PayMonth As String, OvertimeDate As DateTime) As List(Of String) Implements IHR.GetOvertimeDocuments
-            Throw New NotImplementedException()
-        End Function
-
-        Public Function OvertimeDocumentExists(ClusterCode As String, PropertyCode As String, PayMonth As String, OvertimeDate As DateTime, DocumentNumber As String) As Boolean Implements IHR.OvertimeDocumentExists
-            Throw New NotImplementedException()
-        End Function
-
-        Public Function GetOvertimePayRate(ClusterCode As String, PropertyCode As String, PayMonth As String, OvertimeDate As DateTime, EmployeeNumber As String, OvertimeRate As Decimal) As Decimal Implements IHR.GetOvertimePayRate
-            Throw New NotImplementedException()
-        End Function
-
-        Public Function GetEmployeeOvertimeSalary(ClusterCode As String, PropertyCode As String, EmployeeNumber As String, PayMonth As String, EmployeeMonthlyPayroll As Entities.MonthlyPayroll) As Decimal Implements IHR.GetEmployeeOvertimeSalary
-            Throw New NotImplementedException()
-        End Function
-
         Public Sub InsertOvertime(ClusterCode As String, PropertyCode As String, PayMonth As String, OvertimeDate As DateTime, DocumentNumber As String, EmployeeNumber As String, OvertimeTypeCode As String, OvertimeRate As Decimal, OvertimeHours As Decimal, Accrued As Boolean, UserID As Integer, Commit As Boolean) Implements IHR.InsertOvertime
             Throw New NotImplementedException()
         End Sub
@@ -692,10 +584,6 @@ Namespace Daltedex.Business.HR
         End Sub
 
         Public Sub DeleteOvertime(ClusterCode As String, PropertyCode As String, OvertimeDate As DateTime, DocumentNumber As String, EmployeeNumber As String, UserID As Integer, Commit As Boolean) Implements IHR.DeleteOvertime
-            Throw New NotImplementedException()
-        End Sub
-
-        Public Sub CalculateOvertimesheet(Overtime As Entities.Overtime, EmployeeMonthlyPayroll As Entities.MonthlyPayroll, Commit As Boolean) Implements IHR.CalculateOvertimesheet
             Throw New NotImplementedException()
         End Sub
 
@@ -731,14 +619,6 @@ Namespace Daltedex.Business.HR
             Throw New NotImplementedException()
         End Function
 
-        Public Function GetEmployeeTotalDaysByPayrollMonth(Employee As Entities.Employee, PayrollMonth As Entities.PayrollMonth, PeriodStartDate As Date, PeriodEndDate As Date?, ExcludeSuspensions As Boolean) As Decimal Implements IHR.GetEmployeeTotalDaysByPayrollMonth
-            Throw New NotImplementedException()
-        End Function
-
-        Public Sub DeleteEmployeeVacation(ByRef EmployeeVacation As Entities.EmployeeVacation, Commit As Boolean) Implements IHR.DeleteEmployeeVacation
-            Throw New NotImplementedException()
-        End Sub
-
         Public Function GetEmployeeVacationsOnPeriod(ClusterCode As String, PropertyCode As String, EmployeeNumber As String, AdjustmentFlag As String, StartDate As Date, EndDate As Date) As IQueryable(Of Entities.EmployeeVacation) Implements IHR.GetEmployeeVacationsOnPeriod
             Throw New NotImplementedException()
         End Function
@@ -752,10 +632,6 @@ Namespace Daltedex.Business.HR
         End Function
 
         Public Function GetEmployeesByOccupationCode(ClusterCode As String, pmPropertyCode As String, pmOccupationCode As String, pmIncludeArchived As Boolean) As IQueryable(Of Entities.Employee) Implements IHR.GetEmployeesByOccupationCode
-            Throw New NotImplementedException()
-        End Function
-
-        Public Function GetEmployeeMonthlyAutoCreditByPayMonth(ClusterCode As String, PropertyCode As String, EmployeeNumber As String, VacationTypeCode As String, PayMonth As Entities.PayrollMonth, MonthDaysModeCode As String, AccruedVacationOnOffDaysPaid As Boolean, ServiceYearsByCorporateStartDate As Boolean, AllowFutureTerminationCalculation As Boolean, PrevPayMonth As Entities.PayrollMonth, JanuaryPayMonth As Entities.PayrollMonth) As Decimal Implements IHR.GetEmployeeMonthlyAutoCreditByPayMonth
             Throw New NotImplementedException()
         End Function
 

@@ -4,7 +4,7 @@ Imports Raldano.Bayan.EntityFramework
 
 Namespace Bayan.Business.Reports
 
-    Public MustInherit Class BayanReportBase
+    Partial Public MustInherit Class BayanReportBase
         Inherits ReportBaseNew
 
         Public Sub New(ByVal pmEFConnStr As String)

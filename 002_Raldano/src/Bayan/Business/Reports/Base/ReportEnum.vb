@@ -42,6 +42,10 @@ Namespace Bayan.Business.Reports
         Code = 1
         Name = 2
         RecordOrder = 3
+        ' The names the group and detail tabs sort by: the same three choices.
+        EmpName = Code
+        EmpNo = Name
+        ValueAsc = RecordOrder
     End Enum
 
     Public Enum PayrollReportRecordType
@@ -154,9 +158,9 @@ Namespace Bayan.Business.Reports
     End Enum
 
     Public Enum EmployeeStatus
-        Current = 1
-        Terminated = 2
-        Archive = 3
+        ResignedEmployees = 1
+        TransferedEmployees = 2
+        ActiveEmployees = 3
     End Enum
     Public Enum DateSelectionEnum
         PayMonth = 1
@@ -258,6 +262,9 @@ Namespace Bayan.Business.Reports
         BirthDate = 5
         DateIn = 6
         TimeIn = 7
+        ' The names the employee tabs sort by.
+        EmpNo = EmployeeNumber
+        EmpName = EmployeeName
     End Enum
     Public Enum VacationViewOption
         ByDays = 1

@@ -1,5 +1,6 @@
 ' The Bayan PR's own helpers that the first commit's Bayan files call and do not hold, following the
 ' Daltedex line's PR (PR.12.vb) in Bayan's types.
+Imports Raldano.Bayan.Entities.Extensions.Constants
 Imports Raldano.Bayan.Entities
 Imports Raldano.Bayan.Persistence
 Imports Raldano.Bayan.Entities.Extensions

@@ -1,5 +1,6 @@
 ' The Bayan PR's own helpers that the first commit's Bayan files call and do not hold, following the
 ' Daltedex line's PR (PR.13.vb) in Bayan's types.
+Imports Raldano.Bayan.Entities.Extensions.Constants
 Imports System.Transactions
 Imports Raldano.Bayan.Base
 Imports Raldano.Bayan.Entities
@@ -45,7 +46,7 @@ Namespace Bayan.Business.PR
         Catch ex As Exception
             ' Only one message level is kept: the inner exception's message if there is one,
             ' otherwise the exception's own.
-            Throw New PayrollCalculationException(New SystemLexicon("CalculateEmployeeVacationCurrentBalances").LexiconValue, If(ex.InnerException IsNot Nothing, ex.InnerException.Message, ex.Message))
+            Throw New PayrollCalculationException(New AnonymousTypes.SystemLexicon("CalculateEmployeeVacationCurrentBalances").LexiconValue, If(ex.InnerException IsNot Nothing, ex.InnerException.Message, ex.Message))
         End Try
     End Sub
     Public Function GetAdjustmentEmployeeVacations(EmployeeVacations As List(Of EmployeeVacation)) As Decimal
@@ -197,7 +198,7 @@ Namespace Bayan.Business.PR
         Catch ex As Exception
             ' Any failure for this employee is rethrown with the same single message level, so its
             ' movements do not reach the shared save.
-            Throw New PayrollCalculationException(New SystemLexicon("ApplyEmployeeMovements").LexiconValue, If(ex.InnerException IsNot Nothing, ex.InnerException.Message, ex.Message))
+            Throw New PayrollCalculationException(New AnonymousTypes.SystemLexicon("ApplyEmployeeMovements").LexiconValue, If(ex.InnerException IsNot Nothing, ex.InnerException.Message, ex.Message))
         End Try
     End Sub
 

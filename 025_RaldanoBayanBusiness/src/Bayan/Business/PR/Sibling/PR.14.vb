@@ -1,5 +1,6 @@
 ' The Bayan PR's own helpers that the first commit's Bayan files call and do not hold, following the
 ' Daltedex line's PR (PR.14.vb) in Bayan's types.
+Imports Raldano.Bayan.Entities.Extensions.Constants
 Imports Raldano.Bayan.Base
 Imports Raldano.Bayan.Entities
 Imports Raldano.Bayan.Entities.Extensions
@@ -46,7 +47,7 @@ Namespace Bayan.Business.PR
             Catch ex As Exception
                 ' Any failure is rethrown as PayrollCalculationException, carrying the inner
                 ' exception's message when there is one.
-                Throw New PayrollCalculationException(New SystemLexicon("ApplyEmployeeMovementIncreases").LexiconValue, If(ex.InnerException IsNot Nothing, ex.InnerException.Message, ex.Message))
+                Throw New PayrollCalculationException(New AnonymousTypes.SystemLexicon("ApplyEmployeeMovementIncreases").LexiconValue, If(ex.InnerException IsNot Nothing, ex.InnerException.Message, ex.Message))
             End Try
         End Sub
         Private Sub CalculateEmployeeOvertimeAllowance(Employee As Employee, PayrollMonth As PayrollMonth, MonthlyPayroll As MonthlyPayroll, OvertimeAllowance As Allowance, Commit As Boolean)
@@ -81,7 +82,7 @@ Namespace Bayan.Business.PR
 
                 SaveChanges(Commit)
             Catch ex As Exception
-                Throw New PayrollCalculationException(New SystemLexicon("CalculateEmployeeOvertimeAllowance").LexiconValue, If(ex.InnerException IsNot Nothing, ex.InnerException.Message, ex.Message))
+                Throw New PayrollCalculationException(New AnonymousTypes.SystemLexicon("CalculateEmployeeOvertimeAllowance").LexiconValue, If(ex.InnerException IsNot Nothing, ex.InnerException.Message, ex.Message))
             End Try
         End Sub
 

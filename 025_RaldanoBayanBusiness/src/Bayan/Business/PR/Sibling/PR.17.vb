@@ -1,5 +1,6 @@
 ' The Bayan PR's own helpers that the first commit's Bayan files call and do not hold, following the
 ' Daltedex line's PR (PR.17.vb) in Bayan's types.
+Imports Raldano.Bayan.Entities.Extensions.Constants
 Imports System.Data.Entity
 Imports Raldano.Bayan.Entities
 Imports Raldano.Bayan.Entities.Extensions
@@ -30,7 +31,7 @@ Namespace Bayan.Business.PR
                 UpdateEmployeeSocialSecuritySalary(Employee, NewSocialSecuritySalary, Commit)
             Catch ex As Exception
                 ' The inner exception's message is preferred when there is one.
-                Throw New PayrollCalculationException(New SystemLexicon("RecalculateEmployeeSocialSecuritySalary").LexiconValue, If(ex.InnerException IsNot Nothing, ex.InnerException.Message, ex.Message))
+                Throw New PayrollCalculationException(New AnonymousTypes.SystemLexicon("RecalculateEmployeeSocialSecuritySalary").LexiconValue, If(ex.InnerException IsNot Nothing, ex.InnerException.Message, ex.Message))
             End Try
         End Sub
 

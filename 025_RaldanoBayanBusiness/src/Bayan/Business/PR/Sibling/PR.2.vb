@@ -1,5 +1,6 @@
 ' The Bayan PR's own helpers that the first commit's Bayan files call and do not hold, following the
 ' Daltedex line's PR (PR.2.vb) in Bayan's types.
+Imports Raldano.Bayan.Entities.Extensions.Constants
 Imports Raldano.Bayan.Base
 Imports Raldano.Bayan.Entities
 Imports Raldano.Bayan.Entities.Extensions
@@ -67,7 +68,7 @@ Namespace Bayan.Business.PR
                 ' Every failure, including one raised while reading the setup, is rethrown as a
                 ' payroll calculation error. Only message text is passed on, taken from the first
                 ' inner exception when one exists, otherwise from the caught exception.
-                Throw New PayrollCalculationException(New SystemLexicon("CalculateEmployeeBonusSalaryAllowance").LexiconValue,
+                Throw New PayrollCalculationException(New AnonymousTypes.SystemLexicon("CalculateEmployeeBonusSalaryAllowance").LexiconValue,
                                                       If(ex.InnerException IsNot Nothing, ex.InnerException.Message, ex.Message))
             End Try
 

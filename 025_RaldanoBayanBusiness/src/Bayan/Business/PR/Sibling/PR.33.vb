@@ -1,5 +1,6 @@
 ' The Bayan PR's own helpers that the first commit's Bayan files call and do not hold, following the
 ' Daltedex line's PR (PR.33.vb) in Bayan's types.
+Imports Raldano.Bayan.Entities.Extensions.Constants
 Imports Raldano.Bayan.Interfaces.ST
 Imports Raldano.Bayan.Interfaces.PR
 Imports Raldano.Bayan.Entities

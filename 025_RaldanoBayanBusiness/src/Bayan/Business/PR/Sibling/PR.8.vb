@@ -1,5 +1,6 @@
 ' The Bayan PR's own helpers that the first commit's Bayan files call and do not hold, following the
 ' Daltedex line's PR (PR.8.vb) in Bayan's types.
+Imports Raldano.Bayan.Entities.Extensions.Constants
 Imports Raldano.Bayan.Base
 Imports Raldano.Bayan.Entities
 Imports Raldano.Bayan.Interfaces.PR
@@ -127,18 +128,18 @@ Namespace Bayan.Business.PR
                 ' Index 1 is read here, so ExemptionInfo needs at least two elements. Types not
                 ' listed return an empty string.
                 Case IncomeTaxExemptionType.Allowance, IncomeTaxExemptionType.Deduction, IncomeTaxExemptionType.IncomeTax
-                    ExemptionDescription = ExemptionInfo(1) & " " & New SystemLexicon("Exemption").LexiconValue
+                    ExemptionDescription = ExemptionInfo(1) & " " & New AnonymousTypes.SystemLexicon("Exemption").LexiconValue
                 Case IncomeTaxExemptionType.Salary
-                    ExemptionDescription = New SystemLexicon("SalaryExemptions").LexiconValue
+                    ExemptionDescription = New AnonymousTypes.SystemLexicon("SalaryExemptions").LexiconValue
                 Case IncomeTaxExemptionType.Personal
-                    ExemptionDescription = New SystemLexicon("PersonalExemption").LexiconValue
+                    ExemptionDescription = New AnonymousTypes.SystemLexicon("PersonalExemption").LexiconValue
                 Case IncomeTaxExemptionType.Dependants
                     ' ExemptionInfo(1) must be numeric for dependants. A subtype that is neither
                     ' student nor family returns an empty description.
                     If CDbl(ExemptionInfo(1)) = IncomeTaxDependantsExemptionType.Student Then
-                        ExemptionDescription = New SystemLexicon("StudentExemption").LexiconValue
+                        ExemptionDescription = New AnonymousTypes.SystemLexicon("StudentExemption").LexiconValue
                     ElseIf CDbl(ExemptionInfo(1)) = IncomeTaxDependantsExemptionType.Familiy Then
-                        ExemptionDescription = New SystemLexicon("FamilyExemption").LexiconValue
+                        ExemptionDescription = New AnonymousTypes.SystemLexicon("FamilyExemption").LexiconValue
                     End If
             End Select
 

@@ -1,5 +1,6 @@
 ' The Bayan TK's own helpers that the first commit's Bayan files call and do not hold, following the
 ' Daltedex line's TK (TK.9.vb) in Bayan's types.
+Imports Raldano.Bayan.Entities.Extensions.Constants
 Imports Raldano.Bayan.Base
 Imports Raldano.Bayan.Entities
 Imports Raldano.Bayan.Entities.Extensions
@@ -47,7 +48,7 @@ Namespace Bayan.Business.TK
         Dim AbsentEmployees = From Employee In UnplannedLeave.AsEnumerable()
                               Let TKDailySheet = TKDailySheetByDate.FirstOrDefault(Function(x) x.EmployeeNumber = Employee.EmployeeNumber)
                               Let TKShift = If(TKDailySheet Is Nothing, Nothing, TKDailySheet.TKShift)
-                              Where TKDailySheet IsNot Nothing AndAlso TKDailySheet.VacationLeaveAddition = vbFalse _
+                              Where TKDailySheet IsNot Nothing AndAlso TKDailySheet.VacationAddedByHR = False _
                               AndAlso TKShift IsNot Nothing
                               Select Employee
 

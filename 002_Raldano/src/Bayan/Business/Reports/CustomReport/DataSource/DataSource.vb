@@ -57,6 +57,40 @@ Namespace Bayan.Business.Reports.CustomReport.DataSource
             MyBase.New(DataContextParameter, CommonVeriablesParameter, LexiconParameter, FilterCriteiraObjParameter, DesginViewParameter)
         End Sub
 
+
+        ''' <summary>
+        ''' One row per attendance record of the employees in FilterView between FromDate and ToDate. With
+        ''' ManualAttendanceRecordsOnly, only records keyed in by hand (no start device) are kept; a vacation
+        ''' record is kept when its vacation is recorded for the employee on that day, or always with
+        ''' IncludeUnApprovedVacations.
+        ''' </summary>
+        Public Overrides Function GetDataSource() As Object
+            Dim StartDate As Date = If(FromDate, Date.MinValue), EndDate As Date = If(ToDate, Date.MaxValue)
+            Dim Records = FunctionsModule.GetTKAttendanceRecords(DataContext, ClusterCode, PropertyCode).Where(Function(x) x.StartDate >= StartDate And x.StartDate <= EndDate).ToList()
+            Dim Vacations = DataContext.Set(Of Entities.EmployeeVacation)().Where(Function(x) x.ClusterCode = ClusterCode And x.PropertyCode = PropertyCode).ToList()
+            Dim Result = (From Record In Records
+                          Join Filter In FilterView.ToList() On Record.ClusterCode Equals Filter.ClusterCode And Record.PropertyCode Equals Filter.PropertyCode And Record.EmployeeNumber Equals Filter.EmployeeNumber
+                          Where (Not ManualAttendanceRecordsOnly OrElse Not Record.StartDeviceNumber.HasValue) AndAlso
+                                (Record.VacationTypeCode Is Nothing OrElse IncludeUnApprovedVacations OrElse
+                                 Vacations.Any(Function(v) v.EmployeeNumber = Record.EmployeeNumber And v.VacationTypeCode = Record.VacationTypeCode And v.StartDate <= Record.StartDate.Date And If(v.EndDate, v.StartDate) >= Record.StartDate.Date))
+                          Order By Record.EmployeeNumber, Record.StartDate
+                          Select New Reports.Views.BuiltIn.TimeKeeping.AttendanceCard With {
+                              .ClusterCode = Record.ClusterCode,
+                              .PropertyCode = Record.PropertyCode,
+                              .EmployeeNumber = Record.EmployeeNumber,
+                              .WeekDay = Record.StartDate.DayOfWeek.ToString(),
+                              .VacationTypeCode = Record.VacationTypeCode,
+                              .VacationTypeName = If(Record.VacationType Is Nothing, Nothing, Record.VacationType.VacationTypeName),
+                              .VacationTypeNameAlternate = If(Record.VacationType Is Nothing, Nothing, Record.VacationType.VacationTypeNameAlternate),
+                              .DateIn = Record.StartDate.Date,
+                              .TimeIn = Record.StartDate.TimeOfDay,
+                              .DateOut = If(Record.EndDate.HasValue, Record.EndDate.Value.Date, New Date?()),
+                              .TimeOut = If(Record.EndDate.HasValue, Record.EndDate.Value.TimeOfDay, New TimeSpan?()),
+                              .HourDiff = If(Record.EndDate.HasValue, CDec((Record.EndDate.Value - Record.StartDate).TotalHours), New Decimal?()),
+                              .TKNotes = Record.TKNotes,
+                              .TransTypeCode = Record.TransTypeCode}).ToList()
+            Return Result
+        End Function
     End Class
 
     Public Class EmployeeBadge
@@ -261,6 +295,35 @@ Namespace Bayan.Business.Reports.CustomReport.DataSource.WFRequest
             End Get
         End Property
 
+
+        ''' <summary>
+        ''' One row per loan request in RequestIDList: the loan details the request carries, with its loan
+        ''' type's names, the number of monthly payments that recover the amount and the month of the last one.
+        ''' </summary>
+        Public Overrides Function GetDataSource() As Object
+            Dim List As New List(Of Reports.Views.BuiltIn.Workflow.LoanRequest)
+            For Each Request In WFRequestEntities
+                Dim LoanRequest As New Raldano.Bayan.Entities.Extensions.WFRequests.LoanRequest
+                LoanRequest.FillDetails(Request.RequestDetails)
+                Dim LoanType = LoanTypes.SingleOrDefault(Function(x) x.LoanTypeID = LoanRequest.LoanTypeID)
+                Dim RecoveryPeriod As Integer = If(LoanRequest.MonthlyPayment = 0, 0, CInt(Math.Ceiling(LoanRequest.LoanAmount / LoanRequest.MonthlyPayment)))
+                List.Add(New Reports.Views.BuiltIn.Workflow.LoanRequest With {
+                    .ClusterCode = Request.ClusterCode,
+                    .PropertyCode = Request.PropertyCode,
+                    .RequestID = Request.RequestID,
+                    .EmployeeNumber = Request.EmployeeNumber,
+                    .InstallmentStartDate = LoanRequest.InstallmentStartDate,
+                    .Description = LoanRequest.Description,
+                    .LoanTypeID = LoanRequest.LoanTypeID,
+                    .LoanTypeName = LoanType?.LoanTypeName,
+                    .LoanTypeNameAlternate = LoanType?.LoanTypeNameAlternate,
+                    .LoanAmount = LoanRequest.LoanAmount,
+                    .MonthlyPayment = LoanRequest.MonthlyPayment,
+                    .RecoveryPeriod = RecoveryPeriod,
+                    .ToDate = If(LoanRequest.InstallmentStartDate.HasValue AndAlso RecoveryPeriod > 0, LoanRequest.InstallmentStartDate.Value.AddMonths(RecoveryPeriod - 1), New Date?())})
+            Next
+            Return List
+        End Function
     End Class
 
 End Namespace

@@ -22,7 +22,7 @@ Namespace Bayan.Business.Reports.CustomReport.DataSource
             Return (From EmployeeBank In QueryCollection
                     Join Filter In FilterView On New With {Key EmployeeBank.ClusterCode, Key EmployeeBank.PropertyCode, Key EmployeeBank.EmployeeNumber} Equals _
                         New With {Key Filter.ClusterCode, Key Filter.PropertyCode, Key Filter.EmployeeNumber}
-                    Select New Views.Custom.Workflow.NewHire.EmployeeBank With {
+                    Select New Reports.Views.Custom.Workflow.NewHire.EmployeeBank With {
                     .ClusterCode = EmployeeBank.ClusterCode,
                     .PropertyCode = EmployeeBank.PropertyCode,
                     .EmployeeNumber = EmployeeBank.EmployeeNumber,

@@ -8,6 +8,22 @@ Namespace Bayan.Business.Reports.CustomReport.DataSource
         Public Sub New(ByRef DataContextParameter As EntityFramework.BayanEntities, ByRef CommonVeriablesParameter As CommonVeriables, ByRef Lexicon As Lexicon)
             MyBase.New(DataContextParameter, CommonVeriablesParameter, Lexicon)
         End Sub
+
+        ''' <summary>
+        ''' The career movements of the employees in FilterView: each one's unit, occupation, grade and salary
+        ''' movements, as the movement data sources beside this one give them, in one list of rows.
+        ''' </summary>
+        Public Overrides Function GetDataSource() As Object
+            Dim Result As New List(Of Object)
+            For Each Source As Base.Bayan In {CType(New UnitEmployeeMovement(DataContext, CommonVeriables, Lexicon), Base.Bayan),
+                                              New OccupationEmployeeMovement(DataContext, CommonVeriables, Lexicon),
+                                              New GradeEmployeeMovement(DataContext, CommonVeriables, Lexicon),
+                                              New SalaryEmployeeMovement(DataContext, CommonVeriables, Lexicon)}
+                Source.FilterView = FilterView
+                Result.AddRange(CType(Source.DataSource, IEnumerable).Cast(Of Object)())
+            Next
+            Return Result
+        End Function
     End Class
 
 End Namespace

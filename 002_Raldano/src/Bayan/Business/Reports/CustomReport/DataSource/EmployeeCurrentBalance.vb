@@ -8,5 +8,30 @@ Namespace Bayan.Business.Reports.CustomReport.DataSource
         Public Sub New(ByRef DataContextParameter As EntityFramework.BayanEntities, ByRef CommonVeriablesParameter As CommonVeriables, ByRef Lexicon As Lexicon)
             MyBase.New(DataContextParameter, CommonVeriablesParameter, Lexicon)
         End Sub
+
+        ''' <summary>
+        ''' Data set "EmployeeVacationBalance": the current balance of each accrued vacation type for each
+        ''' employee in FilterView.
+        ''' </summary>
+        Public Overrides Function GetDataSource() As Object
+            Dim Result As New List(Of Reports.Views.Custom.HR.EmployeeVacationBalance)
+            Dim VacationTypes = ST.GetVacationTypes(ClusterCode, PropertyCode).Where(Function(x) x.Accrued = True).ToList()
+            Dim Employees = (From Employee In HR.GetEmployees(ClusterCode, PropertyCode, True)
+                             Join Filter In FilterView On Employee.ClusterCode Equals Filter.ClusterCode And Employee.PropertyCode Equals Filter.PropertyCode And Employee.EmployeeNumber Equals Filter.EmployeeNumber
+                             Select Employee).ToList()
+            For Each Employee In Employees
+                For Each VacationType In VacationTypes
+                    Result.Add(New Reports.Views.Custom.HR.EmployeeVacationBalance With {
+                        .ClusterCode = Employee.ClusterCode,
+                        .PropertyCode = Employee.PropertyCode,
+                        .EmployeeNumber = Employee.EmployeeNumber,
+                        .VacationTypeCode = VacationType.VacationTypeCode,
+                        .VacationTypeName = VacationType.VacationTypeName,
+                        .VacationTypeNameAlternate = VacationType.VacationTypeNameAlternate,
+                        .CurrentBalance = HR.GetEmployeeVacationCurrentBalance(Employee.ClusterCode, Employee.PropertyCode, Employee.EmployeeNumber, VacationType.VacationTypeCode)})
+                Next
+            Next
+            Return Result
+        End Function
     End Class
 End Namespace

@@ -33,7 +33,7 @@ Namespace Bayan.Business.Reports.CustomReport.DataSource
                        On EmployeeDependant.ClusterCode Equals F.ClusterCode And
                           EmployeeDependant.PropertyCode Equals F.PropertyCode And
                           EmployeeDependant.EmployeeNumber Equals F.EmployeeNumber
-                       Select New Views.Custom.HR.EmployeeDependant With {
+                       Select New Reports.Views.Custom.HR.EmployeeDependant With {
                            .ClusterCode = EmployeeDependant.ClusterCode,
                            .PropertyCode = EmployeeDependant.PropertyCode,
                            .EmployeeNumber = EmployeeDependant.EmployeeNumber,

@@ -18,5 +18,24 @@ Namespace Bayan.Business.Reports.CustomReport.DataSource
             MyBase.New(DataContextParameter, CommonVeriablesParameter, Lexicon)
         End Sub
 
+
+        ''' <summary>
+        ''' One row per official document of the employees in FilterView, with the document type's names.
+        ''' </summary>
+        Public Overrides Function GetDataSource() As Object
+            Return (From Document In DataContext.Set(Of Entities.EmployeeOfficialDocument)().Where(Function(x) x.ClusterCode = ClusterCode And x.PropertyCode = PropertyCode).ToList()
+                    Join Filter In FilterView.ToList() On Document.ClusterCode Equals Filter.ClusterCode And Document.PropertyCode Equals Filter.PropertyCode And Document.EmployeeNumber Equals Filter.EmployeeNumber
+                    Select New Reports.Views.Custom.TimeKeeping.EmployeeOfficialDocument With {
+                        .ClusterCode = Document.ClusterCode,
+                        .PropertyCode = Document.PropertyCode,
+                        .EmployeeNumber = Document.EmployeeNumber,
+                        .DocumentTypeCode = Document.DocumentTypeCode,
+                        .DocumentTypeName = If(Document.OfficialDocumentType Is Nothing, Nothing, Document.OfficialDocumentType.DocumentTypeName),
+                        .DocumentTypeNameAlternate = If(Document.OfficialDocumentType Is Nothing, Nothing, Document.OfficialDocumentType.DocumentTypeNameAlternate),
+                        .DocumentNumber = Document.DocumentNumber,
+                        .IssuePlace = Document.IssuePlace,
+                        .ExpiryDate = Document.ExpiryDate,
+                        .IssueDate = Document.IssueDate}).ToList()
+        End Function
     End Class
 End Namespace

@@ -16,5 +16,15 @@ Namespace Bayan.Business.Reports.CustomReport.DataSource
             MyBase.New(DataContextParameter, CommonVeriablesParameter, Lexicon)
         End Sub
 
+
+        ''' <summary>
+        ''' The profile rows (data set "Employee") of the employees in FilterView, with occupation, grade and
+        ''' three-level admin unit details, as EmployeeBasicDetails builds them.
+        ''' </summary>
+        Public Overrides Function GetDataSource() As Object
+            Dim Employees As List(Of Reports.Views.BuiltIn.HR.Employee) = GetEmployeeBasicDetails(HR.GetEmployees(ClusterCode, PropertyCode, True), ST.GetOccupations(ClusterCode, PropertyCode), ST.GetGrades(ClusterCode, PropertyCode), FilterView).ToList()
+            ST.ApplyThreeLevelAdminUnitView(ClusterCode, PropertyCode, Employees)
+            Return Employees
+        End Function
     End Class
 End Namespace

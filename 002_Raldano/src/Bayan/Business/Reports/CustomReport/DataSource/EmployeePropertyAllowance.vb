@@ -16,15 +16,15 @@ Namespace Bayan.Business.Reports.CustomReport.DataSource
         ''' </summary>
         Public Overrides Function GetDataSource() As Object
             '---------------------------------------------------------------------
-            Dim QueryCollection As New List(Of Views.Custom.Workflow.NewHire.EmployeePropertyAllowance)
+            Dim QueryCollection As New List(Of Reports.Views.Custom.Workflow.NewHire.EmployeePropertyAllowance)
             '---------------------------------------------------------------------
-            Dim Employee As List(Of Views.BuiltIn.HR.Employee) = FunctionsModule.GetEmployeeBasicDetails(HR.GetEmployees(ClusterCode, PropertyCode, True), ST.GetOccupations(ClusterCode, PropertyCode), ST.GetGrades(ClusterCode, PropertyCode), FilterView).ToList
+            Dim Employee As List(Of Reports.Views.BuiltIn.HR.Employee) = FunctionsModule.GetEmployeeBasicDetails(HR.GetEmployees(ClusterCode, PropertyCode, True), ST.GetOccupations(ClusterCode, PropertyCode), ST.GetGrades(ClusterCode, PropertyCode), FilterView).ToList
             '---------------------------------------------------------------------
             For Each CurrentEmployee In Employee
                 ' Allowances are resolved per employee from unit, occupation and grade. This costs
                 ' one call per employee plus one allowance lookup per row.
                 For Each CurrentRecurringAllowance In PR.GetEmployeePropertyAllowancesView(CurrentEmployee.ClusterCode, CurrentEmployee.PropertyCode, CurrentEmployee.EmployeeNumber, CurrentEmployee.EmployeeUnitID, CurrentEmployee.OccupationCode, CurrentEmployee.GradeCode)
-                    Dim EmployeePropertyAllowance As New Views.Custom.Workflow.NewHire.EmployeePropertyAllowance
+                    Dim EmployeePropertyAllowance As New Reports.Views.Custom.Workflow.NewHire.EmployeePropertyAllowance
                     ' Keys are taken from the allowance row, not from CurrentEmployee.
                     EmployeePropertyAllowance.ClusterCode = CurrentRecurringAllowance.ClusterCode
                     EmployeePropertyAllowance.PropertyCode = CurrentRecurringAllowance.PropertyCode

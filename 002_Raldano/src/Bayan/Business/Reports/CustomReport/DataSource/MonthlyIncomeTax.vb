@@ -60,7 +60,7 @@ Namespace Bayan.Business.Reports.CustomReport.DataSource
                      Where ((Not MonthlyPayroll.Calculated Is Nothing) AndAlso
                          (MonthlyPayroll.Calculated = True)) And
                          (Not HideZeroRecords OrElse Not MonthlyPayroll.IncomeTax Is Nothing AndAlso MonthlyPayroll.IncomeTax <> 0) _
-                     Select New Views.Custom.Payroll.MonthlyIncomeTax With {
+                     Select New Reports.Views.Custom.Payroll.MonthlyIncomeTax With {
                          .ClusterCode = MonthlyPayroll.ClusterCode _
                          , .PropertyCode = MonthlyPayroll.PropertyCode _
                          , .PayMonth = MonthlyPayroll.PayMonth _

@@ -61,6 +61,34 @@ Namespace Bayan.Business.Reports.CustomReport.DataSource
                 Return _YTD
             End Get
         End Property
+
+        ''' <summary>
+        ''' Data set "PayrollBankTransfer": one row per bank transfer of the employees and months in
+        ''' FilterView within the considered pay months, with the payroll record's totals and exchange rate.
+        ''' </summary>
+        Public Overrides Function GetDataSource() As Object
+            CreatePayMonthList(PeriodEnum.ByPayMonth)
+            Dim Payrolls = FunctionsModule.GetMonthlyPayrolls(DataContext, ClusterCode, PropertyCode, ConsideredPayrollMonths, FilterView).ToList()
+            Return (From Transfer In DataContext.Set(Of Entities.MonthlyPayrollBankTransfer)().Where(Function(x) x.ClusterCode = ClusterCode And x.PropertyCode = PropertyCode And ConsideredPayrollMonths.Contains(x.PayMonth)).ToList()
+                    Join Payroll In Payrolls On Transfer.EmployeeNumber Equals Payroll.EmployeeNumber And Transfer.PayMonth Equals Payroll.PayMonth
+                    Select New Global.Raldano.Bayan.Business.Reports.Views.Custom.Payroll.MonthlyPayrollList.PayrollBankTransfer With {
+                        .ClusterCode = Transfer.ClusterCode,
+                        .PropertyCode = Transfer.PropertyCode,
+                        .EmployeeNumber = Transfer.EmployeeNumber,
+                        .PayMonth = Transfer.PayMonth,
+                        .Calculated = If(Payroll.Calculated, False),
+                        .Terminated = If(Payroll.Terminated, False),
+                        .BankBranchCode = Transfer.BankBranchCode,
+                        .BankBranchName = If(Transfer.BankBranch Is Nothing, Nothing, Transfer.BankBranch.BankBranchName),
+                        .BankBranchNameAlternate = If(Transfer.BankBranch Is Nothing, Nothing, Transfer.BankBranch.BankBranchNameAlternate),
+                        .BankCode = If(Transfer.BankBranch Is Nothing, Nothing, Transfer.BankBranch.BankCode),
+                        .BankName = If(Transfer.BankBranch Is Nothing OrElse Transfer.BankBranch.Bank Is Nothing, Nothing, Transfer.BankBranch.Bank.BankName),
+                        .BankNameAlternate = If(Transfer.BankBranch Is Nothing OrElse Transfer.BankBranch.Bank Is Nothing, Nothing, Transfer.BankBranch.Bank.BankNameAlternate),
+                        .TotalDeductions = If(Payroll.TotalDeductions, 0),
+                        .NetSalary = If(Payroll.NetSalary, 0),
+                        .TransferAmount = If(Transfer.TransferAmount, 0),
+                        .ExchangeRate = If(Payroll.ExchangeRate, 1.0)}).ToList()
+        End Function
     End Class
 End Namespace
 
@@ -81,5 +109,29 @@ Namespace Bayan.Business.Reports.CustomReport.DataSource.Payslip
             MyBase.New(DataContextParameter, CommonVeriablesParameter, LexiconParameter, FilterCriteiraObjParameter, DesginViewParameter)
         End Sub
 
+
+        ''' <summary>
+        ''' One row per cash allowance line of the employees and months in FilterView, within the
+        ''' considered pay months, with the allowance's names; missing amounts and days read as zero.
+        ''' </summary>
+        Public Overrides Function GetDataSource() As Object
+            AddPayMonthsToList(PeriodEnum.ByPayMonth)
+            Return (From Line In FunctionsModule.GetMonthlyPayrollAllowances(DataContext, ClusterCode, PropertyCode, ConsideredPayrollMonths, FilterView).ToList()
+                    Where Line.Allowance IsNot Nothing AndAlso Line.Allowance.Inkind = False
+                    Select New Reports.Views.Custom.Payroll.Payslip.Allowance With {
+                        .ClusterCode = Line.ClusterCode,
+                        .PropertyCode = Line.PropertyCode,
+                        .EmployeeNumber = Line.EmployeeNumber,
+                        .PayMonth = Line.PayMonth,
+                        .AllowanceCode = Line.AllowanceCode,
+                        .AllowanceName = Line.Allowance.AllowanceName,
+                        .AllowanceNameAlternate = Line.Allowance.AllowanceNameAlternate,
+                        .AllowanceAmount = If(Line.AllowanceAmount, 0),
+                        .CalculatedAmount = If(Line.CalculatedAmount, 0),
+                        .TotalAmount = If(Line.TotalAmount, 0),
+                        .AllowanceDays = If(Line.AllowanceDays, 0),
+                        .CalculatedAllowanceDays = If(Line.CalculatedAllowanceDays, 0),
+                        .OriginalAmount = If(Line.OriginalAmount, 0)}).ToList()
+        End Function
     End Class
 End Namespace

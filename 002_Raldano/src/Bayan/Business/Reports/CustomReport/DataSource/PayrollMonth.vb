@@ -28,6 +28,39 @@ Namespace Bayan.Business.Reports.CustomReport.DataSource
             End Get
         End Property
 
+
+        ''' <summary>
+        ''' One row per considered pay month (the selected month, or the year to date with YTDBehavior), with
+        ''' its dates, payroll figures and month name.
+        ''' </summary>
+        Public Overrides Function GetDataSource() As Object
+            CreatePayMonthList(PeriodEnum.ByPayMonth)
+            Dim MonthNames = (New Raldano.Bayan.Resources.ResourceManager()).GetKeyValuePairsList(Of String)(Raldano.Bayan.Resources.ResourceType.Month).ToList()
+            Return (From Month In PR.GetPayrollMonths(ClusterCode, PropertyCode, True).ToList()
+                    Where ConsideredPayrollMonths.Contains(Month.PayMonth)
+                    Order By Month.FirstDate
+                    Select New Reports.Views.BuiltIn.General.PayrollMonth With {
+                        .ClusterCode = Month.ClusterCode,
+                        .PropertyCode = Month.PropertyCode,
+                        .PayMonth = Month.PayMonth,
+                        .FirstDate = Month.FirstDate,
+                        .LastDate = Month.LastDate,
+                        .StartDate = Month.StartDate,
+                        .EndDate = Month.EndDate,
+                        .Posted = Month.Posted,
+                        .PostedOn = Month.PostedOn,
+                        .PostedBy = Month.PostedBy,
+                        .LastTrialDate = Month.LastTrialDate,
+                        .LastTrialBy = Month.LastTrialBy,
+                        .LastJVDate = Month.LastJVDate,
+                        .LastJVBy = Month.LastJVBy,
+                        .MonthCalendarDays = Month.MonthCalendarDays,
+                        .MonthVacationDays = Month.MonthVacationDays,
+                        .MonthPayrollDays = Month.MonthPayrollDays,
+                        .SCAmount = If(Month.SCAmount, 0),
+                        .SCRate = If(Month.SCRate, 0),
+                        .MonthName = MonthNames.Where(Function(x) x.Key.Replace("I", "") = Month.PayMonth.Substring(0, 2)).Select(Function(x) x.Value).FirstOrDefault()}).ToList()
+        End Function
     End Class
 
 End Namespace

@@ -20,5 +20,25 @@ Partial Public Class Recognition
         MyBase.New(DataContextParameter, CommonVeriablesParameter, Lexicon)
         Me.RecognitionIDs = RecognitionIDs
     End Sub
+
+    ''' <summary>
+    ''' One row per recognition whose ID is in RecognitionIDs, with its reason names.
+    ''' </summary>
+    Public Overrides Function GetDataSource() As Object
+        Return (From Recognition In DataContext.Set(Of Entities.EmployeeRecognition)().Where(Function(x) x.ClusterCode = ClusterCode And x.PropertyCode = PropertyCode).ToList()
+                Where RecognitionIDs.Contains(Recognition.RecognitionID)
+                Select New Reports.Views.Custom.HR.Recognition With {
+                    .ClusterCode = Recognition.ClusterCode,
+                    .PropertyCode = Recognition.PropertyCode,
+                    .EmployeeNumber = Recognition.EmployeeNumber,
+                    .RecognitionDate = Recognition.RecognitionDate,
+                    .RecognitionReasonCode = Recognition.RecognitionReasonCode,
+                    .RecognitionReasonName = If(Recognition.RecognitionReason Is Nothing, Nothing, Recognition.RecognitionReason.RecognitionReasonName),
+                    .RecognitionReasonNameAlternate = If(Recognition.RecognitionReason Is Nothing, Nothing, Recognition.RecognitionReason.RecognitionReasonNameAlternate),
+                    .WFRequestID = If(Recognition.WFRequestID.HasValue, CInt(Recognition.WFRequestID.Value), New Integer?()),
+                    .RequestByPropertyCode = Recognition.RequestedByPropertyCode,
+                    .RequestedByEmployeeNumber = Recognition.RequestedByNumber,
+                    .RecognitionDescription = Recognition.RecognitionDescription}).ToList()
+    End Function
 End Class
 End Namespace

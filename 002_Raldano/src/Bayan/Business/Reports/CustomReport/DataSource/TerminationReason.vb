@@ -21,8 +21,8 @@ Namespace Bayan.Business.Reports.CustomReport.DataSource
 
             ' Only reasons for the current cluster and property are returned, each copied field
             ' for field into the report view type.
-            Dim List = ST.GetTerminationReasons(ClusterCode, PropertyCode).Select(Of Views.Custom.HR.PersonalActionForm.TerminationReason)(
-                Function(TerminationReason) New Views.Custom.HR.PersonalActionForm.TerminationReason With {
+            Dim List = ST.GetTerminationReasons(ClusterCode, PropertyCode).Select(Of Reports.Views.Custom.HR.PersonalActionForm.TerminationReason)(
+                Function(TerminationReason) New Reports.Views.Custom.HR.PersonalActionForm.TerminationReason With {
                     .ClusterCode = TerminationReason.ClusterCode,
                     .PropertyCode = TerminationReason.PropertyCode,
                     .TerminationReasonCode = TerminationReason.TerminationReasonCode,

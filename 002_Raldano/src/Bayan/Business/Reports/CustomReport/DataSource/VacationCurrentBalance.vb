@@ -68,12 +68,12 @@ Public Class VacationCurrentBalance
                             Where DirectCast(Employee.EmployeeVacationBalances, IEnumerable(Of EmployeeVacationBalance)).Any(Function(x) x.ClusterCode = Employee.ClusterCode And x.PropertyCode = Employee.PropertyCode And x.EmployeeNumber = Employee.EmployeeNumber)
                             Select Employee
 
-        Dim result As New List(Of Views.Custom.HR.VacationCurrentBalance)
+        Dim result As New List(Of Reports.Views.Custom.HR.VacationCurrentBalance)
         ' Builds one row per employee per kept vacation type, so 3 employees and 2 types give 6
         ' rows, whether or not a given type has a balance record.
         For Each employee In groupByOutput.ToList
             For Each VacationType In VacationTypes
-                Dim Model As New Views.Custom.HR.VacationCurrentBalance
+                Dim Model As New Reports.Views.Custom.HR.VacationCurrentBalance
                 Model.ClusterCode = employee.ClusterCode
                 Model.PropertyCode = employee.PropertyCode
                 Model.EmployeeNumber = employee.EmployeeNumber
@@ -97,7 +97,7 @@ Public Class VacationCurrentBalance
         Next
 
         ' Runs once the full row list exists, so the admin unit view is applied to every row.
-        FunctionsModule.ApplyThreeLevelAdminUnitView(Of Views.Custom.HR.VacationCurrentBalance)(ST, ClusterCode, PropertyCode, result)
+        FunctionsModule.ApplyThreeLevelAdminUnitView(Of Reports.Views.Custom.HR.VacationCurrentBalance)(ST, ClusterCode, PropertyCode, result)
 
         Return result
     End Function

@@ -20,5 +20,30 @@ Partial Public Class Warning
         MyBase.New(DataContextParameter, CommonVeriablesParameter, Lexicon)
         Me.WarningIDs = WarningIDs
     End Sub
+
+    ''' <summary>
+    ''' One row per warning whose ID is in WarningIDs, with its type and reason names and its document.
+    ''' </summary>
+    Public Overrides Function GetDataSource() As Object
+        Return (From Warning In DataContext.Set(Of EmployeeWarning)().Where(Function(x) x.ClusterCode = ClusterCode And x.PropertyCode = PropertyCode).ToList()
+                Where WarningIDs.Contains(Warning.WarningID)
+                Select New Reports.Views.Custom.HR.Warning With {
+                    .ClusterCode = Warning.ClusterCode,
+                    .PropertyCode = Warning.PropertyCode,
+                    .EmployeeNumber = Warning.EmployeeNumber,
+                    .WarningDate = Warning.WarningDate,
+                    .WarningTypeCode = Warning.WarningTypeCode,
+                    .WarningTypeName = If(Warning.WarningType Is Nothing, Nothing, Warning.WarningType.WarningTypeName),
+                    .WarningTypeNameAlternate = If(Warning.WarningType Is Nothing, Nothing, Warning.WarningType.WarningTypeNameAlternate),
+                    .WarningReasonCode = Warning.WarningReasonCode,
+                    .WarningReasonName = If(Warning.WarningReason Is Nothing, Nothing, Warning.WarningReason.WarningReasonName),
+                    .WarningReasonNameAlternate = If(Warning.WarningReason Is Nothing, Nothing, Warning.WarningReason.WarningReasonNameAlternate),
+                    .WFRequestID = If(Warning.WFRequestID.HasValue, CInt(Warning.WFRequestID.Value), New Integer?()),
+                    .RequestByPropertyCode = Warning.RequestedByPropertyCode,
+                    .RequestedByEmployeeNumber = Warning.RequestedByNumber,
+                    .WarningDocumentType = Warning.WarningDocumentType,
+                    .WarningDocument = Warning.WarningDocument,
+                    .WarningDescription = Warning.WarningDescription}).ToList()
+    End Function
 End Class
 End Namespace

@@ -20,7 +20,7 @@ Namespace Daltedex.Business.Reports.CustomReport.DataSource
         ''' than by employee. PayRollSheet only changes the captions, and ReportType only decides
         ''' whether head count rows are added.
         ''' </summary>
-        Function GetMonthlyPayRollAllSalariesDataSource(HideZeroColumns As Boolean, HideZeroRecords As Boolean, ReportType As ReportType, PayRollSheet As Boolean) As List(Of Views.Custom.Payroll.MonthlyPayrollList.Payroll)
+        Function GetMonthlyPayRollAllSalariesDataSource(HideZeroColumns As Boolean, HideZeroRecords As Boolean, ReportType As ReportType, PayRollSheet As Boolean) As List(Of Reports.Views.Custom.Payroll.MonthlyPayrollList.Payroll)
             ' Single words are fetched next to the combined captions because a payroll sheet
             ' splits each caption over two lines joined by vbCrLf, while a list uses the one-line
             ' form.
@@ -91,18 +91,18 @@ Namespace Daltedex.Business.Reports.CustomReport.DataSource
 
             ' There is one list per measure, all filled in the same loop, so the appends below can
             ' place every row of one measure before the next measure starts.
-            Dim MonthlyPayrollAllCount As New List(Of Views.Custom.Payroll.MonthlyPayrollList.Payroll)
-            Dim BasicSalaryresult As New List(Of Views.Custom.Payroll.MonthlyPayrollList.Payroll)
-            Dim ActualBasicSalaryresult As New List(Of Views.Custom.Payroll.MonthlyPayrollList.Payroll)
-            Dim DueSalaryresult As New List(Of Views.Custom.Payroll.MonthlyPayrollList.Payroll)
-            Dim TotalAllowancesresult As New List(Of Views.Custom.Payroll.MonthlyPayrollList.Payroll)
-            Dim GrossSalaryresult As New List(Of Views.Custom.Payroll.MonthlyPayrollList.Payroll)
-            Dim Deductionsresult As New List(Of Views.Custom.Payroll.MonthlyPayrollList.Payroll)
-            Dim NetSalaryresult As New List(Of Views.Custom.Payroll.MonthlyPayrollList.Payroll)
-            Dim Workingdaysresult As New List(Of Views.Custom.Payroll.MonthlyPayrollList.Payroll)
-            Dim Leavesresult As New List(Of Views.Custom.Payroll.MonthlyPayrollList.Payroll)
+            Dim MonthlyPayrollAllCount As New List(Of Reports.Views.Custom.Payroll.MonthlyPayrollList.Payroll)
+            Dim BasicSalaryresult As New List(Of Reports.Views.Custom.Payroll.MonthlyPayrollList.Payroll)
+            Dim ActualBasicSalaryresult As New List(Of Reports.Views.Custom.Payroll.MonthlyPayrollList.Payroll)
+            Dim DueSalaryresult As New List(Of Reports.Views.Custom.Payroll.MonthlyPayrollList.Payroll)
+            Dim TotalAllowancesresult As New List(Of Reports.Views.Custom.Payroll.MonthlyPayrollList.Payroll)
+            Dim GrossSalaryresult As New List(Of Reports.Views.Custom.Payroll.MonthlyPayrollList.Payroll)
+            Dim Deductionsresult As New List(Of Reports.Views.Custom.Payroll.MonthlyPayrollList.Payroll)
+            Dim NetSalaryresult As New List(Of Reports.Views.Custom.Payroll.MonthlyPayrollList.Payroll)
+            Dim Workingdaysresult As New List(Of Reports.Views.Custom.Payroll.MonthlyPayrollList.Payroll)
+            Dim Leavesresult As New List(Of Reports.Views.Custom.Payroll.MonthlyPayrollList.Payroll)
 
-            Dim MonthlyPayrollListDataSource As New List(Of Views.Custom.Payroll.MonthlyPayrollList.Payroll)
+            Dim MonthlyPayrollListDataSource As New List(Of Reports.Views.Custom.Payroll.MonthlyPayrollList.Payroll)
 
 
             ' Each kept employee adds eight rows, or nine in a summarized report. All rows copy
@@ -113,7 +113,7 @@ Namespace Daltedex.Business.Reports.CustomReport.DataSource
                 ' summing them gives the number of employees that passed the zero-record filter.
                 ' For example, three kept employees give three rows and a total of 3.
                 If ReportType = ReportType.Summarized Then
-                    MonthlyPayrollAllCount.Add(New Views.Custom.Payroll.MonthlyPayrollList.Payroll() With {
+                    MonthlyPayrollAllCount.Add(New Reports.Views.Custom.Payroll.MonthlyPayrollList.Payroll() With {
                                                 .ClusterCode = Employee.ClusterCode,
                                                 .PropertyCode = Employee.PropertyCode,
                                                 .EmployeeNumber = Employee.EmployeeNumber,
@@ -136,7 +136,7 @@ Namespace Daltedex.Business.Reports.CustomReport.DataSource
                 End If
                 ' Working days are stored in Amount like the money values, so these rows also
                 ' carry the employee's currency fields even though they hold a day count.
-                Workingdaysresult.Add(New Views.Custom.Payroll.MonthlyPayrollList.Payroll() With {
+                Workingdaysresult.Add(New Reports.Views.Custom.Payroll.MonthlyPayrollList.Payroll() With {
                                                 .ClusterCode = Employee.ClusterCode,
                                                 .PropertyCode = Employee.PropertyCode,
                                                 .EmployeeNumber = Employee.EmployeeNumber,
@@ -158,7 +158,7 @@ Namespace Daltedex.Business.Reports.CustomReport.DataSource
                                                 .DetailName = If(PayRollSheet, (Working + vbCrLf + Days), WorkingDays)})
 
 
-                BasicSalaryresult.Add(New Views.Custom.Payroll.MonthlyPayrollList.Payroll() With {
+                BasicSalaryresult.Add(New Reports.Views.Custom.Payroll.MonthlyPayrollList.Payroll() With {
                                                 .ClusterCode = Employee.ClusterCode,
                                                 .PropertyCode = Employee.PropertyCode,
                                                 .EmployeeNumber = Employee.EmployeeNumber,
@@ -179,7 +179,7 @@ Namespace Daltedex.Business.Reports.CustomReport.DataSource
                                                 .DetailCode = "",
                                                 .DetailName = If(PayRollSheet, (Basic + vbCrLf + Salary), BasicSalary)})
 
-                ActualBasicSalaryresult.Add(New Views.Custom.Payroll.MonthlyPayrollList.Payroll() With {
+                ActualBasicSalaryresult.Add(New Reports.Views.Custom.Payroll.MonthlyPayrollList.Payroll() With {
                                                 .ClusterCode = Employee.ClusterCode,
                                                 .PropertyCode = Employee.PropertyCode,
                                                 .EmployeeNumber = Employee.EmployeeNumber,
@@ -201,7 +201,7 @@ Namespace Daltedex.Business.Reports.CustomReport.DataSource
                                                 .DetailName = If(PayRollSheet, (ActualBasic + vbCrLf + Salary), ActualBasicSalary)})
 
 
-                DueSalaryresult.Add(New Views.Custom.Payroll.MonthlyPayrollList.Payroll() With {
+                DueSalaryresult.Add(New Reports.Views.Custom.Payroll.MonthlyPayrollList.Payroll() With {
                                                 .ClusterCode = Employee.ClusterCode,
                                                 .PropertyCode = Employee.PropertyCode,
                                                 .EmployeeNumber = Employee.EmployeeNumber,
@@ -222,7 +222,7 @@ Namespace Daltedex.Business.Reports.CustomReport.DataSource
                                                 .DetailCode = "",
                                                 .DetailName = If(PayRollSheet, (Due + vbCrLf + Salary), DueSalary)})
 
-                TotalAllowancesresult.Add(New Views.Custom.Payroll.MonthlyPayrollList.Payroll() With {
+                TotalAllowancesresult.Add(New Reports.Views.Custom.Payroll.MonthlyPayrollList.Payroll() With {
                                                 .ClusterCode = Employee.ClusterCode,
                                                 .PropertyCode = Employee.PropertyCode,
                                                 .EmployeeNumber = Employee.EmployeeNumber,
@@ -243,7 +243,7 @@ Namespace Daltedex.Business.Reports.CustomReport.DataSource
                                                 .DetailCode = "",
                                                 .DetailName = If(PayRollSheet, (Total + vbCrLf + Allowances), TotalAllowances)})
 
-                GrossSalaryresult.Add(New Views.Custom.Payroll.MonthlyPayrollList.Payroll() With {
+                GrossSalaryresult.Add(New Reports.Views.Custom.Payroll.MonthlyPayrollList.Payroll() With {
                                                 .ClusterCode = Employee.ClusterCode,
                                                 .PropertyCode = Employee.PropertyCode,
                                                 .EmployeeNumber = Employee.EmployeeNumber,
@@ -264,7 +264,7 @@ Namespace Daltedex.Business.Reports.CustomReport.DataSource
                                                 .DetailCode = "",
                                                 .DetailName = If(PayRollSheet, (Gross + vbCrLf + Salary), GrossSalary)})
 
-                Deductionsresult.Add(New Views.Custom.Payroll.MonthlyPayrollList.Payroll() With {
+                Deductionsresult.Add(New Reports.Views.Custom.Payroll.MonthlyPayrollList.Payroll() With {
                                                 .ClusterCode = Employee.ClusterCode,
                                                 .PropertyCode = Employee.PropertyCode,
                                                 .EmployeeNumber = Employee.EmployeeNumber,
@@ -285,7 +285,7 @@ Namespace Daltedex.Business.Reports.CustomReport.DataSource
                                                 .DetailCode = "",
                                                 .DetailName = If(PayRollSheet, (Total + vbCrLf + Deductions), TotalDeductions)})
 
-                NetSalaryresult.Add(New Views.Custom.Payroll.MonthlyPayrollList.Payroll() With {
+                NetSalaryresult.Add(New Reports.Views.Custom.Payroll.MonthlyPayrollList.Payroll() With {
                                                 .ClusterCode = Employee.ClusterCode,
                                                 .PropertyCode = Employee.PropertyCode,
                                                 .EmployeeNumber = Employee.EmployeeNumber,

@@ -21,7 +21,7 @@ Namespace Daltedex.Business.Reports.CustomReport.DataSource
                 ByVal HideZeroColumns As Boolean, _
                 ByVal HideZeroRecords As Boolean _
             ) As _
-            IQueryable(Of Custom.Payroll.MonthlyPayrollList.Payroll)
+            IQueryable(Of Reports.Views.Custom.Payroll.MonthlyPayrollList.Payroll)
 
             ' Every returned row carries this record type code and the lexicon name below, so the
             ' report can tell allowance rows from other record kinds.
@@ -95,7 +95,7 @@ Namespace Daltedex.Business.Reports.CustomReport.DataSource
                         HideZeroRecords And CInt(AllowanceType) = AllowanceType.All And EmployeeAllowance.TotalInKindAllowances + EmployeeAllowance.TotalAllowances <> 0 Or
                         HideZeroRecords And CInt(AllowanceType) = AllowanceType.Monetary And EmployeeAllowance.TotalAllowances <> 0 Or
                         HideZeroRecords And CInt(AllowanceType) = AllowanceType.InKind And EmployeeAllowance.TotalInKindAllowances <> 0)
-                Select New Custom.Payroll.MonthlyPayrollList.Payroll() With
+                Select New Reports.Views.Custom.Payroll.MonthlyPayrollList.Payroll() With
                 {
                     .ClusterCode = EmployeeAllowance.ClusterCode,
                     .PropertyCode = EmployeeAllowance.PropertyCode,

@@ -20,7 +20,7 @@ Partial Public Class MonthlyPayrollList
     ''' compares False with True, so it always passes.
     ''' </summary>
     Public Function GetPayrollDedutionsDataSouce(ByVal HideZeroColumns As Boolean,
-                                                ByVal HideZeroRecords As Boolean) As IQueryable(Of Views.Custom.Payroll.MonthlyPayrollList.Payroll)
+                                                ByVal HideZeroRecords As Boolean) As IQueryable(Of Reports.Views.Custom.Payroll.MonthlyPayrollList.Payroll)
 
         ''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
         'Local Variables.
@@ -105,7 +105,7 @@ Partial Public Class MonthlyPayrollList
 
         'Select the Required Data.
         Dim MonthlyPayroll = From EmployeeDeduction In RequiredEmployeeDeductions
-                             Select New Views.Custom.Payroll.MonthlyPayrollList.Payroll With
+                             Select New Reports.Views.Custom.Payroll.MonthlyPayrollList.Payroll With
                                     {
                                       .ClusterCode = EmployeeDeduction.EmployeeDeduction.ClusterCode,
                                       .PropertyCode = EmployeeDeduction.EmployeeDeduction.PropertyCode,

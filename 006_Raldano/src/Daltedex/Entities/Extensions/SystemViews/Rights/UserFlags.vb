@@ -1,13 +1,28 @@
 Namespace Daltedex.Entities.Extensions.SystemViews.Rights
 ''' <summary>
 ''' Wraps a per-user string in which the character at position N holds the flag with Index N;
-''' follows Bayan's UserFlags without the named flag properties, which read Bayan's flags XML.
+''' follows Bayan's UserFlags, with only the two named flags that the Daltedex business files read.
 ''' </summary>
 Public Class UserFlags
     Public Property FlagsBitString As String
     Public Sub New(FlagsBitString As String)
         Me.FlagsBitString = FlagsBitString
     End Sub
+    ''' <summary>
+    ''' The two flags the Daltedex HR and TK read by name. The Daltedex line has no flags list that gives
+    ''' their positions, so they sit where the Bayan line's flag properties put them (12th and 13th,
+    ''' counting from 0: 11 and 12).
+    ''' </summary>
+    Public ReadOnly Property CanBlockTimekeeping As Boolean
+        Get
+            Return GetFlagValueByFlagIndex(11, If(FlagsBitString, ""))
+        End Get
+    End Property
+    Public ReadOnly Property CanBlockHumanResources As Boolean
+        Get
+            Return GetFlagValueByFlagIndex(12, If(FlagsBitString, ""))
+        End Get
+    End Property
     Public Shared Function GetFlagValueByFlagIndex(ByVal FlagIndex As Integer, ByVal FlagsBitString As String) As Boolean
         Dim FlagValue As String = ""
 

@@ -43,7 +43,7 @@ Namespace Bayan.Business.Reports.CustomReport.DataSource.Payslip
                     Join P In PayrollMonths On New With {.Key0 = MD.ClusterCode, .Key1 = MD.PropertyCode, .Key2 = MD.PayMonth} Equals _
                         New With {.Key0 = P.ClusterCode, .Key1 = P.PropertyCode, .Key2 = P.PayMonth} _
                     Where ConsideredPayrollMonths.Contains(MD.PayMonth) _
-                    Select New Views.Custom.Payroll.Payslip.Deduction With _
+                    Select New Reports.Views.Custom.Payroll.Payslip.Deduction With _
                         { _
                             .ClusterCode = MD.ClusterCode, _
                             .PropertyCode = MD.PropertyCode, _

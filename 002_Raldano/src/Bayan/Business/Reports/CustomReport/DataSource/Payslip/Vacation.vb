@@ -31,5 +31,27 @@ Namespace Bayan.Business.Reports.CustomReport.DataSource.Payslip
                 Return _CareerTermination
             End Get
         End Property
+
+        ''' <summary>
+        ''' One row per employee vacation booked in a considered pay month, for the employees and months in
+        ''' FilterView; a vacation starting after the employee's last (not reverted) termination is left out.
+        ''' </summary>
+        Public Overrides Function GetDataSource() As Object
+            AddPayMonthsToList(PeriodEnum.ByPayMonth)
+            Return (From Vacation In DataContext.Set(Of EmployeeVacation)().Where(Function(x) x.ClusterCode = ClusterCode And x.PropertyCode = PropertyCode And ConsideredPayrollMonths.Contains(x.PayMonth)).ToList()
+                    Join Filter In FilterView.ToList() On Vacation.ClusterCode Equals Filter.ClusterCode And Vacation.PropertyCode Equals Filter.PropertyCode And Vacation.PayMonth Equals Filter.PayMonth And Vacation.EmployeeNumber Equals Filter.EmployeeNumber
+                    Where Not CareerTerminations.Any(Function(t) t.EmployeeNumber = Vacation.EmployeeNumber And t.MovementDate < Vacation.StartDate)
+                    Select New Reports.Views.Custom.Payroll.Payslip.Vacation With {
+                        .ClusterCode = Vacation.ClusterCode,
+                        .PropertyCode = Vacation.PropertyCode,
+                        .EmployeeNumber = Vacation.EmployeeNumber,
+                        .PayMonth = Vacation.PayMonth,
+                        .VacationTypeCode = Vacation.VacationTypeCode,
+                        .VacationTypeName = If(Vacation.VacationType Is Nothing, Nothing, Vacation.VacationType.VacationTypeName),
+                        .VacationTypeNameAlternate = If(Vacation.VacationType Is Nothing, Nothing, Vacation.VacationType.VacationTypeNameAlternate),
+                        .VacationDays = Vacation.VacationDays,
+                        .Amount = If(Vacation.VacationAmount, 0),
+                        .AdjustmentFlag = Vacation.AdjustmentFlag}).ToList()
+        End Function
     End Class
 End Namespace

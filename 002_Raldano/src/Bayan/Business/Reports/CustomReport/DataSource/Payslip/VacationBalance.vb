@@ -49,5 +49,23 @@ Namespace Bayan.Business.Reports.CustomReport.DataSource.Payslip
 #End Region
 
 
+
+        ''' <summary>
+        ''' One row per employee, month and vacation type in MonthlyPayRollVacationsList, with its closing
+        ''' balance.
+        ''' </summary>
+        Public Overrides Function GetDataSource() As Object
+            AddPayMonthsToList(PeriodEnum.ByPayMonth)
+            Return (From MV In MonthlyPayRollVacationsList.ToList()
+                    Select New Reports.Views.Custom.Payroll.Payslip.VacationBalance With {
+                        .ClusterCode = MV.ClusterCode,
+                        .PropertyCode = MV.PropertyCode,
+                        .EmployeeNumber = MV.EmployeeNumber,
+                        .PayMonth = MV.PayMonth,
+                        .CloseBalance = MV.CloseBalance,
+                        .VacationTypeCode = MV.VacationTypeCode,
+                        .VacationTypeName = MV.VacationTypeName,
+                        .VacationTypeNameAlternate = MV.VacationTypeNameAlternate}).ToList()
+        End Function
     End Class
 End Namespace

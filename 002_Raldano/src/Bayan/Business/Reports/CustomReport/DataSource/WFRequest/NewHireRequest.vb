@@ -20,12 +20,12 @@ Public Class NewHireRequest : Inherits Base.WFRequest
     ''' </summary>
     Public Overrides Function GetDataSource() As Object
 
-        Dim ReturnValue As New List(Of Views.Custom.Workflow.NewHire.Employee)
+        Dim ReturnValue As New List(Of Reports.Views.Custom.Workflow.NewHire.Employee)
 
         ' Employees are loaded once for the report's cluster and property, with FilterView
         ' applied, so each request below is matched in memory. An employee that FilterView
         ' excludes gets no basic details.
-        Dim EmployeeList As List(Of Views.BuiltIn.HR.Employee) = HR.GetEmployees(ClusterCode, PropertyCode, True).GetEmployeeBasicDetails(ST.GetOccupations(ClusterCode, PropertyCode), ST.GetGrades(ClusterCode, PropertyCode), FilterView).ToList
+        Dim EmployeeList As List(Of Reports.Views.BuiltIn.HR.Employee) = HR.GetEmployees(ClusterCode, PropertyCode, True).GetEmployeeBasicDetails(ST.GetOccupations(ClusterCode, PropertyCode), ST.GetGrades(ClusterCode, PropertyCode), FilterView).ToList
         ' Runs before the loop, so the unit values copied below are the ones this call leaves in
         ' EmployeeList.
         Call FunctionsModule.ApplyThreeLevelAdminUnitView(ST, ClusterCode, PropertyCode, EmployeeList)
@@ -37,7 +37,7 @@ Public Class NewHireRequest : Inherits Base.WFRequest
             ' entity's columns.
             ExtendedRequest.FillDetails(WFRequestItem.RequestDetails)
 
-            Dim DataRow As New Views.Custom.Workflow.NewHire.Employee
+            Dim DataRow As New Reports.Views.Custom.Workflow.NewHire.Employee
 
             ' Keys come from the request itself, so a row keeps them even when no employee
             ' matches.
@@ -51,7 +51,7 @@ Public Class NewHireRequest : Inherits Base.WFRequest
 
             ' SingleOrDefault throws if two listed employees share this number. Employee numbers
             ' must therefore be unique within the loaded list.
-            Dim EmployeeBasicDetailsItem As Views.BuiltIn.HR.Employee = EmployeeList.Where(Function(x) x.EmployeeNumber = WFRequestItem.EmployeeNumber).SingleOrDefault
+            Dim EmployeeBasicDetailsItem As Reports.Views.BuiltIn.HR.Employee = EmployeeList.Where(Function(x) x.EmployeeNumber = WFRequestItem.EmployeeNumber).SingleOrDefault
 
             If EmployeeBasicDetailsItem IsNot Nothing Then
 

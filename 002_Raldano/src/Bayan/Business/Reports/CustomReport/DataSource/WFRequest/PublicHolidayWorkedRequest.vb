@@ -14,7 +14,7 @@ Public Class PublicHolidayWorkedRequest : Inherits Base.WFRequest
 
     Public Overrides Function GetDataSource() As Object
 
-        Dim ReturnValue As New List(Of Views.Custom.Workflow.PublicHolidayWorkedRequest)
+        Dim ReturnValue As New List(Of Reports.Views.Custom.Workflow.PublicHolidayWorkedRequest)
 
         For Each WFRequestItem In WFRequestEntities
 
@@ -24,7 +24,7 @@ Public Class PublicHolidayWorkedRequest : Inherits Base.WFRequest
 
             For Each EmployeeItem In PublicHolidaysRequest.Employees
 
-                Dim DataRow As New Views.Custom.Workflow.PublicHolidayWorkedRequest()
+                Dim DataRow As New Reports.Views.Custom.Workflow.PublicHolidayWorkedRequest()
 
                 ' Cluster and property are taken from each listed employee, not from the request.
                 DataRow.ClusterCode = EmployeeItem.EmployeeCluster

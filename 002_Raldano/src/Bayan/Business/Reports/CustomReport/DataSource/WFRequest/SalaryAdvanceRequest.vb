@@ -13,7 +13,7 @@ Public Class SalaryAdvanceRequest : Inherits Base.WFRequest
 
     Public Overrides Function GetDataSource() As Object
 
-        Dim ReturnValue As New List(Of Views.Custom.Workflow.SalaryAdvanceRequest)
+        Dim ReturnValue As New List(Of Reports.Views.Custom.Workflow.SalaryAdvanceRequest)
 
         For Each WFRequestItem In WFRequestEntities
 
@@ -21,7 +21,7 @@ Public Class SalaryAdvanceRequest : Inherits Base.WFRequest
 
             AdvanceRequest.FillDetails(WFRequestItem.RequestDetails)
 
-            Dim DataRow As New Views.Custom.Workflow.SalaryAdvanceRequest()
+            Dim DataRow As New Reports.Views.Custom.Workflow.SalaryAdvanceRequest()
 
             DataRow.ClusterCode = WFRequestItem.ClusterCode
             DataRow.PropertyCode = WFRequestItem.PropertyCode

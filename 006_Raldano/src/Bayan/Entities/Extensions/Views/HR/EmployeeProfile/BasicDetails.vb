@@ -4,6 +4,24 @@ Namespace Bayan.Entities.Extensions.Views.HR.EmployeeProfile
     ''' counterpart.
     ''' </summary>
     Public Class BasicDetails
+        Public Sub New()
+        End Sub
+
+        ''' <summary>
+        ''' The employee's key and the three forms of its name, each with its alternate.
+        ''' </summary>
+        Public Sub New(Employee As Entities.Employee)
+            ClusterCode = Employee.ClusterCode
+            PropertyCode = Employee.PropertyCode
+            EmployeeNumber = Employee.EmployeeNumber
+            EmployeeShortName = Employee.EmployeeShortName
+            EmployeeStandardName = Employee.EmployeeStandardName
+            EmployeeFullName = Employee.EmployeeFullName
+            EmployeeShortNameAlternate = Employee.EmployeeShortNameAlternate
+            EmployeeStandardNameAlternate = Employee.EmployeeStandardNameAlternate
+            EmployeeFullNameAlternate = Employee.EmployeeFullNameAlternate
+        End Sub
+
         Property ClusterCode() As String
         Property PropertyCode() As String
         Property EmployeeNumber() As String

@@ -1,5 +1,41 @@
 Namespace Bayan.Entities.Extensions.Views.HR.EmployeeProfile
 Public Class SummarizedMainDetails
+    Public Sub New()
+    End Sub
+
+    ''' <summary>
+    ''' The employee's names and dates with its unit, occupation, employee type and grade, named
+    ''' from the employee's loaded unit-occupation, employee type and occupation-grade links. The
+    ''' level 1 and 2 units stay unset.
+    ''' </summary>
+    Public Sub New(Employee As Entities.Employee)
+        EmployeeBasicDetails = New BasicDetails(Employee)
+        StartDate = Employee.StartDate
+        TerminationDate = Employee.TerminationDate
+        If Employee.UnitID.HasValue Then UnitID = Employee.UnitID.Value
+        OccupationCode = Employee.OccupationCode
+        EmployeeTypeCode = Employee.EmployeeTypeCode
+        GradeCode = Employee.GradeCode
+        If Employee.UnitOccupation IsNot Nothing Then
+            If Employee.UnitOccupation.AdminUnit IsNot Nothing Then
+                UnitName = Employee.UnitOccupation.AdminUnit.UnitName
+                UnitNameAlternate = Employee.UnitOccupation.AdminUnit.UnitNameAlternate
+            End If
+            If Employee.UnitOccupation.Occupation IsNot Nothing Then
+                OccupationName = Employee.UnitOccupation.Occupation.OccupationName
+                OccupationNameAlternate = Employee.UnitOccupation.Occupation.OccupationNameAlternate
+            End If
+        End If
+        If Employee.EmployeeType IsNot Nothing Then
+            EmployeeTypeName = Employee.EmployeeType.EmployeeTypeName
+            EmployeeTypeNameAlternate = Employee.EmployeeType.EmployeeTypeNameAlternate
+        End If
+        If Employee.OccupationGrade IsNot Nothing AndAlso Employee.OccupationGrade.Grade IsNot Nothing Then
+            GradeName = Employee.OccupationGrade.Grade.GradeName
+            GradeNameAlternate = Employee.OccupationGrade.Grade.GradeNameAlternate
+        End If
+    End Sub
+
     ''' <summary>
     ''' Created with each instance, so it is not Nothing unless replaced, and callers can set its
     ''' fields without creating it first.

@@ -4,6 +4,14 @@ Namespace Bayan.Entities.Extensions.Views.Payroll.Sheets
     ''' </summary>
     Public Class BasicDetails
         Inherits HR.EmployeeProfile.BasicDetails
+
+        Public Sub New()
+        End Sub
+
+        Public Sub New(Employee As Entities.Employee)
+            MyBase.New(Employee)
+        End Sub
+
         Property UnitID As Integer
         Property UnitName As String
         Property UnitNameAlternate As String

@@ -20,10 +20,10 @@ Namespace Bayan.Business.Reports.CustomReport.DataSource.WFRequest.Ticket
             Dim EmployeeBasicDetails As List(Of Raldano.Bayan.Business.Reports.Views.BuiltIn.HR.Employee) = FunctionsModule.GetEmployeeBasicDetails(Employees, Occupations, Grades, FilterView).ToList()
             Call FunctionsModule.ApplyThreeLevelAdminUnitView(ST, ClusterCode, PropertyCode, EmployeeBasicDetails)
 
-            Dim TicketEmployees As List(Of Views.Custom.Workflow.Ticket.Employee) = New List(Of Views.Custom.Workflow.Ticket.Employee)
+            Dim TicketEmployees As List(Of Reports.Views.Custom.Workflow.Ticket.Employee) = New List(Of Reports.Views.Custom.Workflow.Ticket.Employee)
 
-            For Each Employee As Views.BuiltIn.HR.Employee In EmployeeBasicDetails
-                Dim TicketEmployee As New Views.Custom.Workflow.Ticket.Employee()
+            For Each Employee As Reports.Views.BuiltIn.HR.Employee In EmployeeBasicDetails
+                Dim TicketEmployee As New Reports.Views.Custom.Workflow.Ticket.Employee()
                 TicketEmployee.ClusterCode = Employee.ClusterCode
                 TicketEmployee.PropertyCode = Employee.PropertyCode
                 TicketEmployee.EmployeeNumber = Employee.EmployeeNumber
@@ -98,7 +98,7 @@ Namespace Bayan.Business.Reports.CustomReport.DataSource.WFRequest.Ticket
                           Join Filter In FilterView On
                           New With {.Key1 = EmployeeTicket.ClusterCode, .Key2 = EmployeeTicket.PropertyCode, .Key3 = EmployeeTicket.EmployeeNumber} Equals
                           New With {.Key1 = Filter.ClusterCode, .Key2 = Filter.PropertyCode, .Key3 = Filter.EmployeeNumber}
-                          Select New Views.Custom.Workflow.Ticket.EmployeeTicket With {
+                          Select New Reports.Views.Custom.Workflow.Ticket.EmployeeTicket With {
                               .ClusterCode = EmployeeTicket.ClusterCode,
                               .PropertyCode = EmployeeTicket.PropertyCode,
                               .EmployeeNumber = EmployeeTicket.EmployeeNumber,
@@ -129,7 +129,7 @@ Namespace Bayan.Business.Reports.CustomReport.DataSource.WFRequest.Ticket
         End Sub
 
         Public Overrides Function GetDataSource() As Object
-            Dim Result As New List(Of Views.Custom.Workflow.Ticket.TicketRequest)
+            Dim Result As New List(Of Reports.Views.Custom.Workflow.Ticket.TicketRequest)
 
             For Each Request In WFRequestEntities
                 Dim TicketsRequest As New TicketsRequest

@@ -270,6 +270,40 @@ Namespace Bayan.Entities.Extensions.Views.Payroll.Calculation.Employee
     Public Class MainDetails
         Inherits Sheets.BasicDetails
 
+        Public Sub New()
+        End Sub
+
+        ''' <summary>
+        ''' The header figures of one monthly payroll line, with its employee's names, state and
+        ''' termination date and its unit's and currency's names. Amounts that are Nothing read 0.
+        ''' </summary>
+        Public Sub New(MonthlyPayroll As Entities.MonthlyPayroll)
+            MyBase.New(MonthlyPayroll.Employee)
+            PayMonth = MonthlyPayroll.PayMonth
+            If MonthlyPayroll.UnitID.HasValue Then UnitID = MonthlyPayroll.UnitID.Value
+            If MonthlyPayroll.AdminUnit IsNot Nothing Then
+                UnitName = MonthlyPayroll.AdminUnit.UnitName
+                UnitNameAlternate = MonthlyPayroll.AdminUnit.UnitNameAlternate
+            End If
+            BasicSalary = MonthlyPayroll.BasicSalary.GetValueOrDefault
+            EmployeeStateCode = MonthlyPayroll.Employee.EmployeeStateCode
+            SuspendSalary = MonthlyPayroll.SuspendSalary.GetValueOrDefault
+            OnVacation = MonthlyPayroll.Employee.OnVacation
+            CurrencyCode = MonthlyPayroll.CurrencyCode
+            If MonthlyPayroll.Currency IsNot Nothing Then
+                CurrencyName = MonthlyPayroll.Currency.CurrencyName
+                CurrencyNameAlternate = MonthlyPayroll.Currency.CurrencyNameAlternate
+            End If
+            ActualBasicSalary = MonthlyPayroll.ActualBasicSalary.GetValueOrDefault
+            TotalCashAllowances = MonthlyPayroll.TotalAllowances.GetValueOrDefault
+            GrossSalary = MonthlyPayroll.GrossSalary.GetValueOrDefault
+            TotalDeductions = MonthlyPayroll.TotalDeductions.GetValueOrDefault
+            NetSalary = MonthlyPayroll.NetSalary.GetValueOrDefault
+            Notes = MonthlyPayroll.Notes
+            Calculated = MonthlyPayroll.Calculated.GetValueOrDefault
+            TerminationDate = MonthlyPayroll.Employee.TerminationDate
+        End Sub
+
 #Region "Properties"
 
         ''' <summary>

@@ -1,0 +1,1109 @@
+' The Daltedex TK's helpers that the first commit's Daltedex files call and do not hold, following
+' the Bayan line's members of the same names (file named above each) in Daltedex's types.
+Imports Raldano.Daltedex.Entities
+Imports Raldano.Daltedex.Interfaces.TK
+Imports Raldano.Daltedex.Persistence.DBContext
+Imports Raldano.Daltedex.Entities.Extensions
+Imports System.Data.Entity
+Imports Raldano.Daltedex.Base
+Imports Raldano.Daltedex.Interfaces.ST
+Imports Raldano.Daltedex.Persistence
+Imports System.Linq.Expressions
+Imports Raldano.Core
+Imports System.Data.SqlClient
+Imports System.Data.OleDb
+Imports System.IO
+Imports Raldano.Daltedex.Entities.Extensions.SystemViews.Rights
+Imports Raldano.Daltedex.Entities.Extensions.Constants
+
+Namespace Daltedex.Business.TK
+
+    Partial Public Class TK
+
+        ' AccessDBConnect: as in the Bayan line (008_Raldano/src/Bayan/Business/TK/TKPartial.vb).
+        Private Function AccessDBConnect(ByRef AccessDB As OleDbConnection, AccessDatabasePath As String, pmPassword As String) As Boolean
+            Dim ConnectionString As String
+            ' Any failure, including a bad path or password, only returns False.
+            Try
+                ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & AccessDatabasePath & ";" & "Persist Security Info=" & IIf(pmPassword <> "", "True", "False") & ";" & "Jet OLEDB:Database Password=" & pmPassword
+                ' ConnectionString cannot be replaced on an open connection, so it is closed
+                ' first.
+                If AccessDB.State = ConnectionState.Open Then AccessDB.Close()
+                AccessDB.ConnectionString = ConnectionString
+                AccessDB.Open()
+                AccessDBConnect = True
+            Catch ex As Exception
+                AccessDBConnect = False
+            End Try
+        End Function
+
+
+        ' AppendToErrorLog: as in the Bayan line (008_Raldano/src/Bayan/Business/TK/TKPartial.vb).
+        Private Sub AppendToErrorLog(ClusterCode As String, PropertyCode As String, TKNumber As String, EmployeeNumber As String, DeviceNumber As String, ErrorCode As Constants.TKErrors, Notes As String)
+            Dim MyDeviceNumber As Object
+            Dim DisableUserLogonTKInterface As Boolean = GetST().GetAttendanceSetup(ClusterCode, PropertyCode).DisableUserLogInTimekeepingInterface
+            If DeviceNumber = "" Then
+                MyDeviceNumber = Nothing
+            Else
+                ' An empty device number becomes Nothing; any other value must be numeric or CInt
+                ' throws.
+                MyDeviceNumber = CInt(DeviceNumber)
+            End If
+            ' The error is stored only when this attendance setting is on; otherwise it is
+            ' dropped.
+            If DisableUserLogonTKInterface = True Then
+                InsertTKErrorLog(ClusterCode, PropertyCode, Now, TKNumber, EmployeeNumber, MyDeviceNumber, ErrorCode, Notes, False)
+            End If
+        End Sub
+
+
+        ' AppendToSummaryLog: as in the Bayan line (008_Raldano/src/Bayan/Business/TK/TKPartial.vb).
+        Private Sub AppendToSummaryLog(TKSummaryList As List(Of TKSummary), TKRecordString As String, Status As String, Notes As String, Optional RecordType As String = "", Optional DateString As String = "")
+            Dim TKSummary As New TKSummary
+            With TKSummary
+                .TKRecordString = TKRecordString
+                .Status = Status
+                .Notes = Notes
+                .RecType = RecordType
+            End With
+            TKSummaryList.Add(TKSummary)
+        End Sub
+
+
+        ' DeleteTkAttendenceRecord: as in the Bayan line (008_Raldano/src/Bayan/Business/TK/TK.14.vb).
+        Private Sub DeleteTkAttendenceRecord(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal EmployeeNumber As String, ByVal TransTypeCode As String, ByVal StartDate As Date, ByVal Commit As Boolean)
+
+            Dim TKDailySheet As TKDailySheet
+            Dim TKRecordMngr = New TKRecordPrst(DataContext)
+            Dim TKRecord = (From i In TKRecordMngr.GetAll Where i.ClusterCode = ClusterCode AndAlso i.PropertyCode = PropertyCode AndAlso i.EmployeeNumber = EmployeeNumber AndAlso i.TransTypeCode = TransTypeCode AndAlso i.StartDate = StartDate).SingleOrDefault
+
+            If TKRecord Is Nothing Then
+                'The TKRecord is not existed
+            Else
+                RecordUpdatedinClosedMonth(ClusterCode, PropertyCode, TKRecord.StartDate, TKRecord.EndDate)
+                If TKRecord.TransTypeCode.ToLower = "C".ToString.ToLower OrElse TKRecord.TransTypeCode.ToLower = "E".ToString.ToLower Then
+                    Throw New TKRecordCantDeleteAccessDoors
+                End If
+                'Here we have to get start and end time of current shift for this employee and set it as start date for tkdailysheet
+                Dim TKDailySheetMngr = New TKDailySheetPrst(DataContext)
+                Dim EmployeeRecord = GetEmployee(ClusterCode, PropertyCode, EmployeeNumber)
+                Dim CurrentShift = EmployeeRecord.TKShift
+                Dim CurrentShiftStartTime = CurrentShift.StartTime.TimeOfDay
+                Dim CurrentShicftEndTime = CurrentShift.EndTime.TimeOfDay
+
+                Dim TKDate As Date = StartDate.Date
+                If Not CurrentShift.StartTime.Day = CurrentShift.EndTime.Day Then
+                    If StartDate.TimeOfDay >= New TimeSpan(0, 0, 0) Then
+                        Dim ExpectedTKDate = StartDate.Date.AddDays(-1).AddHours(CurrentShiftStartTime.Hours).AddMinutes(CurrentShiftStartTime.Minutes).AddSeconds(CurrentShiftStartTime.Seconds)
+                        Dim ExpectedShiftDateEndTime = ExpectedTKDate.AddHours(CurrentShift.ShiftHours)
+                        If StartDate >= ExpectedTKDate AndAlso StartDate < ExpectedShiftDateEndTime Then
+                            TKDate = ExpectedTKDate.Date
+                        End If
+                    End If
+                End If
+
+
+                Dim TKDailySheets = From r In TKDailySheetMngr.GetAll Where r.ClusterCode = TKRecord.ClusterCode AndAlso r.PropertyCode = TKRecord.PropertyCode AndAlso r.EmployeeNumber = TKRecord.EmployeeNumber AndAlso r.TKDate = TKDate
+                TKDailySheet = (From i In TKDailySheets Where i.Approved = True Or i.Posted = True).SingleOrDefault
+                If TKDailySheet IsNot Nothing Then
+                    Dim DeleteException As DeletingTKRecordIsApprovedInTKDialySheetException
+                    Dim ExceptionKeyWords As New List(Of ExceptionKeyWord)
+
+                    ExceptionKeyWords.Add(New ExceptionKeyWord(TKRecord.Employee.EmployeeFullName & "," & TKRecord.TKTransType.TransTypeName & "," & TKRecord.StartDate))
+                    If TKDailySheet.Approved And TKDailySheet.Posted = True Then
+                        ExceptionKeyWords.Add(New ExceptionKeyWord("Posted and approved by " & TKDailySheet.ApprovedBy, True))
+                    Else
+                        If TKDailySheet.Posted = True Then
+                            ExceptionKeyWords.Add(New ExceptionKeyWord("Posted", True))
+                        Else
+                            If TKDailySheet.Approved Then
+                                ExceptionKeyWords.Add(New ExceptionKeyWord("Approved by " & TKDailySheet.ApprovedBy, True))
+                            End If
+                        End If
+                    End If
+
+
+                    If Not (ExceptionKeyWords.Count = 0) Then
+                        DeleteException = New DeletingTKRecordIsApprovedInTKDialySheetException
+                        DeleteException.ExceptionKeyWords = ExceptionKeyWords
+                        Throw DeleteException
+                    End If
+
+                Else
+                    TKRecordMngr.Delete(TKRecord, Commit)
+                    SetAttendenceSheetProperities(TKRecord.ClusterCode, TKRecord.PropertyCode, "", TKDate, TKDate, TKRecord.EmployeeNumber, Nothing, True)
+
+                End If
+            End If
+
+
+        End Sub
+
+
+        ' EmployeeHasDefaultOffDay: as in the Bayan line (008_Raldano/src/Bayan/Business/TK/TK.vb).
+        ''' <summary>
+        ''' The employee's own off days are checked first. The default shift's off days are used
+        ''' only when OffDay1 is empty and a default shift code is set. If that code is set but no
+        ''' shift is passed, this throws.
+        ''' </summary>
+        Private Function EmployeeHasDefaultOffDay(Employee As Employee, EmployeeDefaultShift As TKShift, TargetDate As Date) As Boolean
+
+            If Employee.OffDay1.HasValue AndAlso Employee.OffDay1.Value = TargetDate.DayOfWeek Then
+                Return True
+            ElseIf Employee.OffDay2.HasValue AndAlso Employee.OffDay2.Value = TargetDate.DayOfWeek Then
+                Return True
+            ElseIf Employee.OffDay1 Is Nothing AndAlso Not String.IsNullOrEmpty(Employee.DefaultShiftCode) Then
+
+                If EmployeeDefaultShift Is Nothing Then
+                    Throw New Exception("Invalid default shift code.")
+                End If
+
+                If EmployeeDefaultShift.Offday1.HasValue AndAlso EmployeeDefaultShift.Offday1.Value = TargetDate.DayOfWeek Then
+                    Return True
+                ElseIf EmployeeDefaultShift.Offday2.HasValue AndAlso EmployeeDefaultShift.Offday2.Value = TargetDate.DayOfWeek Then
+                    Return True
+                End If
+
+                Return False
+            End If
+
+            Return False
+
+        End Function
+
+
+        ' GetAdjustedEndDate: as in the Bayan line (008_Raldano/src/Bayan/Business/TK/TK.5.vb).
+    ''' <summary>
+    ''' End = earliest record start in the day + shift working hours + GetTotalGaps minutes. For
+    ''' example, a 07:00 start with hours shown as "8:30" and 15 gap minutes gives 15:45. With no
+    ''' record, the default DateTime is returned.
+    ''' </summary>
+    Public Function GetAdjustedEndDate(Shift As TKShift, EmployeeNumber As String, TheDate As DateTime) As DateTime
+
+        Dim Hour As Integer
+        Dim Minute As Integer
+        Dim EndDate As DateTime
+        Dim Second As Decimal
+        Dim Date1 As DateTime
+        Dim StartDate As Nullable(Of DateTime)
+        Dim WorkingHours As String
+        If Not String.IsNullOrEmpty(EmployeeNumber) Then
+            StartDate = GetEmployeeStartDateFromTKRecord(Shift.ClusterCode, Shift.PropertyCode, EmployeeNumber, TheDate, DateAdd(DateInterval.Day, 1, TheDate))
+        Else
+            ' Without an employee number the given date itself is the start.
+            StartDate = TheDate
+        End If
+        If StartDate Is Nothing Then
+            Return Nothing
+        Else
+            WorkingHours = ConvertDecimalToTime(Shift.WorkingHours, MainHelper.TimeConversionFormat.HoursAndMinutes)
+            Hour = WorkingHours.ToString().Split(":")(0)
+            Minute = WorkingHours.ToString().Split(":")(1)
+
+            EndDate = DateAdd(DateInterval.Hour, Hour, StartDate.Value)
+            EndDate = DateAdd(DateInterval.Minute, Minute, EndDate)
+
+            Date1 = CDate(ConvertDecimalToTime(Shift.WorkingHours, MainHelper.TimeConversionFormat.HoursAndMinutes))
+            Second = Date1.Hour * 3600 + Date1.Minute * 60 + Date1.Second
+            Dim Work As Decimal = GetTotalGaps(Shift.ClusterCode, Shift.PropertyCode, EmployeeNumber, TheDate, Shift.ShiftCode)
+
+            EndDate = DateAdd(DateInterval.Minute, Work, EndDate)
+            Return EndDate
+        End If
+
+    End Function
+
+
+        ' GetDegreesArray: as in the Bayan line (008_Raldano/src/Bayan/Business/TK/TK.7.VB).
+    Public Function GetDegreesArray(ClusterCode As String, SessionID As String) As System.Linq.IQueryable(Of DegreesArray)
+        Dim pst As New DegreesArrayPrst(DataContext)
+        Dim nQuery = From i In pst.GetAll
+                     Where i.SessionID = SessionID AndAlso
+                           i.ClusterCode = ClusterCode
+                     Select i
+        Return nQuery
+    End Function
+
+
+        ' GetEmployee: as in the Bayan line (008_Raldano/src/Bayan/Business/TK/TK.vb).
+        Public Function GetEmployee(ClusterCode As String, PropertyCode As String, EmployeeNumber As String) As Entities.Employee
+
+            Dim EmployeeDal As New EmployeePrst(MyBase.DataContext)
+            Dim EmployeeList = EmployeeDal.GetAll
+
+            ' This returns Nothing when no match exists and throws if the three codes match more
+            ' than one employee.
+            Dim FilteredEmployee = (From i In EmployeeList Where i.ClusterCode = ClusterCode AndAlso i.PropertyCode = PropertyCode AndAlso i.EmployeeNumber = EmployeeNumber).SingleOrDefault
+            Return FilteredEmployee
+
+        End Function
+
+
+        ' GetEmployeeOpenedAttendanceTKRecord: as in the Bayan line (008_Raldano/src/Bayan/Business/TK/TK.5.vb).
+    Private Function GetEmployeeOpenedAttendanceTKRecord(ClusterCode As String, PropertyCode As String, EmployeeNumber As String) As TKRecord
+        Dim Result As IQueryable(Of TKRecord) = (From Record As TKRecord In New TKRecordPrst(DataContext).GetAll() Where Record.ClusterCode = ClusterCode AndAlso Record.PropertyCode = PropertyCode AndAlso Record.EmployeeNumber = EmployeeNumber AndAlso Record.Closed = False AndAlso (Record.TransTypeCode = "A" Or Record.TransTypeCode = "L"))
+
+        ' More than one open attendance ("A") or "L" record for the employee raises an exception;
+        ' none returns Nothing.
+        If Result.Count > 1 Then
+            Throw New MultipeOpenedTKRecordsException("Employee=" & EmployeeNumber)
+        End If
+        Return Result.SingleOrDefault()
+
+    End Function
+
+
+        ' GetEmployeeTKRecord: as in the Bayan line (008_Raldano/src/Bayan/Business/TK/TK.5.vb).
+    Private Function GetEmployeeTKRecord(ClusterCode As String, PropertyCode As String, EmployeeNumber As String, TransTypeCode As String, StartDate As DateTime) As TKRecord
+        ' SingleOrDefault returns Nothing when no record matches and throws when more than one
+        ' does.
+        Dim Result As TKRecord = (From record As TKRecord In New TKRecordPrst(DataContext).GetAll() Where record.ClusterCode = ClusterCode AndAlso record.PropertyCode = PropertyCode AndAlso record.EmployeeNumber = EmployeeNumber AndAlso record.TransTypeCode = TransTypeCode AndAlso record.StartDate = StartDate).SingleOrDefault()
+        Return Result
+    End Function
+
+
+        ' GetEndDateOfLastRecord: as in the Bayan line (008_Raldano/src/Bayan/Business/TK/TK.20.vb).
+        ''' <summary>
+        ''' Returns the end date of the first stored record for this employee and transaction type
+        ''' that starts on or after StartDate and ends after it. Open records are excluded.
+        ''' </summary>
+        Private Function GetEndDateOfLastRecord(ClusterCode As String, PropertyCode As String, EmployeeNumber As String,
+                                                  TransTypeCode As String, StartDate As Date) As Date
+            Dim EndDate As Date
+            Dim TKRs As New TKRecordPrst(DataContext)
+
+            Dim TKRecord = TKRs.GetAll.FirstOrDefault(Function(i) i.ClusterCode = ClusterCode AndAlso
+                                                      i.PropertyCode = PropertyCode AndAlso
+                                                      i.TransTypeCode = TransTypeCode AndAlso
+                                                      i.EmployeeNumber = EmployeeNumber AndAlso
+                                                      i.StartDate >= StartDate AndAlso
+                                                      i.EndDate > StartDate And
+                                                      i.EndDate <> Date.MinValue)
+
+            If TKRecord IsNot Nothing Then
+                EndDate = CDate(TKRecord.EndDate)
+            Else
+                ' Assigning Nothing to a Date yields Date.MinValue, so callers see the same value
+                ' used for open records.
+                EndDate = Nothing
+            End If
+
+            Return EndDate
+        End Function
+
+
+        ' HandleActatekInterfaceRecords: as in the Bayan line (008_Raldano/src/Bayan/Business/TK/TK.18.vb).
+    Private Function HandleActatekInterfaceRecords(ClusterCode As String, PropertyCode As String, TheInterface As Entities.TKInterface, TKSummaryList As List(Of TKSummary), TKRecordsList As List(Of TKRecords)) As Boolean
+        Log.WriteEntry("Start")
+        Dim TheIn As String = TheInterface.InRecordCode
+        Dim TheOut As String = TheInterface.OutRecordCode
+
+        Dim sqlServerConnection As New SqlClient.SqlConnection
+        Dim result As Boolean = ConnectToSQLDatabase(sqlServerConnection, TheInterface.SQLServerName, TheInterface.SQLDatabaseName, TheInterface.SQLServerLoginName, TheInterface.SQLServerLoginPassword)
+
+        If result = False Then
+            Log.WriteEntry("Failed To connect to : " & TheInterface.SQLServerName)
+            Return False
+        End If
+
+        Log.WriteEntry("Connect to Sql Server : " & TheInterface.SQLServerName & " Successfully")
+
+        Dim sql_Command As New SqlCommand
+        ' Trimming eventID in SQL lets padded codes match. The value is trimmed again before it is
+        ' compared with TheIn/TheOut.
+        sql_Command.CommandText = "SELECT userID, timeentry, eventID, terminalSN FROM ActatekLogs_Kw WHERE RTRIM(LTRIM(eventID)) IN (@InCode, @OutCode) "
+        ' A missing code becomes an empty string rather than a null parameter, so it matches only
+        ' blank event ids.
+        sql_Command.Parameters.AddWithValue("@InCode", If(TheIn, ""))
+        sql_Command.Parameters.AddWithValue("@OutCode", If(TheOut, ""))
+        sql_Command.Connection = sqlServerConnection
+        Dim reader As SqlDataReader = sql_Command.ExecuteReader
+        Log.WriteEntry("Read From ActatekLogs_Kw Table")
+
+        While reader.Read
+
+            Try
+
+                ' These sources pass no device id (Nothing) to ProcessBuildInRecord.
+                If ProcessBuildInRecord(ClusterCode, PropertyCode, reader("timeentry"), "", Right(reader("userID").ToString.PadLeft(6, "0"), 6), Nothing, reader("eventID").ToString.Trim, TheIn, TheOut, TKRecordsList, TKSummaryList) = False Then
+
+                End If
+            Catch ex As Exception
+                Log.WriteEntry("Error: " & ex.Message)
+
+            End Try
+
+
+        End While
+        Log.WriteEntry("End")
+        sqlServerConnection.Close()
+
+        Return True
+
+    End Function
+
+
+        ' HandleFRGInterfaceRecords: as in the Bayan line (008_Raldano/src/Bayan/Business/TK/TK.18.vb).
+    Private Function HandleFRGInterfaceRecords(ClusterCode As String, PropertyCode As String, TheInterface As Entities.TKInterface, TKSummaryList As List(Of TKSummary), TKRecordsList As List(Of TKRecords)) As Boolean
+        Log.WriteEntry("Start")
+        Dim TheIn As String = TheInterface.InRecordCode
+        Dim TheOut As String = TheInterface.OutRecordCode
+
+        Dim sqlServerConnection As New SqlClient.SqlConnection
+        Dim result As Boolean = ConnectToSQLDatabase(sqlServerConnection, TheInterface.SQLServerName, TheInterface.SQLDatabaseName, TheInterface.SQLServerLoginName, TheInterface.SQLServerLoginPassword)
+
+        If result = False Then
+            Log.WriteEntry("Failed To connect to : " & TheInterface.SQLServerName)
+            Return False
+        End If
+
+        Log.WriteEntry("Connect to Sql Server : " & TheInterface.SQLServerName & " Successfully")
+
+        Dim sql_Command As New SqlCommand
+        ' With the LEFT OUTER JOIN, a CHECKINOUT row that has no USERINFO match has a DBNull
+        ' BADGENUMBER. That value turns into an empty string and then into employee id "000000".
+        sql_Command.CommandText = "SELECT u.BADGENUMBER, c.USERID, c.CHECKTIME, c.CHECKTYPE FROM CHECKINOUT AS c LEFT OUTER JOIN USERINFO AS u ON c.USERID = u.USERID WHERE c.CHECKTYPE IN (@InCode , @OutCode) "
+        sql_Command.Parameters.AddWithValue("@InCode", If(TheIn, ""))
+        sql_Command.Parameters.AddWithValue("@OutCode", If(TheOut, ""))
+        sql_Command.Connection = sqlServerConnection
+        Dim reader As SqlDataReader = sql_Command.ExecuteReader
+        Log.WriteEntry("Read From CHECKINOUT Table")
+
+        While reader.Read
+
+            Try
+
+                ' The employee id comes from BADGENUMBER, not USERID.
+                If ProcessBuildInRecord(ClusterCode, PropertyCode, reader("CHECKTIME"), "", Right(reader("BADGENUMBER").ToString.PadLeft(6, "0"), 6), Nothing, reader("CHECKTYPE").ToString.Trim, TheIn, TheOut, TKRecordsList, TKSummaryList) = False Then
+
+                End If
+            Catch ex As Exception
+                Log.WriteEntry("Error: " & ex.Message)
+
+            End Try
+
+
+        End While
+        Log.WriteEntry("End")
+        sqlServerConnection.Close()
+
+        Return True
+
+    End Function
+
+
+        ' HandleMFGInterfaceRecords: as in the Bayan line (008_Raldano/src/Bayan/Business/TK/TK.18.vb).
+    ''' <summary>
+    ''' Reads in/out punches from the tEnter table, from an Access file or from SQL Server depending
+    ''' on SQLInterface. Returns False only when the connection fails; rows that fail are logged and
+    ''' skipped.
+    ''' </summary>
+    Private Function HandleMFGInterfaceRecords(ClusterCode As String, PropertyCode As String, TheInterface As Entities.TKInterface, TKSummaryList As List(Of TKSummary), TKRecordsList As List(Of TKRecords)) As Boolean
+        Log.WriteEntry("Start")
+        Dim TheIn As String = TheInterface.InRecordCode
+        Dim TheOut As String = TheInterface.OutRecordCode
+
+        Dim accessConnection As New OleDbConnection
+        Dim sqlServerConnection As New SqlClient.SqlConnection
+        If Not TheInterface.SQLInterface Then
+
+
+            Dim result As Boolean = AccessDBConnect(accessConnection, TheInterface.FilePath, TheInterface.FilePassword)
+
+            If result = False Then
+                Log.WriteEntry("Failed To connect to : " & TheInterface.FilePath)
+                Return False
+            End If
+
+            Log.WriteEntry("Connect to : " & TheInterface.FilePath & " Successfully")
+
+            Dim Access_Command As New OleDbCommand
+            ' CInt requires both codes to be numeric strings, and a non-numeric code throws here,
+            ' before any row is read. The codes are quoted in this Access query but not in the SQL
+            ' Server query.
+            Access_Command.CommandText = "SELECT e_date, e_time , g_id , e_id, e_mode from tEnter WHERE e_mode = '" & CInt(TheIn) & "' or e_mode = '" & CInt(TheOut) & "'"
+            Access_Command.Connection = accessConnection
+            Dim reader As OleDbDataReader = Access_Command.ExecuteReader
+            Log.WriteEntry("Read From tEnter Table")
+
+            While reader.Read
+                ' The Try sits inside the loop, so one bad row is logged and the rest are still
+                ' imported. The False result of ProcessBuildInRecord does not stop the loop.
+                Try
+                    ' The employee id is left-padded with zeros and cut to its last 6 characters,
+                    ' so "42" becomes "000042" and "1234567" becomes "234567". Date and time are
+                    ' joined with a space to match the "yyyyMMdd HHmmss" pattern.
+                    If ProcessBuildInRecord(ClusterCode, PropertyCode, reader("e_date") & " " & reader("e_time"), "yyyyMMdd HHmmss", Right(reader("e_id").ToString.PadLeft(6, "0"), 6), reader("g_id"), reader("e_Mode"), TheIn, TheOut, TKRecordsList, TKSummaryList) = False Then
+
+                    End If
+                Catch ex As Exception
+                    Log.WriteEntry("Error: " & ex.Message)
+
+                End Try
+
+            End While
+            accessConnection.Close()
+            Return True
+
+        Else
+
+            Dim result As Boolean = ConnectToSQLDatabase(sqlServerConnection, TheInterface.SQLServerName, TheInterface.SQLDatabaseName, TheInterface.SQLServerLoginName, TheInterface.SQLServerLoginPassword)
+
+            If result = False Then
+                Log.WriteEntry("Failed To connect to : " & TheInterface.SQLDatabaseName)
+                Return False
+            End If
+
+            Log.WriteEntry("Connect to Sql Server : " & TheInterface.SQLServerName & " Successfully")
+
+            Dim sql_Command As New SqlCommand
+            ' The codes are compared as numbers here, unlike the quoted comparison in the Access
+            ' branch.
+            sql_Command.CommandText = "SELECT e_date, e_time , g_id , e_id, e_mode from tEnter WHERE e_mode = " & CInt(TheIn) & " or e_mode = " & CInt(TheOut)
+            sql_Command.Connection = sqlServerConnection
+            Dim reader As SqlDataReader = sql_Command.ExecuteReader
+            Log.WriteEntry("Read From tEnter Table")
+
+            While reader.Read
+
+                Try
+
+                    If ProcessBuildInRecord(ClusterCode, PropertyCode, reader("e_date") & " " & reader("e_time"), "yyyyMMdd HHmmss", Right(reader("e_id").ToString.PadLeft(6, "0"), 6), reader("g_id"), reader("e_Mode"), TheIn, TheOut, TKRecordsList, TKSummaryList) = False Then
+
+                    End If
+                Catch ex As Exception
+                    Log.WriteEntry("Error: " & ex.Message)
+
+                End Try
+
+
+            End While
+            Log.WriteEntry("End")
+            sqlServerConnection.Close()
+        End If
+
+        Return True
+    End Function
+
+
+        ' HandleNGAInterfaceRecords: as in the Bayan line (008_Raldano/src/Bayan/Business/TK/TK.19.vb).
+        ''' <summary>
+        ''' Picks punches by their function key matching the interface's in or out code, whatever
+        ''' the terminal. No device is passed on.
+        ''' </summary>
+        Private Function HandleNGAInterfaceRecords(ClusterCode As String, PropertyCode As String, TheInterface As TKInterface, TKSummaryList As List(Of TKSummary), TKRecordsList As List(Of TKRecords)) As Boolean
+            Log.WriteEntry("Start", System.Diagnostics.SourceLevels.Critical)
+            Dim InRecordCode As String = TheInterface.InRecordCode
+            Dim OutRecordCode As String = TheInterface.OutRecordCode
+            Dim TheConnection As New SqlConnection
+            If Not ConnectToSQLDatabase(TheConnection, TheInterface.SQLServerName, TheInterface.SQLDatabaseName, TheInterface.SQLServerLoginName, TheInterface.SQLServerLoginPassword) Then
+                Log.WriteEntry("Failed To connect to : " & TheInterface.SQLServerName, System.Diagnostics.SourceLevels.Critical)
+                Return False
+            End If
+            Log.WriteEntry("Connect to Sql Server : " & TheInterface.SQLServerName & " Successfully", System.Diagnostics.SourceLevels.Critical)
+
+            Dim Command As New SqlCommand
+            Command.CommandText = "SELECT TransactionTime, UserID, TerminalID, AuthType, AuthResult, FunctionKey  " & _
+                                  " FROM NGAC_AUTHLOG WHERE RTRIM(LTRIM(FunctionKey)) IN (@InRecordCode , @OutRecordCode) "
+            ' Nothing is replaced with "" so the parameter is still supplied. Because the column
+            ' is trimmed, an empty code then matches rows whose FunctionKey is blank.
+            Command.Parameters.AddWithValue("@InRecordCode", If(InRecordCode, ""))
+            Command.Parameters.AddWithValue("@OutRecordCode", If(OutRecordCode, ""))
+            Command.Connection = TheConnection
+            Dim AuthlogReader As SqlDataReader = Command.ExecuteReader
+            Log.WriteEntry("Read From NGAC_AUTHLOG Table", System.Diagnostics.SourceLevels.Critical)
+            While AuthlogReader.Read
+                Try
+                    ' The trimmed FunctionKey is the record type checked against the in and out
+                    ' codes.
+                    If ProcessBuildInRecord(ClusterCode, PropertyCode, AuthlogReader("TransactionTime"), "", Right(AuthlogReader("userID").ToString.PadLeft(6, "0"c), 6), Nothing, AuthlogReader("FunctionKey").ToString.Trim, InRecordCode, OutRecordCode, TKRecordsList, TKSummaryList) = False Then
+                        Continue While
+                    End If
+                Catch ex As Exception
+                    Log.WriteEntry("Error: " & ex.Message, System.Diagnostics.SourceLevels.Critical)
+                End Try
+            End While
+            Log.WriteEntry("End", System.Diagnostics.SourceLevels.Critical)
+
+            TheConnection.Close()
+            Return True
+        End Function
+
+
+        ' HandleNGAInterfaceRecordsUsingDeviceDirection: as in the Bayan line (008_Raldano/src/Bayan/Business/TK/TK.19.vb).
+        ''' <summary>
+        ''' Reads access-control punches for the cluster's in/out terminals and takes each punch's
+        ''' direction from its terminal, not from its function key. Returns False only when the
+        ''' connection fails or there is no device list; rows that fail do not change the result.
+        ''' </summary>
+        Private Function HandleNGAInterfaceRecordsUsingDeviceDirection(ClusterCode As String, PropertyCode As String, TheInterface As TKInterface, TKSummaryList As List(Of TKSummary), TKRecordsList As List(Of TKRecords)) As Boolean
+
+            Log.WriteEntry("Start", System.Diagnostics.SourceLevels.Critical)
+
+            Dim TheConnection As New SqlConnection
+            If Not ConnectToSQLDatabase(TheConnection, TheInterface.SQLServerName, TheInterface.SQLDatabaseName, TheInterface.SQLServerLoginName, TheInterface.SQLServerLoginPassword) Then
+                Log.WriteEntry("Failed To connect to : " & TheInterface.SQLServerName, System.Diagnostics.SourceLevels.Critical)
+                Return False
+            End If
+            Log.WriteEntry("Connect to Sql Server : " & TheInterface.SQLServerName & " Successfully", System.Diagnostics.SourceLevels.Critical)
+
+            Dim InOutDevices As List(Of TKDevice) = GetInOutDevices(ClusterCode)
+
+            Dim DevicesIn As List(Of String) = GetInDevices(ClusterCode).Select(Function(x) x.DeviceNumber).ToList
+            Dim DevicesOut As List(Of String) = GetOutDevices(ClusterCode).Select(Function(x) x.DeviceNumber).ToList
+
+            ' Without an in/out device list there are no terminals to filter on, so nothing is
+            ' read.
+            If InOutDevices Is Nothing Then
+                Return False
+            End If
+            ' Device numbers pass through CInt, so only integers reach the IN list (for example
+            ' "3,7,12"). A non-numeric device number throws here, before any row is read.
+            Dim DevicesList As String = String.Join(",", InOutDevices.Select(Function(x) CInt(x.DeviceNumber)).ToArray())
+            Dim Command As New SqlCommand
+            Command.CommandText = "SELECT TransactionTime, UserID, TerminalID, AuthType, AuthResult, FunctionKey FROM NGAC_AUTHLOG WHERE TerminalID IN( " & DevicesList & ")"
+            Command.Connection = TheConnection
+            Dim AuthlogReader As SqlDataReader = Command.ExecuteReader
+            Log.WriteEntry("Read From NGAC_AUTHLOG Table", System.Diagnostics.SourceLevels.Critical)
+            While AuthlogReader.Read
+                ' Each row has its own Try, so a bad row is logged and reading goes on with the
+                ' next row.
+                Try
+                    ' The user ID is zero-padded and then cut to its rightmost 6 characters: "42"
+                    ' becomes "000042" and "1234567" becomes "234567". A terminal in the In list
+                    ' gives "I"; any other terminal gives "O". The in and out codes are passed as
+                    ' "I" and "O" so they match that letter.
+                    If ProcessBuildInRecord(ClusterCode, PropertyCode, AuthlogReader("TransactionTime"), "", Right(AuthlogReader("userID").ToString.PadLeft(6, "0"c), 6), AuthlogReader("TerminalID").ToString.Trim, If(DevicesIn.Contains(AuthlogReader("TerminalID").ToString.Trim), "I", "O"), "I", "O", TKRecordsList, TKSummaryList) = False Then
+                        Continue While
+                    End If
+                Catch ex As Exception
+                    Log.WriteEntry("Error: " & ex.Message, System.Diagnostics.SourceLevels.Critical)
+                End Try
+            End While
+            Log.WriteEntry("End", System.Diagnostics.SourceLevels.Critical)
+
+            TheConnection.Close()
+            Return True
+        End Function
+
+
+        ' HandleTRDInterfaceRecords: as in the Bayan line (008_Raldano/src/Bayan/Business/TK/TK.18.vb).
+    Private Function HandleTRDInterfaceRecords(ClusterCode As String, PropertyCode As String, TheInterface As Entities.TKInterface, TKSummaryList As List(Of TKSummary), TKRecordsList As List(Of TKRecords)) As Boolean
+        Log.WriteEntry("Start")
+        Dim TheIn As String = TheInterface.InRecordCode
+        Dim TheOut As String = TheInterface.OutRecordCode
+
+        Dim sqlServerConnection As New SqlClient.SqlConnection
+        Dim result As Boolean = ConnectToSQLDatabase(sqlServerConnection, TheInterface.SQLServerName, TheInterface.SQLDatabaseName, TheInterface.SQLServerLoginName, TheInterface.SQLServerLoginPassword)
+
+        If result = False Then
+            Log.WriteEntry("Failed To connect to : " & TheInterface.SQLServerName)
+            Return False
+        End If
+
+        Log.WriteEntry("Connect to Sql Server : " & TheInterface.SQLServerName & " Successfully")
+
+        Dim sql_Command As New SqlCommand
+        sql_Command.CommandText = "SELECT EmpCode, trxdatetime, trxtype, machineid FROM Time_Logs WHERE RTRIM(LTRIM(trxtype)) IN (@InCode , @OutCode) "
+        sql_Command.Parameters.AddWithValue("@InCode", If(TheIn, ""))
+        sql_Command.Parameters.AddWithValue("@OutCode", If(TheOut, ""))
+        sql_Command.Connection = sqlServerConnection
+        Dim reader As SqlDataReader = sql_Command.ExecuteReader
+        Log.WriteEntry("Read From Time_Logs Table")
+
+        While reader.Read
+
+            Try
+
+                If ProcessBuildInRecord(ClusterCode, PropertyCode, reader("trxdatetime"), "", Right(reader("EmpCode").ToString.PadLeft(6, "0"), 6), Nothing, reader("trxtype").ToString.Trim, TheIn, TheOut, TKRecordsList, TKSummaryList) = False Then
+
+                End If
+            Catch ex As Exception
+                Log.WriteEntry("Error: " & ex.Message)
+
+            End Try
+
+
+        End While
+        Log.WriteEntry("End")
+        sqlServerConnection.Close()
+
+        Return True
+
+    End Function
+
+
+        ' HandleTapsCommInterfaceRecords: as in the Bayan line (008_Raldano/src/Bayan/Business/TK/TK.18.vb).
+    Private Function HandleTapsCommInterfaceRecords(ClusterCode As String, PropertyCode As String, TheInterface As Entities.TKInterface, TKSummaryList As List(Of TKSummary), TKRecordsList As List(Of TKRecords)) As Boolean
+        Log.WriteEntry("Start")
+        Dim TheIn As String = TheInterface.InRecordCode
+        Dim TheOut As String = TheInterface.OutRecordCode
+
+        Dim sqlServerConnection As New SqlClient.SqlConnection
+        Dim result As Boolean = ConnectToSQLDatabase(sqlServerConnection, TheInterface.SQLServerName, TheInterface.SQLDatabaseName, TheInterface.SQLServerLoginName, TheInterface.SQLServerLoginPassword)
+
+        If result = False Then
+            Log.WriteEntry("Failed To connect to : " & TheInterface.SQLServerName)
+            Return False
+        End If
+
+        Log.WriteEntry("Connect to Sql Server : " & TheInterface.SQLServerName & " Successfully")
+
+        Dim sql_Command As New SqlCommand
+        ' Id_InOut is not trimmed in this query, so a padded stored code does not match a
+        ' configured code without padding.
+        sql_Command.CommandText = "SELECT Id_Card, Id_date, Id_Time, Id_InOut FROM tbl_RACData WHERE Id_InOut IN (@InCode , @OutCode)"
+        sql_Command.Parameters.AddWithValue("@InCode", If(TheIn, ""))
+        sql_Command.Parameters.AddWithValue("@OutCode", If(TheOut, ""))
+        sql_Command.Connection = sqlServerConnection
+        Dim reader As SqlDataReader = sql_Command.ExecuteReader
+        Log.WriteEntry("Read From tbl_RACData Table")
+
+        While reader.Read
+            Try
+
+                ' Id_date and Id_Time must each hold at least 6 characters. A shorter value makes
+                ' Substring throw, and that row is logged and skipped. The first 6 characters of
+                ' each must fit "yyMMdd HHmmss".
+                If ProcessBuildInRecord(ClusterCode, PropertyCode, reader("Id_date").ToString.Substring(0, 6) & " " & reader("Id_Time").ToString.Substring(0, 6), "yyMMdd HHmmss", Right(reader("Id_Card").ToString.PadLeft(6, "0"), 6), Nothing, reader("Id_InOut").ToString.Trim, TheIn, TheOut, TKRecordsList, TKSummaryList) = False Then
+
+                End If
+            Catch ex As Exception
+                Log.WriteEntry("Error: " & ex.Message)
+
+            End Try
+
+
+        End While
+        Log.WriteEntry("End")
+        sqlServerConnection.Close()
+
+        Return True
+
+    End Function
+
+
+        ' ISEmployeeAllowToSwipeIn: as in the Bayan line (008_Raldano/src/Bayan/Business/TK/TK.5.vb).
+    Private Function ISEmployeeAllowToSwipeIn(Employee As Employee, TKDate As DateTime, Device As TKDevice) As Boolean
+
+        ' The device's location must list the employee's cluster and property.
+        If Not Device.TKLocation.TKLocationProperties.Any(Function(LocationProperty) LocationProperty.ClusterCode = Employee.ClusterCode And LocationProperty.PropertyCode = Employee.PropertyCode) Then
+            Return False
+        End If
+        ' Only dates are compared. Every state requires the start date to be on or before TKDate,
+        ' and state "T" also requires TKDate to be on or before any termination date.
+        If Employee.EmployeeStateCode <> "T" Then
+            If Employee.StartDate.Date > TKDate.Date Then
+                Return False
+            End If
+        Else
+            If Employee.StartDate.Date > TKDate.Date Or (Employee.TerminationDate IsNot Nothing AndAlso Employee.TerminationDate.Value.Date < TKDate.Date) Then
+                Return False
+            End If
+        End If
+        Return True
+    End Function
+
+
+        ' ProcessBuildInRecord: as in the Bayan line (008_Raldano/src/Bayan/Business/TK/TK.21.vb).
+        ''' <summary>
+        ''' Returns False when the date, employee or device check fails. The failure is then only
+        ''' recorded in TKSummaryList under TKRecordString. Returns True once the punch has been
+        ''' processed.
+        ''' </summary>
+        Private Function ProcessBuildInRecord(ClusterCode As String, PropertyCode As String, DateStr As String, DateFormat As String, TKNumber As String, DeviceNumber As String, RecordType As String, InRecordCode As String, OutRecordCode As String, TKRecordsList As List(Of TKRecords), TKSummaryList As List(Of TKSummary))
+            Log.WriteEntry("Start with ClusterCode: " & ClusterCode & ", DateStr: " & DateStr & ", DateFormat: " & DateFormat & ", TKNumber: " & TKNumber & ", DeviceNumber: " & DeviceNumber & ", RecordType: " & RecordType & ", InRecordCode: " & InRecordCode & ", OutRecordCode: " & OutRecordCode)
+            Dim RecordDate As Date
+            Dim emp As Employee
+            Dim TKEmpNumber As String
+            ' Line in the form "date,TKNumber,device" that identifies this punch in summary
+            ' entries.
+            Dim TKRecordString As String = DateStr & "," & TKNumber & "," & DeviceNumber
+            TKEmpNumber = ""
+            If DateFormat <> "" Then
+                'validate Date with DateFormat
+                If Not ValidateDate(ClusterCode, PropertyCode, DateStr, DateFormat, TKSummaryList, TKRecordString) Then
+                    Return False
+                End If
+                ' Nothing as provider means the current culture, the same as the CDate branch
+                ' below.
+                RecordDate = Date.ParseExact(DateStr, DateFormat, Nothing)
+            Else
+                ' With no format, the text is parsed by the current culture's rules.
+                RecordDate = CDate(DateStr)
+                'remove ms
+                RecordDate = New DateTime(RecordDate.Year, RecordDate.Month, RecordDate.Day, RecordDate.Hour, RecordDate.Minute, RecordDate.Second)
+            End If
+            ' The employee check comes before GetEmployeeByTKNumber, so emp is only read for a
+            ' number that passed validation.
+            If Not ValidateEmployeeByTKNumber(ClusterCode, PropertyCode, TKNumber, TKSummaryList, TKRecordString) Then
+                Return False
+            End If
+            emp = GetEmployeeByTKNumber(ClusterCode, TKNumber)
+            TKEmpNumber = emp.EmployeeNumber
+            ' An empty device number skips the device check and is passed on empty.
+            If DeviceNumber <> "" Then
+                If Not ValidateDeviceByDeviceNumber(ClusterCode, PropertyCode, DeviceNumber, TKSummaryList, TKRecordString) Then
+                    Return False
+                End If
+            End If
+            ' A single punch is never a full record. EndDate, EndDeviceNumber and the leave list
+            ' are left as Nothing.
+            ProcessTKRecord(TKRecordsList, PropertyCode, TKNumber, TKEmpNumber, RecordDate, Nothing, DeviceNumber, Nothing, ClusterCode, RecordType, False, InRecordCode, OutRecordCode, Nothing, False, TKSummaryList, TKRecordString)
+            Log.WriteEntry("End")
+            Return True
+        End Function
+
+
+        ' SetRulesUnitIDsList: as in the Bayan line (008_Raldano/src/Bayan/Business/TK/TK.2.vb).
+        Private Function SetRulesUnitIDsList(ByVal UnitIDPrm As Integer, ByVal ClusterCode As String, PropertyCode As String, UserID As Integer) As List(Of Int32)
+            SetUnitIDsList(UnitIDPrm)
+            Dim tmp = New ST.ST(DataContext).GetAdminUnitsByUserID(ClusterCode, PropertyCode, UserID).Select(Function(i) i.UnitID).ToList
+            ' Keeps only leaf units the user may access; Intersect also drops duplicate IDs.
+            tmp = UnitIDsList.Intersect(tmp).ToList
+            Return tmp
+        End Function
+
+
+        ' SetUnitIDsList: as in the Bayan line (008_Raldano/src/Bayan/Business/TK/TK.2.vb).
+        ''' <summary>
+        ''' Recursively adds only leaf units under UnitIDPrm; a unit with children is never added
+        ''' itself. Example: 1 has children 2 (leaf) and 3, and 3 has child 4, so 2 and 4 are added.
+        ''' </summary>
+        Private Sub SetUnitIDsList(ByVal UnitIDPrm As Integer)
+            Dim childUnits = From i In New AdminUnitPrst(DataContext).GetAll Where i.ParentUnitID = UnitIDPrm Select i
+            ' A unit with no children counts as its own leaf.
+            If (childUnits.Count = 0) Then UnitIDsList.Add(UnitIDPrm)
+            For Each item In childUnits
+                If item.AdminUnits_ParentUnitID.Count > 0 Then
+                    SetUnitIDsList(item.UnitID)
+                Else
+                    UnitIDsList.Add(item.UnitID)
+                End If
+            Next
+        End Sub
+
+
+        ' UpdateTKRecord: as in the Bayan line (008_Raldano/src/Bayan/Business/TK/TK.5.vb).
+    Private Sub UpdateTKRecord(TkRecord As TKRecord, TransTypeCode As String, StartTime As DateTime, EndTime As Nullable(Of DateTime), StartDeviceNumber As Nullable(Of Integer), EndDeviceNumber As Nullable(Of Integer), VacationTypeCode As String, MaximumHoursAutoClosed As Boolean, AutoClosed As Boolean, Commit As Boolean)
+
+        Select Case TransTypeCode
+            Case "L"
+                Dim ExpectedEndDate As DateTime
+                Dim MisPunchdate As DateTime
+                Dim ShiftCode As String
+                Dim Shift As TKShift
+                Dim TKDailySheet As TKDailySheet
+                MisPunchdate = StartTime.Date
+                ' The shift from the daily sheet of the start date overrides the employee's
+                ' default shift when one is set.
+                ShiftCode = TkRecord.Employee.DefaultShiftCode
+                TKDailySheet = GetTKDailySheet(TkRecord.ClusterCode, TkRecord.PropertyCode, TkRecord.EmployeeNumber, MisPunchdate.Date)
+                If TKDailySheet IsNot Nothing Then
+                    If Not String.IsNullOrWhiteSpace(TKDailySheet.ShiftCode) Then
+                        ShiftCode = TKDailySheet.ShiftCode
+                    End If
+                End If
+                Shift = GetST().GetShift(TkRecord.ClusterCode, TkRecord.PropertyCode, ShiftCode)
+                ' The expected end is the shift's end hour and minute on the calendar day of the
+                ' start, with seconds dropped.
+                ExpectedEndDate = New DateTime(StartTime.Year, StartTime.Month, StartTime.Day, Shift.EndTime.Hour, Shift.EndTime.Minute, 0)
+                If MaximumHoursAutoClosed Then
+                    Dim AttendanceSetup As AttendanceSetup
+                    Dim Result As DateTime
+                    AttendanceSetup = GetST().GetAttendanceSetup(TkRecord.ClusterCode, TkRecord.PropertyCode)
+                    If AttendanceSetup.ShiftModeCode = 2 Then
+
+                        Result = GetAdjustedEndDate(Shift, TkRecord.EmployeeNumber, MisPunchdate)
+                        ' Result equals Nothing when GetAdjustedEndDate found no record, so the
+                        ' shift end stays; otherwise the adjusted end is used only if it falls
+                        ' strictly between the start and the shift end.
+                        If Not Result = Nothing AndAlso Result < ExpectedEndDate AndAlso Result > StartTime Then
+                            ExpectedEndDate = Result
+                        End If
+                    End If
+                    ' An auto-close at maximum hours ends the record at the expected end and
+                    ' clears the end device.
+                    UpdateTKRecord(TkRecord, StartTime, ExpectedEndDate, VacationTypeCode, StartDeviceNumber, Nothing, True, True, Nothing, False)
+                Else
+
+                    ' EndTime is nullable, so when it is Nothing this comparison is not True and
+                    ' the record keeps no end time.
+                    If EndTime > ExpectedEndDate Then
+                        EndTime = ExpectedEndDate
+                    End If
+                    UpdateTKRecord(TkRecord, StartTime, EndTime, VacationTypeCode, StartDeviceNumber, EndDeviceNumber, True, False, Nothing, False)
+                End If
+
+            Case Else
+
+                If MaximumHoursAutoClosed Then
+                    ' Records of other types that are auto-closed at maximum hours get no end
+                    ' time.
+                    UpdateTKRecord(TkRecord, StartTime, Nothing, VacationTypeCode, StartDeviceNumber, EndDeviceNumber, True, True, Nothing, False)
+                Else
+                    UpdateTKRecord(TkRecord, StartTime, EndTime, VacationTypeCode, StartDeviceNumber, EndDeviceNumber, True, AutoClosed, Nothing, False)
+                End If
+        End Select
+
+    End Sub
+
+    ''' <summary>
+    ''' Every update stamps LastModifiedOn with the server's local time.
+    ''' </summary>
+    Private Sub UpdateTKRecord(TKRecord As TKRecord, StartTime As DateTime, EndTime As Nullable(Of DateTime), VacationTypeCode As String, StartDeviceNumber As Nullable(Of Integer), EndDeviceNumber As Nullable(Of Integer), Closed As Boolean, AutoClosed As Boolean, LastModifiedBy As Nullable(Of Integer), Commit As Boolean)
+
+        TKRecord.StartDate = StartTime
+        TKRecord.EndDate = EndTime
+        TKRecord.VacationTypeCode = VacationTypeCode
+        TKRecord.StartDeviceNumber = StartDeviceNumber
+        TKRecord.EndDeviceNumber = EndDeviceNumber
+        TKRecord.Closed = Closed
+        TKRecord.AutoClosed = AutoClosed
+        TKRecord.LastModifiedOn = Now
+        Dim TKRecordPersist As New TKRecordPrst(DataContext)
+        TKRecordPersist.Update(TKRecord, Commit)
+    End Sub
+
+
+        ' ConnectToSQLDatabase: as in the Bayan line (008_Raldano/src/Bayan/Business/TK/TKPartial.vb).
+        Private Function ConnectToSQLDatabase(ByRef DB As SqlConnection, ServerName As String, DatabaseName As String,
+            LoginName As String, LoginPassword As String) As Boolean
+            Dim ConnectionString As String
+            Try
+                ' Pooling is off, so every Open makes a new physical connection.
+                ConnectionString = "User ID=" & LoginName & ";Password=" & LoginPassword & ";Data Source=" & ServerName & ";Initial Catalog=" & DatabaseName & ";Persist Security Info=True;;Pooling =false;Connect Timeout=30"
+                If DB.State = ConnectionState.Open Then DB.Close()
+                DB.ConnectionString = ConnectionString
+                DB.Open()
+                ConnectToSQLDatabase = True
+            Catch ex As Exception
+                ConnectToSQLDatabase = False
+            End Try
+        End Function
+
+
+        ' GetEmployeeStartDateFromTKRecord: as in the Bayan line (008_Raldano/src/Bayan/Business/TK/TK.5.vb).
+    Private Function GetEmployeeStartDateFromTKRecord(clusterCode As String, propertyCode As String, employeeNumber As String, fromDate As DateTime, toDate As DateTime) As Nullable(Of DateTime)
+        Dim tkRecord As TKRecord
+        Dim q = GetEmployeeTKRecordsbyInterval(clusterCode, propertyCode, employeeNumber, fromDate, toDate)
+        ' The earliest start in the interval wins.
+        tkRecord = (From x In q Order By x.StartDate).FirstOrDefault()
+        If tkRecord Is Nothing Then
+            Return Nothing
+        Else
+            Return tkRecord.StartDate
+        End If
+    End Function
+
+
+        ' GetInDevices: as in the Bayan line (008_Raldano/src/Bayan/Business/TK/TK.21.vb).
+        Private Function GetInDevices(ClusterCode As String) As List(Of TKDevice)
+            Dim InOutDeviceNumbers As List(Of TKDevice) = (From s In GetTKDevices(ClusterCode) Where s.DirectionCode = "E").ToList
+            Return InOutDeviceNumbers
+        End Function
+
+
+        ' GetInOutDevices: as in the Bayan line (008_Raldano/src/Bayan/Business/TK/TK.21.vb).
+        Private Function GetInOutDevices(ClusterCode As String) As List(Of TKDevice)
+            ' Devices with direction "E" or "X"; GetInDevices and GetOutDevices below each keep
+            ' one of the two codes.
+            Dim InOutDeviceNumbers As List(Of TKDevice) = (From s In GetTKDevices(ClusterCode) Where s.DirectionCode = "E" OrElse s.DirectionCode = "X").ToList
+            Return InOutDeviceNumbers
+        End Function
+
+
+        ' GetOutDevices: as in the Bayan line (008_Raldano/src/Bayan/Business/TK/TK.21.vb).
+        Private Function GetOutDevices(ClusterCode As String) As List(Of TKDevice)
+            Dim InOutDeviceNumbers As List(Of TKDevice) = (From s In GetTKDevices(ClusterCode) Where s.DirectionCode = "X").ToList
+            Return InOutDeviceNumbers
+        End Function
+
+
+        ' ProcessTKRecord: as in the Bayan line (008_Raldano/src/Bayan/Business/TK/TK.21.vb).
+        Private Sub ProcessTKRecord(ByRef TKRecordsList As List(Of TKRecords), PropertyCode As String, TKNumber As String, EmployeeNumber As String, StartDate As Date, EndDate As Date, StartDeviceNumber As String, EndDeviceNumber As String, ClusterCode As String, RecordType As String, IsFullRecord As Boolean, InRecordCode As String, OutRecordCode As String, TKInterfacesLeaves As List(Of TKInterfaceLeaf), DefaultDateOutToDateIn As Boolean, TKSummaryList As List(Of TKSummary), TKRecordString As String)
+            'define the new Tk Record
+            Dim NewTKRecord As New TKRecords
+            Log.WriteEntry("Start")
+            Dim OldTKRecord As TKRecords
+            Dim WasClosed As Boolean
+            Dim InterfaceLeave As TKInterfaceLeaf
+            Dim OldLeaveTKRecord As TKRecords
+            Dim LastAttendanceTkRecord As TKRecords
+            'generate new TKRecord from the deviceNumber, TKNumber, EmployeeNumber, RecordDate, TKDevices, TKInterfacesLeaves
+            NewTKRecord = GetTkNewRecord(ClusterCode, PropertyCode, TKNumber, EmployeeNumber, StartDate, EndDate, StartDeviceNumber, EndDeviceNumber _
+                                         , RecordType, InRecordCode, OutRecordCode, TKInterfacesLeaves, IsFullRecord, DefaultDateOutToDateIn, WasClosed)
+            ' WasClosed, as given to GetTkNewRecord, chooses between the attendance path and the
+            ' leave path.
+            If Not IsFullRecord Then
+                If Not WasClosed Then
+                    Log.WriteEntry("The TKrecord is Attendance - not Full Record, try to validate it")
+                    If ValidateAttendaceNotFullRecords(ClusterCode, PropertyCode, TKRecordsList, NewTKRecord, InRecordCode, OutRecordCode, TKSummaryList, TKRecordString) Then
+                        Log.WriteEntry("The TKrecord is Valid")
+
+                        ' Finds this employee's record that started at or before the punch and is
+                        ' still open or ends at or after it. Only the first match in list order is
+                        ' used.
+                        OldTKRecord = (From s In TKRecordsList Where s.ClusterCode = ClusterCode And s.PropertyCode = PropertyCode And s.EmployeeNumber = EmployeeNumber _
+                                       And s.StartDate <= NewTKRecord.StartDate And (s.EndDate = Nothing Or (s.EndDate Is Nothing Or s.EndDate >= NewTKRecord.StartDate))).FirstOrDefault
+
+                        ' A running record is closed by this punch. Otherwise the punch opens a
+                        ' new attendance record.
+                        If Not OldTKRecord Is Nothing Then
+                            CloseRecord(ClusterCode, PropertyCode, NewTKRecord, OldTKRecord, InRecordCode, OutRecordCode, TKRecordsList, False)
+                        Else
+                            Log.WriteEntry("add new attendance record")
+                            TKRecordsList.Add(NewTKRecord)
+                        End If
+                    End If
+                Else
+                    InterfaceLeave = (From s In TKInterfacesLeaves Where s.InRecordCode = NewTKRecord.InRecordCode Or s.OutRecordCode = NewTKRecord.OutRecordCode).FirstOrDefault
+                    If Not InterfaceLeave Is Nothing Then
+                        Log.WriteEntry("The TKrecord is Leave - not Full Record, try to validate it")
+                        ' First pass, check "A": the leave punch closes the employee's open
+                        ' attendance record and is added as a new leave record.
+                        If ValidateLeaveNotFullRecords(ClusterCode, PropertyCode, TKRecordsList, NewTKRecord, InterfaceLeave.InRecordCode, InterfaceLeave.OutRecordCode, "A", TKSummaryList, TKRecordString) Then
+                            Log.WriteEntry("The TKrecord is Valid ...")
+                            ' Open record of this employee, or Nothing if none is open.
+                            LastAttendanceTkRecord = (From s In TKRecordsList Where s.ClusterCode = ClusterCode And s.PropertyCode = PropertyCode And s.EmployeeNumber = EmployeeNumber _
+                                                           And s.EndDate Is Nothing).FirstOrDefault
+                            'Close this leave which is not full record and it in with a leave full record
+                            CloseRecord(ClusterCode, PropertyCode, NewTKRecord, LastAttendanceTkRecord, InRecordCode, OutRecordCode, TKRecordsList, True)
+                            Log.WriteEntry("Auto Close last attendance record and add new leave record")
+                            TKRecordsList.Add(NewTKRecord)
+                        End If
+                    End If
+                    ' Second pass, check "L". It runs after the first pass for the same punch and
+                    ' sees any leave record that pass added.
+                    InterfaceLeave = (From s In TKInterfacesLeaves Where s.InRecordCode = NewTKRecord.InRecordCode Or s.OutRecordCode = NewTKRecord.OutRecordCode).FirstOrDefault
+                    If Not InterfaceLeave Is Nothing Then
+                        If ValidateLeaveNotFullRecords(ClusterCode, PropertyCode, TKRecordsList, NewTKRecord, InterfaceLeave.InRecordCode, InterfaceLeave.OutRecordCode, "L", TKSummaryList, TKRecordString) Then
+                            ' Only an open leave record with the same leave in or out code is
+                            ' closed here.
+                            OldLeaveTKRecord = (From s In TKRecordsList Where s.ClusterCode = ClusterCode And s.PropertyCode = PropertyCode And s.EmployeeNumber = EmployeeNumber _
+                                           And s.EndDate Is Nothing And (s.InRecordCode = InterfaceLeave.InRecordCode Or s.OutRecordCode = InterfaceLeave.OutRecordCode)).FirstOrDefault
+                            Log.WriteEntry("Close last Leave record and open new attendance")
+                            CloseRecord(ClusterCode, PropertyCode, NewTKRecord, OldLeaveTKRecord, InRecordCode, OutRecordCode, TKRecordsList, True)
+                            ' Rebuilds the record with InRecordCode as record type, so the entry
+                            ' added below is attendance starting at the leave punch.
+                            NewTKRecord = GetTkNewRecord(NewTKRecord.ClusterCode, NewTKRecord.PropertyCode, NewTKRecord.TKNumber, NewTKRecord.EmployeeNumber, NewTKRecord.StartDate, NewTKRecord.EndDate, NewTKRecord.StartDeviceNumber, NewTKRecord.EndDeviceNumber _
+                                                          , InRecordCode, InRecordCode, OutRecordCode, TKInterfacesLeaves, IsFullRecord, DefaultDateOutToDateIn, False)
+                            TKRecordsList.Add(NewTKRecord)
+                        End If
+                    End If
+                End If
+            Else
+                Log.WriteEntry("The TKrecord is Full Record, try to validate it")
+                ' Full records are added only when valid and are never merged with existing
+                ' records.
+                If ValidateAttendaceFullRecords(ClusterCode, PropertyCode, TKRecordsList, NewTKRecord, DefaultDateOutToDateIn, EmployeeNumber, TKSummaryList, TKRecordString) Then
+                    Log.WriteEntry("The TKrecord is Valid, Add this TK record")
+                    TKRecordsList.Add(NewTKRecord)
+                End If
+            End If
+        End Sub
+
+
+        ' ValidateDate: as in the Bayan line (008_Raldano/src/Bayan/Business/TK/TK.17.vb).
+    ''' <summary>
+    ''' Checks only that the date string parses exactly in the given format. Both must be non-empty.
+    ''' </summary>
+    Private Function ValidateDate(ByVal ClusterCode As String, _
+        ByVal PropertyCode As String, _
+        ByVal Date_ As String, _
+        ByVal DateFormat As String, _
+        ByVal TKSummaryList As List(Of TKSummary), _
+        ByVal TKRecordString As String) As Boolean
+
+        Log.WriteEntry("Start", EventLogEntryType.Information)
+
+        If String.IsNullOrEmpty(Date_) Then
+            Log.WriteEntry("Inavlid Record, No Date in the record.", EventLogEntryType.Information)
+            Me.AppendToSummaryLog(TKSummaryList, TKRecordString, "Invalid", "No Date in the record.", "", "")
+            Return False
+        End If
+
+        If String.IsNullOrEmpty(DateFormat) Then
+            Log.WriteEntry("Inavlid Record, No Date Format in the record.", EventLogEntryType.Information)
+            Me.AppendToSummaryLog(TKSummaryList, TKRecordString, "Invalid", "No Date Format in the record.", "", "")
+            Return False
+        End If
+
+        Dim DateParsed As System.DateTime
+        Try
+            ' A null provider means the current culture is used. Any parse failure rejects the
+            ' record. The parsed value is not kept, because this method only validates.
+            DateParsed = Date.ParseExact(Date_, DateFormat, Nothing)
+        Catch ex As Exception
+            Me.AppendToSummaryLog(TKSummaryList, TKRecordString, "Invalid", "Date string :" & Date_ & " was not recognized as a valid DateTime when convert it using format: " & DateFormat, "", "")
+            Log.WriteEntry("Inavlid Record, " & _
+                "Date string :" & Date_ & " was not recognized as a valid DateTime when convert it using format: " & DateFormat, EventLogEntryType.Information)
+            Return False
+        End Try
+
+        Log.WriteEntry("End, Valid Date", EventLogEntryType.Information)
+        Return True
+    End Function
+
+
+        ' ValidateDeviceByDeviceNumber: as in the Bayan line (008_Raldano/src/Bayan/Business/TK/TK.17.vb).
+    Private Function ValidateDeviceByDeviceNumber(ByVal ClusterCode As String, _
+        ByVal PropertyCode As String, _
+        ByVal DeviceNumber As String, _
+        ByVal TKSummaryList As List(Of TKSummary), _
+        ByVal TKRecordString As String) As Boolean
+
+        Log.WriteEntry("Start", EventLogEntryType.Information)
+
+        If String.IsNullOrEmpty(DeviceNumber) Then
+            Log.WriteEntry("Inavlid Record, No Device Numbe in the Record.", EventLogEntryType.Information)
+            Me.AppendToSummaryLog(TKSummaryList, TKRecordString, "Invalid", "No Device Numbe in the Record.", "", "")
+            Return False
+        End If
+
+        ' CInt throws on a non-numeric DeviceNumber instead of returning False. A decimal string
+        ' is rounded to the nearest integer.
+        Dim Device As Device = Me.GetST.GetTimeKeepingDeviceView(ClusterCode, CInt(DeviceNumber))
+        If Device Is Nothing Then
+            Log.WriteEntry("Inavlid Record, Device with Number " & DeviceNumber & " does not exists", EventLogEntryType.Information)
+            Me.AppendToSummaryLog(TKSummaryList, TKRecordString, "Invalid", "Device with Number " & DeviceNumber & " does not exists", "", "")
+            Return False
+        End If
+
+        Log.WriteEntry("End, Valid Device Number", EventLogEntryType.Information)
+        Return True
+    End Function
+
+
+        ' ValidateEmployeeByTKNumber: as in the Bayan line (008_Raldano/src/Bayan/Business/TK/TK.17.vb).
+    Private Function ValidateEmployeeByTKNumber(ByVal ClusterCode As String, _
+        ByVal PropertyCode As String, _
+        ByVal TKNumber As String, _
+        ByVal TKSummaryList As List(Of TKSummary), _
+        ByVal TKRecordString As String) As Boolean
+
+        Log.WriteEntry("Start", EventLogEntryType.Information)
+
+        If String.IsNullOrEmpty(TKNumber) Then
+            Log.WriteEntry("Inavlid Record, No Employee TKNumber in the record.", EventLogEntryType.Information)
+            Me.AppendToSummaryLog(TKSummaryList, TKRecordString, "Invalid", "No Employee TKNumber in the record.", "", "")
+            Return False
+        End If
+
+        ' The lookup is by cluster and TKNumber only, so the property code plays no part in this
+        ' check.
+        Dim Employee As Employee = Me.GetEmployeeByTKNumber(ClusterCode, TKNumber)
+        If Employee Is Nothing Then
+            Log.WriteEntry("Inavlid Record, " & "Employee TKNumber :" & TKNumber & " has no profile", EventLogEntryType.Information)
+            Me.AppendToSummaryLog(TKSummaryList, TKRecordString, "Invalid", "Employee TKNumber :" & TKNumber & " has no profile", "", "")
+            Return False
+        End If
+
+        Log.WriteEntry("End, Valid Employee TKNumber", EventLogEntryType.Information)
+        Return True
+    End Function
+
+
+    End Class
+
+End Namespace

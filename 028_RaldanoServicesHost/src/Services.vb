@@ -1,0 +1,47 @@
+Imports System.ServiceModel
+Imports Raldano.Bayan.EntityFramework
+Imports Raldano.Daltedex.EntityFramework
+
+''' <summary>
+''' The business services of both lines as WCF services (basicHttpBinding).
+''' </summary>
+Public Module Services
+
+    ''' <summary>
+    ''' Creates the HR, PR, TK and ST services of each line on its connection string and opens each
+    ''' on BaseAddress & "&lt;Line&gt;/&lt;Service&gt;" (BaseAddress ends with "/"). A database that doesn't
+    ''' exist yet gets its model's schema first.
+    ''' </summary>
+    Public Function Open(BaseAddress As String, BayanConnStr As String, DaltedexConnStr As String) As List(Of ServiceHost)
+        Using Context As New BayanEntities(BayanConnStr)
+            Context.Clusters.Any()
+        End Using
+        Using Context As New DaltedexEntities(DaltedexConnStr)
+            Context.Clusters.Any()
+        End Using
+
+        Dim Hosts As New List(Of ServiceHost) From {
+            Host(New Bayan.Business.HR.HR(BayanConnStr), GetType(Bayan.Interfaces.HR.IHR), BaseAddress & "Bayan/HR"),
+            Host(New Bayan.Business.PR.PR(BayanConnStr), GetType(Bayan.Interfaces.PR.IPR), BaseAddress & "Bayan/PR"),
+            Host(New Bayan.Business.TK.TK(BayanConnStr), GetType(Bayan.Interfaces.TK.ITK), BaseAddress & "Bayan/TK"),
+            Host(New Bayan.Business.ST.ST(BayanConnStr), GetType(Bayan.Interfaces.ST.IST), BaseAddress & "Bayan/ST"),
+            Host(New Daltedex.Business.HR.HR(DaltedexConnStr), GetType(Daltedex.Interfaces.HR.IHR), BaseAddress & "Daltedex/HR"),
+            Host(New Daltedex.Business.PR.PR(DaltedexConnStr), GetType(Daltedex.Interfaces.PR.IPR), BaseAddress & "Daltedex/PR"),
+            Host(New Daltedex.Business.TK.TK(DaltedexConnStr), GetType(Daltedex.Interfaces.TK.ITK), BaseAddress & "Daltedex/TK"),
+            Host(New Daltedex.Business.ST.ST(DaltedexConnStr), GetType(Daltedex.Interfaces.ST.IST), BaseAddress & "Daltedex/ST")}
+
+        For Each Opening In Hosts
+            Opening.Open()
+        Next
+        Return Hosts
+    End Function
+
+    Private Function Host(Service As Object, Contract As Type, Address As String) As ServiceHost
+        Dim Result As New ServiceHost(Service, New Uri(Address))
+        ' The one instance created here serves every call, on its own context.
+        Result.Description.Behaviors.Find(Of ServiceBehaviorAttribute)().InstanceContextMode = InstanceContextMode.Single
+        EntitySerializerBehavior.Apply(Result.AddServiceEndpoint(Contract, New BasicHttpBinding(), ""))
+        Return Result
+    End Function
+
+End Module
