@@ -6,13 +6,13 @@ Public Class FunctionsTests
 
     <Fact>
     Public Sub GetReportTemplates_PortraitReadsThePortalMasterPage_OtherValuesGiveNothing()
-        Assert.Equal("Portal Master Page", Encoding.UTF8.GetString(Functions.GetReportTemplates(ReportOrientation.Portrait)))
+        Assert.Contains("<StiReport Name=""PortalMasterPage"">", Encoding.UTF8.GetString(Functions.GetReportTemplates(ReportOrientation.Portrait)))
         Assert.Null(Functions.GetReportTemplates(CType(0, ReportOrientation)))
     End Sub
 
     <Fact>
     Public Sub GetReprot_MapsTheReportToItsLayout_UnlistedReportGivesNothing()
-        Assert.Equal("Employee Prev Jobs", Encoding.UTF8.GetString(Functions.GetReprot(ReportEnum.PreviousJobs)))
+        Assert.Contains("<StiReport Name=""EmployeePrevJobs"">", Encoding.UTF8.GetString(Functions.GetReprot(ReportEnum.PreviousJobs)))
         Assert.Null(Functions.GetReprot(CType(0, ReportEnum)))
     End Sub
 

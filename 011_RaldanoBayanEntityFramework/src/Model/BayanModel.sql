@@ -67,6 +67,12 @@ CREATE TABLE [Allowances] (
   [IsExemptedFromIncomeTax] bit NOT NULL,
   [MaximumTaxExemptionAmount] decimal,
   [MaximumTaxExemptionPercent] decimal,
+  [FamilyAllowance] bit,
+  [BasicSalaryReplacement] bit,
+  [BasicSalaryReplacementAllowance] int,
+  [SeparatelyPaid] bit,
+  [TaxRuleNumber] int,
+  [ActiveRecurring] bit,
   PRIMARY KEY ([ClusterCode], [PropertyCode], [AllowanceCode])
 );
 CREATE TABLE [AllowanceVacationTypes] (
@@ -99,6 +105,7 @@ CREATE TABLE [AttendanceSetup] (
   [CaptureDataInterval] decimal,
   [DisableUserLogInTimekeepingInterface] bit NOT NULL,
   [DefaultBadgeFormat] nvarchar,
+  [AccruedMultipleVacationTypeCode] nvarchar,
   PRIMARY KEY ([ClusterCode], [PropertyCode])
 );
 CREATE TABLE [AuditLog] (
@@ -418,6 +425,57 @@ CREATE TABLE [BOVoucherDetails] (
   [WorkingHours] decimal,
   [RecordDescription] nvarchar,
   [CurrencyCode] nvarchar,
+  [OBJECTID] nvarchar,
+  [COSTCENTER1] nvarchar,
+  [COSTCENTER2] nvarchar,
+  [COSTCENTER3] nvarchar,
+  [COSTCENTER4] nvarchar,
+  [COSTCENTER5] nvarchar,
+  [GrandSalary] decimal,
+  [Housing] decimal,
+  [Transportation] decimal,
+  [Food] decimal,
+  [Commission] decimal,
+  [GrandApparentTotal] decimal,
+  [VacationOpening] decimal,
+  [VacationDue] decimal,
+  [VacationTaken] decimal,
+  [VacationAverage] decimal,
+  [ASLVacationSalary] decimal,
+  [ASLVacationHousing] decimal,
+  [ASLVacationTransportation] decimal,
+  [ASLVacationOthers] decimal,
+  [ASLTotalVacationWages] decimal,
+  [EndServiceSalary] decimal,
+  [EndServiceHousing] decimal,
+  [EndServiceTransportation] decimal,
+  [EndServiceOthers] decimal,
+  [EndServiceTotalWages] decimal,
+  [GratuitySalary] decimal,
+  [GratuityHousing] decimal,
+  [GratuityTransportation] decimal,
+  [GratuityOthers] decimal,
+  [GratuityTotalWages] decimal,
+  [SeveranceSalary] decimal,
+  [SeveranceHousing] decimal,
+  [SeveranceTransportation] decimal,
+  [SeveranceOthers] decimal,
+  [SeveranceTotalWages] decimal,
+  [SeveranceCurrentTotalWages] decimal,
+  [SeveranceCurrentHousing] decimal,
+  [LeftWorkDays] decimal,
+  [LeftDaysValue] decimal,
+  [CalcWorkDays] decimal,
+  [Phone] decimal,
+  [PayModeActual] nvarchar,
+  [PayModeVacation] nvarchar,
+  [HiringDate] datetime,
+  [TerminationDate] datetime,
+  [TerminationReason] nvarchar,
+  [CancelTermination] bit,
+  [LastPayrollDate] datetime,
+  [FinancialGroupCode] nvarchar,
+  [MonthlyPayrollID] nvarchar,
   PRIMARY KEY ([ClusterCode], [PropertyCode], [PayMonth], [VoucherTypeCode], [RecordNumber], [EmployeeNumber], [AccountNumber])
 );
 CREATE TABLE [BOVoucherTypeSetup] (
@@ -490,6 +548,8 @@ CREATE TABLE [BonusSalarySetup] (
   [UseBonuSalary] bit NOT NULL,
   [MinimumMonths] int,
   [DeductBonusSalaryIncomeTaxonMonthlyBasis] bit NOT NULL,
+  [ProcessingMonth] nvarchar,
+  [ExcludeFixedProratedIncomeTaxAllowances] bit,
   PRIMARY KEY ([ClusterCode], [PropertyCode])
 );
 CREATE TABLE [Budgets] (
@@ -646,6 +706,10 @@ CREATE TABLE [Deductions] (
   [NotAffectedbyWorkingDays] bit NOT NULL,
   [IsExemptedFromIncomeTax] bit NOT NULL,
   [ExemptedFromSocialSecurity] bit NOT NULL,
+  [BasicSalaryReplacement] bit,
+  [TaxRuleNumber] int,
+  [ActiveRecurring] bit,
+  [BasicSalaryReplacementAllowance] int,
   PRIMARY KEY ([ClusterCode], [PropertyCode], [DeductionCode])
 );
 CREATE TABLE [DeductionsArray] (
@@ -876,6 +940,9 @@ CREATE TABLE [Employees] (
   [SQLLoginName] nvarchar,
   [PasswordLastChangeDate] datetime,
   [BOTCodeValue] nvarchar,
+  [PictureUrl] nvarchar,
+  [EmployeeImageMimeType] nvarchar,
+  [BranchName] nvarchar,
   PRIMARY KEY ([ClusterCode], [PropertyCode], [EmployeeNumber])
 );
 CREATE TABLE [EmployeeAdminUnits] (
@@ -937,6 +1004,8 @@ CREATE TABLE [EmployeeDeductions] (
   [EmployeeNumber] nvarchar(6) NOT NULL,
   [DeductionCode] nvarchar NOT NULL,
   [DeductionAmount] decimal NOT NULL,
+  [StartDate] datetime,
+  [EndDate] datetime,
   PRIMARY KEY ([ClusterCode], [PropertyCode], [EmployeeNumber], [DeductionCode])
 );
 CREATE TABLE [EmployeeDegrees] (
@@ -976,6 +1045,8 @@ CREATE TABLE [EmployeeDependants] (
   [MonthsPerTicketEntitlement] int,
   [NationalNumber] nvarchar,
   [SchoolTypeCode] nvarchar,
+  [UnderCustody] bit,
+  [ChildrenGiven] int,
   PRIMARY KEY ([ClusterCode], [PropertyCode], [EmployeeNumber], [DependantNumber])
 );
 CREATE TABLE [EmployeeDependantOfficialDocuments] (
@@ -1040,6 +1111,9 @@ CREATE TABLE [EmployeeMovements] (
   [Posted] bit NOT NULL,
   [PayMonth] nvarchar(7),
   [WFRequestID] integer,
+  [IsPassed] bit,
+  [ToEmployeeMovementServiceCharge] nvarchar,
+  [EmployeeID] int,
   PRIMARY KEY ([ClusterCode], [MovementID])
 );
 CREATE TABLE [EmployeeMovementAllowances] (
@@ -1193,6 +1267,7 @@ CREATE TABLE [EmployeeNotifications] (
   [NotificationStateID] int NOT NULL,
   [SentOn] datetime,
   [ClosedOn] datetime,
+  [NotificationTypeID] int,
   PRIMARY KEY ([ClusterCode], [NotificationID])
 );
 CREATE TABLE [EmployeeOfficialDocuments] (
@@ -1375,6 +1450,21 @@ CREATE TABLE [EmployeeVacations] (
   [WFRequestID] integer,
   [PrepaymentID] int,
   [VacationAmount] decimal,
+  [Accrued] bit,
+  [CreditDays] decimal,
+  [AddByReimbursement] decimal,
+  [RefVacationCreditDebit] int,
+  [EmployeeAbsenceTypeCode] nvarchar,
+  [VacationTaken] decimal,
+  [VacationAccrued] decimal,
+  [Remark] nvarchar,
+  [UserID] int,
+  [LastUpdate] datetime,
+  [RecID] int,
+  [DaysOffCount] decimal,
+  [StartHalfDayOffCount] decimal,
+  [EndHalfDayOffCount] decimal,
+  [ExceedingEntitlementOnly] bit,
   PRIMARY KEY ([ClusterCode], [PropertyCode], [EmployeeNumber], [VacationTypeCode])
 );
 CREATE TABLE [EmployeeVacationBalances] (
@@ -1392,6 +1482,8 @@ CREATE TABLE [EmployeeVacationEntitlements] (
   [VacationTypeCode] nvarchar NOT NULL,
   [EntitlementDays] decimal NOT NULL,
   [Fixed] bit NOT NULL,
+  [EntitlementPeriodID] int,
+  [EmployeeID] int,
   PRIMARY KEY ([ClusterCode], [PropertyCode], [EmployeeNumber], [VacationTypeCode])
 );
 CREATE TABLE [EmployeeWarnings] (
@@ -1467,6 +1559,9 @@ CREATE TABLE [EventRules] (
   [DependantTypeCode] nvarchar,
   [Age] int,
   [EventDays] int,
+  [EventTypeIdentifier] int,
+  [Enabled] bit,
+  [Active] bit,
   PRIMARY KEY ([ClusterCode], [PropertyCode], [EventCategoryID], [RuleID])
 );
 CREATE TABLE [EventRuleNotifications] (
@@ -1672,6 +1767,8 @@ CREATE TABLE [IncomeTaxFamilyExemptions] (
   [ExemptionAmount] decimal,
   [AllowanceCode] nvarchar,
   [MaximumExemptionAmount] decimal,
+  [MinimumAge] int,
+  [DependantAgeBasis] nvarchar,
   PRIMARY KEY ([ClusterCode], [PropertyCode], [RuleNumber], [MaritalStateCode], [DependantRelationCode], [DependantTypeCode])
 );
 CREATE TABLE [IncomeTaxPersonalExemptions] (
@@ -1699,6 +1796,8 @@ CREATE TABLE [IncomeTaxSetup] (
   [SplitDependantExemptionBetweenSpouses] bit NOT NULL,
   [UseIncrementalCalculation] bit NOT NULL,
   [TaxRoundingDecimals] int NOT NULL,
+  [Rule1409IncludedAllowanceRuleNumber] int,
+  [Rule1409IncludedDeductionRuleNumber] int,
   PRIMARY KEY ([ClusterCode], [PropertyCode])
 );
 CREATE TABLE [IncomeTaxSlices] (
@@ -1786,6 +1885,7 @@ CREATE TABLE [LoanInstallments] (
   [InstallmentPayrollMonth] nvarchar,
   [InstallmentAmount] decimal NOT NULL,
   [PaidAmount] decimal NOT NULL,
+  [InstallmentDate] datetime NOT NULL,
   PRIMARY KEY ([ClusterCode], [PropertyCode], [LoanID], [InstallmentNumber])
 );
 CREATE TABLE [LoanPayments] (
@@ -1798,6 +1898,7 @@ CREATE TABLE [LoanPayments] (
   [PayrollMonth] nvarchar(7),
   [PaymentAmount] decimal NOT NULL,
   [IsCashPayment] bit NOT NULL,
+  [InstallmentPaymentID] int NOT NULL,
   PRIMARY KEY ([ClusterCode], [PropertyCode], [LoanID], [InstallmentNumber], [PaymentNumber])
 );
 CREATE TABLE [LoanTypes] (
@@ -1867,6 +1968,7 @@ CREATE TABLE [MainSetup] (
   [AdjustForSalaryOverpayment] bit NOT NULL,
   [AutoAdjustVacationDaysAccordingtoCalendarDays] bit NOT NULL,
   [SystemCalendarTypeID] int NOT NULL,
+  [ClosedMonthName] nvarchar,
   PRIMARY KEY ([ClusterCode], [PropertyCode])
 );
 CREATE TABLE [MaritalStates] (
@@ -1991,6 +2093,9 @@ CREATE TABLE [MonthlyPayroll] (
   [APVOFDays] decimal,
   [UPVOFDays] decimal,
   [Precalculated] bit NOT NULL,
+  [LastCalculationDate] datetime,
+  [MonthlyNetPay] decimal,
+  [BonuseAllowanceCode] nvarchar,
   PRIMARY KEY ([ClusterCode], [PropertyCode], [PayMonth], [EmployeeNumber])
 );
 CREATE TABLE [MonthlyPayrollAccrualPayments] (
@@ -2027,6 +2132,13 @@ CREATE TABLE [MonthlyPayrollAllowances] (
   [CalculatedAmount] decimal,
   [TotalAmount] decimal,
   [OriginalAmount] decimal,
+  [CostCenterCode] nvarchar,
+  [ShiftCode] nvarchar,
+  [CalculationCostCenterType] nvarchar,
+  [CalculationResponsibilityCenterType] nvarchar,
+  [CalculationDepartmentType] nvarchar,
+  [FixedIncomeTax] bit,
+  [MonthlyAmount] decimal,
   PRIMARY KEY ([ClusterCode], [PropertyCode], [PayMonth], [ForMonth], [EmployeeNumber], [AllowanceCode])
 );
 CREATE TABLE [MonthlyPayrollBankTransfers] (
@@ -2148,6 +2260,16 @@ CREATE TABLE [MonthlyPayrollVacations] (
   [Paid] decimal,
   [Adjustment] decimal,
   [CloseBalance] decimal,
+  [MonthlyPayrollVacationAdvanceHeaderDifference] decimal,
+  [MonthlyPayrollVacationAdvanceDetailDifference] decimal,
+  [TotalAddedAmount] decimal,
+  [TotalAdjustmentAmount] decimal,
+  [MonthlyPayrollVacationCodes] nvarchar,
+  [Amount] decimal,
+  [MonthlyPayrollVacationID] int,
+  [PayrollStartDate] datetime,
+  [PayrollEndDate] datetime,
+  [TakenMonthlyPayrollVacationCost] decimal,
   PRIMARY KEY ([ClusterCode], [PropertyCode], [PayMonth], [EmployeeNumber], [VacationTypeCode])
 );
 CREATE TABLE [MovementReasons] (
@@ -2230,6 +2352,12 @@ CREATE TABLE [Overtime] (
   [Posted] bit NOT NULL,
   [OTSalary] decimal,
   [Fixed] bit NOT NULL,
+  [AccruedConvertedToVacation] bit,
+  [OTMode] nvarchar,
+  [FromTime] datetime,
+  [ToTime] datetime,
+  [XHoursRate] decimal,
+  [XHoursAmount] decimal,
   PRIMARY KEY ([ClusterCode], [PropertyCode], [EmployeeNumber], [OTDate], [DocumentNumber])
 );
 CREATE TABLE [OvertimeCompensationMethods] (
@@ -2255,6 +2383,7 @@ CREATE TABLE [OvertimeTypes] (
   [OTTypeName] nvarchar,
   [OTTypeNameAlternate] nvarchar,
   [OTRate] decimal NOT NULL,
+  [DivideRateBy] decimal,
   PRIMARY KEY ([ClusterCode], [PropertyCode], [OTTypeCode])
 );
 CREATE TABLE [PasswordPolicySetup] (
@@ -2344,6 +2473,8 @@ CREATE TABLE [PayrollMonths] (
   [LastJVDate] datetime,
   [LastJVBy] nvarchar,
   [PayrollCalculated] bit NOT NULL,
+  [ID] int,
+  [ContractEndDate] datetime,
   PRIMARY KEY ([ClusterCode], [PropertyCode], [PayMonth])
 );
 CREATE TABLE [PayrollSetup] (
@@ -2452,6 +2583,7 @@ CREATE TABLE [PropertyCurrencies] (
   [PropertyCode] nvarchar NOT NULL,
   [CurrencyCode] nvarchar NOT NULL,
   [ExchangeRate] float NOT NULL,
+  [DefaultExchangeRate] bit,
   PRIMARY KEY ([ClusterCode], [PropertyCode], [CurrencyCode])
 );
 CREATE TABLE [PropertyDeductions] (
@@ -2851,6 +2983,19 @@ CREATE TABLE [TKDailySheet] (
   [VacationAddedByHR] bit NOT NULL,
   [LastModifiedBy] nvarchar,
   [LastModifiedOn] datetime,
+  [TKDStatusCode] nvarchar,
+  [OTTypeCode] nvarchar,
+  [IsFridayOverTime] bit,
+  [PresentType] nvarchar,
+  [LateCome] decimal,
+  [EarlyLeave] decimal,
+  [Outing] decimal,
+  [LateComePenaltyHours] decimal,
+  [EarlyLeavePenaltyHours] decimal,
+  [OffDayWork] decimal,
+  [PayCode] nvarchar,
+  [Status] int,
+  [TransactionStatusCode] nvarchar,
   PRIMARY KEY ([ClusterCode], [PropertyCode], [EmployeeNumber], [TKDate])
 );
 CREATE TABLE [TKDevices] (
@@ -2980,6 +3125,8 @@ CREATE TABLE [TKInterfaces] (
   [SQLInterface] bit NOT NULL,
   [SystemCode] nvarchar,
   [TakeDirectionFromDevice] bit NOT NULL,
+  [IsBuildIn] bit,
+  [UserBuidIn] bit,
   PRIMARY KEY ([ClusterCode], [InterfaceID])
 );
 CREATE TABLE [TKInterfaceDetails] (
@@ -2998,6 +3145,8 @@ CREATE TABLE [TKInterfaceLeaves] (
   [VacationTypeCode] nvarchar NOT NULL,
   [InRecordCode] nvarchar NOT NULL,
   [OutRecordCode] nvarchar NOT NULL,
+  [OTInRecord] nvarchar,
+  [OTOutRecord] nvarchar,
   PRIMARY KEY ([ClusterCode], [InterfaceID], [PropertyCode], [VacationTypeCode], [InRecordCode], [OutRecordCode])
 );
 CREATE TABLE [TKLocations] (
@@ -3399,6 +3548,7 @@ CREATE TABLE [UserEmployeeTypes] (
   [CanViewSalaries] bit,
   [CanModifySalaries] bit,
   [CanAddSalaries] bit NOT NULL,
+  [HasViewRight] bit NOT NULL,
   PRIMARY KEY ([ClusterCode], [UserID], [PropertyCode], [EmployeeTypeCode])
 );
 CREATE TABLE [UserPasswords] (
@@ -3467,6 +3617,7 @@ CREATE TABLE [VacationEntitlements] (
   [GradeCollectionID] int,
   [LevelCode] nvarchar,
   [ServiceYearsTypeID] int NOT NULL,
+  [ToYear] int,
   PRIMARY KEY ([ClusterCode], [PropertyCode], [VacationTypeCode], [RuleNumber])
 );
 CREATE TABLE [VacationEntitlementsExtra] (
@@ -3482,6 +3633,7 @@ CREATE TABLE [VacationEntitlementsExtra] (
   [GradeCollectionID] int,
   [LevelCode] nvarchar,
   [ServiceYearsTypeID] int NOT NULL,
+  [ToYear] int,
   PRIMARY KEY ([ClusterCode], [PropertyCode], [VacationTypeCode], [RuleNumber])
 );
 CREATE TABLE [VacationRules] (
@@ -3529,6 +3681,7 @@ CREATE TABLE [VacationTypes] (
   [GenderCode] nvarchar,
   [CostModeCode] nvarchar,
   [ScouterLeaveTypeID] int,
+  [AffectedByExceedingEntitlement] bit,
   PRIMARY KEY ([ClusterCode], [PropertyCode], [VacationTypeCode])
 );
 CREATE TABLE [VacationTypesArray] (
@@ -3620,6 +3773,7 @@ CREATE TABLE [WFRequests] (
   [StateChangedByEmployeeNumber] nvarchar,
   [RequestApprovalDeadline] datetime,
   [WithdrawRequested] bit,
+  [LastOperProcessingDate] datetime,
   PRIMARY KEY ([ClusterCode], [PropertyCode], [RequestID])
 );
 CREATE TABLE [WFRequestActors] (

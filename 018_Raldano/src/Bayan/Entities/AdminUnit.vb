@@ -149,5 +149,13 @@ Public Class AdminUnit
     ''' This starts as an empty list, and nothing in this class fills it.
     ''' </summary>
     Public Property ParentAdminUnits As New List(Of AdminUnit)
+    ''' <summary>
+    ''' The unit's UnitID, read as ID by the payroll closure checks.
+    ''' </summary>
+    Public ReadOnly Property ID As Integer
+        Get
+            Return UnitID
+        End Get
+    End Property
 End Class
 End Namespace

@@ -65,5 +65,17 @@ Public Class Allowance
 
     Public Overridable Property BOVoucherDetails As ICollection(Of BOVoucherDetail) = New HashSet(Of BOVoucherDetail)
 
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.57.vb; not a column of the first commit's store table.
+    Public Property FamilyAllowance As Boolean
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.57.vb; not a column of the first commit's store table.
+    Public Property BasicSalaryReplacement As Boolean
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.57.vb; not a column of the first commit's store table.
+    Public Property BasicSalaryReplacementAllowance As Nullable(Of Integer)
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.11.vb; not a column of the first commit's store table.
+    Public Property SeparatelyPaid As Boolean
+    ' Read or written by 025_RaldanoBayanBusiness/src/Bayan/Business/PR/Sibling/PR.8.vb; not a column of the first commit's store table.
+    Public Property TaxRuleNumber As Nullable(Of Integer)
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.57.vb; not a column of the first commit's store table.
+    Public Property ActiveRecurring As Boolean
 End Class
 End Namespace

@@ -19,5 +19,23 @@ Public Class BOVoucher
     ''' </summary>
     Public Overridable Property BOVoucherDetails As ICollection(Of BOVoucherDetail) = New HashSet(Of BOVoucherDetail)
     Public Overridable Property LastVoucherByEmployee As Employee
+    ''' <summary>
+    ''' The voucher's type, year and month under the names the voucher lookups read them by.
+    ''' </summary>
+    Public ReadOnly Property VOUCHERTYPE As String
+        Get
+            Return VoucherTypeCode
+        End Get
+    End Property
+    Public ReadOnly Property YEAR As String
+        Get
+            Return If(PayrollMonth Is Nothing, Nothing, CStr(PayrollMonth.FirstDate.Year))
+        End Get
+    End Property
+    Public ReadOnly Property MONTH As String
+        Get
+            Return If(PayrollMonth Is Nothing, Nothing, CStr(PayrollMonth.FirstDate.Month))
+        End Get
+    End Property
 End Class
 End Namespace

@@ -43,5 +43,107 @@ Public Class BOVoucherDetail
             Return EmployeeNumber
         End Get
     End Property
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.38.vb; not a column of the first commit's store table.
+    Public Property OBJECTID As String
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.38.vb; not a column of the first commit's store table.
+    Public Property COSTCENTER1 As String
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.38.vb; not a column of the first commit's store table.
+    Public Property COSTCENTER2 As String
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.38.vb; not a column of the first commit's store table.
+    Public Property COSTCENTER3 As String
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.38.vb; not a column of the first commit's store table.
+    Public Property COSTCENTER4 As String
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.38.vb; not a column of the first commit's store table.
+    Public Property COSTCENTER5 As String
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.47.vb; not a column of the first commit's store table.
+    Public Property GrandSalary As Nullable(Of Decimal)
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.47.vb; not a column of the first commit's store table.
+    Public Property Housing As Nullable(Of Decimal)
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.47.vb; not a column of the first commit's store table.
+    Public Property Transportation As Nullable(Of Decimal)
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.47.vb; not a column of the first commit's store table.
+    Public Property Food As Nullable(Of Decimal)
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.47.vb; not a column of the first commit's store table.
+    Public Property Commission As Nullable(Of Decimal)
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.47.vb; not a column of the first commit's store table.
+    Public Property GrandApparentTotal As Nullable(Of Decimal)
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.47.vb; not a column of the first commit's store table.
+    Public Property VacationOpening As Nullable(Of Decimal)
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.47.vb; not a column of the first commit's store table.
+    Public Property VacationDue As Nullable(Of Decimal)
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.47.vb; not a column of the first commit's store table.
+    Public Property VacationTaken As Nullable(Of Decimal)
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.47.vb; not a column of the first commit's store table.
+    Public Property VacationAverage As Nullable(Of Decimal)
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.47.vb; not a column of the first commit's store table.
+    Public Property ASLVacationSalary As Nullable(Of Decimal)
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.47.vb; not a column of the first commit's store table.
+    Public Property ASLVacationHousing As Nullable(Of Decimal)
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.47.vb; not a column of the first commit's store table.
+    Public Property ASLVacationTransportation As Nullable(Of Decimal)
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.47.vb; not a column of the first commit's store table.
+    Public Property ASLVacationOthers As Nullable(Of Decimal)
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.47.vb; not a column of the first commit's store table.
+    Public Property ASLTotalVacationWages As Nullable(Of Decimal)
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.47.vb; not a column of the first commit's store table.
+    Public Property EndServiceSalary As Nullable(Of Decimal)
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.47.vb; not a column of the first commit's store table.
+    Public Property EndServiceHousing As Nullable(Of Decimal)
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.47.vb; not a column of the first commit's store table.
+    Public Property EndServiceTransportation As Nullable(Of Decimal)
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.47.vb; not a column of the first commit's store table.
+    Public Property EndServiceOthers As Nullable(Of Decimal)
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.47.vb; not a column of the first commit's store table.
+    Public Property EndServiceTotalWages As Nullable(Of Decimal)
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.47.vb; not a column of the first commit's store table.
+    Public Property GratuitySalary As Nullable(Of Decimal)
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.47.vb; not a column of the first commit's store table.
+    Public Property GratuityHousing As Nullable(Of Decimal)
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.47.vb; not a column of the first commit's store table.
+    Public Property GratuityTransportation As Nullable(Of Decimal)
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.47.vb; not a column of the first commit's store table.
+    Public Property GratuityOthers As Nullable(Of Decimal)
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.47.vb; not a column of the first commit's store table.
+    Public Property GratuityTotalWages As Nullable(Of Decimal)
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.47.vb; not a column of the first commit's store table.
+    Public Property SeveranceSalary As Nullable(Of Decimal)
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.47.vb; not a column of the first commit's store table.
+    Public Property SeveranceHousing As Nullable(Of Decimal)
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.47.vb; not a column of the first commit's store table.
+    Public Property SeveranceTransportation As Nullable(Of Decimal)
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.47.vb; not a column of the first commit's store table.
+    Public Property SeveranceOthers As Nullable(Of Decimal)
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.47.vb; not a column of the first commit's store table.
+    Public Property SeveranceTotalWages As Nullable(Of Decimal)
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.47.vb; not a column of the first commit's store table.
+    Public Property SeveranceCurrentTotalWages As Nullable(Of Decimal)
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.47.vb; not a column of the first commit's store table.
+    Public Property SeveranceCurrentHousing As Nullable(Of Decimal)
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.47.vb; not a column of the first commit's store table.
+    Public Property LeftWorkDays As Nullable(Of Decimal)
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.47.vb; not a column of the first commit's store table.
+    Public Property LeftDaysValue As Nullable(Of Decimal)
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.47.vb; not a column of the first commit's store table.
+    Public Property CalcWorkDays As Nullable(Of Decimal)
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.47.vb; not a column of the first commit's store table.
+    Public Property Phone As Nullable(Of Decimal)
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.47.vb; not a column of the first commit's store table.
+    Public Property PayModeActual As String
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.47.vb; not a column of the first commit's store table.
+    Public Property PayModeVacation As String
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.47.vb; not a column of the first commit's store table.
+    Public Property HiringDate As Nullable(Of Date)
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.47.vb; not a column of the first commit's store table.
+    Public Property TerminationDate As Nullable(Of Date)
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.47.vb; not a column of the first commit's store table.
+    Public Property TerminationReason As String
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.47.vb; not a column of the first commit's store table.
+    Public Property CancelTermination As Nullable(Of Boolean)
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.47.vb; not a column of the first commit's store table.
+    Public Property LastPayrollDate As Nullable(Of Date)
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.54.vb; not a column of the first commit's store table.
+    Public Property FinancialGroupCode As String
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.54.vb; not a column of the first commit's store table.
+    Public Property MonthlyPayrollID As String
 End Class
 End Namespace

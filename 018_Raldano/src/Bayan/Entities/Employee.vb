@@ -534,5 +534,49 @@ Public Class Employee
             Return EmployeeFullNameAlternate
         End Get
     End Property
+    ' Read or written by 014_Raldano/src/Bayan/Business/HR/HR.17.vb; not a column of the first commit's store table.
+    Public Property PictureUrl As String
+    ' Read or written by 014_Raldano/src/Bayan/Business/HR/HR.9.vb; not a column of the first commit's store table.
+    Public Property EmployeeImageMimeType As String
+    ''' <summary>
+    ''' The employee's latest payroll line (by pay month), read where one payroll row per
+    ''' employee is meant.
+    ''' </summary>
+    Public ReadOnly Property MonthlyPayroll As MonthlyPayroll
+        Get
+            Return MonthlyPayrolls.OrderByDescending(Function(x) x.PayMonth).FirstOrDefault
+        End Get
+    End Property
+    ''' <summary>
+    ''' Values read under other names: the full name, the state code, the photo and the unit code.
+    ''' </summary>
+    Public ReadOnly Property Name As String
+        Get
+            Return EmployeeFullName
+        End Get
+    End Property
+    Public ReadOnly Property State As String
+        Get
+            Return EmployeeStateCode
+        End Get
+    End Property
+    Public ReadOnly Property EmployeeImage As Byte()
+        Get
+            Return EmployeePhoto
+        End Get
+    End Property
+    Public ReadOnly Property UnitCode As String
+        Get
+            Return If(UnitOccupation Is Nothing OrElse UnitOccupation.AdminUnit Is Nothing, Nothing, UnitOccupation.AdminUnit.UnitCode)
+        End Get
+    End Property
+    ' Read or written by 008_Raldano/src/Bayan/Business/TK/TK.8.vb; not a column of the first commit's store table.
+    Public Property BranchName As String
+    ''' <summary>
+    ''' The current basic salary, read by the income tax calculation.
+    ''' </summary>
+    Public Function GetBasicSalaryAmount() As Decimal
+        Return CurrentBasicSalary.GetValueOrDefault
+    End Function
 End Class
 End Namespace

@@ -32,5 +32,14 @@ Public Class EmployeeBank
             Return Active
         End Get
     End Property
+    ''' <summary>
+    ''' True when Other is another transfer of the same employee that also has no amount: no more
+    ''' than one transfer outside the company may go without an amount.
+    ''' </summary>
+    Public Function IsEqualTo(Other As EmployeeBank) As Boolean
+        Return Other IsNot Me AndAlso Other.TransferID <> TransferID AndAlso Other.ClusterCode = ClusterCode AndAlso
+               Other.PropertyCode = PropertyCode AndAlso Other.EmployeeNumber = EmployeeNumber AndAlso
+               Not Other.TransferAmount.HasValue
+    End Function
 End Class
 End Namespace

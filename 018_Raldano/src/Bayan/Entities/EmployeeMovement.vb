@@ -63,6 +63,12 @@ Namespace Bayan.Entities
                 Return MovementDate
             End Get
         End Property
-    End Class
+        ' Read or written by 014_Raldano/src/Bayan/Business/HR/HR.35.vb; not a column of the first commit's store table.
+    Public Property IsPassed As Boolean
+    ' Read or written by 014_Raldano/src/Bayan/Business/HR/HR.35.vb; not a column of the first commit's store table.
+    Public Property ToEmployeeMovementServiceCharge As String
+    ' Read or written by 025_RaldanoBayanBusiness/src/Bayan/Business/PR/Sibling/PR.35.vb; not a column of the first commit's store table.
+    Public Property EmployeeID As Nullable(Of Integer)
+End Class
 
 End Namespace

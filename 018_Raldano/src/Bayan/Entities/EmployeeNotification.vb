@@ -23,5 +23,11 @@ Public Class EmployeeNotification
     Public Overridable Property NotificationMethod As NotificationMethod
     Public Overridable Property NotificationState As NotificationState
 
+    ' Read or written by 014_Raldano/src/Bayan/Business/HR/HR.17.vb; not a column of the first commit's store table.
+    Public Property NotificationTypeID As Nullable(Of Integer)
+    ''' <summary>
+    ''' The recipient's property (ClusterCode, PropertyCode).
+    ''' </summary>
+    Public Overridable Property [Property] As [Property]
 End Class
 End Namespace

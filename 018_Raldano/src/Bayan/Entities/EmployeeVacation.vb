@@ -73,5 +73,35 @@ Public Class EmployeeVacation
             Return VacationType.AllowanceVacationTypes
         End Get
     End Property
+    ' Read or written by 014_Raldano/src/Bayan/Business/HR/HR.36.vb; not a column of the first commit's store table.
+    Public Property Accrued As Boolean
+    ' Read or written by 014_Raldano/src/Bayan/Business/HR/HR.51.vb; not a column of the first commit's store table.
+    Public Property CreditDays As Nullable(Of Decimal)
+    ' Read or written by 014_Raldano/src/Bayan/Business/HR/HR.51.vb; not a column of the first commit's store table.
+    Public Property AddByReimbursement As Nullable(Of Decimal)
+    ' Read or written by 014_Raldano/src/Bayan/Business/HR/HR.46.vb; not a column of the first commit's store table.
+    Public Property RefVacationCreditDebit As Nullable(Of Integer)
+    ' Read or written by 014_Raldano/src/Bayan/Business/HR/HR.46.vb; not a column of the first commit's store table.
+    Public Property EmployeeAbsenceTypeCode As String
+    ' Read or written by 014_Raldano/src/Bayan/Business/HR/HR.46.vb; not a column of the first commit's store table.
+    Public Property VacationTaken As Nullable(Of Decimal)
+    ' Read or written by 014_Raldano/src/Bayan/Business/HR/HR.46.vb; not a column of the first commit's store table.
+    Public Property VacationAccrued As Nullable(Of Decimal)
+    ' Read or written by 014_Raldano/src/Bayan/Business/HR/HR.46.vb; not a column of the first commit's store table.
+    Public Property Remark As String
+    ' Read or written by 014_Raldano/src/Bayan/Business/HR/HR.46.vb; not a column of the first commit's store table.
+    Public Property UserID As Nullable(Of Integer)
+    ' Read or written by 014_Raldano/src/Bayan/Business/HR/HR.46.vb; not a column of the first commit's store table.
+    Public Property LastUpdate As Nullable(Of DateTime)
+    ' Read or written by 014_Raldano/src/Bayan/Business/HR/HR.46.vb; not a column of the first commit's store table.
+    Public Property RecID As Nullable(Of Integer)
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.3.vb; not a column of the first commit's store table.
+    Public Property DaysOffCount As Nullable(Of Decimal)
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.3.vb; not a column of the first commit's store table.
+    Public Property StartHalfDayOffCount As Nullable(Of Decimal)
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.3.vb; not a column of the first commit's store table.
+    Public Property EndHalfDayOffCount As Nullable(Of Decimal)
+    ' Read or written by 025_RaldanoBayanBusiness/src/Bayan/Business/PR/Sibling/PR.2.vb; not a column of the first commit's store table.
+    Public Property ExceedingEntitlementOnly As Boolean
 End Class
 End Namespace

@@ -28,5 +28,22 @@ Public Class IncomeTaxSetup
 
     Public Overridable Property [Property] As [Property]
 
+    ''' <summary>
+    ''' The property's bonus salary settings, read on the income tax setup by the tax calculation.
+    ''' </summary>
+    Public ReadOnly Property UseBonuSalary As Boolean
+        Get
+            Return [Property] IsNot Nothing AndAlso [Property].BonusSalarySetup IsNot Nothing AndAlso [Property].BonusSalarySetup.UseBonuSalary
+        End Get
+    End Property
+    Public ReadOnly Property DeductBonusSalaryIncomeTaxonMonthlyBasis As Boolean
+        Get
+            Return [Property] IsNot Nothing AndAlso [Property].BonusSalarySetup IsNot Nothing AndAlso [Property].BonusSalarySetup.DeductBonusSalaryIncomeTaxonMonthlyBasis
+        End Get
+    End Property
+    ' Read or written by 025_RaldanoBayanBusiness/src/Bayan/Business/PR/Sibling/PR.8.vb; not a column of the first commit's store table.
+    Public Property Rule1409IncludedAllowanceRuleNumber As Nullable(Of Integer)
+    ' Read or written by 025_RaldanoBayanBusiness/src/Bayan/Business/PR/Sibling/PR.8.vb; not a column of the first commit's store table.
+    Public Property Rule1409IncludedDeductionRuleNumber As Nullable(Of Integer)
 End Class
 End Namespace

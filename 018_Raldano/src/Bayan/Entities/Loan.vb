@@ -20,5 +20,13 @@ Public Class Loan
     Public Overridable Property LoanType As LoanType
     Public Overridable Property WFRequest As WFRequest
 #End Region
+    ''' <summary>
+    ''' The payments of all the loan's installments.
+    ''' </summary>
+    Public ReadOnly Property LoanPayments As IEnumerable(Of LoanPayment)
+        Get
+            Return LoanInstallments.SelectMany(Function(x) x.LoanPayments)
+        End Get
+    End Property
 End Class
 End Namespace

@@ -13,5 +13,7 @@ Namespace Bayan.Entities
         Public Overridable Property Loan As Loan
         Public Overridable Property LoanPayments As ICollection(Of LoanPayment) = New HashSet(Of LoanPayment)
 #End Region
-    End Class
+        ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.12.vb; not a column of the first commit's store table.
+    Public Property InstallmentDate As Date
+End Class
 End Namespace

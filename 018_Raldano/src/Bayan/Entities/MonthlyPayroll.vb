@@ -174,5 +174,47 @@ Public Class MonthlyPayroll
             Return PayrollMonth IsNot Nothing AndAlso PayrollMonth.Posted
         End Get
     End Property
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.23.vb; not a column of the first commit's store table.
+    Public Property LastCalculationDate As Nullable(Of DateTime)
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.23.vb; not a column of the first commit's store table.
+    Public Property MonthlyNetPay As Nullable(Of Decimal)
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.57.vb; not a column of the first commit's store table.
+    Public Property BonuseAllowanceCode As String
+    ''' <summary>
+    ''' The payroll line's period and month under the names the voucher reports read them by.
+    ''' </summary>
+    Public ReadOnly Property FromDate As Nullable(Of Date)
+        Get
+            Return If(PayrollMonth Is Nothing, New Nullable(Of Date), PayrollMonth.StartDate)
+        End Get
+    End Property
+    Public ReadOnly Property ToDate As Nullable(Of Date)
+        Get
+            Return If(PayrollMonth Is Nothing, New Nullable(Of Date), PayrollMonth.EndDate)
+        End Get
+    End Property
+    Public ReadOnly Property Year As Integer
+        Get
+            Return PayrollMonth.FirstDate.Year
+        End Get
+    End Property
+    Public ReadOnly Property Month As Integer
+        Get
+            Return PayrollMonth.FirstDate.Month
+        End Get
+    End Property
+    Public ReadOnly Property EmployeeCode As String
+        Get
+            Return EmployeeNumber
+        End Get
+    End Property
+    ''' <summary>
+    ''' The net salary under the name the middle management sheet reads.
+    ''' </summary>
+    Public ReadOnly Property NetTotal As Nullable(Of Decimal)
+        Get
+            Return NetSalary
+        End Get
+    End Property
 End Class
 End Namespace

@@ -34,6 +34,46 @@ Public Class MonthlyPayrollAllowance
             Return AllowanceAmount
         End Get
     End Property
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.28.vb; not a column of the first commit's store table.
+    Public Property CostCenterCode As String
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.28.vb; not a column of the first commit's store table.
+    Public Property ShiftCode As String
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.28.vb; not a column of the first commit's store table.
+    Public Property CalculationCostCenterType As String
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.28.vb; not a column of the first commit's store table.
+    Public Property CalculationResponsibilityCenterType As String
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.28.vb; not a column of the first commit's store table.
+    Public Property CalculationDepartmentType As String
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.9.vb; not a column of the first commit's store table.
+    Public Property FixedIncomeTax As Boolean
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.9.vb; not a column of the first commit's store table.
+    Public Property MonthlyAmount As Nullable(Of Decimal)
+    ''' <summary>
+    ''' The employee type of the payroll line (PR.28 reads it per allowance line).
+    ''' </summary>
+    Public ReadOnly Property EmployeeType As EmployeeType
+        Get
+            Return If(MonthlyPayroll Is Nothing, Nothing, MonthlyPayroll.EmployeeType)
+        End Get
+    End Property
+    ''' <summary>
+    ''' The allowance's name and the payroll line's currency under the names the allowance list reads.
+    ''' </summary>
+    Public ReadOnly Property AllowanceDescription As String
+        Get
+            Return If(Allowance Is Nothing, Nothing, Allowance.AllowanceName)
+        End Get
+    End Property
+    Public ReadOnly Property CurrencyCode As String
+        Get
+            Return If(MonthlyPayroll Is Nothing, Nothing, MonthlyPayroll.CurrencyCode)
+        End Get
+    End Property
+    Public ReadOnly Property CurrencyName As String
+        Get
+            Return If(MonthlyPayroll Is Nothing OrElse MonthlyPayroll.Currency Is Nothing, Nothing, MonthlyPayroll.Currency.CurrencyName)
+        End Get
+    End Property
 End Class
 
 End Namespace

@@ -31,5 +31,38 @@ Public Class MonthlyPayrollVacation
             Return EmployeeNumber
         End Get
     End Property
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.41.vb; not a column of the first commit's store table.
+    Public Property MonthlyPayrollVacationAdvanceHeaderDifference As Nullable(Of Decimal)
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.41.vb; not a column of the first commit's store table.
+    Public Property MonthlyPayrollVacationAdvanceDetailDifference As Nullable(Of Decimal)
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.41.vb; not a column of the first commit's store table.
+    Public Property TotalAddedAmount As Nullable(Of Decimal)
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.41.vb; not a column of the first commit's store table.
+    Public Property TotalAdjustmentAmount As Nullable(Of Decimal)
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.41.vb; not a column of the first commit's store table.
+    Public Property MonthlyPayrollVacationCodes As String
+    ''' <summary>
+    ''' Added and adjusted days of the month under the names the vacation cost reads them by.
+    ''' </summary>
+    Public ReadOnly Property AddedDays As Nullable(Of Decimal)
+        Get
+            Return Added
+        End Get
+    End Property
+    Public ReadOnly Property AdjustmentDays As Nullable(Of Decimal)
+        Get
+            Return Adjustment
+        End Get
+    End Property
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.47.vb; not a column of the first commit's store table.
+    Public Property Amount As Nullable(Of Decimal)
+    ' Read or written by 025_RaldanoBayanBusiness/src/Bayan/Business/PR/Sibling/PR.35.vb; not a column of the first commit's store table.
+    Public Property MonthlyPayrollVacationID As Nullable(Of Integer)
+    ' Read or written by 025_RaldanoBayanBusiness/src/Bayan/Business/PR/Sibling/PR.35.vb; not a column of the first commit's store table.
+    Public Property PayrollStartDate As Nullable(Of Date)
+    ' Read or written by 025_RaldanoBayanBusiness/src/Bayan/Business/PR/Sibling/PR.35.vb; not a column of the first commit's store table.
+    Public Property PayrollEndDate As Nullable(Of Date)
+    ' Read or written by 025_RaldanoBayanBusiness/src/Bayan/Business/PR/Sibling/PR.35.vb; not a column of the first commit's store table.
+    Public Property TakenMonthlyPayrollVacationCost As Nullable(Of Decimal)
 End Class
 End Namespace

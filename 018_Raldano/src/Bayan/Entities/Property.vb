@@ -300,5 +300,6 @@ Public Class [Property]
             Return PropertyCode
         End Get
     End Property
+    Public Overridable Property Cluster As Cluster
 End Class
 End Namespace

@@ -59,6 +59,10 @@ Public Class TKInterface
 
     Public Overridable Property TKInterfaceLeaves As ICollection(Of TKInterfaceLeaf) = New HashSet(Of TKInterfaceLeaf)
 
+    ' Read or written by 008_Raldano/src/Bayan/Business/TK/TK.19.vb; not a column of the first commit's store table.
+    Public Property IsBuildIn As Boolean
+    ' Read or written by 025_RaldanoBayanBusiness/src/Bayan/Business/TK/Sibling/TK.30.vb; not a column of the first commit's store table.
+    Public Property UserBuidIn As Boolean
 End Class
 
 Public Class TKInterfaceDetail
@@ -106,6 +110,10 @@ Public Class TKInterfaceLeaf
 
     Public Overridable Property VacationType As VacationType
 
+    ' Read or written by 025_RaldanoBayanBusiness/src/Bayan/Business/TK/Sibling/TK.30.vb; not a column of the first commit's store table.
+    Public Property OTInRecord As String
+    ' Read or written by 025_RaldanoBayanBusiness/src/Bayan/Business/TK/Sibling/TK.30.vb; not a column of the first commit's store table.
+    Public Property OTOutRecord As String
 End Class
 
 End Namespace

@@ -31,5 +31,13 @@ Public Class TKRecord
     Public Overridable Property EndDevice As TKDevice
     Public Overridable Property StartDevice As TKDevice
     Public Overridable Property TKTransType As TKTransType
+    ''' <summary>
+    ''' The employee's shift, under the name the attendance monitor reads.
+    ''' </summary>
+    Public ReadOnly Property TKShift As TKShift
+        Get
+            Return If(Employee Is Nothing, Nothing, Employee.TKShift)
+        End Get
+    End Property
 End Class
 End Namespace

@@ -46,5 +46,15 @@ Public Class VacationEntitlement
     Public Overridable Property GradeCollection As SystemCollection
 
     Public Overridable Property ServiceYearsType As ServiceYearsType
+    ''' <summary>
+    ''' The first service year of the entitlement (its ServiceYears).
+    ''' </summary>
+    Public ReadOnly Property FromYear As Integer
+        Get
+            Return ServiceYears
+        End Get
+    End Property
+    ' Read or written by 014_Raldano/src/Bayan/Business/HR/HR.49.vb; not a column of the first commit's store table.
+    Public Property ToYear As Nullable(Of Integer)
 End Class
 End Namespace

@@ -44,5 +44,15 @@ Public Class VacationEntitlementsExtra
     Public Overridable Property VacationType As VacationType
 
     Public Overridable Property ServiceYearsType As ServiceYearsType
+    ''' <summary>
+    ''' The first service year of the extra entitlement (its ServiceYears).
+    ''' </summary>
+    Public ReadOnly Property FromYear As Integer
+        Get
+            Return ServiceYears
+        End Get
+    End Property
+    ' Read or written by 014_Raldano/src/Bayan/Business/HR/HR.49.vb; not a column of the first commit's store table.
+    Public Property ToYear As Nullable(Of Integer)
 End Class
 End Namespace

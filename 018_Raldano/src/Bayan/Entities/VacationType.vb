@@ -107,5 +107,7 @@ Public Class VacationType
             Return VacationTypeName
         End Get
     End Property
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.2.vb; not a column of the first commit's store table.
+    Public Property AffectedByExceedingEntitlement As Boolean
 End Class
 End Namespace

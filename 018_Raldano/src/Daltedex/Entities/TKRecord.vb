@@ -45,5 +45,16 @@ Public Class TKRecord
             Return StartDate
         End Get
     End Property
+
+    ''' <summary>
+    ''' The record's length in hours, EndDate less StartDate, under the name the daily sheet's
+    ''' pre- and post-shift hours (TK.24) read; 0 while the record has no end.
+    ''' </summary>
+    Public ReadOnly Property TKDuration As Decimal
+        Get
+            If Not EndDate.HasValue Then Return 0D
+            Return CDec((EndDate.Value - StartDate).TotalHours)
+        End Get
+    End Property
 End Class
 End Namespace

@@ -17,9 +17,5 @@ Public Class UserEmployeeType
     Public Overridable Property EmployeeType As EmployeeType
     Public Overridable Property UserProperty As UserProperty
 
-    ''' <summary>
-    ''' Read and written by timekeeping code; not a column of the store table.
-    ''' </summary>
-    Public Property EmployeeTypeID As Integer
 End Class
 End Namespace

@@ -18,7 +18,7 @@ Partial Public Module Helper
             Dim SearchEnumType As Boolean = False
             ' Only entries of this runtime type are scanned. If none of them has the description,
             ' a new selection is added below, even though another entry carries it.
-            For Each RowItem In FilterCriteiraObj.OtherOptionsSelectionList.Where(Function(xRecord) TypeOf xRecord Is Hr.FilterSource(Of OtherOptionsEnum, OtherOptionsEnum))
+            For Each RowItem In FilterCriteiraObj.OtherOptionsSelectionList.Where(Function(xRecord) TypeOf xRecord Is DataSourceSelection(Of OtherOptionsEnum, KeyValuePair(Of Integer, String)))
                 Dim CurrentItem = DirectCast(RowItem, DataSourceSelection(Of OtherOptionsEnum, KeyValuePair(Of Integer, String)))
                 If CurrentItem.Description = EnumTypeLexicon Then
                     SearchEnumType = True
@@ -60,7 +60,7 @@ Partial Public Module Helper
         Dim IsEmunTypeOptionChoices As Boolean = FilterCriteiraObj.OtherOptionsSelectionList.Exists(Function(xRecord) xRecord.Description = EnumTypeLexicon)
         If IsEmunTypeOptionChoices = True Then
             Dim SearchEnumType As Boolean = False
-            For Each RowItem In FilterCriteiraObj.OtherOptionsSelectionList.Where(Function(xRecord) TypeOf xRecord Is Hr.FilterSource(Of OtherOptionsEnum, OtherOptionsEnum))
+            For Each RowItem In FilterCriteiraObj.OtherOptionsSelectionList.Where(Function(xRecord) TypeOf xRecord Is DataSourceSelection(Of OtherOptionsEnum, KeyValuePair(Of Integer, String)))
                 Dim CurrentItem = DirectCast(RowItem, DataSourceSelection(Of OtherOptionsEnum, KeyValuePair(Of Integer, String)))
                 If CurrentItem.Description = EnumTypeLexicon Then
                     ' The flag is not reset inside the loop, so once set, the value is also added

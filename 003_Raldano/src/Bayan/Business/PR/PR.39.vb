@@ -97,7 +97,7 @@ Partial Public Class PR
         Dim PreviousPayrollMonth As PayrollMonth = Nothing
         Dim PayrollMonths As IQueryable(Of PayrollMonth) = Nothing
         Dim PreviousMonthlypayrollVacationlist As List(Of MonthlyPayrollVacation)
-        PayrollMonths = GetPayrollMonths(ClusterCode, PropertyCode)
+        PayrollMonths = GetPayrollMonths(ClusterCode, PropertyCode, True)
 
         ' The previous month is the latest payroll month whose FirstDate is before the current
         ' month's. For the first month on record there is none, and the reconciliation against the

@@ -79,11 +79,15 @@ Partial Public Class PR
         ' only the first match is used.
         Dim MonthlyPayrollVacationCosts = (From Detail In MonthlyPayrollVacations Where Detail.MonthlyPayrollVacationAdvanceHeaderDifference Is Nothing AndAlso Detail.MonthlyPayrollVacationAdvanceDetailDifference Is Nothing AndAlso CDec(Detail.TotalAddedAmount) <> Decimal.Zero
                      Let Entitlement = Entitlements.FirstOrDefault(Function(E) E.EmployeeCode = Detail.EmployeeCode)
-                     Let EntitlementDaysCost = Entitlement.GetEntitlementCost(MonthDaysMode)
+                     Let EntitlementDaysCost = GetVacationDayCost(Detail, MonthDaysMode)
                      Select New MonthlyPayrollVacationCost With
             {
-                .VacationCodes = Detail.MonthlyPayrollVacationCodes,
-                .EmployeeCode = Detail.EmployeeCode,
+                .ClusterCode = Detail.ClusterCode,
+                .PropertyCode = Detail.PropertyCode,
+                .VacationTypeCode = Detail.VacationTypeCode,
+                .VacationTypeName = Detail.VacationType.VacationTypeName,
+                .EmployeeNumber = Detail.EmployeeNumber,
+                .Terminated = CBool(If(Detail.MonthlyPayroll.Terminated, False)),
                 .Cost = EntitlementDaysCost * Detail.AddedDays
             }).ToList()
 
@@ -95,11 +99,15 @@ Partial Public Class PR
         ' adjustment days.
         Dim MonthlyPayrollVacationCosts = (From Detail In MonthlyPayrollVacations Where Detail.MonthlyPayrollVacationAdvanceHeaderDifference Is Nothing AndAlso Detail.MonthlyPayrollVacationAdvanceDetailDifference Is Nothing AndAlso CDec(Detail.TotalAdjustmentAmount) <> Decimal.Zero
                      Let Entitlement = Entitlements.FirstOrDefault(Function(E) E.EmployeeCode = Detail.EmployeeCode)
-                     Let EntitlementDaysCost = Entitlement.GetEntitlementCost(MonthDaysMode)
+                     Let EntitlementDaysCost = GetVacationDayCost(Detail, MonthDaysMode)
                      Select New MonthlyPayrollVacationCost With
             {
-                .VacationCodes = Detail.MonthlyPayrollVacationCodes,
-                .EmployeeCode = Detail.EmployeeCode,
+                .ClusterCode = Detail.ClusterCode,
+                .PropertyCode = Detail.PropertyCode,
+                .VacationTypeCode = Detail.VacationTypeCode,
+                .VacationTypeName = Detail.VacationType.VacationTypeName,
+                .EmployeeNumber = Detail.EmployeeNumber,
+                .Terminated = CBool(If(Detail.MonthlyPayroll.Terminated, False)),
                 .Cost = EntitlementDaysCost * Detail.AdjustmentDays
             }).ToList()
 

@@ -14,6 +14,7 @@ Partial Public Class PR
         Public Property EmployeeNumber As String
         Public Property VacationTypeCode As String
         Public Property VacationTypeName As String
+        Public Property Terminated As Boolean
         ''' <summary>
         ''' An unset cost reads as zero.
         ''' </summary>

@@ -25,15 +25,15 @@ Partial Public Class PR
         ' Group Join acts as a left join, so an advance with no matching payroll row is still
         ' listed and its basic salary comes from FirstOrDefault as the default value.
         Dim results = (From MonthlyPayrollAdvance In MonthlyPayrollAdvanceQry
-                       Group Join MonthlyPayroll In Me.DataContext.MonthlyPayroll
+                       Group Join MonthlyPayroll In Me.DataContext.MonthlyPayrolls
                            On MonthlyPayrollAdvance.ClusterCode Equals MonthlyPayroll.ClusterCode _
                                And MonthlyPayrollAdvance.PropertyCode Equals MonthlyPayroll.PropertyCode _
                                And MonthlyPayrollAdvance.PayMonth Equals MonthlyPayroll.PayMonth _
                                And MonthlyPayrollAdvance.EmployeeNumber Equals MonthlyPayroll.EmployeeNumber
                            Into MonthlyPayroll = Group
                        Select New With {.MonthlyPayrollAdvance = MonthlyPayrollAdvance,
-                                        .BasicSalaryAmount = (From MonthlyPayroll In MonthlyPayroll
-                                                            Select MonthlyPayroll.BasicSalaryAmount).FirstOrDefault}).AsEnumerable
+                                        .BasicSalaryAmount = (From Payroll In MonthlyPayroll
+                                                            Select Payroll.BasicSalary).FirstOrDefault}).AsEnumerable
 
         ' This part runs in memory after AsEnumerable, so Employee.Currency is read through the
         ' loaded entity rather than in the query.

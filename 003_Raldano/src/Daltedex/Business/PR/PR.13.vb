@@ -24,12 +24,12 @@ Partial Public Class PR
     Public Function GetPaidEmployeeVacations(EmployeeVacations As List(Of EmployeeVacation)) As Decimal Implements IPR.GetPaidEmployeeVacations
         ' Type codes are matched as exact strings against the enumeration member names.
         Dim EmployeeCurVacations As List(Of EmployeeVacation) = (From item As EmployeeVacation In EmployeeVacations
-                                                                Where item.VacationTypeCode = VacationType.Current_Vacation.ToString()
+                                                                Where item.VacationTypeCode = Enums.VacationType.Current_Vacation.ToString()
                                                                 Select item).ToList()
 
         ' Adds Excess vacations using type = Vacation_Excess
         Dim ExcessVacations As List(Of EmployeeVacation) = (From item As EmployeeVacation In EmployeeVacations
-                                                                Where item.VacationTypeCode = VacationType.Vacation_Excess.ToString()
+                                                                Where item.VacationTypeCode = Enums.VacationType.Vacation_Excess.ToString()
                                                                 Select item).ToList()
 
         ' The total is negated. Current and excess days of 3 and 2 give -5, and a list with
@@ -43,28 +43,28 @@ Partial Public Class PR
 
         ' Adds EOS Paid with type = EOS_Paid_Vacation
         Dim EOSPaidVacations As List(Of EmployeeVacation) = (From item As EmployeeVacation In EmployeeVacations
-                                                                Where item.VacationTypeCode = VacationType.EOS_Paid_Vacation.ToString()
+                                                                Where item.VacationTypeCode = Enums.VacationType.EOS_Paid_Vacation.ToString()
                                                                 Select item).ToList()
 
         ' Adds EOS Unpaid with type = EOS_Unpaid_Vacation
         Dim EOSUnpaidVacations As List(Of EmployeeVacation) = (From item As EmployeeVacation In EmployeeVacations
-                                                                Where item.VacationTypeCode = VacationType.EOS_Unpaid_Vacation.ToString()
+                                                                Where item.VacationTypeCode = Enums.VacationType.EOS_Unpaid_Vacation.ToString()
                                                                 Select item).ToList()
 
 
         ' Adds accumulated vacations using type = Prev_Vacation_Balance
         Dim AccumulatedVacations As List(Of EmployeeVacation) = (From item As EmployeeVacation In EmployeeVacations
-                                                                Where item.VacationTypeCode = VacationType.Prev_Vacation_Balance.ToString()
+                                                                Where item.VacationTypeCode = Enums.VacationType.Prev_Vacation_Balance.ToString()
                                                                 Select item).ToList()
 
         ' Adds unpaid vacations using type = Unpaid_Vacation
         Dim UnpaidVacations As List(Of EmployeeVacation) = (From item As EmployeeVacation In EmployeeVacations
-                                                                Where item.VacationTypeCode = VacationType.Unpaid_Vacation.ToString()
+                                                                Where item.VacationTypeCode = Enums.VacationType.Unpaid_Vacation.ToString()
                                                                 Select item).ToList()
 
         ' Adds infra vacations using type = Infra_Vacation
         Dim InfraVacations As List(Of EmployeeVacation) = (From item As EmployeeVacation In EmployeeVacations
-                                                                Where item.VacationTypeCode = VacationType.Infra_Vacation.ToString()
+                                                                Where item.VacationTypeCode = Enums.VacationType.Infra_Vacation.ToString()
                                                                 Select item).ToList()
 
         ' This uses five types and leaves out Current_Vacation. Days of 1, 0, 4, 2 and 0 give -7.

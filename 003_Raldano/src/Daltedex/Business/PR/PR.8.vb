@@ -36,13 +36,13 @@ Namespace Daltedex.Business.PR
             Select Case ExemptionTypeID
                 ' Index 1 is read here, so ExemptionInfo needs at least two elements. Types not
                 ' listed return an empty string.
-                Case IncomeTaxExemptionType.Allowance, IncomeTaxExemptionType.Deduction, IncomeTaxExemptionType.IncomeTax
+                Case Enums.IncomeTaxExemptionType.Allowance, Enums.IncomeTaxExemptionType.Deduction, Enums.IncomeTaxExemptionType.IncomeTax
                     ExemptionDescription = ExemptionInfo(1) & " " & New AnonymousTypes.SystemLexicon("Exemption").LexiconValue
-                Case IncomeTaxExemptionType.Salary
+                Case Enums.IncomeTaxExemptionType.Salary
                     ExemptionDescription = New AnonymousTypes.SystemLexicon("SalaryExemptions").LexiconValue
-                Case IncomeTaxExemptionType.Personal
+                Case Enums.IncomeTaxExemptionType.Personal
                     ExemptionDescription = New AnonymousTypes.SystemLexicon("PersonalExemption").LexiconValue
-                Case IncomeTaxExemptionType.Dependants
+                Case Enums.IncomeTaxExemptionType.Dependants
                     ' ExemptionInfo(1) must be numeric for dependants. A subtype that is neither
                     ' student nor family returns an empty description.
                     If CDbl(ExemptionInfo(1)) = IncomeTaxDependantsExemptionType.Student Then
@@ -264,7 +264,7 @@ Namespace Daltedex.Business.PR
 
             Next
 
-            Dim EmployeeSalaryExemptions = Exemptions.ToDictionary(Function(a) IncomeTaxExemptionType.Salary & "," & CStr(IncomeTaxExemptionDefault.NoValue) & "," & a.Key,
+            Dim EmployeeSalaryExemptions = Exemptions.ToDictionary(Function(a) Enums.IncomeTaxExemptionType.Salary & "," & CStr(IncomeTaxExemptionDefault.NoValue) & "," & a.Key,
                                                                    Function(b) b.Value)
 
             Return EmployeeSalaryExemptions

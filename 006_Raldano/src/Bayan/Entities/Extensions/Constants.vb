@@ -25,6 +25,16 @@ Public Class Constants
         Discard = 12
         SendBack = 13
     End Enum
+    ''' <summary>
+    ''' The operation a movement carries out on the employee (EmployeeMovement.EmployeeMovementOperation).
+    ''' </summary>
+    Public Enum EmployeeMovementOperationEnum As Integer
+        ChangeEmployeeServiceCharge = 1
+    End Enum
+    ''' <summary>
+    ''' The transaction type of a credit voucher entry.
+    ''' </summary>
+    Public Const TransactionTypeCredit_Value As String = "C"
     Public Enum EventCategories As Integer
         Birthday = 1
         DocumentExpiry = 2

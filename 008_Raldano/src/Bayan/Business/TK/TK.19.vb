@@ -29,8 +29,8 @@ Namespace Bayan.Business.TK
 
             Dim InOutDevices As List(Of TKDevice) = GetInOutDevices(ClusterCode)
 
-            Dim DevicesIn As List(Of String) = GetInDevices(ClusterCode).Select(Function(x) x.DeviceNumber).ToList
-            Dim DevicesOut As List(Of String) = GetOutDevices(ClusterCode).Select(Function(x) x.DeviceNumber).ToList
+            Dim DevicesIn As List(Of String) = GetInDevices(ClusterCode).Select(Function(x) CStr(x.DeviceNumber)).ToList
+            Dim DevicesOut As List(Of String) = GetOutDevices(ClusterCode).Select(Function(x) CStr(x.DeviceNumber)).ToList
 
             ' Without an in/out device list there are no terminals to filter on, so nothing is
             ' read.

@@ -122,7 +122,7 @@ Partial Public Class TK
 
 
         'فلترة بناءا على امتياز المستخدم
-        Dim UserImtiaz = GetST().GetUser(ClusterCode, UserID).UserEmployeetypes.Select(Function(i) i.EmployeeTypeID).ToList()
+        Dim UserImtiaz = GetST().GetUser(ClusterCode, UserID).UserEmployeetypes.Select(Function(i) i.EmployeeTypeCode).ToList()
 
 
         query = From i In query

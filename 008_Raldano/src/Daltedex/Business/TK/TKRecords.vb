@@ -23,5 +23,21 @@ Namespace Daltedex.Business.TK
         Public Property AutoClosed As Boolean
         Public Property Closed As Boolean
         Public Property ChangeType As String
+
+        ''' <summary>
+        ''' Two records are the same punch when they are of the same employee and card, start at the
+        ''' same time and have the same record and transaction type (CheckIfDuplicateRecord, TK.30).
+        ''' </summary>
+        Public Shared Operator =(ByVal Left As TKRecords, ByVal Right As TKRecords) As Boolean
+            If Left Is Nothing OrElse Right Is Nothing Then Return Left Is Right
+            Return Left.ClusterCode = Right.ClusterCode AndAlso Left.PropertyCode = Right.PropertyCode AndAlso
+                   Left.EmployeeNumber = Right.EmployeeNumber AndAlso Left.TKNumber = Right.TKNumber AndAlso
+                   Left.StartDate = Right.StartDate AndAlso Left.RecordType = Right.RecordType AndAlso
+                   Left.TransTypeCode = Right.TransTypeCode
+        End Operator
+
+        Public Shared Operator <>(ByVal Left As TKRecords, ByVal Right As TKRecords) As Boolean
+            Return Not Left = Right
+        End Operator
     End Class
 End Namespace

@@ -1677,10 +1677,6 @@ Namespace Bayan.Business.ST
             Throw New NotImplementedException()
         End Sub
 
-        Public Function GetBOVacationTypeMappings(ByVal ClusterCode As String, ByVal PropertyCode As String) As IQueryable(Of BOVacationTypeMapping) Implements IST.GetBOVacationTypeMappings
-            Throw New NotImplementedException()
-        End Function
-
         Public Function GetBOVacationTypeMapping(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal RuleID As Integer) As BOVacationTypeMapping Implements IST.GetBOVacationTypeMapping
             Throw New NotImplementedException()
         End Function

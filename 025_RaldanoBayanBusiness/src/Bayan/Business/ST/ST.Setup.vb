@@ -85,6 +85,10 @@ Namespace Bayan.Business.ST
             Return Records(Of BODeductionMapping)().Where(Function(M) M.ClusterCode = ClusterCode AndAlso M.PropertyCode = PropertyCode)
         End Function
 
+        Public Function GetBOVacationTypeMappings(ByVal ClusterCode As String, ByVal PropertyCode As String) As IQueryable(Of BOVacationTypeMapping) Implements IST.GetBOVacationTypeMappings
+            Return Records(Of BOVacationTypeMapping)().Where(Function(M) M.ClusterCode = ClusterCode AndAlso M.PropertyCode = PropertyCode)
+        End Function
+
         Public Function GetBOStatisticMappings(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal VouchTypeCode As String) As IQueryable(Of BOStatisticMapping) Implements IST.GetBOStatisticMappings
             Return Records(Of BOStatisticMapping)().Where(Function(M) M.ClusterCode = ClusterCode AndAlso M.PropertyCode = PropertyCode AndAlso M.VouchTypeCode = VouchTypeCode)
         End Function

@@ -34,5 +34,17 @@ Namespace Bayan.Business.TK
                 Return RecordType
             End Get
         End Property
+        ''' <summary>Two records are the same punch: same employee, TK number, start, record and transaction type.</summary>
+        Public Shared Operator =(ByVal Left As TKRecords, ByVal Right As TKRecords) As Boolean
+            If Left Is Nothing OrElse Right Is Nothing Then Return Left Is Right
+            Return Left.ClusterCode = Right.ClusterCode AndAlso Left.PropertyCode = Right.PropertyCode AndAlso
+                   Left.EmployeeNumber = Right.EmployeeNumber AndAlso Left.TKNumber = Right.TKNumber AndAlso
+                   Left.StartDate = Right.StartDate AndAlso Left.RecordType = Right.RecordType AndAlso
+                   Left.TransTypeCode = Right.TransTypeCode
+        End Operator
+
+        Public Shared Operator <>(ByVal Left As TKRecords, ByVal Right As TKRecords) As Boolean
+            Return Not Left = Right
+        End Operator
     End Class
 End Namespace

@@ -39,10 +39,6 @@ Namespace Daltedex.Business.HR
             Throw New NotImplementedException()
         End Function
 
-        Public Function GetEmployeeState(ClusterCode As String, PropertyCode As String, EmployeeNumber As String) As EmployeeStateEnum Implements IHR.GetEmployeeState
-            Throw New NotImplementedException()
-        End Function
-
         Public Function GetCurrentEmployeesByClusterCode(ClusterCode As String) As IQueryable(Of Entities.Employee) Implements IHR.GetCurrentEmployeesByClusterCode
             Throw New NotImplementedException()
         End Function
@@ -151,10 +147,6 @@ Namespace Daltedex.Business.HR
             Throw New NotImplementedException()
         End Function
 
-        Public Sub ValidateEmployeeStartDate(ClusterCode As String, PropertyCode As String, EmployeeNumber As String, EmployeeStartDate As Date, PreviousPayrollMonth As Entities.PayrollMonth, CurrentPayrollMonth As Entities.PayrollMonth) Implements IHR.ValidateEmployeeStartDate
-            Throw New NotImplementedException()
-        End Sub
-
         Public Sub InsertEmployeeMainDetails(MainDetailsView As Raldano.Daltedex.Entities.Extensions.Views.HR.EmployeeProfile.MainDetails, UserID As Integer) Implements IHR.InsertEmployeeMainDetails
             Throw New NotImplementedException()
         End Sub
@@ -242,10 +234,6 @@ Namespace Daltedex.Business.HR
         Public Function GetEmployeeDependantMainDetailsView(ClusterCode As String, PropertyCode As String, EmployeeNumber As String) As List(Of Raldano.Daltedex.Entities.Extensions.Views.HR.EmployeeProfile.DependantMainDetails) Implements IHR.GetEmployeeDependantMainDetailsView
             Throw New NotImplementedException()
         End Function
-
-        Public Sub GetEmployeeCalculatedMedicalInsuranceShares(EmployeeMedicalInsuranceDetails As Raldano.Daltedex.Entities.Extensions.Views.HR.EmployeeProfile.MedicalInsuranceDetails, ByRef EmployeeShare As Decimal, ByRef EmployerShare As Decimal) Implements IHR.GetEmployeeCalculatedMedicalInsuranceShares
-            Throw New NotImplementedException()
-        End Sub
 
         Public Sub UpdateEmployeeMedicalInsuranceDetails(EmployeeMedicalInsuranceDetails As Raldano.Daltedex.Entities.Extensions.Views.HR.EmployeeProfile.MedicalInsuranceDetails, LoginPropertyCode As String, LoginEmployeeNumber As String) Implements IHR.UpdateEmployeeMedicalInsuranceDetails
             Throw New NotImplementedException()
@@ -419,10 +407,6 @@ Namespace Daltedex.Business.HR
             Throw New NotImplementedException()
         End Function
 
-        Public Function GetEmployeeWarningsView(ClusterCode As String, PropertyCode As String, EmployeeNumber As String) As List(Of Views.HR.Transactions.Warning) Implements IHR.GetEmployeeWarningsView
-            Throw New NotImplementedException()
-        End Function
-
         Public Sub PostVacationRequest(ClusterCode As String, PropertyCode As String, RequestID As Integer, EmployeeNumber As String, VacationRequest As VacationRequest, TicketDate As DateTime?, UserID As Integer, Commit As Boolean) Implements IHR.PostVacationRequest
             Throw New NotImplementedException()
         End Sub
@@ -567,10 +551,6 @@ Namespace Daltedex.Business.HR
             Throw New NotImplementedException()
         End Function
 
-        Public Function GetOvertimeDocumentSheetViewByEmployeeNumber(ClusterCode As String, PropertyCode As String, PayMonth As String, OvertimeDate As DateTime, DocumentNumber As String, EmployeeNumber As String) As Raldano.Daltedex.Entities.Extensions.Views.Payroll.Sheets.Overtime Implements IHR.GetOvertimeDocumentSheetViewByEmployeeNumber
-            Throw New NotImplementedException()
-        End Function
-
         Public Sub InsertOvertime(ClusterCode As String, PropertyCode As String, PayMonth As String, OvertimeDate As DateTime, DocumentNumber As String, EmployeeNumber As String, OvertimeTypeCode As String, OvertimeRate As Decimal, OvertimeHours As Decimal, Accrued As Boolean, UserID As Integer, Commit As Boolean) Implements IHR.InsertOvertime
             Throw New NotImplementedException()
         End Sub
@@ -586,10 +566,6 @@ Namespace Daltedex.Business.HR
         Public Sub DeleteOvertime(ClusterCode As String, PropertyCode As String, OvertimeDate As DateTime, DocumentNumber As String, EmployeeNumber As String, UserID As Integer, Commit As Boolean) Implements IHR.DeleteOvertime
             Throw New NotImplementedException()
         End Sub
-
-        Public Function TransactionwithinEmployeeWorkInterval(Employee As Entities.Employee, TransactionDate As Date) As Boolean Implements IHR.TransactionwithinEmployeeWorkInterval
-            Throw New NotImplementedException()
-        End Function
 
         Public Sub PostAttendanceSheet(ClusterCode As String, PropertyCode As String, PayMonth As String, StartDate As Date, EndDate As Date, DocumentNumber As String, EmployeeList As List(Of String), UserID As Integer, Commit As Boolean) Implements IHR.PostAttendanceSheet
             Throw New NotImplementedException()
@@ -620,10 +596,6 @@ Namespace Daltedex.Business.HR
         End Function
 
         Public Function GetEmployeeVacationsOnPeriod(ClusterCode As String, PropertyCode As String, EmployeeNumber As String, AdjustmentFlag As String, StartDate As Date, EndDate As Date) As IQueryable(Of Entities.EmployeeVacation) Implements IHR.GetEmployeeVacationsOnPeriod
-            Throw New NotImplementedException()
-        End Function
-
-        Public Function GetEmployeeVacationEntitlements(pmClusterCode As String, pmPropertyCode As String, pmEmployeeNumber As String) As IQueryable(Of Object) Implements IHR.GetEmployeeVacationEntitlements
             Throw New NotImplementedException()
         End Function
 

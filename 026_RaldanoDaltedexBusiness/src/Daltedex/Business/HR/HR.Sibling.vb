@@ -661,7 +661,7 @@ Namespace Daltedex.Business.HR
                     ' VacationTypeCode. With no match it is validated as new, otherwise as an
                     ' update.
                     If lvEmployeeVacationEntitlements.Any(Function(T) T.EntitlementPeriodID = lvEmployeeVacationEntitlement.EntitlementPeriodID AndAlso T.VacationTypeCode = lvEmployeeVacationEntitlement.VacationTypeCode) = False Then
-                        ValidateEmployeeVacationEntitlement(Constants.TransTypeEnum.AddNew, lvEmployeeVacationEntitlement)
+                        ValidateEmployeeVacationEntitlement(Constants.TransTypeEnum.Add, lvEmployeeVacationEntitlement)
                     Else
                         ValidateEmployeeVacationEntitlement(Constants.TransTypeEnum.Update, lvEmployeeVacationEntitlement)
                     End If
@@ -669,7 +669,7 @@ Namespace Daltedex.Business.HR
             Else
                 ' When no employee is stored yet, every entitlement is validated as new.
                 For Each lvEmployeeVacationEntitlement As EmployeeVacationEntitlement In pmEmployeeVacationEntitlements
-                    ValidateEmployeeVacationEntitlement(Constants.TransTypeEnum.AddNew, lvEmployeeVacationEntitlement)
+                    ValidateEmployeeVacationEntitlement(Constants.TransTypeEnum.Add, lvEmployeeVacationEntitlement)
                 Next
             End If
         End Sub
@@ -687,7 +687,7 @@ Namespace Daltedex.Business.HR
             Dim loProperty As Entities.[Property] = GetST().GetProperty(.ClusterCode, .PropertyCode)
 
             Select Case pmTransType
-                Case TransTypeEnum.NewTransaction
+                Case TransTypeEnum.Add
                     ' The employee list is scoped to this cluster and property, so the same number
                     ' may exist in another property.
                     If (From x In loExistingEmployees
@@ -705,7 +705,7 @@ Namespace Daltedex.Business.HR
             End If
 
             Select Case pmTransType
-                Case TransTypeEnum.NewTransaction
+                Case TransTypeEnum.Add
                     ' TK number defaulting is checked for new employees only; edits skip it.
                     If loProperty.AttendanceSetup.UseEmployeeNumberAsTKNumberByDefault Then
                         Dim lsDefaultedTKNumber As String
@@ -723,7 +723,7 @@ Namespace Daltedex.Business.HR
                             ValidateTKNumber(pmEmployee.ClusterCode, lsDefaultedTKNumber, pmEmployee.EmployeeNumber)
                         End If
                     End If
-                Case TransTypeEnum.EditTransaction
+                Case TransTypeEnum.Edit
             End Select
 
             'Check if Employee Name 1 is entered
@@ -941,7 +941,7 @@ Namespace Daltedex.Business.HR
 
                 ' The duplicate check runs only on AddNew. On update, the employee's own number is
                 ' already stored and would always match.
-                If pmTransType = TransTypeEnum.AddNew Then
+                If pmTransType = TransTypeEnum.Add Then
                     If lvEmployees.Where(Function(x) x.EmployeeNumber = pmEmployee.EmployeeNumber).Count > 0 Then
                         Throw New DuplicateKeyException(MainHelper.GetPropertyName(Function(T As Employee) T.EmployeeNumber))
                     End If
@@ -952,7 +952,7 @@ Namespace Daltedex.Business.HR
                 End If
 
                 Select Case pmTransType
-                    Case TransTypeEnum.AddNew
+                    Case TransTypeEnum.Add
                         If lvProperty.AttendanceSetup.UseEmployeeNumberAsTKNumberByDefault = True Then
                             ' A default TK number built from the employee number is only allowed
                             ' when the cluster has a single property.

@@ -21,10 +21,6 @@ Namespace Daltedex.Business.PR
             Throw New NotImplementedException()
         End Function
 
-        Public Function GetEmployeeCalculatedSocialSecuritySalary(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal EmployeeNumber As String, ByVal SocialSecurityMember As Boolean) As Decimal Implements IPR.GetEmployeeCalculatedSocialSecuritySalary
-            Throw New NotImplementedException()
-        End Function
-
         Public Sub GetEmployeeCalculatedSocialSecurityShares(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal EmployeeNumber As String, ByVal SocialSecuritySalary As Decimal, ByVal SocialSecurityMember As Boolean, ByRef EmployeeShare As Decimal, ByRef EmployerShare As Decimal) Implements IPR.GetEmployeeCalculatedSocialSecurityShares
             Throw New NotImplementedException()
         End Sub
@@ -57,14 +53,6 @@ Namespace Daltedex.Business.PR
             Throw New NotImplementedException()
         End Sub
 
-        Public Function GetEmployeePropertyAllowancesView(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal EmployeeNumber As String, ByVal EmployeeUnitID As Integer, ByVal EmployeeOccupationCode As String, ByVal EmployeeGradeCode As String) As List(Of Entities.Extensions.Views.Payroll.Calculation.EmployeeRecurringAllowance) Implements IPR.GetEmployeePropertyAllowancesView
-            Throw New NotImplementedException()
-        End Function
-
-        Public Function GetEmployeeAllowances(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal EmployeeNumber As String) As IQueryable(Of Entities.EmployeeAllowance) Implements IPR.GetEmployeeAllowances
-            Throw New NotImplementedException()
-        End Function
-
         Public Function GetEmployeeAllowancesView(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal EmployeeNumber As String) As List(Of Entities.Extensions.Views.Payroll.EmployeeProfile.Allowance) Implements IPR.GetEmployeeAllowancesView
             Throw New NotImplementedException()
         End Function
@@ -82,10 +70,6 @@ Namespace Daltedex.Business.PR
         End Sub
 
         Public Function GetRecurringDeductions(ByVal ClusterCode As String, ByVal PropertyCode As String) As IQueryable(Of Entities.Deduction) Implements IPR.GetRecurringDeductions
-            Throw New NotImplementedException()
-        End Function
-
-        Public Function GetEmployeeDeductions(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal EmployeeNumber As String) As IQueryable(Of Entities.EmployeeDeduction) Implements IPR.GetEmployeeDeductions
             Throw New NotImplementedException()
         End Function
 
@@ -237,14 +221,6 @@ Namespace Daltedex.Business.PR
             Throw New NotImplementedException()
         End Sub
 
-        Public Function GetNonRecurringAllowances(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal AllowanceType As Entities.Extensions.Constants.AllowanceTypes?) As IQueryable(Of Entities.Allowance) Implements IPR.GetNonRecurringAllowances
-            Throw New NotImplementedException()
-        End Function
-
-        Public Function GetEmployeesMonthlyAllowancesSheet(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal PayMonth As String, ByVal CurrencyCode As String, ByVal UserID As Integer, ByVal Allowances As String, ByVal EmployeeTypes As String, ByVal EmployeeStateCode As String) As List(Of Entities.Extensions.Views.Payroll.Sheets.Allowance) Implements IPR.GetEmployeesMonthlyAllowancesSheet
-            Throw New NotImplementedException()
-        End Function
-
         Public Function GetMonthlyAllowancesSheetByEmployeeNumber(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal PayMonth As String, ByVal EmployeeNumber As String, ByVal AllowancesList As List(Of String)) As Entities.Extensions.Views.Payroll.Sheets.Allowance Implements IPR.GetMonthlyAllowancesSheetByEmployeeNumber
             Throw New NotImplementedException()
         End Function
@@ -310,10 +286,6 @@ Namespace Daltedex.Business.PR
         End Function
 
         Public Function GetCityLedgerSheetViewByDocumentNumber(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal PayMonth As String, ByVal DocumentNumber As String, ByVal UserID As Integer, ByVal CurrencyCode As String, ByVal EmployeeTypes As List(Of String), ByVal EmployeeStateCode As String) As List(Of Entities.Extensions.Views.Payroll.Sheets.CityLedger) Implements IPR.GetCityLedgerSheetViewByDocumentNumber
-            Throw New NotImplementedException()
-        End Function
-
-        Public Function GetCityLedger(ByVal ClusterCode As String, ByVal Propertycode As String, ByVal PayMonth As String, ByVal DocumentNumber As String, ByVal EmployeeNumber As String) As MonthlyPayrollCityLedger Implements IPR.GetCityLedger
             Throw New NotImplementedException()
         End Function
 

@@ -4,21 +4,20 @@ Namespace Daltedex.Business.PR
 
         ''' <summary>
         ''' The movement types as ApplyEmployeeMovements (PR.13) reads them from a movement detail's
-        ''' MovementTypeID. The numbers follow the Bayan line's movement types for the same kinds
-        ''' (unit 2, occupation 3, grade 4, allowance 6, marital state 7, ticket 8, bonus 9, service
-        ''' charge 10); the two kinds Bayan has no number for come after them.
+        ''' MovementTypeID. The numbers are the Bayan line's movement type numbers for the same kinds
+        ''' (Constants.MovementTypeEnum: AdminUnitChange 2 ... OvertimeEligibilityChange 11).
         ''' </summary>
         Private Enum MovementTypes As Integer
             UnitMovements = 2
             OccupationMovements = 3
             GradeMovements = 4
+            EmployeeTypeMovements = 5
             AllowanceMovements = 6
             MaritalStateMovements = 7
             TicketMovements = 8
             BonusMovements = 9
             ServiceChargeMovements = 10
-            EmployeeTypeMovements = 11
-            OvertimeMovements = 12
+            OvertimeMovements = 11
         End Enum
 
     End Class

@@ -3539,6 +3539,894 @@ Namespace Daltedex.Business.PR
         End Sub
 
 
+        ' ApplyEmployeeIncomeTaxExemptions: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.9.vb).
+    Private Sub ApplyEmployeeIncomeTaxExemptions(ByVal EmployeeMonthlyPayroll As Entities.MonthlyPayroll, ByVal Exemptions As Dictionary(Of String, Decimal), ByVal ExemptionTypeID As Integer, ByRef TaxableIncome As Decimal, ByVal Commit As Boolean)
+
+        Dim CurrencyDecimals = GetST.GetProperty(EmployeeMonthlyPayroll.ClusterCode, EmployeeMonthlyPayroll.PropertyCode).Country.Currency.CurrencyDecimals
+        Dim AllowanceCode As String = Nothing
+
+        For Each ExemptionItem In Exemptions
+
+            Dim keyArray = ExemptionItem.Key.Split(","c)
+            ' Only type 1 keys carry an allowance code, in their first comma-separated part.
+            AllowanceCode = If(ExemptionTypeID <> 1, Nothing, keyArray(0))
+            Dim Description = GetExemptionRecordDescription(ExemptionTypeID, keyArray)
+            Dim ExemptionAmount = Math.Round(ExemptionItem.Value, CurrencyDecimals, MidpointRounding.AwayFromZero)
+
+            ' The full exemption is subtracted even if it takes the income below zero; only the
+            ' recorded running balance is floored at 0. Zero amounts change nothing, so they are
+            ' skipped without a record.
+            TaxableIncome -= ExemptionAmount
+            If ExemptionAmount = 0 Then Continue For
+
+            InsertMonthlyPayrollTaxCalculation(EmployeeMonthlyPayroll, Description, -ExemptionAmount, If(TaxableIncome > 0, Math.Round(TaxableIncome, CurrencyDecimals, MidpointRounding.AwayFromZero), 0D), "E", Nothing, ExemptionTypeID, AllowanceCode, False)
+
+        Next
+
+        SaveChanges(Commit)
+    End Sub
+
+
+        ' ExchangeRateExists: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.Payroll.vb).
+        Private Function ExchangeRateExists(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal PayMonth As String, ByVal CurrencyCode As String) As Boolean
+            Dim ExchangeRate As MonthlyExchangeRate = GetMonthlyExchangeRate(ClusterCode, PropertyCode, PayMonth, CurrencyCode)
+            Return ExchangeRate IsNot Nothing
+        End Function
+
+
+        ' GetCalculatedMonthPayrollDays: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.Payroll.vb).
+        Private Function GetCalculatedMonthPayrollDays(ByVal PayrollMonth As PayrollMonth)
+            Dim Setup As MainSetup = GetST().GetMainSetup(PayrollMonth.ClusterCode, PayrollMonth.PropertyCode)
+            Dim MonthPayrollDays As Decimal
+            Select Case Setup.MonthDaysModeCode
+                Case "1"
+                    ' DateDiff leaves out the last day, so 1 is added to count both ends. A month
+                    ' from the 1st to the 31st gives 30 + 1 = 31.
+                    MonthPayrollDays = DateDiff(DateInterval.Day, PayrollMonth.FirstDate, PayrollMonth.LastDate) + 1
+                Case "2"
+                    MonthPayrollDays = 30
+                Case "3"
+                    ' 365 / 12 = 30.41666..., which is kept as 30.42.
+                    MonthPayrollDays = Math.Round(365 / 12, 2, MidpointRounding.AwayFromZero)
+                Case "4"
+                    MonthPayrollDays = 30
+            End Select
+            ' A mode code outside "1" to "4" matches no case and returns 0.
+            Return MonthPayrollDays
+        End Function
+
+
+        ' GetCalculatedMonthlyTaxableIncome: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.9.vb).
+    Private Function GetCalculatedMonthlyTaxableIncome(ByVal Employee As Entities.Employee, ByVal PayrollMonth As Entities.PayrollMonth, ByVal EmployeeMonthlyPayroll As Entities.MonthlyPayroll, ByVal BonusSalarySetup As Entities.BonusSalarySetup, ByVal BonusSalaryAllowance As Entities.Allowance, ByVal TaxRoundingDecimasl As Integer) As Decimal
+
+
+        Dim EmployeeAllowances = GetST.GetAllowances(Employee.ClusterCode, Employee.PropertyCode)
+
+
+        ' Only non-recurring allowances are added here. The same rule applies: each code must
+        ' match an entry in EmployeeAllowances.
+        Dim AllowaneAmount = (From mp In EmployeeMonthlyPayroll.MonthlyPayrollAllowances.Select(Function(pa) New With {.MonthlyPayrollAllowance = pa, _
+                                                                                             .Allowance = (From ea In EmployeeAllowances _
+                                                                                                            Where ea.AllowanceCode = pa.AllowanceCode).FirstOrDefault}) _
+                              Where mp.MonthlyPayrollAllowance.FixedIncomeTax = False AndAlso _
+                               mp.Allowance.Recurring = False
+                              Select mp.MonthlyPayrollAllowance.MonthlyAmount).Sum.GetValueOrDefault
+
+        Dim BonusSalaryTaxShare As Decimal = 0D
+
+        ' A bonus share is added only when bonus salary is used and its tax is deducted monthly.
+        If BonusSalarySetup.UseBonuSalary = True AndAlso _
+           BonusSalarySetup.DeductBonusSalaryIncomeTaxonMonthlyBasis = True Then
+            BonusSalaryTaxShare = GetBonusSalaryTaxShare(Employee, PayrollMonth, _
+                                                         EmployeeMonthlyPayroll, BonusSalarySetup.MinimumMonths, BonusSalaryAllowance)
+        End If
+
+        Dim TotalAmount = EmployeeMonthlyPayroll.ActualBasicSalary.GetValueOrDefault _
+                          + AllowaneAmount _
+                          + BonusSalaryTaxShare
+
+        ' AwayFromZero rounds midpoints up in size. For example, 10.125 with 2 decimals becomes
+        ' 10.13.
+        TotalAmount = Math.Round(TotalAmount, TaxRoundingDecimasl, MidpointRounding.AwayFromZero)
+
+
+        Return TotalAmount
+
+    End Function
+
+
+        ' GetCalculatedYearlyTaxableIncome: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.8.vb).
+    Private Function GetCalculatedYearlyTaxableIncome(Employee As Employee, _
+                                                      PayrollMonth As PayrollMonth, _
+                                                      EmployeeMonthlyPayroll As MonthlyPayroll, _
+                                                      TaxRoundingDecimasl As Integer) As Decimal
+        Dim ActualBasicSalary As Decimal = GetAccumulatedActualBasicSalary(Employee, PayrollMonth, EmployeeMonthlyPayroll)
+        Dim PreviousMonthesCount As Integer = GetEmployeePreviousMonthsCount(Employee.ClusterCode, Employee.PropertyCode, Employee.EmployeeNumber, PayrollMonth)
+        ' PayMonth must start with a two-digit month number, such as "05". A shorter or
+        ' non-numeric value throws here.
+        Dim CurrentYearCorrectionMonthNumber As Integer, CurrentMonthNumberInYear As Integer = CInt(PayrollMonth.PayMonth.Substring(0, 2))
+        ' Months of this year before the current one that have no earlier payroll. For a May
+        ' joiner with no earlier months this is 4, so the multiplier below is 8.
+        CurrentYearCorrectionMonthNumber = CurrentMonthNumberInYear - 1 - PreviousMonthesCount
+        Dim TaxableAllowances As Decimal = GetAccumulatedAllowances(Employee, PayrollMonth, EmployeeMonthlyPayroll, False)
+        Dim NonTaxableAllowances As Decimal = GetAccumulatedAllowances(Employee, PayrollMonth, EmployeeMonthlyPayroll, True)
+        ' Annualised estimate: the basic salary and the True-flag allowance total are averaged
+        ' over the months paid so far, then multiplied by the months paid plus the months left.
+        ' The False-flag total is added once. Example: month 5, 2 earlier months, basic 3000, True
+        ' total 300, False total 500 gives a correction of 2, a multiplier of 10, and (3300 / 3) *
+        ' 10 + 500 = 11500.
+        Dim YearlyTaxableAmount As Decimal = (((ActualBasicSalary + NonTaxableAllowances) / (PreviousMonthesCount + 1)) * (12 - CurrentYearCorrectionMonthNumber)) + _
+                                             TaxableAllowances
+        ' Midpoints round away from zero, so 0.5 becomes 1.
+        YearlyTaxableAmount = Math.Round(YearlyTaxableAmount, TaxRoundingDecimasl, MidpointRounding.AwayFromZero)
+        Return YearlyTaxableAmount
+    End Function
+
+
+        ' GetEmployeeIncomeTaxExemptionTypes: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.12.vb).
+        ''' <summary>
+        ''' Only exemption types of the employee's cluster that list the employee's type are
+        ''' returned.
+        ''' </summary>
+        Private Function GetEmployeeIncomeTaxExemptionTypes(ByVal Employee As Employee) As Linq.IQueryable(Of IncomeTaxExemptionType)
+            Return (From ExemptionType In GetIncomeTaxExemptionTypes(Employee.ClusterCode)
+                    Where ExemptionType.IncomeTaxExemptionEmployeeTypes.Any(Function(x) x.EmployeeTypeCode = Employee.EmployeeTypeCode))
+        End Function
+
+
+        ' GetEmployeeMovementIncreasesUpToPayrollMonth: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.14.vb).
+      Private Function GetEmployeeMovementIncreasesUpToPayrollMonth(ByVal Employe As Employee, ByVal PayrollMonth As PayrollMonth, ByVal ApplyMidMonthIncreaseToBasicSalary As Boolean) As IQueryable(Of EmployeeMovementIncreas)
+         ' With the mid-month flag, increases starting on any day up to the month's last date
+         ' count, otherwise only those starting on or before its first date. For example, an
+         ' increase starting on the 15th counts only when the flag is set.
+         Dim pickDateToFilterWith = If(ApplyMidMonthIncreaseToBasicSalary, PayrollMonth.LastDate, PayrollMonth.FirstDate)
+
+         ' Increases dated before the employee's start date are left out. Both date bounds are
+         ' inclusive.
+         Return GetHR().GetEmployeeMovementIncreases(Employe.ClusterCode, Employe.PropertyCode, Employe.EmployeeNumber).
+                        Where(Function(Increase) Increase.StartDate >= Employe.StartDate AndAlso Increase.StartDate <= pickDateToFilterWith)
+      End Function
+
+
+        ' GetEmployeeProfileAllowancesViewForCaclulation: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.vb).
+        Private Function GetEmployeeProfileAllowancesViewForCaclulation(ByVal Employee As Entities.Employee, ByVal PayrollMonth As Entities.PayrollMonth,
+                                                        ByVal EmployeeMonthlyPayroll As Entities.MonthlyPayroll, ByVal MainSetup As Entities.MainSetup) As List(Of EmployeeRecurringAllowance)
+
+            ' The original amount and the calculated amount both use the basic salary stored on
+            ' this month's payroll record, not the employee's current salary.
+            Dim EmployeeProfileAllowances As List(Of EmployeeRecurringAllowance) = (From EmployeeAlowance In GetEmployeeProfileAllowances(Employee.ClusterCode, Employee.PropertyCode, Employee.EmployeeNumber, "ALL", False, PayrollMonth.FirstDate, PayrollMonth.LastDate)
+                                                                                                         Let EmployeeAllowanceOriginalAmount As Decimal = GetEmployeeProfileAllowanceOriginalAmount(EmployeeAlowance, EmployeeMonthlyPayroll.BasicSalary, Employee.Currency.CurrencyDecimals)
+                                                                                                         Let EmployeeAllowanceAmount As Decimal = GetEmployeeAllowanceCalculatedAmountforPayrollCalculation(PayrollMonth, EmployeeMonthlyPayroll.BasicSalary, EmployeeAlowance, AllowanceDays:=0, EmployeeCurrencyDecimals:=Employee.Currency.CurrencyDecimals, PayrollCalculationModeID:=MainSetup.PayrollCalculationModeID)
+                                                                                                         Select New EmployeeRecurringAllowance() With {.AllowanceCode = EmployeeAlowance.AllowanceCode, .AllowanceAmount = EmployeeAllowanceAmount,
+                                                                                                                                                               .AllowanceDays = 0, .OriginalAmount = EmployeeAllowanceOriginalAmount}).ToList
+            Return EmployeeProfileAllowances
+        End Function
+
+
+        ' GetEmployeeVacationDaysAffectingAllowanceExceedingEntitlement: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.2.vb).
+        ''' <summary>
+        ''' For each vacation type flagged as affected beyond entitlement, adds only the
+        ''' within-entitlement days not already covered by the open-balance days.
+        ''' </summary>
+        Private Function GetEmployeeVacationDaysAffectingAllowanceExceedingEntitlement( _
+           ByVal Employee As Employee, ByVal PayrollMonth As PayrollMonth, _
+           ByVal VacationPeriodStartDate As Date, ByVal VacationPeriodEndDate As Date, ByVal MonthEndDate As Date, _
+           ByVal AllowanceCode As String, _
+            ByVal MonthDaysModeCode As String, _
+            ByVal AccruedVacationsOnOffDaysPaid As Boolean) As Decimal
+
+            'Get all employee vacation types to check if allowance is affected by holidays exceeding entitlement 
+            Dim AllEmployeeVacationTypes As IEnumerable(Of VacationType) = GetST.GetVacationTypes(Employee.ClusterCode, Employee.PropertyCode).ToList.Where(Function(VacationType) VacationType.AffectedByExceedingEntitlement = True)
+
+            Dim AllowanceVacationsDays As Decimal = 0
+
+            ' Only types with AffectedByExceedingEntitlement set are checked.
+            For Each VacationType As VacationType In AllEmployeeVacationTypes
+                Dim AllowanceVacationsDaysExceedingEntitlement As Decimal = 0
+                Dim AllowanceVacationsDaysNotExceedingEntitlement As Decimal = 0
+
+                'Get Employee Holiday Days Affecting Not Exceeding entitlement 
+                AllowanceVacationsDaysNotExceedingEntitlement = GetEmployeeVacationDaysAffectingAllowance( _
+                     Employee, PayrollMonth, VacationPeriodStartDate, VacationPeriodEndDate, AllowanceCode, VacationType.VacationTypeCode, MonthDaysModeCode, AccruedVacationsOnOffDaysPaid, True)
+
+                'Get Employee Holiday Days Affecting After Exceeding entitlement 
+                AllowanceVacationsDaysExceedingEntitlement = GetVacationDaysAffectingAllowanceForOpenBalance( _
+                     Employee, PayrollMonth, VacationPeriodStartDate, VacationPeriodEndDate, MonthEndDate, AllowanceCode, VacationType.VacationTypeCode, MonthDaysModeCode, AccruedVacationsOnOffDaysPaid)
+
+                ' Nothing is added when the within-entitlement days are zero, or when the days
+                ' beyond entitlement are at least as many. Example: 5 within and 2 beyond adds 3;
+                ' 5 within and 6 beyond adds 0.
+                If AllowanceVacationsDaysNotExceedingEntitlement = 0 Then
+                    Continue For
+                ElseIf AllowanceVacationsDaysExceedingEntitlement <= 0 Then
+                    AllowanceVacationsDays += AllowanceVacationsDaysNotExceedingEntitlement
+                ElseIf AllowanceVacationsDaysExceedingEntitlement < AllowanceVacationsDaysNotExceedingEntitlement Then
+                    AllowanceVacationsDays += (AllowanceVacationsDaysNotExceedingEntitlement - AllowanceVacationsDaysExceedingEntitlement)
+                End If
+
+            Next
+            Return AllowanceVacationsDays
+        End Function
+
+
+        ' GetEmployeeVacationDaysAffectingAllowanceNotExceedingEntitlement: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.2.vb).
+        Private Function GetEmployeeVacationDaysAffectingAllowanceNotExceedingEntitlement( _
+            ByVal Employee As Employee, ByVal PayrollMonth As PayrollMonth, _
+            ByVal VacationPeriodStartDate As Date, ByVal VacationPeriodEndDate As Date, _
+            ByVal AllowanceCode As String, _
+            ByVal MonthDaysModeCode As String, _
+            ByVal AccruedVacationsOnOffDaysPaid As Boolean) As Decimal
+            Dim AllowanceVacationsDays As Decimal = 0
+
+            ' Nothing as the type code and False cover all vacation types within entitlement.
+            AllowanceVacationsDays = GetEmployeeVacationDaysAffectingAllowance( _
+                    Employee, PayrollMonth, VacationPeriodStartDate, VacationPeriodEndDate, AllowanceCode, Nothing, MonthDaysModeCode, AccruedVacationsOnOffDaysPaid, False)
+
+            Return AllowanceVacationsDays
+        End Function
+
+
+        ' GetEmployeeVacationDaysAffectingAllowanceWithoutExcludingOffDays: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.3.vb).
+        Private Function GetEmployeeVacationDaysAffectingAllowanceWithoutExcludingOffDays(ByVal Employee As Employee,
+                                                                                          ByVal PayrollMonth As PayrollMonth,
+                                                                                          ByVal VacationPeriodStartDate As Date,
+                                                                                          ByVal VacationPeriodEndDate As Date,
+                                                                                          ByVal AllowanceCode As String,
+                                                                                          ByVal VacationTypeCode As String,
+                                                                                          ByVal ExceedingEntitlment As Boolean) As Decimal
+            Dim EmployeeVacations = GetHR.GetEmployeeVacations(Employee.ClusterCode, Employee.PropertyCode, Employee.EmployeeNumber)
+
+            ' AndAlso binds tighter than OrElse, so a normal entry counts if it overlaps the
+            ' vacation period and has an end date, and a late entry counts only if it starts on
+            ' the payroll month end date. Both must also be non-credit and linked to the allowance
+            ' with a matching exceeding-entitlement flag. A Nothing type code accepts any linked
+            ' type.
+            Dim FilteredEmployeeVacations = EmployeeVacations.Where(Function(EV) (EV.AdjustmentFlag = "N" _
+                                                                    AndAlso EV.StartDate <= VacationPeriodEndDate _
+                                                                    AndAlso EV.EndDate.HasValue AndAlso EV.EndDate >= VacationPeriodStartDate _
+                                                                    OrElse _
+                                                                    EV.AdjustmentFlag = "L" _
+                                                                    AndAlso EV.StartDate = PayrollMonth.EndDate) _
+                                                                    AndAlso EV.VacationType.AllowanceVacationTypes.Any(Function(x) x.AllowanceCode = AllowanceCode _
+                                                                                                                                    AndAlso x.ExceedingEntitlementOnly = ExceedingEntitlment _
+                                                                                                                                    AndAlso (VacationTypeCode Is Nothing OrElse x.VacationTypeCode = VacationTypeCode)) _
+                                                                    AndAlso EV.Credit = False).ToList
+            ' Only "N" and "L" entries pass the filter, so these two lists cover every match.
+            Dim NormalVacationFilteredEmployeeVacations = FilteredEmployeeVacations.Where(Function(EV) EV.AdjustmentFlag = "N").ToList
+            Dim LateVacationFilteredEmployeeVacations = FilteredEmployeeVacations.Where(Function(EV) EV.AdjustmentFlag = "L").ToList
+
+            ' The predicates are applied separately, so an entry matching more than one of them is
+            ' added once for each match.
+            Dim TotalFullDaysOff = NormalVacationFilteredEmployeeVacations.Where(AddressOf HasFullDaysOff).Sum(Function(EV) EV.DaysOffCount) + _
+                                   NormalVacationFilteredEmployeeVacations.Where(AddressOf HasNormalEndDiffHalfDaysOff).Sum(Function(EV) EV.StartHalfDayOffCount) + _
+                                   NormalVacationFilteredEmployeeVacations.Where(AddressOf HasDifferentEndHalfAndFullDaysOff).Sum(Function(EV) EV.StartHalfDayOffCount) + _
+                                   NormalVacationFilteredEmployeeVacations.Where(AddressOf HasDifferentEndHalfAndFullDaysOff).Sum(Function(EV) EV.EndHalfDayOffCount)
+            ' Late-adjusted entries add only their start half-day count; their other day counts
+            ' are never included.
+            Dim TotalHalfDaysOff = LateVacationFilteredEmployeeVacations.Sum(Function(EV) EV.StartHalfDayOffCount)
+
+            ' Sum over an empty list is zero, so the result is 0 when no entry matches.
+            Return TotalFullDaysOff + TotalHalfDaysOff
+
+        End Function
+
+
+        ' GetIncomeTaxExemptionTypes: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.12.vb).
+        Private Function GetIncomeTaxExemptionTypes(ByVal ClusterCode As String) As Linq.IQueryable(Of IncomeTaxExemptionType)
+
+            Return (From ExemptionType In New IncomeTaxExemptionTypePrst(DataContext).GetAll() _
+                     Where ExemptionType.ClusterCode = ClusterCode)
+        End Function
+
+
+        ' GetMonthlyPayrollVacations: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.13.vb).
+        Private Function GetMonthlyPayrollVacations(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal PayMonth As String) As IQueryable(Of MonthlyPayrollVacation)
+
+            'Return MonthlyPayrollVacations For The Specified ClusterCode ,PropertyCode,and PayMonth
+            Dim MonthlyPayrollVacationPrst As New Persistence.DBContext.MonthlyPayrollVacationPrst(DataContext)
+            Return MonthlyPayrollVacationPrst.GetAll.Where(Function(X) X.ClusterCode = ClusterCode AndAlso X.PropertyCode = PropertyCode AndAlso X.PayMonth = PayMonth)
+
+        End Function
+
+
+        ' InsertMonthlyExchangeRate: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.Payroll.vb).
+        Private Sub InsertMonthlyExchangeRate( _
+            ByVal ClusterCode As String, _
+            ByVal PropertyCode As String, _
+            ByVal PayMonth As String, _
+            ByVal CurrencyCode As String, _
+            ByVal ExchangeRate As Decimal, _
+            ByVal Commit As Boolean)
+
+            Dim MonthlyPayrollExchangeRate As New MonthlyExchangeRate With {.ClusterCode = ClusterCode, _
+                                                                            .PropertyCode = PropertyCode, _
+                                                                            .PayMonth = PayMonth, _
+                                                                            .CurrencyCode = CurrencyCode, _
+                                                                            .ExchangeRate = ExchangeRate}
+            ValidateInsertMonthlyExchangeRate(MonthlyPayrollExchangeRate)
+            Dim MonthlyExchangeRatePrst = New MonthlyExchangeRatePrst(DataContext)
+            MonthlyExchangeRatePrst.Insert(MonthlyPayrollExchangeRate, Commit)
+        End Sub
+
+
+        ' InsertMonthlyPayroll: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.15.vb).
+        Private Sub InsertMonthlyPayroll(ByVal MonthlyPayroll As Entities.MonthlyPayroll, _
+                                         ByVal Commit As Boolean)
+
+            ValidateInsertMonthlyPayroll(MonthlyPayroll)
+
+            Dim MonthlyPayrollPersistence As New MonthlyPayrollPrst(DataContext)
+            MonthlyPayrollPersistence.Insert(MonthlyPayroll, Commit)
+
+        End Sub
+
+
+        ' InsertMonthlyPayrollBankTransfer: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.17.vb).
+        Private Sub InsertMonthlyPayrollBankTransfer(
+                              ByVal MonthlyPayrollBankTransfer As MonthlyPayrollBankTransfer,
+                              ByVal Commit As Boolean)
+            ' Validation runs before the insert, so a record missing any required key is never
+            ' handed to the persistence layer.
+            ValidateInsertMonthlyPayrollBankTransfer(MonthlyPayrollBankTransfer)
+            Dim MonthlyPayrollBankTransferPersist As New MonthlyPayrollBankTransferPrst(DataContext)
+
+            MonthlyPayrollBankTransferPersist.Insert(MonthlyPayrollBankTransfer, Commit)
+        End Sub
+
+
+        ' IsCityLedgerDeductionUsed: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.7.vb).
+        ''' <summary>
+        ''' To check is Is City Ledger Deduction Used.
+        ''' </summary>
+        ''' <param name="ClusterCode">ClusterCode</param>
+        ''' <param name="PropertyCode">PropertyCode</param>
+        ''' <param name="PayMonth">PayMonth</param>
+        ''' <returns></returns>
+        Private Function IsCityLedgerDeductionUsed(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal PayMonth As String) As Boolean
+            'Check if there is an employee have Money Lend from City Legder.
+            Dim CityLedgerRecords = GetMonthlyPayrollCityLegers(ClusterCode, PropertyCode, PayMonth)
+            ' Any city ledger record in this pay month makes the CLD mapping required. In a month
+            ' with none, a missing CLD mapping does not block the run.
+            Return CityLedgerRecords.Count > 0
+        End Function
+
+
+        ' IsIncomeTaxDeductionMapped: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.7.vb).
+        ''' <summary>
+        ''' To check is Income Tax Deduction is Mapped if used
+        ''' </summary>
+        ''' <param name="ClusterCode">ClusterCode</param>
+        ''' <param name="PropertyCode">PropertyCode</param>
+        ''' <returns></returns>
+        Private Function IsIncomeTaxDeductionMapped(ByVal ClusterCode As String, ByVal PropertyCode As String) As Boolean
+            'Get Income Tax Setup
+            Dim IncomeTaxSetup = GetST.GetIncomeTaxSetup(ClusterCode, PropertyCode)
+            'Check if Income Tax Deduction is used
+            If IncomeTaxSetup.UseIncomeTax Then
+                'Check if Income Tax Deduction is Mapped
+                Dim IncomeTaxDeduction = GetST.GetPropertySignificantDeduction(ClusterCode, PropertyCode, "TAX")
+                'Check if Income Tax Deduction is NULL
+                If IncomeTaxDeduction Is Nothing Then Return False
+            End If
+            ' Returning True when income tax is not in use means the TAX mapping is only demanded
+            ' from properties whose income tax setup has UseIncomeTax set.
+            Return True
+        End Function
+
+
+        ' IsReturnIncomeTaxAllowanceUsed: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.7.vb).
+        ''' <summary>
+        ''' Check Is Return Income Tax Allowance Used
+        ''' </summary>
+        ''' <param name="ClusterCode">ClusterCode</param>
+        ''' <param name="PropertyCode">PropertyCode</param>
+        ''' <returns></returns>
+        Private Function IsReturnIncomeTaxAllowanceUsed(ByVal ClusterCode As String, ByVal PropertyCode As String) As Boolean
+            ' A single employee flagged ReturnIncomeTax makes both the RTX and TOT mappings
+            ' required. With no such employee neither key is checked, even if unmapped.
+            Dim ReturnIncomeTaxEmployees = GetHR.GetEmployees(ClusterCode, PropertyCode, False).Where(Function(x) x.ReturnIncomeTax = True)
+            Return ReturnIncomeTaxEmployees.Count > 0
+        End Function
+
+
+        ' IsReturnSocialSecurityAllowanceUsed: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.7.vb).
+        ''' <summary>
+        ''' Check Is Return Social Security Allowance Used
+        ''' </summary>
+        ''' <param name="ClusterCode">ClusterCode</param>
+        ''' <param name="PropertyCode">PropertyCode</param>
+        ''' <returns></returns>
+        Private Function IsReturnSocialSecurityAllowanceUsed(ByVal ClusterCode As String, ByVal PropertyCode As String) As Boolean
+            ' A single employee flagged SSReturn makes the RSS mapping required. With none, RSS is
+            ' not checked.
+            Dim ReturnSSEmployees = GetHR.GetEmployees(ClusterCode, PropertyCode, False).Where(Function(x) x.SSReturn = True)
+            Return ReturnSSEmployees.Count > 0
+        End Function
+
+
+        ' IsSalaryAdvancesDeductionUsed: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.7.vb).
+        ''' <summary>
+        ''' To check is Salary Advances Deduction is used.
+        ''' </summary>
+        ''' <param name="ClusterCode">ClusterCode</param>
+        ''' <param name="PropertyCode">PropertyCode</param>
+        ''' <param name="PayMonth">PayMonth</param>
+        ''' <returns></returns>
+        Private Function IsSalaryAdvancesDeductionUsed(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal PayMonth As String) As Boolean
+            'Check if there is an employee with Salary Advance
+            Dim SalaryAdvances = GetMonthlyPayrollAdvances(ClusterCode, PropertyCode, PayMonth)
+            ' Any salary advance in this pay month makes the ADV mapping required. In a month with
+            ' no advances, a missing ADV mapping does not block the run.
+            Return SalaryAdvances.Count > 0
+        End Function
+
+
+        ' IsSocialSecurityDeductionMapped: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.7.vb).
+        ''' <summary>
+        ''' To check is Social Security Deduction is Mapped if used
+        ''' </summary>
+        ''' <param name="ClusterCode">ClusterCode</param>
+        ''' <param name="PropertyCode">PropertyCode</param>
+        ''' <returns></returns>
+        Private Function IsSocialSecurityDeductionMapped(ByVal ClusterCode As String, ByVal PropertyCode As String) As Boolean
+            'Get Social Security Setup
+            Dim SocialSecuritySetup = GetST.GetSocialSecuritySetup(ClusterCode, PropertyCode)
+            'Check if Social Security Deduction is used
+            If SocialSecuritySetup.UseSocialSecurity Then
+                'Check if Social Security Deduction is Mapped
+                Dim SocialSecurityDeduction = GetST.GetPropertySignificantDeduction(ClusterCode, PropertyCode, "SSD")
+                'Check if Social Security Deduction is NULL
+                If SocialSecurityDeduction Is Nothing Then Return False
+            End If
+            ' Returning True when social security is not in use means an unused deduction is never
+            ' reported. Only a property that uses social security and lacks the SSD mapping gets
+            ' False, which adds "SSD" to the unmapped list.
+            Return True
+        End Function
+
+
+        ' SetMonthlyPayrollBasicData: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.15.vb).
+        Private Sub SetMonthlyPayrollBasicData(ByVal Employee As Entities.Employee, _
+                                               ByVal PayrollMonth As Entities.PayrollMonth, _
+                                               ByVal MonthlyPayroll As Entities.MonthlyPayroll)
+
+            MonthlyPayroll.ClusterCode = Employee.ClusterCode
+            MonthlyPayroll.PropertyCode = Employee.PropertyCode
+            MonthlyPayroll.PayMonth = PayrollMonth.PayMonth
+            MonthlyPayroll.EmployeeNumber = Employee.EmployeeNumber
+            MonthlyPayroll.CurrencyCode = Employee.CurrencyCode
+
+            MonthlyPayroll.BasicSalary = Employee.CurrentBasicSalary
+            MonthlyPayroll.EmployeeTypeCode = Employee.EmployeeTypeCode
+            MonthlyPayroll.GradeCode = Employee.GradeCode
+            MonthlyPayroll.PayrollUnitPropertyCode = Employee.PayrollUnitPropertyCode
+            MonthlyPayroll.PayrollUnitID = Employee.PayrollUnitID
+            MonthlyPayroll.OccupationCode = Employee.OccupationCode
+            MonthlyPayroll.ExchangeRate = GetExchangeRateByMonth(Employee.ClusterCode, Employee.PropertyCode, PayrollMonth.PayMonth, Employee.CurrencyCode)
+            MonthlyPayroll.UnitID = Employee.UnitID
+
+            ' This runs after ExchangeRate and the other fields are copied, and it takes the
+            ' employee and month as passed in.
+            MonthlyPayroll.MonthPayrollDays = GetCalculatedEmployeeMonthPayrollDays(Employee, PayrollMonth)
+        End Sub
+
+
+        ' SetMonthlyPayrollCalculationData: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.15.vb).
+        Private Sub SetMonthlyPayrollCalculationData(ByVal Employee As Entities.Employee, _
+                                                     ByVal PayrollMonth As Entities.PayrollMonth, _
+                                                     ByVal MonthlyPayroll As Entities.MonthlyPayroll)
+
+            MonthlyPayroll.SSSalary = Employee.SSSalary
+            ' This reads the public instance field, so the caller must set SuspnededEmployee
+            ' before building the record.
+            MonthlyPayroll.SuspendSalary = SuspnededEmployee
+
+            Select Case Employee.EmployeeStateCode
+                Case "C"
+                    MonthlyPayroll.Terminated = False
+                Case "T"
+                    Dim LDay As Date = PayrollMonth.LastDate
+
+                    ' Terminated is set True only when the termination date falls on or before the
+                    ' month's LastDate. For a later date, or for any other state code, the
+                    ' existing value stays as it is, so an updated record keeps its previous flag.
+                    If Employee.TerminationDate <= LDay Then
+                        MonthlyPayroll.Terminated = True
+                    End If
+
+            End Select
+
+            If Employee.EligibleForIndemnity Then
+                Dim IndemnitySalary As Decimal
+                IndemnitySalary = GetEmployeeIndemnitySalary(Employee, PayrollMonth.PayMonth)
+
+                ' AwayFromZero rounds midpoints up in size, e.g. 1234.565 with 2 currency decimals
+                ' gives 1234.57 rather than the banker's 1234.56.
+                MonthlyPayroll.IndemnitySalary = Math.Round(IndemnitySalary, Employee.Currency.CurrencyDecimals, MidpointRounding.AwayFromZero)
+            Else
+                MonthlyPayroll.IndemnitySalary = 0
+            End If
+
+        End Sub
+
+
+        ' SetMonthlyPayrollVactionData: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.13.vb).
+        ''' <summary>
+        ''' Fills every figure of the row for the payroll period, ending early only when a
+        ''' termination date extends it as described below.
+        ''' </summary>
+        Private Sub SetMonthlyPayrollVactionData(ByVal Employee As Employee, ByVal MonthlyPayrollVacation As MonthlyPayrollVacation, ByVal PayrollMonth As PayrollMonth)
+
+            Dim EndDate As Date
+
+            Dim StartDate As Date = PayrollMonth.StartDate
+
+            ' The period is only stretched when the termination date falls inside the calendar
+            ' month (FirstDate to LastDate) but after the payroll EndDate. Otherwise the payroll
+            ' EndDate is kept.
+            If Employee.TerminationDate IsNot Nothing AndAlso Employee.TerminationDate >= PayrollMonth.FirstDate AndAlso Employee.TerminationDate <= PayrollMonth.LastDate _
+                    AndAlso Employee.TerminationDate > PayrollMonth.EndDate Then
+                'there is payroll for this month without considering terminaiton date
+                EndDate = Employee.TerminationDate
+            Else
+                EndDate = PayrollMonth.EndDate
+            End If
+
+            Dim EmployeeVacations As List(Of EmployeeVacation) = GetEmployeeVacationsWithinPeriod(Employee, StartDate, EndDate, MonthlyPayrollVacation.VacationTypeCode)
+
+            ' The opening balance comes from the previous month, not from EmployeeVacations, so it
+            ' does not depend on the StartDate to EndDate window.
+            MonthlyPayrollVacation.OpenBalance = GetEmployeeVacationsOpenBalance(Employee, PayrollMonth, MonthlyPayrollVacation.VacationTypeCode)
+            MonthlyPayrollVacation.Added = GetAddedEmployeeVacations(EmployeeVacations)
+            MonthlyPayrollVacation.Taken = GetTakenEmployeeVacations(EmployeeVacations)
+            MonthlyPayrollVacation.Adjustment = GetAdjustmentEmployeeVacations(EmployeeVacations)
+            MonthlyPayrollVacation.Paid = GetPaidEmployeeVacations(EmployeeVacations)
+            ' Adjustment is subtracted like Taken and Paid. For example, 10 + 2.5 − 3 − 1 − 0
+            ' gives 8.5. All five inputs must be set before this line.
+            MonthlyPayrollVacation.CloseBalance = MonthlyPayrollVacation.OpenBalance + MonthlyPayrollVacation.Added - MonthlyPayrollVacation.Taken _
+                - MonthlyPayrollVacation.Adjustment - MonthlyPayrollVacation.Paid
+
+        End Sub
+
+
+        ' ValidateInsertMonthlyPayrollTaxCalculation: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.11.vb).
+        Private Sub ValidateInsertMonthlyPayrollTaxCalculation(ByVal Entity As MonthlyPayrollTaxCalculation)
+            ValidateRequiredFields(Entity)
+            ValidateMonthlyPayrollTaxCalculation(Entity)
+        End Sub
+
+
+        ' ValidateInsertMonthlyPayrollVacation: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.13.vb).
+        Private Sub ValidateInsertMonthlyPayrollVacation(ByVal MonthlyPayrollVacation As MonthlyPayrollVacation)
+
+            ValidateMonthlyPayrollVacation(MonthlyPayrollVacation)
+            ' This duplicate check queries the persistence layer by the full key, including
+            ' VacationTypeCode.
+            Dim MonthlyPayrollVacationExists As MonthlyPayrollVacation = GetEmployeeMonthlyPayrollVacation(MonthlyPayrollVacation.ClusterCode, MonthlyPayrollVacation.PropertyCode, MonthlyPayrollVacation.PayMonth, MonthlyPayrollVacation.EmployeeNumber, MonthlyPayrollVacation.VacationTypeCode)
+
+            If MonthlyPayrollVacationExists IsNot Nothing Then
+                Throw New DuplicateKeyException(MainHelper.GetPropertyName(Of MonthlyPayrollVacation, String)(Function(T) T.VacationTypeCode))
+            End If
+
+        End Sub
+
+
+        ' ValidateMonthlyPayroll: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.15.vb).
+        Private Sub ValidateMonthlyPayroll(ByVal MonthlyPayroll As MonthlyPayroll)
+            ' An empty string is rejected in the same way as Nothing.
+            If String.IsNullOrEmpty(MonthlyPayroll.ClusterCode) Then Throw New RequiredFieldException(GetPropertyName(Of MonthlyPayroll, String)(Function(T) T.ClusterCode))
+            If String.IsNullOrEmpty(MonthlyPayroll.PropertyCode) Then Throw New RequiredFieldException(GetPropertyName(Of MonthlyPayroll, String)(Function(T) T.PropertyCode))
+            If String.IsNullOrEmpty(MonthlyPayroll.PayMonth) Then Throw New RequiredFieldException(GetPropertyName(Of MonthlyPayroll, String)(Function(T) T.PayMonth))
+            If String.IsNullOrEmpty(MonthlyPayroll.EmployeeNumber) Then Throw New RequiredFieldException(GetPropertyName(Of MonthlyPayroll, String)(Function(T) T.EmployeeNumber))
+            If String.IsNullOrEmpty(MonthlyPayroll.OccupationCode) Then Throw New RequiredFieldException(GetPropertyName(Of MonthlyPayroll, String)(Function(T) T.OccupationCode))
+        End Sub
+
+
+        ' ValidateUpdateMonthlyPayrollVacation: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.13.vb).
+        Private Sub ValidateUpdateMonthlyPayrollVacation(ByVal MonthlyPayrollVacation As MonthlyPayrollVacation)
+
+            ValidateMonthlyPayrollVacation(MonthlyPayrollVacation)
+
+        End Sub
+
+
+        ' GetAccumulatedActualBasicSalary: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.8.vb).
+    Private Function GetAccumulatedActualBasicSalary(Employee As Entities.Employee, PayrollMonth As Entities.PayrollMonth, EmployeeMonthlyPayroll As Entities.MonthlyPayroll) As Decimal
+        Dim MonthlyPayrollQuery As IQueryable(Of Entities.MonthlyPayroll) = GetMonthlyPayrolls(PayrollMonth.ClusterCode, PayrollMonth.PropertyCode)
+        ' Only earlier months of the same calendar year are summed. The current month is added
+        ' from the in-memory record, so unsaved changes count.
+        Dim ActualBasicSalaryQuery As IQueryable(Of Decimal?) = MonthlyPayrollQuery.Where(Function(MonthlyPayroll) MonthlyPayroll.EmployeeNumber = Employee.EmployeeNumber AndAlso _
+                                                                                                                  MonthlyPayroll.PayrollMonth.FirstDate < PayrollMonth.FirstDate AndAlso _
+                                                                                                                  MonthlyPayroll.PayrollMonth.FirstDate.Year = PayrollMonth.FirstDate.Year). _
+                                                                                            Select(Function(MonthlyPayroll) MonthlyPayroll.ActualBasicSalary)
+        Dim TotalActualBasicSalary As Decimal? = ActualBasicSalaryQuery.Sum
+        ' An empty or all-null sum gives Nothing, which counts as zero.
+        Dim TotalAccumulatedActualBasicSalary As Decimal = TotalActualBasicSalary.GetValueOrDefault + EmployeeMonthlyPayroll.ActualBasicSalary.GetValueOrDefault
+        Return TotalAccumulatedActualBasicSalary
+    End Function
+
+
+        ' GetAccumulatedAllowances: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.9.vb).
+    Private Function GetAccumulatedAllowances(ByVal Employee As Entities.Employee, ByVal PayrollMonth As Entities.PayrollMonth, ByVal EmployeeMonthlyPayroll As Entities.MonthlyPayroll, ByVal Recurring As Boolean) As Decimal
+
+        Dim EmployeeAllowances = GetST.GetAllowances(Employee.ClusterCode, Employee.PropertyCode)
+
+        ' This is the year-to-date total: stored months earlier in the same calendar year, plus
+        ' the current month's unsaved allowances. Every current allowance code must exist in
+        ' EmployeeAllowances, or the Recurring test fails on Nothing.
+        Dim AccumulatedAllowancesAmount = (From Entity In GetMonthlyPayrollAllowances(Employee.ClusterCode, Employee.PropertyCode)
+                                           Where Entity.EmployeeNumber = Employee.EmployeeNumber AndAlso _
+                                            Entity.PayrollMonth.FirstDate < PayrollMonth.FirstDate AndAlso _
+                                            Entity.PayrollMonth.FirstDate.Year = PayrollMonth.FirstDate.Year AndAlso _
+                                            Entity.Allowance.Taxable = True AndAlso _
+                                            Entity.Allowance.FixedIncomeTax = False AndAlso _
+                                            If(Recurring, Entity.Allowance.Recurring = True, Entity.Allowance.Recurring = False)
+                                           Select Entity.TotalAmount).Sum.GetValueOrDefault _
+                                           +
+                                          (From mp In EmployeeMonthlyPayroll.MonthlyPayrollAllowances.Select(Function(pa) New With _
+                                                                                                             {.MonthlyPayrollAllowance = pa, _
+                                                                                                              .Allowance = (From ea In EmployeeAllowances _
+                                                                                                                             Where ea.AllowanceCode = pa.AllowanceCode).FirstOrDefault}) _
+                                           Where mp.MonthlyPayrollAllowance.FixedIncomeTax = False _
+                                            AndAlso If(Recurring, mp.Allowance.Recurring = True, mp.Allowance.Recurring = False)
+                                           Select mp.MonthlyPayrollAllowance.MonthlyAmount).Sum.GetValueOrDefault
+
+        Return AccumulatedAllowancesAmount
+
+    End Function
+
+
+        ' GetAddedEmployeeVacations: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.13.vb).
+        Public Function GetAddedEmployeeVacations(ByVal EmployeeVacations As List(Of EmployeeVacation)) As Decimal
+
+            Dim Added As Decimal
+            Dim FirstAddedVacations As List(Of EmployeeVacation) = EmployeeVacations.Where(AddressOf AddedVacationFilter1).ToList()
+            Dim SecondAddedVacations As List(Of EmployeeVacation) = EmployeeVacations.Where(AddressOf AddedVacationFilter2).ToList()
+            Dim ThirdAddedVacations As List(Of EmployeeVacation) = EmployeeVacations.Where(AddressOf AddedVacationFilter3).ToList()
+
+            ' Each filter runs over the whole list on its own, so a vacation matching more than
+            ' one filter is counted once per match.
+            Added = FirstAddedVacations.Select(AddressOf AddedVacationDays1).Sum() + SecondAddedVacations.Select(AddressOf AddedVacationDays2).Sum() _
+                + ThirdAddedVacations.Select(AddressOf AddedVacationDays3).Sum()
+
+            Return Added
+
+        End Function
+
+
+        ' GetBonusSalaryTaxShare: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.9.vb).
+    Private Function GetBonusSalaryTaxShare(ByVal Employee As Entities.Employee, ByVal PayrollMonth As Entities.PayrollMonth, ByVal EmployeeMonthlyPayroll As Entities.MonthlyPayroll, ByVal MinimumBonusMonth As Integer?, ByVal BonusSalaryAllowance As Entities.Allowance) As Decimal
+
+        Dim NotEligible As Integer
+
+        ' Payment duration codes D and H never receive a bonus share.
+        If Employee.EmployeeType.PaymentDurationCode = "D" OrElse Employee.EmployeeType.PaymentDurationCode = "H" Then
+            NotEligible = 1
+        ElseIf SuspnededEmployee = True Then
+            NotEligible = 1
+        Else
+            NotEligible = If(Employee.EligibleForBonus, 0, 1)
+        End If
+
+        ' The minimum-months test counts from the start date. For example, a 15 March start with 3
+        ' months reaches 15 June, which is after 1 June, so June gets no share.
+        If NotEligible <> 0 OrElse _
+           (MinimumBonusMonth IsNot Nothing AndAlso MinimumBonusMonth > 0 AndAlso _
+           DateAdd(DateInterval.Month, MinimumBonusMonth.Value, Employee.StartDate) > PayrollMonth.FirstDate) OrElse _
+           BonusSalaryAllowance.Taxable = False Then Return 0D
+
+        ' This takes the first bonus rule in or after the current calendar month. With no rule
+        ' left this year, nothing is spread.
+        Dim BonusSalaryRule = (From Rule In GetBonusSalaryRules(Employee.ClusterCode, Employee.PropertyCode)
+                               Where Rule.BonusMonth >= PayrollMonth.FirstDate.Month
+                               Order By Rule.BonusMonth).FirstOrDefault
+        Dim BonusSalaryRuleOneBefore As Entities.BonusSalaryRule
+        Dim NumOfMonths As Integer
+        Dim BasicSalary As Decimal?
+        Dim TotalAmount As Double
+        Dim TotalAmountRounded As Double
+
+        If BonusSalaryRule Is Nothing Then Return 0D
+
+
+        BonusSalaryRuleOneBefore = (From Rule In GetBonusSalaryRules(Employee.ClusterCode, Employee.PropertyCode)
+                                    Where Rule.BonusMonth < BonusSalaryRule.BonusMonth
+                                    Order By Rule.BonusMonth Descending).FirstOrDefault
+        ' Months since the previous rule, or since January if there is none. For example, with
+        ' rules in months 6 and 12 and payroll month 8, the share is 12 - 6 = 6 months; a basic
+        ' salary of 1200 at 50% gives 600 / 6 = 100 a month.
+        NumOfMonths = BonusSalaryRule.BonusMonth - If(BonusSalaryRuleOneBefore IsNot Nothing, BonusSalaryRuleOneBefore.BonusMonth, 0)
+        BasicSalary = EmployeeMonthlyPayroll.BasicSalary
+        TotalAmount = (Convert.ToDouble(BasicSalary.GetValueOrDefault) * BonusSalaryRule.BasicSalaryPercent) / 100.0
+        ' The bonus share is rounded to the employee's currency decimals, not the tax rounding
+        ' setting.
+        TotalAmountRounded = Math.Round(TotalAmount / NumOfMonths, Employee.Currency.CurrencyDecimals, MidpointRounding.AwayFromZero)
+
+        Return CDec(TotalAmountRounded)
+
+
+    End Function
+
+
+        ' GetEmployeeIndemnitySalary: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.15.vb).
+        Public Function GetEmployeeIndemnitySalary(ByVal Employee As Entities.Employee, _
+                                                   ByVal PayMonth As String) As Decimal
+            Return GetEmployeeSalary(Employee, PayMonth, "IND")
+        End Function
+
+
+        ' GetEmployeePreviousMonthsCount: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.19.vb).
+        ''' <summary>
+        ''' This counts payroll records of the same calendar year with an earlier month, so a
+        ''' January payroll gives 0. Several records in one month each add to the count.
+        ''' </summary>
+        Private Function GetEmployeePreviousMonthsCount(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal EmployeeNumber As String, ByVal PayrollMonth As PayrollMonth) As Integer
+            Return GetMonthlyPayrolls(ClusterCode, PropertyCode).Where(Function(MonthlyPayroll) _
+                                                                           MonthlyPayroll.EmployeeNumber = EmployeeNumber _
+                                                                       AndAlso MonthlyPayroll.PayrollMonth.FirstDate.Year = PayrollMonth.FirstDate.Year _
+                                                                       AndAlso MonthlyPayroll.PayrollMonth.FirstDate.Month < PayrollMonth.FirstDate.Month).Count
+        End Function
+
+
+        ' GetMonthlyExchangeRate: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.Payroll.vb).
+        Private Function GetMonthlyExchangeRate(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal PayMonth As String, ByVal CurrencyCode As String) As MonthlyExchangeRate
+            ' SingleOrDefault returns Nothing when no row matches. It throws when more than one
+            ' row shares the same cluster, property, month and currency.
+            Return (From ExchangeRate In GetMonthlyExchangeRates(ClusterCode, PropertyCode, PayMonth)
+                           Where ExchangeRate.CurrencyCode = CurrencyCode).SingleOrDefault
+        End Function
+
+
+        ' GetTakenEmployeeVacations: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.13.vb).
+        Public Function GetTakenEmployeeVacations(ByVal EmployeeVacations As List(Of EmployeeVacation)) As Decimal
+
+            Dim FirstTakenVacations As List(Of EmployeeVacation) = EmployeeVacations.Where(AddressOf TakenVacationFilter1).ToList()
+            Dim SecondTakenVacations As List(Of EmployeeVacation) = EmployeeVacations.Where(AddressOf TakenVacationFilter2).ToList()
+
+            ' The same rule applies here: a vacation matching both filters is counted in both
+            ' sums.
+            Dim Taken As Decimal = FirstTakenVacations.Select(AddressOf TakenVacationDays1).Sum() + SecondTakenVacations.Select(AddressOf TakenVacationDays2).Sum()
+
+            Return Taken
+
+        End Function
+
+
+        ' ValidateInsertMonthlyExchangeRate: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.Payroll.vb).
+        Private Sub ValidateInsertMonthlyExchangeRate(ByVal MonthlyPayrollExchangeRate As MonthlyExchangeRate)
+            Dim ExchangeRate As MonthlyExchangeRate = GetMonthlyExchangeRate(MonthlyPayrollExchangeRate.ClusterCode, _
+                                                                             MonthlyPayrollExchangeRate.PropertyCode, _
+                                                                             MonthlyPayrollExchangeRate.PayMonth, _
+                                                                             MonthlyPayrollExchangeRate.CurrencyCode)
+            If ExchangeRate IsNot Nothing Then
+                Throw New DuplicateKeyException(MainHelper.GetPropertyName(Of MonthlyExchangeRate, String)(Function(T) T.CurrencyCode))
+            End If
+            ValidateMonthlyExchangeRate(MonthlyPayrollExchangeRate)
+        End Sub
+
+
+        ' ValidateInsertMonthlyPayroll: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.15.vb).
+        Private Sub ValidateInsertMonthlyPayroll(ByVal MonthlyPayroll As Entities.MonthlyPayroll)
+
+            Dim CheckMonthlyPayroll As Entities.MonthlyPayroll = GetEmployeeMonthlyPayroll(MonthlyPayroll.ClusterCode, _
+                                                                                           MonthlyPayroll.PropertyCode, _
+                                                                                           MonthlyPayroll.PayMonth, _
+                                                                                           MonthlyPayroll.EmployeeNumber)
+            ' A record with the same cluster, property, month and employee number already exists,
+            ' so the insert is rejected.
+            If Not CheckMonthlyPayroll Is Nothing Then Throw New DuplicateKeyException(GetPropertyName(Of MonthlyPayroll, String)(Function(T) T.EmployeeNumber))
+
+            ValidateMonthlyPayroll(MonthlyPayroll)
+
+        End Sub
+
+
+        ' ValidateInsertMonthlyPayrollBankTransfer: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.17.vb).
+        Private Sub ValidateInsertMonthlyPayrollBankTransfer(ByVal MonthlyPayrollBankTransfer As MonthlyPayrollBankTransfer)
+            ValidateMonthlyPayrollBankTransfer(MonthlyPayrollBankTransfer)
+        End Sub
+
+
+        ' ValidateMonthlyPayrollTaxCalculation: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.11.vb).
+        Private Sub ValidateMonthlyPayrollTaxCalculation(ByVal Entity As MonthlyPayrollTaxCalculation)
+
+        End Sub
+
+
+        ' ValidateMonthlyPayrollVacation: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.13.vb).
+        Private Sub ValidateMonthlyPayrollVacation(ByVal MonthlyPayrollVacation As MonthlyPayrollVacation)
+
+            ' All five key fields must be non-empty. The checks stop at the first missing one.
+            If String.IsNullOrEmpty(MonthlyPayrollVacation.ClusterCode) Then
+                Throw New RequiredFieldException(MainHelper.GetPropertyName(Of MonthlyPayrollVacation, String)(Function(T) T.ClusterCode))
+            End If
+
+            If String.IsNullOrEmpty(MonthlyPayrollVacation.PropertyCode) Then
+                Throw New RequiredFieldException(MainHelper.GetPropertyName(Of MonthlyPayrollVacation, String)(Function(T) T.PropertyCode))
+            End If
+
+            If String.IsNullOrEmpty(MonthlyPayrollVacation.PayMonth) Then
+                Throw New RequiredFieldException(MainHelper.GetPropertyName(Of MonthlyPayrollVacation, String)(Function(T) T.PayMonth))
+            End If
+
+            If String.IsNullOrEmpty(MonthlyPayrollVacation.EmployeeNumber) Then
+                Throw New RequiredFieldException(MainHelper.GetPropertyName(Of MonthlyPayrollVacation, String)(Function(T) T.EmployeeNumber))
+            End If
+
+            If String.IsNullOrEmpty(MonthlyPayrollVacation.VacationTypeCode) Then
+                Throw New RequiredFieldException(MainHelper.GetPropertyName(Of MonthlyPayrollVacation, String)(Function(T) T.VacationTypeCode))
+            End If
+
+        End Sub
+
+
+        ' ValidateRequiredFields: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.11.vb).
+        Private Sub ValidateRequiredFields(ByVal Entity As MonthlyPayrollTaxCalculation)
+            ' Checks run in order and stop at the first empty field. The exception carries that
+            ' property's name.
+            If String.IsNullOrEmpty(Entity.ClusterCode) Then Throw New RequiredFieldException(MainHelper.GetPropertyName(Of MonthlyPayrollTaxCalculation, String)(Function(X) X.ClusterCode))
+            If String.IsNullOrEmpty(Entity.PropertyCode) Then Throw New RequiredFieldException(MainHelper.GetPropertyName(Of MonthlyPayrollTaxCalculation, String)(Function(X) X.PropertyCode))
+            If String.IsNullOrEmpty(Entity.PayMonth) Then Throw New RequiredFieldException(MainHelper.GetPropertyName(Of MonthlyPayrollTaxCalculation, String)(Function(X) X.PayMonth))
+            If String.IsNullOrEmpty(Entity.ForMonth) Then Throw New RequiredFieldException(MainHelper.GetPropertyName(Of MonthlyPayrollTaxCalculation, String)(Function(X) X.ForMonth))
+            If String.IsNullOrEmpty(Entity.EmployeeNumber) Then Throw New RequiredFieldException(MainHelper.GetPropertyName(Of MonthlyPayrollTaxCalculation, String)(Function(X) X.EmployeeNumber))
+        End Sub
+
+
+        ' GetBonusSalaryRules: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.4.vb).
+        Private Function GetBonusSalaryRules(ByVal ClusterCode As String, ByVal PropertyCode As String) As IQueryable(Of BonusSalaryRule)
+            Dim BonusSalaryRulePrst = New Persistence.DBContext.BonusSalaryRulePrst(DataContext)
+            Return (From X In BonusSalaryRulePrst.GetAll Where X.ClusterCode = ClusterCode AndAlso X.PropertyCode = PropertyCode)
+        End Function
+
+
+        ' GetMonthlyExchangeRates: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.Payroll.vb).
+        Private Function GetMonthlyExchangeRates(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal PayMonth As String) As IQueryable(Of MonthlyExchangeRate)
+            Dim MonthlyExchangeRatePrst = New MonthlyExchangeRatePrst(DataContext)
+            ' This returns an unexecuted query. The database is read only when a caller enumerates
+            ' it or adds an operator such as SingleOrDefault.
+            Return From ExchangeRate In MonthlyExchangeRatePrst.GetAll
+                         Where ExchangeRate.ClusterCode = ClusterCode _
+                            AndAlso ExchangeRate.PropertyCode = PropertyCode _
+                            AndAlso ExchangeRate.PayMonth = PayMonth
+
+        End Function
+
+
+        ' ValidateMonthlyExchangeRate: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.Payroll.vb).
+        Private Sub ValidateMonthlyExchangeRate(ByVal MonthlyExchangeRate As MonthlyExchangeRate)
+            ' A rate must be above zero, so 0 and negative values are rejected.
+            If MonthlyExchangeRate.ExchangeRate <= 0 Then
+                Throw New InvalidValueException(MainHelper.GetPropertyName(Of MonthlyExchangeRate, Double)(Function(T) T.ExchangeRate))
+            End If
+        End Sub
+
+
+        ' ValidateMonthlyPayrollBankTransfer: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.17.vb).
+        ''' <summary>
+        ''' Checks run in this order, and the first empty field is the one reported. Only these key
+        ''' strings are checked here.
+        ''' </summary>
+        Private Sub ValidateMonthlyPayrollBankTransfer(ByVal MonthlyPayrollBankTransfer As MonthlyPayrollBankTransfer)
+            If String.IsNullOrEmpty(MonthlyPayrollBankTransfer.ClusterCode) Then
+                Throw New RequiredFieldException(MainHelper.GetPropertyName(Of MonthlyPayrollBankTransfer, String)(Function(x) x.ClusterCode))
+            End If
+
+            If String.IsNullOrEmpty(MonthlyPayrollBankTransfer.PropertyCode) Then
+                Throw New RequiredFieldException(MainHelper.GetPropertyName(Of MonthlyPayrollBankTransfer, String)(Function(x) x.PropertyCode))
+            End If
+
+            If String.IsNullOrEmpty(MonthlyPayrollBankTransfer.PayMonth) Then
+                Throw New RequiredFieldException(MainHelper.GetPropertyName(Of MonthlyPayrollBankTransfer, String)(Function(x) x.PayMonth))
+            End If
+            If String.IsNullOrEmpty(MonthlyPayrollBankTransfer.EmployeeNumber) Then
+                Throw New RequiredFieldException(MainHelper.GetPropertyName(Of MonthlyPayrollBankTransfer, String)(Function(x) x.EmployeeNumber))
+            End If
+            If String.IsNullOrEmpty(MonthlyPayrollBankTransfer.BankBranchCode) Then
+                Throw New RequiredFieldException(MainHelper.GetPropertyName(Of MonthlyPayrollBankTransfer, String)(Function(x) x.BankBranchCode))
+            End If
+        End Sub
+
+
     End Class
 
 End Namespace

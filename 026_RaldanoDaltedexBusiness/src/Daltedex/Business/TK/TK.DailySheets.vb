@@ -18,6 +18,13 @@ Namespace Daltedex.Business.TK
         End Function
 
         ''' <summary>
+        ''' The employee's daily sheet of the date, or Nothing, as the swipe-in check (TK.12) reads it.
+        ''' </summary>
+        Private Function GetTKDailyRecordByEmployeeNumber(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal EmployeeNumber As String, ByVal TargetDate As Date) As TKDailySheet
+            Return GetEmployeeAttendanceSheetByDate(ClusterCode, PropertyCode, EmployeeNumber, TargetDate)
+        End Function
+
+        ''' <summary>
         ''' The shift on the employee's daily sheet of the date, else the employee's default shift;
         ''' Nothing when neither names one.
         ''' </summary>

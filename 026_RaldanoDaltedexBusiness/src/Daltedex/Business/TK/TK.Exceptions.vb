@@ -80,5 +80,27 @@ Partial Public Class TK
         End Property
     End Class
 
+    Public Class DeletingTKRecordIsApprovedInTKDialySheetException
+        Inherits Raldano.Core.ExceptionsBase
+
+
+        Public Overrides ReadOnly Property ErrorNo() As String
+            Get
+                Return "I00076"
+            End Get
+        End Property
+    End Class
+
+    Public Class TKRecordCantDeleteAccessDoors
+        Inherits Raldano.Core.ExceptionsBase
+
+
+        Public Overrides ReadOnly Property ErrorNo() As String
+            Get
+                Return "I00218"
+            End Get
+        End Property
+    End Class
+
 End Class
 End Namespace

@@ -196,14 +196,14 @@ Namespace Daltedex.Business.TK
         If StartDate Is Nothing Then
             Return Nothing
         Else
-            WorkingHours = ConvertDecimalToTime(Shift.WorkingHours, MainHelper.TimeConversionFormat.HoursAndMinutes)
+            WorkingHours = ConvertDecimalToTime(Shift.WorkingHours, MainHelper.TimeConversionFormat.HHmm)
             Hour = WorkingHours.ToString().Split(":")(0)
             Minute = WorkingHours.ToString().Split(":")(1)
 
             EndDate = DateAdd(DateInterval.Hour, Hour, StartDate.Value)
             EndDate = DateAdd(DateInterval.Minute, Minute, EndDate)
 
-            Date1 = CDate(ConvertDecimalToTime(Shift.WorkingHours, MainHelper.TimeConversionFormat.HoursAndMinutes))
+            Date1 = CDate(ConvertDecimalToTime(Shift.WorkingHours, MainHelper.TimeConversionFormat.HHmm))
             Second = Date1.Hour * 3600 + Date1.Minute * 60 + Date1.Second
             Dim Work As Decimal = GetTotalGaps(Shift.ClusterCode, Shift.PropertyCode, EmployeeNumber, TheDate, Shift.ShiftCode)
 
@@ -758,7 +758,7 @@ Namespace Daltedex.Business.TK
         ' SetRulesUnitIDsList: as in the Bayan line (008_Raldano/src/Bayan/Business/TK/TK.2.vb).
         Private Function SetRulesUnitIDsList(ByVal UnitIDPrm As Integer, ByVal ClusterCode As String, PropertyCode As String, UserID As Integer) As List(Of Int32)
             SetUnitIDsList(UnitIDPrm)
-            Dim tmp = New ST.ST(DataContext).GetAdminUnitsByUserID(ClusterCode, PropertyCode, UserID).Select(Function(i) i.UnitID).ToList
+            Dim tmp = New Business.ST.ST(DataContext).GetAdminUnitsByUserID(ClusterCode, PropertyCode, UserID).Select(Function(i) i.UnitID).ToList
             ' Keeps only leaf units the user may access; Intersect also drops duplicate IDs.
             tmp = UnitIDsList.Intersect(tmp).ToList
             Return tmp
@@ -1100,6 +1100,360 @@ Namespace Daltedex.Business.TK
         End If
 
         Log.WriteEntry("End, Valid Employee TKNumber", EventLogEntryType.Information)
+        Return True
+    End Function
+
+
+        ' CloseRecord: as in the Bayan line (008_Raldano/src/Bayan/Business/TK/TKPartial.vb).
+        Private Sub CloseRecord(ClusterCode As String, PropertyCode As String, TK As TKRecords, TargetRecord As TKRecords, InRecordCode As String, OutRecordCode As String, TKRecordsList As List(Of TKRecords), IsLeave As Boolean)
+            Dim FirstDate As Date = TargetRecord.StartDate
+            Dim LastDate As Date = TK.StartDate
+            ' Orders the two times so the span is never negative, e.g. punches at 20:00 and 08:00
+            ' give 12 hours whichever is newer.
+            If TK.StartDate < TargetRecord.StartDate Then
+                FirstDate = TK.StartDate
+                LastDate = TargetRecord.StartDate
+            End If
+            ' A TKMaximumHours of 0 turns the cap off; CInt rounds fractional settings to whole
+            ' hours.
+            Dim LogicalHours As Integer = CInt(GetST.GetScouterSetup(ClusterCode, PropertyCode).TKMaximumHours)
+            Dim DiffTime As TimeSpan = (LastDate - FirstDate)
+            Dim Hours As Double = DiffTime.TotalHours
+            If Not IsLeave Then
+                If TK.RecordType = InRecordCode Then
+                    'In record: update last attendance record and insert in record //close last OUT record.
+                    '1. Add extra [IN] as new attendance record
+                    '2. Close last [OUT] as new attendance record
+                    '3. Last OUT record has no corresponding [IN] ==== auto close current IN record
+                    Log.WriteEntry("Auto Close last record and add new attendance record")
+                    With TargetRecord
+                        .EndDeviceNumber = IIf(TK.StartDeviceNumber = "", Nothing, TK.StartDeviceNumber)
+                        .AutoClosed = True
+                        ' A new IN means the earlier record never received an OUT, so it is closed
+                        ' with no end time. The IN punch itself is queued as a new record below.
+                        .EndDate = Nothing
+                        .Closed = True
+                        ' Keeps any change type already set and marks the record "U" only when it
+                        ' is blank.
+                        .ChangeType = IIf(.ChangeType = "", "U", .ChangeType)
+                    End With
+                    TKRecordsList.Add(TK)
+                ElseIf TK.RecordType = OutRecordCode Then
+                    Log.WriteEntry("Close last record ... ")
+                    With TargetRecord
+                        .EndDeviceNumber = IIf(TK.StartDeviceNumber = "", Nothing, TK.StartDeviceNumber)
+                        'Logic Check
+                        .EndDate = IIf(Hours >= 0 AndAlso LogicalHours <> 0 AndAlso Hours >= LogicalHours, Nothing, TK.StartDate)
+                        .Closed = True
+                        .ChangeType = IIf(.ChangeType = "", "U", .ChangeType)
+                    End With
+                End If
+            Else
+                ' Leave closes the open record the same way as an OUT punch but also flags it
+                ' AutoClosed. With a 16-hour maximum, an 18-hour span leaves EndDate empty while
+                ' the record is still marked Closed.
+                With TargetRecord
+                    .EndDeviceNumber = IIf(TK.StartDeviceNumber = "", Nothing, TK.StartDeviceNumber)
+                    .EndDate = IIf(Hours >= 0 AndAlso LogicalHours <> 0 AndAlso Hours >= LogicalHours, Nothing, TK.StartDate)
+                    .Closed = True
+                    .AutoClosed = True
+                    .ChangeType = IIf(.ChangeType = "", "U", .ChangeType)
+                End With
+            End If
+        End Sub
+
+
+        ' GetTkNewRecord: as in the Bayan line (008_Raldano/src/Bayan/Business/TK/TK.20.vb).
+        Private Function GetTkNewRecord(ClusterCode As String, PropertyCode As String, TKNumber As String, EmployeeNumber As String, StartDate As Date, EndDate As Date,
+                                        StartDeviceNumber As String, EndDeviceNumber As String, RecordType As String, InRecordCode As String, OutRecordCode As String,
+                                        TKInterfacesLeaves As List(Of TKInterfaceLeaf), IsFullRecord As Boolean, DefaultDateOutToDateIn As Boolean, ByRef Leave As Boolean) As TKRecords
+            Dim TKR As New TKRecords
+            ' Leave starts True and stays True unless RecordType matches the attendance in or out
+            ' code.
+            Leave = True
+            Log.WriteEntry("Start", 1)
+            Log.WriteEntry("Make new TK Record with ClusterCode = " & ClusterCode & ", PropertyCode = " & PropertyCode & ", EmployeeNumber = " & EmployeeNumber &
+                           ", StartDate = " & StartDate.ToString & ", EndDate = " & EndDate.ToString & ", StartDeviceNumber = " & StartDeviceNumber &
+                           ", EndDeviceNumber = " & EndDeviceNumber & ", RecordType = " & RecordType & ", InRecordCode = " & InRecordCode & ", OutRecordCode = " & OutRecordCode &
+                           ", TKInterfacesLeaves count = " & If(TKInterfacesLeaves Is Nothing, 0, TKInterfacesLeaves.Count) & ", IsFullRecord = " & IsFullRecord &
+                           ", DefaultDateOutToDateIn = " & DefaultDateOutToDateIn & ", Leave = " & Leave)
+            With TKR
+                .ClusterCode = ClusterCode
+                .PropertyCode = PropertyCode
+                .EmployeeNumber = EmployeeNumber
+                .StartDate = StartDate
+                If IsFullRecord Then
+                    If DefaultDateOutToDateIn Then
+                        ' Keeps the start day with the end time. A start at 22:00 on day D and an
+                        ' end at 06:30 on day D+1 gives 06:30 on day D.
+                        Dim NewDateONLY As New Date(StartDate.Year, StartDate.Month, StartDate.Day, EndDate.Hour, EndDate.Minute, EndDate.Second)
+                        .EndDate = NewDateONLY
+                    Else
+                        .EndDate = EndDate
+                    End If
+                    .EndDeviceNumber = IIf(String.IsNullOrEmpty(EndDeviceNumber), "", EndDeviceNumber)
+                Else
+                    ' Not a full record, so the record stays open with the Date.MinValue end and
+                    ' no end device.
+                    .EndDate = Date.MinValue
+                End If
+                .StartDeviceNumber = IIf(String.IsNullOrEmpty(StartDeviceNumber), "", StartDeviceNumber)
+                ' The in code is checked first, so if both codes are equal the record is treated
+                ' as an in record.
+                If RecordType = InRecordCode Then
+                    .RecordType = InRecordCode
+                    .TransTypeCode = "A"
+                    Leave = False
+                ElseIf RecordType = OutRecordCode Then
+                    .RecordType = OutRecordCode
+                    .TransTypeCode = "A"
+                    Leave = False
+                End If
+                ' TKInterfacesLeaves must not be Nothing when RecordType matches neither code. A
+                ' nonzero Count converts to True.
+                If Leave AndAlso TKInterfacesLeaves.Count Then
+                    ' Leave in codes are searched before out codes, and the first match wins. With
+                    ' no match, RecordType, TransTypeCode and VacationTypeCode stay unset and
+                    ' Leave stays True.
+                    Dim TKInterfaceLeaf As TKInterfaceLeaf = TKInterfacesLeaves.Where(Function(i) i.InRecordCode = RecordType).FirstOrDefault
+                    If TKInterfaceLeaf IsNot Nothing Then
+                        .RecordType = TKInterfaceLeaf.InRecordCode
+                        .TransTypeCode = "L"
+                        .VacationTypeCode = TKInterfaceLeaf.VacationTypeCode
+                    Else
+                        TKInterfaceLeaf = TKInterfacesLeaves.Where(Function(i) i.OutRecordCode = RecordType).FirstOrDefault
+                        If TKInterfaceLeaf IsNot Nothing Then
+                            .RecordType = TKInterfaceLeaf.OutRecordCode
+                            .TransTypeCode = "L"
+                            .VacationTypeCode = TKInterfaceLeaf.VacationTypeCode
+                        End If
+                    End If
+                End If
+                .AutoClosed = False
+                ' Only full records are closed here.
+                If IsFullRecord Then .Closed = True
+                .ChangeType = "I"
+                .TKNumber = TKNumber
+            End With
+            Log.WriteEntry("Return TKRecord with ClusterCode = " & TKR.ClusterCode & ", PropertyCode = " & TKR.PropertyCode & ", EmployeeNumber = " & TKR.EmployeeNumber &
+                           ", StartDate = " & TKR.StartDate.ToString & ", EndDate = " & TKR.EndDate.ToString & ", StartDeviceNumber = " & TKR.StartDeviceNumber &
+                           ", EndDeviceNumber = " & TKR.EndDeviceNumber & ", RecordType = " & TKR.RecordType & ", TransTypeCode = " & TKR.TransTypeCode &
+                           ", VacationTypeCode = " & TKR.VacationTypeCode & ", AutoClosed = " & TKR.AutoClosed)
+            Return TKR
+        End Function
+
+
+        ' ValidateAttendaceNotFullRecords: as in the Bayan line (008_Raldano/src/Bayan/Business/TK/TK.17.vb).
+    ''' <summary>
+    ''' Check the last in-record of the employee 
+    ''' </summary>
+    ''' <param name="ClusterCode"></param>
+    ''' <param name="PropertyCode"></param>
+    ''' <param name="TKRecordsList"></param>
+    ''' <param name="TK"></param>
+    ''' <param name="InRecordCode"></param>
+    ''' <param name="OutRecordCode"></param>
+    ''' <param name="TKSummaryList"></param>
+    ''' <param name="TKRecordString"></param>
+    ''' <returns>Boolean</returns>
+    ''' <remarks></remarks>
+    Private Function ValidateAttendaceNotFullRecords(ByVal ClusterCode As String, _
+        ByVal PropertyCode As String, _
+        ByVal TKRecordsList As List(Of TKRecords), _
+        ByVal TK As TKRecords, _
+        ByVal InRecordCode As String, _
+        ByVal OutRecordCode As String, _
+        ByVal TKSummaryList As List(Of TKSummary), _
+        ByVal TKRecordString As String) As Boolean
+
+        Log.WriteEntry("Start", EventLogEntryType.Information)
+
+        ' DoubleSwipeInterval is compared in minutes and TKMaximumHours in hours further down.
+        Dim DoubleSwipeInterval As Integer = Me.GetST.GetScouterSetup(ClusterCode, PropertyCode).DoubleSwipeInterval
+        Log.WriteEntry("Get Double Swipe Interval, value = " & DoubleSwipeInterval, EventLogEntryType.Information)
+
+        Dim TKMaximumHours As Integer = Me.GetST.GetScouterSetup(ClusterCode, PropertyCode).TKMaximumHours
+        Log.WriteEntry("Get TKMaximum Hours, Value = " & TKMaximumHours, EventLogEntryType.Information)
+
+        ' A duplicate stops validation here, before the open shift lookup. This method adds
+        ' nothing more to the summary for it.
+        If Not Me.CheckIfDuplicateRecord(TKRecordsList, TK, TKSummaryList, TKRecordString, "A") Then
+            Return False
+        End If
+
+        Log.WriteEntry("Get Last Check In Record ", EventLogEntryType.Information)
+        ' The open shift is the first record in the list for this employee with no EndDate, so the
+        ' list order decides which open record is used when there are several.
+        Dim LastCheckIn As TKRecords = TKRecordsList.Where(Function(x) x.EndDate Is Nothing _
+                                                                                    AndAlso x.EmployeeNumber = TK.EmployeeNumber).FirstOrDefault
+        If LastCheckIn IsNot Nothing Then
+            Log.WriteEntry("Last Check In Record " & LastCheckIn.StartDate.ToString, EventLogEntryType.Information)
+            ' LowDate and HighDate are ordered so the gap is never negative. For example, an open
+            ' in at 08:00 and a new in at 07:55 give LowDate 07:55, HighDate 08:00 and a 5 minute
+            ' gap.
+            Dim MaxDate As System.DateTime = LastCheckIn.StartDate, LowDate As System.DateTime = MaxDate, HighDate As System.DateTime = TK.StartDate
+            If TK.RecordType = InRecordCode Then
+                If TK.StartDate < MaxDate Then
+                    LowDate = TK.StartDate
+                    HighDate = MaxDate
+                End If
+            ElseIf TK.RecordType = OutRecordCode Then
+                If TK.StartDate < MaxDate Then
+                    Log.WriteEntry("Invalid Record, Out-record date:" & TK.StartDate.ToString & _
+                                                " is less than in-record date: " & MaxDate.ToString & " , Record discarded", EventLogEntryType.Information)
+                    Me.AppendToErrorLog(ClusterCode, PropertyCode, TK.TKNumber, TK.EmployeeNumber, TK.StartDeviceNumber, TKErrors.OutRecordLessThanInRecord, _
+                                    "Out-record date less than in-record , Record discarded")
+                    Me.AppendToSummaryLog(TKSummaryList, TKRecordString, "Invalid", "Out-record date:" & TK.StartDate.ToString & " is less than in-record date: " & MaxDate.ToString & " , Record discarded", TK.RecordType, "")
+                    Return False
+                End If
+            End If
+
+
+            ' A double swipe is only caught on the same calendar day. With an interval of 5, a
+            ' punch at 08:03 after an in at 08:00 is rejected, but 23:58 and then 00:01 are not,
+            ' because the dates differ. Out-records are checked here too.
+            If LowDate.Date = HighDate.Date AndAlso (HighDate - LowDate).TotalMinutes < DoubleSwipeInterval Then
+                Me.AppendToErrorLog(ClusterCode, PropertyCode, TK.TKNumber, TK.EmployeeNumber, TK.StartDeviceNumber, TKErrors.InvalidDoubleSwipe, _
+                "Employee Not Allowed To Swipe In")
+                Me.AppendToSummaryLog(TKSummaryList, TKRecordString, "Invalid", "Employee Not Allowed To Swipe In", TK.RecordType, "")
+                Log.WriteEntry("Invalid Record, Employee Not Allowed To Swipe In", EventLogEntryType.Information)
+                Return False
+            End If
+
+            ' For an in-record this is never negative after the swap above. For an out-record it
+            ' is worked out but only the in branch uses it.
+            Dim Theoretical As Double = (HighDate - LowDate).TotalHours
+            'In record
+            If TK.RecordType = InRecordCode Then
+                'Check if the hours exceed the Maximum TK
+                If Theoretical >= 0 Then
+                    ' A TKMaximumHours of 0 turns off auto-closing. With 16, an open in at 06:00
+                    ' and a new in at 22:30 are 16.5 hours apart, so the open shift is auto-closed
+                    ' and the new in is imported.
+                    If TKMaximumHours <> 0 And Theoretical >= TKMaximumHours Then
+                        Me.AppendToErrorLog(ClusterCode, PropertyCode, TK.TKNumber, TK.EmployeeNumber, TK.StartDeviceNumber, TKErrors.AutoClosedRecord, _
+                        "Auto Closed Record")
+                        Me.AppendToSummaryLog(TKSummaryList, TKRecordString, "Imported", "Auto Closed Record", TK.RecordType, "")
+                        Log.WriteEntry("Auto Closed Record", EventLogEntryType.Information)
+                        Return True
+                    End If
+
+                    ' A second in within the maximum hours of an open in is rejected, so the open
+                    ' shift has to be closed by an out first.
+                    Me.AppendToErrorLog(ClusterCode, PropertyCode, TK.TKNumber, TK.EmployeeNumber, TK.StartDeviceNumber, TKErrors.UnclosedInRecord, _
+                        "Unclosed In Record ")
+                    Me.AppendToSummaryLog(TKSummaryList, TKRecordString, "Invalid", "Unclosed In Record ", TK.RecordType, "")
+                    Log.WriteEntry("Invalid Record, Unclosed In Record ", EventLogEntryType.Information)
+                    Return False
+                End If
+            End If
+        Else
+            ' With no open shift, an in-record starts one and is imported. An out-record is
+            ' rejected in the summary only, with no error log entry.
+            If TK.RecordType = InRecordCode Then
+                Me.AppendToSummaryLog(TKSummaryList, TKRecordString, "Imported", "", TK.RecordType, "")
+                Log.WriteEntry("Unclosed In Record ", EventLogEntryType.Information)
+                Return True
+            Else
+                Me.AppendToSummaryLog(TKSummaryList, TKRecordString, "Invalid", "Out Record without In Record", TK.RecordType, "")
+                Log.WriteEntry("Invalid Record, Out Record without In Record", EventLogEntryType.Information)
+                Return False
+            End If
+        End If
+
+        ' Only an out-record later than the open in, and outside the double-swipe window, reaches
+        ' this point and is imported.
+        Me.AppendToSummaryLog(TKSummaryList, TKRecordString, "Imported", "", TK.RecordType, "")
+        Return True
+    End Function
+
+
+        ' ValidateLeaveNotFullRecords: as in the Bayan line (008_Raldano/src/Bayan/Business/TK/TK.17.vb).
+    ''' <summary>
+    ''' Like the attendance check, but the open record can be narrowed by transaction type, and a
+    ''' record with no open record is always rejected.
+    ''' </summary>
+    Private Function ValidateLeaveNotFullRecords(ByVal ClusterCode As String, _
+           ByVal PropertyCode As String, _
+           ByVal TKRecordsList As List(Of TKRecords), _
+           ByVal TK As TKRecords, _
+           ByVal InRecordCode As String, _
+           ByVal OutRecordCode As String, _
+           ByVal TransTypeCode As String, _
+           ByVal TKSummaryList As List(Of TKSummary), _
+            ByVal TKRecordString As String) As Boolean
+
+        Log.WriteEntry("Start", EventLogEntryType.Information)
+
+        Dim DoubleSwipeInterval As Integer = Me.GetST.GetScouterSetup(ClusterCode, PropertyCode).DoubleSwipeInterval
+        Log.WriteEntry("Get Double Swipe Interval, value = " & DoubleSwipeInterval, EventLogEntryType.Information)
+
+        Dim TKMaximumHours As Integer = Me.GetST.GetScouterSetup(ClusterCode, PropertyCode).TKMaximumHours
+        Log.WriteEntry("Get TKMaximum Hours, Value = " & TKMaximumHours, EventLogEntryType.Information)
+
+        If Not Me.CheckIfDuplicateRecord(TKRecordsList, TK, TKSummaryList, TKRecordString, TransTypeCode) Then
+            Return False
+        End If
+
+        Log.WriteEntry("Get Last Check In Record ", EventLogEntryType.Information)
+        ' LastCheckIn is an Object, so StartDate is resolved late-bound at run time. This needs
+        ' Option Strict Off to compile.
+        Dim LastCheckIn As Object
+        ' An empty TransTypeCode matches an open record of any transaction type. Otherwise only an
+        ' open record of the same type counts.
+        If TransTypeCode = "" Then
+            LastCheckIn = TKRecordsList.Where(Function(x) x.EndDate Is Nothing _
+                                                                    AndAlso x.EmployeeNumber = TK.EmployeeNumber).FirstOrDefault
+        Else
+            LastCheckIn = TKRecordsList.Where(Function(x) x.EndDate Is Nothing _
+                                                                    AndAlso x.EmployeeNumber = TK.EmployeeNumber And x.TransactionType = TransTypeCode).FirstOrDefault
+        End If
+
+        If LastCheckIn IsNot Nothing Then
+            Log.WriteEntry("Last Check In Record " & LastCheckIn.StartDate.ToString, EventLogEntryType.Information)
+            ' MaxDate stays an Object, and LowDate takes its value converted to Date when it is
+            ' assigned.
+            Dim MaxDate As Object = LastCheckIn.StartDate, LowDate As Date = MaxDate, HighDate As Date = TK.StartDate
+            If TK.RecordType = InRecordCode Then
+                If TK.StartDate < MaxDate Then
+                    LowDate = TK.StartDate
+                    HighDate = MaxDate
+                End If
+            ElseIf TK.RecordType = OutRecordCode Then
+                If TK.StartDate < MaxDate Then
+                    Log.WriteEntry("Invalid Record, " & "Out-record date:" & TK.StartDate.ToString & _
+                                               " is less than in-record date: " & MaxDate.ToString & " , Record discarded", EventLogEntryType.Information)
+                    Me.AppendToErrorLog(ClusterCode, PropertyCode, TK.TKNumber, TK.EmployeeNumber, TK.StartDeviceNumber, TKErrors.OutRecordLessThanInRecord, _
+                                   "Out-record less than in-record , Record discarded")
+                    Me.AppendToSummaryLog(TKSummaryList, TKRecordString, "Invalid", "Out-record date:" & TK.StartDate.ToString & " is less than in-record date: " & MaxDate.ToString & " , Record discarded", TK.RecordType, "")
+                    Return False
+                End If
+            End If
+
+            If LowDate.Date = HighDate.Date AndAlso (HighDate - LowDate).TotalMinutes < DoubleSwipeInterval Then
+                Me.AppendToErrorLog(ClusterCode, PropertyCode, TK.TKNumber, TK.EmployeeNumber, TK.StartDeviceNumber, TKErrors.InvalidDoubleSwipe, _
+                "Employee Not Allowed To Swipe In")
+                Me.AppendToSummaryLog(TKSummaryList, TKRecordString, "Invalid", "Employee Not Allowed To Swipe In", TK.RecordType, "")
+                Log.WriteEntry("Invalid Record, Employee Not Allowed To Swipe In", EventLogEntryType.Information)
+                Return False
+
+            End If
+
+        Else
+
+            ' With no open record, this branch rejects every record type, in-records included,
+            ' whatever the message says.
+            Me.AppendToSummaryLog(TKSummaryList, TKRecordString, "Invalid", "Employee has no in-record, out record discarded", TK.RecordType, "")
+            Me.AppendToErrorLog(ClusterCode, PropertyCode, TK.TKNumber, TK.EmployeeNumber, TK.StartDeviceNumber, TKErrors.EmployeeHasNoInRecordOutRecordDiscarded, _
+            "Employee has no in-record, out record discarded")
+            Log.WriteEntry("Invalid Record, Employee has no in-record, out record discarded", EventLogEntryType.Information)
+            Return False
+        End If
+
+        ' There is no maximum-hours or unclosed-in check in this method, so any record past the
+        ' double-swipe test is imported.
+        Me.AppendToSummaryLog(TKSummaryList, TKRecordString, "Imported", "", TK.RecordType, "")
+
         Return True
     End Function
 

@@ -100,6 +100,11 @@ Partial Public MustInherit Class BayanReportBase
     Public Sub AddEmployeeStatusOption()
         Helper.AddOtherOptionsToFilterCriteiraObj(Of EmployeeStatus)(FilterCriteiraObj, OtherOptionsEnum.EmployeeStatuses)
     End Sub
+
+    ''' <summary>The same choice, named for the filter screen (HR, TK, ...) that offers it: the statuses are the same on each.</summary>
+    Public Sub AddEmployeeStatusOption(Mode As FilterModeEnum)
+        AddEmployeeStatusOption()
+    End Sub
 #End Region
 
 #Region "Names and currency"

@@ -114,7 +114,7 @@ Partial Public Module Helper
     ''' <summary>
     ''' Throws when Description is empty or no option was registered under it.
     ''' </summary>
-    Public Function GetSelectedOtherOptionValue(Of K, V)(ByRef FilterCriteiraObj As FilterCriteira, ByVal Description As String) As List(Of K)
+    Public Function GetSelectedOtherOptionValue(Of K, V As Class)(ByRef FilterCriteiraObj As FilterCriteira, ByVal Description As String) As List(Of K)
 
         If String.IsNullOrEmpty(Description) Then
             Throw New Exception("Description is not filled")

@@ -13,6 +13,12 @@ Namespace Bayan.Entities.Extensions.AnonymousTypes
         Public Property EmployeeShortNameAlternate As String
         Public Property EmployeeStandardNameAlternate As String
         Public Property EmployeeFullNameAlternate As String
+        Public Property EmployeeName As String
+        Public Property UnitCode As String
+        Public Property OccupationCode As String
+        Public Property State As String
+        Public Property EmployeeImage As Byte()
+        Public Property EmployeeImageMimeType As String
     End Class
 
 End Namespace

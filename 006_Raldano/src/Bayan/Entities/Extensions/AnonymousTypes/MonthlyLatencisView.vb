@@ -28,5 +28,13 @@ Namespace Bayan.Entities.Extensions.AnonymousTypes
         Public Property EmployeeStateCode As String
         Public Property SuspendSalary As Boolean
         Public Property OnVacation As Boolean
+        Public Property DutyDayName As String
+        Public Property Sum_LateCome As Decimal?
+        Public Property Sum_EarlyLeave As Decimal?
+        Public Property Sum_Outing As Decimal?
+        Public Property Sum_LateComePenaltyHours As Decimal?
+        Public Property Sum_EarlyLeavePenaltyHours As Decimal?
+        Public Property Sum_TotalPenaltyHours As Decimal?
+        Public Property Sum_OffDayWork As Decimal?
     End Class
 End Namespace

@@ -21,5 +21,16 @@ Namespace Bayan.Entities.Extensions.SystemViews
         Property EmployerCRAccountNumber As String
         Property EmployerCRTvalues As String
 
+        Property CreditAccountNatureCode As Integer?
+        Property DebitAccount As String
+        Property MappingRuleCode As String
+        ''' <summary>
+        ''' The employee of the rule's payroll line.
+        ''' </summary>
+        ReadOnly Property EmployeeNumber As String
+            Get
+                Return If(MonthlyPayroll Is Nothing, Nothing, MonthlyPayroll.EmployeeNumber)
+            End Get
+        End Property
     End Class
 End Namespace

@@ -22,7 +22,7 @@ Namespace Bayan.Business.PR
     Private Sub ApplyEmployeesMovements(PayrollMonth As PayrollMonth, Employees As List(Of Employee), Commit As Boolean)
         ' All payroll rows of the month are loaded once, so each employee is matched in memory
         ' instead of by a query per employee.
-        Dim MonthlyPayrolls As List(Of MonthlyPayroll) = GetMonthlyPayroll(PayrollMonth.ClusterCode, PayrollMonth.PropertyCode, PayrollMonth.PayMonth).ToList()
+        Dim MonthlyPayrolls As List(Of MonthlyPayroll) = GetMonthlyPayrolls(PayrollMonth.ClusterCode, PayrollMonth.PropertyCode, PayrollMonth.PayMonth).ToList()
         Dim MonthlyPayroll As MonthlyPayroll = Nothing
 
         For Each Employee As Employee In Employees
@@ -49,38 +49,17 @@ Namespace Bayan.Business.PR
             Throw New PayrollCalculationException(New AnonymousTypes.SystemLexicon("CalculateEmployeeVacationCurrentBalances").LexiconValue, If(ex.InnerException IsNot Nothing, ex.InnerException.Message, ex.Message))
         End Try
     End Sub
+    ''' <summary>
+    ''' The month's entries of one vacation type that are neither added (credits "D"), taken ("N",
+    ''' "L") nor paid ("P"): user and month-days adjustments, auto and yearly credits, closures.
+    ''' CloseBalance subtracts Adjustment, so a debit entry counts its days and a credit entry
+    ''' counts them negated.
+    ''' </summary>
     Public Function GetAdjustmentEmployeeVacations(EmployeeVacations As List(Of EmployeeVacation)) As Decimal
-        ' We don't need to add current_vacation here, its added in a separate SUB
-
-        ' Adds EOS Paid with type = EOS_Paid_Vacation
-        Dim EOSPaidVacations As List(Of EmployeeVacation) = (From item As EmployeeVacation In EmployeeVacations
-                                                                Where item.VacationTypeCode = VacationType.EOS_Paid_Vacation.ToString()
-                                                                Select item).ToList()
-
-        ' Adds EOS Unpaid with type = EOS_Unpaid_Vacation
-        Dim EOSUnpaidVacations As List(Of EmployeeVacation) = (From item As EmployeeVacation In EmployeeVacations
-                                                                Where item.VacationTypeCode = VacationType.EOS_Unpaid_Vacation.ToString()
-                                                                Select item).ToList()
-
-
-        ' Adds accumulated vacations using type = Prev_Vacation_Balance
-        Dim AccumulatedVacations As List(Of EmployeeVacation) = (From item As EmployeeVacation In EmployeeVacations
-                                                                Where item.VacationTypeCode = VacationType.Prev_Vacation_Balance.ToString()
-                                                                Select item).ToList()
-
-        ' Adds unpaid vacations using type = Unpaid_Vacation
-        Dim UnpaidVacations As List(Of EmployeeVacation) = (From item As EmployeeVacation In EmployeeVacations
-                                                                Where item.VacationTypeCode = VacationType.Unpaid_Vacation.ToString()
-                                                                Select item).ToList()
-
-        ' Adds infra vacations using type = Infra_Vacation
-        Dim InfraVacations As List(Of EmployeeVacation) = (From item As EmployeeVacation In EmployeeVacations
-                                                                Where item.VacationTypeCode = VacationType.Infra_Vacation.ToString()
-                                                                Select item).ToList()
-
-        ' This uses five types and leaves out Current_Vacation. Days of 1, 0, 4, 2 and 0 give -7.
-        GetAdjustmentEmployeeVacations = -1 * (GetTotalVacationDays(EOSPaidVacations) + GetTotalVacationDays(EOSUnpaidVacations) + GetTotalVacationDays(AccumulatedVacations) + GetTotalVacationDays(UnpaidVacations) + GetTotalVacationDays(InfraVacations))
-
+        Return (From item As EmployeeVacation In EmployeeVacations
+                Where Not (AddedVacationFilter1(item) OrElse AddedVacationFilter2(item) OrElse AddedVacationFilter3(item) OrElse
+                           TakenVacationFilter1(item) OrElse TakenVacationFilter2(item) OrElse PaidVacationFilter(item))
+                Select If(item.Credit, -item.VacationDays, item.VacationDays)).Sum()
     End Function
     Private Function GetEmployee(ClusterCode As String, PropertyCode As String, EmployeeNumber As String) As Employee
         ' SingleOrDefault gives Nothing when no employee matches and throws when more than one
@@ -99,21 +78,13 @@ Namespace Bayan.Business.PR
 
         GetEmployeeVacationsWithinPeriod = result.ToList()
     End Function
+    ''' <summary>Accrual payments ("P"): vacation days paid out.</summary>
+    Private Function PaidVacationFilter(ByVal EmployeeVacation As EmployeeVacation) As Boolean
+        Return Not EmployeeVacation.Credit AndAlso EmployeeVacation.AdjustmentFlag = "P"
+    End Function
+
     Public Function GetPaidEmployeeVacations(EmployeeVacations As List(Of EmployeeVacation)) As Decimal
-        ' Type codes are matched as exact strings against the enumeration member names.
-        Dim EmployeeCurVacations As List(Of EmployeeVacation) = (From item As EmployeeVacation In EmployeeVacations
-                                                                Where item.VacationTypeCode = VacationType.Current_Vacation.ToString()
-                                                                Select item).ToList()
-
-        ' Adds Excess vacations using type = Vacation_Excess
-        Dim ExcessVacations As List(Of EmployeeVacation) = (From item As EmployeeVacation In EmployeeVacations
-                                                                Where item.VacationTypeCode = VacationType.Vacation_Excess.ToString()
-                                                                Select item).ToList()
-
-        ' The total is negated. Current and excess days of 3 and 2 give -5, and a list with
-        ' neither type gives 0.
-        GetPaidEmployeeVacations = -1 * (GetTotalVacationDays(EmployeeCurVacations) + GetTotalVacationDays(ExcessVacations))
-
+        Return GetTotalVacationDays(EmployeeVacations.Where(AddressOf PaidVacationFilter).ToList())
     End Function
     Private Function GetTotalVacationDays(VacationsList As List(Of EmployeeVacation)) As Decimal
         ' Sum over an empty list gives 0.
@@ -134,27 +105,27 @@ Namespace Bayan.Business.PR
                     ' Each detail picks which part of the movement to apply. A movement with
                     ' several details applies several parts, and a repeated type is applied again.
                     Select Case Detail.MovementTypeID
-                        Case MovementTypes.UnitMovements
+                        Case MovementTypeEnum.AdminUnitChange
                             GetHR().UpdateEmployeeUnitDetails(EmpData, movement.EmployeeMovementUnit.StartDate, movement.EmployeeMovementUnit.NewUnitID, PayrollMonth, False)
                             MonthlyPayroll.UnitID = movement.EmployeeMovementUnit.NewUnitID
 
-                        Case MovementTypes.OccupationMovements
+                        Case MovementTypeEnum.OccupationChange
                             GetHR().UpdateEmployeeOccupationDetails(EmpData, movement.EmployeeMovementOccupation.StartDate, movement.EmployeeMovementOccupation.NewOccupationCode, PayrollMonth, False)
                             MonthlyPayroll.OccupationCode = movement.EmployeeMovementOccupation.NewOccupationCode
 
-                        Case MovementTypes.GradeMovements
+                        Case MovementTypeEnum.GradeChange
                             GetHR().UpdateEmployeeGradeDetails(EmpData, movement.EmployeeMovementGrade.StartDate, movement.EmployeeMovementGrade.NewGradeCode, movement.EmployeeMovementGrade.OldGradeCode, movement.EmployeeMovementGrade.NewSCPoints, movement.EmployeeMovementGrade.NewEligibleForOvertime, movement.EmployeeMovementGrade.NewOvertimeCompensationMethodID, PayrollMonth, False)
                             MonthlyPayroll.GradeCode = movement.EmployeeMovementGrade.NewGradeCode
 
                         ' Only the payroll row changes here, and no employee record update is
                         ' made.
-                        Case MovementTypes.EmployeeTypeMovements
+                        Case MovementTypeEnum.EmployeeTypeChange
                             ' By default, employement type may change by grade movment 
                             ' from CO to PE for special handling.
 
                             MonthlyPayroll.EmployeeTypeCode = movement.EmployeeMovementEmployeeType.NewEmployeeTypeCode
 
-                        Case MovementTypes.AllowanceMovements
+                        Case MovementTypeEnum.AllowanceChange
                             ' All allowances of the movement are applied, and the payroll row is
                             ' not touched.
                             For Each AllowanceDetail As EmployeeMovementAllowance In movement.EmployeeMovementAllowances
@@ -162,12 +133,12 @@ Namespace Bayan.Business.PR
                                 GetHR().UpdateEmployeeAllowancesDetails(AllowanceDetail, Employee.EmployeeNumber, AllowanceDetail.StartDate, PayrollMonth, False)
                             Next
 
-                        Case MovementTypes.MaritalStateMovements
+                        Case MovementTypeEnum.ContractMaritalStateChange
 
                             GetHR().UpdateEmployeeMaritalStateDetails(Employee, movement.EmployeeMovementContractMaritalState.StartDate, movement.EmployeeMovementContractMaritalState.NewContractMaritalStateCode, PayrollMonth, False)
 
 
-                        Case MovementTypes.TicketMovements
+                        Case MovementTypeEnum.TicketEntitlementChange
                             'Apply employee ticket
                             If movement.EmployeeMovementTicketEntitlement IsNot Nothing Then
                                 GetHR().UpdateEmployeeTicketDetails(EmpData, movement.EmployeeMovementTicketEntitlement.StartDate, movement.EmployeeMovementTicketEntitlement.NewTicketEntitlement, movement.EmployeeMovementTicketEntitlement.OldMonthsPerTicketEntitlement, movement.EmployeeMovementTicketEntitlement.NewTicketSectorCode, movement.EmployeeMovementTicketEntitlement.NewTicketClassCode, PayrollMonth, False)
@@ -179,15 +150,15 @@ Namespace Bayan.Business.PR
                                 GetHR().UpdateEmployeeDependantTicketDetails(DependantTicket, DependantTicket.StartDate, PayrollMonth, False)
                             Next
 
-                        Case MovementTypes.BonusMovements ' MonthlyPayroll is commited so we don't need to set it.
+                        Case MovementTypeEnum.BonusEligibilityChange ' MonthlyPayroll is commited so we don't need to set it.
                             ' Apply employee bonus eligibility - not commited yet.
                             GetHR().UpdateEmployeeBonusEligibilitiesDetails(EmpData, movement.EmployeeMovementBonusEligibility.StartDate, movement.EmployeeMovementBonusEligibility.NewEligibleForBonus, PayrollMonth, False)
 
-                        Case MovementTypes.ServiceChargeMovements ' MonthlyPayroll is commited so we don't need to set it.
+                        Case MovementTypeEnum.ServiceChargeChange ' MonthlyPayroll is commited so we don't need to set it.
                             ' Apply service charge details - not commited yet
                             GetHR().UpdateEmployeeServiceChargeDetails(EmpData, movement.EmployeeMovementServiceCharge.StartDate, movement.EmployeeMovementServiceCharge.NewSCPoints, movement.EmployeeMovementServiceCharge.NewSCAmount, movement.EmployeeMovementServiceCharge.NewFixedSCAmount, PayrollMonth, False)
 
-                        Case MovementTypes.OvertimeMovements ' MonthlyPayroll is commited so we don't need to set it.
+                        Case MovementTypeEnum.OvertimeEligibilityChange ' MonthlyPayroll is commited so we don't need to set it.
                             ' Apply employee overtime eligibility - not commited yet
                             GetHR().UpdateEmployeeOvertimeEligibiltyDetails(EmpData, movement.EmployeeMovementOvertimeEligibility.StartDate, movement.EmployeeMovementOvertimeEligibility.NewEligibleForOvertime, movement.EmployeeMovementOvertimeEligibility.NewOvertimeCompensationMethodID, PayrollMonth, False)
 

@@ -74,25 +74,13 @@ Namespace Bayan.Business.PR
 
         End Sub
         ''' <summary>
-        ''' Counts the vacation days that reduce the given allowance in the pay period, with off
-        ''' days left out, plus the full days of vacations that start on the payroll month's last
-        ''' day.
+        ''' The vacation days that reduce the given allowance in the pay period, off days left out:
+        ''' the regular vacations ("N") linked to the allowance count their days inside the period,
+        ''' and leaves ("L") that start on the payroll month's last day count their full days.
         ''' </summary>
         Private Function GetEmployeeVacationDaysAffectingAllowanceExcludingOffDays(Employee As Employee, PayrollMonth As PayrollMonth, VacationPeriodStartDate As Date, VacationPeriodEndDate As Date,
                                                                            AllowanceCode As String, VacationTypeCode As String, ExceedingEntitlment As Boolean) As Decimal
 
-
-            Dim EmployeeVacationDaysAffectingAllowance As Decimal
-            Dim AllowanceVacation As Decimal
-            Dim AllowanceVacationExceedingEntitlement As Decimal
-
-            Dim AllowanceVacationExceedingEntitlementClosingBalance As Decimal
-            Dim AllowanceVacationExceedingEntitlementOpenBalance As Decimal
-
-            ' AndAlso binds tighter than OrElse, so this keeps "N" rows that overlap the period
-            ' and have an end date, or "L" rows that start exactly on the payroll month end date.
-            ' A Nothing VacationTypeCode accepts every vacation type, and credit rows are always
-            ' dropped.
             Dim EmployeeVacations As List(Of EmployeeVacation) = GetHR.GetEmployeeVacations(Employee.ClusterCode, Employee.PropertyCode, Employee.EmployeeNumber).Where(Function(EV) EV.AdjustmentFlag = "N" AndAlso
                                                                                                                       EV.StartDate <= VacationPeriodEndDate AndAlso EV.EndDate.HasValue AndAlso EV.EndDate >= VacationPeriodStartDate OrElse
                                                                                                                       EV.AdjustmentFlag = "L" AndAlso EV.StartDate = PayrollMonth.EndDate) _
@@ -100,56 +88,29 @@ Namespace Bayan.Business.PR
                                                                                                                                      (VacationTypeCode Is Nothing OrElse x.VacationTypeCode = VacationTypeCode))) _
                                                                                  .Where(Function(EV) EV.Credit = False).ToList()
 
-            ' This list feeds both the in-period days and the closing balance, so rows carrying
-            ' the last-day-leave flag are never counted there.
-            Dim AllowanceEmployeeVacationsAllowanceClosingDate As List(Of EmployeeVacation) = EmployeeVacations.Where(Function(EV) EV.AdjustmentFlag <> cEmployeeVacationAdjustmentFlagLastDayLeave).ToList()
-
-            ' Only the days carried past the period end are read from this list, and "L" rows are
-            ' kept out of it.
-            Dim AllowanceEmployeeVacationsAllowanceOpeningDate As List(Of EmployeeVacation) = EmployeeVacations.Where(Function(EV) EV.AdjustmentFlag <> "L").ToList()
-
-            ' Vacations whose end date falls inside the period are counted by their payroll-month
-            ' days, with off days left out.
-            AllowanceVacation = AllowanceEmployeeVacationsAllowanceClosingDate.Where(Function(EV) EV.EndDate >= VacationPeriodStartDate AndAlso EV.EndDate <= VacationPeriodEndDate).  ' End Date within month
-                                                                     Select(Function(EV) EV.GetPayrollMonthVacationDaysExcludingOffDays(New SystemLexicon("Vacation") _
-                                                                     .LexiconValue)).Sum()
-
-            ' Closing balance covers vacations that began before the period and end inside it.
-            ' Their days are counted from the period start, and an empty result gives 0.
-            AllowanceVacationExceedingEntitlementClosingBalance = AllowanceEmployeeVacationsAllowanceClosingDate.Where(Function(EV) EV.StartDate < VacationPeriodStartDate AndAlso
-                                                                                             EV.EndDate >= VacationPeriodStartDate AndAlso EV.EndDate <= VacationPeriodEndDate) _
-                                                                          .Select(Function(EV) EV.GetPayrollMonthExceedingEntitlementVacationDaysFromMonthStartExcludingOffDays(New SystemLexicon("Vacation").LexiconValue,
-                                                                               VacationPeriodStartDate)).Sum().GetValueOrDefault()
-
-            ' Open balance covers vacations that begin inside the period and run past its end.
-            ' Their days are counted up to the period end, and an empty result gives 0.
-            AllowanceVacationExceedingEntitlementOpenBalance = AllowanceEmployeeVacationsAllowanceOpeningDate.Where(Function(EV) EV.StartDate >= VacationPeriodStartDate AndAlso
-                                                                                                 EV.StartDate <= VacationPeriodEndDate AndAlso
-                                                                              EV.EndDate IsNot Nothing AndAlso EV.EndDate > VacationPeriodEndDate).
-                                                                   Select(Function(EV) EV.GetPayrollMonthExceedingEntitlementVacationDaysToMonthEndExcludingOffDays(New SystemLexicon("Vacation").LexiconValue,
-                                                                                                VacationPeriodEndDate)).Sum().GetValueOrDefault()
-
-            ' The closing and open balances are summed, for example 3 days carried in and 2
-            ' carried out give 5.
-            AllowanceVacationExceedingEntitlement = AllowanceVacationExceedingEntitlementClosingBalance + AllowanceVacationExceedingEntitlementOpenBalance
-
-            EmployeeVacationDaysAffectingAllowance = AllowanceVacation + AllowanceVacationExceedingEntitlement
-
-            'vacations starts at the last day of the month
-            Dim AllowanceVacationAtLastDayOfMonth As Decimal = AllowanceEmployeeVacationsAllowanceClosingDate.Where(Function(EV) EV.StartDate = PayrollMonth.EndDate) _
-                                                                        .Sum(Function(EV) EV.Days) 'all vacations with fraction or not starts at the last day of the month
-
-            ' Vacations starting on the month's last day are added by their full Days value,
-            ' fractions included, and off days are not removed here.
-            EmployeeVacationDaysAffectingAllowance = EmployeeVacationDaysAffectingAllowance + AllowanceVacationAtLastDayOfMonth
-
-            GetEmployeeVacationDaysAffectingAllowanceExcludingOffDays = EmployeeVacationDaysAffectingAllowance
+            Return EmployeeVacations.Where(Function(EV) EV.AdjustmentFlag = "N").Sum(Function(EV) GetVacationDaysWithinPeriod(EV, VacationPeriodStartDate, VacationPeriodEndDate)) +
+                   EmployeeVacations.Where(Function(EV) EV.AdjustmentFlag = "L").Sum(Function(EV) EV.Days)
 
         End Function
+
         ''' <summary>
-        ''' Days carried into the next month that reduce the allowance. This is the stored opening
-        ''' balance plus vacations still running at the period end, less exceeding-entitlement
-        ''' vacations that end exactly on MonthEndDate.
+        ''' The share of a vacation's days (VacationDays, off days already left out) that falls
+        ''' inside the period, in proportion to its calendar days.
+        ''' </summary>
+        Private Function GetVacationDaysWithinPeriod(EmployeeVacation As EmployeeVacation, PeriodStartDate As Date, PeriodEndDate As Date) As Decimal
+            If Not EmployeeVacation.EndDate.HasValue Then Return Decimal.Zero
+            Dim CalendarDays As Integer = DateDiff(DateInterval.Day, EmployeeVacation.StartDate, EmployeeVacation.EndDate.Value) + 1
+            Dim FromDate As Date = If(EmployeeVacation.StartDate > PeriodStartDate, EmployeeVacation.StartDate, PeriodStartDate)
+            Dim ToDate As Date = If(EmployeeVacation.EndDate.Value < PeriodEndDate, EmployeeVacation.EndDate.Value, PeriodEndDate)
+            Dim OverlapDays As Integer = DateDiff(DateInterval.Day, FromDate, ToDate) + 1
+            If CalendarDays <= 0 OrElse OverlapDays <= 0 Then Return Decimal.Zero
+            Return EmployeeVacation.VacationDays * OverlapDays / CalendarDays
+        End Function
+
+        ''' <summary>
+        ''' The days of the vacation type still within entitlement for the month: the balance the
+        ''' month opens with, plus the days of this type's regular vacations that start in the
+        ''' period and run past its end (their days after the period end belong to next month).
         ''' </summary>
         Private Function GetVacationDaysAffectingAllowanceForOpenBalance(ByVal Employee As Entities.Employee,
                                                                                     ByVal PayrollMonth As Entities.PayrollMonth,
@@ -161,96 +122,13 @@ Namespace Bayan.Business.PR
                                                                                     ByVal MonthDaysModeCode As String,
                                                                                     ByVal AccruedVacationsOnOffDaysPaid As Boolean) As Decimal
 
-            Dim EmployeeVacationsOpenBalance As Decimal
-            Dim VacationDaysOpenBalance As Decimal
-            Dim AllowanceVacationsAddedNextBalance As Decimal
-            ' The manager itself is handed to each vacation's calculation.
-            Dim HRCal = Me
-            Dim OffDaysAffectingAllowanceCredit, NormalDaysAffectingAllowanceCredit As Boolean
+            Dim AllowanceVacationsAddedNextBalance As Decimal = Employee.EmployeeVacations _
+                .Where(Function(EV) EV.AdjustmentFlag = "N" AndAlso EV.Credit = False AndAlso EV.VacationTypeCode = VacationTypeCode AndAlso
+                                    EV.StartDate >= VacationPeriodStartDate AndAlso EV.StartDate <= VacationPeriodEndDate AndAlso
+                                    EV.EndDate.HasValue AndAlso EV.EndDate > VacationPeriodEndDate) _
+                .Sum(Function(EV) EV.VacationDays - GetVacationDaysWithinPeriod(EV, VacationPeriodStartDate, VacationPeriodEndDate))
 
-            ' Normal days count toward the credit only in month-days mode "4" when accrued
-            ' vacations on off days are paid.
-            If MonthDaysModeCode = "4" AndAlso AccruedVacationsOnOffDaysPaid Then
-                NormalDaysAffectingAllowanceCredit = True
-            Else
-                NormalDaysAffectingAllowanceCredit = False
-            End If
-
-            ' Exceeding-entitlement vacations count only when they start inside the period and are
-            ' open-ended or run past its end. Other vacations count whenever they are open-ended
-            ' or end after the period, whatever their start date.
-            Dim AllowanceVacationDaysOpenBalanceNormal = Employee.EmployeeVacations _
-                               .Where(Function(EV) EV.Employee Is Employee AndAlso
-                                                   (EV.ExceedingEntitlementOnly AndAlso EV.StartDate >= VacationPeriodStartDate AndAlso
-                                                    EV.StartDate <= VacationPeriodEndDate AndAlso
-                                                    EV.EndDate Is Nothing) OrElse
-                                                   (EV.ExceedingEntitlementOnly AndAlso EV.StartDate >= VacationPeriodStartDate AndAlso
-                                                    EV.StartDate <= VacationPeriodEndDate AndAlso
-                                                    EV.EndDate.HasValue AndAlso EV.EndDate > VacationPeriodEndDate) OrElse
-                                                   (Not EV.ExceedingEntitlementOnly AndAlso EV.EndDate Is Nothing) OrElse
-                                                   (Not EV.ExceedingEntitlementOnly AndAlso EV.EndDate.HasValue AndAlso EV.EndDate > VacationPeriodEndDate)) _
-                               .Select(Function(EV) EV.GetPayrollMonthVacationDaysAffectingAllowanceForOpenBalance(AllowanceCode,
-                                                                                                                   VacationTypeCode,
-                                                                                                                   MonthDaysModeCode,
-                                                                                                                   AccruedVacationsOnOffDaysPaid,
-                                                                                                                   VacationPeriodEndDate,
-                                                                                                                   New SystemLexicon("Vacation").LexiconValue,
-                                                                                                                   HRCal,
-                                                                                                                   NormalDaysAffectingAllowanceCredit)).Sum()
-
-            ' This is the opposite case to the normal-days flag, so at most one of the two credit
-            ' flags is ever True.
-            If MonthDaysModeCode = "4" AndAlso Not AccruedVacationsOnOffDaysPaid Then
-                OffDaysAffectingAllowanceCredit = True
-            Else
-                OffDaysAffectingAllowanceCredit = False
-            End If
-
-            ' The same vacations are selected as for normal days, but only their off days are
-            ' counted.
-            Dim AllowanceVacationDaysOpenBalanceOffDays = Employee.EmployeeVacations _
-                                .Where(Function(EV) EV.Employee Is Employee AndAlso
-                                                    (EV.ExceedingEntitlementOnly AndAlso EV.StartDate >= VacationPeriodStartDate AndAlso
-                                                     EV.StartDate <= VacationPeriodEndDate AndAlso
-                                                     EV.EndDate Is Nothing) OrElse
-                                                    (EV.ExceedingEntitlementOnly AndAlso EV.StartDate >= VacationPeriodStartDate AndAlso
-                                                     EV.StartDate <= VacationPeriodEndDate AndAlso
-                                                     EV.EndDate.HasValue AndAlso EV.EndDate > VacationPeriodEndDate) OrElse
-                                                    (Not EV.ExceedingEntitlementOnly AndAlso EV.EndDate Is Nothing) OrElse
-                                                    (Not EV.ExceedingEntitlementOnly AndAlso EV.EndDate.HasValue AndAlso EV.EndDate > VacationPeriodEndDate)) _
-                                .Select(Function(EV) EV.GetPayrollMonthVacationOffDaysAffectingAllowanceForOpenBalance(AllowanceCode,
-                                                                                                                        VacationTypeCode,
-                                                                                                                        MonthDaysModeCode,
-                                                                                                                        AccruedVacationsOnOffDaysPaid,
-                                                                                                                        VacationPeriodEndDate,
-                                                                                                                        New SystemLexicon("Vacation").LexiconValue,
-                                                                                                                        HRCal,
-                                                                                                                        OffDaysAffectingAllowanceCredit)).Sum()
-
-
-
-            'vacations which end exactly at the month end date
-            Dim AllowanceVacationDaysOpenBalanceNextMonthAllowance = Employee.EmployeeVacations _
-                                                                     .Where(Function(EV) EV.Employee Is Employee AndAlso
-                                                                                         EV.ExceedingEntitlementOnly AndAlso EV.EndDate = MonthEndDate AndAlso
-                                                                                         EV.AllowanceVacationTypes.Any(Function(x) x.AllowanceCode = AllowanceCode AndAlso
-                                                                                                                                    x.ExceedingEntitlementOnly = True) AndAlso
-                                                                                         (VacationTypeCode Is Nothing OrElse EV.VacationTypeCode = VacationTypeCode)) _
-                                                                     .Select(Function(EV) EV.GetPayrollMonthExceedingEntitlementVacationDaysFromMonthStartExcludingOffDays(New SystemLexicon("Vacation").LexiconValue,
-                                                                                                                                                                           VacationPeriodEndDate)).Sum()
-
-            ' For example, 6 normal days minus 2 days ending on the month end plus 1 off day gives
-            ' 5.
-            AllowanceVacationsAddedNextBalance = AllowanceVacationDaysOpenBalanceNormal - AllowanceVacationDaysOpenBalanceNextMonthAllowance +
-                                                                 AllowanceVacationDaysOpenBalanceOffDays
-
-            ' The balance already carried for this employee and vacation type comes first, and
-            ' this month's additions are added on top.
-            EmployeeVacationsOpenBalance = GetEmployeeVacationsOpenBalance(Employee, PayrollMonth, VacationTypeCode)
-
-            VacationDaysOpenBalance = EmployeeVacationsOpenBalance + AllowanceVacationsAddedNextBalance
-
-            GetVacationDaysAffectingAllowanceForOpenBalance = VacationDaysOpenBalance
+            Return GetEmployeeVacationsOpenBalance(Employee, PayrollMonth, VacationTypeCode) + AllowanceVacationsAddedNextBalance
 
         End Function
 

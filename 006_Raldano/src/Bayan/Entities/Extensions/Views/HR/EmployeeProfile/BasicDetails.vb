@@ -31,5 +31,11 @@ Namespace Bayan.Entities.Extensions.Views.HR.EmployeeProfile
         Property EmployeeShortNameAlternate() As String
         Property EmployeeStandardNameAlternate() As String
         Property EmployeeFullNameAlternate() As String
+        ''' <summary>
+        ''' The basic details of an employee.
+        ''' </summary>
+        Public Shared Function Create(Employee As Entities.Employee) As BasicDetails
+            Return New BasicDetails(Employee)
+        End Function
     End Class
 End Namespace

@@ -27,5 +27,12 @@ Public Class SalaryTransfer
     ''' Defaults to False, so a new instance is inactive until this is set.
     ''' </summary>
     Public Property Active As Boolean
+    ''' <summary>
+    ''' True when Other is another transfer of the list that also has no amount: no more than one
+    ''' transfer outside the company may go without an amount.
+    ''' </summary>
+    Public Function IsEqualTo(Other As SalaryTransfer) As Boolean
+        Return Other IsNot Me AndAlso Other.TransferAmount Is Nothing
+    End Function
 End Class
 End Namespace

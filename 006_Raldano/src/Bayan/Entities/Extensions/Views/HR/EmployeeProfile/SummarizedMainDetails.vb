@@ -67,5 +67,31 @@ Public Class SummarizedMainDetails
     Public Property Level2UnitID As Nullable(Of Integer)
     Public Property Level2UnitName As String
     Public Property Level2UnitNameAlternate As String
+    Public Property Country1Desc As String
+    Public Property Country2Desc As String
+    Public Property IqamaNationalityDesc As String
+    Public Property IqamaProfessionDesc As String
+    ''' <summary>
+    ''' The employee number of the basic details.
+    ''' </summary>
+    Public Property EmployeeNumber As String
+        Get
+            Return EmployeeBasicDetails.EmployeeNumber
+        End Get
+        Set(value As String)
+            EmployeeBasicDetails.EmployeeNumber = value
+        End Set
+    End Property
+    ''' <summary>
+    ''' The employee's basic details under the name the attendance monitor sets them by.
+    ''' </summary>
+    Public Property BasicDetails As BasicDetails
+        Get
+            Return EmployeeBasicDetails
+        End Get
+        Set(value As BasicDetails)
+            EmployeeBasicDetails = value
+        End Set
+    End Property
 End Class
 End Namespace

@@ -38,6 +38,14 @@ Namespace Bayan.Entities.Extensions.Views.HR.Event
         '----------- مدة التذكير
 
 
+        ''' <summary>
+        ''' Identifies the event itself (not its row): possible events are new and carry EventID 0.
+        ''' </summary>
+        Public ReadOnly Property ID As String
+            Get
+                Return ClusterCode & "|" & PropertyCode & "|" & EventTypeID & "|" & EmployeeNumber & "|" & DependantNumber
+            End Get
+        End Property
     End Class
 
 End Namespace

@@ -32,6 +32,39 @@ Namespace Bayan.Entities.Extensions.Views.HR.Event
         Public Property Age As Integer?
         Public Property EventDays As Integer?
         Public Property ReminderInterval As Integer?
+        ''' <summary>
+        ''' The rule's event category, compared with the EventTypeIdentifiers.
+        ''' </summary>
+        Public Property Identifier As Integer
+        Public Property NotificationDays As Integer?
+
+        Public Sub New()
+        End Sub
+
+        ''' <summary>
+        ''' Builds the view from a rule and the event type it applies to.
+        ''' </summary>
+        Public Sub New(Rule As Entities.EventRule, Type As Entities.EventType)
+            ClusterCode = Rule.ClusterCode
+            PropertyCode = Rule.PropertyCode
+            EventCategoryID = Rule.EventCategoryID
+            Identifier = Rule.EventCategoryID
+            RuleID = Rule.RuleID
+            RuleNumber = Rule.RuleNumber
+            GenderCode = Rule.GenderCode
+            ServiceYears = Rule.ServiceYears
+            ServiceDays = Rule.ServiceDays
+            DependantRelationCode = Rule.DependantRelationCode
+            DependantTypeCode = Rule.DependantTypeCode
+            Age = Rule.Age
+            EventDays = Rule.EventDays
+            NotificationDays = Rule.EventDays
+            EventTypeID = Type.EventTypeID
+            VacationTypeCode = Type.VacationTypeCode
+            OfficialDocumentTypeCode = Type.OfficialDocumentTypeCode
+            EmploymentCheckListItemCode = Type.EmploymentCheckListItemCode
+            ReminderInterval = Type.ReminderInterval
+        End Sub
     End Class
 
 End Namespace

@@ -21,5 +21,13 @@ Namespace Bayan.Entities.Extensions.Views.HR.Notification
         Public Property RecordDescription As String
         Public Property RecordDescriptionAlternate As String
         Public Property NotificationID As Integer?
+        Public Property ClusterName As String
+        Public Property PropertyName As String
+        Public Property EmployeeName As String
+        Public Property EmployeeNameAlternate As String
+        Public Property Description As String
+        Public Property DescriptionAlternate As String
+        Public Property EventDetails As String
+        Public Property NotificationTypeID As Integer
     End Class
 End Namespace

@@ -19,5 +19,13 @@ Public Class EmployeeRecurringAllowance
   Public Property IncludedDependants As String
   Public Property AllowanceDays As Decimal
   Public Property OriginalAmount As Decimal
+    ''' <summary>
+    ''' The recurring allowance's amount, read as its total by the income tax calculation.
+    ''' </summary>
+    Public ReadOnly Property TotalAmount As Decimal
+        Get
+            Return AllowanceAmount
+        End Get
+    End Property
 End Class
 End Namespace

@@ -9,5 +9,8 @@ Namespace Bayan.Entities.Extensions.Views.Payroll.Sheets
         ''' </summary>
         Property RecordID As Integer?
         Property AllowedAmount As Decimal
+        Public Property MonthlyPayrollAdvance As MonthlyPayrollAdvance
+        Public Property Currency As Currency
+        Public Property BasicSalaryAmount As Decimal?
     End Class
 End Namespace

@@ -20,5 +20,16 @@ Namespace Bayan.Entities.Extensions.Views.Payroll.Sheets
                 Return RegularPay + ExtraPay
             End Get
         End Property
+        ''' <summary>
+        ''' ExtraHourRate under the name the labor sheet sets it by.
+        ''' </summary>
+        Property ExtraHoursRate As Decimal
+            Get
+                Return ExtraHourRate
+            End Get
+            Set(value As Decimal)
+                ExtraHourRate = value
+            End Set
+        End Property
     End Class
 End Namespace

@@ -27,6 +27,29 @@ Namespace Bayan.Entities.Extensions.Views.Payroll.Sheets
             End Get
         End Property
 
+        Public Property AccruedConvertedToVacation As Boolean
+        Public Property Fixed As Boolean
+        Public Property TKPostingID As Integer?
+        Public Property OvertimeHours As Decimal?
+        Public Property AccruedDays As Decimal?
+        Public Property TimeKeepingPostingID As Integer?
+        Public Property OTMode As String
+        Public Property FromTime As DateTime?
+        Public Property ToTime As DateTime?
+        Public Property XHoursRate As Decimal?
+        Public Property XHoursAmount As Decimal?
+        Public Property OvertimeRate As Decimal?
+        ''' <summary>
+        ''' CompensationMethodID under the spelling the overtime sheets set it by.
+        ''' </summary>
+        Public Property CompansationMethodID As Integer
+            Get
+                Return CompensationMethodID
+            End Get
+            Set(value As Integer)
+                CompensationMethodID = value
+            End Set
+        End Property
     End Class
     Public Class OvertimeSheetWithAssignedRate
         Inherits BasicDetails

@@ -13,5 +13,9 @@ Namespace Bayan.Entities.Extensions.Views.Payroll.Voucher
         Public Property VacationTypeName As String
         Public Property VacationTypeNameAlternate As String
 
+        Public Property MainDetails As MainDetails
+        Public Property JobTitle As String
+        Public Property TCodes As List(Of TCode)
+        Public Property Account As Account
     End Class
 End Namespace

@@ -21,5 +21,12 @@ Namespace Bayan.Entities.Extensions.Views.Payroll.Voucher
         Public Property WorkingHours As Decimal?
         Public Property RecordDescription As String
         Public Property RecordNumber As Integer
+        Public Property Salary As Decimal?
+        Public Property Housing As Decimal?
+        Public Property Transportation As Decimal?
+        Public Property Others As Decimal?
+        Public Property Total As Decimal?
+        Public Property SalaryAccounts As Account
+        Public Property SalaryTCodes As List(Of TCode)
     End Class
 End Namespace

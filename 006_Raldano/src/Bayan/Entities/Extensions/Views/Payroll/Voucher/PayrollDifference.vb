@@ -13,5 +13,14 @@ Namespace Bayan.Entities.Extensions.Views.Payroll.Voucher
         ''' so whoever fills this object keeps all three in step.
         ''' </summary>
         Public Property Difference() As Decimal
+        Public Property EmployeeCode As String
+        Public Property EmployeeName As String
+        Public Property PayMonth As String
+        Public Property Actual As Decimal?
+        Public Property Deduction As Decimal?
+        Public Property Vacation As Decimal?
+        Public Property Variance As Decimal?
+        Public Property Debit As Decimal?
+        Public Property Credit As Decimal?
     End Class
 End Namespace

@@ -9,5 +9,10 @@ Public Class VacationDetails
   ''' </summary>
   Public Property VacationDays As Decimal
   Public Property VacationAmount As Decimal
+    Public Property VacationName As String
+    Public Property StartDate As Date?
+    Public Property EndDate As Date?
+    Public Property PayMonth As String
+    Public Property DueDays As Decimal?
 End Class
 End Namespace

@@ -8,5 +8,7 @@ Namespace Bayan.Entities.Extensions.Views.Setup.BackOffice.Mapping
         ''' </summary>
         Public Property TValues As String
         Public Property TCodeValues As List(Of TCode)
+        Public Property EffectiveAccount As String
+        Public Property Amount As Decimal?
     End Class
 End Namespace

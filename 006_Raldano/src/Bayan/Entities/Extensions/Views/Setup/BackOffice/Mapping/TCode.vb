@@ -8,5 +8,8 @@ Namespace Bayan.Entities.Extensions.Views.Setup.BackOffice.Mapping
         Public Property TCodeSourceID As Integer?
         Public Property TCodeSourceName As String
         Public Property TCodeSourceNameALternate As String
+        Public Property DefaultFund As String
+        Public Property DefaultProject As String
+        Public Property SetupLevelNumber As Integer?
     End Class
 End Namespace

@@ -14,5 +14,13 @@ Public Class EmployeeType
     Public Property CanModifySalaries As Boolean
     Public Property CanAddSalaries As Boolean
     Public Property Selected As Boolean
+    ''' <summary>
+    ''' The employee type's property under the name the accrual payments sheet filters by.
+    ''' </summary>
+    Public ReadOnly Property PropertyCode As String
+        Get
+            Return EmployeeTypePropertyCode
+        End Get
+    End Property
 End Class
 End Namespace

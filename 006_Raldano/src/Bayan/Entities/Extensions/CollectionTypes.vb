@@ -1,0 +1,60 @@
+Namespace Bayan.Entities.Extensions
+
+    ''' <summary>
+    ''' System collection types (SystemCollection.CollectionTypeID) of the employee groupings that
+    ''' the back office voucher rules map by.
+    ''' </summary>
+    Public Enum CollectionTypes As Integer
+        Department = 1
+        Sector = 2
+        SubSector = 3
+        SubSubSector = 4
+        GOSICard = 5
+        Shift = 6
+    End Enum
+
+    ''' <summary>
+    ''' System collection types (SystemCollection.CollectionTypeID) of the back office voucher
+    ''' setup lists.
+    ''' </summary>
+    Public Enum SystemCollections As Integer
+        VouchTypes = 1
+        VouchTrans = 2
+        SectionNo = 3
+        VouchCodes = 4
+        VacationRuleType = 5
+        CashAllowanceCodes = 6
+        DeductionCodes = 7
+        VoucherTCodeSource = 8
+    End Enum
+
+    ''' <summary>
+    ''' Shift modes of the attendance setup (AttendanceSetup.ShiftModeCode).
+    ''' </summary>
+    Public Enum ShiftModeEnum As Integer
+        TwoShifts = 2
+    End Enum
+
+    ''' <summary>
+    ''' The event categories (Constants.EventCategories) under the names the event rules are
+    ''' matched by (Views.HR.Event.EventRule.Identifier).
+    ''' </summary>
+    Public NotInheritable Class EventTypeIdentifiers
+
+        Private Sub New()
+        End Sub
+
+        Public Const Birthday_ID As Integer = Constants.EventCategories.Birthday
+        Public Const ExpiryDocument_ID As Integer = Constants.EventCategories.DocumentExpiry
+        Public Const SocialSecurityNotDeductedEmployee_ID As Integer = Constants.EventCategories.SocialSecurityNotDeducted
+        Public Const MedicalInsurance_ID As Integer = Constants.EventCategories.MedicalInsurance
+        Public Const EmployeeAge_ID As Integer = Constants.EventCategories.Age
+        Public Const EmployeeServiceYears_ID As Integer = Constants.EventCategories.ServiceYears
+        Public Const LeaveBalance_ID As Integer = Constants.EventCategories.BalanceExceedingEntitlement
+        Public Const PreEmploymentCheckList_ID As Integer = Constants.EventCategories.PreEmploymentChecklist
+        Public Const FutureIncrease_ID As Integer = Constants.EventCategories.FutureIncrease
+        Public Const PublicHoliday_ID As Integer = Constants.EventCategories.PublicHoliday
+
+    End Class
+
+End Namespace
