@@ -1113,6 +1113,7 @@ CREATE TABLE [EmployeeMovements] (
   [WFRequestID] integer,
   [IsPassed] bit,
   [ToEmployeeMovementServiceCharge] nvarchar,
+  [EmployeeMovementOperation] int,
   [EmployeeID] int,
   PRIMARY KEY ([ClusterCode], [MovementID])
 );
@@ -1391,8 +1392,8 @@ CREATE TABLE [EmployeeTickets] (
   [ClusterCode] nvarchar NOT NULL,
   [PropertyCode] nvarchar NOT NULL,
   [EmployeeNumber] nvarchar(6) NOT NULL,
-  [AdjustmentFlag] nvarchar,
-  [AgeGroupCode] nvarchar,
+  [AdjustmentFlag] nvarchar NOT NULL,
+  [AgeGroupCode] nvarchar NOT NULL,
   [TicketDate] datetime NOT NULL,
   [Credit] bit NOT NULL,
   [TicketCount] decimal NOT NULL,
@@ -1402,7 +1403,7 @@ CREATE TABLE [EmployeeTickets] (
   [Posted] bit NOT NULL,
   [AddedBySystem] bit NOT NULL,
   [WFRequestID] integer,
-  PRIMARY KEY ([ClusterCode], [PropertyCode], [EmployeeNumber], [TicketDate])
+  PRIMARY KEY ([ClusterCode], [PropertyCode], [EmployeeNumber], [AgeGroupCode], [AdjustmentFlag], [TicketDate])
 );
 CREATE TABLE [EmployeeTicketBalances] (
   [ClusterCode] nvarchar NOT NULL,
@@ -1435,7 +1436,7 @@ CREATE TABLE [EmployeeVacations] (
   [PropertyCode] nvarchar NOT NULL,
   [EmployeeNumber] nvarchar(6) NOT NULL,
   [VacationTypeCode] nvarchar NOT NULL,
-  [AdjustmentFlag] nvarchar,
+  [AdjustmentFlag] nvarchar NOT NULL,
   [StartDate] datetime NOT NULL,
   [EndDate] datetime,
   [VacationDays] decimal NOT NULL,
@@ -1465,7 +1466,7 @@ CREATE TABLE [EmployeeVacations] (
   [StartHalfDayOffCount] decimal,
   [EndHalfDayOffCount] decimal,
   [ExceedingEntitlementOnly] bit,
-  PRIMARY KEY ([ClusterCode], [PropertyCode], [EmployeeNumber], [VacationTypeCode])
+  PRIMARY KEY ([ClusterCode], [PropertyCode], [EmployeeNumber], [VacationTypeCode], [AdjustmentFlag], [StartDate])
 );
 CREATE TABLE [EmployeeVacationBalances] (
   [ClusterCode] nvarchar NOT NULL,
@@ -2191,6 +2192,9 @@ CREATE TABLE [MonthlyPayrollDeductions] (
   [EmployerShareAmount] decimal,
   [DeductionDays] decimal,
   [CalculatedDeductionDays] decimal,
+  [EmployeeGroup] nvarchar,
+  [DeductionDesc] nvarchar,
+  [AddToPayroll] bit,
   PRIMARY KEY ([ClusterCode], [PropertyCode], [PayMonth], [ForMonth], [EmployeeNumber], [DeductionCode])
 );
 CREATE TABLE [MonthlyPayrollLaborSheet] (
@@ -3203,7 +3207,7 @@ CREATE TABLE [TKRecords] (
   [LastModifiedBy] int,
   [LastModifiedOn] datetime,
   [LeaveLatencyCode] nvarchar,
-  PRIMARY KEY ([ClusterCode], [PropertyCode], [EmployeeNumber], [TransTypeCode])
+  PRIMARY KEY ([ClusterCode], [PropertyCode], [EmployeeNumber], [TransTypeCode], [StartDate])
 );
 CREATE TABLE [TKRecordsBuffer] (
   [ClusterCode] nvarchar NOT NULL,
@@ -3224,7 +3228,7 @@ CREATE TABLE [TKRecordsBuffer] (
   [LastModifiedBy] int,
   [LastModifiedOn] datetime,
   [LeaveLatencyCode] nvarchar,
-  PRIMARY KEY ([ClusterCode], [PropertyCode], [EmployeeNumber], [TransTypeCode])
+  PRIMARY KEY ([ClusterCode], [PropertyCode], [EmployeeNumber], [TransTypeCode], [StartDate])
 );
 CREATE TABLE [TKShifts] (
   [ClusterCode] nvarchar NOT NULL,

@@ -216,7 +216,7 @@ Namespace Stimulsoft.Report
                 For Each colKey In colKeys
                     Dim cellRows = g.Where(Function(r) String.Join("/", colHeaders.Select(Function(h) Evaluate(h.DisplayValue.Value, r, rows))) = colKey).ToList()
                     For Each s In summaries
-                        line.Texts.Add(New KeyValuePair(Of String, String)(If(colKey = "", s.Name, colKey & "/" & s.Name), Summarize(s, cellRows)))
+                        line.Texts.Add(New KeyValuePair(Of String, String)(If(colKey = "", s.Name, colKey & "/" & s.Name), CellText(crossTab, s, cellRows)))
                     Next
                 Next
                 RenderedLines.Add(line)

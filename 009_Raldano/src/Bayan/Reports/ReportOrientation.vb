@@ -5,5 +5,7 @@ Namespace Bayan.Reports
 Public Enum ReportOrientation
     LandScapeMasterPage = 1
     PortraitMasterPage = 2
+    Landscape = LandScapeMasterPage
+    Portrait = PortraitMasterPage
 End Enum
 End Namespace

@@ -216,5 +216,15 @@ Public Class MonthlyPayroll
             Return NetSalary
         End Get
     End Property
+    ''' <summary>
+    ''' The employee's entitlement of a vacation type that the back office maps (the vacation
+    ''' vouchers cost only those types); Nothing when the employee has none.
+    ''' </summary>
+    Public ReadOnly Property EmployeeVacationEntitlement As EmployeeVacationEntitlement
+        Get
+            If Employee Is Nothing Then Return Nothing
+            Return Employee.EmployeeVacationEntitlements.FirstOrDefault(Function(E) E.VacationType IsNot Nothing AndAlso E.VacationType.RequiresBOMapping)
+        End Get
+    End Property
 End Class
 End Namespace

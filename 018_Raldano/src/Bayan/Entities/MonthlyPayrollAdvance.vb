@@ -17,6 +17,10 @@ Public Class MonthlyPayrollAdvance
     ''' </summary>
     Public Overridable Property MonthlyPayroll As MonthlyPayroll
     Public Overridable Property WFRequest As WFRequest
+    ''' <summary>
+    ''' The advance's employee (ClusterCode, PropertyCode, EmployeeNumber), read by the salary advance sheet.
+    ''' </summary>
+    Public Overridable Property Employee As Employee
 End Class
 
 End Namespace

@@ -49,5 +49,74 @@ Public Class MonthlyPayrollDeduction
             Return DeductionAmount
         End Get
     End Property
+    ''' <summary>
+    ''' The employee's full name, read from the payroll row's employee.
+    ''' </summary>
+    Public ReadOnly Property FullName As String
+        Get
+            If MonthlyPayroll Is Nothing OrElse MonthlyPayroll.Employee Is Nothing Then Return Nothing
+            Return MonthlyPayroll.Employee.EmployeeFullName
+        End Get
+    End Property
+    ''' <summary>
+    ''' The name of the payroll row's occupation.
+    ''' </summary>
+    Public ReadOnly Property EmployeeOccupationDesc As String
+        Get
+            If MonthlyPayroll Is Nothing OrElse MonthlyPayroll.Occupation Is Nothing Then Return Nothing
+            Return MonthlyPayroll.Occupation.OccupationName
+        End Get
+    End Property
+    ''' <summary>
+    ''' The employee's nationality code.
+    ''' </summary>
+    Public ReadOnly Property EmployeeNationality As String
+        Get
+            If MonthlyPayroll Is Nothing OrElse MonthlyPayroll.Employee Is Nothing Then Return Nothing
+            Return MonthlyPayroll.Employee.NationalityCode
+        End Get
+    End Property
+    ''' <summary>
+    ''' The employee's start (hire) date.
+    ''' </summary>
+    Public ReadOnly Property EmployeeHireDate As Nullable(Of Date)
+        Get
+            If MonthlyPayroll Is Nothing OrElse MonthlyPayroll.Employee Is Nothing Then Return Nothing
+            Return MonthlyPayroll.Employee.StartDate
+        End Get
+    End Property
+    ''' <summary>
+    ''' The month's unpaid vacation days of the payroll row.
+    ''' </summary>
+    Public ReadOnly Property EmployeeUnpaidLeave As Nullable(Of Decimal)
+        Get
+            If MonthlyPayroll Is Nothing Then Return Nothing
+            Return MonthlyPayroll.UnpaidVacationDays
+        End Get
+    End Property
+    ''' <summary>
+    ''' The deduction's name.
+    ''' </summary>
+    Public ReadOnly Property DeductionTitle As String
+        Get
+            If Deduction Is Nothing Then Return Nothing
+            Return Deduction.DeductionName
+        End Get
+    End Property
+    ''' <summary>
+    ''' Whether the payroll row's salary is suspended.
+    ''' </summary>
+    Public ReadOnly Property StopSalary As Nullable(Of Boolean)
+        Get
+            If MonthlyPayroll Is Nothing Then Return Nothing
+            Return MonthlyPayroll.SuspendSalary
+        End Get
+    End Property
+    ' Read or written by 025_RaldanoBayanBusiness/src/Bayan/Business/PR/Sibling/PR.29.vb; not a column of the first commit's store table.
+    Public Property EmployeeGroup As String
+    ' Read or written by 025_RaldanoBayanBusiness/src/Bayan/Business/PR/Sibling/PR.29.vb; not a column of the first commit's store table.
+    Public Property DeductionDesc As String
+    ' Read or written by 025_RaldanoBayanBusiness/src/Bayan/Business/PR/Sibling/PR.29.vb; not a column of the first commit's store table.
+    Public Property AddToPayroll As Nullable(Of Boolean)
 End Class
 End Namespace

@@ -15,7 +15,7 @@ Namespace Daltedex.Business.Reports
 ''' stay open until then, and every enumeration runs the query again. No DbContext or ST passed
 ''' ByRef is reassigned here.
 ''' </summary>
-Module FunctionsModule
+Partial Module FunctionsModule
 
 #Region "Setup Module Related"
 

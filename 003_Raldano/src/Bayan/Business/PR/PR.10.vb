@@ -34,7 +34,7 @@ Namespace Bayan.Business.PR
                                                                Exemption.DependantTypeCode = Dependant.DependantTypeCode) AndAlso _
                                                                (Exemption.DependantRelationCode Is Nothing OrElse _
                                                                Exemption.DependantRelationCode = Dependant.DependantRelationCode) AndAlso _
-                                                               (Dependant.BirthDate Is Nothing OrElse _
+                                                               (Dependant.BirthDate = Nothing OrElse _
                                                                (Exemption.MinimumAge Is Nothing OrElse _
                                                                GetDependantAge(PayrollMonth, Dependant.BirthDate, Exemption.DependantAgeBasis) >= Exemption.MinimumAge) AndAlso _
                                                                (Exemption.MaximumAge Is Nothing OrElse _

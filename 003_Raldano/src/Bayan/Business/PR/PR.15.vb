@@ -143,7 +143,7 @@ Namespace Bayan.Business.PR
             Catch ex As Exception
                 ' Only the inner exception's message is kept when one exists. The outer message
                 ' and the original stack are not carried over.
-                Throw New PayrollCalculationException(New SystemLexicon("ClearEmployeePreviousCalculationData").LexiconValue, _
+                Throw New PayrollCalculationException(New AnonymousTypes.SystemLexicon("ClearEmployeePreviousCalculationData").LexiconValue, _
                                                              If(ex.InnerException Is Nothing, ex.Message, ex.InnerException.Message))
             End Try
         End Sub
@@ -354,7 +354,7 @@ Namespace Bayan.Business.PR
                 InsertPayrollMonthDefaultExchangeRates(PayrollMonth, False)
                 SaveChanges(Commit)
             Catch ex As Exception
-                Throw New PayrollCalculationException(New SystemLexicon("PreparePayrollMonth").LexiconValue, _
+                Throw New PayrollCalculationException(New AnonymousTypes.SystemLexicon("PreparePayrollMonth").LexiconValue, _
                                                             If(ex.InnerException Is Nothing, ex.Message, ex.InnerException.Message))
             End Try
         End Sub

@@ -155,7 +155,7 @@ Partial Public Class PR
             Next
             ' Removal pass: any exemption the employee had whose ID is missing from the submitted
             ' list is dropped, so the collection ends up matching the submission.
-            For Each HR In hEmployeeIncomeTaxSpecialExemptions
+            For Each HR As EmployeeIncomeTaxSpecialExemption In hEmployeeIncomeTaxSpecialExemptions
                 If EmployeeIncomeTaxDetails.SpecialExemptionsView.Any(Function(T) T.ExemptionID = HR.ExemptionID) = False Then
                     Employee.EmployeeIncomeTaxSpecialExemptions.Remove(Employee.EmployeeIncomeTaxSpecialExemptions.Where(Function(T) T.ExemptionID = HR.ExemptionID).SingleOrDefault)
                 End If

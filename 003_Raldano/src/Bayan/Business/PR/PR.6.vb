@@ -21,7 +21,7 @@ Partial Public Class PR
         PayrollMonth.LastTrialDate = Date.Now
         PayrollMonth.LastTrialBy = UserID
         ' Employee numbers whose monthly payroll row for this month is marked Calculated.
-        Dim EmployeesNumber = GetMonthlyPayroll(ClusterCode, PropertyCode, PayMonth).Where(Function(MonthlyPayroll) MonthlyPayroll.Calculated).Select(Function(MonthlyPayroll) MonthlyPayroll.EmployeeNumber)
+        Dim EmployeesNumber = GetMonthlyPayrolls(ClusterCode, PropertyCode, PayMonth).Where(Function(MonthlyPayroll) MonthlyPayroll.Calculated).Select(Function(MonthlyPayroll) MonthlyPayroll.EmployeeNumber)
         Dim PayrollCalculationEmployeesNumber = GetPayrollCalculationEmployees(ClusterCode, PropertyCode, PayMonth).Select(Function(X) X.EmployeeNumber)
         ' True only when every eligible employee has a monthly payroll row with Calculated set. If
         ' no employee is eligible, All returns True.

@@ -26,6 +26,14 @@ Namespace Bayan.Entities.Extensions
         CashAllowanceCodes = 6
         DeductionCodes = 7
         VoucherTCodeSource = 8
+        ''' <summary>
+        ''' The master collections of the statistic voucher rules (PR.46).
+        ''' </summary>
+        UnitMasterCollection = 9
+        EmployeeMasterCollection = 10
+        OccupationMasterCollection = 11
+        GradeMasterCollection = 12
+        EmployeeAccountStatisticSetupCollection = 13
     End Enum
 
     ''' <summary>

@@ -121,6 +121,10 @@ Public Class Constants
         PayrollTransaction = 7
         PayrollDetailsByEmployeeMapping = 8
         OneToOneEmployeeMapping = 9
+        ''' <summary>
+        ''' The added-cost voucher (PR.39), mapped one rule per employee.
+        ''' </summary>
+        AddedCost = 10
     End Enum
 
     Public Enum WFRequestActorsTypes As Integer

@@ -33,6 +33,22 @@ Namespace Bayan.Entities.Extensions
             Debit = 2
         End Enum
 
+        ''' <summary>
+        ''' The second part of a dependants exemption's key: "rule,1" for a student exemption,
+        ''' "rule,2" for a family exemption.
+        ''' </summary>
+        Public Enum IncomeTaxDependantsExemptionType As Integer
+            Student = 1
+            Familiy = 2
+        End Enum
+
+        ''' <summary>
+        ''' The value written in an exemption key's part that has no value.
+        ''' </summary>
+        Public Enum IncomeTaxExemptionDefault As Integer
+            NoValue = 0
+        End Enum
+
     End Class
 
 End Namespace

@@ -46,7 +46,7 @@ Partial Public Class HR
         ' is never looked up.
         Dim _Month As String = StartDate.Month.ToString.PadLeft(2, "0"c) & "/" & StartDate.Year.ToString.PadLeft(4, "0"c)
 
-        Dim _ST As STBase = GetST()
+        Dim _ST As Interfaces.ST.IST = GetST()
         Dim _PayrollMonth As PayrollMonth = _ST.GetPayrollMonth(ClusterCode, PropertyCode, _Month)
 
         Dim _LastDate As Date

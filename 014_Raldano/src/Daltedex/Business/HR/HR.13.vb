@@ -133,12 +133,12 @@ Partial Public Class HR
 
         'Check Ticket Duplication
         If GetEmployeeTicketsByAgeGroupCode(EmployeeTicket.ClusterCode, EmployeeTicket.PropertyCode, EmployeeTicket.EmployeeNumber, EmployeeTicket.AgeGroupCode).Where(Function(x) x.AdjustmentFlag = EmployeeTicket.AdjustmentFlag AndAlso x.TicketDate = EmployeeTicket.TicketDate).Count > 0 Then
-            Throw New DuplicateKeyException(GetPropertyName(Of EmployeeTicket)(Function(T) T.TicketDate))
+            Throw New DuplicateKeyException(GetPropertyName(Of EmployeeTicket, Date)(Function(T) T.TicketDate))
         End If
 
         ' A Date cannot be null, so Nothing here means the type's default value.
         If EmployeeTicket.TicketDate = Nothing Then
-            Throw New RequiredFieldException(GetPropertyName(Of EmployeeTicket)(Function(T) T.TicketDate))
+            Throw New RequiredFieldException(GetPropertyName(Of EmployeeTicket, Date)(Function(T) T.TicketDate))
         End If
 
         ' System-added tickets skip the closed-month and employment-date checks.
@@ -199,7 +199,7 @@ Partial Public Class HR
 
         'Validate TicketCount is not zero
         If EmployeeTicket.TicketCount = 0 Then
-            Throw New InvalidValueException(GetPropertyName(Of EmployeeTicket)(Function(T) T.TicketCount))
+            Throw New InvalidValueException(GetPropertyName(Of EmployeeTicket, Decimal)(Function(T) T.TicketCount))
         End If
 
         ' The sign of both the count and the cost must match Credit: zero or more for credits,

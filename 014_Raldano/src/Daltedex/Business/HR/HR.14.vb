@@ -73,7 +73,7 @@ Namespace Daltedex.Business.HR
 
                 ' Both ends are included, so a one-day vacation yields one date; an EndDate before
                 ' StartDate yields none.
-                For j As Integer = 0 To DateDiff(DateInterval.Day, EmployeeVacations(i).StartDate, EmployeeVacations(i).EndDate)
+                For j As Integer = 0 To DateDiff(DateInterval.Day, EmployeeVacations(i).StartDate, EmployeeVacations(i).EndDate.Value)
 
                     DatesList.Add(DateAdd(DateInterval.Day, j, EmployeeVacations(i).StartDate))
 

@@ -105,7 +105,7 @@ Partial Public Class HR
                     ' Credit entries are rejected if the employee has any scheduled day off in the
                     ' whole requested range, unless the type is the property's off-day leave type.
                     If EmployeeVacation.Credit = True And EmployeeVacation.AdjustmentFlag <> "A" Then
-                        Dim WeekNumber As Integer = DateDiff(DateInterval.Day, EmployeeVacation.StartDate, EmployeeVacation.EndDate)
+                        Dim WeekNumber As Integer = DateDiff(DateInterval.Day, EmployeeVacation.StartDate, EmployeeVacation.EndDate.Value)
                         For i As Integer = 0 To WeekNumber
                             If GetTK().GetEmployeeScheduledOffDaysOnPeriod(EmpData, EmployeeVacation.StartDate, EmployeeVacation.EndDate).Count <> 0 Then
                                 If (EmployeeVacation.VacationType.VacationTypeCode <> ClusterProperty.AttendanceSetup.OffdayVacationTypeCode) Then
@@ -142,7 +142,7 @@ Partial Public Class HR
                     End If
                 End If
                 If EmployeeVacation.Credit = True And EmployeeVacation.AdjustmentFlag <> "A" Then
-                    Dim WeekNumber As Integer = DateDiff(DateInterval.Day, EmployeeVacation.StartDate, EmployeeVacation.EndDate)
+                    Dim WeekNumber As Integer = DateDiff(DateInterval.Day, EmployeeVacation.StartDate, EmployeeVacation.EndDate.Value)
                     For i As Integer = 0 To WeekNumber
                         If GetTK().GetEmployeeScheduledOffDaysOnPeriod(EmpData, EmployeeVacation.StartDate, EmployeeVacation.EndDate).Count <> 0 Then
                             If (EmployeeVacation.VacationTypeCode <> ClusterProperty.AttendanceSetup.OffdayVacationTypeCode) Then

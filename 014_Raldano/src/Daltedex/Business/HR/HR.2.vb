@@ -135,7 +135,7 @@ Namespace Daltedex.Business.HR
                                   Where Request.ClusterCode = ClusterCode AndAlso
                                      Request.PropertyCode = PropertyCode AndAlso
                                      Request.EmployeeNumber = EmployeeNumber AndAlso
-                                     Request.RequestTypeID = EnumRequestType.NewHire).SingleOrDefault
+                                     Request.RequestTypeID = Constants.RequestTypesEnum.NewHire).SingleOrDefault
 
             Return newHireRequest
 

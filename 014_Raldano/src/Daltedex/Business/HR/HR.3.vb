@@ -126,7 +126,7 @@ Namespace Daltedex.Business.HR
         End Sub
 
         Private Sub InsertEmployeeDependantOfficialDocument(EmployeeDependantOfficialDocument As EmployeeDependantOfficialDocument, Commit As Boolean)
-            ValidateEmployeeDependantOfficialDocument(Constants.TransTypeEnum.NewObject, EmployeeDependantOfficialDocument)
+            ValidateEmployeeDependantOfficialDocument(EmployeeDependantOfficialDocument)
             Dim officialDocumentPrst As New DBContext.EmployeeDependantOfficialDocumentPrst(Me.DataContext)
             officialDocumentPrst.Insert(EmployeeDependantOfficialDocument, Commit)
         End Sub

@@ -69,7 +69,7 @@ Partial Public Class HR
         Dim dd = (From E In EmployeeCollection
         Join ER In RuleCollection
         On E.ClusterCode Equals ER.ClusterCode And E.PropertyCode Equals ER.PropertyCode
-        Select E, ER, EventDate = EntityFunctions.AddDays(Today, ER.EventDays)).Select(Function(x) New With {x.E, _
+        Select E, ER, EventDate = DbFunctions.AddDays(Today, ER.EventDays)).Select(Function(x) New With {x.E, _
                                                                                                              x.ER, _
                                                                                                              x.EventDate,
             .NextBirthday = If(x.E.BirthDate.Month < Today.Month, EntityFunctions.AddYears(x.E.BirthDate, Today.Year - x.E.BirthDate.Year + 1), EntityFunctions.AddYears(x.E.BirthDate, Today.Year - x.E.BirthDate.Year))}).Where(Function(x) (x.NextBirthday > Today And x.NextBirthday < x.EventDate)).Select(Function(x) New Entities.Extensions.Views.HR.Event.Event With {.ClusterCode = x.E.ClusterCode,

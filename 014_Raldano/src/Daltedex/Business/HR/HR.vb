@@ -221,7 +221,7 @@ Partial Public Class HR
         Dim DependantTypeName = New Raldano.Daltedex.Entities.Extensions.AnonymousTypes.EntityType(GetType(RaldanoEntities.EmployeeDependant).Name).EntityName
         ' Each ticket entitlement adds its movement type name, so the exception can list where the
         ' dependant is still used.
-        Usage = EmployeeDependant.EmployeeMovementDependantTicketEntitlements.Select(Function(x) x.EmployeeMovement.MovementType.MovementTypeName.PrimaryValue).ToList()
+        Usage = EmployeeDependant.EmployeeMovementDependantTicketEntitlements.SelectMany(Function(x) x.EmployeeMovement.EmployeeMovementDetails.Select(Function(Detail) Detail.MovementType.MovementTypeName)).ToList()
         If Usage.Count > 0 Then
             Throw New Raldano.Daltedex.Entities.Extensions.EntityInUseException(DependantTypeName, EmployeeDependant.DependantName, New Raldano.Daltedex.Entities.Extensions.AnonymousTypes.EntityType(GetType(RaldanoEntities.EmployeeDependant).Name).EntityName, Usage)
         End If

@@ -365,10 +365,6 @@ Namespace Bayan.Business.ST
             Throw New NotImplementedException()
         End Sub
 
-        Public Function GetPropertyAllowances(ByVal ClusterCode As String, ByVal PropertyCode As String) As IQueryable(Of PropertyAllowance) Implements IST.GetPropertyAllowances
-            Throw New NotImplementedException()
-        End Function
-
         Public Function GetPropertyAllowance(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal RuleNumber As Integer) As PropertyAllowance Implements IST.GetPropertyAllowance
             Throw New NotImplementedException()
         End Function
@@ -600,10 +596,6 @@ Namespace Bayan.Business.ST
         Public Sub DeleteSocialSecurityShareRule(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal RuleNumber As Integer) Implements IST.DeleteSocialSecurityShareRule
             Throw New NotImplementedException()
         End Sub
-
-        Public Function GetSocialSecurityExemptions(ByVal ClusterCode As String, ByVal PropertyCode As String) As IQueryable(Of SocialSecurityExemption) Implements IST.GetSocialSecurityExemptions
-            Throw New NotImplementedException()
-        End Function
 
         Public Function GetSocialSecurityExemption(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal RuleNumber As Integer) As SocialSecurityExemption Implements IST.GetSocialSecurityExemption
             Throw New NotImplementedException()

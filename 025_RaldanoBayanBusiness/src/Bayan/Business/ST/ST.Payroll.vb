@@ -184,6 +184,13 @@ Namespace Bayan.Business.ST
 
 #End Region
 
+        ''' <summary>
+        ''' The social security exemption rules of the property, as a deferred query (PR adds the filters).
+        ''' </summary>
+        Public Function GetSocialSecurityExemptions(ByVal ClusterCode As String, ByVal PropertyCode As String) As IQueryable(Of SocialSecurityExemption) Implements IST.GetSocialSecurityExemptions
+            Return Records(Of SocialSecurityExemption)().Where(Function(E) E.ClusterCode = ClusterCode AndAlso E.PropertyCode = PropertyCode)
+        End Function
+
     End Class
 
 End Namespace

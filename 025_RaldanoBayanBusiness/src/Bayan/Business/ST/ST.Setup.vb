@@ -89,6 +89,10 @@ Namespace Bayan.Business.ST
             Return Records(Of BOVacationTypeMapping)().Where(Function(M) M.ClusterCode = ClusterCode AndAlso M.PropertyCode = PropertyCode)
         End Function
 
+        Public Function GetPropertyAllowances(ByVal ClusterCode As String, ByVal PropertyCode As String) As IQueryable(Of PropertyAllowance) Implements IST.GetPropertyAllowances
+            Return Records(Of PropertyAllowance)().Where(Function(A) A.ClusterCode = ClusterCode AndAlso A.PropertyCode = PropertyCode)
+        End Function
+
         Public Function GetBOStatisticMappings(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal VouchTypeCode As String) As IQueryable(Of BOStatisticMapping) Implements IST.GetBOStatisticMappings
             Return Records(Of BOStatisticMapping)().Where(Function(M) M.ClusterCode = ClusterCode AndAlso M.PropertyCode = PropertyCode AndAlso M.VouchTypeCode = VouchTypeCode)
         End Function

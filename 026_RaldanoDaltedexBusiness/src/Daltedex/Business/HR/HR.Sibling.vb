@@ -1168,6 +1168,40 @@ Namespace Daltedex.Business.HR
         End Sub
 
 
+        ' GetCalculatedVacationCurrentBalance: as in the Bayan line (025_RaldanoBayanBusiness/src/Bayan/Business/HR/HR.Helpers.Balances.vb).
+        ''' <summary>
+        ''' The balance of one type after all its entries: the last closed month's closing balance
+        ''' plus every entry after it.
+        ''' </summary>
+        Private Function GetCalculatedVacationCurrentBalance(Employee As Employee, VacationTypeCode As String) As Decimal
+            Return GetEmployeeVacationBalanceBefore(Employee.ClusterCode, Employee.PropertyCode, Employee.EmployeeNumber, VacationTypeCode, Date.MaxValue)
+        End Function
+
+
+        ' GetEmployeeVacationBalanceBefore: as in the Bayan line (025_RaldanoBayanBusiness/src/Bayan/Business/HR/HR.Helpers.Balances.vb).
+        ''' <summary>
+        ''' The balance of one vacation type before a date: the closing balance of the employee's last
+        ''' closed (posted) payroll month ending before the date, plus the days of that type starting
+        ''' after that month and before the date. Without a closed month, all days before the date.
+        ''' </summary>
+        Private Function GetEmployeeVacationBalanceBefore(ClusterCode As String, PropertyCode As String, EmployeeNumber As String, VacationTypeCode As String, BeforeDate As Date) As Decimal
+            Dim ClosedMonth = DataContext.PayrollMonths.Where(Function(PM) PM.ClusterCode = ClusterCode AndAlso PM.PropertyCode = PropertyCode AndAlso PM.Posted AndAlso PM.EndDate < BeforeDate).
+                                                       OrderByDescending(Function(PM) PM.EndDate).FirstOrDefault
+            Dim Balance As Decimal = 0
+            Dim FromDate As Date = Date.MinValue
+            If ClosedMonth IsNot Nothing Then
+                Dim PayMonth = ClosedMonth.PayMonth
+                Dim Closing = DataContext.MonthlyPayrollVacations.Where(Function(MV) MV.ClusterCode = ClusterCode AndAlso MV.PropertyCode = PropertyCode AndAlso MV.EmployeeNumber = EmployeeNumber AndAlso
+                                                                            MV.PayMonth = PayMonth AndAlso MV.VacationTypeCode = VacationTypeCode).FirstOrDefault
+                If Closing IsNot Nothing Then Balance = Closing.CloseBalance.GetValueOrDefault
+                FromDate = ClosedMonth.EndDate
+            End If
+            Dim Days = GetEmployeeVacations(ClusterCode, PropertyCode, EmployeeNumber).Where(Function(V) V.VacationTypeCode = VacationTypeCode AndAlso V.StartDate > FromDate AndAlso V.StartDate < BeforeDate).
+                                                                                       Select(Function(V) V.VacationDays).ToList
+            Return Balance + Days.Sum
+        End Function
+
+
     End Class
 
 End Namespace

@@ -4427,6 +4427,869 @@ Namespace Daltedex.Business.PR
         End Sub
 
 
+        ' AddedVacationDays1: as in the Bayan line (025_RaldanoBayanBusiness/src/Bayan/Business/PR/PR.VacationFilters.vb).
+        Private Function AddedVacationDays1(ByVal EmployeeVacation As EmployeeVacation) As Decimal
+            Return EmployeeVacation.VacationDays
+        End Function
+
+
+        ' AddedVacationDays2: as in the Bayan line (025_RaldanoBayanBusiness/src/Bayan/Business/PR/PR.VacationFilters.vb).
+        Private Function AddedVacationDays2(ByVal EmployeeVacation As EmployeeVacation) As Decimal
+            Return EmployeeVacation.VacationDays
+        End Function
+
+
+        ' AddedVacationDays3: as in the Bayan line (025_RaldanoBayanBusiness/src/Bayan/Business/PR/PR.VacationFilters.vb).
+        Private Function AddedVacationDays3(ByVal EmployeeVacation As EmployeeVacation) As Decimal
+            Return EmployeeVacation.VacationDays
+        End Function
+
+
+        ' AddedVacationFilter1: as in the Bayan line (025_RaldanoBayanBusiness/src/Bayan/Business/PR/PR.VacationFilters.vb).
+        ''' <summary>Credits entered by a user.</summary>
+        Private Function AddedVacationFilter1(ByVal EmployeeVacation As EmployeeVacation) As Boolean
+            Return EmployeeVacation.Credit AndAlso EmployeeVacation.AdjustmentFlag = "D" AndAlso Not EmployeeVacation.AddedBySystem AndAlso Not EmployeeVacation.AddedByTK
+        End Function
+
+
+        ' AddedVacationFilter2: as in the Bayan line (025_RaldanoBayanBusiness/src/Bayan/Business/PR/PR.VacationFilters.vb).
+        ''' <summary>Credits the system added (accruals).</summary>
+        Private Function AddedVacationFilter2(ByVal EmployeeVacation As EmployeeVacation) As Boolean
+            Return EmployeeVacation.Credit AndAlso EmployeeVacation.AdjustmentFlag = "D" AndAlso EmployeeVacation.AddedBySystem
+        End Function
+
+
+        ' AddedVacationFilter3: as in the Bayan line (025_RaldanoBayanBusiness/src/Bayan/Business/PR/PR.VacationFilters.vb).
+        ''' <summary>Credits posted from timekeeping (work on off days).</summary>
+        Private Function AddedVacationFilter3(ByVal EmployeeVacation As EmployeeVacation) As Boolean
+            Return EmployeeVacation.Credit AndAlso EmployeeVacation.AdjustmentFlag = "D" AndAlso EmployeeVacation.AddedByTK AndAlso Not EmployeeVacation.AddedBySystem
+        End Function
+
+
+        ' ApplyTaxOnTaxReturnIncomeTax: as in the Bayan line (025_RaldanoBayanBusiness/src/Bayan/Business/PR/PR.Helpers.vb).
+        ''' <summary>
+        ''' After the second pass that taxed the return-income-tax allowance, the allowance is raised to the
+        ''' final tax, so the employee still gets back the whole tax deducted.
+        ''' </summary>
+        Private Sub ApplyTaxOnTaxReturnIncomeTax(ByVal Employee As Entities.Employee, ByVal EmployeeMonthlyPayroll As Entities.MonthlyPayroll, ByVal ReturnIncomeTaxAllowance As Allowance, ByVal Commit As Boolean)
+            Dim Line As MonthlyPayrollAllowance = EmployeeMonthlyPayroll.MonthlyPayrollAllowances.FirstOrDefault(Function(A) A.AllowanceCode = ReturnIncomeTaxAllowance.AllowanceCode AndAlso A.PayMonth = EmployeeMonthlyPayroll.PayMonth AndAlso A.ForMonth = EmployeeMonthlyPayroll.PayMonth)
+            If Line Is Nothing Then Exit Sub
+            Line.CalculatedAmount = EmployeeMonthlyPayroll.IncomeTax.GetValueOrDefault
+            Line.TotalAmount = Line.AllowanceAmount.GetValueOrDefault + Line.CalculatedAmount.GetValueOrDefault
+            EmployeeMonthlyPayroll.TotalAllowances = EmployeeMonthlyPayroll.MonthlyPayrollAllowances.Sum(Function(A) A.TotalAmount.GetValueOrDefault)
+            SaveChanges(Commit)
+        End Sub
+
+
+        ' CalculateEmployeeAnnualAutoCreditVacationForYearEnd: as in the Bayan line (025_RaldanoBayanBusiness/src/Bayan/Business/PR/PR.CalculationSteps.vb).
+        ''' <summary>
+        ''' At the end of Year, for each annual auto-credit vacation type (AutoCredit and not
+        ''' MonthlyAutoCredit): a type that is not accrued closes its remaining positive balance
+        ''' (a "Z" debit on the month's last date), and every such type credits the employee's
+        ''' entitlement for the next year ("C", dated 1 January). The rows of an earlier run for the
+        ''' same year are removed first. Employees paid by the day or the hour get none.
+        ''' </summary>
+        Private Sub CalculateEmployeeAnnualAutoCreditVacationForYearEnd(ByVal Employee As Employee, ByVal MonthlyPayroll As MonthlyPayroll, ByVal PayrollMonth As PayrollMonth, ByVal Year As Integer, ByVal Commit As Boolean)
+            Try
+                If Employee.EmployeeType IsNot Nothing AndAlso (Employee.EmployeeType.PaymentDurationCode = "D" OrElse Employee.EmployeeType.PaymentDurationCode = "H") Then Exit Sub
+
+                Dim NextYearStart As New Date(Year + 1, 1, 1)
+                Dim VacationPrst As New EmployeeVacationPrst(DataContext)
+                For Each VacationType In GetST().GetVacationTypes(Employee.ClusterCode, Employee.PropertyCode).Where(Function(x) x.AutoCredit AndAlso x.MonthlyAutoCredit = False).ToList
+                    Dim TypeCode As String = VacationType.VacationTypeCode
+
+                    For Each Earlier In Employee.EmployeeVacations.Where(Function(V) V.VacationTypeCode = TypeCode AndAlso V.AddedBySystem AndAlso
+                                                                             ((V.AdjustmentFlag = Constants.AdjustmentFlags_AnnualAutoCreditBalanceClosure AndAlso V.PayMonth = PayrollMonth.PayMonth) OrElse
+                                                                              (V.AdjustmentFlag = Constants.AdjustmentFlags_AutoCredit AndAlso V.StartDate = NextYearStart))).ToList
+                        VacationPrst.Delete(Earlier, False)
+                    Next
+
+                    If Not VacationType.Accrued Then
+                        Dim Balance As EmployeeVacationBalance = Employee.EmployeeVacationBalances.FirstOrDefault(Function(B) B.VacationTypeCode = TypeCode)
+                        If Balance IsNot Nothing AndAlso Balance.CurrentBalance > 0 Then
+                            Employee.EmployeeVacations.Add(New EmployeeVacation With {.ClusterCode = Employee.ClusterCode, .PropertyCode = Employee.PropertyCode,
+                                                                                      .EmployeeNumber = Employee.EmployeeNumber, .VacationTypeCode = TypeCode,
+                                                                                      .AdjustmentFlag = Constants.AdjustmentFlags_AnnualAutoCreditBalanceClosure,
+                                                                                      .StartDate = PayrollMonth.LastDate.Date, .VacationDays = Balance.CurrentBalance,
+                                                                                      .Credit = False, .AddedBySystem = True, .AddedByTK = False, .PayMonth = PayrollMonth.PayMonth,
+                                                                                      .VacationDescription = New AnonymousTypes.SystemLexicon("CalculateEmployeeAnnualAutoCreditVacationForYearEnd").LexiconValue})
+                        End If
+                    End If
+
+                    Dim Entitlement = Employee.EmployeeVacationEntitlements.FirstOrDefault(Function(x) x.VacationTypeCode = TypeCode)
+                    If Entitlement Is Nothing OrElse Entitlement.EntitlementDays <= 0 Then Continue For
+                    Employee.EmployeeVacations.Add(New EmployeeVacation With {.ClusterCode = Employee.ClusterCode, .PropertyCode = Employee.PropertyCode,
+                                                                              .EmployeeNumber = Employee.EmployeeNumber, .VacationTypeCode = TypeCode,
+                                                                              .AdjustmentFlag = Constants.AdjustmentFlags_AutoCredit, .StartDate = NextYearStart,
+                                                                              .VacationDays = Math.Round(Entitlement.EntitlementDays, 2, MidpointRounding.AwayFromZero),
+                                                                              .Credit = True, .AddedBySystem = True, .AddedByTK = False, .PayMonth = PayrollMonth.PayMonth,
+                                                                              .VacationDescription = New AnonymousTypes.SystemLexicon("AutoCredit").LexiconValue})
+                Next
+                SaveChanges(Commit)
+            Catch ex As Exception
+                Throw New PayrollCalculationException(New AnonymousTypes.SystemLexicon("CalculateEmployeeAnnualAutoCreditVacationForYearEnd").LexiconValue, If(ex.InnerException Is Nothing, ex.Message, ex.InnerException.Message))
+            End Try
+        End Sub
+
+
+        ' CalculateEmployeeSubtractiveHoursDeduction: as in the Bayan line (025_RaldanoBayanBusiness/src/Bayan/Business/PR/PR.CalculationSteps.vb).
+        ''' <summary>
+        ''' The employee's approved monthly latency (its DeductedHours, else late arrival plus early
+        ''' departure plus skip hours) is deducted by the property's subtractive-hours discrepancy
+        ''' rule: from the rule's vacation type, from its deduction (salary), or from the vacation
+        ''' first and the salary for what the balance cannot cover. A day is the attendance setup's
+        ''' weekly working hours over six working days.
+        ''' </summary>
+        Private Sub CalculateEmployeeSubtractiveHoursDeduction(ByVal Employee As Employee, ByVal EmployeeMonthlyPayroll As MonthlyPayroll, ByVal PayrollMonth As PayrollMonth, ByVal AttendanceSetup As AttendanceSetup, ByVal Commit As Boolean)
+            Try
+                If AttendanceSetup Is Nothing OrElse EmployeeMonthlyPayroll Is Nothing Then Exit Sub
+                Dim Latency As MonthlyLatency = New MonthlyLatencyPrst(DataContext).GetAll.
+                    Where(Function(L) L.ClusterCode = Employee.ClusterCode AndAlso L.PropertyCode = Employee.PropertyCode AndAlso
+                                      L.PayMonth = PayrollMonth.PayMonth AndAlso L.EmployeeNumber = Employee.EmployeeNumber AndAlso L.Approved).FirstOrDefault
+                If Latency Is Nothing Then Exit Sub
+                Dim ValueToDeduct As Decimal = If(Latency.DeductedHours, Latency.LateArrivalHours.GetValueOrDefault + Latency.EarlyDepartureHours.GetValueOrDefault + Latency.SkipHours.GetValueOrDefault)
+                If ValueToDeduct <= 0 Then Exit Sub
+
+                Dim SubtractiveHoursType As Integer = Constants.DiscrepancyTypes.SubtractiveHours
+                Dim Rule As DiscrepancyRule = New DiscrepancyRulePrst(DataContext).GetAll.
+                    Where(Function(R) R.ClusterCode = Employee.ClusterCode AndAlso R.PropertyCode = Employee.PropertyCode AndAlso R.DiscrepancyTypeID = SubtractiveHoursType).SingleOrDefault
+                If Rule Is Nothing Then Exit Sub
+
+                Dim ScheduledHours As Decimal = AttendanceSetup.WeeklyWorkingHours / 6D
+                If ScheduledHours <= 0 Then Exit Sub
+                HandleSubtractiveHoursByRule(Employee, EmployeeMonthlyPayroll, PayrollMonth, Rule, ValueToDeduct, ScheduledHours, Commit)
+            Catch ex As Exception
+                Throw New PayrollCalculationException(New AnonymousTypes.SystemLexicon("CalculateEmployeeSubtractiveHoursDeduction").LexiconValue, If(ex.InnerException Is Nothing, ex.Message, ex.InnerException.Message))
+            End Try
+        End Sub
+
+
+        ' CalculateIncomeTax: as in the Bayan line (025_RaldanoBayanBusiness/src/Bayan/Business/PR/PR.Helpers.vb).
+        ''' <summary>
+        ''' The month's income tax on the taxable income left after the exemptions: the running balance of
+        ''' the last taxable-income ("T") or exemption ("E") record that CalculateTaxableIncome and
+        ''' CalculateIncomeTaxExemptions wrote, plus the tax of the allowances taxed at a fixed amount.
+        ''' An employee whose tax is not deducted gets no tax (Nothing), as his taxable income.
+        ''' </summary>
+        Private Sub CalculateIncomeTax(ByVal Employee As Entities.Employee, ByVal PayrollMonth As Entities.PayrollMonth, ByVal EmployeeMonthlyPayroll As Entities.MonthlyPayroll,
+                                       ByVal IncomeTaxSetup As IncomeTaxSetup, ByVal BonusSalarySetup As BonusSalarySetup, ByVal BonusSalaryAllowance As Allowance, ByVal Commit As Boolean)
+            If SuspnededEmployee Then Exit Sub
+            If Not Employee.DeductIncomeTax Then
+                EmployeeMonthlyPayroll.IncomeTax = Nothing
+            Else
+                Dim LastRecord As MonthlyPayrollTaxCalculation = EmployeeMonthlyPayroll.MonthlyPayrollTaxCalculations _
+                    .Where(Function(T) T.RecordType = "T" OrElse T.RecordType = "E").OrderByDescending(Function(T) T.RecordNumber).FirstOrDefault
+                Dim NetTaxableIncome As Decimal = If(LastRecord Is Nothing, EmployeeMonthlyPayroll.TaxableIncome.GetValueOrDefault, LastRecord.TaxableIncome.GetValueOrDefault)
+                If NetTaxableIncome < 0 Then NetTaxableIncome = 0
+                Dim FixedIncomeTaxAllowancesAmount As Decimal = GetCalculatedFixedIncomeTaxAllowances(EmployeeMonthlyPayroll, BonusSalarySetup, BonusSalaryAllowance)
+                EmployeeMonthlyPayroll.IncomeTax = GetIncomeTaxAmount(Employee, PayrollMonth, EmployeeMonthlyPayroll, NetTaxableIncome, IncomeTaxSetup, FixedIncomeTaxAllowancesAmount, False)
+            End If
+            SaveChanges(Commit)
+        End Sub
+
+
+        ' CalculateIndemnityForEmployee: as in the Bayan line (025_RaldanoBayanBusiness/src/Bayan/Business/PR/PR.Indemnity.vb).
+        ''' <summary>
+        ''' Works out the employee's indemnity days up to the end of the payroll month (or the
+        ''' termination date, if earlier). The service period runs from IndemnityStartDate (else
+        ''' CorporateStartDate, else StartDate), plus ExtraDays, less the unpaid days when the setup
+        ''' subtracts them from the slices. Each rule row gives IndemnityDaysPerYear for the service
+        ''' years up to its ServiceYears; years beyond the last row use the last row's rate. A
+        ''' voluntary termination multiplies by the rule's VoluntaryTerminationFactor (the last
+        ''' slice's factor for all slices when the setup says so). Below the minimum service years
+        ''' (unless ignored) the days are 0. IndemnityPeriodInDays returns the counted service days.
+        ''' </summary>
+        Private Sub CalculateIndemnityForEmployee(ByVal Employee As Employee, ByVal PayrollMonth As PayrollMonth, ByVal IndemnityRules As IQueryable(Of IndemnityRule),
+                                                  ByVal IndemnitySetup As IndemnitySetup, ByVal IndemnityAllowance As Allowance, ByVal IgnoreIndemnityMinimumServiceYears As Boolean,
+                                                  ByRef IndemnityDays As Decimal, ByRef IndemnityPeriodInDays As Decimal, ByVal ExtraDays As Decimal)
+            IndemnityDays = 0
+            IndemnityPeriodInDays = 0
+
+            Dim StartDate As Date = If(Employee.IndemnityStartDate, If(Employee.CorporateStartDate, Employee.StartDate))
+            Dim EndDate As Date = PayrollMonth.LastDate.Date
+            If Employee.TerminationDate.HasValue AndAlso Employee.TerminationDate.Value.Date < EndDate Then EndDate = Employee.TerminationDate.Value.Date
+            If EndDate < StartDate Then Exit Sub
+
+            Dim PeriodDays As Decimal = CDec((EndDate - StartDate).TotalDays) + 1 + ExtraDays
+            If IndemnitySetup.UnpaidDaysSubtractedFromIndemnitySlices AndAlso IndemnityAllowance IsNot Nothing Then
+                ' Only the days beyond the entitlement (unpaid, or taken above it) are taken off.
+                Dim UnpaidDays As Decimal = GetIndemnityVacationDays(Employee, PayrollMonth, IndemnityAllowance.AllowanceCode, StartDate, EndDate, Not IndemnitySetup.PreviousIndemnityNotPaid)
+                If UnpaidDays > 0 Then PeriodDays -= UnpaidDays
+            End If
+            If PeriodDays <= 0 Then Exit Sub
+            IndemnityPeriodInDays = PeriodDays
+
+            Dim ServiceYears As Decimal = PeriodDays / 365D
+            If Not IgnoreIndemnityMinimumServiceYears AndAlso IndemnitySetup.MinimumServiceYears.HasValue AndAlso ServiceYears < IndemnitySetup.MinimumServiceYears.Value Then Exit Sub
+
+            Dim Slices As DataTable = GetIndemnityRulesByOccupation(IndemnityRules, Employee.OccupationCode, False)
+            Dim Rows As List(Of DataRow) = Slices.Rows.Cast(Of DataRow).
+                Where(Function(R) CBool(R("Foreigner")) = Employee.Foreigner).
+                OrderBy(Function(R) CDec(R("ServiceYears"))).ToList
+            If Rows.Count = 0 Then Rows = Slices.Rows.Cast(Of DataRow).OrderBy(Function(R) CDec(R("ServiceYears"))).ToList
+            If Rows.Count = 0 Then Exit Sub
+
+            Dim Voluntary As Boolean = Employee.LastCareerTermination IsNot Nothing AndAlso Employee.LastCareerTermination.Voluntary
+            Dim LastFactor As Decimal = 1D
+            Dim Days As Decimal = 0
+            Dim SliceStart As Decimal = 0
+            For i As Integer = 0 To Rows.Count - 1
+                Dim SliceEnd As Decimal = If(i = Rows.Count - 1, Decimal.MaxValue, CDec(Rows(i)("ServiceYears")))
+                If ServiceYears <= SliceStart Then Exit For
+                Dim YearsInSlice As Decimal = Math.Min(ServiceYears, SliceEnd) - SliceStart
+                Dim Factor As Decimal = If(Voluntary AndAlso Not IsDBNull(Rows(i)("VoluntaryTerminationFactor")), CDec(Rows(i)("VoluntaryTerminationFactor")), 1D)
+                LastFactor = Factor
+                Days += YearsInSlice * CInt(Rows(i)("IndemnityDaysPerYear")) * If(IndemnitySetup.UseLastIndemnitySliceVoluntaryTerminationFactor, 1D, Factor)
+                SliceStart = SliceEnd
+            Next
+            If IndemnitySetup.UseLastIndemnitySliceVoluntaryTerminationFactor Then Days *= LastFactor
+
+            IndemnityDays = Days
+        End Sub
+
+
+        ' CreateEmployeesBasicDetailsView: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.32.vb).
+        Private Function CreateEmployeesBasicDetailsView(EmployeesQry As IQueryable(Of Employee)) As List(Of Raldano.Daltedex.Entities.Extensions.Views.HR.EmployeeProfile.BasicDetails)
+
+            ' The projection is part of the query, so nothing is read until ToList runs it.
+            Dim EmployeesDetails As IQueryable(Of Raldano.Daltedex.Entities.Extensions.Views.HR.EmployeeProfile.BasicDetails) = From Employee In EmployeesQry _
+                                                                                                                          Select New Raldano.Daltedex.Entities.Extensions.Views.HR.EmployeeProfile.BasicDetails With {
+                                                                                                                                                                                                                             .ClusterCode = Employee.ClusterCode,
+                                                                                                                                                                                                                             .PropertyCode = Employee.PropertyCode,
+                                                                                                                                                                                                                             .EmployeeNumber = Employee.EmployeeNumber,
+                                                                                                                                                                                                                             .EmployeeShortName = Employee.EmployeeShortName,
+                                                                                                                                                                                                                             .EmployeeShortNameAlternate = Employee.EmployeeShortNameAlternate,
+                                                                                                                                                                                                                             .EmployeeStandardName = Employee.EmployeeStandardName,
+                                                                                                                                                                                                                             .EmployeeStandardNameAlternate = Employee.EmployeeStandardNameAlternate,
+                                                                                                                                                                                                                             .EmployeeFullName = Employee.EmployeeFullName,
+                                                                                                                                                                                                                             .EmployeeFullNameAlternate = Employee.EmployeeFullNameAlternate
+                                                                                                                                                                                                                                    }
+
+
+            Return EmployeesDetails.ToList
+
+        End Function
+
+
+        ' GetDependantAge: as in the Bayan line (025_RaldanoBayanBusiness/src/Bayan/Business/PR/PR.VacationFilters.vb).
+        ''' <summary>
+        ''' A dependant's age in whole years, at the payroll month's first date when the basis is
+        ''' "F" (first date), else at its last date.
+        ''' </summary>
+        Private Function GetDependantAge(ByVal PayrollMonth As PayrollMonth, ByVal BirthDate As Date?, ByVal DependantAgeBasis As String) As Integer
+            Dim AtDate As Date = If(DependantAgeBasis = "F", PayrollMonth.FirstDate, PayrollMonth.LastDate)
+            Dim Age As Integer = AtDate.Year - BirthDate.Value.Year
+            If BirthDate.Value.Date > AtDate.AddYears(-Age) Then Age -= 1
+            Return Age
+        End Function
+
+
+        ' GetEmployeeAllowanceCalculatedAmountBeforeforPayrollCalculation: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.vb).
+        ''' <summary>
+        ''' PayrollMonth is never read, so callers may pass Nothing.
+        ''' </summary>
+        Private Function GetEmployeeAllowanceCalculatedAmountBeforeforPayrollCalculation(ByVal PayrollMonth As Entities.PayrollMonth, ByVal EmployeeCurrentBasicSalary As Decimal, ByVal EmployeeAlowance As Entities.EmployeeAllowance, ByVal EmployeeCurrencyDecimals As Integer) As Decimal
+
+            Dim AllowanceAmount As Decimal
+            If EmployeeAlowance.Allowance.PercentOfBasic Then
+                AllowanceAmount = EmployeeCurrentBasicSalary * (EmployeeAlowance.AllowanceAmount / 100)
+            ElseIf EmployeeAlowance.Allowance.Daily Then
+                ' The preview assumes a fixed 30-day month for daily allowances, e.g. 12.50 a day
+                ' gives 375.00. The real month's days are not used here.
+                AllowanceAmount = EmployeeAlowance.AllowanceAmount * 30
+            Else
+                AllowanceAmount = EmployeeAlowance.AllowanceAmount
+            End If
+            Return Math.Round(AllowanceAmount, EmployeeCurrencyDecimals, MidpointRounding.AwayFromZero)
+
+        End Function
+
+
+        ' GetEmployeeAllowanceCalculatedAmountforPayrollCalculation: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.vb).
+        ''' <summary>
+        ''' Percent-of-basic uses the payroll basic and Daily multiplies by AllowanceDays. Any other
+        ''' allowance is prorated by GetCalculatedAmount from calendar and payroll days.
+        ''' </summary>
+        Private Function GetEmployeeAllowanceCalculatedAmountforPayrollCalculation(ByVal PayrollMonth As Entities.PayrollMonth, ByVal MonthlyPayrollBasicSalary As Decimal,
+                                                                                  ByVal EmployeeAlowance As Entities.EmployeeAllowance, ByVal AllowanceDays As Decimal, ByVal EmployeeCurrencyDecimals As Integer, ByVal PayrollCalculationModeID As Integer) As Decimal
+
+            Dim AllowanceAmount As Decimal
+            If EmployeeAlowance.Allowance.PercentOfBasic Then
+                ' Percent-of-basic example: a basic of 2000.00 at 15 gives 300.00.
+                AllowanceAmount = MonthlyPayrollBasicSalary * (EmployeeAlowance.AllowanceAmount / 100)
+            ElseIf EmployeeAlowance.Allowance.Daily Then
+                AllowanceAmount = EmployeeAlowance.AllowanceAmount * AllowanceDays
+            Else
+                AllowanceAmount = GetST.GetCalculatedAmount(PayrollCalculationModeID, AllowanceDays, EmployeeAlowance.AllowanceAmount, PayrollMonth.MonthCalendarDays, PayrollMonth.MonthPayrollDays, True, EmployeeCurrencyDecimals)
+            End If
+            ' AwayFromZero rounds midpoints up in size, e.g. 12.345 at 2 decimals gives 12.35, not
+            ' the 12.34 that banker's rounding would give.
+            Return Math.Round(AllowanceAmount, EmployeeCurrencyDecimals, MidpointRounding.AwayFromZero)
+
+        End Function
+
+
+        ' GetEmployeeMonthlyPayrollAdvances: as in the Bayan line (025_RaldanoBayanBusiness/src/Bayan/Business/PR/PR.Helpers.vb).
+        Private Function GetEmployeeMonthlyPayrollAdvances(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal PayMonth As String, ByVal EmployeeNumber As String) As IQueryable(Of MonthlyPayrollAdvance)
+            Return GetMonthlyPayrollAdvances(ClusterCode, PropertyCode, PayMonth).Where(Function(A) A.EmployeeNumber = EmployeeNumber)
+        End Function
+
+
+        ' GetEmployeeProfileAllowanceOriginalAmount: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.vb).
+        ''' <summary>
+        ''' The original amount is the full monthly figure before any day proration. For a Daily
+        ''' allowance it is the per-day rate unchanged.
+        ''' </summary>
+        Private Function GetEmployeeProfileAllowanceOriginalAmount(ByVal EmployeeAlowance As Entities.EmployeeAllowance, ByVal EmployeeMonthlyPayrollBasicSalary As Decimal, ByVal EmployeeCurrencyDecimals As Integer) As Decimal
+
+            Dim AllowanceAmount As Decimal
+            If EmployeeAlowance.Allowance.PercentOfBasic Then
+                AllowanceAmount = EmployeeMonthlyPayrollBasicSalary * (EmployeeAlowance.AllowanceAmount / 100)
+            Else
+                AllowanceAmount = EmployeeAlowance.AllowanceAmount
+            End If
+            Return Math.Round(AllowanceAmount, EmployeeCurrencyDecimals, MidpointRounding.AwayFromZero)
+
+        End Function
+
+
+        ' GetEmployeeSalary: as in the Bayan line (025_RaldanoBayanBusiness/src/Bayan/Business/PR/PR.Helpers.vb).
+        ''' <summary>
+        ''' The employee's current basic salary plus the allowances of the given mode ("IND", "VAC", "OVT",
+        ''' "ISS" or "ALL", see GetEmployeeProfileAllowances) that run in the pay month.
+        ''' </summary>
+        Private Function GetEmployeeSalary(ByVal Employee As Entities.Employee, ByVal PayMonth As String, ByVal AllowanceMode As String) As Decimal
+            Dim PayrollMonth As PayrollMonth = GetPayrollMonth(Employee.ClusterCode, Employee.PropertyCode, PayMonth)
+            Dim Allowances As Decimal = GetEmployeeProfileAllowances(Employee.ClusterCode, Employee.PropertyCode, Employee.EmployeeNumber, AllowanceMode, False,
+                                                                     PayrollMonth.FirstDate, PayrollMonth.LastDate).Select(Function(A) A.AllowanceAmount).DefaultIfEmpty(0D).Sum()
+            Return Employee.CurrentBasicSalary.GetValueOrDefault + Allowances
+        End Function
+
+
+        ' GetEmployeesForOvertimesheet: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.33.vb).
+        ''' <summary>
+        ''' Returns a query, not a list, so later filters still run in the database. An employee
+        ''' qualifies only if OvertimeDate falls inside the employment window and the currency
+        ''' matches.
+        ''' </summary>
+        Private Function GetEmployeesForOvertimesheet(ClusterCode As String, PropertyCode As String, OvertimeDate As Date, UserID As String, CurrencyCode As String, EmployeeTypesList As List(Of String), EmployeeStateCode As String, IncludeArchived As Boolean) As IQueryable(Of Entities.Employee)
+
+            ' A missing type list is replaced by an empty one so the Count and Contains calls
+            ' below have a list to work on. An empty list means every employee type is accepted.
+            If EmployeeTypesList Is Nothing Then EmployeeTypesList = New List(Of String)
+            Dim EmployeeQry As IQueryable(Of Entities.Employee) = GetHR().GetEmployeesByUserID(ClusterCode, PropertyCode, UserID, False)
+            ' Both date bounds are inclusive, so an employee who starts or leaves on OvertimeDate
+            ' still qualifies. A null TerminationDate means no end date. A null or empty
+            ' EmployeeStateCode accepts every state.
+            Return EmployeeQry.Where(Function(Employee) OvertimeDate >= Employee.StartDate AndAlso (Employee.TerminationDate Is Nothing OrElse OvertimeDate <= Employee.TerminationDate) AndAlso
+                                                         Employee.CurrencyCode = CurrencyCode AndAlso
+                                                        (EmployeeTypesList.Count = 0 OrElse EmployeeTypesList.Contains(Employee.EmployeeTypeCode)) AndAlso
+                                                        (String.IsNullOrEmpty(EmployeeStateCode) OrElse EmployeeStateCode = Employee.EmployeeStateCode))
+        End Function
+
+
+        ' GetEmployeesForSheets: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.32.vb).
+        Private Function GetEmployeesForSheets(ClusterCode As String, PropertyCode As String, UserID As String,
+                                      CurrencyCode As String, EmployeeTypesList As List(Of String), EmployeeStateCode As String) As IQueryable(Of Employee)
+
+            ' Sheets never include archived staff.
+            Dim EmployeesList As IQueryable(Of Employee) = GetEmployees(ClusterCode, PropertyCode, UserID, CurrencyCode, EmployeeTypesList, EmployeeStateCode, False)
+
+            Return EmployeesList
+
+        End Function
+
+
+        ' GetMonthlyPayrollAdvances: as in the Bayan line (025_RaldanoBayanBusiness/src/Bayan/Business/PR/PR.Helpers.vb).
+        Private Function GetMonthlyPayrollAdvances(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal PayMonth As String) As IQueryable(Of MonthlyPayrollAdvance)
+            Return (New MonthlyPayrollAdvancePrst(DataContext)).GetAll.Where(Function(A) A.ClusterCode = ClusterCode AndAlso A.PropertyCode = PropertyCode AndAlso A.PayMonth = PayMonth)
+        End Function
+
+
+        ' HasDifferentEndHalfAndFullDaysOff: as in the Bayan line (025_RaldanoBayanBusiness/src/Bayan/Business/PR/PR.VacationFilters.vb).
+        ''' <summary>A vacation with a half day off at its end (its start half day is counted with it).</summary>
+        Private Function HasDifferentEndHalfAndFullDaysOff(ByVal EmployeeVacation As EmployeeVacation) As Boolean
+            Return EmployeeVacation.EndHalfDayOffCount > 0
+        End Function
+
+
+        ' HasFullDaysOff: as in the Bayan line (025_RaldanoBayanBusiness/src/Bayan/Business/PR/PR.VacationFilters.vb).
+        ''' <summary>A vacation that holds whole days off.</summary>
+        Private Function HasFullDaysOff(ByVal EmployeeVacation As EmployeeVacation) As Boolean
+            Return EmployeeVacation.DaysOffCount > 0
+        End Function
+
+
+        ' HasNormalEndDiffHalfDaysOff: as in the Bayan line (025_RaldanoBayanBusiness/src/Bayan/Business/PR/PR.VacationFilters.vb).
+        ''' <summary>A vacation with a half day off at its start and none at its end.</summary>
+        Private Function HasNormalEndDiffHalfDaysOff(ByVal EmployeeVacation As EmployeeVacation) As Boolean
+            Return EmployeeVacation.StartHalfDayOffCount > 0 AndAlso EmployeeVacation.EndHalfDayOffCount = 0
+        End Function
+
+
+        ' InsertSalaryTransferForCurrentEmployees: as in the Bayan line (025_RaldanoBayanBusiness/src/Bayan/Business/PR/PR.SalaryTransfers.vb).
+        ''' <summary>
+        ''' Splits the net salary over the employee's active banks: each bank with a TransferAmount
+        ''' gets that amount (at most what is left), in TransferID order; the bank without an
+        ''' amount gets the rest. What no bank takes stays cash. A negative salary is not
+        ''' transferred and is logged as an "N" message, as for terminated employees.
+        ''' </summary>
+        Private Sub InsertSalaryTransferForCurrentEmployees(ByVal Employee As Employee,
+                                                            ByVal PayrollMonth As PayrollMonth,
+                                                            ByVal EmployeeMonthlyPayroll As MonthlyPayroll,
+                                                            ByVal RemainingSalary As Decimal,
+                                                            ByVal Commit As Boolean)
+            If RemainingSalary < 0 Then
+                InsertMessagesLog(Employee.ClusterCode, Employee.PropertyCode, Employee.EmployeeNumber, "N",
+                                  New AnonymousTypes.SystemLexicon("NegativeSalarynotTransferred").LexiconValue, False)
+                Exit Sub
+            End If
+            If RemainingSalary = 0 Then Exit Sub
+
+            Dim ActiveBanks As List(Of EmployeeBank) = GetActiveEmployeeBanks(Employee)
+            Dim Transfers As New Dictionary(Of String, Decimal)
+            For Each Bank As EmployeeBank In ActiveBanks.Where(Function(B) B.TransferAmount.HasValue).OrderBy(Function(B) B.TransferID)
+                If RemainingSalary <= 0 Then Exit For
+                Dim Amount As Decimal = Math.Min(Bank.TransferAmount.Value, RemainingSalary)
+                If Amount <= 0 Then Continue For
+                Transfers(Bank.BankBranchCode) = If(Transfers.ContainsKey(Bank.BankBranchCode), Transfers(Bank.BankBranchCode), 0D) + Amount
+                RemainingSalary -= Amount
+            Next
+            Dim OpenBank As EmployeeBank = ActiveBanks.Where(Function(B) Not B.TransferAmount.HasValue).OrderBy(Function(B) B.TransferID).FirstOrDefault
+            If OpenBank IsNot Nothing AndAlso RemainingSalary > 0 Then
+                Transfers(OpenBank.BankBranchCode) = If(Transfers.ContainsKey(OpenBank.BankBranchCode), Transfers(OpenBank.BankBranchCode), 0D) + RemainingSalary
+            End If
+
+            For Each Transfer In Transfers
+                InsertMonthlyPayrollBankTransfer(New MonthlyPayrollBankTransfer With {.ClusterCode = Employee.ClusterCode,
+                                                                                      .PropertyCode = Employee.PropertyCode,
+                                                                                      .PayMonth = PayrollMonth.PayMonth,
+                                                                                      .EmployeeNumber = Employee.EmployeeNumber,
+                                                                                      .BankBranchCode = Transfer.Key,
+                                                                                      .TransferAmount = Transfer.Value}, False)
+            Next
+            If Transfers.Count > 0 Then
+                EmployeeMonthlyPayroll.BankBranchCode = If(OpenBank IsNot Nothing AndAlso Transfers.ContainsKey(OpenBank.BankBranchCode), OpenBank.BankBranchCode, Transfers.Keys.First)
+            End If
+            SaveChanges(Commit)
+        End Sub
+
+
+        ' OpenBalanceVacationFilter: as in the Bayan line (025_RaldanoBayanBusiness/src/Bayan/Business/PR/PR.VacationFilters.vb).
+        ''' <summary>
+        ''' The entries of the previous month's end date that open the new year's balance: the
+        ''' credits the system added (the year-end auto credit).
+        ''' </summary>
+        Private Function OpenBalanceVacationFilter(ByVal EmployeeVacation As EmployeeVacation) As Boolean
+            Return EmployeeVacation.Credit AndAlso EmployeeVacation.AddedBySystem
+        End Function
+
+
+        ' OvertimeAmountFilter: as in the Bayan line (025_RaldanoBayanBusiness/src/Bayan/Business/PR/PR.VacationFilters.vb).
+        ''' <summary>Overtime that is not accrued is paid as an amount.</summary>
+        Private Function OvertimeAmountFilter(ByVal Overtime As Overtime) As Boolean
+            Return Not Overtime.Accrued
+        End Function
+
+
+        ' OvertimeAmountSelector: as in the Bayan line (025_RaldanoBayanBusiness/src/Bayan/Business/PR/PR.VacationFilters.vb).
+        Private Function OvertimeAmountSelector(ByVal Overtime As Overtime) As Decimal
+            Return Overtime.OTAmount
+        End Function
+
+
+        ' OvertimeDaysFilter: as in the Bayan line (025_RaldanoBayanBusiness/src/Bayan/Business/PR/PR.VacationFilters.vb).
+        ''' <summary>Accrued overtime is paid as days.</summary>
+        Private Function OvertimeDaysFilter(ByVal Overtime As Overtime) As Boolean
+            Return Overtime.Accrued
+        End Function
+
+
+        ' OvertimeDaysSelector: as in the Bayan line (025_RaldanoBayanBusiness/src/Bayan/Business/PR/PR.VacationFilters.vb).
+        Private Function OvertimeDaysSelector(ByVal Overtime As Overtime) As Decimal?
+            Return Overtime.OTDays
+        End Function
+
+
+        ' SelectAllowanceVacationTypeCode: as in the Bayan line (025_RaldanoBayanBusiness/src/Bayan/Business/PR/PR.VacationFilters.vb).
+        Private Function SelectAllowanceVacationTypeCode(ByVal AllowanceVacationType As AllowanceVacationType) As String
+            Return AllowanceVacationType.VacationTypeCode
+        End Function
+
+
+        ' TakenVacationDays1: as in the Bayan line (025_RaldanoBayanBusiness/src/Bayan/Business/PR/PR.VacationFilters.vb).
+        Private Function TakenVacationDays1(ByVal EmployeeVacation As EmployeeVacation) As Decimal
+            Return EmployeeVacation.VacationDays
+        End Function
+
+
+        ' TakenVacationDays2: as in the Bayan line (025_RaldanoBayanBusiness/src/Bayan/Business/PR/PR.VacationFilters.vb).
+        Private Function TakenVacationDays2(ByVal EmployeeVacation As EmployeeVacation) As Decimal
+            Return EmployeeVacation.VacationDays
+        End Function
+
+
+        ' TakenVacationFilter1: as in the Bayan line (025_RaldanoBayanBusiness/src/Bayan/Business/PR/PR.VacationFilters.vb).
+        ''' <summary>Ordinary vacations taken.</summary>
+        Private Function TakenVacationFilter1(ByVal EmployeeVacation As EmployeeVacation) As Boolean
+            Return Not EmployeeVacation.Credit AndAlso EmployeeVacation.AdjustmentFlag = "N"
+        End Function
+
+
+        ' TakenVacationFilter2: as in the Bayan line (025_RaldanoBayanBusiness/src/Bayan/Business/PR/PR.VacationFilters.vb).
+        ''' <summary>Leaves on the month's last day.</summary>
+        Private Function TakenVacationFilter2(ByVal EmployeeVacation As EmployeeVacation) As Boolean
+            Return Not EmployeeVacation.Credit AndAlso EmployeeVacation.AdjustmentFlag = cEmployeeVacationAdjustmentFlagLastDayLeave
+        End Function
+
+
+        ' TransactionwithinEmployeeWorkInterval: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.32.vb).
+        Private Function TransactionwithinEmployeeWorkInterval(ClusterCode As String, PropertyCode As String, TransactionDate As String, EmployeeNumber As String) As Boolean
+
+            '  check that the transaction date is between employee work interval 
+            Dim currentEmployeeDetails = Me.GetHR().GetEmployee(ClusterCode, PropertyCode, EmployeeNumber)
+
+            ' An unknown employee is treated as outside any work interval.
+            If currentEmployeeDetails Is Nothing Then
+
+                Return False
+
+            End If
+
+            ' CDate parses the text with the current culture and throws if it is not a date. The
+            ' start date itself counts as inside the interval.
+            If CDate(TransactionDate) < currentEmployeeDetails.StartDate Then
+                Return False
+            End If
+
+            ' With no termination date the employee is still working, so there is no upper bound.
+            If currentEmployeeDetails.TerminationDate IsNot Nothing Then
+                ' The termination date itself still counts as inside the interval.
+                If CDate(TransactionDate) > currentEmployeeDetails.TerminationDate Then
+                    Return False
+                End If
+            End If
+
+            Return True
+
+        End Function
+
+
+        ' UpdateEmployeeSocialSecurityShares: as in the Bayan line (025_RaldanoBayanBusiness/src/Bayan/Business/PR/PR.PayrollHelpers.vb).
+        ''' <summary>Stores the calculated shares on the employee.</summary>
+        Private Sub UpdateEmployeeSocialSecurityShares(ByVal Employee As Employee, ByVal EmployeeShare As Decimal, ByVal EmployerShare As Decimal, ByVal Commit As Boolean)
+            Employee.SSEmployeeShare = EmployeeShare
+            Employee.SSEmployerShare = EmployerShare
+            SaveChanges(Commit)
+        End Sub
+
+
+        ' GetActiveEmployeeBanks: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.17.vb).
+        ''' <summary>
+        ''' Inactive bank records are left out. An employee without active banks gets an empty list,
+        ''' not Nothing.
+        ''' </summary>
+        Private Function GetActiveEmployeeBanks(ByVal Employee As Employee) As List(Of EmployeeBank)
+            'Get Active EmployeeBanks list
+            Dim ActiveEmpBanksList As List(Of EmployeeBank) = _
+                      Employee.EmployeeBanks.Where(Function(x) _
+                                            (x.IsActive = True)
+                                            ).ToList
+            Return ActiveEmpBanksList
+        End Function
+
+
+        ' GetCalculatedFixedIncomeTaxAllowances: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.11.vb).
+        Private Function GetCalculatedFixedIncomeTaxAllowances(ByVal EmployeeMonthlyPayroll As MonthlyPayroll, ByVal BonusSalarySetup As BonusSalarySetup,
+                                                               ByVal BonusSalaryAllowance As Allowance) As Decimal
+            ' Sums FixedValue plus FixedTaxableValue of each selected allowance. For example, 1000
+            ' fixed and 250 fixed taxable give 1250. The result is 0 when nothing is selected.
+            Return GetST() _
+                .GetAllowances(EmployeeMonthlyPayroll.ClusterCode, EmployeeMonthlyPayroll.PropertyCode) _
+                .Select(Function(X) X) _
+                .Where(Function(X) X Is BonusSalaryAllowance OrElse _
+                                   EmployeeMonthlyPayroll.MonthlyPayrollAllowances _
+                                        .Select(Function(Y) Y.Allowance) _
+                                        .Where(Function(Y) X Is Y).Count > 0 OrElse _
+                                   (X.SeparatelyPaid AndAlso _
+                                    (X.SeparateProcessingMonths Is Nothing OrElse ( _
+                                        BonusSalarySetup IsNot Nothing AndAlso BonusSalarySetup.ProcessingMonth IsNot Nothing AndAlso ( _
+                                            (Not X.SeparateProcessingMonths.IsEmpty AndAlso X.SeparateProcessingMonths.Where(Function(Y) Y.ProcessingMonth = BonusSalarySetup.ProcessingMonth).Count > 0) OrElse _
+                                            (Not BonusSalarySetup.ExcludeFixedProratedIncomeTaxAllowances AndAlso Not X.FixedProratedValues.IsEmpty AndAlso
+                                             X.FixedProratedValues.Where(Function(Y) Y.Month = BonusSalarySetup.ProcessingMonth).Any) _
+                                        )) _
+                                    ))) _
+                        .Join(EmployeeMonthlyPayroll.MonthlyPayrollAllowances, Function(X) X, Function(Y) Y.Allowance,
+                              Function(X, Y) New _
+                              With {.FixedValue = Y.FixedValue, .FixedTaxableValue = Y.FixedTaxableValue}) _
+                        .Sum(Function(X) (CDbl(X.FixedValue) + CDbl(X.FixedTaxableValue)))
+        End Function
+
+
+        ' GetEmployees: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.32.vb).
+        Private Function GetEmployees(ClusterCode As String, PropertyCode As String, UserID As String,
+                                      CurrencyCode As String, EmployeeTypesList As List(Of String), EmployeeStateCode As String, IncludeArchived As Boolean) As IQueryable(Of Employee)
+
+            ' Nothing is treated as an empty list, so a missing type list also means every staff
+            ' type.
+            If (EmployeeTypesList Is Nothing) Then
+                EmployeeTypesList = New List(Of String)
+            End If
+
+            ' UserID must hold a whole number; CInt throws InvalidCastException otherwise.
+            Dim allEmployees As IQueryable(Of Employee) = GetHR.GetEmployeesByUserID(ClusterCode, PropertyCode, CInt(UserID), IncludeArchived)
+
+            ' An empty type list means no type filter, and an empty or missing state code means
+            ' any state; the currency must always match.
+            Dim Employees = allEmployees.Where(Function(Employee) Employee.CurrencyCode = CurrencyCode AndAlso
+                                               (EmployeeTypesList.Count = 0 OrElse EmployeeTypesList.Contains(Employee.EmployeeTypeCode)) AndAlso
+                                               (String.IsNullOrEmpty(EmployeeStateCode) OrElse (EmployeeStateCode = Employee.EmployeeStateCode)))
+
+            ' The filtered query is returned unexecuted; callers may add more conditions before it
+            ' runs.
+            Return From Employee In Employees
+
+        End Function
+
+
+        ' GetIncomeTaxAmount: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.10.vb).
+        Private Function GetIncomeTaxAmount(ByVal Employee As Daltedex.Entities.Employee, _
+                                            ByVal PayrollMonth As Daltedex.Entities.PayrollMonth, _
+                                            ByVal EmployeeMonthlyPayroll As Daltedex.Entities.MonthlyPayroll, _
+                                            ByVal OriginalTaxableIncome As Decimal, _
+                                            ByVal IncomeTaxSetup As Daltedex.Entities.IncomeTaxSetup, _
+                                            ByVal FixedIncomeTaxAllowancesAmount As Decimal, _
+                                            ByVal Commit As Boolean) As Decimal
+
+            Dim IncomeTaxAmount As Decimal
+
+            ' A fixed tax replaces the slice calculation. It is converted with the payroll
+            ' exchange rate, and fixed allowance tax is not added in this branch.
+            If Employee.FixedIncomeTax Then
+                IncomeTaxAmount = Employee.FixedIncomeTaxAmount * EmployeeMonthlyPayroll.ExchangeRate
+
+            ElseIf OriginalTaxableIncome <> 0 Then
+
+                IncomeTaxAmount = GetIncomeTaxBySlices(Employee, _
+                                                       PayrollMonth, _
+                                                       EmployeeMonthlyPayroll, _
+                                                       OriginalTaxableIncome, _
+                                                       IncomeTaxSetup, _
+                                                       False)
+
+                If IncomeTaxSetup.UseIncrementalCalculation Then
+                    ' The rounded yearly figure is only recorded. The unrounded amount is what
+                    ' gets divided below, so rounding happens once, on the cumulative result.
+                    InsertMonthlyPayrollTaxCalculationForIncomeTax(EmployeeMonthlyPayroll, _
+                                                                   New SystemLexicon("YearlyIncomeTax").LexiconValue, _
+                                                                   Math.Round(IncomeTaxAmount, IncomeTaxSetup.TaxRoundingDecimals), _
+                                                                   Nothing, _
+                                                                   False)
+
+                    Dim _IncrementalCalculationPreviousMonthsCount = GetEmployeePreviousMonthsCount(Employee.ClusterCode, _
+                                                                                                    Employee.PropertyCode, _
+                                                                                                    Employee.EmployeeNumber, _
+                                                                                                    PayrollMonth)
+
+                    Dim _IncrementalCalculationCurrentMonthNumber = _IncrementalCalculationPreviousMonthsCount + 1
+                    Dim _IncrementalMonthsCount As Integer = 0
+                    Dim _MonthlyIncomeTax As Decimal
+
+                    ' Months left in the tax year, counted from the employee's first paid month.
+                    ' For April with 3 previous months it is 12 - (4 - 1 - 3) = 12. For an
+                    ' employee whose first month is April (no previous months) it is 12 - 3 = 9.
+                    _IncrementalMonthsCount = 12 - (PayrollMonth.FirstDate.Month - 1 - _IncrementalCalculationPreviousMonthsCount)
+
+                    _MonthlyIncomeTax = IncomeTaxAmount / _IncrementalMonthsCount
+
+                    ' This is the cumulative tax due up to and including this month, not this
+                    ' month's share. In the first April example it covers 4 months of yearly / 12.
+                    ' In the second it covers 1 month of yearly / 9.
+                    IncomeTaxAmount = Math.Round(_MonthlyIncomeTax * _IncrementalCalculationCurrentMonthNumber, IncomeTaxSetup.TaxRoundingDecimals)
+
+                    InsertMonthlyPayrollTaxCalculationForIncomeTax(EmployeeMonthlyPayroll, _
+                                                                   New SystemLexicon("IncrementalMonthlyIncomeTax").LexiconValue, _
+                                                                   IncomeTaxAmount, Nothing, False)
+
+                    Dim TotalIncomeTaxForPreviousMonths = GetTotalIncomeTaxForPreviousMonths(EmployeeMonthlyPayroll, _
+                                                                                             PayrollMonth, _
+                                                                                             IncomeTaxSetup.TaxRoundingDecimals)
+
+                    InsertMonthlyPayrollTaxCalculationForIncomeTax(EmployeeMonthlyPayroll, _
+                                                                   New SystemLexicon("TotalIncomeTaxForPreviousMonths").LexiconValue, _
+                                                                   TotalIncomeTaxForPreviousMonths, Nothing, False)
+
+                    ' Subtracting tax already taken in earlier months leaves only this month's
+                    ' part. A change in income is caught up in the current month this way.
+                    IncomeTaxAmount -= TotalIncomeTaxForPreviousMonths
+                    ' If earlier months withheld more than is due to date, the result would be
+                    ' negative. It is clamped to zero, so no refund comes out of this calculation.
+                    If IncomeTaxAmount < 0 Then
+                        IncomeTaxAmount = 0
+                    End If
+
+                    InsertMonthlyPayrollTaxCalculationForIncomeTax(EmployeeMonthlyPayroll, _
+                                                                   New SystemLexicon("ActualMonthlyIncomeTax").LexiconValue, _
+                                                                   IncomeTaxAmount, Nothing, False)
+                End If
+
+                ' Fixed allowance tax is added after the incremental spreading, so it is neither
+                ' divided across months nor reduced by previous months' tax.
+                IncomeTaxAmount += FixedIncomeTaxAllowancesAmount
+
+            Else
+
+                ' With zero taxable income only the fixed allowance tax is due, and nothing is
+                ' recorded.
+                IncomeTaxAmount = FixedIncomeTaxAllowancesAmount
+
+            End If
+
+            ' This runs on every branch, so calculation records inserted above are handled by the
+            ' same call.
+            SaveChanges(Commit)
+
+            Return IncomeTaxAmount
+
+        End Function
+
+
+        ' GetIndemnityRulesByOccupation: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.5.vb).
+        Private Function GetIndemnityRulesByOccupation(IndemnityRules As IQueryable(Of Entities.IndemnityRule), OccupationCode As String, AccrualIndemnity As Boolean) As DataTable
+
+            Dim dt As New DataTable
+            dt.Columns.Add("ServiceYears", GetType(Decimal))
+            dt.Columns.Add("IndemnityDaysPerYear", GetType(Integer))
+            dt.Columns.Add("VoluntaryTerminationFactor", GetType(Decimal))
+            dt.Columns.Add("Foreigner", GetType(Boolean))
+
+            ' Occupation-specific rules are read first so they take precedence. For each
+            ' ServiceYears value, only the first rule by RuleNumber is kept.
+            For Each I As Entities.IndemnityRule In (From IR In IndemnityRules Where IR.OccupationCode = OccupationCode Order By IR.RuleNumber)
+                dt.DefaultView.RowFilter = "ServiceYears=" & I.ServiceYears
+                If dt.DefaultView.Count = 0 Then
+                    Dim Row As DataRow = dt.NewRow
+                    Row("ServiceYears") = I.ServiceYears
+                    If AccrualIndemnity = True Then
+                        Row("IndemnityDaysPerYear") = I.IndemnityAccrualDaysPerYear
+                    Else
+                        Row("IndemnityDaysPerYear") = I.IndemnityDaysPerYear
+                    End If
+                    Row("VoluntaryTerminationFactor") = I.VoluntaryTerminationFactor
+                    Row("Foreigner") = I.Foreigner
+                    dt.Rows.Add(Row)
+                End If
+            Next
+
+            ' Rules with no occupation only fill in ServiceYears values that no occupation rule
+            ' has already supplied.
+            For Each I As Entities.IndemnityRule In (From IR In IndemnityRules Where IR.OccupationCode Is Nothing Order By IR.RuleNumber)
+                dt.DefaultView.RowFilter = "ServiceYears=" & I.ServiceYears
+                If dt.DefaultView.Count = 0 Then
+                    Dim Row As DataRow = dt.NewRow
+                    Row("ServiceYears") = I.ServiceYears
+                    If AccrualIndemnity = True Then
+                        Row("IndemnityDaysPerYear") = I.IndemnityAccrualDaysPerYear
+                    Else
+                        Row("IndemnityDaysPerYear") = I.IndemnityDaysPerYear
+                    End If
+                    Row("VoluntaryTerminationFactor") = I.VoluntaryTerminationFactor
+                    Row("Foreigner") = I.Foreigner
+                    dt.Rows.Add(Row)
+                End If
+            Next
+
+            ' The filter must be cleared before ToTable, or the copy would hold only the rows
+            ' matching the last filter.
+            dt.DefaultView.RowFilter = ""
+            dt.DefaultView.Sort = "ServiceYears ASC"
+            dt = dt.DefaultView.ToTable
+
+            Return dt
+
+        End Function
+
+
+        ' GetIndemnityVacationDays: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.5.vb).
+        ''' <summary>
+        ''' Returns the vacation days in the range beyond the indemnity-related entitlement; the
+        ''' result can be negative when fewer days were taken than accrued.
+        ''' </summary>
+        Private Function GetIndemnityVacationDays(Employee As Entities.Employee, PayrollMonth As Entities.PayrollMonth, IndemnityAllowanceCode As String, StartDate As Date, EndDate As Date, IncludePreviousUnpaidDays As Boolean) As Decimal
+
+            Dim DifferenceYears As Integer = EndDate.Year - StartDate.Year
+            Dim DifferenceDays As Decimal = 0
+            Dim DaysPerYear As Decimal = 0
+            Dim VacationDays As Decimal = GetEmployeeVacationDaysAffectingAllowance(Employee, PayrollMonth, StartDate, EndDate, IndemnityAllowanceCode, Nothing, "4", False, False)
+
+            ' Only vacation types tied to the indemnity allowance count toward the yearly
+            ' entitlement; types marked ExceedingEntitlementOnly are left out.
+            For Each vacationType In GetST().GetVacationTypes(Employee.ClusterCode, Employee.PropertyCode).Where(Function(x) x.AllowanceVacationTypes.Any(Function(y) y.AllowanceCode = IndemnityAllowanceCode And y.ExceedingEntitlementOnly <> True))
+                ' Auto-credited types use the employee's own entitlement, and all others use the
+                ' type's default annual days.
+                If (vacationType.MonthlyAutoCredit Or vacationType.AutoCredit) Then
+                    DaysPerYear = DaysPerYear + GetEmployeeVacationEntitlementDays(Employee.ClusterCode, Employee.PropertyCode, Employee.EmployeeNumber, vacationType.VacationTypeCode)
+                Else
+                    DaysPerYear += vacationType.DefaultAnnualDays
+                End If
+            Next
+
+            Dim CurrentStartDate As Date = StartDate
+            Dim CurrentEndDate As Date = EndDate
+
+            ' The range is split into calendar years so each slice can be prorated on its own.
+            ' When StartDate and EndDate share a year, this runs once over the whole range. When
+            ' EndDate's year is before StartDate's, it does not run.
+            For i = 0 To DifferenceYears
+                DifferenceDays = 0
+
+                If i = 0 Then
+                    CurrentStartDate = StartDate
+                Else
+                    ' Each later slice starts on January 1, the day after the previous December
+                    ' 31.
+                    CurrentStartDate = DateAdd(DateInterval.Day, 1, CurrentEndDate)
+                End If
+                If i = DifferenceYears Then
+                    CurrentEndDate = EndDate
+                Else
+                    CurrentEndDate = New Date(CurrentStartDate.Year, 12, 31)
+                End If
+                ' A full calendar year counts as exactly one year, even in a leap year, rather
+                ' than as 366/365.
+                If CurrentStartDate.Day = 1 And CurrentStartDate.Month = 1 And CurrentEndDate.Day = 31 And CurrentEndDate.Month = 12 Then
+                    DifferenceDays = 1
+                Else
+                    ' A partial year is prorated on 365 days. For example, July 1 to December 31
+                    ' is 184 days, which gives 184 / 365 ≈ 0.504, or about 15.12 days at 30 days
+                    ' per year.
+                    DifferenceDays = (DateDiff(DateInterval.Day, CurrentStartDate, CurrentEndDate) + 1) / 365
+                End If
+                DifferenceDays = DifferenceDays * DaysPerYear
+                VacationDays = VacationDays - DifferenceDays
+            Next
+
+            If IncludePreviousUnpaidDays Then
+                ' A missing carried-over value counts as zero.
+                VacationDays += Employee.IndemnityPreviousUnpaidDays.GetValueOrDefault
+            End If
+            Return VacationDays
+
+        End Function
+
+
+        ' InsertMonthlyPayrollTaxCalculationForIncomeTax: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.11.vb).
+        Private Sub InsertMonthlyPayrollTaxCalculationForIncomeTax(ByVal EmployeeMonthlyPayroll As MonthlyPayroll,
+                                   ByVal RecordDescription As String, ByVal IncomeTax As Decimal, ByVal RecordType As String, ByVal Commit As Boolean)
+
+            ' A plain income tax line has zero exemption and no tax percent, exemption type or
+            ' allowance code.
+            Call InsertMonthlyPayrollTaxCalculation(EmployeeMonthlyPayroll, RecordDescription,
+                                                    0, IncomeTax, RecordType, Nothing, Nothing, Nothing, Commit)
+
+        End Sub
+
+
     End Class
 
 End Namespace

@@ -1458,6 +1458,297 @@ Namespace Daltedex.Business.TK
     End Function
 
 
+        ' GetTotalGaps: as in the Bayan line (025_RaldanoBayanBusiness/src/Bayan/Business/TK/TK.Monitor.vb).
+        ''' <summary>
+        ''' The minutes between the employee's attendance records of the date (out, then in again),
+        ''' by which the expected end of the working hours moves. No employee gives 0.
+        ''' </summary>
+        Private Function GetTotalGaps(ClusterCode As String, PropertyCode As String, EmployeeNumber As String, TheDate As Date, ShiftCode As String) As Decimal
+            If String.IsNullOrEmpty(EmployeeNumber) Then Return 0D
+            Dim FromDate As Date = TheDate.Date
+            Dim ToDate As Date = FromDate.AddDays(1)
+            Dim Records = (From R In New TKRecordPrst(DataContext).GetAll()
+                           Where R.ClusterCode = ClusterCode AndAlso R.PropertyCode = PropertyCode AndAlso R.EmployeeNumber = EmployeeNumber AndAlso
+                                 R.TransTypeCode = "A" AndAlso R.StartDate >= FromDate AndAlso R.StartDate < ToDate
+                           Order By R.StartDate).ToList()
+            Dim Gaps As Decimal = 0D
+            For i = 1 To Records.Count - 1
+                Dim PreviousEnd = Records(i - 1).EndDate
+                If PreviousEnd.HasValue AndAlso Records(i).StartDate > PreviousEnd.Value Then
+                    Gaps += CDec((Records(i).StartDate - PreviousEnd.Value).TotalMinutes)
+                End If
+            Next
+            Return Gaps
+        End Function
+
+
+        ' HandleShazaInterfaceRecords: as in the Bayan line (025_RaldanoBayanBusiness/src/Bayan/Business/TK/TK.DailySheet.vb).
+        ''' <summary>
+        ''' The Shaza terminals export their punches as a file; its layout is the one given on the
+        ''' interface (details, fixed size or delimiter), read by the user-defined interface
+        ''' readers. False when the interface names no file or the file is missing.
+        ''' </summary>
+        Private Function HandleShazaInterfaceRecords(ClusterCode As String, PropertyCode As String, TheInterface As TKInterface, TKSummaryList As List(Of TKSummary), TKRecordsList As List(Of TKRecords)) As Boolean
+            If String.IsNullOrEmpty(TheInterface.FilePath) OrElse Not My.Computer.FileSystem.FileExists(TheInterface.FilePath) Then
+                Log.WriteEntry("Interface file path : " & TheInterface.FilePath & " does not exists")
+                Return False
+            End If
+            Dim InterfaceDetails As List(Of TKInterfaceDetail) = TheInterface.TKInterfaceDetails.ToList
+            Dim TKInterfacesLeaves As List(Of TKInterfaceLeaf) = TheInterface.TKInterfaceLeaves.ToList
+            If TheInterface.FixedSize OrElse String.IsNullOrEmpty(TheInterface.ImportDelimiter) Then
+                HandleFixedSizeInterface(TKRecordsList, ClusterCode, InterfaceDetails, TheInterface.FullRecords, TheInterface.FilePath, PropertyCode, TheInterface.InRecordCode, TheInterface.OutRecordCode, TKInterfacesLeaves, TheInterface.DefaultDateOutToDateIn, TKSummaryList)
+            Else
+                HandleDelimiteredInterface(TKRecordsList, ClusterCode, InterfaceDetails, TheInterface.FullRecords, TheInterface.FilePath, PropertyCode, TheInterface.ImportDelimiter, TheInterface.InRecordCode, TheInterface.OutRecordCode, TKInterfacesLeaves, TheInterface.DefaultDateOutToDateIn, TKSummaryList)
+            End If
+            Return True
+        End Function
+
+
+        ' HandleDelimiteredInterface: as in the Bayan line (008_Raldano/src/Bayan/Business/TK/TK.19.vb).
+        ''' <summary>
+        ''' The fields below are declared outside the loop, so a value not set on a line keeps its
+        ''' earlier value. OutDate stays New Date unless the layout has a DateOut field. Fields are
+        ''' read in InterfaceDetails order.
+        ''' </summary>
+        Private Sub HandleDelimiteredInterface(ByRef TKRecordsList As List(Of TKRecords), ClusterCode As String, InterfaceDetails As List(Of TKInterfaceDetail), IsFullRecord As Boolean, FilePath As String, PropertyCode As String, ImportDelimiter As String, ByVal InRecordCode As String, ByVal OutRecordCode As String, TKInterfacesLeaves As List(Of TKInterfaceLeaf), DefaultDateOutToDateIn As Boolean, TKSummaryList As List(Of TKSummary))
+            Log.WriteEntry("Start", System.Diagnostics.SourceLevels.Critical)
+            Dim fReader As System.IO.StreamReader = Nothing
+            'TKRecords parameters
+
+            Dim ln As String = ""
+            Dim EmployeeNumber As String = ""
+            Dim InDevice, OutDevice, RecordType As String
+            InDevice = ""
+            OutDevice = ""
+            RecordType = ""
+            Dim TKSingleValueList As New List(Of String)
+
+            Dim InDate, OutDate As Date
+            InDate = New Date
+            OutDate = New Date
+            Dim TKNumber As String = ""
+
+            ' A missing file is only logged; it adds no summary entry.
+            If My.Computer.FileSystem.FileExists(FilePath) Then
+                fReader = New System.IO.StreamReader(FilePath)
+                Log.WriteEntry("Start reading File: " & FilePath, System.Diagnostics.SourceLevels.Critical)
+                While fReader.EndOfStream = False
+                    ln = fReader.ReadLine
+                    Try
+                        Log.WriteEntry("Read Record : " & ln, System.Diagnostics.SourceLevels.Critical)
+                        ' Blank lines are skipped without a summary entry.
+                        If String.IsNullOrEmpty(ln) Then
+                            Log.WriteEntry("Empty Record, Skip", System.Diagnostics.SourceLevels.Critical)
+                            Continue While
+                        End If
+                        ' CChar keeps only the first character of the delimiter, so "||" splits on
+                        ' "|".
+                        TKSingleValueList = ln.Split(CChar(ImportDelimiter)).ToList
+                        ' The field count must equal the number of details exactly; extra fields
+                        ' are rejected as well as missing ones.
+                        If TKSingleValueList.Count <> InterfaceDetails.Count Then
+                            Log.WriteEntry("Invalid Record, TK Record fields count is less than TK interface details records", System.Diagnostics.SourceLevels.Critical)
+                            AppendToSummaryLog(TKSummaryList, ln, "Invalid", "TK Record fields count is less than TK interface details records")
+                            Continue While
+                        End If
+
+                        For Each InterfaceDet As TKInterfaceDetail In InterfaceDetails
+                            ' Any Continue While below leaves the For Each and drops the whole
+                            ' line, so ProcessTKRecord is not called for it.
+                            Select Case InterfaceDet.FieldValue
+                                'TK Record Parameters
+                                Case "EmployeeNumber"
+                                    ' FieldPosition is 1-based. A position of 0, or one past the
+                                    ' field count, throws. The Catch below then logs the line as
+                                    ' Invalid.
+                                    EmployeeNumber = TKSingleValueList(InterfaceDet.FieldPosition - 1)
+                                    Log.WriteEntry("Read Employee Number field from the record, field value : " & EmployeeNumber, System.Diagnostics.SourceLevels.Critical)
+                                    If Not ValidateEmployeeByEmployeeNumber(ClusterCode, PropertyCode, EmployeeNumber, TKSummaryList, ln) Then
+                                        Continue While
+                                    End If
+                                    Dim TheEmployee As Employee = GetEmployee(ClusterCode, PropertyCode, EmployeeNumber)
+                                    ' The TK number comes from the employee record, not from the
+                                    ' file.
+                                    TKNumber = TheEmployee.TKNumber
+                                Case "TKNumber"
+                                    TKNumber = TKSingleValueList(InterfaceDet.FieldPosition - 1)
+                                    Log.WriteEntry("Read TKNumber field from the record, field value : " & TKNumber, System.Diagnostics.SourceLevels.Critical)
+                                    If Not ValidateEmployeeByTKNumber(ClusterCode, PropertyCode, TKNumber, TKSummaryList, ln) Then
+                                        Continue While
+                                    End If
+                                    Dim TheEmployee As Employee = GetEmployeeByTKNumber(ClusterCode, TKNumber)
+                                    EmployeeNumber = TheEmployee.EmployeeNumber
+                                    ' This overwrites the PropertyCode parameter for the rest of
+                                    ' this line and for every later line of the file. It also
+                                    ' changes the property that checks in later fields use.
+                                    PropertyCode = TheEmployee.PropertyCode
+                                ' "Date" and "DateIn" both fill InDate, so a layout with both
+                                ' keeps whichever comes later in the details.
+                                Case "Date", "DateIn"
+                                    Dim DateVal As String = TKSingleValueList(InterfaceDet.FieldPosition - 1)
+                                    Log.WriteEntry("Read Date/DateIn field from the record, field value : " & DateVal, System.Diagnostics.SourceLevels.Critical)
+                                    If Not ValidateDate(ClusterCode, PropertyCode, DateVal, InterfaceDet.FieldFormat, TKSummaryList, ln) Then
+                                        Continue While
+                                    End If
+                                    ' With no format provider, ParseExact uses the current
+                                    ' culture, so separators such as "/" in the format follow that
+                                    ' culture.
+                                    InDate = Date.ParseExact(DateVal, InterfaceDet.FieldFormat, Nothing)
+                                Case "DateOut"
+                                    Dim DateVal As String = TKSingleValueList(InterfaceDet.FieldPosition - 1)
+                                    Log.WriteEntry("Read DateOut field from the record, field value : " & DateVal, System.Diagnostics.SourceLevels.Critical)
+                                    If Not ValidateDate(ClusterCode, PropertyCode, DateVal, InterfaceDet.FieldFormat, TKSummaryList, ln) Then
+                                        Continue While
+                                    End If
+                                    OutDate = Date.ParseExact(DateVal, InterfaceDet.FieldFormat, Nothing)
+                                ' "Device" and "DeviceIn" both fill InDevice.
+                                Case "Device", "DeviceIn"
+                                    Dim DeviceCode As String = TKSingleValueList(InterfaceDet.FieldPosition - 1)
+                                    Log.WriteEntry("Read Device/DeviceIn field from the record, field value : " & DeviceCode, System.Diagnostics.SourceLevels.Critical)
+                                    If Not ValidateDeviceByDeviceNumber(ClusterCode, PropertyCode, DeviceCode, TKSummaryList, ln) Then
+                                        Continue While
+                                    End If
+                                    InDevice = DeviceCode
+                                Case "DeviceOut"
+                                    Dim DeviceCode As String = TKSingleValueList(InterfaceDet.FieldPosition - 1)
+                                    Log.WriteEntry("Read DeviceOut field from the record, field value : " & DeviceCode, System.Diagnostics.SourceLevels.Critical)
+                                    If Not ValidateDeviceByDeviceNumber(ClusterCode, PropertyCode, DeviceCode, TKSummaryList, ln) Then
+                                        Continue While
+                                    End If
+                                    OutDevice = DeviceCode
+                                Case "RecordType"
+                                    RecordType = TKSingleValueList(InterfaceDet.FieldPosition - 1)
+                                    Log.WriteEntry("Read RecordType field from the record, field value : " & RecordType, System.Diagnostics.SourceLevels.Critical)
+                                    If Not ValidateRecordType(ClusterCode, PropertyCode, RecordType, TKSummaryList, ln, TKInterfacesLeaves, InRecordCode, OutRecordCode) Then
+                                        Continue While
+                                    End If
+                            End Select
+                        Next
+                        'Call the Common import Function to handle common validation and handle Tk Records and Summary Logs
+
+                        ProcessTKRecord(TKRecordsList, PropertyCode, TKNumber, EmployeeNumber, InDate, OutDate, InDevice, OutDevice, ClusterCode, RecordType, IsFullRecord, InRecordCode, OutRecordCode, TKInterfacesLeaves, DefaultDateOutToDateIn, TKSummaryList, ln)
+
+                    Catch ex As Exception
+                        ' Any exception on a line adds that line to the summary as Invalid, with
+                        ' the exception message, and reading goes on.
+                        Log.WriteEntry("Error : " & ex.Message, System.Diagnostics.SourceLevels.Critical)
+                        AppendToSummaryLog(TKSummaryList, ln, "Invalid", ex.Message)
+                    End Try
+                End While
+                ' The reader stays open until the whole file has been read.
+                fReader.Dispose()
+                fReader.Close()
+                fReader = Nothing
+            Else
+                Log.WriteEntry("Interface file path : " & FilePath & " does not exists", System.Diagnostics.SourceLevels.Critical)
+            End If
+        End Sub
+
+
+        ' HandleFixedSizeInterface: as in the Bayan line (025_RaldanoBayanBusiness/src/Bayan/Business/TK/TK.DailySheet.vb).
+        ''' <summary>
+        ''' Reads a file of fixed-width lines laid out by the interface details: each field starts at
+        ''' its FieldPosition (1-based character) and is FieldSize characters long. The fields are
+        ''' checked and used as in the delimited interface, and each line goes to ProcessTKRecord.
+        ''' </summary>
+        Private Sub HandleFixedSizeInterface(ByRef TKRecordsList As List(Of TKRecords), ClusterCode As String, InterfaceDetails As List(Of TKInterfaceDetail), IsFullRecord As Boolean, FilePath As String, PropertyCode As String, ByVal InRecordCode As String, ByVal OutRecordCode As String, TKInterfacesLeaves As List(Of TKInterfaceLeaf), DefaultDateOutToDateIn As Boolean, TKSummaryList As List(Of TKSummary))
+            Log.WriteEntry("Start", System.Diagnostics.SourceLevels.Critical)
+            If Not My.Computer.FileSystem.FileExists(FilePath) Then
+                Log.WriteEntry("Interface file path : " & FilePath & " does not exists", System.Diagnostics.SourceLevels.Critical)
+                Exit Sub
+            End If
+            For Each ln As String In System.IO.File.ReadAllLines(FilePath)
+                Try
+                    If String.IsNullOrEmpty(ln) Then Continue For
+                    Dim EmployeeNumber As String = "", TKNumber As String = "", InDevice As String = "", OutDevice As String = "", RecordType As String = ""
+                    Dim InDate, OutDate As Date
+                    Dim Valid As Boolean = True
+                    For Each InterfaceDet As TKInterfaceDetail In InterfaceDetails
+                        Dim Start As Integer = InterfaceDet.FieldPosition - 1
+                        Dim Size As Integer = If(InterfaceDet.FieldSize, ln.Length - Start)
+                        If Start < 0 OrElse Start + Size > ln.Length Then
+                            AppendToSummaryLog(TKSummaryList, ln, "Invalid", "TK Record is shorter than TK interface details records")
+                            Valid = False
+                            Exit For
+                        End If
+                        Dim Value As String = ln.Substring(Start, Size).Trim
+                        Select Case InterfaceDet.FieldValue
+                            Case "EmployeeNumber"
+                                Valid = ValidateEmployeeByEmployeeNumber(ClusterCode, PropertyCode, Value, TKSummaryList, ln)
+                                If Valid Then
+                                    EmployeeNumber = Value
+                                    TKNumber = GetEmployee(ClusterCode, PropertyCode, EmployeeNumber).TKNumber
+                                End If
+                            Case "TKNumber"
+                                Valid = ValidateEmployeeByTKNumber(ClusterCode, PropertyCode, Value, TKSummaryList, ln)
+                                If Valid Then
+                                    TKNumber = Value
+                                    Dim TheEmployee As Employee = GetEmployeeByTKNumber(ClusterCode, TKNumber)
+                                    EmployeeNumber = TheEmployee.EmployeeNumber
+                                    PropertyCode = TheEmployee.PropertyCode
+                                End If
+                            Case "Date", "DateIn"
+                                Valid = ValidateDate(ClusterCode, PropertyCode, Value, InterfaceDet.FieldFormat, TKSummaryList, ln)
+                                If Valid Then InDate = Date.ParseExact(Value, InterfaceDet.FieldFormat, Nothing)
+                            Case "DateOut"
+                                Valid = ValidateDate(ClusterCode, PropertyCode, Value, InterfaceDet.FieldFormat, TKSummaryList, ln)
+                                If Valid Then OutDate = Date.ParseExact(Value, InterfaceDet.FieldFormat, Nothing)
+                            Case "Device", "DeviceIn"
+                                Valid = ValidateDeviceByDeviceNumber(ClusterCode, PropertyCode, Value, TKSummaryList, ln)
+                                InDevice = Value
+                            Case "DeviceOut"
+                                Valid = ValidateDeviceByDeviceNumber(ClusterCode, PropertyCode, Value, TKSummaryList, ln)
+                                OutDevice = Value
+                            Case "RecordType"
+                                Valid = ValidateRecordType(ClusterCode, PropertyCode, Value, TKSummaryList, ln, TKInterfacesLeaves, InRecordCode, OutRecordCode)
+                                RecordType = Value
+                        End Select
+                        If Not Valid Then Exit For
+                    Next
+                    If Valid Then
+                        ProcessTKRecord(TKRecordsList, PropertyCode, TKNumber, EmployeeNumber, InDate, OutDate, InDevice, OutDevice, ClusterCode, RecordType, IsFullRecord, InRecordCode, OutRecordCode, TKInterfacesLeaves, DefaultDateOutToDateIn, TKSummaryList, ln)
+                    End If
+                Catch ex As Exception
+                    Log.WriteEntry("Error : " & ex.Message, System.Diagnostics.SourceLevels.Critical)
+                    AppendToSummaryLog(TKSummaryList, ln, "Invalid", ex.Message)
+                End Try
+            Next
+        End Sub
+
+
+        ' ValidateEmployeeByEmployeeNumber: as in the Bayan line (008_Raldano/src/Bayan/Business/TK/TK.17.vb).
+    ''' <summary>
+    ''' Returns False after writing an "Invalid" summary entry when the number is empty or has no
+    ''' usable profile.
+    ''' </summary>
+    Private Function ValidateEmployeeByEmployeeNumber(ByVal ClusterCode As String, _
+        ByVal PropertyCode As String, _
+        ByVal EmployeeNumber As String, _
+        ByVal TKSummaryList As List(Of TKSummary), _
+        ByVal TKRecordString As String) As Boolean
+
+        Log.WriteEntry("Start", EventLogEntryType.Information)
+
+        If String.IsNullOrEmpty(EmployeeNumber) Then
+            Log.WriteEntry("Inavlid Record, No Employee Number in the record.", EventLogEntryType.Information)
+            Me.AppendToSummaryLog(TKSummaryList, TKRecordString, "Invalid", "No Employee Number in the record.", "", "")
+            Return False
+        End If
+
+        Dim Employee As Employee = Me.GetST.GetEmployee(ClusterCode, PropertyCode, EmployeeNumber)
+        ' The employee must exist and must also have a non-empty TKNumber, or the record is
+        ' invalid.
+        If Employee Is Nothing OrElse Employee.TKNumber Is Nothing OrElse Employee.TKNumber = "" Then
+            Log.WriteEntry("Inavlid Record, " & "Employee Number :" & EmployeeNumber & " has no profile", EventLogEntryType.Information)
+            Me.AppendToSummaryLog(TKSummaryList, TKRecordString, "Invalid", "Employee Number :" & EmployeeNumber & " has no profile", "", "")
+            Return False
+        End If
+
+        Log.WriteEntry("End, Valid Employee Number", EventLogEntryType.Information)
+        Return True
+    End Function
+
+
     End Class
 
 End Namespace

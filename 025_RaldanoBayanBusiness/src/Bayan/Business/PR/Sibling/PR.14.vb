@@ -149,7 +149,7 @@ Namespace Bayan.Business.PR
         End Sub
 
         Private Function GetCalculatedIncreaseAllowanceAmount(PayrollCalculationModeID As Integer, ApplyMidMonthIncreaseToBasicSalary As Boolean, AllowanceDays As Decimal, IncreaseAmount As Decimal, MonthCalendarDays As Integer, EmployeeMonthlyPayroll As MonthlyPayroll, EmployeePaymentDurationCode As String, EmployeeRoundingDecimals As Integer, IsRetroactiveMonth As Boolean) As Decimal
-            Dim CalculatedAmount As Decimal = GetST().GetCalculatedAmount(CType(PayrollCalculationModeID, Raldano.Daltedex.Entities.Extensions.Constants.PayrollCalculationModes), AllowanceDays, IncreaseAmount, MonthCalendarDays, EmployeeMonthlyPayroll.MonthPayrollDays.GetValueOrDefault(), True, EmployeeRoundingDecimals)
+            Dim CalculatedAmount As Decimal = GetST().GetCalculatedAmount(CType(PayrollCalculationModeID, Raldano.Bayan.Entities.Extensions.Constants.PayrollCalculationModes), AllowanceDays, IncreaseAmount, MonthCalendarDays, EmployeeMonthlyPayroll.MonthPayrollDays.GetValueOrDefault(), True, EmployeeRoundingDecimals)
             Dim IncreaseValue As Decimal
 
             ' For daily and hourly employees the amount is multiplied by the payroll's total days.

@@ -11,14 +11,14 @@ Namespace Bayan.Business.PR
     ''' tests below.
     ''' </summary>
     Private Sub CalculateEmployeeServiceChargeAllowance(ByVal Employee As Entities.Employee,
-                                                     ByVal PayrollMonth As Daltedex.Entities.PayrollMonth,
+                                                     ByVal PayrollMonth As Entities.PayrollMonth,
                                                      ByVal EmployeeHiredInClosedMonth As Boolean,
-                                                     ByVal EmployeeHiredInClosedMonthRetroactiveMonths As List(Of Daltedex.Entities.PayrollMonth),
+                                                     ByVal EmployeeHiredInClosedMonthRetroactiveMonths As List(Of Entities.PayrollMonth),
                                                      ByVal MonthlyPayroll As Entities.MonthlyPayroll,
                                                      ByVal MainSetup As Entities.MainSetup,
                                                      ByVal MasterCurrencyCode As String,
                                                      ByVal MasterCurrencyExchangeRate As Decimal,
-                                                     ByVal ServiceChargeSetup As Daltedex.Entities.ServiceChargeSetup,
+                                                     ByVal ServiceChargeSetup As Entities.ServiceChargeSetup,
                                                      ByVal ServiceChargeAllowance As Entities.Allowance,
                                                      ByVal Commit As Boolean)
         Try
@@ -208,7 +208,7 @@ Namespace Bayan.Business.PR
             ' Any failure is rethrown as a PayrollCalculationException that carries the method's
             ' lexicon label and the inner message, or the outer message when there is no inner
             ' one. The original exception object is not attached.
-            Throw New Daltedex.Entities.Extensions.PayrollCalculationException(New Entities.Extensions.AnonymousTypes.SystemLexicon("CalculateEmployeeServiceChargeAllowance").LexiconValue, If(ex.InnerException Is Nothing, ex.Message, ex.InnerException.Message))
+            Throw New Entities.Extensions.PayrollCalculationException(New Entities.Extensions.AnonymousTypes.SystemLexicon("CalculateEmployeeServiceChargeAllowance").LexiconValue, If(ex.InnerException Is Nothing, ex.Message, ex.InnerException.Message))
         End Try
     End Sub
     ''' <summary>
@@ -218,7 +218,7 @@ Namespace Bayan.Business.PR
     Private Sub ValidateServiceChargeAmount(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal PayMonth As String)
         Dim TotalServiceChargeAmount As Double
 
-        Dim MyST As Daltedex.Interfaces.ST.IST = GetST()
+        Dim MyST As Interfaces.ST.IST = GetST()
 
         Dim PayrollSetup = MyST.GetPayrollSetup(ClusterCode, PropertyCode)
 
@@ -259,7 +259,7 @@ Namespace Bayan.Business.PR
 
         ' The check is strictly greater than, so a total equal to the month's pool passes.
         If TotalServiceChargeAmount > PayrollMonth.SCAmount Then
-            Throw New Daltedex.Entities.Extensions.TotalServiceChargeExceedPayrollMonthServiceChargeAmountException()
+            Throw New Entities.Extensions.TotalServiceChargeExceedPayrollMonthServiceChargeAmountException()
         End If
 
     End Sub
@@ -269,10 +269,10 @@ Namespace Bayan.Business.PR
     ''' salary of 1000 matches 1000–2000 but not 500–1000. The first match in query order is
     ''' returned, or Nothing when no band covers the salary.
     ''' </summary>
-    Private Function GetEmployeeServiceChargePointsRule(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal EmployeeBasicSalary As Decimal) As Daltedex.Entities.SCPointRule
-        Dim SCPointRules As IQueryable(Of Daltedex.Entities.SCPointRule)
-        Dim EmployeeServiceChargePointRule As Daltedex.Entities.SCPointRule
-        Dim MyST As Daltedex.Interfaces.ST.IST = GetST()
+    Private Function GetEmployeeServiceChargePointsRule(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal EmployeeBasicSalary As Decimal) As Entities.SCPointRule
+        Dim SCPointRules As IQueryable(Of Entities.SCPointRule)
+        Dim EmployeeServiceChargePointRule As Entities.SCPointRule
+        Dim MyST As Interfaces.ST.IST = GetST()
 
         SCPointRules = MyST.GetServiceChargePointRules(ClusterCode, PropertyCode)
 

@@ -23,22 +23,63 @@ Namespace Bayan.Business.PR
     Partial Public Class PR
 
         Private Function CreateDeductionSheet(DeductionsQry As IQueryable(Of MonthlyPayrollDeduction)) As List(Of Payroll.Sheets.Deduction)
-            ' Grouping runs in memory after the filtered rows are fetched. Every column is a
-            ' grouping key, so identical rows collapse into one sheet line. A null DeductionAmount
-            ' becomes 0, and EnableSheet is always False.
-            Dim Res = (From ven In DeductionsQry.AsEnumerable _
-                       Let EnableSheet = False _
-                       Let CalculatedAB = 0D _
-                       Group By ClusterCode = ven.ClusterCode, PropertyCode = ven.PropertyCode, PayMonth = ven.PayMonth, ForMonth = ven.ForMonth, EmployeeNumber = ven.EmployeeNumber, _
-                                DeductionCode = ven.DeductionCode, FullName = ven.FullName, EmployeeGroup = ven.EmployeeGroup, Occupation = ven.EmployeeOccupationDesc, Nationality = ven.EmployeeNationality, _
-                                HireDate = ven.EmployeeHireDate, UnpaidLeave = ven.EmployeeUnpaidLeave, Title = ven.DeductionTitle, Description = ven.DeductionDesc, _
-                                DeductionAmount = ven.DeductionAmount.GetValueOrDefault, EnableSheet, AddToPayroll = ven.AddToPayroll, StopSalary = ven.StopSalary Into Leaves = Group _
-                       Select New Deduction With {.ClusterCode = ClusterCode, .PropertyCode = PropertyCode, .PayMonth = PayMonth, .ForMonth = ForMonth, .EmployeeNumber = EmployeeNumber, _
-                                                  .FullName = FullName, .DeductionCode = DeductionCode, .DeductionAmount = DeductionAmount, .EnableSheet = EnableSheet, _
-                                                  .AddToPayroll = AddToPayroll, .StopSalary = StopSalary, .EmployeeGroup = EmployeeGroup, _
-                                                  .Occupation = Occupation, .Nationality = Nationality, .HireDate = HireDate, _
-                                                  .UnpaidLeave = UnpaidLeave, .Title = Title, .Description = Description}).ToList
+            ' One sheet line per employee: each deduction code with the summed one-off amount.
+            Dim Res As New List(Of Payroll.Sheets.Deduction)
+            For Each EmployeeRows In DeductionsQry.AsEnumerable.GroupBy(Function(D) D.EmployeeNumber)
+                Dim First As MonthlyPayrollDeduction = EmployeeRows.First
+                Dim Row As Payroll.Sheets.Deduction = NewDeductionSheetRow(If(First.MonthlyPayroll IsNot Nothing, First.MonthlyPayroll.Employee, Nothing), First.ClusterCode, First.PropertyCode, First.PayMonth, First.EmployeeNumber)
+                For Each Code In EmployeeRows.GroupBy(Function(D) D.DeductionCode)
+                    Row.DeductionList.Add(Code.Key, Code.Sum(Function(D) D.DeductionAmount.GetValueOrDefault))
+                Next
+                Res.Add(Row)
+            Next
             Return Res
+        End Function
+
+        ''' <summary>
+        ''' One row per employee the user may see (archived ones too when the month is closed) in
+        ''' the currency, of the types (comma-separated codes, none for all) and in the state (none
+        ''' for all), each with every deduction of the comma-separated list as a key: the amount of
+        ''' the month's own entry (pay month and for month both the pay month), or Nothing without
+        ''' one. The import merges uploaded amounts into these rows.
+        ''' </summary>
+        Private Function GetEmployeesMonthlyDeductionsSheet(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal PayMonth As String, ByVal CurrencyCode As String, ByVal UserID As Integer, ByVal Deductions As String, ByVal EmployeeTypes As String, ByVal EmployeeStateCode As String) As List(Of Payroll.Sheets.Deduction)
+            Dim DeductionCodes As List(Of String) = If(String.IsNullOrEmpty(Deductions), New List(Of String), Deductions.Split(","c).ToList)
+            Dim EmployeeTypesList As List(Of String) = If(String.IsNullOrEmpty(EmployeeTypes), New List(Of String), EmployeeTypes.Split(","c).ToList)
+            Dim Employees = (From E In GetHR().GetEmployeesByUserID(ClusterCode, PropertyCode, UserID, PayrollMonthIsClosed(ClusterCode, PropertyCode, PayMonth))
+                             Where E.CurrencyCode = CurrencyCode AndAlso (EmployeeTypesList.Count = 0 OrElse EmployeeTypesList.Contains(E.EmployeeTypeCode)) AndAlso
+                                   (String.IsNullOrEmpty(EmployeeStateCode) OrElse E.EmployeeStateCode = EmployeeStateCode)).ToList
+            Dim MonthDeductions = GetMonthlyPayrollDeductions(ClusterCode, PropertyCode, PayMonth).Where(Function(D) D.ForMonth = PayMonth AndAlso DeductionCodes.Contains(D.DeductionCode)).ToList
+
+            Dim Sheet As New List(Of Payroll.Sheets.Deduction)
+            For Each E In Employees
+                Dim Row As Payroll.Sheets.Deduction = NewDeductionSheetRow(E, E.ClusterCode, E.PropertyCode, PayMonth, E.EmployeeNumber)
+                For Each Code In DeductionCodes.Distinct
+                    Dim EmployeeNumber As String = E.EmployeeNumber, DeductionCode As String = Code
+                    Dim Entry = MonthDeductions.FirstOrDefault(Function(D) D.EmployeeNumber = EmployeeNumber AndAlso D.DeductionCode = DeductionCode)
+                    Row.DeductionList.Add(Code, If(Entry Is Nothing, Nothing, Entry.DeductionAmount))
+                Next
+                Sheet.Add(Row)
+            Next
+            Return Sheet
+        End Function
+
+        Private Shared Function NewDeductionSheetRow(Employee As Employee, ClusterCode As String, PropertyCode As String, PayMonth As String, EmployeeNumber As String) As Payroll.Sheets.Deduction
+            Dim Row As New Payroll.Sheets.Deduction With {.ClusterCode = ClusterCode, .PropertyCode = PropertyCode, .PayMonth = PayMonth, .EmployeeNumber = EmployeeNumber,
+                                                          .DeductionList = New Dictionary(Of String, Decimal?)}
+            If Employee IsNot Nothing Then
+                Row.EmployeeShortName = Employee.EmployeeShortName
+                Row.EmployeeShortNameAlternate = Employee.EmployeeShortNameAlternate
+                Row.EmployeeStandardName = Employee.EmployeeStandardName
+                Row.EmployeeStandardNameAlternate = Employee.EmployeeStandardNameAlternate
+                Row.EmployeeFullName = Employee.EmployeeFullName
+                Row.EmployeeFullNameAlternate = Employee.EmployeeFullNameAlternate
+                Row.EmployeeStateCode = Employee.EmployeeStateCode
+                Row.OnVacation = Employee.OnVacation
+                Row.UnitID = Employee.UnitID.GetValueOrDefault
+                Row.CurrentBasicSalary = Employee.CurrentBasicSalary
+            End If
+            Return Row
         End Function
         Private Sub DeleteNonRecurringDeduction(ClusterCode As String, PropertyCode As String, PayMonth As String, EmployeeNumber As String, DeductionCode As String, Commit As Boolean)
             Dim MonthlyDeductionToDelete = GetMonthlyPayrollDeduction(ClusterCode, PropertyCode, PayMonth, PayMonth, DeductionCode, EmployeeNumber)

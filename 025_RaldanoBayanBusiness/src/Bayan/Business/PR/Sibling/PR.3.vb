@@ -45,7 +45,7 @@ Namespace Bayan.Business.PR
 
         ' The window runs from the month after the previous bonus month up to the earlier of the
         ' two end dates.
-        PayrollMonths = GetPayrollMonths(Employee.ClusterCode, Employee.PropertyCode). _
+        PayrollMonths = GetPayrollMonths(Employee.ClusterCode, Employee.PropertyCode, True). _
             Where(Function(P) P.FirstDate >= FirstBonusLastMonth.FirstDate And _
                                P.FirstDate <= If(BonusLastDate > BonusStartDatePayroll, BonusStartDatePayroll, BonusLastDate))
 
@@ -122,7 +122,7 @@ Namespace Bayan.Business.PR
         Dim PMonth As PayrollMonth = GetPayrollMonth(PayrollMonth.ClusterCode, PayrollMonth.PropertyCode, BonusLastMonth)
         ' Falls back to the property's earliest payroll month when no row matches the built month
         ' string.
-        If PMonth Is Nothing Then PMonth = (From X In (From Q In GetPayrollMonths(PayrollMonth.ClusterCode, PayrollMonth.PropertyCode) Order By Q.FirstDate)).FirstOrDefault
+        If PMonth Is Nothing Then PMonth = (From X In (From Q In GetPayrollMonths(PayrollMonth.ClusterCode, PayrollMonth.PropertyCode, True) Order By Q.FirstDate)).FirstOrDefault
 
         Return PMonth
     End Function

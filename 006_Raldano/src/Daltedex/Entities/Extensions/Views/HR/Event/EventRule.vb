@@ -32,6 +32,22 @@ Namespace Daltedex.Entities.Extensions.Views.HR.Event
         Public Property Age As Integer?
         Public Property EventDays As Integer?
         Public Property ReminderInterval As Integer?
+
+        ''' <summary>
+        ''' A rule that names a dependant relation or type is about the employee's dependants (the
+        ''' age events, HRManager, look them up by it); any other rule is about the employee.
+        ''' </summary>
+        Public ReadOnly Property IsDependantEvent As Boolean
+            Get
+                Return Not String.IsNullOrEmpty(DependantRelationCode) OrElse Not String.IsNullOrEmpty(DependantTypeCode)
+            End Get
+        End Property
+
+        Public ReadOnly Property IsEmployeeEvent As Boolean
+            Get
+                Return Not IsDependantEvent
+            End Get
+        End Property
     End Class
 
 End Namespace

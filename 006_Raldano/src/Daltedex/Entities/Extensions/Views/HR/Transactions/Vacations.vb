@@ -169,6 +169,45 @@ Namespace Daltedex.Entities.Extensions.Views.HR.Transactions
 
 #End Region
 
+        Public Sub New()
+        End Sub
+
+        ''' <summary>
+        ''' The view of one stored vacation, with the given number of days (the vacations list of a
+        ''' year, HR.15, passes the vacation's own days); the balances are left for the caller.
+        ''' </summary>
+        Public Sub New(ByVal EmployeeVacation As Raldano.Daltedex.Entities.EmployeeVacation, ByVal VacationDays As Decimal)
+            ClusterCode = EmployeeVacation.ClusterCode
+            PropertyCode = EmployeeVacation.PropertyCode
+            EmployeeNumber = EmployeeVacation.EmployeeNumber
+            If EmployeeVacation.Employee IsNot Nothing Then
+                EmployeeShortName = EmployeeVacation.Employee.EmployeeShortName
+                EmployeeStandardName = EmployeeVacation.Employee.EmployeeStandardName
+                EmployeeFullName = EmployeeVacation.Employee.EmployeeFullName
+                EmployeeShortNameAlternate = EmployeeVacation.Employee.EmployeeShortNameAlternate
+                EmployeeStandardNameAlternate = EmployeeVacation.Employee.EmployeeStandardNameAlternate
+                EmployeeFullNameAlternate = EmployeeVacation.Employee.EmployeeFullNameAlternate
+            End If
+            VacationTypeCode = EmployeeVacation.VacationTypeCode
+            If EmployeeVacation.VacationType IsNot Nothing Then
+                VacationTypeName = EmployeeVacation.VacationType.VacationTypeName
+                VacationTypeNameAlternate = EmployeeVacation.VacationType.VacationTypeNameAlternate
+                AccruedVacation = EmployeeVacation.VacationType.Accrued
+            End If
+            AdjustmentFlag = EmployeeVacation.AdjustmentFlag
+            Adjustment = (EmployeeVacation.AdjustmentFlag = "A")
+            StartDate = EmployeeVacation.StartDate
+            EndDate = EmployeeVacation.EndDate
+            Me.VacationDays = VacationDays
+            VacationDescription = EmployeeVacation.VacationDescription
+            AddedBySystem = EmployeeVacation.AddedBySystem
+            AddedByTK = EmployeeVacation.AddedByTK
+            Posted = EmployeeVacation.Posted
+            Credit = EmployeeVacation.Credit
+            DocumentNumber = EmployeeVacation.DocumentNumber
+            WFRequestID = If(EmployeeVacation.WFRequestID.HasValue, CType(CInt(EmployeeVacation.WFRequestID.Value), Integer?), Nothing)
+        End Sub
+
     End Class
     ''' <summary>
     ''' A warning record that inherits the warned employee's basic details. RequestedBy is a second,

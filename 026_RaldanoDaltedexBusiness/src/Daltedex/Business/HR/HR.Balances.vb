@@ -1,0 +1,21 @@
+Imports Raldano.Daltedex.Entities
+Imports Raldano.Daltedex.Persistence.DBContext
+
+Namespace Daltedex.Business.HR
+
+    Partial Public Class HR
+
+        ''' <summary>
+        ''' The employee's payroll vacation record of one vacation type and pay month (its
+        ''' CloseBalance is the balance the month closed with), or Nothing, as the Bayan line's
+        ''' HR has it (HRManager.2.vb); more than one match throws.
+        ''' </summary>
+        Private Function GetMonthlyPayrollVacation(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal VacationTypeCode As String, ByVal EmployeeNumber As String, ByVal PayMonth As String) As MonthlyPayrollVacation
+            Return New MonthlyPayrollVacationPrst(DataContext).GetAll.Where(
+                Function(V) V.ClusterCode = ClusterCode AndAlso V.PropertyCode = PropertyCode AndAlso V.VacationTypeCode = VacationTypeCode AndAlso
+                            V.EmployeeNumber = EmployeeNumber AndAlso V.PayMonth = PayMonth).SingleOrDefault
+        End Function
+
+    End Class
+
+End Namespace
