@@ -47,7 +47,7 @@ Public Class Functions
 
     ''' <summary>
     ''' The template of the given report; Nothing for a report with no template in the resources
-    ''' (Attendees, Turnover, SocialSecurityDetailDeduction, MonthlyStaffAttendance, HREmployeeFreeSelection, TkEmployeeFreeSelection, PREmployeeFreeSelection, MonthlyPayRollSheetCustom, PaySlipCustom, MenuRightsByUser, MenuRightsByGroup, GroupRightsCrossTab, MenuRightsByRoles, RoleRightsCrossTab, CPAMonthlyAllowancesBySection, CPAMonthlyDeductionsBySection, VacationAdvancePayment, Recognition).
+    ''' (SocialSecurityDetailDeduction, MonthlyStaffAttendance, HREmployeeFreeSelection, TkEmployeeFreeSelection, PREmployeeFreeSelection, MonthlyPayRollSheetCustom, PaySlipCustom, MenuRightsByGroup, GroupRightsCrossTab, MenuRightsByRoles, RoleRightsCrossTab, VacationAdvancePayment, Recognition, GovernmentLicence and the salary detail cross-tabs).
     ''' </summary>
     Public Shared Function GetReprot(ByVal Report As ReportEnum) As Byte()
         Select Case Report
@@ -101,6 +101,8 @@ Public Class Functions
                 Return My.Resources.AttendanceCards
             Case ReportEnum.EmployeesWithoutAttendance
                 Return My.Resources.EmployeesWithoutAttendance
+            Case ReportEnum.Attendees
+                Return My.Resources.AttendanceInDay
             Case ReportEnum.AbsentessInaPeriod
                 Return My.Resources.AbsenteesInaPeriod
             Case ReportEnum.VacationEOMBalances
@@ -157,6 +159,8 @@ Public Class Functions
                 Return My.Resources.SummaryVacationCostByMonth
             Case ReportEnum.MonthlyAccruedVacations
                 Return My.Resources.MonthlyAccruedVacations
+            Case ReportEnum.Turnover
+                Return My.Resources.TurnOverForBudget
             Case ReportEnum.FTEReportbyEmployeeType
                 Return My.Resources.FTEReportbyEmployeeType
             Case ReportEnum.FTEReportbyHour
@@ -275,6 +279,8 @@ Public Class Functions
                 Return My.Resources.ManningBreakdown
             Case ReportEnum.UserRightsCrossTab
                 Return My.Resources.UserRightsCrossTab
+            Case ReportEnum.MenuRightsByUser
+                Return My.Resources.UserRights
             Case ReportEnum.AnnualBudgetDiscripencies
                 Return My.Resources.AnnualBudgetDiscripencies
             Case ReportEnum.IncomeTaxByPeriod
@@ -295,6 +301,8 @@ Public Class Functions
                 Return My.Resources.CPABankPayrollList
             Case ReportEnum.CPACashBankList
                 Return My.Resources.CPACashBankList
+            Case ReportEnum.CPAMonthlyAllowancesBySection, ReportEnum.CPAMonthlyDeductionsBySection
+                Return My.Resources.CPAMonthlyAlloawncesDeductions
             Case ReportEnum.CustomMOL
                 Return My.Resources.CustomMOL
             Case ReportEnum.EmployeeLog

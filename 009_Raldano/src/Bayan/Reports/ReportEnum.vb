@@ -179,5 +179,81 @@ Public Enum ReportEnum
     ''' </summary>
     TrainingCourseAttendance = 160
     EmployeeRecognition
+    ' Names the reports use for the layouts above (same values, so GetReprot hands out the same
+    ' layout).
+    AttendanceCardsReport = AttendanceCards
+    AttendanceSheet = MonthlyStaffAttendance
+    AttendanceSheet1Cell = MonthlyStaffAttendanceSingleCell
+    AttendanceSheet2Cell = MonthlyStaffAttendanceSingleCell2
+    AttendanceSheetPageBreak = MonthlyStaffAttendanceNew
+    AttendanceSheetWithBalances = MonthlyStaffAttendanceWithBalance
+    AttendanceSheetWithBalancesPageBreak = MonthlyStaffAttendanceWithBalance2
+    AttendanceSheetWithSymbolsPageBreak = MonthlyStaffAttendanceSingleCellWithSymbols
+    AttendanceSheetDetailsReport = MonthlyStaffAttendanceDetails
+    AttendanceSheetDetailsPageBreakReport = MonthlyStaffAttendanceDetailsNewPage
+    AttendanceSheetDetailsWithWoringDetailsReport = MonthlyStaffAttendanceDetailsWithWorkingData
+    AttendanceSheetDetailsWithWoringDetailsPageBreakReport = MonthlyStaffAttendanceDetailsWithWorkingDataNewPage
+    AttendeesReport = Attendees
+    BasicSalaryVarianceReport = BasicSalaryVariance
+    Budget_Analysis = AnnualBudgetDiscripencies
+    CPABankPayrollReport = CPABankPayrollList
+    CPA_MONTHLY_DEDUCTIONS_BY_SECTION = CPAMonthlyDeductionsBySection
+    MONTHLY_DEDUCTIONS_BY_SECTION = CPAMonthlyDeductionsBySection
+    DependantsByAgeReport = DependantsByAge
+    Sup_Sheet = SocialSecurityDetailDeduction
+    Detailed_Deduction = SocialSecurityDetailDeduction
+    EOMAccruedVacationBalancesReport = EOMAccruedVacationBalances
+    EmployeeTransactionReport = EmployeeTransactions
+    EmployeeVacationEntitlementsReport = EmployeeVacationEntitlements
+    EmployeesCustodyReport = EmployeesCustody
+    EmployeesSubjectToDeductionReport = EmployeesSubjectToDeduction
+    EmployeesWithNoSocialSecurityDeductionReport = EmployeesWithNoSocialSecurityDeduction
+    FRM_PR_Manning_Summary = Manning
+    FTEByEmployeeTypeReport = FTEReportbyEmployeeType
+    FTEByGradeReport = FTEReportbyGrade
+    FTEByHour = FTEReportbyHour
+    HRR031A_EmplooyeesbornInMonth = EmployeesBornInAMonth
+    HeadCountByAverageIncomeReport = HeadCountByAverageIncome
+    JournalVoucherByAccount = JournalVoucherByAcount
+    KeyHumanResourcesStatisticsReport = KeyHumanResourcesStatistics
+    LoanStatusReport = LoanStatus
+    MIMemberShipCertificationReport = MIMemberShipCertification
+    MIMemberShipListByMonthReport = MIMemberShipListByMonth
+    MOLReport = MOL
+    MedicalInsuranceMemberShipListReport = MedicalInsuranceMemberShipList
+    MenuRightsHierarchical = MenuRightsByUser
+    MenuRightsLevels = UserRightsCrossTab
+    MenuRightsByUserGroupHiearical = MenuRightsByGroup
+    MenuRightsByRoleHiearical = MenuRightsByRoles
+    MonthlyDeductionsReport = MonthlyDeducations
+    MonthlyEmployeeLogReport = MonthlyEmployeeLog
+    MonthlyLeaves_rpt = MonthlyLeaves
+    MonthlyPendingHoursReport = MonthlyPendingHours
+    N_15_2_MonthlyEmployerContribution = MonthlyEmployerContribution
+    N_3_15_SSMonthlySignature = MonthlySignature
+    PNATaxReport = PNATax
+    PoliceReport = Police
+    R0077 = TerminatedMonthlySupplement
+    RptMonthlyPayRollList = MonthlyPayrollList
+    SalaryReviewReport = SalaryReview
+    SecurityReport = Security
+    SocialSecurityMembersListReport = SocialSecurityMemberList
+    SocialSecurityMonthlySubscriptionReport = SocialSecurityMonthlySubscription
+    TerminationRequestPDF = TerminationRequest
+    UnifiedSocialSecurityReport = UnifiedSocialSecurity
+    VacationSheets = VacationSheet
+    VacationSheetsPageBreak = VacationSheetWithPageBreak
+    WFRequestDetails_TicketRequest = TicketRequest
+    YTDDeductionReport = YTDDeduction
+    rptEmployeeEducations = EmployeeEducations
+    rptEmployeePreviousJob = EmployeePreviousJobs
+    rptKashfEtlake = StatementOfAccount
+    rptRADKhalyTaklef = SalariesTransfer
+    ' Names the reports use that have no layout of their own here (GetReprot gives Nothing).
+    GovernmentLicence = 1000
+    SalaryDetailByAdminUnitAndEmployeeOtherCurrency
+    SalaryDetailByAdminUnitAndEmployeeOtherCurrencyByAdminUnitLastLevelCode
+    SalaryDetailStep1ReportEGYOtherCurrency
+    SalaryDetailStep1ReportEGYOtherCurrencyByLastLevelCode
 End Enum
 End Namespace

@@ -27,11 +27,11 @@ Public Class MonthlyPayrollAllowance
     Public Overridable Property PayrollMonth As PayrollMonth
 
     ''' <summary>
-    ''' The payroll amount of this allowance line, read from AllowanceAmount.
+    ''' The payroll amount of this allowance line, read from AllowanceAmount (0 when it has none).
     ''' </summary>
-    Public ReadOnly Property Amount As Nullable(Of Decimal)
+    Public ReadOnly Property Amount As Decimal
         Get
-            Return AllowanceAmount
+            Return AllowanceAmount.GetValueOrDefault
         End Get
     End Property
 

@@ -41,11 +41,11 @@ Public Class MonthlyPayrollDeduction
     Public Overridable Property PayrollMonth As PayrollMonth
 
     ''' <summary>
-    ''' The payroll amount of this deduction line, read from DeductionAmount.
+    ''' The payroll amount of this deduction line, read from DeductionAmount (0 when it has none).
     ''' </summary>
-    Public ReadOnly Property Amount As Nullable(Of Decimal)
+    Public ReadOnly Property Amount As Decimal
         Get
-            Return DeductionAmount
+            Return DeductionAmount.GetValueOrDefault
         End Get
     End Property
 

@@ -70,11 +70,11 @@ Public Class EmployeeBadgeReport : Inherits BayanReportBase
 
     Public Overrides Sub RegisterMultiSelectionOptions()
         ' These are flags joined with Or, so each selection list is one bit of a single value.
-        Helper.RegisterMultiSelectionOptions(FilterCriteiraObj, Constants.MultiSelectionArrays.Employees Or Constants.MultiSelectionArrays.EmployeeTypes Or Constants.MultiSelectionArrays.AdminUnits Or Constants.MultiSelectionArrays.Occupations)
+        Helper.RegisterMultiSelectionOptions(FilterCriteiraObj, MultiSelectionArrays.Employees Or MultiSelectionArrays.EmployeeTypes Or MultiSelectionArrays.AdminUnits Or MultiSelectionArrays.Occupations)
     End Sub
 
     Public Overrides Sub RegisterOptions()
-        AddToFilterCriteiraObj(FilterCriteiraObj, Constants.OptionsEnum.HijriDates)
+        AddToFilterCriteiraObj(FilterCriteiraObj, OptionsEnum.HijriDates)
 
     End Sub
 
@@ -84,7 +84,7 @@ Public Class EmployeeBadgeReport : Inherits BayanReportBase
     End Sub
 
     Public Overrides Sub RegisterPrintOptions()
-        AddToFilterCriteiraObj(FilterCriteiraObj, Constants.PrintOptions.HideGridLines)
+        AddToFilterCriteiraObj(FilterCriteiraObj, PrintOptions.HideGridLines)
 
     End Sub
 

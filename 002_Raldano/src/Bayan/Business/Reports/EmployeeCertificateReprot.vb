@@ -128,7 +128,7 @@ Partial Public Class EmployeeCertificateReprot
 
 
         ' True only when sorting by employee number; any other sort option gives False.
-        ReportVariables.Add("SortByCode", Helper.GetSortByOption(FilterCriteiraObj) = Helper.ReportSortingOption.EmployeeNumber)
+        ReportVariables.Add("SortByCode", Helper.GetSortByOption(FilterCriteiraObj) = ReportSortingOption.EmployeeNumber)
 
 
     End Sub

@@ -75,7 +75,7 @@ Partial Public Class MIMemberShipCertificationReport
     End Sub
 
     Public Overrides Sub RegisterMultiSelectionOptions()
-        Helper.RegisterMultiSelectionOptions(FilterCriteiraObj, Constants.MultiSelectionArrays.Employees Or Constants.MultiSelectionArrays.EmployeeTypes Or Constants.MultiSelectionArrays.AdminUnits Or Constants.MultiSelectionArrays.Occupations)
+        Helper.RegisterMultiSelectionOptions(FilterCriteiraObj, MultiSelectionArrays.Employees Or MultiSelectionArrays.EmployeeTypes Or MultiSelectionArrays.AdminUnits Or MultiSelectionArrays.Occupations)
     End Sub
 
     Public Overrides Sub RegisterOptions()
@@ -108,7 +108,7 @@ Partial Public Class MIMemberShipCertificationReport
 
     Public Overrides ReadOnly Property ReportSubTitle1 As String
         Get
-            Return GetSubTitle(Constants.SubTitle1Enum.EmployeeTypes)
+            Return GetSubTitle(SubTitle1Enum.EmployeeTypes)
         End Get
     End Property
 End Class

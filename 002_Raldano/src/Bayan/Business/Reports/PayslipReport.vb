@@ -92,9 +92,9 @@ Namespace Bayan.Business.Reports
                     ' source leaves this Nothing, and ValidFilters rejects those sources before
                     ' any data is loaded.
                     Select Case Source
-                        Case Constants.SourceEnum.Portal
+                        Case SourceEnum.Portal
                             _FilterView = GetFilterView(True)
-                        Case Constants.SourceEnum.ESS
+                        Case SourceEnum.ESS
                             _FilterView = FunctionsModule.GetMonthlyPayrolls(DataContext, ClusterCode, PropertyCode, ConsideredPayrollMonths).Where(Function(MonthlyPayroll)
                                                                                                                                                         Return MonthlyPayroll.EmployeeNumber = FilterCriteiraObj.CommonVeriables.LoginEmployeeNumber
                                                                                                                                                     End Function).Select(Function(MonthlyPayroll)
@@ -169,11 +169,11 @@ Namespace Bayan.Business.Reports
             Get
 
                 Select Case Source
-                    Case Constants.SourceEnum.Portal
+                    Case SourceEnum.Portal
                         If String.IsNullOrEmpty(ClusterCode) OrElse String.IsNullOrEmpty(PropertyCode) OrElse String.IsNullOrEmpty(SessionID) OrElse Not CheckPayMonth(FromPayMonth) OrElse Not CheckPayMonth(Me.ToPayMonth) Then
                             Return False
                         End If
-                    Case Constants.SourceEnum.ESS
+                    Case SourceEnum.ESS
                         If String.IsNullOrEmpty(ClusterCode) OrElse String.IsNullOrEmpty(PropertyCode) OrElse String.IsNullOrEmpty(SessionID) OrElse Not CheckPayMonth(FromPayMonth) OrElse Not CheckPayMonth(Me.ToPayMonth) Then
                             Return False
                         Else

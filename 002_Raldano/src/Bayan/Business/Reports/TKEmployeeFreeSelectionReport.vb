@@ -26,19 +26,19 @@ Partial Public Class TKEmployeeFreeSelectionReport : Inherits BaseReportBuilder
     Public Overrides Sub RegisterDateOptions()
         ' Both ends of the range accept dates outside the period. ValidFilters refuses a run if
         ' either one is left empty.
-        FilterCriteiraObj.DateSelectionList.Add(New FilterSelection(Of DateSelectionEnum)(Constants.DateSelectionEnum.FromDate, Nothing, New ReportAttributes() With {.AcceptDateOutsidePeriod = True, .Enable = True}))
+        FilterCriteiraObj.DateSelectionList.Add(New FilterSelection(Of DateSelectionEnum)(DateSelectionEnum.FromDate, Nothing, New ReportAttributes() With {.AcceptDateOutsidePeriod = True, .Enable = True}))
 
-        FilterCriteiraObj.DateSelectionList.Add(New FilterSelection(Of DateSelectionEnum)(Constants.DateSelectionEnum.ToDate, Nothing, New ReportAttributes() With {.AcceptDateOutsidePeriod = True, .Enable = True}))
+        FilterCriteiraObj.DateSelectionList.Add(New FilterSelection(Of DateSelectionEnum)(DateSelectionEnum.ToDate, Nothing, New ReportAttributes() With {.AcceptDateOutsidePeriod = True, .Enable = True}))
     End Sub
 
     Public Overrides Sub RegisterGroupingOptions()
         ' Grouping choices are flags joined with Or, like the multi-selection arrays.
-        RegisterGroupOptions(FilterCriteiraObj, Constants.GroupByOptions.AdminUnitFirstLevel Or Constants.GroupByOptions.AdminUnitSecondLevel Or Constants.GroupByOptions.AdminUnitThirdLevel Or Constants.GroupByOptions.Occupation Or Constants.GroupByOptions.Employee)
+        RegisterGroupOptions(FilterCriteiraObj, GroupByOptions.AdminUnitFirstLevel Or GroupByOptions.AdminUnitSecondLevel Or GroupByOptions.AdminUnitThirdLevel Or GroupByOptions.Occupation Or GroupByOptions.Employee)
 
     End Sub
 
     Public Overrides Sub RegisterMultiSelectionOptions()
-        Helper.RegisterMultiSelectionOptions(FilterCriteiraObj, Constants.MultiSelectionArrays.EmployeeTypes Or Constants.MultiSelectionArrays.AdminUnits Or Constants.MultiSelectionArrays.DynamicFields)
+        Helper.RegisterMultiSelectionOptions(FilterCriteiraObj, MultiSelectionArrays.EmployeeTypes Or MultiSelectionArrays.AdminUnits Or MultiSelectionArrays.DynamicFields)
 
 
         ' The DynamicFields entry carries the column list from FillDynamicFields. That list is
@@ -49,9 +49,9 @@ Partial Public Class TKEmployeeFreeSelectionReport : Inherits BaseReportBuilder
     End Sub
 
     Public Overrides Sub RegisterOptions()
-        AddToFilterCriteiraObj(FilterCriteiraObj, Constants.OptionsEnum.PageBreak)
-        AddToFilterCriteiraObj(FilterCriteiraObj, Constants.OptionsEnum.PrintGroupHeadersOnAllPages)
-        AddToFilterCriteiraObj(FilterCriteiraObj, Constants.OptionsEnum.HijriDates)
+        AddToFilterCriteiraObj(FilterCriteiraObj, OptionsEnum.PageBreak)
+        AddToFilterCriteiraObj(FilterCriteiraObj, OptionsEnum.PrintGroupHeadersOnAllPages)
+        AddToFilterCriteiraObj(FilterCriteiraObj, OptionsEnum.HijriDates)
 
 
     End Sub
@@ -60,7 +60,7 @@ Partial Public Class TKEmployeeFreeSelectionReport : Inherits BaseReportBuilder
         AddEmployeeStatusOption()
 
         ' The report view choice is typed by ReportType.
-        AddOtherOptionsToFilterCriteiraObj(Of ReportType)(FilterCriteiraObj, Constants.OtherOptionsEnum.ReportView)
+        AddOtherOptionsToFilterCriteiraObj(Of ReportType)(FilterCriteiraObj, OtherOptionsEnum.ReportView)
 
 
     End Sub
@@ -75,8 +75,8 @@ Partial Public Class TKEmployeeFreeSelectionReport : Inherits BaseReportBuilder
 
     Public Overrides Sub RegisterSortingOptions()
         ' Sorting is offered by employee number or by name only.
-        AddToFilterCriteiraObj(FilterCriteiraObj, Constants.ReportSortingOption.EmployeeNumber)
-        AddToFilterCriteiraObj(FilterCriteiraObj, Constants.ReportSortingOption.EmployeeName)
+        AddToFilterCriteiraObj(FilterCriteiraObj, ReportSortingOption.EmployeeNumber)
+        AddToFilterCriteiraObj(FilterCriteiraObj, ReportSortingOption.EmployeeName)
     End Sub
 
     Public Overrides ReadOnly Property ReportMainTitle As String
@@ -88,7 +88,7 @@ Partial Public Class TKEmployeeFreeSelectionReport : Inherits BaseReportBuilder
     Public Overrides ReadOnly Property ReportSubTitle1 As String
         Get
             ' The subtitle is built from the employee type selection.
-            Return GetSubTitle(Constants.SubTitle1Enum.EmployeeTypes)
+            Return GetSubTitle(SubTitle1Enum.EmployeeTypes)
         End Get
     End Property
 

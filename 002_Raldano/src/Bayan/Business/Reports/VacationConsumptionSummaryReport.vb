@@ -214,14 +214,14 @@ Namespace Bayan.Business.Reports
         Public Overrides Sub RegisterDateOptions()
             FilterCriteiraObj.DateSelectionList _
                 .Add(New FilterSelection(Of Helper.DateSelectionEnum) _
-                (Helper.DateSelectionEnum.Period, Nothing, New ReportAttributes With {.AcceptDateOutsidePeriod = True,
+                (DateSelectionEnum.Period, Nothing, New ReportAttributes With {.AcceptDateOutsidePeriod = True,
                                                                                       .Enable = True}))
         End Sub
 
         Public Overrides Sub RegisterGroupingOptions()
             RegisterGroupOptions(FilterCriteiraObj,
-                                 Helper.GroupByOptions.AdminUnitFirstLevel Or Helper.GroupByOptions.AdminUnitSecondLevel _
-                                 Or Helper.GroupByOptions.AdminUnitThirdLevel Or Helper.GroupByOptions.Employee)
+                                 GroupByOptions.AdminUnitFirstLevel Or GroupByOptions.AdminUnitSecondLevel _
+                                 Or GroupByOptions.AdminUnitThirdLevel Or GroupByOptions.Employee)
         End Sub
 
         Public Overrides Sub RegisterMultiSelectionOptions()
@@ -243,20 +243,20 @@ Namespace Bayan.Business.Reports
         End Sub
 
         Public Overrides Sub RegisterOptions()
-            AddToFilterCriteiraObj(FilterCriteiraObj, Helper.OptionsEnum.PageBreak)
-            AddToFilterCriteiraObj(FilterCriteiraObj, Helper.OptionsEnum.YTD)
-            AddToFilterCriteiraObj(FilterCriteiraObj, Helper.OptionsEnum.HijriDates)
+            AddToFilterCriteiraObj(FilterCriteiraObj, OptionsEnum.PageBreak)
+            AddToFilterCriteiraObj(FilterCriteiraObj, OptionsEnum.YTD)
+            AddToFilterCriteiraObj(FilterCriteiraObj, OptionsEnum.HijriDates)
         End Sub
 
         Public Overrides Sub RegisterOtherOptions()
             AddEmployeeStatusOption()
             AddOtherOptionsToFilterCriteiraObj(Of ReportType)(FilterCriteiraObj,
-                                                                Helper.OtherOptionsEnum.ReportView)
+                                                                OtherOptionsEnum.ReportView)
             Dim PValuesP = New AllowancePrst(DataContext)
             FilterCriteiraObj.OtherOptionsSelectionList _
                     .Add(New FilterSelection(Of Helper.OtherOptionsEnum) _
-                    (Helper.OtherOptionsEnum.DefaultNumOfDec, MasterCurrency.CurrencyDecimals,
-                    New ReportAttributes With {.Enable = True, .SpinNumberType = Helper.SpinNumberType.Integer},
+                    (OtherOptionsEnum.DefaultNumOfDec, MasterCurrency.CurrencyDecimals,
+                    New ReportAttributes With {.Enable = True, .SpinNumberType = SpinNumberType.Integer},
                      Lexicon.GetLexiconText("NumberOfDecimals")))
 
         End Sub
@@ -270,25 +270,25 @@ Namespace Bayan.Business.Reports
         End Sub
 
         Public Overrides Sub RegisterSortingOptions()
-            AddToFilterCriteiraObj(FilterCriteiraObj, Helper.ReportSortingOption.EmployeeNumber)
-            AddToFilterCriteiraObj(FilterCriteiraObj, Helper.ReportSortingOption.EmployeeName)
+            AddToFilterCriteiraObj(FilterCriteiraObj, ReportSortingOption.EmployeeNumber)
+            AddToFilterCriteiraObj(FilterCriteiraObj, ReportSortingOption.EmployeeName)
         End Sub
 
         Public Overrides ReadOnly Property ReportMainTitle As String
             Get
-                Return GetReportMainTitle(ReportEnum.VacationConsumptionSummary, Helper.MainTitleDetailPartEnum.PayMonth)
+                Return GetReportMainTitle(ReportEnum.VacationConsumptionSummary, MainTitleDetailPartEnum.PayMonth)
             End Get
         End Property
 
         Public Overrides ReadOnly Property ReportSubTitle1 As String
             Get
-                Return GetSubTitle(Helper.SubTitle1Enum.EmployeeTypes)
+                Return GetSubTitle(SubTitle1Enum.EmployeeTypes)
             End Get
         End Property
 
         Public Overrides ReadOnly Property ReportSubTitle2 As String
             Get
-                Return GetSubTitle(Helper.SubTitle2Enum.DocumentStatus)
+                Return GetSubTitle(SubTitle2Enum.DocumentStatus)
             End Get
         End Property
     End Class

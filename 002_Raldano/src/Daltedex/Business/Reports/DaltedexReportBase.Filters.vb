@@ -64,5 +64,14 @@ Partial Public MustInherit Class DaltedexReportBase
                                            .CanViewSalaries = T.CanViewSalaries}
     End Function
 
+    ''' <summary>
+    ''' The selected employees (all when none is selected) whose type the user may see, as filter rows.
+    ''' </summary>
+    Public Function GetFilterEmployeeTypesView() As IQueryable(Of FilterView)
+        Return GetEmployeesFilter(True).Join(GetEmployeeTypesFilter(), Function(E) New With {E.ClusterCode, E.PropertyCode, E.EmployeeTypeCode}, Function(T) New With {T.ClusterCode, T.PropertyCode, T.EmployeeTypeCode},
+                 Function(E, T) New FilterView() With {.ClusterCode = E.ClusterCode, .PropertyCode = E.PropertyCode, .CanViewSalaries = T.CanViewSalaries, .PayMonth = E.PayMonth,
+                                                       .EmployeeNumber = E.EmployeeNumber, .EmployeeTypeCode = E.EmployeeTypeCode, .UnitID = E.UnitID, .OccupationCode = E.OccupationCode})
+    End Function
+
 End Class
 End Namespace

@@ -123,6 +123,10 @@ Namespace Daltedex.Business.Reports
             DependOnData
             None
             FixedOnValue
+            Field
+            Format
+            Expression
+            MathExpression
         End Enum
 
         Public CellSizeObject As CellSize

@@ -98,7 +98,7 @@ Namespace Bayan.Business.PR
             Dim EmployeeHasClosedMonthlyPayroll As Boolean = GetHR.EmployeeHasClosedMonthlyPayroll(Employee)
             ' The Used flag of this movement type setup decides below whether bonus eligibility
             ' may still change once the employee has a closed monthly payroll.
-            Dim SetEligibleForBonusMovementTypeSetup As MovementType = GetST.GetMovementType(Employee.ClusterCode, Global.Raldano.Bayan.Constants.MovementTypes.تعديل_الأستحقاق_في_الحوافز_عن_طريق_شئون_العاملين)
+            Dim SetEligibleForBonusMovementTypeSetup As MovementType = GetST.GetMovementType(Employee.ClusterCode, Global.Raldano.Bayan.Entities.Extensions.Constants.MovementTypes.Bonus_Eligibility_Change)
 
 
             ' CurrentEmployee is the baseline that the edited Employee is compared against in the

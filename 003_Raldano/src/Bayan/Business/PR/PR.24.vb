@@ -22,18 +22,16 @@ Namespace Bayan.Business.PR
 
         Private Function GetUnitHeadTerminatedEmployeesView(ClusterCode As String, PropertyCode As String) As List(Of SummarizedMainDetails)
             Dim View = (From Terminated In GetUnitHeadTerminatedEmployees(ClusterCode, PropertyCode)
-                        Select Terminated.SummarizedDetails
+                        Select New SummarizedMainDetails(Terminated)
                        ).ToList
 
             Return View
         End Function
         Private Function GetUnitHeadTerminatedEmployees(ClusterCode As String, PropertyCode As String) As IQueryable(Of Employee)
-            ' Keeps terminated employees whose admin units include one whose FingerPrintCode
-            ' equals the property's UnitHeadCode, so terminated unit heads block closure.
-            Dim TerminatedEmployees = (From Terminated In GetHR.GetTerminatedEmployees(ClusterCode, PropertyCode, False)
-                                       Where Terminated.AdminUnit.ToList _
-                                                       .Select(Function(AdminUnit) AdminUnit.FingerPrintCode) _
-                                                       .Contains(Terminated.Property.UnitHeadCode)
+            ' Keeps terminated employees who are still the head of an admin unit, so terminated
+            ' unit heads block closure.
+            Dim TerminatedEmployees = (From Terminated In GetHR.GetTerminatedEmployees(ClusterCode, PropertyCode, False).AsEnumerable
+                                       Where Terminated.AdminUnits_UnitHeadNumber.Any()
                                        Select Terminated).AsQueryable
             Return TerminatedEmployees
         End Function
@@ -58,7 +56,7 @@ Namespace Bayan.Business.PR
                 ' Nothing. This voucher check applies only when the site's BO setup has a system
                 ' code.
                 If PayrollMonth.LastJVDate Is Nothing OrElse PayrollMonth.LastJVDate = New Date Then _
-                    Throw New RequiredFieldException(GetPropertyName(Of PayrollMonth)(Function(T) T.LastJVDate))
+                    Throw New RequiredFieldException(GetPropertyName(Of PayrollMonth, Date?)(Function(T) T.LastJVDate))
 
                 ' If the trial run is later than the last voucher run, the vouchers are out of
                 ' date and must be created again before closing.

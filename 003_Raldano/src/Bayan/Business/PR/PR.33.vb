@@ -181,11 +181,9 @@ Namespace Bayan.Business.PR
                                                                          .HourlyRate = L.HourlyRate,
                                                                          .RegularHours = L.RegularHours,
                                                                          .OffHours = L.OffHours,
-                                                                         .RegularPay = L.RegularPay,
                                                                          .ExtraHoursRate = L.ExtraHoursRate,
                                                                          .ExtraHours = L.ExtraHours,
-                                                                         .ExtraPay = L.ExtraPay,
-                                                                         .TotalPay = L.TotalPay
+                                                                         .ExtraPay = L.ExtraPay
                                                                         }).ToList
             ' The list has one element per matching entry, or none if the query matched nothing.
             Return LaborSheet

@@ -40,7 +40,7 @@ Partial Public Class PR
                                                          PartialIncreases,
                                                          MonthDaysModeCode)
         'get employees with debit account yes
-        Dim EmployeesWithInsurances As List(Of BOVoucherEmployeeMappingRule) = EmployeesWithRules.Where(Function(EmployeeWithRule) EmployeeWithRule.DebitAccount <> Entities.Constants.TransactionTypeCredit_Value And
+        Dim EmployeesWithInsurances As List(Of BOVoucherEmployeeMappingRule) = EmployeesWithRules.Where(Function(EmployeeWithRule) EmployeeWithRule.DebitAccount <> Entities.Extensions.Constants.TransactionTypeCredit_Value And
                                                                                                          EmployeeWithRule.CreditAccountNatureCode = BACreditAccountNature.Vacation).ToList
         'loop on employees
         For Each EmployeesWithInsurance In EmployeesWithInsurances
@@ -230,7 +230,7 @@ Partial Public Class PR
                                                          PartialDecreases,
                                                          MonthDaysModeCode)
         'get employees with debit account yes
-        Dim EmployeesWithInsurances As List(Of BOVoucherEmployeeMappingRule) = EmployeesWithRules.Where(Function(EmployeeWithRule) EmployeeWithRule.DebitAccount <> Entities.Constants.TransactionTypeCredit_Value And
+        Dim EmployeesWithInsurances As List(Of BOVoucherEmployeeMappingRule) = EmployeesWithRules.Where(Function(EmployeeWithRule) EmployeeWithRule.DebitAccount <> Entities.Extensions.Constants.TransactionTypeCredit_Value And
                                                                                                          EmployeeWithRule.CreditAccountNatureCode = BACreditAccountNature.Vacation).ToList
         'loop on employees
         For Each EmployeesWithInsurance In EmployeesWithInsurances
@@ -417,7 +417,7 @@ Partial Public Class PR
                                                          PartialIncreases,
                                                          MonthDaysModeCode)
         'get employees with debit account yes
-        Dim EmployeesWithInsurances As List(Of BOVoucherEmployeeMappingRule) = EmployeesWithRules.Where(Function(EmployeeWithRule) EmployeeWithRule.DebitAccount <> Entities.Constants.TransactionTypeCredit_Value And
+        Dim EmployeesWithInsurances As List(Of BOVoucherEmployeeMappingRule) = EmployeesWithRules.Where(Function(EmployeeWithRule) EmployeeWithRule.DebitAccount <> Entities.Extensions.Constants.TransactionTypeCredit_Value And
                                                                                                          EmployeeWithRule.CreditAccountNatureCode = BACreditAccountNature.Vacation).ToList
         'loop on employees
         For Each EmployeesWithInsurance In EmployeesWithInsurances
@@ -530,7 +530,7 @@ Partial Public Class PR
                                                          PartialDecreases,
                                                          MonthDaysModeCode)
         'get employees with debit account yes
-        Dim EmployeesWithInsurances As List(Of BOVoucherEmployeeMappingRule) = EmployeesWithRules.Where(Function(EmployeeWithRule) EmployeeWithRule.DebitAccount <> Entities.Constants.TransactionTypeCredit_Value And
+        Dim EmployeesWithInsurances As List(Of BOVoucherEmployeeMappingRule) = EmployeesWithRules.Where(Function(EmployeeWithRule) EmployeeWithRule.DebitAccount <> Entities.Extensions.Constants.TransactionTypeCredit_Value And
                                                                                                          EmployeeWithRule.CreditAccountNatureCode = BACreditAccountNature.Vacation).ToList
         'loop on employees
         For Each EmployeesWithInsurance In EmployeesWithInsurances
@@ -640,7 +640,7 @@ Partial Public Class PR
                                                          PartialIncreases,
                                                          MonthDaysModeCode)
         'get employees with debit account yes
-        Dim EmployeesWithInsurances As List(Of BOVoucherEmployeeMappingRule) = EmployeesWithRules.Where(Function(EmployeeWithRule) EmployeeWithRule.DebitAccount <> Entities.Constants.TransactionTypeCredit_Value And
+        Dim EmployeesWithInsurances As List(Of BOVoucherEmployeeMappingRule) = EmployeesWithRules.Where(Function(EmployeeWithRule) EmployeeWithRule.DebitAccount <> Entities.Extensions.Constants.TransactionTypeCredit_Value And
                                                                                                          EmployeeWithRule.CreditAccountNatureCode = BACreditAccountNature.Vacation).ToList
         'loop on employees
         For Each EmployeesWithInsurance In EmployeesWithInsurances

@@ -239,7 +239,7 @@ Namespace Bayan.Business.PR
             ' Merges each loan's payment collection into one list of payments.
             AllPayments = ((From Installment In Loans
                               Let LoanPayments = Installment.LoanPayments
-                              Select LoanPayments).ToList).Flatten.ToList
+                              Select LoanPayments).ToList).SelectMany(Function(InstallmentPayments) InstallmentPayments).ToList
             ' Each payment must have a LoanInstallment, and one without it throws here.
             Dim InstallmentsPayments = (From Payment In AllPayments
                                     Let InstallmentPayrollMonth = Payment.LoanInstallment.InstallmentPayrollMonth).ToList
@@ -281,7 +281,7 @@ Namespace Bayan.Business.PR
 
             AllPayments = ((From Installment In Loans
                               Let LoanPayments = Installment.LoanPayments
-                              Select LoanPayments).ToList).Flatten.ToList
+                              Select LoanPayments).ToList).SelectMany(Function(InstallmentPayments) InstallmentPayments).ToList
             Dim InstallmentsPayments = (From Payment In AllPayments
                                     Let InstallmentPayrollMonth = Payment.LoanInstallment.InstallmentPayrollMonth).ToList
             ' The same month-before-slash, year-after-slash parsing applies, and a malformed

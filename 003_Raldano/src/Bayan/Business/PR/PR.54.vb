@@ -74,7 +74,7 @@ Namespace Bayan.Business.PR
                             Let HiraricalAdminunits = If(String.IsNullOrWhiteSpace(Voucher.EmployeeNumber), Nothing, GetST.GetParentAdminUnits(Voucher.MonthlyPayroll.AdminUnit))
                             Let Level1Unit = If(String.IsNullOrWhiteSpace(Voucher.EmployeeNumber), Nothing, HiraricalAdminunits.SingleOrDefault(Function(Unit) Unit.UnitLevel = 1))
                             Let Level2Unit = If(String.IsNullOrWhiteSpace(Voucher.EmployeeNumber), Nothing, HiraricalAdminunits.SingleOrDefault(Function(Unit) Unit.UnitLevel = 2))
-                            Let EmployeeBasicDetails = New BasicDetails With {.EmployeeNumber = Voucher.EmployeeNumber}
+                            Let EmployeeBasicDetails = New Views.HR.EmployeeProfile.BasicDetails With {.EmployeeNumber = Voucher.EmployeeNumber}
                             Let EmployeeMainDetails = New SummarizedMainDetails With
                                 {
                                     .EmployeeBasicDetails = EmployeeBasicDetails,
@@ -189,7 +189,7 @@ Namespace Bayan.Business.PR
                             Let HiraricalAdminunits = If(String.IsNullOrWhiteSpace(Voucher.EmployeeNumber), Nothing, GetST.GetParentAdminUnits(Voucher.MonthlyPayroll.AdminUnit))
                             Let Level1Unit = If(String.IsNullOrWhiteSpace(Voucher.EmployeeNumber), Nothing, HiraricalAdminunits.SingleOrDefault(Function(Unit) Unit.UnitLevel = 1))
                             Let Level2Unit = If(String.IsNullOrWhiteSpace(Voucher.EmployeeNumber), Nothing, HiraricalAdminunits.SingleOrDefault(Function(Unit) Unit.UnitLevel = 2))
-                            Let EmployeeBasicDetails = New BasicDetails With {.EmployeeNumber = Voucher.EmployeeNumber}
+                            Let EmployeeBasicDetails = New Views.HR.EmployeeProfile.BasicDetails With {.EmployeeNumber = Voucher.EmployeeNumber}
                             Let EmployeeMainDetails = New SummarizedMainDetails With
                                 {
                                     .EmployeeBasicDetails = EmployeeBasicDetails,

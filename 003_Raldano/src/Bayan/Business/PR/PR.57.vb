@@ -75,12 +75,12 @@ Partial Public Class PR
                                            , ByVal allowances As IQueryable(Of Allowance) _
                                            , ByVal MonthlyPayroll As MonthlyPayroll _
                                            , ByVal IncomeTaxSetup As IncomeTaxSetup) As IQueryable(Of KeyValuePair(Of String, Decimal))
-    ' Joins against Me.Allowances. The amount is the employee's basic salary rather than the
+    ' Joins against the allowances given. The amount is the employee's basic salary rather than the
     ' allowance's own total, times the exchange rate. For recurring allowances under incremental
     ' calculation it is also multiplied by 12 divided by the payroll month, so a payroll ending in
     ' March gives 12 / 3 = 4.
     Dim result As Dictionary(Of String, Decimal) = hiredEmployeesAllowances _
-                                                  .Join(Me.Allowances, Function(E) E.Value.AllowanceCode, Function(A) A.AllowanceCode _
+                                                  .Join(allowances, Function(E) E.Value.AllowanceCode, Function(A) A.AllowanceCode _
                                                                                , Function(E, A) New With {.EmployeeAllowance = E, .Allowance = A}) _
                                                   .Select(Function(J) New With {.Employee = J.EmployeeAllowance.Key _
                                                                               , .Allowance = J.Allowance _
@@ -120,9 +120,9 @@ Partial Public Class PR
                                            , ByVal deductions As IQueryable(Of Deduction) _
                                            , ByVal MonthlyPayroll As MonthlyPayroll _
                                            , ByVal IncomeTaxSetup As IncomeTaxSetup) As IQueryable(Of KeyValuePair(Of String, Decimal))
-    ' Uses the same projection as for new employee allowances, joined against Me.Deductions.
+    ' Uses the same projection as for new employee allowances, joined against the deductions given.
     Dim result As Dictionary(Of String, Decimal) = hiredEmployeeDeductions _
-                                                  .Join(Me.Deductions, Function(E) E.Value.DeductionCode, Function(D) D.DeductionCode _
+                                                  .Join(deductions, Function(E) E.Value.DeductionCode, Function(D) D.DeductionCode _
                                                                                , Function(E, D) New With {.EmployeeDeduction = E, .Deduction = D}) _
                                                   .Select(Function(J) New With {.Employee = J.EmployeeDeduction.Key _
                                                                               , .Deduction = J.Deduction _
@@ -292,7 +292,7 @@ Partial Public Class PR
                                               AndAlso A.Value.Recurring) _
                                                 .Select(Function(E) New KeyValuePair(Of Int32, Decimal) _
                                                                         (E.Value.BasicSalaryReplacementAllowance _
-                                                                           , E.GetBasicSalaryAmount * getExchangeRate(monthlyPayroll.ExchangeRate) * If(E.Value.ActiveRecurring AndAlso Not calculateFirstTime, 12, (12 / monthlyPayroll.LastDate.Month)))) _
+                                                                           , E.Key.GetBasicSalaryAmount * getExchangeRate(monthlyPayroll.ExchangeRate) * If(E.Value.ActiveRecurring AndAlso Not calculateFirstTime, 12, (12 / monthlyPayroll.LastDate.Month)))) _
                                                 .GroupBy(Function(E) E.Key) _
                                                 .ToDictionary(Function(G) G.Key, Function(G) G.Sum(Function(K) K.Value)).ToList
 
@@ -301,7 +301,7 @@ Partial Public Class PR
     Dim recurringAllowances = hiredEmployeeAllowances.Where(Function(A) Not A.Value.BasicSalaryReplacement AndAlso A.Value.Recurring) _
                                                                             .Select(Function(E) New KeyValuePair(Of String, Decimal) _
                                                                                                     (E.Value.AllowanceCode & "," & E.Value.AllowanceName _
-                                                                                                       , E.GetBasicSalaryAmount * getExchangeRate(monthlyPayroll.ExchangeRate) * If(E.Value.ActiveRecurring AndAlso Not calculateFirstTime AndAlso E.Value.Recurring, 12, (12 / monthlyPayroll.LastDate.Month)))).ToList
+                                                                                                       , E.Key.GetBasicSalaryAmount * getExchangeRate(monthlyPayroll.ExchangeRate) * If(E.Value.ActiveRecurring AndAlso Not calculateFirstTime AndAlso E.Value.Recurring, 12, (12 / monthlyPayroll.LastDate.Month)))).ToList
 
     ' Replacement deductions are grouped by their BasicSalaryReplacementAllowance number, the same
     ' way as the replacement allowances.
@@ -309,7 +309,7 @@ Partial Public Class PR
                                                                                 AndAlso A.Value.Recurring) _
                                              .Select(Function(E) New KeyValuePair(Of Int32, Decimal) _
                                              (E.Value.BasicSalaryReplacementAllowance _
-                                                , E.GetBasicSalaryAmount * getExchangeRate(monthlyPayroll.ExchangeRate) * If(E.Value.ActiveRecurring AndAlso Not calculateFirstTime, 12, (12 / monthlyPayroll.LastDate.Month)))) _
+                                                , E.Key.GetBasicSalaryAmount * getExchangeRate(monthlyPayroll.ExchangeRate) * If(E.Value.ActiveRecurring AndAlso Not calculateFirstTime, 12, (12 / monthlyPayroll.LastDate.Month)))) _
                                              .GroupBy(Function(E) E.Key) _
                                              .ToDictionary(Function(G) G.Key, Function(G) G.Sum(Function(K) K.Value)).ToList
 
@@ -317,7 +317,7 @@ Partial Public Class PR
     Dim recurringDeductions = hiredEmployeeDeductions.Where(Function(A) Not A.Value.BasicSalaryReplacement AndAlso A.Value.Recurring) _
                                                                             .Select(Function(E) New KeyValuePair(Of String, Decimal) _
                                                                                                                   (E.Value.DeductionCode & "," & E.Value.DeductionName _
-                                                                                                                    , E.GetBasicSalaryAmount * getExchangeRate(monthlyPayroll.ExchangeRate) * If(E.Value.ActiveRecurring AndAlso Not calculateFirstTime, 12, (12 / monthlyPayroll.LastDate.Month)))).ToList
+                                                                                                                    , E.Key.GetBasicSalaryAmount * getExchangeRate(monthlyPayroll.ExchangeRate) * If(E.Value.ActiveRecurring AndAlso Not calculateFirstTime, 12, (12 / monthlyPayroll.LastDate.Month)))).ToList
 
 
     ' The deduction list is reused as the merge buffer, so after this loop it also holds the

@@ -25,7 +25,7 @@ Namespace Bayan.Business.PR
         Public Function GetCurrentPayrollMonth(ClusterCode As String, PropertyCode As String) As Entities.PayrollMonth Implements IPR.GetCurrentPayrollMonth
             ' The current month is the earliest unposted month by FirstDate. The result is Nothing
             ' once every month of the property is posted.
-            Dim Res = (From P In CType(New Persistence.DBContext.PayrollMonthPrst(DataContext), Core.Framework.Persistence.IPersistenceBase(Of PayrollMonth)).GetAll Where P.ClusterCode = ClusterCode AndAlso P.PropertyCode = PropertyCode AndAlso P.Posted = 0 Order By P.FirstDate).FirstOrDefault
+            Dim Res = (From P In CType(New Persistence.DBContext.PayrollMonthPrst(DataContext), Core.Framework.Persistence.IPersistence(Of PayrollMonth)).GetAll Where P.ClusterCode = ClusterCode AndAlso P.PropertyCode = PropertyCode AndAlso P.Posted = 0 Order By P.FirstDate).FirstOrDefault
             Return Res
         End Function
 
@@ -36,7 +36,7 @@ Namespace Bayan.Business.PR
         Public Function GetPayrollMonths(ClusterCode As String, PropertyCode As String, IncludePostedMonths As Boolean) As IQueryable(Of PayrollMonth) Implements IPR.GetPayrollMonths
             ' When IncludePostedMonths is False, only unposted months are returned. The query is
             ' deferred and runs when enumerated.
-            Return (From o In (CType(New Persistence.DBContext.PayrollMonthPrst(DataContext), Core.Framework.Persistence.IPersistenceBase(Of PayrollMonth)).GetAll) Where o.ClusterCode = ClusterCode AndAlso o.PropertyCode = PropertyCode AndAlso (If(IncludePostedMonths = True, True, o.Posted = False)) Select o)
+            Return (From o In (CType(New Persistence.DBContext.PayrollMonthPrst(DataContext), Core.Framework.Persistence.IPersistence(Of PayrollMonth)).GetAll) Where o.ClusterCode = ClusterCode AndAlso o.PropertyCode = PropertyCode AndAlso (If(IncludePostedMonths = True, True, o.Posted = False)) Select o)
         End Function
 
         ''' <summary>

@@ -183,7 +183,7 @@ Namespace Daltedex.Business.PR
         Public Function GetTerminatedCalculationEmployeesViewByAdminUnit(ClusterCode As String, PropertyCode As String, PayMonth As String, UserID As Integer, UnitID As Integer) As List(Of CalculationViews.Employee.MainDetails) Implements IPR.GetTerminatedCalculationEmployeesViewByAdminUnit
             Dim PayrollMonth As PayrollMonth = GetPayrollMonth(ClusterCode, PropertyCode, PayMonth)
             Dim AdminUnit As AdminUnit = GetST.GetAdminUnit(ClusterCode, PropertyCode, UnitID)
-            Dim UnitIDs As List(Of Integer) = (From U In GetST.GetChildAdminUnits(AdminUnit) Select U.UnitID).ToList
+            Dim UnitIDs As List(Of Integer) = (From U In GetST.GetChildAdminUnits(AdminUnit) Select AdminUnitID = U.UnitID).ToList
             ' The selected unit is included along with its sub-units.
             UnitIDs.Add(UnitID)
             ' The unit filter is added to the query itself, so the whole filter is applied before

@@ -322,6 +322,26 @@ Public Class Constants
         AutoClosedRecord = 8
         OutRecordLessThanInRecord = 5
     End Enum
+    ''' <summary>
+    ''' The adjustment flags of the automatic vacation credits, as the Bayan line's Constants has
+    ''' them: "C" a (monthly or annual) auto credit, "Z" the annual auto credit's balance closure.
+    ''' </summary>
+    Public Const AdjustmentFlags_AnnualAutoCreditBalanceClosure As String = "Z"
+    Public Const AdjustmentFlags_AutoCredit As String = "C"
+    ''' <summary>
+    ''' The discrepancy types (DiscrepancyType.DiscrepancyTypeID), as the Bayan line's Constants
+    ''' numbers them.
+    ''' </summary>
+    Public Enum DiscrepancyTypes As Integer
+        LateArrival = 1
+        EarlyDeparture = 2
+        Skip = 3
+        SubtractiveHours = 4
+        EarlyArrival = 5
+        LateDeparture = 6
+        Extended = 7
+        AddedHours = 8
+    End Enum
     Public Enum TransTypeEnum As Integer
         Add = 1
         Edit = 2

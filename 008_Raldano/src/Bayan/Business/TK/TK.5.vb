@@ -74,14 +74,14 @@ Partial Public Class TK
         If StartDate Is Nothing Then
             Return Nothing
         Else
-            WorkingHours = ConvertDecimalToTime(Shift.WorkingHours, MainHelper.TimeConversionFormat.HoursAndMinutes)
+            WorkingHours = ConvertDecimalToTime(Shift.WorkingHours, MainHelper.TimeConversionFormat.HHmm)
             Hour = WorkingHours.ToString().Split(":")(0)
             Minute = WorkingHours.ToString().Split(":")(1)
 
             EndDate = DateAdd(DateInterval.Hour, Hour, StartDate.Value)
             EndDate = DateAdd(DateInterval.Minute, Minute, EndDate)
 
-            Date1 = CDate(ConvertDecimalToTime(Shift.WorkingHours, MainHelper.TimeConversionFormat.HoursAndMinutes))
+            Date1 = CDate(ConvertDecimalToTime(Shift.WorkingHours, MainHelper.TimeConversionFormat.HHmm))
             Second = Date1.Hour * 3600 + Date1.Minute * 60 + Date1.Second
             Dim Work As Decimal = GetTotalGaps(Shift.ClusterCode, Shift.PropertyCode, EmployeeNumber, TheDate, Shift.ShiftCode)
 

@@ -72,7 +72,7 @@ Partial Public Class HR
         Select E, ER, EventDate = DbFunctions.AddDays(Today, ER.EventDays)).Select(Function(x) New With {x.E, _
                                                                                                              x.ER, _
                                                                                                              x.EventDate,
-            .NextBirthday = If(x.E.BirthDate.Month < Today.Month, EntityFunctions.AddYears(x.E.BirthDate, Today.Year - x.E.BirthDate.Year + 1), EntityFunctions.AddYears(x.E.BirthDate, Today.Year - x.E.BirthDate.Year))}).Where(Function(x) (x.NextBirthday > Today And x.NextBirthday < x.EventDate)).Select(Function(x) New Entities.Extensions.Views.HR.Event.Event With {.ClusterCode = x.E.ClusterCode,
+            .NextBirthday = If(x.E.BirthDate.Month < Today.Month, DbFunctions.AddYears(x.E.BirthDate, Today.Year - x.E.BirthDate.Year + 1), DbFunctions.AddYears(x.E.BirthDate, Today.Year - x.E.BirthDate.Year))}).Where(Function(x) (x.NextBirthday > Today And x.NextBirthday < x.EventDate)).Select(Function(x) New Entities.Extensions.Views.HR.Event.Event With {.ClusterCode = x.E.ClusterCode,
                 .PropertyCode = x.E.PropertyCode,
                 .EventTypeID = x.ER.EventTypeID,
                 .EmployeeNumber = x.E.EmployeeNumber,

@@ -68,7 +68,7 @@ Namespace Bayan.Business.HR
         ''' The current balance of every vacation type of the property, so the employee gets a row
         ''' even for types with no entries.
         ''' </summary>
-        Private Sub CalculateEmployeeVacationCurrentBalances(Employee As Employee, CurrentPayrollMonth As PayrollMonth, Commit As Boolean)
+        Friend Sub CalculateEmployeeVacationCurrentBalances(Employee As Employee, CurrentPayrollMonth As PayrollMonth, Commit As Boolean)
             For Each VacationType In GetST().GetVacationTypes(Employee.ClusterCode, Employee.PropertyCode).ToList
                 CalculateEmployeeVacationCurrentBalance(Employee, CurrentPayrollMonth, VacationType.VacationTypeCode, False)
             Next

@@ -957,7 +957,7 @@ Namespace Bayan.Business.HR
         GetEmployeeTotalTakenVacationDaysByPayrollMonth = Vacations.Sum(Function(x) x.VacationDays)
     End Function
 
-    Private Function GetEmployeeVacationEntitlement(ClusterCode As String, PropertyCode As String, EmployeeNumber As String, VacationTypeCode As String) As EmployeeVacationEntitlement
+    Friend Function GetEmployeeVacationEntitlement(ClusterCode As String, PropertyCode As String, EmployeeNumber As String, VacationTypeCode As String) As EmployeeVacationEntitlement
         Dim EmployeeVacationEntitlementPrst As New EmployeeVacationEntitlementPrst(DataContext)
         Dim EmployeeVacationEntitlements = From E In EmployeeVacationEntitlementPrst.GetAll()
                                            Where E.ClusterCode = ClusterCode AndAlso E.PropertyCode = PropertyCode AndAlso E.EmployeeNumber = EmployeeNumber AndAlso E.VacationTypeCode = VacationTypeCode

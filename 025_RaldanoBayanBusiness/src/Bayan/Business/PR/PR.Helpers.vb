@@ -61,10 +61,10 @@ Namespace Bayan.Business.PR
         ''' The counterpart of the closure view's terminated employees with no calculation: the employees
         ''' active in the month whose payroll row has not been calculated.
         ''' </summary>
-        Private Function GetCurrentEmployeesWithoutCalculation(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal PayMonth As String) As List(Of Entities.Extensions.Views.Payroll.Calculation.Employee.MainDetails)
+        Private Function GetCurrentEmployeesWithoutCalculation(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal PayMonth As String) As List(Of Entities.Extensions.Views.HR.EmployeeProfile.SummarizedMainDetails)
             Return (From T In GetMonthlyPayrolls(ClusterCode, PropertyCode, PayMonth).AsEnumerable
-                    Where T.LastCalculationDate Is Nothing AndAlso IsEmployeeActiveDuringPayRollMonth(T.ClusterCode, T.PropertyCode, T.EmployeeNumber, PayMonth)
-                    Select New Entities.Extensions.Views.Payroll.Calculation.Employee.MainDetails(T)).ToList
+                    Where T.LastCalculationDate Is Nothing AndAlso T.Employee IsNot Nothing AndAlso IsEmployeeActiveDuringPayRollMonth(T.ClusterCode, T.PropertyCode, T.EmployeeNumber, PayMonth)
+                    Select New Entities.Extensions.Views.HR.EmployeeProfile.SummarizedMainDetails(T.Employee)).ToList
         End Function
 
 #End Region

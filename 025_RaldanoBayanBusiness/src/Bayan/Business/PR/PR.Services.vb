@@ -27,7 +27,8 @@ Namespace Bayan.Business.PR
             Return New ST.ST(Me.DataContext)
         End Function
 
-        Private Function GetHR() As Interfaces.HR.IHR
+        Private Function GetHR() As HR.HR
+            ' Typed as the HR class (it implements IHR), so PR reaches the HR helpers it shares with it.
             Return New HR.HR(Me.DataContext)
         End Function
 

@@ -188,7 +188,7 @@ Namespace Bayan.Business.PR
 
         ''' <summary>The vacation rules of PR.40: debit side mapped, credit nature Vacation.</summary>
         Private Function GetVacationReconciliationRules(ByVal EmployeesWithRules As List(Of BOVoucherEmployeeMappingRule)) As List(Of BOVoucherEmployeeMappingRule)
-            Return EmployeesWithRules.Where(Function(EmployeeWithRule) EmployeeWithRule.DebitAccount <> Entities.Constants.TransactionTypeCredit_Value And
+            Return EmployeesWithRules.Where(Function(EmployeeWithRule) EmployeeWithRule.DebitAccount <> Entities.Extensions.Constants.TransactionTypeCredit_Value And
                                                 EmployeeWithRule.CreditAccountNatureCode = BACreditAccountNature.Vacation).ToList
         End Function
 

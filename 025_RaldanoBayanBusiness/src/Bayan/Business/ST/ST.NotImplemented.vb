@@ -753,10 +753,6 @@ Namespace Bayan.Business.ST
             Throw New NotImplementedException()
         End Sub
 
-        Public Function GetPropertyDeductions(ByVal ClusterCode As String, ByVal PropertyCode As String) As IQueryable(Of PropertyDeduction) Implements IST.GetPropertyDeductions
-            Throw New NotImplementedException()
-        End Function
-
         Public Function GetPropertyDeduction(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal RuleNumber As Integer) As PropertyDeduction Implements IST.GetPropertyDeduction
             Throw New NotImplementedException()
         End Function

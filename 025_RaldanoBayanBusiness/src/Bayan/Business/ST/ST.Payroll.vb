@@ -191,6 +191,13 @@ Namespace Bayan.Business.ST
             Return Records(Of SocialSecurityExemption)().Where(Function(E) E.ClusterCode = ClusterCode AndAlso E.PropertyCode = PropertyCode)
         End Function
 
+        ''' <summary>
+        ''' The property's recurring deduction rules, as a deferred query.
+        ''' </summary>
+        Public Function GetPropertyDeductions(ByVal ClusterCode As String, ByVal PropertyCode As String) As IQueryable(Of PropertyDeduction) Implements IST.GetPropertyDeductions
+            Return Records(Of PropertyDeduction)().Where(Function(D) D.ClusterCode = ClusterCode AndAlso D.PropertyCode = PropertyCode)
+        End Function
+
     End Class
 
 End Namespace

@@ -23,6 +23,15 @@ Namespace Bayan.Business.TK
         ''' The record's in or out code is kept in RecordType (GetTkNewRecord sets it from the in or
         ''' out code that matched); the leave look-ups read it under these names.
         ''' </summary>
+        ''' <summary>
+        ''' TransTypeCode under the name the attendance posting (TK.17) reads it by.
+        ''' </summary>
+        Public ReadOnly Property TransactionType As String
+            Get
+                Return TransTypeCode
+            End Get
+        End Property
+
         Public ReadOnly Property InRecordCode As String
             Get
                 Return RecordType

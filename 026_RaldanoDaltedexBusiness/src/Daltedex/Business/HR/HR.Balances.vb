@@ -16,6 +16,14 @@ Namespace Daltedex.Business.HR
                             V.EmployeeNumber = EmployeeNumber AndAlso V.PayMonth = PayMonth).SingleOrDefault
         End Function
 
+        ''' <summary>
+        ''' The balance of one vacation type as of the current payroll month: every entry up to the
+        ''' month's end, from the last closed month's closing balance on (HR.18's year-end credit).
+        ''' </summary>
+        Private Function GetCalculatedVacationCurrentBalance(ByVal Employee As Employee, ByVal VacationTypeCode As String, ByVal CurrentPayrollMonth As PayrollMonth) As Decimal
+            Return GetEmployeeVacationBalanceBefore(Employee.ClusterCode, Employee.PropertyCode, Employee.EmployeeNumber, VacationTypeCode, CurrentPayrollMonth.EndDate.Date.AddDays(1))
+        End Function
+
     End Class
 
 End Namespace

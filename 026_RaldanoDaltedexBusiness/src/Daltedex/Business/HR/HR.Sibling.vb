@@ -1,5 +1,7 @@
 ' The Daltedex HR's helpers that the first commit's Daltedex files call and do not hold, following
-' the Bayan line's members of the same names (file named above each) in Daltedex's types.
+' the Bayan line's members of the same names in Daltedex's types: the first commit's Bayan files, or
+' the Bayan business project's own files (025), as named above each member. Where the Bayan member
+' reads columns or setup members the Daltedex schema does not have, it does not compile yet.
 Imports Raldano.Daltedex.Entities
 Imports Raldano.Daltedex.Entities.Extensions
 Imports Raldano.Daltedex.Interfaces.HR
@@ -1185,13 +1187,13 @@ Namespace Daltedex.Business.HR
         ''' after that month and before the date. Without a closed month, all days before the date.
         ''' </summary>
         Private Function GetEmployeeVacationBalanceBefore(ClusterCode As String, PropertyCode As String, EmployeeNumber As String, VacationTypeCode As String, BeforeDate As Date) As Decimal
-            Dim ClosedMonth = DataContext.PayrollMonths.Where(Function(PM) PM.ClusterCode = ClusterCode AndAlso PM.PropertyCode = PropertyCode AndAlso PM.Posted AndAlso PM.EndDate < BeforeDate).
+            Dim ClosedMonth = DataContext.Set(Of PayrollMonth)().Where(Function(PM) PM.ClusterCode = ClusterCode AndAlso PM.PropertyCode = PropertyCode AndAlso PM.Posted AndAlso PM.EndDate < BeforeDate).
                                                        OrderByDescending(Function(PM) PM.EndDate).FirstOrDefault
             Dim Balance As Decimal = 0
             Dim FromDate As Date = Date.MinValue
             If ClosedMonth IsNot Nothing Then
                 Dim PayMonth = ClosedMonth.PayMonth
-                Dim Closing = DataContext.MonthlyPayrollVacations.Where(Function(MV) MV.ClusterCode = ClusterCode AndAlso MV.PropertyCode = PropertyCode AndAlso MV.EmployeeNumber = EmployeeNumber AndAlso
+                Dim Closing = DataContext.Set(Of MonthlyPayrollVacation)().Where(Function(MV) MV.ClusterCode = ClusterCode AndAlso MV.PropertyCode = PropertyCode AndAlso MV.EmployeeNumber = EmployeeNumber AndAlso
                                                                             MV.PayMonth = PayMonth AndAlso MV.VacationTypeCode = VacationTypeCode).FirstOrDefault
                 If Closing IsNot Nothing Then Balance = Closing.CloseBalance.GetValueOrDefault
                 FromDate = ClosedMonth.EndDate

@@ -23,6 +23,23 @@ Namespace Daltedex.Business.PR
             Return DataContext.Set(Of Entities.PayrollLog)().Where(Function(PayrollLog) PayrollLog.ClusterCode = ClusterCode AndAlso PayrollLog.PropertyCode = PropertyCode)
         End Function
 
+        ''' <summary>
+        ''' All the property's recurring allowances, of either type (GetRecurringAllowances, PR.19,
+        ''' narrows them by type).
+        ''' </summary>
+        Private Function GetRecurringAllowances(ByVal ClusterCode As String, ByVal PropertyCode As String) As IQueryable(Of Allowance)
+            Return GetST().GetAllowances(ClusterCode, PropertyCode).Where(Function(A) A.Recurring = True)
+        End Function
+
+        ''' <summary>
+        ''' The employees a payroll calculation of the month covers (PR.15), for the month named by
+        ''' its key.
+        ''' </summary>
+        Private Function GetPayrollCalculationEmployees(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal PayMonth As String) As IQueryable(Of Employee)
+            Return GetPayrollCalculationEmployees(GetPayrollMonth(ClusterCode, PropertyCode, PayMonth))
+        End Function
+
+
     End Class
 
 End Namespace

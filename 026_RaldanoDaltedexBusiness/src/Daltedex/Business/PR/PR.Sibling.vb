@@ -1,5 +1,7 @@
 ' The Daltedex PR's helpers that the first commit's Daltedex files call and do not hold, following
-' the Bayan line's members of the same names (file named above each) in Daltedex's types.
+' the Bayan line's members of the same names in Daltedex's types: the first commit's Bayan files, or
+' the Bayan business project's own files (025), as named above each member. Where the Bayan member
+' reads columns or setup members the Daltedex schema does not have, it does not compile yet.
 Imports Raldano.Daltedex.Entities
 Imports Raldano.Daltedex.Base
 Imports Raldano.Daltedex.Interfaces.PR
@@ -973,7 +975,7 @@ Namespace Daltedex.Business.PR
                 Dim MonthlyPayroll As MonthlyPayroll
                 ' SingleOrDefault returns Nothing when no record exists, and throws when more than
                 ' one record matches. Either case ends in the catch below.
-                MonthlyPayroll = GetMonthlyPayroll(Employee.ClusterCode, Employee.PropertyCode, PayrollMonth.PayMonth, Employee.EmployeeNumber)
+                MonthlyPayroll = GetEmployeeMonthlyPayroll(Employee.ClusterCode, Employee.PropertyCode, PayrollMonth.PayMonth, Employee.EmployeeNumber)
 
                 MonthlyPayroll.MonthlyPayrollTaxCalculations.Clear()
                 MonthlyPayroll.MonthlyPayrollBankTransfers.Clear()
@@ -1090,57 +1092,10 @@ Namespace Daltedex.Business.PR
             Catch ex As Exception
                 ' Only the inner exception's message is kept when one exists. The outer message
                 ' and the original stack are not carried over.
-                Throw New PayrollCalculationException(New SystemLexicon("ClearEmployeePreviousCalculationData").LexiconValue, _
+                Throw New PayrollCalculationException(New AnonymousTypes.SystemLexicon("ClearEmployeePreviousCalculationData").LexiconValue, _
                                                              If(ex.InnerException Is Nothing, ex.Message, ex.InnerException.Message))
             End Try
         End Sub
-
-
-        ' CreateAllowanceSheet: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.28.vb).
-        Private Function CreateAllowanceSheet(AllowanceQry As IQueryable(Of MonthlyPayrollAllowance)) As List(Of Sheets.Allowance)
-            ' All rows are loaded with AsEnumerable and grouped in memory. A row counts as arrears
-            ' when its ForMonth differs from its PayMonth. ForMonth and PayMonth are both in the
-            ' group key, so every row in a group has the same arrears flag. Each sheet line is
-            ' therefore either all current or all arrears.
-            Dim qrURs = From Pay In AllowanceQry.AsEnumerable
-                        Let IsUR = Pay.ForMonth <> Pay.PayMonth
-                        Let Amount = Pay.AllowanceAmount.GetValueOrDefault
-                        Group By Pay.ClusterCode,
-                                 Pay.PropertyCode,
-                                 Pay.PayMonth,
-                                 Pay.AllowanceCode,
-                                 Pay.EmployeeNumber,
-                                 Pay.ForMonth,
-                                 ForMonthText = Pay.ForMonth,
-                                 Pay.CostCenterCode,
-                                 Pay.ShiftCode,
-                                 Pay.EmployeeType,
-                                 Pay.CalculationCostCenterType,
-                                 Pay.CalculationResponsibilityCenterType,
-                                 Pay.CalculationDepartmentType
-                            Into AllowanceURs = Group
-                        Select New Sheets.Allowance With {.ClusterCode = ClusterCode, _
-                                                          .PropertyCode = PropertyCode, _
-                                                          .PayMonth = PayMonth, _
-                                                          .ForMonth = ForMonth, _
-                                                          .ForMonthText = ForMonthText, _
-                                                          .AllowanceCode = AllowanceCode, _
-                                                          .EmployeeNumber = EmployeeNumber, _
-                                                          .CostCenterCode = CostCenterCode, _
-                                                          .ShiftCode = ShiftCode, _
-                                                          .EmployeeType = EmployeeType, _
-                                                          .CalculationCostCenterType = CalculationCostCenterType, _
-                                                          .CalculationResponsibilityCenterType = CalculationResponsibilityCenterType, _
-                                                          .CalculationDepartmentType = CalculationDepartmentType, _
-                                                          .IsRecurring = Not AllowanceURs.Any(Function(Item) Item.IsUR), _
-                                                          .IsTotal = Not AllowanceURs.Any(Function(Item) Not Item.IsUR), _
-                                                          .IsRecurred = AllowanceURs.Any(Function(Item) Item.IsUR) AndAlso AllowanceURs.Any(Function(Item) Not Item.IsUR), _
-                                                          .PayAmount = AllowanceURs.Where(Function(Item) Not Item.IsUR).Sum(Function(Item) Item.Amount), _
-                                                          .URAmount = AllowanceURs.Where(Function(Item) Item.IsUR).Sum(Function(Item) Item.Amount), _
-                                                          .CalculatedAmount = AllowanceURs.Sum(Function(Item) Item.Amount)}
-
-            Return qrURs.ToList
-        End Function
 
 
         ' CreateEmployeePorpertyAllowancesView: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.2.vb).
@@ -2302,7 +2257,7 @@ Namespace Daltedex.Business.PR
                 InsertPayrollMonthDefaultExchangeRates(PayrollMonth, False)
                 SaveChanges(Commit)
             Catch ex As Exception
-                Throw New PayrollCalculationException(New SystemLexicon("PreparePayrollMonth").LexiconValue, _
+                Throw New PayrollCalculationException(New AnonymousTypes.SystemLexicon("PreparePayrollMonth").LexiconValue, _
                                                             If(ex.InnerException Is Nothing, ex.Message, ex.InnerException.Message))
             End Try
         End Sub
@@ -5081,7 +5036,7 @@ Namespace Daltedex.Business.PR
                     ' The rounded yearly figure is only recorded. The unrounded amount is what
                     ' gets divided below, so rounding happens once, on the cumulative result.
                     InsertMonthlyPayrollTaxCalculationForIncomeTax(EmployeeMonthlyPayroll, _
-                                                                   New SystemLexicon("YearlyIncomeTax").LexiconValue, _
+                                                                   New AnonymousTypes.SystemLexicon("YearlyIncomeTax").LexiconValue, _
                                                                    Math.Round(IncomeTaxAmount, IncomeTaxSetup.TaxRoundingDecimals), _
                                                                    Nothing, _
                                                                    False)
@@ -5108,7 +5063,7 @@ Namespace Daltedex.Business.PR
                     IncomeTaxAmount = Math.Round(_MonthlyIncomeTax * _IncrementalCalculationCurrentMonthNumber, IncomeTaxSetup.TaxRoundingDecimals)
 
                     InsertMonthlyPayrollTaxCalculationForIncomeTax(EmployeeMonthlyPayroll, _
-                                                                   New SystemLexicon("IncrementalMonthlyIncomeTax").LexiconValue, _
+                                                                   New AnonymousTypes.SystemLexicon("IncrementalMonthlyIncomeTax").LexiconValue, _
                                                                    IncomeTaxAmount, Nothing, False)
 
                     Dim TotalIncomeTaxForPreviousMonths = GetTotalIncomeTaxForPreviousMonths(EmployeeMonthlyPayroll, _
@@ -5116,7 +5071,7 @@ Namespace Daltedex.Business.PR
                                                                                              IncomeTaxSetup.TaxRoundingDecimals)
 
                     InsertMonthlyPayrollTaxCalculationForIncomeTax(EmployeeMonthlyPayroll, _
-                                                                   New SystemLexicon("TotalIncomeTaxForPreviousMonths").LexiconValue, _
+                                                                   New AnonymousTypes.SystemLexicon("TotalIncomeTaxForPreviousMonths").LexiconValue, _
                                                                    TotalIncomeTaxForPreviousMonths, Nothing, False)
 
                     ' Subtracting tax already taken in earlier months leaves only this month's
@@ -5129,7 +5084,7 @@ Namespace Daltedex.Business.PR
                     End If
 
                     InsertMonthlyPayrollTaxCalculationForIncomeTax(EmployeeMonthlyPayroll, _
-                                                                   New SystemLexicon("ActualMonthlyIncomeTax").LexiconValue, _
+                                                                   New AnonymousTypes.SystemLexicon("ActualMonthlyIncomeTax").LexiconValue, _
                                                                    IncomeTaxAmount, Nothing, False)
                 End If
 

@@ -1,5 +1,7 @@
 ' The Daltedex TK's helpers that the first commit's Daltedex files call and do not hold, following
-' the Bayan line's members of the same names (file named above each) in Daltedex's types.
+' the Bayan line's members of the same names in Daltedex's types: the first commit's Bayan files, or
+' the Bayan business project's own files (025), as named above each member. Where the Bayan member
+' reads columns or setup members the Daltedex schema does not have, it does not compile yet.
 Imports Raldano.Daltedex.Entities
 Imports Raldano.Daltedex.Interfaces.TK
 Imports Raldano.Daltedex.Persistence.DBContext
@@ -549,8 +551,8 @@ Namespace Daltedex.Business.TK
 
             Dim InOutDevices As List(Of TKDevice) = GetInOutDevices(ClusterCode)
 
-            Dim DevicesIn As List(Of String) = GetInDevices(ClusterCode).Select(Function(x) x.DeviceNumber).ToList
-            Dim DevicesOut As List(Of String) = GetOutDevices(ClusterCode).Select(Function(x) x.DeviceNumber).ToList
+            Dim DevicesIn As List(Of String) = GetInDevices(ClusterCode).Select(Function(x) CStr(x.DeviceNumber)).ToList
+            Dim DevicesOut As List(Of String) = GetOutDevices(ClusterCode).Select(Function(x) CStr(x.DeviceNumber)).ToList
 
             ' Without an in/out device list there are no terminals to filter on, so nothing is
             ' read.
@@ -957,7 +959,7 @@ Namespace Daltedex.Business.TK
                         End If
                     End If
                 Else
-                    InterfaceLeave = (From s In TKInterfacesLeaves Where s.InRecordCode = NewTKRecord.InRecordCode Or s.OutRecordCode = NewTKRecord.OutRecordCode).FirstOrDefault
+                    InterfaceLeave = (From s In TKInterfacesLeaves Where s.InRecordCode = NewTKRecord.RecordType Or s.OutRecordCode = NewTKRecord.RecordType).FirstOrDefault
                     If Not InterfaceLeave Is Nothing Then
                         Log.WriteEntry("The TKrecord is Leave - not Full Record, try to validate it")
                         ' First pass, check "A": the leave punch closes the employee's open
@@ -975,7 +977,7 @@ Namespace Daltedex.Business.TK
                     End If
                     ' Second pass, check "L". It runs after the first pass for the same punch and
                     ' sees any leave record that pass added.
-                    InterfaceLeave = (From s In TKInterfacesLeaves Where s.InRecordCode = NewTKRecord.InRecordCode Or s.OutRecordCode = NewTKRecord.OutRecordCode).FirstOrDefault
+                    InterfaceLeave = (From s In TKInterfacesLeaves Where s.InRecordCode = NewTKRecord.RecordType Or s.OutRecordCode = NewTKRecord.RecordType).FirstOrDefault
                     If Not InterfaceLeave Is Nothing Then
                         If ValidateLeaveNotFullRecords(ClusterCode, PropertyCode, TKRecordsList, NewTKRecord, InterfaceLeave.InRecordCode, InterfaceLeave.OutRecordCode, "L", TKSummaryList, TKRecordString) Then
                             ' Only an open leave record with the same leave in or out code is
@@ -1406,7 +1408,7 @@ Namespace Daltedex.Business.TK
                                                                     AndAlso x.EmployeeNumber = TK.EmployeeNumber).FirstOrDefault
         Else
             LastCheckIn = TKRecordsList.Where(Function(x) x.EndDate Is Nothing _
-                                                                    AndAlso x.EmployeeNumber = TK.EmployeeNumber And x.TransactionType = TransTypeCode).FirstOrDefault
+                                                                    AndAlso x.EmployeeNumber = TK.EmployeeNumber And x.TransTypeCode = TransTypeCode).FirstOrDefault
         End If
 
         If LastCheckIn IsNot Nothing Then
@@ -1735,7 +1737,7 @@ Namespace Daltedex.Business.TK
             Return False
         End If
 
-        Dim Employee As Employee = Me.GetST.GetEmployee(ClusterCode, PropertyCode, EmployeeNumber)
+        Dim Employee As Employee = GetEmployee(ClusterCode, PropertyCode, EmployeeNumber)
         ' The employee must exist and must also have a non-empty TKNumber, or the record is
         ' invalid.
         If Employee Is Nothing OrElse Employee.TKNumber Is Nothing OrElse Employee.TKNumber = "" Then

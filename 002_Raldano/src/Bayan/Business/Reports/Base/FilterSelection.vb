@@ -7,6 +7,14 @@ Namespace Bayan.Business.Reports
 Public Class FilterSelection(Of T)
 
     Public Property Type() As T
+    ''' <summary>
+    ''' The helpers read the filter's Type under this name.
+    ''' </summary>
+    Public ReadOnly Property Key() As T
+        Get
+            Return Type
+        End Get
+    End Property
     Public Property Value() As Object
     Public Property ReportAttributes() As ReportAttributes
     Public Property Description() As String

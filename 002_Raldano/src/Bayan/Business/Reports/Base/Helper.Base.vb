@@ -248,10 +248,10 @@ Partial Public Module Helper
 
 #Region "DateSelection"
     ''' <summary>
-    ''' This reads the PaysYear entry. It returns Nothing when that entry is absent.
+    ''' This reads the PayMonth entry. It returns Nothing when that entry is absent.
     ''' </summary>
     Public Function GetPayMonth(ByRef FilterCriteiraObj As FilterCriteira) As String
-        Dim SelectedItem = FilterCriteiraObj.DateSelectionList.FirstOrDefault(Function(o) o.Key = DateSelectionEnum.PaysYear)
+        Dim SelectedItem = FilterCriteiraObj.DateSelectionList.FirstOrDefault(Function(o) o.Key = DateSelectionEnum.PayMonth)
         If SelectedItem Is Nothing Then Return Nothing
         Return SelectedItem.Value
     End Function
@@ -272,17 +272,17 @@ Partial Public Module Helper
         Return CType(SelectedItem.Value, Nullable(Of DateTime))
     End Function
     Public Function GetFromPayMonth(ByRef FilterCriteiraObj As FilterCriteira) As String
-        Dim SelectedItem = FilterCriteiraObj.DateSelectionList.FirstOrDefault(Function(o) o.Key = DateSelectionEnum.FromPaysMonth)
+        Dim SelectedItem = FilterCriteiraObj.DateSelectionList.FirstOrDefault(Function(o) o.Key = DateSelectionEnum.PayMonthFrom)
         If SelectedItem Is Nothing Then Return Nothing
         Return SelectedItem.Value
     End Function
     Public Function GetToPayMonth(ByRef FilterCriteiraObj As FilterCriteira) As String
-        Dim SelectedItem = FilterCriteiraObj.DateSelectionList.FirstOrDefault(Function(o) o.Key = DateSelectionEnum.ToPaysMonth)
+        Dim SelectedItem = FilterCriteiraObj.DateSelectionList.FirstOrDefault(Function(o) o.Key = DateSelectionEnum.PayMonthTo)
         If SelectedItem Is Nothing Then Return Nothing
         Return SelectedItem.Value
     End Function
     Public Function GetShowOnlyForThisMonth(ByRef FilterCriteiraObj As FilterCriteira) As Boolean
-        Dim SelectedItem = FilterCriteiraObj.DateSelectionList.FirstOrDefault(Function(o) o.Key = DateSelectionEnum.ShowOnlyForThisMonth)
+        Dim SelectedItem = FilterCriteiraObj.DateSelectionList.FirstOrDefault(Function(o) o.Key = DateSelectionEnum.ShowOnlyInThisMonth)
         ' Unlike the other date getters, a missing entry throws instead of returning Nothing. Only
         ' call this for screens that register ShowOnlyForThisMonth.
         If SelectedItem Is Nothing Then Throw New System.NotImplementedException

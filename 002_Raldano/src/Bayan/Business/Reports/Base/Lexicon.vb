@@ -7,7 +7,7 @@ Public Class Lexicon
     Private Property LexiconCore As System.Resources.ResourceManager
 
     Sub New()
-        LexiconCore = ResourceManager.GetResourceManagerObject(ResourceType.Common)
+        LexiconCore = ResourceManager.GetResourceManagerObject(ResourceType.Lexicon)
     End Sub
     Public Function GetLexiconText(ByVal Text As String) As String
         ' GetString returns Nothing when the key is absent from the Common table.
@@ -16,7 +16,7 @@ Public Class Lexicon
 
     Public Shared Function GetLexicon(ByVal Text As String) As String
 
-        Return ResourceManager.GetResourceManagerObject(ResourceType.Common).GetString(Text)
+        Return ResourceManager.GetResourceManagerObject(ResourceType.Lexicon).GetString(Text)
 
     End Function
 

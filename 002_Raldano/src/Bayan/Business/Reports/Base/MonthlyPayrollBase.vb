@@ -81,21 +81,6 @@ Namespace Bayan.Business.Reports
         End Property
 
 
-        Dim _UseMultiCurrency As Boolean?
-
-        ReadOnly Property UseMultiCurrency() As Boolean
-            Get
-
-                If Not _UseMultiCurrency.HasValue Then
-                    ' Read from payroll setup once, then cached per instance.
-                    _UseMultiCurrency = ST.GetPayrollSetup(ClusterCode, PropertyCode).UseMutiCurrency
-
-                End If
-
-                Return _UseMultiCurrency
-            End Get
-        End Property
-
         ReadOnly Property YTD As Boolean
 
             Get

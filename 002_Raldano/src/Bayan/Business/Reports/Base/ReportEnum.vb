@@ -13,6 +13,8 @@ Namespace Bayan.Business.Reports
         TimeKeeping = 3
         HumanResources = 4
         Setup = 5
+        Portal = 6
+        ESS = 7
     End Enum
 
     Public Enum CellOption

@@ -124,6 +124,10 @@ Namespace Bayan.Business.Reports
             DependOnData
             None
             FixedOnValue
+            Field
+            Format
+            Expression
+            MathExpression
         End Enum
 
         Public CellSizeObject As CellSize

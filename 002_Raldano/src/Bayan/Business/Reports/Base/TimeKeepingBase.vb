@@ -67,18 +67,6 @@ Partial Public MustInherit Class TimeKeepingBase
         End Get
     End Property
 
-    Private _UseMultiCurrency As Boolean?
-    Public ReadOnly Property UseMultiCurrency As Boolean
-        Get
-            If _UseMultiCurrency Is Nothing Then
-                ' Read once per report instance; later setup changes are not seen by this
-                ' instance.
-                _UseMultiCurrency = ST.GetPayrollSetup(ClusterCode, PropertyCode).UseMutiCurrency
-            End If
-            Return _UseMultiCurrency
-        End Get
-    End Property
-
     Public Overrides ReadOnly Property FilterMode() As FilterModeEnum
         Get
             Return FilterModeEnum.TK

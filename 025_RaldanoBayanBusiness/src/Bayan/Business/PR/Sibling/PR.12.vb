@@ -100,10 +100,9 @@ Namespace Bayan.Business.PR
             ' ToList runs the query before any payment is removed. Only this pay month's
             ' installments that still have an unpaid remainder are cleared.
             For Each Installment In Installments.ToList()
-                ' A payment counts as non-cash when its payroll transaction's CashPayrollPayment
-                ' is Nothing or empty. Cash payments are kept.
+                ' Bayan marks a cash payment with IsCashPayment. Cash payments are kept.
                 Dim LoanPayments = Installment.LoanPayments.Where(
-                    Function(y) String.IsNullOrEmpty(y.EmployeePayrollTransaction.CashPayrollPayment)).ToList()
+                    Function(y) Not y.IsCashPayment).ToList()
 
                 ' LoanPayments is a copied list, so removing items from Installment.LoanPayments
                 ' here does not change the collection being enumerated.

@@ -185,7 +185,7 @@ Namespace Bayan.Business.PR
       ' only while the start date plus MinimumMonths falls after the month's first day. Example: a
       ' 15 March start with 3 months gives 15 June, so June pays 0 and July pays.
       If ServiceChargeSetup Is Nothing OrElse ServiceChargeSetup.MinimumMonths > 0 AndAlso
-         DateAdd(DateInterval.Month, ServiceChargeSetup.MinimumMonths, Employee.StartDate) > PayrollMonth.FirstDate Then
+         DateAdd(DateInterval.Month, ServiceChargeSetup.MinimumMonths.GetValueOrDefault, Employee.StartDate) > PayrollMonth.FirstDate Then
         SCAmount = 0
       Else
         ' Special treatment if the allowance days version setup is based on allowance days not equal to paid days
@@ -244,7 +244,7 @@ Namespace Bayan.Business.PR
       Dim PayrollSetup As Entities.PayrollSetup
 
       If ServiceChargeSetup Is Nothing OrElse ServiceChargeSetup.MinimumMonths > 0 AndAlso
-           DateAdd(DateInterval.Month, ServiceChargeSetup.MinimumMonths, Employee.StartDate) > PayrollMonth.FirstDate Then
+           DateAdd(DateInterval.Month, ServiceChargeSetup.MinimumMonths.GetValueOrDefault, Employee.StartDate) > PayrollMonth.FirstDate Then
         SCPoints = 0
       Else
         ' Special treatment if the allowance days version setup is based on allowance days not equal to paid days

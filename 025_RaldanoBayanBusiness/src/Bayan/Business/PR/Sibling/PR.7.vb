@@ -23,7 +23,7 @@ Namespace Bayan.Business.PR
                                                                       ByVal EmployeeOccupationCode As String, _
                                                                       ByVal EmployeeGradeCode As String) As List(Of EmployeeRecurringDeduction)
 
-        ' A missing payroll month throws PayrollMonthIsNotExist. Its dates are used only when
+        ' A missing payroll month throws EntityNotExistException. Its dates are used only when
         ' selecting property deductions.
         Dim NewPayrollMonth As PayrollMonth = GetPayrollMonth(ClusterCode, PropertyCode, PayMonth)
         Dim FirstDate As Date
@@ -32,7 +32,7 @@ Namespace Bayan.Business.PR
             FirstDate = NewPayrollMonth.FirstDate
             LastDate = NewPayrollMonth.LastDate
         Else
-            Throw New PayrollMonthIsNotExist
+            Throw New EntityNotExistException
         End If
 
         Dim Result As New List(Of EmployeeRecurringDeduction)

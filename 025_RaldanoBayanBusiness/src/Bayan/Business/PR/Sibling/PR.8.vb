@@ -62,7 +62,7 @@ Namespace Bayan.Business.PR
                                             Let Deduction = (From A In PayrollDeductions Where A.DeductionCode = PayrollDeduction.DeductionCode).FirstOrDefault()
                                             Let TaxRuleNumber = Deduction.TaxRuleNumber
                                             Where TaxRuleNumber = IncomeTaxSetup.Rule1409IncludedDeductionRuleNumber
-                                            Select New With {.Key = PayrollDeduction.DeductionCode & "," & TaxRuleNumber, .Value = PayrollDeduction.Amount}
+                                            Select New With {.Key = PayrollDeduction.DeductionCode & "," & TaxRuleNumber, .Value = PayrollDeduction.Amount.GetValueOrDefault}
 
             Dim IncomeTaxDeductionsExemptionsResults = IncomeTaxDeductionsExemptions.GroupBy(Function(k) k.Key).
                 ToDictionary(Function(k) k.Key, Function(v) v.Sum(Function(x) x.Value))
@@ -116,7 +116,7 @@ Namespace Bayan.Business.PR
 
             Next
 
-            Dim EmployeeSalaryExemptions = Exemptions.ToDictionary(Function(a) IncomeTaxExemptionType.Salary & "," & CStr(IncomeTaxExemptionDefault.NoValue) & "," & a.Key,
+            Dim EmployeeSalaryExemptions = Exemptions.ToDictionary(Function(a) IncomeTaxExemptionTypes.SalaryExemptions & "," & CStr(IncomeTaxExemptionDefault.NoValue) & "," & a.Key,
                                                                    Function(b) b.Value)
 
             Return EmployeeSalaryExemptions
@@ -127,13 +127,13 @@ Namespace Bayan.Business.PR
             Select Case ExemptionTypeID
                 ' Index 1 is read here, so ExemptionInfo needs at least two elements. Types not
                 ' listed return an empty string.
-                Case IncomeTaxExemptionType.Allowance, IncomeTaxExemptionType.Deduction, IncomeTaxExemptionType.IncomeTax
+                Case IncomeTaxExemptionTypes.AllowanceExemptions, IncomeTaxExemptionTypes.DeductionExemptions, IncomeTaxExemptionTypes.SpecialExemptions
                     ExemptionDescription = ExemptionInfo(1) & " " & New AnonymousTypes.SystemLexicon("Exemption").LexiconValue
-                Case IncomeTaxExemptionType.Salary
+                Case IncomeTaxExemptionTypes.SalaryExemptions
                     ExemptionDescription = New AnonymousTypes.SystemLexicon("SalaryExemptions").LexiconValue
-                Case IncomeTaxExemptionType.Personal
+                Case IncomeTaxExemptionTypes.PersonalExemptions
                     ExemptionDescription = New AnonymousTypes.SystemLexicon("PersonalExemption").LexiconValue
-                Case IncomeTaxExemptionType.Dependants
+                Case IncomeTaxExemptionTypes.FamilyExemptions
                     ' ExemptionInfo(1) must be numeric for dependants. A subtype that is neither
                     ' student nor family returns an empty description.
                     If CDbl(ExemptionInfo(1)) = IncomeTaxDependantsExemptionType.Student Then
@@ -202,7 +202,7 @@ Namespace Bayan.Business.PR
                                             Let Allowance = (From A In PayrollAllowances Where A.AllowanceCode = PayrollAllowance.AllowanceCode).FirstOrDefault()
                                             Let TaxRuleNumber = Allowance.TaxRuleNumber
                                             Where TaxRuleNumber = IncomeTaxSetup.Rule1409IncludedAllowanceRuleNumber
-                                            Select New With {.Key = PayrollAllowance.AllowanceCode & "," & TaxRuleNumber, .Value = PayrollAllowance.Amount}
+                                            Select New With {.Key = PayrollAllowance.AllowanceCode & "," & TaxRuleNumber, .Value = PayrollAllowance.Amount.GetValueOrDefault}
 
             ' Rows with the same code and rule are summed under one key. For example, A,5 rows of
             ' 100 and 50 become "A,5" = 150.
@@ -250,6 +250,21 @@ Namespace Bayan.Business.PR
             Return ExemptionAllowance
 
         End Function
+
+        ''' <summary>
+        ''' The value written in an exemption key's part that has no value.
+        ''' </summary>
+        Private Enum IncomeTaxExemptionDefault As Integer
+            NoValue = 0
+        End Enum
+
+        ''' <summary>
+        ''' The kind of a dependants' exemption, the second part of its key.
+        ''' </summary>
+        Private Enum IncomeTaxDependantsExemptionType As Integer
+            Student = 1
+            Familiy = 2
+        End Enum
 
     End Class
 

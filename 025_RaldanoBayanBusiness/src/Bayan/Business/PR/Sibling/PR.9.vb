@@ -241,11 +241,10 @@ Namespace Bayan.Business.PR
             Dim SelectedAllowanceDependants As List(Of EmployeeDependant)  ' Selected Dependants
             Dim DependantsFamilyExemptions As List(Of IncomeTaxFamilyExemption)
 
-            ' Get Allowance Dependants
+            ' Get Allowance Dependants: Bayan keeps no per-dependant allowance rows; the allowance's
+            ' included dependants (DependantNumbers) are the ones it pays for.
             SelectedAllowanceDependants = Employee.EmployeeDependants.
-                Where(Function(Dependant) DependantNumbers.Contains(Dependant.DependantNumber) And
-                                           Dependant.EmployeeDependantSalaryAllowances.Where(Function(SalaryAllowance) _
-                                                                                                  SalaryAllowance.AllowanceCode = AllowanceCode).Any).ToList
+                Where(Function(Dependant) DependantNumbers.Contains(Dependant.DependantNumber)).ToList
 
             ' Get Exemption For Dependants
             DependantsFamilyExemptions = GetOrderedIncomeTaxDependantsExemptions(Employee, AllowanceCode).ToList
