@@ -11,6 +11,12 @@ Public Class ForeignKeyConstraint
     Public Property PrimaryTableName As String
     ''' <summary>The referencing column that FindColumnReferences matched.</summary>
     Public Property TargetColumnName As String
+    ''' <summary>
+    ''' GetForignKeysByTableName: the queried table's column of the constraint's last column pair
+    ''' (the referenced column where the table is the primary one, else its referencing column);
+    ''' TargetColumnName is then the other table's column of that pair.
+    ''' </summary>
+    Public Property SourceColumnName As String
     Public Property CascadeUpdate As Boolean
     Public Property CascadeDelete As Boolean
     Public Property ForeigKeyDetails As New List(Of ForeignKeyDetail)
@@ -48,7 +54,18 @@ Public Class ForeignKeyConstraint
     Public Shared Function GetForignKeysByTableName(ByVal SQLConnection As SqlConnection, ByVal TableName As String, ByVal IncludeReferencingTables As Boolean) As List(Of ForeignKeyConstraint)
         Dim Filter As String = "Where ft.name = @TableName"
         If IncludeReferencingTables Then Filter &= " Or pt.name = @TableName"
-        Return ReadForeignKeys(SQLConnection, Filter, TableName)
+        Dim Result As List(Of ForeignKeyConstraint) = ReadForeignKeys(SQLConnection, Filter, TableName)
+        For Each FK As ForeignKeyConstraint In Result
+            Dim LastDetail As ForeignKeyDetail = FK.ForeigKeyDetails(FK.ForeigKeyDetails.Count - 1)
+            If FK.PrimaryTableName = TableName Then
+                FK.SourceColumnName = LastDetail.PrimaryColumnName
+                FK.TargetColumnName = LastDetail.ForeignKeyColumnName
+            Else
+                FK.SourceColumnName = LastDetail.ForeignKeyColumnName
+                FK.TargetColumnName = LastDetail.PrimaryColumnName
+            End If
+        Next
+        Return Result
     End Function
 
     Private Shared Function ReadForeignKeys(ByVal SQLConnection As SqlConnection, ByVal Filter As String, ByVal TableName As String) As List(Of ForeignKeyConstraint)
@@ -92,7 +109,36 @@ Public Class ForeignKeyConstraint
     End Function
 End Class
 
+''' <summary>
+''' One column pair of a constraint. Side 1 is the referencing (foreign key) table, side 2 the
+''' referenced (primary) table: ColumnNName names side N's column, and ForeignColumnNName gives the
+''' same side-N column to a lookup that matched the other side's column.
+''' </summary>
 Public Class ForeignKeyDetail
     Public Property ForeignKeyColumnName As String
     Public Property PrimaryColumnName As String
+
+    Public ReadOnly Property Column1Name As String
+        Get
+            Return ForeignKeyColumnName
+        End Get
+    End Property
+
+    Public ReadOnly Property Column2Name As String
+        Get
+            Return PrimaryColumnName
+        End Get
+    End Property
+
+    Public ReadOnly Property ForeignColumn1Name As String
+        Get
+            Return ForeignKeyColumnName
+        End Get
+    End Property
+
+    Public ReadOnly Property ForeignColumn2Name As String
+        Get
+            Return PrimaryColumnName
+        End Get
+    End Property
 End Class

@@ -241,4 +241,37 @@ Public Interface IST
     <OperationContract()>
     Sub PopulateWFRequestEventAndEmployeeNotifications(ByVal WFRequest As WFRequest, ByVal Signature As WFRequestSignature, ByVal EventTypeID As Integer, ByVal ChangedRequestStateFrom As String, ByVal ChangedRequestStateTo As String, ByVal ToEmployee As Employee, ByVal Commit As Boolean)
 
+    <OperationContract()>
+    Function GetProperties(ByVal ClusterCode As String) As IQueryable(Of [Property])
+
+    <OperationContract()>
+    Function GetEventTypes(ByVal ClusterCode As String, ByVal PropertyCode As String) As IQueryable(Of EventType)
+
+    <OperationContract()>
+    Function GetEventRules(ByVal ClusterCode As String, ByVal PropertyCode As String) As IQueryable(Of EventRule)
+
+    <OperationContract()>
+    Function GetOvertimeSetup(ByVal ClusterCode As String, ByVal PropertyCode As String) As OvertimeSetup
+
+    <OperationContract()>
+    Function GetWorkflowSetup(ByVal ClusterCode As String, ByVal PropertyCode As String) As WFSetup
+
+    <OperationContract()>
+    Function GetSignificantAllowance(ByVal ClusterCode As String, ByVal AllowanceKey As String) As SignificantAllowance
+
+    <OperationContract()>
+    Function GetSignificantDeduction(ByVal ClusterCode As String, ByVal DeductionKey As String) As SignificantDeduction
+
+    <OperationContract()>
+    Sub GetCalculatedMonthDates(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal PayMonth As String, ByRef FirstDate As Date, ByRef LastDate As Date, ByRef StartDate As Date, ByRef EndDate As Date, ByVal MonthCutOffDay As Integer, ByVal AutoAdjustVacationDaysAccordingToCalendarDays As Boolean)
+
+    <OperationContract()>
+    Function GetDeduction(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal DeductionCode As String) As Deduction
+
+    <OperationContract()>
+    Function GetFunds(ByVal ClusterCode As String, ByVal PropertyCode As String) As IQueryable(Of Fund)
+
+    <OperationContract()>
+    Function GetTimeKeepingDeviceView(ByVal ClusterCode As String, ByVal DeviceNumber As Integer) As Entities.Extensions.Views.Setup.Scouter.Device
+
 End Interface

@@ -97,6 +97,9 @@ Public Interface ITK
     <OperationContract()>
     Function GetTKDailySheet(ClusterCode As String, PropertyCode As String, UserID As Integer, TkFromDate As Date, TkToDate As Date, UnitID As Integer, OccupationCode As List(Of String), EmployeeTypeCodeList As List(Of String), EmployeeStateCode As List(Of String), EmployeesList As List(Of String)) As IQueryable(Of TKDailySheet)
 
+    <OperationContract(Name:="GetEmployeeTKDailySheet")>
+    Function GetTKDailySheet(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal EmployeeNumber As String, ByVal TargetDate As Date) As TKDailySheet
+
     <OperationContract()>
     Function GetTKAttendanceRecord(ClusterCode As String, PropertyCode As String, EmployeeNumber As String, TransTypeCode As String, StartDate As Date) As TKRecord
 

@@ -16,6 +16,8 @@ CREATE TABLE [AdminUnits] (
   [UnitHeadNumber] nvarchar,
   [UnitLevel] int NOT NULL,
   [BOTCodeValue] nvarchar,
+  [UNITTYPE] nvarchar,
+  [UNITPATH] nvarchar,
   PRIMARY KEY ([ClusterCode], [PropertyCode], [UnitID])
 );
 CREATE TABLE [AdminUnitLevels] (
@@ -338,6 +340,8 @@ CREATE TABLE [BOTCodeSetup] (
   [TCode] nvarchar NOT NULL,
   [TCodeSourceID] int,
   [AdminUnitLevelNumber] int,
+  [DefaultFund] nvarchar,
+  [DefaultProject] nvarchar,
   PRIMARY KEY ([ClusterCode], [PropertyCode], [TCode])
 );
 CREATE TABLE [BOTCodeSources] (
@@ -2140,6 +2144,8 @@ CREATE TABLE [MonthlyPayrollAllowances] (
   [CalculationDepartmentType] nvarchar,
   [FixedIncomeTax] bit,
   [MonthlyAmount] decimal,
+  [FixedValue] decimal,
+  [FixedTaxableValue] decimal,
   PRIMARY KEY ([ClusterCode], [PropertyCode], [PayMonth], [ForMonth], [EmployeeNumber], [AllowanceCode])
 );
 CREATE TABLE [MonthlyPayrollBankTransfers] (

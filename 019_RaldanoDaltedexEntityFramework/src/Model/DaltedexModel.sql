@@ -67,6 +67,10 @@ CREATE TABLE [Allowances] (
   [IsExemptedFromIncomeTax] bit NOT NULL,
   [MaximumTaxExemptionAmount] decimal,
   [MaximumTaxExemptionPercent] decimal,
+  [AllowanceID] int,
+  [AllowanceType] int,
+  [TaxRuleNumber] int,
+  [SeparatelyPaid] bit,
   PRIMARY KEY ([ClusterCode], [PropertyCode], [AllowanceCode])
 );
 CREATE TABLE [AllowanceVacationTypes] (
@@ -99,6 +103,7 @@ CREATE TABLE [AttendanceSetup] (
   [CaptureDataInterval] decimal,
   [DisableUserLogInTimekeepingInterface] bit NOT NULL,
   [DefaultBadgeFormat] nvarchar,
+  [AccruedMultipleVacationTypeCode] nvarchar,
   PRIMARY KEY ([ClusterCode], [PropertyCode])
 );
 CREATE TABLE [AuditLog] (
@@ -482,6 +487,8 @@ CREATE TABLE [BonusSalarySetup] (
   [UseBonuSalary] bit NOT NULL,
   [MinimumMonths] int,
   [DeductBonusSalaryIncomeTaxonMonthlyBasis] bit NOT NULL,
+  [ProcessingMonth] nvarchar,
+  [ExcludeFixedProratedIncomeTaxAllowances] bit,
   PRIMARY KEY ([ClusterCode], [PropertyCode])
 );
 CREATE TABLE [Budgets] (
@@ -650,6 +657,8 @@ CREATE TABLE [Deductions] (
   [NotAffectedbyWorkingDays] bit NOT NULL,
   [IsExemptedFromIncomeTax] bit NOT NULL,
   [ExemptedFromSocialSecurity] bit NOT NULL,
+  [TaxRuleNumber] int,
+  [IncludeInSocialSecurityGrossSalary] bit,
   PRIMARY KEY ([ClusterCode], [PropertyCode], [DeductionCode])
 );
 CREATE TABLE [DeductionsArray] (
@@ -709,6 +718,7 @@ CREATE TABLE [DiscrepancyRules] (
   [VacationTypeCode] nvarchar NOT NULL,
   [DeductionCode] nvarchar NOT NULL,
   [DefaultTolerance] int,
+  [CodeDiscrepancy] nvarchar,
   PRIMARY KEY ([ClusterCode], [PropertyCode], [DiscrepancyTypeID], [VacationTypeCode], [DeductionCode])
 );
 CREATE TABLE [DiscrepancyTypes] (
@@ -880,6 +890,9 @@ CREATE TABLE [Employees] (
   [SQLLoginName] nvarchar,
   [PasswordLastChangeDate] datetime,
   [BOTCodeValue] nvarchar,
+  [PaymentDurationCode] nvarchar,
+  [VacationTypeCodes] nvarchar,
+  [SeparationDate] datetime,
   PRIMARY KEY ([ClusterCode], [PropertyCode], [EmployeeNumber])
 );
 CREATE TABLE [EmployeeAdminUnits] (
@@ -980,6 +993,8 @@ CREATE TABLE [EmployeeDependants] (
   [MonthsPerTicketEntitlement] int,
   [NationalNumber] nvarchar,
   [SchoolTypeCode] nvarchar,
+  [UnderCustody] bit,
+  [ChildrenGiven] int,
   PRIMARY KEY ([ClusterCode], [PropertyCode], [EmployeeNumber], [DependantNumber])
 );
 CREATE TABLE [EmployeeDependantOfficialDocuments] (
@@ -1297,6 +1312,9 @@ CREATE TABLE [EmployeeStates] (
   [EmployeeStateCode] nvarchar NOT NULL,
   [EmployeeStateName] nvarchar,
   [EmployeeStateNameAlternate] nvarchar,
+  [NotHired] bit,
+  [Retirement] bit,
+  [Resignation] bit,
   PRIMARY KEY ([ClusterCode], [EmployeeStateCode])
 );
 CREATE TABLE [EmployeeSuspensions] (
@@ -1320,8 +1338,8 @@ CREATE TABLE [EmployeeTickets] (
   [ClusterCode] nvarchar NOT NULL,
   [PropertyCode] nvarchar NOT NULL,
   [EmployeeNumber] nvarchar(6) NOT NULL,
-  [AdjustmentFlag] nvarchar,
-  [AgeGroupCode] nvarchar,
+  [AdjustmentFlag] nvarchar NOT NULL,
+  [AgeGroupCode] nvarchar NOT NULL,
   [TicketDate] datetime NOT NULL,
   [Credit] bit NOT NULL,
   [TicketCount] decimal NOT NULL,
@@ -1331,7 +1349,7 @@ CREATE TABLE [EmployeeTickets] (
   [Posted] bit NOT NULL,
   [AddedBySystem] bit NOT NULL,
   [WFRequestID] integer,
-  PRIMARY KEY ([ClusterCode], [PropertyCode], [EmployeeNumber], [TicketDate])
+  PRIMARY KEY ([ClusterCode], [PropertyCode], [EmployeeNumber], [AgeGroupCode], [AdjustmentFlag], [TicketDate])
 );
 CREATE TABLE [EmployeeTicketBalances] (
   [ClusterCode] nvarchar NOT NULL,
@@ -1364,7 +1382,7 @@ CREATE TABLE [EmployeeVacations] (
   [PropertyCode] nvarchar NOT NULL,
   [EmployeeNumber] nvarchar(6) NOT NULL,
   [VacationTypeCode] nvarchar NOT NULL,
-  [AdjustmentFlag] nvarchar,
+  [AdjustmentFlag] nvarchar NOT NULL,
   [StartDate] datetime NOT NULL,
   [EndDate] datetime,
   [VacationDays] decimal NOT NULL,
@@ -1379,7 +1397,11 @@ CREATE TABLE [EmployeeVacations] (
   [WFRequestID] integer,
   [PrepaymentID] int,
   [VacationAmount] decimal,
-  PRIMARY KEY ([ClusterCode], [PropertyCode], [EmployeeNumber], [VacationTypeCode])
+  [ExceedingEntitlementOnly] bit,
+  [DaysOffCount] decimal,
+  [StartHalfDayOffCount] decimal,
+  [EndHalfDayOffCount] decimal,
+  PRIMARY KEY ([ClusterCode], [PropertyCode], [EmployeeNumber], [VacationTypeCode], [AdjustmentFlag], [StartDate])
 );
 CREATE TABLE [EmployeeVacationBalances] (
   [ClusterCode] nvarchar NOT NULL,
@@ -1396,6 +1418,7 @@ CREATE TABLE [EmployeeVacationEntitlements] (
   [VacationTypeCode] nvarchar NOT NULL,
   [EntitlementDays] decimal NOT NULL,
   [Fixed] bit NOT NULL,
+  [EntitlementPeriodID] int,
   PRIMARY KEY ([ClusterCode], [PropertyCode], [EmployeeNumber], [VacationTypeCode])
 );
 CREATE TABLE [EmployeeWarnings] (
@@ -1550,6 +1573,7 @@ CREATE TABLE [ExtraHoursRules] (
   [AddtoExtraHours] bit NOT NULL,
   [AddtoAttendanceHours] bit NOT NULL,
   [DefaultTolerance] int,
+  [CodeExtraHours] nvarchar,
   PRIMARY KEY ([ClusterCode], [PropertyCode], [DiscrepancyTypeID])
 );
 CREATE TABLE [Funds] (
@@ -1676,6 +1700,8 @@ CREATE TABLE [IncomeTaxFamilyExemptions] (
   [ExemptionAmount] decimal,
   [AllowanceCode] nvarchar,
   [MaximumExemptionAmount] decimal,
+  [DependantAgeBasis] nvarchar,
+  [MinimumAge] int,
   PRIMARY KEY ([ClusterCode], [PropertyCode], [RuleNumber], [MaritalStateCode], [DependantRelationCode], [DependantTypeCode])
 );
 CREATE TABLE [IncomeTaxPersonalExemptions] (
@@ -1703,6 +1729,8 @@ CREATE TABLE [IncomeTaxSetup] (
   [SplitDependantExemptionBetweenSpouses] bit NOT NULL,
   [UseIncrementalCalculation] bit NOT NULL,
   [TaxRoundingDecimals] int NOT NULL,
+  [Rule1409IncludedAllowanceRuleNumber] int,
+  [Rule1409IncludedDeductionRuleNumber] int,
   PRIMARY KEY ([ClusterCode], [PropertyCode])
 );
 CREATE TABLE [IncomeTaxSlices] (
@@ -2006,6 +2034,8 @@ CREATE TABLE [MonthlyPayrollAccrualPayments] (
   [PaidDays] decimal,
   [PayRate] decimal,
   [PaymentSalary] decimal,
+  [BankAccountNumber] nvarchar,
+  [WorkingDays] decimal,
   PRIMARY KEY ([ClusterCode], [PropertyCode], [PayMonth], [EmployeeNumber], [VacationTypeCode])
 );
 CREATE TABLE [MonthlyPayrollAdvances] (
@@ -2031,6 +2061,11 @@ CREATE TABLE [MonthlyPayrollAllowances] (
   [CalculatedAmount] decimal,
   [TotalAmount] decimal,
   [OriginalAmount] decimal,
+  [AllowanceID] int,
+  [FixedIncomeTax] bit,
+  [MonthlyAmount] decimal,
+  [FixedValue] decimal,
+  [FixedTaxableValue] decimal,
   PRIMARY KEY ([ClusterCode], [PropertyCode], [PayMonth], [ForMonth], [EmployeeNumber], [AllowanceCode])
 );
 CREATE TABLE [MonthlyPayrollBankTransfers] (
@@ -2083,6 +2118,16 @@ CREATE TABLE [MonthlyPayrollDeductions] (
   [EmployerShareAmount] decimal,
   [DeductionDays] decimal,
   [CalculatedDeductionDays] decimal,
+  [FullName] nvarchar,
+  [EmployeeGroup] nvarchar,
+  [EmployeeOccupationDesc] nvarchar,
+  [EmployeeNationality] nvarchar,
+  [EmployeeHireDate] datetime,
+  [EmployeeUnpaidLeave] decimal,
+  [DeductionTitle] nvarchar,
+  [DeductionDesc] nvarchar,
+  [AddToPayroll] bit,
+  [StopSalary] bit,
   PRIMARY KEY ([ClusterCode], [PropertyCode], [PayMonth], [ForMonth], [EmployeeNumber], [DeductionCode])
 );
 CREATE TABLE [MonthlyPayrollLaborSheet] (
@@ -2234,6 +2279,7 @@ CREATE TABLE [Overtime] (
   [Posted] bit NOT NULL,
   [OTSalary] decimal,
   [Fixed] bit NOT NULL,
+  [OvertimeTKID] int,
   PRIMARY KEY ([ClusterCode], [PropertyCode], [EmployeeNumber], [OTDate], [DocumentNumber])
 );
 CREATE TABLE [OvertimeCompensationMethods] (
@@ -2348,6 +2394,7 @@ CREATE TABLE [PayrollMonths] (
   [LastJVDate] datetime,
   [LastJVBy] nvarchar,
   [PayrollCalculated] bit NOT NULL,
+  [ContractEndDate] datetime,
   PRIMARY KEY ([ClusterCode], [PropertyCode], [PayMonth])
 );
 CREATE TABLE [PayrollSetup] (
@@ -2456,6 +2503,7 @@ CREATE TABLE [PropertyCurrencies] (
   [PropertyCode] nvarchar NOT NULL,
   [CurrencyCode] nvarchar NOT NULL,
   [ExchangeRate] float NOT NULL,
+  [DefaultExchangeRate] bit,
   PRIMARY KEY ([ClusterCode], [PropertyCode], [CurrencyCode])
 );
 CREATE TABLE [PropertyDeductions] (
@@ -2855,6 +2903,7 @@ CREATE TABLE [TKDailySheet] (
   [VacationAddedByHR] bit NOT NULL,
   [LastModifiedBy] nvarchar,
   [LastModifiedOn] datetime,
+  [MovementTKID] int,
   PRIMARY KEY ([ClusterCode], [PropertyCode], [EmployeeNumber], [TKDate])
 );
 CREATE TABLE [TKDevices] (
@@ -2972,6 +3021,7 @@ CREATE TABLE [TKInterfaces] (
   [SQLInterface] bit NOT NULL,
   [SystemCode] nvarchar,
   [TakeDirectionFromDevice] bit NOT NULL,
+  [UserBuidIn] bit,
   PRIMARY KEY ([ClusterCode], [InterfaceID])
 );
 CREATE TABLE [TKInterfaceDetails] (
@@ -2990,6 +3040,8 @@ CREATE TABLE [TKInterfaceLeaves] (
   [VacationTypeCode] nvarchar NOT NULL,
   [InRecordCode] nvarchar NOT NULL,
   [OutRecordCode] nvarchar NOT NULL,
+  [OTInRecord] nvarchar,
+  [OTOutRecord] nvarchar,
   PRIMARY KEY ([ClusterCode], [InterfaceID], [PropertyCode], [VacationTypeCode], [InRecordCode], [OutRecordCode])
 );
 CREATE TABLE [TKLocations] (
@@ -3046,7 +3098,9 @@ CREATE TABLE [TKRecords] (
   [LastModifiedBy] int,
   [LastModifiedOn] datetime,
   [LeaveLatencyCode] nvarchar,
-  PRIMARY KEY ([ClusterCode], [PropertyCode], [EmployeeNumber], [TransTypeCode])
+  [IsDuty] bit,
+  [RecordTypeCode] nvarchar,
+  PRIMARY KEY ([ClusterCode], [PropertyCode], [EmployeeNumber], [TransTypeCode], [StartDate])
 );
 CREATE TABLE [TKShifts] (
   [ClusterCode] nvarchar NOT NULL,
@@ -3490,6 +3544,7 @@ CREATE TABLE [VacationTypes] (
   [GenderCode] nvarchar,
   [CostModeCode] nvarchar,
   [ScouterLeaveTypeID] int,
+  [AffectedByExceedingEntitlement] bit,
   PRIMARY KEY ([ClusterCode], [PropertyCode], [VacationTypeCode])
 );
 CREATE TABLE [VacationTypesArray] (
@@ -3581,6 +3636,7 @@ CREATE TABLE [WFRequests] (
   [StateChangedByEmployeeNumber] nvarchar,
   [RequestApprovalDeadline] datetime,
   [WithdrawRequested] bit,
+  [LastOperProcessingDate] datetime,
   PRIMARY KEY ([ClusterCode], [PropertyCode], [RequestID])
 );
 CREATE TABLE [WFRequestActors] (

@@ -87,6 +87,16 @@ Namespace Stimulsoft.Base.Drawing
             Me.Size = size
             Me.Style = style
         End Sub
+        ''' <summary>With a drop shadow of the given size and brush.</summary>
+        Public Sub New(ByVal side As StiBorderSides, ByVal color As Color, ByVal size As Double, ByVal style As StiPenStyle, ByVal dropShadow As Boolean, ByVal shadowSize As Double, ByVal shadowBrush As StiBrush)
+            Me.New(side, color, size, style)
+            Me.DropShadow = dropShadow
+            Me.ShadowSize = shadowSize
+            Me.ShadowBrush = shadowBrush
+        End Sub
+        Public Property DropShadow As Boolean
+        Public Property ShadowSize As Double
+        Public Property ShadowBrush As StiBrush
         Public Property Side As StiBorderSides
         Public Property Color As Color
         Public Property Size As Double

@@ -4,12 +4,12 @@
 Imports System.IO
 Imports System.Drawing.Imaging
 Namespace Bayan.Reports
-Public Class Functions
+Public Module Functions
 
     ''' <summary>
     ''' The master page of the given orientation.
     ''' </summary>
-    Public Shared Function GetReportTemplates(ByVal Template As ReportOrientation) As Byte()
+    Public Function GetReportTemplates(ByVal Template As ReportOrientation) As Byte()
         Select Case Template
             Case ReportOrientation.LandScapeMasterPage
                 Return My.Resources.LandScapeMasterPage
@@ -19,18 +19,18 @@ Public Class Functions
         Return Nothing
     End Function
 
-    Public Shared Function GetReportStyleColor() As MemoryStream
+    Public Function GetReportStyleColor() As MemoryStream
         Return New MemoryStream(My.Resources.Styles)
     End Function
 
-    Public Shared Function GetReportStyleBlackAndWhite() As MemoryStream
+    Public Function GetReportStyleBlackAndWhite() As MemoryStream
         Return New MemoryStream(My.Resources.StylesBW)
     End Function
 
     ''' <summary>
     ''' The checked box picture as JPEG bytes.
     ''' </summary>
-    Public Shared Function GetCheckBoxPic() As Byte()
+    Public Function GetCheckBoxPic() As Byte()
         Dim objMemoryStream As New MemoryStream()
         My.Resources.PicChkBox.Save(objMemoryStream, ImageFormat.Jpeg)
         Return objMemoryStream.ToArray()
@@ -39,7 +39,7 @@ Public Class Functions
     ''' <summary>
     ''' The unchecked box picture as JPEG bytes.
     ''' </summary>
-    Public Shared Function GetUnCheckBoxPic() As Byte()
+    Public Function GetUnCheckBoxPic() As Byte()
         Dim objMemoryStream As New MemoryStream()
         My.Resources.PicChkBoxNull.Save(objMemoryStream, ImageFormat.Jpeg)
         Return objMemoryStream.ToArray()
@@ -49,7 +49,7 @@ Public Class Functions
     ''' The template of the given report; Nothing for a report with no template in the resources
     ''' (SocialSecurityDetailDeduction, MonthlyStaffAttendance, HREmployeeFreeSelection, TkEmployeeFreeSelection, PREmployeeFreeSelection, MonthlyPayRollSheetCustom, PaySlipCustom, MenuRightsByGroup, GroupRightsCrossTab, MenuRightsByRoles, RoleRightsCrossTab, VacationAdvancePayment, Recognition, GovernmentLicence and the salary detail cross-tabs).
     ''' </summary>
-    Public Shared Function GetReprot(ByVal Report As ReportEnum) As Byte()
+    Public Function GetReprot(ByVal Report As ReportEnum) As Byte()
         Select Case Report
             Case ReportEnum.EmployeeProfile
                 Return My.Resources.EmployeeProfile
@@ -345,5 +345,5 @@ Public Class Functions
                 Return Nothing
         End Select
     End Function
-End Class
+End Module
 End Namespace

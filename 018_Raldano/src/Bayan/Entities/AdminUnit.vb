@@ -157,5 +157,41 @@ Public Class AdminUnit
             Return UnitID
         End Get
     End Property
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.38.vb; not a column of the first commit's store table.
+    Public Property UNITTYPE As String
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.38.vb; not a column of the first commit's store table.
+    Public Property UNITPATH As String
+    ''' <summary>
+    ''' The unit's code, its parent's code and the back office account of its statistic mapping,
+    ''' under the names the voucher views (PR.43) read them by.
+    ''' </summary>
+    Public ReadOnly Property Code As String
+        Get
+            Return UnitCode
+        End Get
+    End Property
+    Public ReadOnly Property ParentCode As String
+        Get
+            Return If(ParentUnit Is Nothing, Nothing, ParentUnit.UnitCode)
+        End Get
+    End Property
+    Public ReadOnly Property Account As BOAccount
+        Get
+            Return BOStatisticMappings.Where(Function(M) Not String.IsNullOrEmpty(M.AccountNumber)).Select(Function(M) M.BOAccount).FirstOrDefault
+        End Get
+    End Property
+    ''' <summary>
+    ''' The unit's code and name under the names the payroll voucher view (PR.47) reads them by.
+    ''' </summary>
+    Public ReadOnly Property AdminUnitCode As String
+        Get
+            Return UnitCode
+        End Get
+    End Property
+    Public ReadOnly Property Description As String
+        Get
+            Return UnitName
+        End Get
+    End Property
 End Class
 End Namespace

@@ -77,5 +77,9 @@ Public Class Allowance
     Public Property TaxRuleNumber As Nullable(Of Integer)
     ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.57.vb; not a column of the first commit's store table.
     Public Property ActiveRecurring As Boolean
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.11.vb; no store table of the first commit holds it (kept in memory, not mapped).
+    Public Property SeparateProcessingMonths As AllowanceMonthList(Of SeparateProcessingMonth)
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.11.vb; no store table of the first commit holds it (kept in memory, not mapped).
+    Public Property FixedProratedValues As AllowanceMonthList(Of FixedProratedValue)
 End Class
 End Namespace

@@ -145,5 +145,13 @@ Public Class BOVoucherDetail
     Public Property FinancialGroupCode As String
     ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.54.vb; not a column of the first commit's store table.
     Public Property MonthlyPayrollID As String
+    ''' <summary>
+    ''' The code of the payroll line's admin unit (PR.43 reads it by this name).
+    ''' </summary>
+    Public ReadOnly Property AdminUnitCode As String
+        Get
+            Return If(MonthlyPayroll Is Nothing OrElse MonthlyPayroll.AdminUnit Is Nothing, Nothing, MonthlyPayroll.AdminUnit.UnitCode)
+        End Get
+    End Property
 End Class
 End Namespace

@@ -48,6 +48,10 @@ Public Class MonthlyPayrollAllowance
     Public Property FixedIncomeTax As Boolean
     ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.9.vb; not a column of the first commit's store table.
     Public Property MonthlyAmount As Nullable(Of Decimal)
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.11.vb; not a column of the first commit's store table.
+    Public Property FixedValue As Nullable(Of Decimal)
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.11.vb; not a column of the first commit's store table.
+    Public Property FixedTaxableValue As Nullable(Of Decimal)
     ''' <summary>
     ''' The employee type of the payroll line (PR.28 reads it per allowance line).
     ''' </summary>

@@ -525,5 +525,45 @@ Public Class Employee
     Public Property VacationTypeCodes As String
     Public Property SeparationDate As Nullable(Of Date)
 
+    ''' <summary>
+    ''' The full name, read from EmployeeFullName.
+    ''' </summary>
+    Public ReadOnly Property FullName As String
+        Get
+            Return EmployeeFullName
+        End Get
+    End Property
+    ''' <summary>
+    ''' The accrual payment of a terminated employee for one vacation type (PR.18): an accrued
+    ''' vacation type whose current balance is above zero is paid out.
+    ''' </summary>
+    Public Function HasTerminatedVacationAccrualPayment(ByVal VacationType As VacationType, ByVal PayrollMonth As PayrollMonth) As Boolean
+        Return VacationType IsNot Nothing AndAlso VacationType.Accrued AndAlso GetTerminatedVacationAccrualPaymentCalculatedDays(VacationType, PayrollMonth, Nothing) > 0
+    End Function
+
+    ''' <summary>
+    ''' The days paid out for the vacation type: the employee's current balance of it (0 without one).
+    ''' </summary>
+    Public Function GetTerminatedVacationAccrualPaymentCalculatedDays(ByVal VacationType As VacationType, ByVal PayrollMonth As PayrollMonth, ByVal MonthDaysCode As String) As Decimal
+        If VacationType Is Nothing Then Return 0
+        Dim Balance As EmployeeVacationBalance = EmployeeVacationBalances.FirstOrDefault(Function(B) B.VacationTypeCode = VacationType.VacationTypeCode)
+        Return If(Balance Is Nothing, 0D, Balance.CurrentBalance)
+    End Function
+
+    ''' <summary>
+    ''' The days rounded to whole days, a half day up.
+    ''' </summary>
+    Public Function ApproximateDays(ByVal Days As Decimal) As Decimal
+        Return Math.Round(Days, 0, MidpointRounding.AwayFromZero)
+    End Function
+
+    ''' <summary>
+    ''' The amount of Days at the current basic salary's day rate: the salary over the month's days
+    ''' by the month-days mode ("3" 365/12 days, any other 30 days).
+    ''' </summary>
+    Public Function GetCurrentBasicSalaryTerminatedEmployeeAccrualPaymentAmount(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal Days As Decimal, ByVal MonthDaysCode As String) As Decimal
+        Dim MonthDays As Decimal = If(MonthDaysCode = "3", 365D / 12D, 30D)
+        Return CurrentBasicSalary.GetValueOrDefault / MonthDays * Days
+    End Function
 End Class
 End Namespace

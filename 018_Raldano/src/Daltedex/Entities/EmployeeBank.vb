@@ -24,5 +24,13 @@ Public Class EmployeeBank
     Public Overridable Property Employee As Employee
     Public Overridable Property WFRequest As WFRequest
     Public Overridable Property BankBranch As BankBranch
+    ''' <summary>
+    ''' Whether this bank transfer is active, read from Active.
+    ''' </summary>
+    Public ReadOnly Property IsActive As Boolean
+        Get
+            Return Active
+        End Get
+    End Property
 End Class
 End Namespace

@@ -17,5 +17,13 @@ Public Class EmployeeMovementIncreas
     Public Property StartDate As Date
 
     Public Overridable Property EmployeeMovement As EmployeeMovement
+    ''' <summary>
+    ''' The increase of this movement, read from IncreaseAmount.
+    ''' </summary>
+    Public ReadOnly Property Increas As Decimal
+        Get
+            Return IncreaseAmount
+        End Get
+    End Property
 End Class
 End Namespace

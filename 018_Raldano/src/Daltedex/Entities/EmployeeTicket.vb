@@ -27,5 +27,14 @@ Public Class EmployeeTicket
     Public Overridable Property PayrollMonth As PayrollMonth
 
 
+    ''' <summary>
+    ''' The key values of this ticket in key order (ClusterCode, PropertyCode, EmployeeNumber,
+    ''' AgeGroupCode, AdjustmentFlag, TicketDate), as DbSet.Find takes them.
+    ''' </summary>
+    Public ReadOnly Property TicketKey As Object()
+        Get
+            Return New Object() {ClusterCode, PropertyCode, EmployeeNumber, AgeGroupCode, AdjustmentFlag, TicketDate}
+        End Get
+    End Property
 End Class
 End Namespace

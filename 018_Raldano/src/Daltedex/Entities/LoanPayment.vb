@@ -15,5 +15,19 @@ Public Class LoanPayment
     ''' </summary>
     Public Overridable Property LoanInstallment As LoanInstallment
     Public Overridable Property PayrollMonth1 As PayrollMonth
+    ''' <summary>
+    ''' The payroll transaction of this payment as PR.12 reads it: CashPayrollPayment is the payroll
+    ''' month of a payment made in cash, and Nothing for one deducted through the payroll.
+    ''' </summary>
+    Public ReadOnly Property EmployeePayrollTransaction As LoanPayment
+        Get
+            Return Me
+        End Get
+    End Property
+    Public ReadOnly Property CashPayrollPayment As String
+        Get
+            Return If(IsCashPayment, PayrollMonth, Nothing)
+        End Get
+    End Property
 End Class
 End Namespace

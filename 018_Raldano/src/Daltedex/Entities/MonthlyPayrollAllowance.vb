@@ -39,6 +39,14 @@ Public Class MonthlyPayrollAllowance
     ''' Read and written by payroll code; not a column of the store table.
     ''' </summary>
     Public Property AllowanceID As Integer
+    ' Read or written by 026_RaldanoDaltedexBusiness/src/Daltedex/Business/PR/PR.Sibling.vb; not a column of the first commit's store table.
+    Public Property FixedIncomeTax As Boolean
+    ' Read or written by 026_RaldanoDaltedexBusiness/src/Daltedex/Business/PR/PR.Sibling.vb; not a column of the first commit's store table.
+    Public Property MonthlyAmount As Nullable(Of Decimal)
+    ' Read or written by 026_RaldanoDaltedexBusiness/src/Daltedex/Business/PR/PR.Sibling.vb; not a column of the first commit's store table.
+    Public Property FixedValue As Nullable(Of Decimal)
+    ' Read or written by 026_RaldanoDaltedexBusiness/src/Daltedex/Business/PR/PR.Sibling.vb; not a column of the first commit's store table.
+    Public Property FixedTaxableValue As Nullable(Of Decimal)
 End Class
 
 End Namespace

@@ -49,5 +49,39 @@ Public Class MonthlyPayrollDeduction
         End Get
     End Property
 
+    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.29.vb; not a column of the first commit's store table.
+    Public Property FullName As String
+    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.29.vb; not a column of the first commit's store table.
+    Public Property EmployeeGroup As String
+    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.29.vb; not a column of the first commit's store table.
+    Public Property EmployeeOccupationDesc As String
+    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.29.vb; not a column of the first commit's store table.
+    Public Property EmployeeNationality As String
+    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.29.vb; not a column of the first commit's store table.
+    Public Property EmployeeHireDate As Nullable(Of Date)
+    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.29.vb; not a column of the first commit's store table.
+    Public Property EmployeeUnpaidLeave As Nullable(Of Decimal)
+    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.29.vb; not a column of the first commit's store table.
+    Public Property DeductionTitle As String
+    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.29.vb; not a column of the first commit's store table.
+    Public Property DeductionDesc As String
+    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.29.vb; not a column of the first commit's store table.
+    Public Property AddToPayroll As Nullable(Of Boolean)
+    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.29.vb; not a column of the first commit's store table.
+    Public Property StopSalary As Nullable(Of Boolean)
+    ''' <summary>
+    ''' This line as the payroll deduction PR.17 reads: its Amount and whether its deduction is
+    ''' included in the social security gross salary.
+    ''' </summary>
+    Public ReadOnly Property PayrollDeduction As MonthlyPayrollDeduction
+        Get
+            Return Me
+        End Get
+    End Property
+    Public ReadOnly Property IncludeInSocialSecurityGrossSalary As Boolean
+        Get
+            Return Deduction IsNot Nothing AndAlso Deduction.IncludeInSocialSecurityGrossSalary
+        End Get
+    End Property
 End Class
 End Namespace

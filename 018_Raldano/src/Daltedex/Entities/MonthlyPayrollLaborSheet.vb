@@ -36,5 +36,18 @@ Public Class MonthlyPayrollLaborSheet
     ''' </summary>
     Public Overridable Property MonthlyPayroll As MonthlyPayroll
 
+    ''' <summary>
+    ''' The sheet's employee and extra-hours rate under the names the labor sheet view reads.
+    ''' </summary>
+    Public ReadOnly Property Employee As Employee
+        Get
+            Return If(MonthlyPayroll Is Nothing, Nothing, MonthlyPayroll.Employee)
+        End Get
+    End Property
+    Public ReadOnly Property ExtraHoursRate As Nullable(Of Decimal)
+        Get
+            Return XHRate
+        End Get
+    End Property
 End Class
 End Namespace

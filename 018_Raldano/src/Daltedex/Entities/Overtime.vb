@@ -34,6 +34,50 @@ Public Class Overtime
     Public Overridable Property PayrollMonth As PayrollMonth
     Public Overridable Property TKPosting As TKPosting
 
+    ' Read or written by 014_Raldano/src/Daltedex/Business/HR/HR.12.vb; not a column of the first commit's store table.
+    Public Property OvertimeTKID As Nullable(Of Integer)
+    ''' <summary>
+    ''' The overtime type of this record (OTTypeCode).
+    ''' </summary>
+    Public ReadOnly Property OTType As OvertimeType
+        Get
+            Return OvertimeType
+        End Get
+    End Property
+    ''' <summary>
+    ''' The time keeping posting that added this overtime, read from TKPostingID.
+    ''' </summary>
+    Public ReadOnly Property TimeKeepingPostingID As Nullable(Of Integer)
+        Get
+            Return TKPostingID
+        End Get
+    End Property
+    ''' <summary>
+    ''' The day the overtime starts, read from OTDate.
+    ''' </summary>
+    Public ReadOnly Property OvertimeFromDate As Nullable(Of Date)
+        Get
+            Return OTDate
+        End Get
+    End Property
+    ''' <summary>
+    ''' The employee's daily sheet of the overtime's day; Nothing when there is none.
+    ''' </summary>
+    Public ReadOnly Property TK As TKDailySheet
+        Get
+            If Employee Is Nothing Then Return Nothing
+            Return Employee.TKDailySheets.FirstOrDefault(Function(S) S.TKDate.Date = OTDate.Date)
+        End Get
+    End Property
+    ''' <summary>
+    ''' The key values of this record in key order (ClusterCode, PropertyCode, EmployeeNumber,
+    ''' OTDate, DocumentNumber), as DbSet.Find takes them.
+    ''' </summary>
+    Public ReadOnly Property OvertimeKey As Object()
+        Get
+            Return New Object() {ClusterCode, PropertyCode, EmployeeNumber, OTDate, DocumentNumber}
+        End Get
+    End Property
 End Class
 
 End Namespace

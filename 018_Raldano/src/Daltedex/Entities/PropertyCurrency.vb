@@ -15,6 +15,8 @@ Public Class PropertyCurrency
     Public Overridable Property [Property] As [Property]
     Public Overridable Property Currency As Currency
 
+    ' Read or written by 026_RaldanoDaltedexBusiness/src/Daltedex/Business/HR/HR.Sibling.vb; not a column of the first commit's store table.
+    Public Property DefaultExchangeRate As Boolean
 End Class
 
 

@@ -55,5 +55,25 @@ Public Class TKDailySheet
     Public Overridable Property TKPosting() As TKPosting
     Public Overridable Property TKPosting1() As TKPosting
     Public Overridable Property TKShift() As TKShift
+    ' Read or written by 014_Raldano/src/Daltedex/Business/HR/HR.12.vb; not a column of the first commit's store table.
+    Public Property MovementTKID As Nullable(Of Integer)
+    ''' <summary>
+    ''' The payroll month of the employee's property whose vacation period (StartDate to EndDate) holds TKDate;
+    ''' Nothing when the employee or no such month is there.
+    ''' </summary>
+    Public ReadOnly Property TKMonth As PayrollMonth
+        Get
+            If Employee Is Nothing OrElse Employee.EmployeeType Is Nothing OrElse Employee.EmployeeType.[Property] Is Nothing Then Return Nothing
+            Return Employee.EmployeeType.[Property].PayrollMonths.FirstOrDefault(Function(M) M.StartDate <= TKDate AndAlso TKDate <= M.EndDate)
+        End Get
+    End Property
+    ''' <summary>
+    ''' A vacation is recorded on this day and not posted yet.
+    ''' </summary>
+    Public ReadOnly Property HasUnpostedVacation As Boolean
+        Get
+            Return Not String.IsNullOrEmpty(VacationTypeCode) AndAlso Not Posted.GetValueOrDefault
+        End Get
+    End Property
 End Class
 End Namespace

@@ -56,5 +56,16 @@ Public Class TKRecord
             Return CDec((EndDate.Value - StartDate).TotalHours)
         End Get
     End Property
+    ' Read or written by 014_Raldano/src/Daltedex/Business/HR/HR.12.vb; not a column of the first commit's store table.
+    Public Property RecordTypeCode As String
+    ''' <summary>
+    ''' The key values of this record in key order (ClusterCode, PropertyCode, EmployeeNumber,
+    ''' TransTypeCode, StartDate), as DbSet.Find takes them.
+    ''' </summary>
+    Public ReadOnly Property TKRecordKey As Object()
+        Get
+            Return New Object() {ClusterCode, PropertyCode, EmployeeNumber, TransTypeCode, StartDate}
+        End Get
+    End Property
 End Class
 End Namespace

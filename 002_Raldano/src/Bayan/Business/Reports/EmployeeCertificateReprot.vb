@@ -49,7 +49,7 @@ Partial Public Class EmployeeCertificateReprot
     End Property
 
     Public Overrides Function LoadReport() As Byte()
-        Return Reports.Functions.GetReprot(Reports.ReportEnum.EmployeeCertificate)
+        Return Raldano.Bayan.Reports.Functions.GetReprot(Raldano.Bayan.Reports.ReportEnum.EmployeeCertificate)
     End Function
 
     Public Overrides ReadOnly Property LoadStyles As Boolean

@@ -57,7 +57,7 @@ Namespace Bayan.Business.Reports
         End Property
 
         Public Overrides Function LoadReport() As Byte()
-            Return Raldano.Bayan.Reports.Functions.GetReprot(Reports.ReportEnum.EmployeeVacationEntitlementsReport)
+            Return Raldano.Bayan.Reports.Functions.GetReprot(Raldano.Bayan.Reports.ReportEnum.EmployeeVacationEntitlementsReport)
         End Function
 
         Public Overrides ReadOnly Property LoadStyles As Boolean
@@ -126,7 +126,7 @@ Namespace Bayan.Business.Reports
 
         Public Overrides ReadOnly Property ReportMainTitle As String
             Get
-                Return GetReportMainTitle(Reports.ReportEnum.EmployeeVacationEntitlementsReport, MainTitleDetailPartEnum.None)
+                Return GetReportMainTitle(Raldano.Bayan.Reports.ReportEnum.EmployeeVacationEntitlementsReport, MainTitleDetailPartEnum.None)
             End Get
         End Property
 

@@ -47,7 +47,7 @@ Partial Public Class GovernmentLicenceReport
     End Property
 
     Public Overrides Function LoadReport() As Byte()
-        Return Reports.Functions.GetReprot(Reports.ReportEnum.GovernmentLicence)
+        Return Raldano.Bayan.Reports.Functions.GetReprot(Raldano.Bayan.Reports.ReportEnum.GovernmentLicence)
     End Function
 
     Public Overrides ReadOnly Property LoadStyles As Boolean
@@ -93,7 +93,7 @@ Partial Public Class GovernmentLicenceReport
 
     Public Overrides ReadOnly Property ReportMainTitle As String
         Get
-            Return GetReportMainTitle(Reports.ReportEnum.GovernmentLicence, MainTitleDetailPartEnum.None)
+            Return GetReportMainTitle(Raldano.Bayan.Reports.ReportEnum.GovernmentLicence, MainTitleDetailPartEnum.None)
         End Get
     End Property
 

@@ -35,10 +35,10 @@ Public Class FilterSelection(Of T)
         Me.Value = Value_
     End Sub
 
-    Public Sub New(ByVal Type_ As T, ByVal Value_ As Object, ByVal ReportAttributes_ As ReportAttributes)
+    Public Sub New(ByVal Type_ As T, Optional ByVal Value_ As Object = Nothing, Optional ByVal Attributes As ReportAttributes = Nothing)
         Me.Type = Type_
         Me.Value = Value_
-        Me.ReportAttributes = ReportAttributes_
+        Me.ReportAttributes = Attributes
     End Sub
     Public Sub New(ByVal Type_ As T, ByVal Value_ As Object, ByVal ReportAttributes_ As ReportAttributes, ByVal Description_ As String)
         Me.Type = Type_

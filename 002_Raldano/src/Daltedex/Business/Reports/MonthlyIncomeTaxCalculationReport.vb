@@ -39,7 +39,7 @@ Namespace Daltedex.Business.Reports
         End Property
 
         Public Overrides Function LoadReport() As Byte()
-            Return Reports.Functions.GetReprot(Reports.ReportEnum.MonthlyIncomeTaxCalculation)
+            Return Global.Raldano.Daltedex.Reports.Functions.GetReprot(Global.Raldano.Daltedex.Reports.ReportEnum.MonthlyIncomeTaxCalculation)
         End Function
 
         Public Overrides ReadOnly Property LoadStyles As Boolean
@@ -97,7 +97,7 @@ Namespace Daltedex.Business.Reports
 
         Public Overrides ReadOnly Property ReportMainTitle As String
             Get
-                Return GetReportMainTitle(Reports.ReportEnum.MonthlyIncomeTaxCalculation, MainTitleDetailPartEnum.PayMonth)
+                Return GetReportMainTitle(Global.Raldano.Daltedex.Reports.ReportEnum.MonthlyIncomeTaxCalculation, MainTitleDetailPartEnum.PayMonth)
             End Get
         End Property
 

@@ -137,7 +137,7 @@ Namespace Daltedex.Business.Reports
         End Property
 
         Public Overrides Function LoadReport() As Byte()
-            Return Reports.Functions.GetReprot(Reports.ReportEnum.MonthlyIncomeTax)
+            Return Global.Raldano.Daltedex.Reports.Functions.GetReprot(Global.Raldano.Daltedex.Reports.ReportEnum.MonthlyIncomeTax)
         End Function
 
         Public Overrides ReadOnly Property LoadStyles As Boolean
@@ -189,7 +189,7 @@ Namespace Daltedex.Business.Reports
 
         Public Overrides ReadOnly Property ReportMainTitle As String
             Get
-                Return GetReportMainTitle(Reports.ReportEnum.MonthlyIncomeTax, MainTitleDetailPartEnum.PayMonth)
+                Return GetReportMainTitle(Global.Raldano.Daltedex.Reports.ReportEnum.MonthlyIncomeTax, MainTitleDetailPartEnum.PayMonth)
             End Get
         End Property
 

@@ -45,6 +45,10 @@ Namespace Daltedex.Business.Reports
         EmpName = Code
         EmpNo = Name
         ValueAsc = RecordOrder
+        ' The cross-tab's ascending and descending sorts: by code or name ascending, by code descending.
+        CodeAscending = Code
+        NameAscending = Name
+        CodeDescending = 4
     End Enum
 
     Public Enum PayrollReportRecordType
@@ -107,6 +111,12 @@ Namespace Daltedex.Business.Reports
         OtherRadioButtonList = 4
         SpinEdit = 5
         ComboBox = 6
+        ' The numeric options the reports register: decimals, rank step, year and a plain number.
+        NumberOfDecimals = 7
+        RankStep = 8
+        OtherNumericBox = 9
+        Year = 10
+        DefaultNumOfDec = NumberOfDecimals
     End Enum
 
     ''' <summary>
@@ -168,6 +178,42 @@ Namespace Daltedex.Business.Reports
         ShowOnlyInThisMonth = 4
         PayMonthFrom = 5
         PayMonthTo = 6
+        ' The other date choices the reports offer on the filter page.
+        PayDate = 7
+        AsOf = 8
+        FromToDateSelection = 9
+        Day = 10
+        PeriodDate = 11
+        SelectedPayMonth = 12
+        AttendanceDate = 13
+        BeginsEnds = 14
+        ByTransactionsDate = 15
+        CurrentPayMonth = 16
+        CurrentPeriod = 17
+        Custom = 18
+        CustomPeriod = 19
+        DateRange = 20
+        From = 21
+        FromPayMonth = 22
+        FromToDate = 23
+        LastMonth = 24
+        LastThreeMonths = 25
+        LastTwoMonths = 26
+        Month = 27
+        PayMonthPeriod = 28
+        PaymentDate = 29
+        PayrollPeriod = 30
+        PeriodDates = 31
+        ProcessingDate = 32
+        SingleDate = 33
+        StartEndDates = 34
+        [To] = 35
+        ToPayMonth = 36
+        Today = 37
+        UpToDate = 38
+        VacationType = 39
+        WithoutVacationType = 40
+        Year = 41
     End Enum
 
     Public Enum BankTransferTypeEnum
@@ -194,6 +240,9 @@ Namespace Daltedex.Business.Reports
         TK = 2
         Payroll = 3
         Training = 4
+        ' Custom reports read straight from the employees table, by employee or by department.
+        Employee = 5
+        Department = 6
     End Enum
     ''' <summary>
     ''' Only PageBreak has an explicit value. Each later member is one more than the one before:
@@ -264,6 +313,9 @@ Namespace Daltedex.Business.Reports
         ' The names the employee tabs sort by.
         EmpNo = EmployeeNumber
         EmpName = EmployeeName
+        ' The dependant and vacation detail tabs sort by their code or name.
+        HRDCode = 8
+        HRDName = 9
     End Enum
     Public Enum VacationViewOption
         ByDays = 1
@@ -444,6 +496,7 @@ Namespace Daltedex.Business.Reports
     ''' </summary>
     <Flags>
     Public Enum GroupByOptions
+        None = 0
         AdminUnitFirstLevel = 1
         AdminUnitSecondLevel = 2
         AdminUnitThirdLevel = 4

@@ -52,7 +52,7 @@ Namespace Daltedex.Business.Reports
             Me.CellSizeObject.ApplyStyle(Me.CellSizeObject, Control, CellType)
         End Sub
 
-        Public Sub ApplyStyle(ByRef Control As Object, CellType As CellSize.CellTypeEnum, Optional GroupIndex As Integer = 0)
+        Public Sub ApplyStyle(ByRef Control As Object, Optional CellType As CellSize.CellTypeEnum = CellSize.CellTypeEnum.Data, Optional GroupIndex As Integer = 0)
             Me.CellSizeObject.ApplyStyle(Me.CellSizeObject, Control, CellType, GroupIndex)
         End Sub
 
@@ -113,7 +113,7 @@ Namespace Daltedex.Business.Reports
 
             SetSorting()
 
-            ApplyLexicon(Me.Report, Me.Lexicon)
+            Functions.ApplyLexicon(Me.Report, Me.Lexicon)
 
             Me.Report.Compile()
         End Sub

@@ -280,6 +280,30 @@ Namespace Daltedex.Business.Reports
             End If
         End Function
 
+        ''' <summary>
+        ''' The employees who sign the selected requests (all requests of the report's type when
+        ''' none are selected), as filter rows of the property they sign for.
+        ''' </summary>
+        Private Function GetSigneeFilter() As IQueryable(Of FilterView)
+            Dim Requests As IQueryable(Of WFRequest) = If(Me.RequestIDList Is Nothing, Me.GetRequestsByType(),
+                                                          Me.GetRequestsByPropertyCode().Where(Function(Request) Me.RequestIDList.Contains(Request.RequestID)))
+            Dim SelectedPayMonth As String = ""
+            Return (From Signature In Me.GetSignaturesByPropertyCode()
+                    Join Request In Requests On Signature.ClusterCode Equals Request.ClusterCode And Signature.RequestID Equals Request.RequestID
+                    Join Employee In Me.DataContext.Set(Of Entities.Employee)()
+                    On Signature.ClusterCode Equals Employee.ClusterCode And Signature.SignedByPropertyCode Equals Employee.PropertyCode And Signature.SignedByNumber Equals Employee.EmployeeNumber
+                    Select New FilterView() With {
+                        .ClusterCode = Employee.ClusterCode,
+                        .PropertyCode = Employee.PropertyCode,
+                        .CanViewSalaries = False,
+                        .PayMonth = SelectedPayMonth,
+                        .EmployeeNumber = Employee.EmployeeNumber,
+                        .EmployeeTypeCode = Employee.EmployeeTypeCode,
+                        .UnitID = If(Employee.UnitID, 0),
+                        .OccupationCode = Employee.OccupationCode
+                    }).Distinct()
+        End Function
+
 #Region "Inherited Methods"
 
         ''' <summary>

@@ -33,7 +33,7 @@ Namespace Bayan.Business.PR
                     Select MainDetails = (From m In d.GetVoucherDetailsView Select m).FirstOrDefault,
                      JobTitle = (From ep In Me.GetEmployeeProfilesView(ClusterCode, PropertyCode, d.OBJECTID, d.EMPLOYEENUMBER)
                                  Let parentUnit = Me.GetAdminUnit(ep.BasicDetails.PARENTADMINUNIT)
-                                 Let rootUnit = CType(If(parentUnit.UNITTYPE = SharedGeneralSetupServices.ENTITIES_ADMINUNITTYPE_UNITTYPE_GROUP, parentUnit, Me.GetAdminUnit(parentUnit.UNITPATH(0, 8))), Entities.AdminUnit)
+                                 Let rootUnit = CType(If(parentUnit.UNITTYPE = SharedGeneralSetupServices.ENTITIES_ADMINUNITTYPE_UNITTYPE_GROUP, parentUnit, Me.GetAdminUnit(parentUnit.UNITPATH.Substring(0, 8))), Entities.AdminUnit)
                                  Select (If(rootUnit.UNITTYPE = SharedGeneralSetupServices.ENTITIES_ADMINUNITTYPE_UNITTYPE_GROUP, ep.BasicDetails, ep.BasicDetails.EmployeeProperty)).JOBTITLE).FirstOrDefault,
                     TCodes = (From x In Me.GetTCodesForVoucher(ClusterCode, PropertyCode, d.OBJECTID, d.EMPLOYEENUMBER,
                                                                leaveVoucher.VOUCHERTYPE, leaveVoucher.YEAR, leaveVoucher.MONTH,

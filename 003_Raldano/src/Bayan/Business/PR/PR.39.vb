@@ -79,7 +79,7 @@ Partial Public Class PR
         ' The query is materialized once and reused, so the rule mapping works on a fixed set of
         ' payroll rows.
         Dim Monthlypayrollslist As List(Of MonthlyPayroll) = Monthlypayrolls.ToList
-        Dim EmployeesWithRules As List(Of BOVoucherEmployeeMappingRule) = GetBOEmployeesRule(Monthlypayrollslist, BOVacationTypeMappingRulesView, EmployeeDepartments, EmployeeSectors, EmployeeSubSectors, EmployeeSubsubSectors, EmployeeJobs, Nothing, EmployeeShifts, Nothing, Nothing, Nothing, Monthlypayrollvacations, BOVoucherMappingModes.AddedCost, True)
+        Dim EmployeesWithRules As List(Of BOVoucherEmployeeMappingRule) = GetBOEmployeesRule(Monthlypayrollslist, BOVacationTypeMappingRulesView, EmployeeDepartments, EmployeeSectors, EmployeeSubSectors, EmployeeSubsubSectors, EmployeeJobs, Nothing, EmployeeShifts, Nothing, Nothing, Nothing, Monthlypayrollvacations, Constants.BOVoucherMappingModes.AddedCost, True)
         ' Only entitlements whose vacation type requires BO mapping and has CostModeCode 3 take
         ' part in the accrual calculations.
         Dim EmployeesVacationEntitlements = GetEmployeesVacationEntitlement(ClusterCode, PropertyCode).Where(Function(E) E.VacationType.RequiresBOMapping = True AndAlso E.VacationType.CostModeCode = 3).ToList

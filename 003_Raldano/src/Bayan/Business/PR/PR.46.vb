@@ -63,11 +63,11 @@ Namespace Bayan.Business.PR
             Next
             Dim STIMPlementation As IST = GetST()
             Dim ExcludeTerminatedEmployees As Boolean = STIMPlementation.GetBOVoucherTypeSetup(ClusterCode, PropertyCode, "C").ExcludeTerminatedEmployees
-            Dim CurrentUnitCollection As IQueryable(Of SystemCollection) = STIMPlementation.GetSystemCollectionsByCollectionType(ClusterCode, SystemCollectionType.UnitMasterCollection)
-            Dim CurrentEmpCollection As IQueryable(Of SystemCollection) = STIMPlementation.GetSystemCollectionsByCollectionType(ClusterCode, SystemCollectionType.EmployeeMasterCollection)
-            Dim OccCollection As IQueryable(Of SystemCollection) = STIMPlementation.GetSystemCollectionsByCollectionType(ClusterCode, SystemCollectionType.OccupationMasterCollection)
-            Dim GradeCollection As IQueryable(Of SystemCollection) = STIMPlementation.GetSystemCollectionsByCollectionType(ClusterCode, SystemCollectionType.GradeMasterCollection)
-            Dim EmpTypeCollection As IQueryable(Of SystemCollection) = STIMPlementation.GetSystemCollectionsByCollectionType(ClusterCode, SystemCollectionType.EmployeeAccountStatisticSetupCollection)
+            Dim CurrentUnitCollection As IQueryable(Of SystemCollection) = STIMPlementation.GetSystemCollectionsByCollectionType(ClusterCode, SystemCollections.UnitMasterCollection)
+            Dim CurrentEmpCollection As IQueryable(Of SystemCollection) = STIMPlementation.GetSystemCollectionsByCollectionType(ClusterCode, SystemCollections.EmployeeMasterCollection)
+            Dim OccCollection As IQueryable(Of SystemCollection) = STIMPlementation.GetSystemCollectionsByCollectionType(ClusterCode, SystemCollections.OccupationMasterCollection)
+            Dim GradeCollection As IQueryable(Of SystemCollection) = STIMPlementation.GetSystemCollectionsByCollectionType(ClusterCode, SystemCollections.GradeMasterCollection)
+            Dim EmpTypeCollection As IQueryable(Of SystemCollection) = STIMPlementation.GetSystemCollectionsByCollectionType(ClusterCode, SystemCollections.EmployeeAccountStatisticSetupCollection)
             Dim DBTCodeSource As List(Of BOTCodeSource) = STIMPlementation.GetBOTCodeSources(ClusterCode).ToList
             ' Rules without an account number are dropped here, so they can never supply a debit
             ' account.

@@ -91,7 +91,7 @@ Namespace Daltedex.Business.PR
       ' Worked out once and copied into every row, since all rows share the same cluster, property
       ' and month.
       Dim PayrollMonthIsClosed As Boolean = Me.PayrollMonthIsClosed(ClusterCode, PropertyCode, PayMonth)
-      Dim CurrentPayrollMonth As String = GetCurrentPayrollMonth(ClusterCode, PropertyCode)
+      Dim CurrentPayrollMonth As String = GetCurrentPayrollMonth(ClusterCode, PropertyCode).PayMonth
       Dim ST As IST = GetST()
       Dim MonthDaysMode As String = ST.GetMainSetup(ClusterCode, PropertyCode).MonthDaysMode.MonthDaysModeCode
 
@@ -112,8 +112,8 @@ Namespace Daltedex.Business.PR
                                                                                           .PaymentType = P.PaymentType.Name,
                                                                                           .MonthDaysCode = MonthDaysMode,
                                                                                           .WorkingDays = P.WorkingDays,
-                                                                                          .PaidDays = P.PaidDays,
-                                                                                          .PayRate = P.PayRate,
+                                                                                          .PaidDays = P.PaidDays.GetValueOrDefault,
+                                                                                          .PayRate = P.PayRate.GetValueOrDefault,
                                                                                           .PaymentSalary = P.PaymentSalary
                                                                                           }
 

@@ -44,6 +44,17 @@ Namespace Bayan.Entities.Extensions
     End Enum
 
     ''' <summary>
+    ''' The discrepancy types (DiscrepancyTypeID, the numbers of Constants.DiscrepancyTypes) that the
+    ''' extra-hours rules are picked by (TK.12): a two-shift site keeps only its arrival and departure
+    ''' rules; any other site keeps all but the early-arrival rule.
+    ''' </summary>
+    Public Enum DiscrepancyTypeEnum As Integer
+        Arrival = Constants.DiscrepancyTypes.EarlyArrival
+        Departure = Constants.DiscrepancyTypes.LateDeparture
+        ExtraHoursArrival = Arrival
+    End Enum
+
+    ''' <summary>
     ''' The event categories (Constants.EventCategories) under the names the event rules are
     ''' matched by (Views.HR.Event.EventRule.Identifier).
     ''' </summary>

@@ -516,4 +516,14 @@ Public Class OldOccupationMustBeSameAsLastMovementNewOccupationException
         End Get
     End Property
 End Class
+
+Public Class TotalServiceChargeExceedPayrollMonthServiceChargeAmountException
+    Inherits Raldano.Core.ExceptionsBase
+
+    Public Overrides ReadOnly Property ErrorNo() As String
+        Get
+            Return "I00304"
+        End Get
+    End Property
+End Class
 End Namespace

@@ -27,6 +27,11 @@ Public Class Constants
         VacationType = 4
         'VacationType'
         DeductionEmployerShare = 5
+        EmployerDeduction = DeductionEmployerShare
+        ''' <summary>
+        ''' The voucher builders' mode that maps each allowance by its own definition, as Bayan numbers it.
+        ''' </summary>
+        AllowanceDefinition = 6
     End Enum
     ''' <summary>
     ''' ShortNames is 0 and is the default for an unassigned value.
@@ -68,6 +73,10 @@ Public Class Constants
         TerminatedEmployee = 3
         ArchivedEmployee = 4
         RehiredEmployee = 5
+        ''' <summary>
+        ''' A new employee, not yet insured: the name GetEmployeeState answers with, as in Bayan.
+        ''' </summary>
+        NotInsurranceYet = NewEmployee
     End Enum
     Public Enum NamesModeEnum As Integer
         PrimaryNames = 0
@@ -321,6 +330,7 @@ Public Class Constants
         EmployeeNotAllowedToSwipeIn = 7
         AutoClosedRecord = 8
         OutRecordLessThanInRecord = 5
+        InvalidDoubleSwipe = EmployeeNotAllowedToSwipeIn
     End Enum
     ''' <summary>
     ''' The adjustment flags of the automatic vacation credits, as the Bayan line's Constants has

@@ -33,7 +33,7 @@ Namespace Bayan.Business.TK
             Dim ShiftModeCode As String = (From i In New PropertyPrst(DataContext).GetAll() Where i.PropertyCode = PropertyCode).[Select](Function(i) i.AttendanceSetup.ShiftModeCode).SingleOrDefault()
             If ShiftModeCode = ShiftModeEnum.TwoShifts Then
                 ' Two-shift sites get only the Departure and Arrival rules, ordered by type name.
-                Return (From i In dbContext.GetAll() Where i.ClusterCode = ClusterCode AndAlso i.PropertyCode = PropertyCode AndAlso (i.DiscrepancyType.DiscrepancyTypeName = DiscrepancyTypeEnum.Departure OrElse i.DiscrepancyType.DiscrepancyTypeName = DiscrepancyTypeEnum.Arrival)).[Select](Function(i) i).OrderBy(Function(i) i.DiscrepancyType.DiscrepancyTypeName)
+                Return (From i In dbContext.GetAll() Where i.ClusterCode = ClusterCode AndAlso i.PropertyCode = PropertyCode AndAlso (i.DiscrepancyTypeID = CInt(DiscrepancyTypeEnum.Departure) OrElse i.DiscrepancyTypeID = CInt(DiscrepancyTypeEnum.Arrival))).[Select](Function(i) i).OrderBy(Function(i) i.DiscrepancyType.DiscrepancyTypeName)
             Else
                 ' Every other site gets all its rules except ExtraHoursArrival, with no ordering
                 ' applied.

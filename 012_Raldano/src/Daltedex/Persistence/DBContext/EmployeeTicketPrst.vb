@@ -22,13 +22,16 @@ Public Class EmployeeTicketPrst
     End Property
 
     ''' <summary>
-    ''' A stored record matches when ClusterCode, PropertyCode and EmployeeNumber all equal the given
-    ''' entity's; returns Nothing if none does.
+    ''' A stored record matches when ClusterCode, PropertyCode, EmployeeNumber, AgeGroupCode,
+    ''' AdjustmentFlag and TicketDate all equal the given entity's; returns Nothing if none does.
     ''' </summary>
     Protected Overrides Function FindMatchedEntity(Entity As EmployeeTicket) As EmployeeTicket
         Return EntitySet.DefaultIfEmpty.FirstOrDefault(Function(X) X.ClusterCode = Entity.ClusterCode AndAlso
                                                                X.PropertyCode = Entity.PropertyCode AndAlso
-                                                               X.EmployeeNumber = Entity.EmployeeNumber)
+                                                               X.EmployeeNumber = Entity.EmployeeNumber AndAlso
+                                                               X.AgeGroupCode = Entity.AgeGroupCode AndAlso
+                                                               X.AdjustmentFlag = Entity.AdjustmentFlag AndAlso
+                                                               X.TicketDate = Entity.TicketDate)
     End Function
 
     Protected Overrides Sub ValidateDelete(ByRef Entity As EmployeeTicket)

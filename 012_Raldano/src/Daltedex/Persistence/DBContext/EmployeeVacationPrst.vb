@@ -22,14 +22,16 @@ Public Class EmployeeVacationPrst
     End Property
 
     ''' <summary>
-    ''' A stored record matches when ClusterCode, PropertyCode, EmployeeNumber and VacationTypeCode
-    ''' all equal the given entity's; returns Nothing if none does.
+    ''' A stored record matches when ClusterCode, PropertyCode, EmployeeNumber, VacationTypeCode,
+    ''' AdjustmentFlag and StartDate all equal the given entity's; returns Nothing if none does.
     ''' </summary>
     Protected Overrides Function FindMatchedEntity(Entity As EmployeeVacation) As EmployeeVacation
         Return EntitySet.DefaultIfEmpty.FirstOrDefault(Function(X) X.ClusterCode = Entity.ClusterCode AndAlso
                                                                X.PropertyCode = Entity.PropertyCode AndAlso
                                                                X.EmployeeNumber = Entity.EmployeeNumber AndAlso
-                                                               X.VacationTypeCode = Entity.VacationTypeCode)
+                                                               X.VacationTypeCode = Entity.VacationTypeCode AndAlso
+                                                               X.AdjustmentFlag = Entity.AdjustmentFlag AndAlso
+                                                               X.StartDate = Entity.StartDate)
     End Function
 
     Protected Overrides Sub ValidateDelete(ByRef Entity As EmployeeVacation)

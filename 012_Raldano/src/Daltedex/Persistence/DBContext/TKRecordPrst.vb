@@ -22,14 +22,15 @@ Public Class TKRecordPrst
     End Property
 
     ''' <summary>
-    ''' A stored record matches when ClusterCode, PropertyCode, EmployeeNumber and TransTypeCode all
-    ''' equal the given entity's; returns Nothing if none does.
+    ''' A stored record matches when ClusterCode, PropertyCode, EmployeeNumber, TransTypeCode and
+    ''' StartDate all equal the given entity's; returns Nothing if none does.
     ''' </summary>
     Protected Overrides Function FindMatchedEntity(Entity As TKRecord) As TKRecord
         Return EntitySet.DefaultIfEmpty.FirstOrDefault(Function(X) X.ClusterCode = Entity.ClusterCode AndAlso
                                                                X.PropertyCode = Entity.PropertyCode AndAlso
                                                                X.EmployeeNumber = Entity.EmployeeNumber AndAlso
-                                                               X.TransTypeCode = Entity.TransTypeCode)
+                                                               X.TransTypeCode = Entity.TransTypeCode AndAlso
+                                                               X.StartDate = Entity.StartDate)
     End Function
 
     Protected Overrides Sub ValidateDelete(ByRef Entity As TKRecord)

@@ -38,11 +38,11 @@ Partial Public Class HR
         ' only when the vacation ends after termination. For example, an end on the 12th with
         ' termination on the 10th gives -2, negated to 2, so it is selected. An end on the 10th
         ' gives 0 and is kept.
-        Dim Vacations = pmEmployee.EmployeeVacations.Where(Function(V) Math.Max(0, DbFunctions.DiffDays(V.EndDate, pmTerminationDate) * -1) > 0).ToList
+        Dim Vacations = pmEmployee.EmployeeVacations.Where(Function(V) Math.Max(0, If(DbFunctions.DiffDays(V.EndDate, pmTerminationDate) * -1, 0)) > 0).ToList
         Dim Tardies = pmEmployee.TKRecords.Where(Function(T) T.RecordTypeCode = "T").ToList
-        Dim Overtimes = pmEmployee.Overtimes.Where(Function(O) Math.Max(0, DbFunctions.DiffDays(TruncateTime(O.OvertimeFromDate), pmTerminationDate) * -1) > 0).ToList
+        Dim Overtimes = pmEmployee.Overtimes.Where(Function(O) Math.Max(0, If(DbFunctions.DiffDays(TruncateTime(O.OvertimeFromDate), pmTerminationDate) * -1, 0)) > 0).ToList
         Dim Tickets = pmEmployee.EmployeeTickets.Where(Function(T) DbFunctions.DiffDays(T.TicketDate, pmTerminationDate) * -1 > 0).ToList
-        Dim Movements = pmEmployee.EmployeeMovements.Where(Function(M) Math.Max(0, DbFunctions.DiffDays(M.MovementDate, pmTerminationDate) * -1) > 0).ToList
+        Dim Movements = pmEmployee.EmployeeMovements.Where(Function(M) Math.Max(0, If(DbFunctions.DiffDays(M.MovementDate, pmTerminationDate) * -1, 0)) > 0).ToList
         ' Daily sheets for months starting on or after the termination day are checked against
         ' this boundary. Sheets in earlier months are handled below.
         Dim TKDailySheets = pmEmployee.TKDailySheets.Where(Function(T) T.TKMonth.FirstDate >= DbFunctions.TruncateTime(pmTerminationDate)).ToList
@@ -122,24 +122,24 @@ Partial Public Class HR
         TransactionsStatus.Add("A")
         TransactionsStatus.Add("D")
         TransactionsStatus.Add("M")
-        If Employee.EmployeeVacations.Where(Function(V) Math.Max(0, DbFunctions.DiffDays(V.EndDate, TerminationDate) * -1) > 0).Count > 0 Then TransactionsList.Add("Vacation")
+        If Employee.EmployeeVacations.Where(Function(V) Math.Max(0, If(DbFunctions.DiffDays(V.EndDate, TerminationDate) * -1, 0)) > 0).Count > 0 Then TransactionsList.Add("Vacation")
         ' Only sheets without a movement ID count here, and only from the current month or from
         ' the termination month onward.
         If Employee.TKDailySheets.Where(Function(T) (T.MovementTKID Is Nothing) AndAlso (T.TKMonth.FirstDate >= CurrentMonth.FirstDate OrElse T.TKMonth.FirstDate >= DbFunctions.TruncateTime(TerminationDate)) AndAlso T.HasUnpostedVacation).Count > 0 Then
             If Not TransactionsList.Contains("UnpostedVacationInDailySheet") Then TransactionsList.Add("UnpostedVacationInDailySheet")
         End If
-        If Employee.TKRecords.Where(Function(T) Math.Max(0, DbFunctions.DiffDays(TruncateTime(T.RecordDate), TerminationDate) * -1) > 0).Count > 0 Then TransactionsList.Add("Attendance")
+        If Employee.TKRecords.Where(Function(T) Math.Max(0, If(DbFunctions.DiffDays(TruncateTime(T.RecordDate), TerminationDate) * -1, 0)) > 0).Count > 0 Then TransactionsList.Add("Attendance")
         If Employee.EmployeeTickets.Where(Function(T) DbFunctions.DiffDays(T.TicketDate, TerminationDate) * -1 > 0).Count > 0 Then TransactionsList.Add("Ticket")
         ' Attendance may already be listed from TK records, so it is added only once.
         If Employee.TKDailySheets.Where(Function(T) T.TKMonth.FirstDate >= DbFunctions.TruncateTime(TerminationDate)).Count > 0 Then
             If Not TransactionsList.Contains("Attendance") Then TransactionsList.Add("Attendance")
         End If
         ' Overtime is dated here by its linked TK day, not by OvertimeFromDate.
-        If Employee.Overtimes.Where(Function(O) (Math.Max(0, DbFunctions.DiffDays(IIf(Not O.OvertimeTKID Is Nothing, DbFunctions.TruncateTime(O.TK.TKDate), Nothing), TerminationDate) * -1) > 0)
+        If Employee.Overtimes.Where(Function(O) (Math.Max(0, If(DbFunctions.DiffDays(IIf(Not O.OvertimeTKID Is Nothing, DbFunctions.TruncateTime(O.TK.TKDate), Nothing), TerminationDate) * -1, 0)) > 0)
         ).Count > 0 Then TransactionsList.Add("Overtime")
-        If Employee.EmployeeMovements.Where(Function(M) (Math.Max(0, DbFunctions.DiffDays(DbFunctions.TruncateTime(M.MovementDate), TerminationDate) * -1) > 0)).Count > 0 Then TransactionsList.Add("Movement")
+        If Employee.EmployeeMovements.Where(Function(M) (Math.Max(0, If(DbFunctions.DiffDays(DbFunctions.TruncateTime(M.MovementDate), TerminationDate) * -1, 0)) > 0)).Count > 0 Then TransactionsList.Add("Movement")
 
-        If Employee.EmployeeAllowances.Where(Function(A) (Math.Max(0, DbFunctions.DiffDays(DbFunctions.TruncateTime(A.EndDate), TerminationDate) * -1) > 0)).Count > 0 Then TransactionsList.Add("Allowance")
+        If Employee.EmployeeAllowances.Where(Function(A) (Math.Max(0, If(DbFunctions.DiffDays(DbFunctions.TruncateTime(A.EndDate), TerminationDate) * -1, 0)) > 0)).Count > 0 Then TransactionsList.Add("Allowance")
 
         Dim i As Integer
         For i = 0 To TransactionsList.Count - 1

@@ -1693,14 +1693,6 @@ Namespace Bayan.Business.ST
             Throw New NotImplementedException()
         End Sub
 
-        Public Function GetTCodesFromXML(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal TValuesXML As String) As List(Of Views.Setup.BackOffice.Mapping.TCode) Implements IST.GetTCodesFromXML
-            Throw New NotImplementedException()
-        End Function
-
-        Public Function GetXMLFromTCodes(ByVal ClusterCode As String, ByVal TCodeValues As List(Of Views.Setup.BackOffice.Mapping.TCode)) As String Implements IST.GetXMLFromTCodes
-            Throw New NotImplementedException()
-        End Function
-
         Public Function GetPropertyPreferencesView(ByVal ClusterCode As String, ByVal PropertyCode As String) As Views.Setup.Miscellaneous.PropertyPeferences Implements IST.GetPropertyPreferencesView
             Throw New NotImplementedException()
         End Function

@@ -633,7 +633,7 @@ Namespace Daltedex.Business.HR
                 Throw New MovementStartDateShouldbeGreaterthanLastMovementStartDateException
             End If
 
-            If GetEmployeeState(Employee.ClusterCode, Employee.PropertyCode, Employee.EmployeeNumber) = Constants.EmployeeStateEnum.NotInsurranceYet Then
+            If GetEmployeeState(Employee.ClusterCode, Employee.PropertyCode, Employee.EmployeeNumber) = Constants.EmployeeStateEnum.NewEmployee Then
                 Throw New CantInsertOrUpdateMovementForNewEmployeeException
             End If
 

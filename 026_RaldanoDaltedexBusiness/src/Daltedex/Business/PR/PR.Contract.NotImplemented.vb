@@ -21,10 +21,6 @@ Namespace Daltedex.Business.PR
             Throw New NotImplementedException()
         End Function
 
-        Public Sub GetEmployeeCalculatedSocialSecurityShares(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal EmployeeNumber As String, ByVal SocialSecuritySalary As Decimal, ByVal SocialSecurityMember As Boolean, ByRef EmployeeShare As Decimal, ByRef EmployerShare As Decimal) Implements IPR.GetEmployeeCalculatedSocialSecurityShares
-            Throw New NotImplementedException()
-        End Sub
-
         Public Sub UpdateEmployeeProfileSocialSecurityDetails(ByVal EmployeeSocialSecurityDetails As Entities.Extensions.Views.Payroll.EmployeeProfile.SocialSecurityDetails) Implements IPR.UpdateEmployeeProfileSocialSecurityDetails
             Throw New NotImplementedException()
         End Sub

@@ -1119,7 +1119,7 @@ Namespace Daltedex.Business.PR
             If EmployeeExistingRecurringAllownaces Is Nothing Then
 
                 'Saving Included Dependants as Serial No or as Child -1 Given
-                IncludedDependants = If(IncludedEmployeeDependants Is Nothing, Nothing, String.Join(",", IncludedEmployeeDependants.OrderBy(Function(Item) Item.UnderCustody).Select(Function(Item) Item.ChildrenGiven).ToList))
+                IncludedDependants = If(IncludedEmployeeDependants Is Nothing, Nothing, String.Join(",", IncludedEmployeeDependants.OrderBy(Function(Item) Item.DependantNumber).Select(Function(Item) Item.DependantNumber).ToList))
 
                 ' No dependant list gives a count of 0 and no dependants string. An empty list
                 ' gives an empty string, which the update branch treats the same way.
@@ -1148,7 +1148,7 @@ Namespace Daltedex.Business.PR
 
                 ' Serials are turned into strings so they can be compared with the stored
                 ' comma-separated values.
-                Dim IncludedDependantsTemp As List(Of String) = If(IncludedEmployeeDependants Is Nothing, New List(Of String), IncludedEmployeeDependants.Select(Function(Item) Item.ChildrenGiven.ToString).ToList)
+                Dim IncludedDependantsTemp As List(Of String) = If(IncludedEmployeeDependants Is Nothing, New List(Of String), IncludedEmployeeDependants.Select(Function(Item) Item.DependantNumber.ToString).ToList)
 
                 ' Union drops duplicate serials, so each dependant is counted once. Integer.Parse
                 ' throws if any stored or new entry is not a whole number. Sorting is numeric, so
@@ -1213,92 +1213,67 @@ Namespace Daltedex.Business.PR
         End Sub
 
 
-        ' CreateLaborSheetView: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.33.vb).
+        ' CreateLaborSheetView, CreateOvertimeSheetView, CreateSalaryAdvanceSheet: the sheet views of
+        ' PR.31 and PR.26, written for Daltedex's sheet rows (the Bayan line's read other columns).
         ''' <summary>
-        ''' Gets labor sheet view to be used in labor sheet grid.
+        ''' The labor sheet rows of the given lines: the employee's names and the stored hours and
+        ''' rates (XHRate is the extra-hour rate); RegularPay and TotalPay are the view's own sums.
         ''' </summary>
-        ''' <param name="LaborSheetQry">The labor sheet record.</param>
-        ''' <returns>The labor sheet view.</returns>
         Private Function CreateLaborSheetView(LaborSheetQry As IQueryable(Of MonthlyPayrollLaborSheet)) As List(Of Views.Payroll.Sheets.Labor)
-            ' AsEnumerable brings the rows into memory, and the mapping to the view runs there.
-            ' Each row's Employee must be reachable to read FullName.
-            Dim LaborSheet As List(Of Views.Payroll.Sheets.Labor) = (From L In LaborSheetQry.AsEnumerable
-                                                       Select L).Select(Function(L) New Views.Payroll.Sheets.Labor With {
-                                                                         .ClusterCode = L.ClusterCode,
-                                                                         .PropertyCode = L.PropertyCode,
-                                                                         .PayMonth = L.PayMonth,
-                                                                         .EmployeeNumber = L.EmployeeNumber,
-                                                                         .EmployeeFullName = L.Employee.FullName,
-                                                                         .HourlyRate = L.HourlyRate,
-                                                                         .RegularHours = L.RegularHours,
-                                                                         .OffHours = L.OffHours,
-                                                                         .RegularPay = L.RegularPay,
-                                                                         .ExtraHoursRate = L.ExtraHoursRate,
-                                                                         .ExtraHours = L.ExtraHours,
-                                                                         .ExtraPay = L.ExtraPay,
-                                                                         .TotalPay = L.TotalPay
-                                                                        }).ToList
-            ' The list has one element per matching entry, or none if the query matched nothing.
-            Return LaborSheet
+            Return (From L In LaborSheetQry.AsEnumerable
+                    Let Employee = L.MonthlyPayroll.Employee
+                    Select New Views.Payroll.Sheets.Labor With {
+                        .ClusterCode = L.ClusterCode, .PropertyCode = L.PropertyCode, .PayMonth = L.PayMonth, .EmployeeNumber = L.EmployeeNumber,
+                        .EmployeeShortName = Employee.EmployeeShortName, .EmployeeStandardName = Employee.EmployeeStandardName,
+                        .EmployeeFullName = Employee.EmployeeFullName, .EmployeeShortNameAlternate = Employee.EmployeeShortNameAlternate,
+                        .EmployeeStandardNameAlternate = Employee.EmployeeStandardNameAlternate, .EmployeeFullNameAlternate = Employee.EmployeeFullNameAlternate,
+                        .UnitID = L.MonthlyPayroll.UnitID.GetValueOrDefault, .BasicSalary = L.MonthlyPayroll.BasicSalary.GetValueOrDefault,
+                        .EmployeeStateCode = Employee.EmployeeStateCode,
+                        .HourlyRate = L.HourlyRate.GetValueOrDefault, .RegularHours = L.RegularHours.GetValueOrDefault, .OffHours = L.OffHours,
+                        .ExtraHourRate = L.XHRate.GetValueOrDefault, .ExtraHours = L.ExtraHours.GetValueOrDefault, .ExtraPay = L.ExtraPay.GetValueOrDefault}).ToList
         End Function
 
-
-        ' CreateOvertimeSheetView: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.34.vb).
+        ''' <summary>
+        ''' The overtime sheet rows of the given overtime lines, one per line.
+        ''' </summary>
         Private Function CreateOvertimeSheetView(ByVal OvertimeQry As IQueryable(Of Overtime)) As List(Of Views.Payroll.Sheets.Overtime)
-
-            ' AsEnumerable brings the rows into memory, so the view objects are built in code and
-            ' not translated into the database query.
-            Dim OvertimeSheet = (From Overtime In OvertimeQry.AsEnumerable _
-                                 Let PayRate = Overtime.OTHours * Overtime.PayRate _
-                                 Select New Views.Payroll.Sheets.Overtime With _
-                                        {.ClusterCode = Overtime.ClusterCode, _
-                                        .PropertyCode = Overtime.PropertyCode, _
-                                        .PayMonth = Overtime.PayMonth, _
-                                        .AccruedDays = PayRate, _
-                                        .OTDate = Overtime.OTDate, _
-                                        .DocumentNumber = Overtime.DocumentNumber, _
-                                        .EmployeeNumber = Overtime.EmployeeNumber, _
-                                        .OTTypeCode = Overtime.OTTypeCode, _
-                                        .OTRate = Overtime.OTRate, _
-                                        .OTHours = Overtime.OTHours, _
-                                        .PayRate = Overtime.PayRate, _
-                                        .CompansationMethodID = Overtime.CompansationMethodID, _
-                                        .TimeKeepingPostingID = Overtime.TimeKeepingPostingID, _
-                                        .AddedByTK = Overtime.AddedByTK
-                                         }).ToList
-
-            Return OvertimeSheet
-
+            Return (From O In OvertimeQry.AsEnumerable
+                    Let Employee = O.Employee
+                    Select New Views.Payroll.Sheets.Overtime With {
+                        .ClusterCode = O.ClusterCode, .PropertyCode = O.PropertyCode, .PayMonth = O.PayMonth, .EmployeeNumber = O.EmployeeNumber,
+                        .EmployeeShortName = Employee.EmployeeShortName, .EmployeeStandardName = Employee.EmployeeStandardName,
+                        .EmployeeFullName = Employee.EmployeeFullName, .EmployeeShortNameAlternate = Employee.EmployeeShortNameAlternate,
+                        .EmployeeStandardNameAlternate = Employee.EmployeeStandardNameAlternate, .EmployeeFullNameAlternate = Employee.EmployeeFullNameAlternate,
+                        .EmployeeStateCode = Employee.EmployeeStateCode,
+                        .OTDate = O.OTDate, .DocumentNumber = O.DocumentNumber, .Accrued = O.Accrued, .OTTypeCode = O.OTTypeCode,
+                        .OTRate = O.OTRate.GetValueOrDefault, .OTHours = O.OTHours, .OTDays = O.OTDays.GetValueOrDefault, .OTSalary = O.OTSalary.GetValueOrDefault,
+                        .PayRate = O.PayRate, .AddedByTK = O.AddedByTK, .CompensationMethodID = O.CompansationMethodID}).ToList
         End Function
 
-
-        ' CreateSalaryAdvanceSheet: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.SalaryAdvances.vb).
-    Private Function CreateSalaryAdvanceSheet(ClusterCode As String, PropertyCode As String, MonthlyPayrollAdvanceQry As IQueryable(Of MonthlyPayrollAdvance)) As List(Of Sheets.Advance)
-
-        Dim WorkflowSetup = Me.GetST.GetWorkflowSetup(ClusterCode, PropertyCode)
-
-        ' Group Join acts as a left join, so an advance with no matching payroll row is still
-        ' listed and its basic salary comes from FirstOrDefault as the default value.
-        Dim results = (From MonthlyPayrollAdvance In MonthlyPayrollAdvanceQry
-                       Group Join MonthlyPayroll In Me.DataContext.MonthlyPayroll
-                           On MonthlyPayrollAdvance.ClusterCode Equals MonthlyPayroll.ClusterCode _
-                               And MonthlyPayrollAdvance.PropertyCode Equals MonthlyPayroll.PropertyCode _
-                               And MonthlyPayrollAdvance.PayMonth Equals MonthlyPayroll.PayMonth _
-                               And MonthlyPayrollAdvance.EmployeeNumber Equals MonthlyPayroll.EmployeeNumber
-                           Into MonthlyPayroll = Group
-                       Select New With {.MonthlyPayrollAdvance = MonthlyPayrollAdvance,
-                                        .BasicSalaryAmount = (From MonthlyPayroll In MonthlyPayroll
-                                                            Select MonthlyPayroll.BasicSalaryAmount).FirstOrDefault}).AsEnumerable
-
-        ' This part runs in memory after AsEnumerable, so Employee.Currency is read through the
-        ' loaded entity rather than in the query.
-        Return (From row In results
-                Order By row.MonthlyPayrollAdvance.EmployeeNumber
-                Select New Advance With {.MonthlyPayrollAdvance = row.MonthlyPayrollAdvance, .Currency = row.MonthlyPayrollAdvance.Employee.Currency, .BasicSalaryAmount = row.BasicSalaryAmount}).
-                    ToList
-    End Function
-
-
+        ''' <summary>
+        ''' The salary advance sheet rows of the given advances, by employee number: the month's
+        ''' basic salary, the most the workflow setup allows (AdvanceMaximumPercent of it; all of it
+        ''' when unset) and what is left of it after the advance.
+        ''' </summary>
+        Private Function CreateSalaryAdvanceSheet(ClusterCode As String, PropertyCode As String, MonthlyPayrollAdvanceQry As IQueryable(Of MonthlyPayrollAdvance)) As List(Of Views.Payroll.Sheets.Advance)
+            Dim WorkflowSetup As WFSetup = DataContext.Set(Of WFSetup)().Where(Function(S) S.ClusterCode = ClusterCode AndAlso S.PropertyCode = PropertyCode).FirstOrDefault
+            Dim MaximumPercent As Decimal = If(WorkflowSetup Is Nothing, Nothing, WorkflowSetup.AdvanceMaximumPercent).GetValueOrDefault(100D)
+            Return (From A In MonthlyPayrollAdvanceQry.AsEnumerable
+                    Let Payroll = A.MonthlyPayroll
+                    Let Employee = Payroll.Employee
+                    Let BasicSalary = Payroll.BasicSalary.GetValueOrDefault
+                    Order By A.EmployeeNumber
+                    Select New Views.Payroll.Sheets.Advance With {
+                        .ClusterCode = A.ClusterCode, .PropertyCode = A.PropertyCode, .PayMonth = A.PayMonth, .EmployeeNumber = A.EmployeeNumber,
+                        .EmployeeShortName = Employee.EmployeeShortName, .EmployeeStandardName = Employee.EmployeeStandardName,
+                        .EmployeeFullName = Employee.EmployeeFullName, .EmployeeShortNameAlternate = Employee.EmployeeShortNameAlternate,
+                        .EmployeeStandardNameAlternate = Employee.EmployeeStandardNameAlternate, .EmployeeFullNameAlternate = Employee.EmployeeFullNameAlternate,
+                        .UnitID = Payroll.UnitID.GetValueOrDefault, .BasicSalary = BasicSalary, .EmployeeStateCode = Employee.EmployeeStateCode,
+                        .SuspendSalary = Payroll.SuspendSalary.GetValueOrDefault,
+                        .DocumentNumber = A.DocumentNumber, .AdvanceAmount = A.AdvanceAmount.GetValueOrDefault,
+                        .AllowedAmount = BasicSalary * MaximumPercent / 100D,
+                        .RemainingSalary = BasicSalary - A.AdvanceAmount.GetValueOrDefault}).ToList
+        End Function
         ' DeleteNonRecurringAllowance: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.28.vb).
         Private Sub DeleteNonRecurringAllowance(ClusterCode As String, PropertyCode As String, PayMonth As String, ForMonth As String, EmployeeNumber As String, AllowanceCode As String, Commit As Boolean)
             Dim MonthlyAllowanceEntity As MonthlyPayrollAllowance = GetMonthlyPayrollAllowance(ClusterCode, PropertyCode, PayMonth, ForMonth, AllowanceCode, EmployeeNumber)
@@ -1463,43 +1438,6 @@ Namespace Daltedex.Business.PR
                         EmployeeMappingRule.RuleNumber = Nothing
                     End If
                     EmployeeMonthlyPayrollsRules.Add(EmployeeMappingRule)
-                Case BOVoucherMappingModes.AllowanceDefinition
-                    ' Only this employee's allowance rows are mapped, each one on its own.
-                    Dim MonthlyPayrollAllowancesQuery = From x In MonthlyPayrollAllowances _
-                                                            Where x.EmployeeNumber = MonthlyPayroll.EmployeeNumber _
-                                                            Select x
-                    For Each MonthlyPayrollAllowance In MonthlyPayrollAllowancesQuery
-                        Dim AllowanceRule As BOMappingRule
-                        ' A rule matched by its explicit allowance code applies only when the
-                        ' allowance's TotalAmount is above zero. Wildcard and collection matches
-                        ' do not check the amount.
-                        Dim AllowancesQuery = From r In EmployeeRule _
-                                                Where String.IsNullOrEmpty(r.AllowanceCode) AndAlso Not r.AllowanceCollectionID.HasValue _
-                                                    OrElse Not String.IsNullOrEmpty(r.AllowanceCode) AndAlso MonthlyPayrollAllowance.AllowanceCode = r.AllowanceCode AndAlso MonthlyPayrollAllowance.TotalAmount > 0 _
-                                                    OrElse r.AllowanceCollectionID.HasValue AndAlso AllowanceCollections.Where(Function(x) x.CollectionID = r.AllowanceCollectionID).FirstOrDefault().SystemCollectionAllowances.Any(Function(x) x.AllowanceCode = MonthlyPayrollAllowance.AllowanceCode) _
-                                                Select r
-                        ' One rule supplies both accounts here, unlike Allowance mode, where
-                        ' credit and debit are chosen separately.
-                        AllowanceRule = AllowancesQuery.FirstOrDefault()
-                        If AllowanceRule IsNot Nothing Then
-                            EmployeeMappingRule = New BOVoucherEmployeeMappingRule
-                            EmployeeMappingRule.MonthlyPayroll = MonthlyPayrolls.Where(Function(R) R.EmployeeNumber = MonthlyPayrollAllowance.EmployeeNumber).FirstOrDefault()
-                            EmployeeMappingRule.RuleNumber = AllowanceRule.RuleNumber
-                            EmployeeMappingRule.AllowanceCode = MonthlyPayrollAllowance.AllowanceCode
-                            EmployeeMappingRule.CRAccountNumber = AllowanceRule.CRAccountNumber
-                            EmployeeMappingRule.CRTvalues = AllowanceRule.CRTvalues
-                            EmployeeMappingRule.DBAccountNumber = AllowanceRule.DBAccountNumber
-                            EmployeeMappingRule.DBTValues = AllowanceRule.DBTValues
-                        Else
-                            ' An allowance row with no matching rule is kept with only its
-                            ' allowance code, so it can be reported as unmapped.
-                            EmployeeMappingRule = New BOVoucherEmployeeMappingRule
-                            EmployeeMappingRule.MonthlyPayroll = MonthlyPayrolls.Where(Function(R) R.EmployeeNumber = MonthlyPayrollAllowance.EmployeeNumber).FirstOrDefault()
-                            EmployeeMappingRule.RuleNumber = Nothing
-                            EmployeeMappingRule.AllowanceCode = MonthlyPayrollAllowance.AllowanceCode
-                        End If
-                        EmployeeMonthlyPayrollsRules.Add(EmployeeMappingRule)
-                    Next
                 Case BOVoucherMappingModes.Deduction
                     ' Every deduction row of the employee produces exactly one entry, matched or
                     ' not.
@@ -1584,7 +1522,7 @@ Namespace Daltedex.Business.PR
                         End If
                         EmployeeMonthlyPayrollsRules.Add(EmployeeMappingRule)
                     Next
-                Case BOVoucherMappingModes.EmployerDeduction
+                Case BOVoucherMappingModes.DeductionEmployerShare
                     ' Employer mode reads the same deduction rows as Deduction mode but fills only
                     ' the employer accounts.
                     Dim MonthlyPayrollDeductionsQuery = From x In MonthlyPayrollDeductions _
@@ -1761,7 +1699,9 @@ Namespace Daltedex.Business.PR
         End Function
 
 
-        ' GetEmployeeDependantsIncludedInTaxExemption: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.10.vb).
+        ' GetEmployeeDependantsIncludedInTaxExemption: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.10.vb),
+        ' with Daltedex's exemption rule: no minimum age or age basis (the age is taken at the month's
+        ' last date), and the rule's student flag and school type narrow the dependants.
         Private Function GetEmployeeDependantsIncludedInTaxExemption(ByVal Employee As Daltedex.Entities.Employee, _
                                                                      ByVal PayrollMonth As Daltedex.Entities.PayrollMonth, _
                                                                      ByVal Exemption As Daltedex.Entities.IncomeTaxFamilyExemption) As List(Of Daltedex.Entities.EmployeeDependant)
@@ -1770,11 +1710,11 @@ Namespace Daltedex.Business.PR
                                                                Exemption.DependantTypeCode = Dependant.DependantTypeCode) AndAlso _
                                                                (Exemption.DependantRelationCode Is Nothing OrElse _
                                                                Exemption.DependantRelationCode = Dependant.DependantRelationCode) AndAlso _
-                                                               (Dependant.BirthDate Is Nothing OrElse _
-                                                               (Exemption.MinimumAge Is Nothing OrElse _
-                                                               GetDependantAge(PayrollMonth, Dependant.BirthDate, Exemption.DependantAgeBasis) >= Exemption.MinimumAge) AndAlso _
+                                                               (Not Exemption.IsStudent OrElse Dependant.Student) AndAlso _
+                                                               (Exemption.SchoolTypeCode Is Nothing OrElse _
+                                                               Exemption.SchoolTypeCode = Dependant.SchoolTypeCode) AndAlso _
                                                                (Exemption.MaximumAge Is Nothing OrElse _
-                                                               GetDependantAge(PayrollMonth, Dependant.BirthDate, Exemption.DependantAgeBasis) <= Exemption.MaximumAge))).ToList
+                                                               GetDependantAge(PayrollMonth, Dependant.BirthDate, "L") <= Exemption.MaximumAge)).ToList
             Return Result
         End Function
 
@@ -3021,24 +2961,14 @@ Namespace Daltedex.Business.PR
         End Function
 
 
-        ' GetTotalAccruedOvertimeDays: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.34.vb).
+        ' GetTotalAccruedOvertimeDays: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.34.vb),
+        ' where the days are worked out from the overtime type; a Daltedex overtime row stores its
+        ' days (OTDays).
         Private Function GetTotalAccruedOvertimeDays(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal PayMonth As String, ByVal EmployeeNumber As String) As Decimal
-
-            Dim OvertimeQry = GetOvertimeByPayrollMonth(ClusterCode, PropertyCode, PayMonth)
-
-            ' The employee's rows are loaded into a list, so the filter and sum that follow run in
-            ' memory rather than in the database.
-            Dim OvertimeDayQry = (From Overtime In OvertimeQry _
-                                        Where Overtime.EmployeeNumber = EmployeeNumber).ToList
-
-            ' Only accrued rows count, and types with a zero DivideRateBy are dropped so the
-            ' division below cannot divide by zero.
-            OvertimeDayQry = OvertimeDayQry.Where(Function(T) T.Accrued AndAlso T.OTType.DivideRateBy <> 0).ToList
-
-            ' Each accrued row contributes PayRate divided by its type's DivideRateBy; for example
-            ' a PayRate of 12 with DivideRateBy 8 gives 1.5 days. With no matching rows the sum is
-            ' 0.
-            Return OvertimeDayQry.Sum(Function(S) S.PayRate / S.OTType.DivideRateBy)
+            ' Only the employee's accrued rows of the month count; with none the sum is 0.
+            Return (From Overtime In GetOvertimeByPayrollMonth(ClusterCode, PropertyCode, PayMonth)
+                    Where Overtime.EmployeeNumber = EmployeeNumber AndAlso Overtime.Accrued).ToList.
+                    Sum(Function(S) S.OTDays.GetValueOrDefault)
         End Function
 
 
@@ -3416,7 +3346,8 @@ Namespace Daltedex.Business.PR
             PayrollMonth.MonthCalendarDays = DateDiff(DateInterval.Day, ActualFirstDate, ActualLastDate) + 1
             ' This is called only after the new dates and day counts are assigned to PayrollMonth.
             PayrollMonth.MonthPayrollDays = GetCalculatedMonthPayrollDays(PayrollMonth)
-            UpdatePayrollMonth(PayrollMonth, Commit)
+            ' The payroll month is a tracked row, so saving keeps the new dates.
+            SaveChanges(Commit)
         End Sub
 
 

@@ -18,6 +18,10 @@ Namespace Daltedex.Business.ST
             Return Records(Of DBSchema)().FirstOrDefault(Function(S) S.ClusterCode = ClusterCode)
         End Function
 
+        Public Function GetProperties(ByVal ClusterCode As String) As IQueryable(Of [Property]) Implements IST.GetProperties
+            Return Records(Of [Property])().Where(Function(P) P.ClusterCode = ClusterCode)
+        End Function
+
         Public Function GetProperty(ByVal ClusterCode As String, ByVal PropertyCode As String) As [Property] Implements IST.GetProperty
             Return Records(Of [Property])().FirstOrDefault(Function(P) P.ClusterCode = ClusterCode AndAlso P.PropertyCode = PropertyCode)
         End Function

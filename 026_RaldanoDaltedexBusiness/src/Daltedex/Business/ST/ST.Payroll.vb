@@ -34,6 +34,27 @@ Namespace Daltedex.Business.ST
         End Function
 
         ''' <summary>
+        ''' PayMonth is "MM/yyyy". FirstDate and LastDate are the calendar month; StartDate and EndDate
+        ''' the vacation period, which with a cut-off day C runs from the day after C of the month
+        ''' before to day C of this month (with no cut-off, 0, it is the calendar month), by the same
+        ''' rule as GetFakePayrollMonth.
+        ''' </summary>
+        Public Sub GetCalculatedMonthDates(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal PayMonth As String, ByRef FirstDate As Date, ByRef LastDate As Date, ByRef StartDate As Date, ByRef EndDate As Date, ByVal MonthCutOffDay As Integer, ByVal AutoAdjustVacationDaysAccordingToCalendarDays As Boolean) Implements IST.GetCalculatedMonthDates
+            Dim Month As Integer = CInt(PayMonth.Substring(0, 2))
+            Dim Year As Integer = CInt(PayMonth.Substring(3, 4))
+            FirstDate = New Date(Year, Month, 1)
+            LastDate = FirstDate.AddMonths(1).AddDays(-1)
+            If MonthCutOffDay > 0 Then
+                Dim PreviousMonth As Date = FirstDate.AddMonths(-1)
+                StartDate = New Date(PreviousMonth.Year, PreviousMonth.Month, Math.Min(MonthCutOffDay, Date.DaysInMonth(PreviousMonth.Year, PreviousMonth.Month))).AddDays(1)
+                EndDate = New Date(Year, Month, Math.Min(MonthCutOffDay, LastDate.Day))
+            Else
+                StartDate = FirstDate
+                EndDate = LastDate
+            End If
+        End Sub
+
+        ''' <summary>
         ''' The payroll month that the target date falls in. A month holds the calendar month
         ''' (FirstDate to LastDate) and its vacation period (StartDate to EndDate): with a cut-off day
         ''' in the property's main setup, the period runs from the day after the previous month's

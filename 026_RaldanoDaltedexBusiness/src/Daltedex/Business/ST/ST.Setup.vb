@@ -23,6 +23,10 @@ Namespace Daltedex.Business.ST
             Return Records(Of AttendanceSetup)().FirstOrDefault(Function(S) S.ClusterCode = ClusterCode AndAlso S.PropertyCode = PropertyCode)
         End Function
 
+        Public Function GetOvertimeSetup(ByVal ClusterCode As String, ByVal PropertyCode As String) As OvertimeSetup Implements IST.GetOvertimeSetup
+            Return Records(Of OvertimeSetup)().FirstOrDefault(Function(S) S.ClusterCode = ClusterCode AndAlso S.PropertyCode = PropertyCode)
+        End Function
+
         Public Function GetScouterSetup(ByVal ClusterCode As String, ByVal PropertyCode As String) As ScouterSetup Implements IST.GetScouterSetup
             Return Records(Of ScouterSetup)().FirstOrDefault(Function(S) S.ClusterCode = ClusterCode AndAlso S.PropertyCode = PropertyCode)
         End Function
@@ -69,6 +73,39 @@ Namespace Daltedex.Business.ST
 
         Public Function GetIncomeTaxSetup(ByVal ClusterCode As String, ByVal PropertyCode As String) As IncomeTaxSetup Implements IST.GetIncomeTaxSetup
             Return Records(Of IncomeTaxSetup)().FirstOrDefault(Function(S) S.ClusterCode = ClusterCode AndAlso S.PropertyCode = PropertyCode)
+        End Function
+
+#End Region
+
+#Region "Events"
+
+        Public Function GetEventTypes(ByVal ClusterCode As String, ByVal PropertyCode As String) As IQueryable(Of EventType) Implements IST.GetEventTypes
+            Return Records(Of EventType)().Where(Function(T) T.ClusterCode = ClusterCode AndAlso T.PropertyCode = PropertyCode)
+        End Function
+
+        Public Function GetEventRules(ByVal ClusterCode As String, ByVal PropertyCode As String) As IQueryable(Of EventRule) Implements IST.GetEventRules
+            Return Records(Of EventRule)().Where(Function(R) R.ClusterCode = ClusterCode AndAlso R.PropertyCode = PropertyCode)
+        End Function
+
+#End Region
+
+#Region "Scouter"
+
+        ''' <summary>
+        ''' The device as its setup view; Nothing when the cluster has no such device.
+        ''' </summary>
+        Public Function GetTimeKeepingDeviceView(ByVal ClusterCode As String, ByVal DeviceNumber As Integer) As Entities.Extensions.Views.Setup.Scouter.Device Implements IST.GetTimeKeepingDeviceView
+            Dim D As TKDevice = Records(Of TKDevice)().FirstOrDefault(Function(X) X.ClusterCode = ClusterCode AndAlso X.DeviceNumber = DeviceNumber)
+            If D Is Nothing Then Return Nothing
+            Return New Entities.Extensions.Views.Setup.Scouter.Device With {.ClusterCode = D.ClusterCode, .DeviceNumber = D.DeviceNumber, .DeviceName = D.DeviceName, .DeviceNameAlternate = D.DeviceNameAlternate,
+                                                                         .LocationID = D.LocationID, .DeviceTypeCode = D.DeviceTypeCode, .DirectionCode = D.DirectionCode,
+                                                                         .RevDir1 = D.RevDir1, .RevDir2 = D.RevDir2, .RevDir3 = D.RevDir3, .IPAddress = D.IPAddress, .TerminalNumber = D.TerminalNumber,
+                                                                         .ForEntry = D.ForEntry, .ForAccess = D.ForAccess, .ForTK = D.ForTK, .ForCafeteriaAccess = D.ForCafeteriaAccess,
+                                                                         .UseLeaveKeys = D.UseLeaveKeys, .Active = D.Active, .ExitDeviceNumber = D.ExitDeviceNumber, .MessageTime = D.MessageTime,
+                                                                         .LockOpenTime = D.LockOpenTime, .Magnetic = D.Magnetic, .ClockWait = D.ClockWait, .TotalRecordLength = D.TotalRecordLength,
+                                                                         .TKRecordPosition = D.TKRecordPosition, .TKRecordLength = D.TKRecordLength, .TKCommonRecord = D.TKCommonRecord,
+                                                                         .TKDrive = D.TKDrive, .PrinterName = D.PrinterName, .UserName = D.UserName, .UserPassword = D.UserPassword,
+                                                                         .InterfaceID = D.TKInterfaceID}
         End Function
 
 #End Region
@@ -155,6 +192,22 @@ Namespace Daltedex.Business.ST
         ''' </summary>
         Public Function GetPropertySignificantAllowance(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal AllowanceKey As String) As PropertySignificantAllowance Implements IST.GetPropertySignificantAllowance
             Return Records(Of PropertySignificantAllowance)().FirstOrDefault(Function(A) A.ClusterCode = ClusterCode AndAlso A.PropertyCode = PropertyCode AndAlso A.AllowanceKey = AllowanceKey)
+        End Function
+
+        Public Function GetDeduction(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal DeductionCode As String) As Deduction Implements IST.GetDeduction
+            Return Records(Of Deduction)().FirstOrDefault(Function(D) D.ClusterCode = ClusterCode AndAlso D.PropertyCode = PropertyCode AndAlso D.DeductionCode = DeductionCode)
+        End Function
+
+        Public Function GetFunds(ByVal ClusterCode As String, ByVal PropertyCode As String) As IQueryable(Of Fund) Implements IST.GetFunds
+            Return Records(Of Fund)().Where(Function(F) F.ClusterCode = ClusterCode AndAlso F.PropertyCode = PropertyCode)
+        End Function
+
+        Public Function GetSignificantAllowance(ByVal ClusterCode As String, ByVal AllowanceKey As String) As SignificantAllowance Implements IST.GetSignificantAllowance
+            Return Records(Of SignificantAllowance)().FirstOrDefault(Function(A) A.ClusterCode = ClusterCode AndAlso A.AllowanceKey = AllowanceKey)
+        End Function
+
+        Public Function GetSignificantDeduction(ByVal ClusterCode As String, ByVal DeductionKey As String) As SignificantDeduction Implements IST.GetSignificantDeduction
+            Return Records(Of SignificantDeduction)().FirstOrDefault(Function(D) D.ClusterCode = ClusterCode AndAlso D.DeductionKey = DeductionKey)
         End Function
 
         Public Function GetDeductions(ByVal ClusterCode As String, ByVal PropertyCode As String) As IQueryable(Of Deduction) Implements IST.GetDeductions

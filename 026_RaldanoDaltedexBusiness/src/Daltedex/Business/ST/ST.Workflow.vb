@@ -7,6 +7,10 @@ Namespace Daltedex.Business.ST
 
 #Region "Workflow"
 
+        Public Function GetWorkflowSetup(ByVal ClusterCode As String, ByVal PropertyCode As String) As WFSetup Implements IST.GetWorkflowSetup
+            Return Records(Of WFSetup)().FirstOrDefault(Function(S) S.ClusterCode = ClusterCode AndAlso S.PropertyCode = PropertyCode)
+        End Function
+
         ''' <summary>
         ''' Records a state change of the request as an event (from the signer of the signature when
         ''' one is given, else from the employee who last changed the request's state, to ToEmployee)

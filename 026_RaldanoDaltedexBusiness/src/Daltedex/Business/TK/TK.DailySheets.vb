@@ -11,9 +11,9 @@ Namespace Daltedex.Business.TK
 
         ''' <summary>
         ''' The employee's daily sheet of the date, or Nothing. HR calls it through the contract
-        ''' (HR.14), which the Daltedex ITK does not list yet.
+        ''' (HR.14).
         ''' </summary>
-        Public Function GetTKDailySheet(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal EmployeeNumber As String, ByVal TargetDate As Date) As TKDailySheet
+        Public Function GetTKDailySheet(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal EmployeeNumber As String, ByVal TargetDate As Date) As TKDailySheet Implements Interfaces.TK.ITK.GetTKDailySheet
             Return GetEmployeeAttendanceSheetByDate(ClusterCode, PropertyCode, EmployeeNumber, TargetDate)
         End Function
 

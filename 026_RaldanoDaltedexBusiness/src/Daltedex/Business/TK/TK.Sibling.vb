@@ -983,7 +983,7 @@ Namespace Daltedex.Business.TK
                             ' Only an open leave record with the same leave in or out code is
                             ' closed here.
                             OldLeaveTKRecord = (From s In TKRecordsList Where s.ClusterCode = ClusterCode And s.PropertyCode = PropertyCode And s.EmployeeNumber = EmployeeNumber _
-                                           And s.EndDate Is Nothing And (s.InRecordCode = InterfaceLeave.InRecordCode Or s.OutRecordCode = InterfaceLeave.OutRecordCode)).FirstOrDefault
+                                           And s.EndDate Is Nothing And (s.RecordType = InterfaceLeave.InRecordCode Or s.RecordType = InterfaceLeave.OutRecordCode)).FirstOrDefault
                             Log.WriteEntry("Close last Leave record and open new attendance")
                             CloseRecord(ClusterCode, PropertyCode, NewTKRecord, OldLeaveTKRecord, InRecordCode, OutRecordCode, TKRecordsList, True)
                             ' Rebuilds the record with InRecordCode as record type, so the entry
@@ -1065,7 +1065,7 @@ Namespace Daltedex.Business.TK
 
         ' CInt throws on a non-numeric DeviceNumber instead of returning False. A decimal string
         ' is rounded to the nearest integer.
-        Dim Device As Device = Me.GetST.GetTimeKeepingDeviceView(ClusterCode, CInt(DeviceNumber))
+        Dim Device As Entities.Extensions.Views.Setup.Scouter.Device = Me.GetST.GetTimeKeepingDeviceView(ClusterCode, CInt(DeviceNumber))
         If Device Is Nothing Then
             Log.WriteEntry("Inavlid Record, Device with Number " & DeviceNumber & " does not exists", EventLogEntryType.Information)
             Me.AppendToSummaryLog(TKSummaryList, TKRecordString, "Invalid", "Device with Number " & DeviceNumber & " does not exists", "", "")
@@ -1315,7 +1315,7 @@ Namespace Daltedex.Business.TK
             ' punch at 08:03 after an in at 08:00 is rejected, but 23:58 and then 00:01 are not,
             ' because the dates differ. Out-records are checked here too.
             If LowDate.Date = HighDate.Date AndAlso (HighDate - LowDate).TotalMinutes < DoubleSwipeInterval Then
-                Me.AppendToErrorLog(ClusterCode, PropertyCode, TK.TKNumber, TK.EmployeeNumber, TK.StartDeviceNumber, TKErrors.InvalidDoubleSwipe, _
+                Me.AppendToErrorLog(ClusterCode, PropertyCode, TK.TKNumber, TK.EmployeeNumber, TK.StartDeviceNumber, TKErrors.EmployeeNotAllowedToSwipeIn, _
                 "Employee Not Allowed To Swipe In")
                 Me.AppendToSummaryLog(TKSummaryList, TKRecordString, "Invalid", "Employee Not Allowed To Swipe In", TK.RecordType, "")
                 Log.WriteEntry("Invalid Record, Employee Not Allowed To Swipe In", EventLogEntryType.Information)
@@ -1433,7 +1433,7 @@ Namespace Daltedex.Business.TK
             End If
 
             If LowDate.Date = HighDate.Date AndAlso (HighDate - LowDate).TotalMinutes < DoubleSwipeInterval Then
-                Me.AppendToErrorLog(ClusterCode, PropertyCode, TK.TKNumber, TK.EmployeeNumber, TK.StartDeviceNumber, TKErrors.InvalidDoubleSwipe, _
+                Me.AppendToErrorLog(ClusterCode, PropertyCode, TK.TKNumber, TK.EmployeeNumber, TK.StartDeviceNumber, TKErrors.EmployeeNotAllowedToSwipeIn, _
                 "Employee Not Allowed To Swipe In")
                 Me.AppendToSummaryLog(TKSummaryList, TKRecordString, "Invalid", "Employee Not Allowed To Swipe In", TK.RecordType, "")
                 Log.WriteEntry("Invalid Record, Employee Not Allowed To Swipe In", EventLogEntryType.Information)

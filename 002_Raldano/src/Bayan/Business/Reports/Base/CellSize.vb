@@ -110,7 +110,7 @@ Public Class CellSize
     ''' lacking either fails there. Style names come from this instance, heights from
     ''' CellSizeObject.
     ''' </summary>
-    Public Sub ApplyStyle(ByRef CellSizeObject As CellSize, ByRef Control As Object, CellType As CellTypeEnum, Optional ByVal GroupIndex As Integer = Nothing)
+    Public Sub ApplyStyle(ByRef CellSizeObject As CellSize, ByRef Control As Object, Optional CellType As CellTypeEnum = CellTypeEnum.Data, Optional ByVal GroupIndex As Integer = Nothing)
         Select Case CellType
             Case CellTypeEnum.Header
                 Control.ComponentStyle = HeaderComponentStyle

@@ -26,6 +26,7 @@ Partial Module FunctionsModule
     ''' <typeparam name="T">Type of the employee objects to fill</typeparam>
     ''' <param name="ST">Setup business layer for getting the leveles</param>
     ''' <param name="Employees">List of employees to apply leveles to</param>
+    <System.Runtime.CompilerServices.Extension()>
     Public Sub ApplyThreeLevelAdminUnitView(Of T)(ByRef ST As ST.ST, ByVal ClusterCode As String, ByVal PropertyCode As String, ByRef Employees As List(Of T))
         ' Getting default setup related binding data
         Dim AdminUnits As Dictionary(Of Integer, Views.BuiltIn.Setup.AdminUnit) = GetThreeLevelAdminUnitView(ST, ClusterCode, PropertyCode)

@@ -15,6 +15,11 @@ Namespace Bayan.Business.Reports
         Setup = 5
         Portal = 6
         ESS = 7
+        ' The payslip's two sources (payroll as calculated, or posted months only) and the
+        ' reporting service.
+        Normal = 8
+        Posted = 9
+        ReportingService = 10
     End Enum
 
     Public Enum CellOption
@@ -48,6 +53,10 @@ Namespace Bayan.Business.Reports
         EmpName = Code
         EmpNo = Name
         ValueAsc = RecordOrder
+        ' The cross-tab's ascending and descending sorts: by code or name ascending, by code descending.
+        CodeAscending = Code
+        NameAscending = Name
+        CodeDescending = 4
     End Enum
 
     Public Enum PayrollReportRecordType
@@ -89,6 +98,7 @@ Namespace Bayan.Business.Reports
         ErrorCodes = 1UL << 16
         Users = 1UL << 17
         AuditLogs = 1UL << 18
+        VacationTypeCodes = 1UL << 19
     End Enum
 
     Public Enum SignatureOptions
@@ -110,6 +120,12 @@ Namespace Bayan.Business.Reports
         OtherRadioButtonList = 4
         SpinEdit = 5
         ComboBox = 6
+        ' The numeric options the reports register: decimals, rank step, year and a plain number.
+        NumberOfDecimals = 7
+        RankStep = 8
+        OtherNumericBox = 9
+        Year = 10
+        DefaultNumOfDec = NumberOfDecimals
     End Enum
 
     ''' <summary>
@@ -171,6 +187,57 @@ Namespace Bayan.Business.Reports
         ShowOnlyInThisMonth = 4
         PayMonthFrom = 5
         PayMonthTo = 6
+        ' The other date choices the reports offer on the filter page.
+        ANYDay = 7
+        After = 8
+        AllDates = 9
+        AmountToDay = 10
+        AsOf = 11
+        BeginingOfThePeriod = 12
+        Between = 13
+        ByFromDateToDate = 14
+        ByLoanPeriod = 15
+        ByPayMonth = 16
+        ByYearMonth = 17
+        CheckDate = 18
+        Chronologic = 19
+        CurrentDate = 20
+        Day = 21
+        DayDate = 22
+        FinancialPeriod = 23
+        FirstLastDate = 24
+        FromRange = 25
+        FromToDate = 26
+        InThisMonth = 27
+        Last5FiscalYears = 28
+        LastXDays = 29
+        LastXMonths = 30
+        LastXYears = 31
+        Month = 32
+        MonthDate = 33
+        MonthsInPeriod = 34
+        [Nothing] = 35
+        NumberofMonths = 36
+        PayPeriod = 37
+        PayrollMonth = 38
+        PayrollProcessDate = 39
+        PayrollYear = 40
+        Period = 41
+        Period_Vacations = 42
+        PreviousDay = 43
+        Prior = 44
+        Query = 45
+        RangeDate = 46
+        ReportMonth = 47
+        StartDateFrom = 48
+        StartDateTo = 49
+        ThisMonth = 50
+        ThisWeek = 51
+        TillDate = 52
+        TimePeriod = 53
+        ToRange = 54
+        CurrentPeriod = 55
+        CurrentMonth = 56
     End Enum
 
     Public Enum BankTransferTypeEnum
@@ -183,6 +250,9 @@ Namespace Bayan.Business.Reports
         Cash = 1
         InKind = 2
         All = 3
+        ' The names the allowance lists filter by.
+        InKindAllowances = InKind
+        NonInKindAllowances = Cash
     End Enum
 
     Public Enum TaxEnum
@@ -267,6 +337,11 @@ Namespace Bayan.Business.Reports
         ' The names the employee tabs sort by.
         EmpNo = EmployeeNumber
         EmpName = EmployeeName
+        ' The dependant and vacation detail tabs sort by their code or name.
+        HRDCode = 8
+        HRDName = 9
+        EmployeeCode = EmployeeNumber
+        All = 10
     End Enum
     Public Enum VacationViewOption
         ByDays = 1
@@ -437,7 +512,8 @@ Namespace Bayan.Business.Reports
         GradeChange = 4
         EmployeeTypeChange = 5
         AllowanceChange = 6
-
+        ' The salary list reads the salary change under this name.
+        SalaryIncrease = SalaryChange
     End Enum
 
     ''' <summary>
@@ -447,6 +523,7 @@ Namespace Bayan.Business.Reports
     ''' </summary>
     <Flags>
     Public Enum GroupByOptions
+        None = 0
         AdminUnitFirstLevel = 1
         AdminUnitSecondLevel = 2
         AdminUnitThirdLevel = 4

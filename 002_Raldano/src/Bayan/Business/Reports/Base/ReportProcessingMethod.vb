@@ -53,7 +53,7 @@ Namespace Bayan.Business.Reports
             Me.CellSizeObject.ApplyStyle(Me.CellSizeObject, Control, CellType)
         End Sub
 
-        Public Sub ApplyStyle(ByRef Control As Object, CellType As CellSize.CellTypeEnum, Optional GroupIndex As Integer = 0)
+        Public Sub ApplyStyle(ByRef Control As Object, Optional CellType As CellSize.CellTypeEnum = CellSize.CellTypeEnum.Data, Optional GroupIndex As Integer = 0)
             Me.CellSizeObject.ApplyStyle(Me.CellSizeObject, Control, CellType, GroupIndex)
         End Sub
 

@@ -18,6 +18,10 @@ Public Class ExchangeRateView
 
     Public Property MExchangeRate As Double
 
+    Public Property MasterCurrencyCode As String
+
+    Public Property ExchangeRate As Double
+
 #End Region
 
 End Class

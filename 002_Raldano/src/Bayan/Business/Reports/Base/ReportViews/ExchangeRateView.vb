@@ -19,6 +19,16 @@ Public Class ExchangeRateView
 
     Public Property MExchangeRate As Double
 
+    ' GetExchangeRates fills the rate under this name.
+    Public Property ExchangeRate As Double
+        Get
+            Return MExchangeRate
+        End Get
+        Set(value As Double)
+            MExchangeRate = value
+        End Set
+    End Property
+
 #End Region
 
 End Class

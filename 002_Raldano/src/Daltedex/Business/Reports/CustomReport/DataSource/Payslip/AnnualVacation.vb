@@ -54,7 +54,7 @@ Namespace Daltedex.Business.Reports.CustomReport.DataSource.Payslip
                                                                      .VacationTypeCode = MV.VacationTypeCode}).ToList()
             ' Crosses every employee with every month. The FilterView join compares only the part
             ' of F.PayMonth before the first "/" with the month key.
-            Dim _AnnualVacationList As List(Of Views.Custom.Payroll.Payslip.AnnualVacation) = (From E In _EmployeeDS
+            Dim _AnnualVacationList As List(Of Raldano.Daltedex.Business.Reports.Views.Custom.Payroll.Payslip.AnnualVacation) = (From E In _EmployeeDS
                                                                   From MN In _MonthList
                                                                   Join F In FilterView On E.ClusterCode & "-" & E.PropertyCode & "/" & MN.Key & "/" & E.EmployeeNumber Equals F.ClusterCode & "-" & F.PropertyCode & "/" & F.PayMonth.Split("/"c)(0) & "/" & F.EmployeeNumber
                                                                   Group Join V In _MonthlyPayRollVacationDS
@@ -62,7 +62,7 @@ Namespace Daltedex.Business.Reports.CustomReport.DataSource.Payslip
                                                                   Into MVgroup = Group
                                                                   From V In MVgroup.DefaultIfEmpty()
                                                                   Where E.ClusterCode = ClusterCode And E.PropertyCode = PropertyCode And (V IsNot Nothing AndAlso V.PayMonth = MN.Key & "/" & V.PayMonth.Split("/"c)(1))
-                                                                  Select New Views.Custom.Payroll.Payslip.AnnualVacation With {
+                                                                  Select New Raldano.Daltedex.Business.Reports.Views.Custom.Payroll.Payslip.AnnualVacation With {
                                                                          .ClusterCode = E.ClusterCode,
                                                                          .PropertyCode = E.PropertyCode,
                                                                          .EmployeeNumber = E.EmployeeNumber,

@@ -14,7 +14,7 @@ Public Class DependantChangeDetails
     Public Overrides Function GetDataSource() As Object
 
         Dim StatusChangeList As New List(Of TicketChangeDetails)
-        For Each WFRequest In WFRequestEntities
+        For Each WFRequest As Raldano.Daltedex.Entities.WFRequest In WFRequestEntities
 
             Dim RequestDetail As New Raldano.Daltedex.Entities.Extensions.WFRequests.StatesChangeRequest
 

@@ -20,7 +20,7 @@ Public Class PropertyAllowance
     Public Overrides Function GetDataSource() As Object
 
         Dim StatusChangeList As New List(Of Raldano.Daltedex.Business.Reports.Views.Custom.Workflow.StatusChange.PropertyAllowance)
-        For Each WFRequest In WFRequestEntities
+        For Each WFRequest As Raldano.Daltedex.Entities.WFRequest In WFRequestEntities
 
             Dim RequestDetail As New Raldano.Daltedex.Entities.Extensions.WFRequests.StatesChangeRequest
 

@@ -18,7 +18,7 @@ Public Class SalaryTransferRequest
     ''' </summary>
     Public Overrides Function GetDataSource() As Object
         Dim SalaryTransferRequestList As New List(Of Raldano.Daltedex.Business.Reports.Views.Custom.Workflow.SalaryTransferRequest)
-        For Each WFRequest In WFRequestEntities
+        For Each WFRequest As Raldano.Daltedex.Entities.WFRequest In WFRequestEntities
             Dim RequestDetail As New Raldano.Daltedex.Entities.Extensions.WFRequests.SalaryTransferRequest
 
             ' FillDetails must run before the loop, because SalaryTransferDetails is read from

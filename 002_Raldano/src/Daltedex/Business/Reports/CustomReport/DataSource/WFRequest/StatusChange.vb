@@ -18,7 +18,7 @@ Public Class StatusChange
     End Sub
     Public Overrides Function GetDataSource() As Object
         Dim Result As New List(Of StatusChangeRequest)
-        For Each Entity In WFRequestEntities
+        For Each Entity As Raldano.Daltedex.Entities.WFRequest In WFRequestEntities
             ' The old and new values come from the request's stored details, not from the
             ' employee's current records, so the report shows what the request asked for.
             Dim Details As New Entities.Extensions.WFRequests.StatesChangeRequest
@@ -230,14 +230,14 @@ Public Class VacationEntitlement
 
     End Sub
     Public Overrides Function GetDataSource() As Object
-        Dim Result As New List(Of Views.Custom.Workflow.StatusChange.VacationEntitlement)
-        For Each Entity In WFRequestEntities
+        Dim Result As New List(Of Raldano.Daltedex.Business.Reports.Views.Custom.Workflow.StatusChange.VacationEntitlement)
+        For Each Entity As Raldano.Daltedex.Entities.WFRequest In WFRequestEntities
             Dim Details As New Entities.Extensions.WFRequests.StatesChangeRequest
             Details.FillDetails(Entity.RequestDetails)
             Dim NewGradeVacations = HR.GetEmployeeVacationsEntitlmentViewForStatusChange(Entity.ClusterCode, Entity.PropertyCode, Details.EmployeeNumber, Details.GradeCodeNew)
 
             For Each Vaction In NewGradeVacations
-                Dim Vacations = New Views.Custom.Workflow.StatusChange.VacationEntitlement With {
+                Dim Vacations = New Raldano.Daltedex.Business.Reports.Views.Custom.Workflow.StatusChange.VacationEntitlement With {
                     .ClusterCode = Entity.ClusterCode,
                     .PropertyCode = Entity.PropertyCode,
                     .RequestID = Entity.RequestID

@@ -19,12 +19,12 @@ Public Class TerminationRequest
     End Sub
 
     Public Overrides Function GetDataSource() As Object
-        Dim Result As New List(Of Views.Custom.Workflow.TerminationRequest)
-        For Each Entity In WFRequestEntities
+        Dim Result As New List(Of Raldano.Daltedex.Business.Reports.Views.Custom.Workflow.TerminationRequest)
+        For Each Entity As Raldano.Daltedex.Entities.WFRequest In WFRequestEntities
             Dim Details As New Entities.Extensions.WFRequests.TerminationRequest
             Details.FillDetails(Entity.RequestDetails)
 
-            Dim Request As New Views.Custom.Workflow.TerminationRequest With {
+            Dim Request As New Raldano.Daltedex.Business.Reports.Views.Custom.Workflow.TerminationRequest With {
                 .ClusterCode = Entity.ClusterCode,
                 .PropertyCode = Entity.PropertyCode,
                 .EmployeeNumber = Entity.EmployeeNumber,

@@ -72,6 +72,12 @@ Public Class SummarizedMainDetails
     Public Property IqamaNationalityDesc As String
     Public Property IqamaProfessionDesc As String
     ''' <summary>
+    ''' Set by the headcount voucher view (PR.45): whether the employee joined in the voucher's month,
+    ''' and the month's net cost of the employee to the company, whose sign picks the line's side.
+    ''' </summary>
+    Public Property IsNewJoiner As Boolean
+    Public Property NetCostToCompany As Decimal
+    ''' <summary>
     ''' The employee number of the basic details.
     ''' </summary>
     Public Property EmployeeNumber As String

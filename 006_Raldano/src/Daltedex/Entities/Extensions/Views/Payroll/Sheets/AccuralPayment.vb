@@ -13,5 +13,18 @@ Namespace Daltedex.Entities.Extensions.Views.Payroll.Sheets
         Property Amount As Decimal
         Property AccruedDays As Decimal
         Property RecordID As Integer
+        ' Filled by 003_Raldano/src/Daltedex/Business/PR/PR.24.vb and PR.18.vb.
+        Property PayrollMonthIsClosed As Boolean
+        Property CurrentPayrollMonth As String
+        Property EmployeeName As String
+        Property BankAccountNumber As String
+        Property AccrualType As String
+        Property PaymentType As String
+        Property MonthDaysCode As String
+        Property WorkingDays As Decimal?
+        Property PaymentSalary As Decimal?
+        Property Days As Decimal
+        Property ApproximatedDays As Decimal
+        Property Selected As Boolean
     End Class
 End Namespace

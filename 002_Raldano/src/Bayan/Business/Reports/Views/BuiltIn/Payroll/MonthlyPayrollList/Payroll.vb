@@ -3,7 +3,7 @@ Namespace Bayan.Business.Reports.Views.BuiltIn.Payroll.MonthlyPayrollList
     ''' <summary>
     ''' Represents the Monthly Payroll List.
     ''' </summary>
-    Public Class Payroll
+    Partial Public Class Payroll
         Inherits Employee
 
         ''' <summary>

@@ -20,6 +20,8 @@ Namespace Daltedex.Business.Reports.Views.BuiltIn.Payroll.MonthlyPayrollList
         Public Property DetailNameAlternate As String
 
         Public Property Amount As Decimal
+
+        Public Property PayMonth As String
     End Class
 
 End Namespace

@@ -1,0 +1,55 @@
+' Bayan copy of the Daltedex report file Daltedex/Business/Reports/Custom/ProcessingMethod/Level3UnitGroupTab.vb (the sibling line's report base), in the Bayan types.
+Imports Raldano.Bayan.Business.Reports.Custom.ProcessingMethod.Base
+Namespace Bayan.Business.Reports.Custom.ProcessingMethod
+    ''' <summary>
+    ''' Grouping column for the third organisational unit level: groups by Level3UnitCode and shows
+    ''' Level3UnitName or its alternate.
+    ''' </summary>
+    Public Class Level3UnitGroupTab
+        Inherits Base.GroupTab
+
+        Public Sub New(_TabTitle As String, _TotalTabTitle As String, _ShowTotal As Boolean)
+            MyBase.New(_TabTitle, _TotalTabTitle, _ShowTotal)
+        End Sub
+
+        ''' <summary>
+        ''' True, so Level3UnitNameAlternate may replace Level3UnitName. UsedVeriable is not
+        ''' overridden and stays Nothing.
+        ''' </summary>
+        Public Overrides ReadOnly Property UseAlternateNames As Boolean
+            Get
+                Return True
+            End Get
+        End Property
+
+        Public Overrides ReadOnly Property GetHorAlignment As Stimulsoft.Base.Drawing.StiTextHorAlignment
+            Get
+                Return Stimulsoft.Base.Drawing.StiTextHorAlignment.Left
+            End Get
+        End Property
+
+        Public Overrides ReadOnly Property FieldType As CrossTabConstants.FieldType
+            Get
+                Return CrossTabConstants.FieldType.Level3Unit
+            End Get
+        End Property
+        Public Overrides ReadOnly Property FieldValue As CrossTabConstants.FieldName
+            Get
+                Return CrossTabConstants.FieldName.Level3UnitCode
+            End Get
+        End Property
+        Public Overrides ReadOnly Property FieldName As CrossTabConstants.FieldName
+            Get
+                Return CrossTabConstants.FieldName.Level3UnitName
+            End Get
+        End Property
+        Public Overrides ReadOnly Property FieldNameAlternate As CrossTabConstants.FieldName
+            Get
+                Return CrossTabConstants.FieldName.Level3UnitNameAlternate
+            End Get
+        End Property
+
+
+
+    End Class
+End Namespace

@@ -1,0 +1,45 @@
+Imports System.IO
+Imports Raldano.Bayan.Entities
+Imports Raldano.Bayan.EntityFramework
+
+''' <summary>
+''' A new SQLite database file for each test (the SQLite stand-in gives it the model's schema on
+''' first use), and the setup rows of one cluster and property that the services read.
+''' </summary>
+Friend Module TestData
+
+    Public Const Cluster As String = "C1"
+    Public Const Prop As String = "P1"
+    Public Const Month As String = "202401"
+
+    Function NewConnectionString() As String
+        Dim DataFile As String = Path.Combine(Path.GetTempPath(), "raldano-bayan-" & Guid.NewGuid().ToString("N") & ".db")
+        Return "metadata=res://*/BayanModel.csdl|res://*/BayanModel.ssdl|res://*/BayanModel.msl;" &
+               "provider=System.Data.SQLite.EF6;provider connection string='data source=" & DataFile & "'"
+    End Function
+
+    ''' <summary>
+    ''' A cluster with one property, its attendance setup, and its open payroll month January 2024.
+    ''' </summary>
+    Sub SeedProperty(ConnStr As String)
+        Using Cxt As New BayanEntities(ConnStr)
+            Cxt.Set(Of Cluster)().Add(New Cluster With {.ClusterCode = Cluster, .ClusterName = "Cluster"})
+            Cxt.Set(Of [Property])().Add(New [Property] With {.ClusterCode = Cluster, .PropertyCode = Prop, .PropertyName = "Property"})
+            Cxt.Set(Of AttendanceSetup)().Add(New AttendanceSetup With {.ClusterCode = Cluster, .PropertyCode = Prop})
+            Cxt.Set(Of PayrollMonth)().Add(New PayrollMonth With {.ClusterCode = Cluster, .PropertyCode = Prop, .PayMonth = Month,
+                                           .FirstDate = #1/1/2024#, .LastDate = #1/31/2024#, .StartDate = #1/1/2024#, .EndDate = #1/31/2024#,
+                                           .MonthCalendarDays = 31, .MonthPayrollDays = 30})
+            Cxt.Set(Of MainSetup)().Add(New MainSetup With {.ClusterCode = Cluster, .PropertyCode = Prop, .MonthCutOffDay = 31, .MonthDaysModeCode = "1"})
+            Cxt.Set(Of HRSetup)().Add(New HRSetup With {.ClusterCode = Cluster, .PropertyCode = Prop})
+            Cxt.Set(Of PayrollSetup)().Add(New PayrollSetup With {.ClusterCode = Cluster, .PropertyCode = Prop, .MasterCurrencyCode = "USD"})
+            Cxt.Set(Of IndemnitySetup)().Add(New IndemnitySetup With {.ClusterCode = Cluster, .PropertyCode = Prop})
+            Cxt.Set(Of SocialSecuritySetup)().Add(New SocialSecuritySetup With {.ClusterCode = Cluster, .PropertyCode = Prop})
+            Cxt.Set(Of Currency)().Add(New Currency With {.ClusterCode = Cluster, .CurrencyCode = "USD", .CurrencyName = "Dollar"})
+            Cxt.Set(Of EmployeeType)().Add(New EmployeeType With {.ClusterCode = Cluster, .PropertyCode = Prop, .EmployeeTypeCode = "E", .EmployeeTypeName = "Staff"})
+            Cxt.Set(Of User)().Add(New User With {.ClusterCode = Cluster, .UserID = 1, .UserName = "admin", .LoginName = "admin", .DefaultPropertyCode = Prop, .Active = True})
+            Cxt.Set(Of UserEmployeeType)().Add(New UserEmployeeType With {.ClusterCode = Cluster, .UserID = 1, .PropertyCode = Prop, .EmployeeTypeCode = "E", .CanAddSalaries = True, .CanViewSalaries = True, .CanModifySalaries = True})
+            Cxt.SaveChanges()
+        End Using
+    End Sub
+
+End Module
