@@ -30,6 +30,7 @@ Friend Module TestData
                                            .FirstDate = #1/1/2024#, .LastDate = #1/31/2024#, .StartDate = #1/1/2024#, .EndDate = #1/31/2024#,
                                            .MonthCalendarDays = 31, .MonthPayrollDays = 30})
             Cxt.Set(Of MainSetup)().Add(New MainSetup With {.ClusterCode = Cluster, .PropertyCode = Prop, .MonthCutOffDay = 31, .MonthDaysModeCode = "1"})
+            Cxt.Set(Of PropertyPreference)().Add(New PropertyPreference With {.ClusterCode = Cluster, .PropertyCode = Prop, .MinimumAdminUnitLevel = 1})
             Cxt.Set(Of HRSetup)().Add(New HRSetup With {.ClusterCode = Cluster, .PropertyCode = Prop})
             Cxt.Set(Of PayrollSetup)().Add(New PayrollSetup With {.ClusterCode = Cluster, .PropertyCode = Prop, .MasterCurrencyCode = "USD"})
             Cxt.Set(Of IndemnitySetup)().Add(New IndemnitySetup With {.ClusterCode = Cluster, .PropertyCode = Prop})
@@ -37,7 +38,14 @@ Friend Module TestData
             Cxt.Set(Of Currency)().Add(New Currency With {.ClusterCode = Cluster, .CurrencyCode = "USD", .CurrencyName = "Dollar"})
             Cxt.Set(Of EmployeeType)().Add(New EmployeeType With {.ClusterCode = Cluster, .PropertyCode = Prop, .EmployeeTypeCode = "E", .EmployeeTypeName = "Staff"})
             Cxt.Set(Of User)().Add(New User With {.ClusterCode = Cluster, .UserID = 1, .UserName = "admin", .LoginName = "admin", .DefaultPropertyCode = Prop, .Active = True})
+            Cxt.Set(Of UserProperty)().Add(New UserProperty With {.ClusterCode = Cluster, .UserID = 1, .PropertyCode = Prop})
             Cxt.Set(Of UserEmployeeType)().Add(New UserEmployeeType With {.ClusterCode = Cluster, .UserID = 1, .PropertyCode = Prop, .EmployeeTypeCode = "E", .CanAddSalaries = True, .CanViewSalaries = True, .CanModifySalaries = True})
+            Cxt.Set(Of AdminUnit)().Add(New AdminUnit With {.ClusterCode = Cluster, .PropertyCode = Prop, .UnitID = 1, .UnitCode = "U1", .UnitName = "Unit", .UnitLevel = 1, .DefaultShiftCode = "S1"})
+            Cxt.Set(Of Occupation)().Add(New Occupation With {.ClusterCode = Cluster, .PropertyCode = Prop, .OccupationCode = "OC", .OccupationName = "Clerk"})
+            Cxt.Set(Of Grade)().Add(New Grade With {.ClusterCode = Cluster, .PropertyCode = Prop, .GradeCode = "G1", .GradeName = "Grade 1"})
+            Cxt.Set(Of OccupationGrade)().Add(New OccupationGrade With {.ClusterCode = Cluster, .PropertyCode = Prop, .OccupationCode = "OC", .GradeCode = "G1"})
+            Cxt.Set(Of UnitOccupation)().Add(New UnitOccupation With {.ClusterCode = Cluster, .PropertyCode = Prop, .UnitID = 1, .OccupationCode = "OC"})
+            Cxt.Set(Of TKShift)().Add(New TKShift With {.ClusterCode = Cluster, .PropertyCode = Prop, .ShiftCode = "S1", .ShiftName = "Day"})
             Cxt.SaveChanges()
         End Using
     End Sub

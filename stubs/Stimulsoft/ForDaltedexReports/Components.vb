@@ -309,10 +309,14 @@ Namespace Stimulsoft.Report.Components
 
     Partial Public Class StiHorizontalLinePrimitive
         Inherits StiComponent
+        ''' <summary>The line's colour.</summary>
+        Public Property Color As System.Drawing.Color = System.Drawing.Color.Black
     End Class
 
     Partial Public Class StiVerticalLinePrimitive
         Inherits StiComponent
+        ''' <summary>The line's colour.</summary>
+        Public Property Color As System.Drawing.Color = System.Drawing.Color.Black
     End Class
 
 End Namespace

@@ -1,4 +1,4 @@
-Namespace Bayan.Resources
+﻿Namespace Bayan.Resources
 ''' <summary>
 ''' Kinds of resource that ResourceManager.GetResourceManagerObject maps to a generated resource class.
 ''' </summary>
@@ -103,6 +103,10 @@ Public Enum ResourceType
     TimekeepingInterfaces
     ' Report has no resource class of its own.
     Report
+    ' The key human resources statistics report's month captions and its common words; read
+    ' through a resource manager of their own (no resource class).
+    HumanResourcesStatistics
+    CommonText
     ' The names that the views and reports use for the same resources.
     AdminUnitLevel = AdminUnitLevels
     AgeGroup = AgeGroups
@@ -138,6 +142,24 @@ Public Enum ResourceType
     UserMessages = Messages
     WFReqActorID = WFRequestActors
     WFReqCategory = WFRequestCategories
+    ' The names that the report lexicon uses.
+    ReportSortingOption = ReportSortingOptions
+    EmployeeStatus = EmployeeStatuses
+    ReportOption = ReportOptions
+    OptionsEnum = Options
+    SalaryOption = SalaryOptions
+    Status = States
+    CellOption = CellOptions
+    AttendanceSheetMode = AttendanceSheetModes
+    TicketOption = TicketOptions
+    BankTransferType = BankTransferTypes
+    ReportType = ReportTypes
+    OvertimeOption = OvertimeOptions
+    VacationsOption = VacationsOptions
+    VacationViewOption = VacationViewOptions
+    ReportModeEnum = ReportMode
+    DateModeEnum = DateMode
+    ViewOptions = ReportViewOptions
     WFReqEventTypeID = WFRequestEventTypes
     AuditLogField = LogFields
     AuditLogTables = LogTables

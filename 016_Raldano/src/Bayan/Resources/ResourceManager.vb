@@ -1,4 +1,4 @@
-Namespace Bayan.Resources
+﻿Namespace Bayan.Resources
 ''' <summary>
 ''' Instance members read localized text in the culture named by UiCulture. Shared members take the
 ''' culture per call or read the built-in XML resources.
@@ -332,6 +332,10 @@ Public Class ResourceManager
             Case ResourceType.TimekeepingInterfaces
                 My.Resources.TimekeepingInterfaces.ResourceManager.IgnoreCase = True
                 Return My.Resources.TimekeepingInterfaces.ResourceManager
+            Case ResourceType.HumanResourcesStatistics, ResourceType.CommonText
+                Dim Manager As New Global.System.Resources.ResourceManager("Raldano.Bayan.Resources." & pmResourceType.ToString(), GetType(ResourceManager).Assembly)
+                Manager.IgnoreCase = True
+                Return Manager
 
         End Select
         Return Nothing

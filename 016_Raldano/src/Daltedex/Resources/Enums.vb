@@ -128,6 +128,8 @@ Public Enum ResourceType
     Exception = Exceptions
     InterfaceLineType = InterfaceLineTypes
     StringResource = Lexicon
+    Common = Lexicon
+    Month = MonthNames
 End Enum
 
 ''' <summary>

@@ -63,7 +63,7 @@ Partial Public Class AbsentessInaPeriodReport
     End Property
 
     Public Overrides Function LoadReport() As Byte()
-        Return Functions.GetReprot(ReportEnum.AbsentessInaPeriod)
+        Return Raldano.Bayan.Reports.Functions.GetReprot(ReportEnum.AbsentessInaPeriod)
     End Function
 
     Public Overrides ReadOnly Property LoadStyles As Boolean

@@ -279,9 +279,9 @@ Public Class AttendanceSheetDetailsReport
 
     Public Overrides Sub RegisterDateOptions()
         ' All three date modes accept dates outside the period.
-        Me.FilterCriteiraObj.DateSelectionList.Add(New FilterSelection(Of DateSelectionEnum)(DateSelectionEnum.Prior, Nothing, New Entities.ReportAttributes With {.AcceptDateOutsidePeriod = True, .Enable = True}))
-        Me.FilterCriteiraObj.DateSelectionList.Add(New FilterSelection(Of DateSelectionEnum)(DateSelectionEnum.After, Nothing, New Entities.ReportAttributes With {.AcceptDateOutsidePeriod = True, .Enable = True}))
-        Me.FilterCriteiraObj.DateSelectionList.Add(New FilterSelection(Of DateSelectionEnum)(DateSelectionEnum.Between, Nothing, New Entities.ReportAttributes With {.AcceptDateOutsidePeriod = True, .Enable = True}))
+        Me.FilterCriteiraObj.DateSelectionList.Add(New FilterSelection(Of DateSelectionEnum)(DateSelectionEnum.Prior, Nothing, New ReportAttributes With {.AcceptDateOutsidePeriod = True, .Enable = True}))
+        Me.FilterCriteiraObj.DateSelectionList.Add(New FilterSelection(Of DateSelectionEnum)(DateSelectionEnum.After, Nothing, New ReportAttributes With {.AcceptDateOutsidePeriod = True, .Enable = True}))
+        Me.FilterCriteiraObj.DateSelectionList.Add(New FilterSelection(Of DateSelectionEnum)(DateSelectionEnum.Between, Nothing, New ReportAttributes With {.AcceptDateOutsidePeriod = True, .Enable = True}))
     End Sub
 
     Public Overrides Sub RegisterGroupingOptions()

@@ -1,4 +1,4 @@
-Imports Raldano.Bayan.Business.Common
+﻿Imports Raldano.Bayan.Business.Common
 Imports Raldano.Bayan.Business.Common.Extensions
 Imports Raldano.Bayan.Business.PR
 Imports Raldano.Bayan.Business.Reports.ReportViews
@@ -46,10 +46,11 @@ Partial Public Module Helper
         ' cannot translate New String or the SafeValue extension to SQL.
         Dim query As CurrencyView = (From PS As PayrollSetup In (New PayrollSetupPrst(DataContext)).GetAll.AsEnumerable
                                    Where PS.ClusterCode = ClusterCode And PS.PropertyCode = PropertyCode
-                                   Select New CurrencyView With {.Code = PS.CurrencyCode,
-                                                                   .Name = PS.CurrencyCode,
-                                                                   .Decimals = PS.CurrencyDecimals,
-                                                                   .NumberFormat = FormatString & New String("0", PS.CurrencyDecimals.SafeValue),
+                                   Join C As Currency In (New CurrencyPrst(DataContext)).GetAll.AsEnumerable On New With {Key PS.ClusterCode, Key .Code = PS.MasterCurrencyCode} Equals New With {Key C.ClusterCode, Key .Code = C.CurrencyCode}
+                                   Select New CurrencyView With {.Code = PS.MasterCurrencyCode,
+                                                                   .Name = PS.MasterCurrencyCode,
+                                                                   .Decimals = C.CurrencyDecimals,
+                                                                   .NumberFormat = FormatString & New String("0", C.CurrencyDecimals.SafeValue),
                                                                    .IsMaster = True}).SingleOrDefault()
         ' Nothing when the property has no payroll setup. More than one setup row for the key
         ' throws.
@@ -61,11 +62,13 @@ Partial Public Module Helper
         Dim FormatString As String = "#,##0."
 
         Dim query As CurrencyView = (From PO As [Property] In (New PropertyPrst(DataContext)).GetAll.AsEnumerable
-                                   Where PO.ClusterCode = ClusterCode And PO.Code = PropertyCode
-                                   Select New CurrencyView With {.Code = PO.LocalCurrencyCode,
-                                                                   .Name = PO.LocalCurrencyCode,
-                                                                   .Decimals = PO.LocalCurrencyDecimals,
-                                                                   .NumberFormat = FormatString & New String("0", PO.LocalCurrencyDecimals.SafeValue),
+                                   Where PO.ClusterCode = ClusterCode And PO.PropertyCode = PropertyCode
+                                   Join CO As Country In DataContext.Set(Of Country)().AsEnumerable On New With {Key PO.ClusterCode, Key .Code = PO.CountryCode} Equals New With {Key CO.ClusterCode, Key .Code = CO.CountryCode}
+                                   Join C As Currency In (New CurrencyPrst(DataContext)).GetAll.AsEnumerable On New With {Key CO.ClusterCode, Key .Code = CO.LocalCurrencyCode} Equals New With {Key C.ClusterCode, Key .Code = C.CurrencyCode}
+                                   Select New CurrencyView With {.Code = CO.LocalCurrencyCode,
+                                                                   .Name = CO.LocalCurrencyCode,
+                                                                   .Decimals = C.CurrencyDecimals,
+                                                                   .NumberFormat = FormatString & New String("0", C.CurrencyDecimals.SafeValue),
                                                                    .IsLocal = True}).SingleOrDefault()
         ' Nothing when no property matches the cluster and code.
         Return query
@@ -76,10 +79,10 @@ Partial Public Module Helper
         Dim FormatString As String = "#,##0."
 
         Dim query As List(Of CurrencyView) = (From C As Currency In (New CurrencyPrst(DataContext)).GetAll.AsEnumerable()
-                                              Select New CurrencyView With {.Code = C.Code,
-                                                                           .Name = If(DisplayAlternateNames = True, C.DisplayNameAlt.SafeValue, C.Code),
-                                                                           .Decimals = C.Decimals,
-                                                                           .NumberFormat = FormatString & New String("0", C.Decimals.SafeValue)}).ToList
+                                              Select New CurrencyView With {.Code = C.CurrencyCode,
+                                                                           .Name = If(DisplayAlternateNames = True, C.CurrencyNameAlternate.SafeValue, C.CurrencyCode),
+                                                                           .Decimals = C.CurrencyDecimals,
+                                                                           .NumberFormat = FormatString & New String("0", C.CurrencyDecimals.SafeValue)}).ToList
 
         Return query
 
@@ -90,10 +93,10 @@ Partial Public Module Helper
 
         ' ToDictionary throws if two currencies share a code.
         Dim query As Dictionary(Of String, CurrencyView) = (From C As Currency In (New CurrencyPrst(DataContext)).GetAll.AsEnumerable()
-                                              Select New CurrencyView With {.Code = C.Code,
-                                                                           .Name = If(DisplayAlternateNames = True, C.DisplayNameAlt.SafeValue, C.Code),
-                                                                           .Decimals = C.Decimals,
-                                                                           .NumberFormat = FormatString & New String("0", C.Decimals.SafeValue)}).ToDictionary(Function(C) C.Code)
+                                              Select New CurrencyView With {.Code = C.CurrencyCode,
+                                                                           .Name = If(DisplayAlternateNames = True, C.CurrencyNameAlternate.SafeValue, C.CurrencyCode),
+                                                                           .Decimals = C.CurrencyDecimals,
+                                                                           .NumberFormat = FormatString & New String("0", C.CurrencyDecimals.SafeValue)}).ToDictionary(Function(C) C.Code)
 
         Return query
 

@@ -79,16 +79,16 @@ Partial Public Class MedicalInsuranceMemberShipListReport
     Public Overrides Sub RegisterGroupingOptions()
         ' The grouping options are bit flags combined with Or: employee plus the first, second and
         ' third admin unit levels.
-        RegisterGroupOptions(FilterCriteiraObj, Entities.GroupByOptions.Employee _
+        RegisterGroupOptions(FilterCriteiraObj, GroupByOptions.Employee _
                              Or GroupByOptions.AdminUnitFirstLevel Or GroupByOptions.AdminUnitSecondLevel Or GroupByOptions.AdminUnitThirdLevel)
     End Sub
     Public Overrides Sub RegisterMultiSelectionOptions()
         ' EmployeeTypes is offered here, and the first subtitle is built from it.
         Helper.RegisterMultiSelectionOptions(FilterCriteiraObj,
-                                             Entities.MultiSelectionArrays.Employees _
+                                             MultiSelectionArrays.Employees _
                                              Or MultiSelectionArrays.EmployeeTypes _
-                                             Or Entities.MultiSelectionArrays.AdminUnits _
-                                             Or Entities.MultiSelectionArrays.Occupations)
+                                             Or MultiSelectionArrays.AdminUnits _
+                                             Or MultiSelectionArrays.Occupations)
     End Sub
     ''' <summary>
     ''' Register common options that exist in most reports such as: Cluser / property / as of date.
@@ -98,7 +98,7 @@ Partial Public Class MedicalInsuranceMemberShipListReport
         ' The Hijri dates option is added on top of the default cluster, property and as-of-date
         ' options.
         Helper.AddToFilterCriteiraObj(FilterCriteiraObj,
-                                      Entities.OptionsEnum.HijriDates)
+                                      OptionsEnum.HijriDates)
     End Sub
     Public Overrides Sub RegisterOtherOptions()
         AddEmployeeStatusOption()
@@ -121,9 +121,9 @@ Partial Public Class MedicalInsuranceMemberShipListReport
     Public Overrides Sub RegisterSortingOptions()
         ' Only employee number and employee name are offered as orderings.
         Helper.AddToFilterCriteiraObj(FilterCriteiraObj,
-                                      Entities.ReportSortingOption.EmployeeNumber)
+                                      ReportSortingOption.EmployeeNumber)
         Helper.AddToFilterCriteiraObj(FilterCriteiraObj,
-                                      Entities.ReportSortingOption.EmployeeName)
+                                      ReportSortingOption.EmployeeName)
     End Sub
 
     Public Overrides ReadOnly Property ReportMainTitle As String

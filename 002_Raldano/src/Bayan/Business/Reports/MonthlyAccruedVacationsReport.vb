@@ -23,7 +23,7 @@ Namespace Bayan.Business.Reports
 
         Public Overrides Function getDatasource() As System.Collections.Generic.List(Of System.Collections.IEnumerable)
             If Not ValidFilters Then
-                Throw New Extensions.ReportException
+                Throw New Entities.Extensions.ReportException
             End If
 
             Dim DataSourceList As New List(Of System.Collections.IEnumerable)
@@ -118,13 +118,13 @@ Namespace Bayan.Business.Reports
 
             ' Added one by one rather than through the helper, because the vacation type entry
             ' needs its own data source.
-            FilterCriteiraObj.MultiSelectionList.Add(New Framework.DataSourceSelection(Of MultiSelectionArrays, AnonymousTypes.DropDownTreeDS)(MultiSelectionArrays.AdminUnits))
-            FilterCriteiraObj.MultiSelectionList.Add(New Framework.DataSourceSelection(Of MultiSelectionArrays, AnonymousTypes.DropDownTreeDS)(MultiSelectionArrays.Employees))
+            FilterCriteiraObj.MultiSelectionList.Add(New Framework.DataSourceSelection(Of MultiSelectionArrays, Entities.Extensions.AnonymousTypes.DropDownTreeDS)(MultiSelectionArrays.AdminUnits))
+            FilterCriteiraObj.MultiSelectionList.Add(New Framework.DataSourceSelection(Of MultiSelectionArrays, Entities.Extensions.AnonymousTypes.DropDownTreeDS)(MultiSelectionArrays.Employees))
             FilterCriteiraObj.MultiSelectionList.Add(New Framework.DataSourceSelection(Of MultiSelectionArrays, Entities.EmployeeType)(MultiSelectionArrays.EmployeeTypes))
             ' Only accrued vacation types of the current cluster and property are offered. The
             ' display field follows DisplayAlternateNames, and the value field is VacationTypeCode
             ' as a String.
-            FilterCriteiraObj.MultiSelectionList.Add(New Framework.DataSourceSelection(Of MultiSelectionArrays, Entities.VacationType)(Raldano.Bayan.Core.MultiSelectionArrays.VacationTypes, Nothing, ST.GetVacationTypes(ClusterCode, PropertyCode).Where(Function(x) x.Accrued).ToList, IIf(DisplayAlternateNames, "VacationTypeNameAlternate", "VacationTypeName"), "VacationTypeCode", GetType(String)))
+            FilterCriteiraObj.MultiSelectionList.Add(New Framework.DataSourceSelection(Of MultiSelectionArrays, Entities.VacationType)(MultiSelectionArrays.VacationTypes, Nothing, ST.GetVacationTypes(ClusterCode, PropertyCode).Where(Function(x) x.Accrued).ToList, IIf(DisplayAlternateNames, "VacationTypeNameAlternate", "VacationTypeName"), "VacationTypeCode", GetType(String)))
         End Sub
 
         Public Overrides Sub RegisterOptions()

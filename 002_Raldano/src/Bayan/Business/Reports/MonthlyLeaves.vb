@@ -103,7 +103,7 @@ Namespace Bayan.Business.Reports
 
         Public Overrides Sub RegisterDateOptions()
             ' Only a date range is offered, and it may fall outside the current period.
-            FilterCriteiraObj.DateSelectionList.Add(New Raldano.Bayan.Business.Reports.FilterSelection(Of DateSelectionEnum)(Entities.DateSelectionEnum.DateRange, Nothing, New ReportAttributes With {.AcceptDateOutsidePeriod = True, .Enable = True}))
+            FilterCriteiraObj.DateSelectionList.Add(New Raldano.Bayan.Business.Reports.FilterSelection(Of DateSelectionEnum)(DateSelectionEnum.DateRange, Nothing, New ReportAttributes With {.AcceptDateOutsidePeriod = True, .Enable = True}))
         End Sub
 
         Public Overrides Sub RegisterGroupingOptions()

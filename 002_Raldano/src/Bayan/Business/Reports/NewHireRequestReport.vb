@@ -76,7 +76,7 @@ Namespace Bayan.Business.Reports
             ' Runs before the loop so that anything it sets on EmployeeDetails is already present
             ' when the Level1 to Level3 and unit fields are copied below.
             ApplyThreeLevelAdminUnitView(ST, ClusterCode, PropertyCode, EmployeeDetails)
-            For Each WFRequestEntity As WFRequest In WFRequestEntitiesByType
+            For Each WFRequestEntity As Entities.WFRequest In WFRequestEntitiesByType
                 ' A fresh NewHireRequest is parsed from each request's RequestDetails. Only its
                 ' Description is carried into the row.
                 RequestEmployeeDetail = New WFRequests.NewHireRequest

@@ -35,7 +35,7 @@ Namespace Bayan.Business.Reports
         ''' </summary>
         Public Overrides Function getDatasource() As System.Collections.Generic.List(Of System.Collections.IEnumerable)
             If Not ValidFilters Then
-                Throw New Extensions.ReportException
+                Throw New Entities.Extensions.ReportException
             End If
 
 

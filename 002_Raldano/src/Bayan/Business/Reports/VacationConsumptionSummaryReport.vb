@@ -213,7 +213,7 @@ Namespace Bayan.Business.Reports
 
         Public Overrides Sub RegisterDateOptions()
             FilterCriteiraObj.DateSelectionList _
-                .Add(New FilterSelection(Of Helper.DateSelectionEnum) _
+                .Add(New FilterSelection(Of DateSelectionEnum) _
                 (DateSelectionEnum.Period, Nothing, New ReportAttributes With {.AcceptDateOutsidePeriod = True,
                                                                                       .Enable = True}))
         End Sub
@@ -225,7 +225,7 @@ Namespace Bayan.Business.Reports
         End Sub
 
         Public Overrides Sub RegisterMultiSelectionOptions()
-            FilterCriteiraObj.MultiSelectionList.Add(New DataSourceSelection(Of MultiSelectionArrays, DropDownTreeDS)( _
+            FilterCriteiraObj.MultiSelectionList.Add(New DataSourceSelection(Of MultiSelectionArrays, Entities.Extensions.AnonymousTypes.DropDownTreeDS)( _
                 MultiSelectionArrays.Employees))
 
             FilterCriteiraObj.MultiSelectionList.Add(New DataSourceSelection(Of MultiSelectionArrays, EmployeeType)( _
@@ -254,7 +254,7 @@ Namespace Bayan.Business.Reports
                                                                 OtherOptionsEnum.ReportView)
             Dim PValuesP = New AllowancePrst(DataContext)
             FilterCriteiraObj.OtherOptionsSelectionList _
-                    .Add(New FilterSelection(Of Helper.OtherOptionsEnum) _
+                    .Add(New FilterSelection(Of OtherOptionsEnum) _
                     (OtherOptionsEnum.DefaultNumOfDec, MasterCurrency.CurrencyDecimals,
                     New ReportAttributes With {.Enable = True, .SpinNumberType = SpinNumberType.Integer},
                      Lexicon.GetLexiconText("NumberOfDecimals")))

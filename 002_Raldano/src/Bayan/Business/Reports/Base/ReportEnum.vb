@@ -238,6 +238,8 @@ Namespace Bayan.Business.Reports
         ToRange = 54
         CurrentPeriod = 55
         CurrentMonth = 56
+        MonthPeriod = 57
+        DateRange = 58
     End Enum
 
     Public Enum BankTransferTypeEnum

@@ -281,6 +281,36 @@ Namespace Bayan.Business.Reports
             End If
         End Function
 
+        ''' <summary>
+        ''' The employees who signed the report's requests (the selected requests, else those of the
+        ''' request type), in the shape of the request filter so the two can be united; a signee is listed
+        ''' once, with no pay month, and never opens salaries.
+        ''' </summary>
+        Private Function GetSigneeFilter() As IQueryable(Of FilterView)
+            Dim Ids As List(Of Long)
+            If Me.RequestIDList Is Nothing Then
+                Ids = (From Request In Me.WFRequestEntitiesByType Select Request.RequestID).ToList()
+            Else
+                Ids = Me.RequestIDList
+            End If
+            Dim SelectedPayMonth As String = ""
+            Return (From Signature In GetSignaturesByPropertyCode()
+                    Where Ids.Contains(Signature.RequestID) And Signature.SignedByNumber IsNot Nothing
+                    Join Employee In DataContext.Set(Of Entities.Employee)()
+                    On New With {Key .Key0 = Signature.ClusterCode, Key .Key1 = Signature.SignedByPropertyCode, Key .Key2 = Signature.SignedByNumber} Equals
+                       New With {Key .Key0 = Employee.ClusterCode, Key .Key1 = Employee.PropertyCode, Key .Key2 = Employee.EmployeeNumber}
+                    Select New FilterView() With {
+                        .ClusterCode = Employee.ClusterCode,
+                        .PropertyCode = Employee.PropertyCode,
+                        .CanViewSalaries = False,
+                        .PayMonth = SelectedPayMonth,
+                        .EmployeeNumber = Employee.EmployeeNumber,
+                        .EmployeeTypeCode = Employee.EmployeeTypeCode,
+                        .UnitID = Employee.UnitID,
+                        .OccupationCode = Employee.OccupationCode
+                    }).Distinct()
+        End Function
+
 #Region "Inherited Methods"
 
         ''' <summary>

@@ -41,7 +41,7 @@ Namespace Bayan.Business.Reports.CustomReport.DataSource.WFRequest
         Public Overrides Function GetDataSource() As Object
             Dim Result As New List(Of Workflow.Vacation.VacationRequest)
 
-            For Each WFRequest In Me.WFRequestEntities
+            For Each WFRequest As Entities.WFRequest In Me.WFRequestEntities
                 Dim SubRequest As New WFRequests.VacationRequest
                 SubRequest.FillDetails(WFRequest.RequestDetails)
 
