@@ -1,5 +1,6 @@
 Imports Raldano.Bayan.Business.HR
 Imports Raldano.Bayan.Entities
+Imports Raldano.Bayan.EntityFramework
 Imports Raldano.Bayan.Entities.Extensions
 Imports Raldano.Bayan.Entities.Extensions.Views.HR.EmployeeProfile
 Imports Xunit
@@ -32,7 +33,7 @@ Public Class HRTests
         Assert.Throws(Of CurrenctBasicSalaryMustBeEqualToStartBasicSalaryException)(Sub() Service.InsertEmployeeMainDetails(View, 1))
     End Sub
 
-    <Fact(Skip:="Setup not complete: the insert's validation still asks for the property's default exchange rate and further setup rows.")>
+    <Fact>
     Public Sub InsertedEmployeeIsUpdatedAndReadBackThroughTheProfileView()
         Call New HR(ConnStr).InsertEmployeeMainDetails(NewMainDetails("000001"), 1)
 
@@ -44,6 +45,82 @@ Public Class HRTests
         Dim Stored As MainDetails = New HR(ConnStr).GetEmployeeMainDetailsView(TestData.Cluster, TestData.Prop, "000001")
         Assert.Equal("Khoury", Stored.EmployeeName4)
         Assert.Equal(1000D, Stored.CurrentBasicSalary)
+    End Sub
+
+    <Fact>
+    Public Sub DependantIsNumberedAndStored()
+        TestData.SeedEmployee(ConnStr, "000002")
+        Dim Service As New HR(ConnStr)
+        Service.InsertEmployeeDependantMainDetails(New DependantMainDetails With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .EmployeeNumber = "000002",
+                                                   .DependantTypeCode = "S", .DependantName = "Lina", .BirthDate = #2/2/2015#}, 1, True)
+
+        Dim Stored As EmployeeDependant = New HR(ConnStr).GetEmployeeDependantsByEmployeeNumber(TestData.Cluster, TestData.Prop, "000002").Single()
+        Assert.Equal(1, Stored.DependantNumber)
+        Assert.True(Stored.EligibleForIncometaxExemption)
+    End Sub
+
+    <Fact>
+    Public Sub DegreeIsReadBackThroughTheEducationView()
+        TestData.SeedEmployee(ConnStr, "000002")
+        TestData.Add(ConnStr, New Degree With {.ClusterCode = TestData.Cluster, .DegreeCode = "BA", .DegreeName = "Bachelor"},
+                     New Country With {.ClusterCode = TestData.Cluster, .CountryCode = "LB", .CountryName = "Lebanon"})
+        Call New HR(ConnStr).InsertEmployeeDegree(TestData.Cluster, TestData.Prop, "000002", 2010, "LB", "BA", "Accounting", "LU", Nothing, Nothing, True)
+
+        Dim Degree As Education = New HR(ConnStr).GetEmployeeEducationView(TestData.Cluster, TestData.Prop, "000002").Single()
+        Assert.Equal("Bachelor", Degree.DegreeName)
+        Assert.Equal("Lebanon", Degree.CountryName)
+    End Sub
+
+    <Fact>
+    Public Sub PreviousJobIsReadBackThroughItsView()
+        TestData.SeedEmployee(ConnStr, "000002")
+        Call New HR(ConnStr).InsertEmployeePreviousJob(TestData.Cluster, TestData.Prop, "000002", #1/1/2015#, #12/31/2023#, "Bank", "Teller", "Resigned", Nothing, Nothing, True)
+
+        Dim Job As PreviousJob = New HR(ConnStr).GetEmployeePreviousJobsView(TestData.Cluster, TestData.Prop, "000002").Single()
+        Assert.Equal("Bank", Job.Employer)
+        Assert.Equal(#12/31/2023#, Job.EndDate)
+    End Sub
+
+    <Fact>
+    Public Sub OfficialDocumentIsStoredOncePerType()
+        TestData.SeedEmployee(ConnStr, "000002")
+        TestData.Add(ConnStr, New OfficialDocumentType With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .DocumentTypeCode = 1, .DocumentTypeName = "Passport"})
+        Dim Document As New EmployeeOfficialDocument With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .EmployeeNumber = "000002",
+                                                           .DocumentTypeCode = 1, .DocumentNumber = "P123", .ExpiryDate = #1/1/2030#}
+        Call New HR(ConnStr).InsertEmployeeOfficialDocument(Document)
+
+        Assert.Equal("P123", New HR(ConnStr).GetEmployeeOfficialDocuments(TestData.Cluster, TestData.Prop, "000002").Single().DocumentNumber)
+        Dim Again As New EmployeeOfficialDocument With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .EmployeeNumber = "000002", .DocumentTypeCode = 1, .DocumentNumber = "P999"}
+        Assert.Throws(Of DuplicateKeyException)(Sub() Call New HR(ConnStr).InsertEmployeeOfficialDocument(Again))
+    End Sub
+
+    <Fact>
+    Public Sub UnitMovementInTheCurrentMonthMovesTheEmployee()
+        TestData.SeedEmployee(ConnStr, "000002")
+        TestData.Add(ConnStr, New AdminUnit With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .UnitID = 2, .UnitCode = "U2", .UnitName = "Sales", .UnitLevel = 1, .Active = True},
+                     New UnitOccupation With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .UnitID = 2, .OccupationCode = "OC"})
+        Dim Movement As New EmployeeMovement With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .EmployeeNumber = "000002", .MovementID = 1, .MovementDate = #1/15/2024#,
+                                                   .EmployeeMovementUnit = New EmployeeMovementUnit With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .MovementID = 1, .OldUnitID = 1, .NewUnitID = 2}}
+        Movement.EmployeeMovementDetails.Add(New EmployeeMovementDetail With {.ClusterCode = TestData.Cluster, .MovementID = 1, .MovementTypeID = 2})
+        Call New HR(ConnStr).InsertEmployeeMovement(Movement, 1)
+
+        Assert.Equal(2, New HR(ConnStr).GetEmployee(TestData.Cluster, TestData.Prop, "000002").UnitID)
+    End Sub
+
+    <Fact>
+    Public Sub VacationTakenIsDeductedFromTheBalance()
+        TestData.SeedEmployee(ConnStr, "000002")
+        TestData.Add(ConnStr, New VacationType With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .VacationTypeCode = "AN", .VacationTypeName = "Annual", .Accrued = True},
+                     New EmployeeVacation With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .EmployeeNumber = "000002", .VacationTypeCode = "AN", .AdjustmentFlag = "A",
+                                                .StartDate = #1/1/2024#, .EndDate = #1/1/2024#, .VacationDays = 10D, .Credit = True, .AddedBySystem = True})
+        Dim Service As New HR(ConnStr)
+        Service.InsertEmployeeVacation(Service.GetEmployee(TestData.Cluster, TestData.Prop, "000002"),
+                                       New EmployeeVacation With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .EmployeeNumber = "000002", .VacationTypeCode = "AN", .AdjustmentFlag = "N",
+                                                                  .StartDate = #1/10/2024#, .EndDate = #1/12/2024#, .VacationDays = -3D}, 1, False, True, True)
+
+        Using Cxt As New BayanEntities(ConnStr)
+            Assert.Equal(7D, Cxt.EmployeeVacationBalances.Single(Function(B) B.EmployeeNumber = "000002" AndAlso B.VacationTypeCode = "AN").CurrentBalance)
+        End Using
     End Sub
 
 End Class

@@ -36,6 +36,7 @@ Friend Module TestData
             Cxt.Set(Of IndemnitySetup)().Add(New IndemnitySetup With {.ClusterCode = Cluster, .PropertyCode = Prop})
             Cxt.Set(Of SocialSecuritySetup)().Add(New SocialSecuritySetup With {.ClusterCode = Cluster, .PropertyCode = Prop})
             Cxt.Set(Of Currency)().Add(New Currency With {.ClusterCode = Cluster, .CurrencyCode = "USD", .CurrencyName = "Dollar"})
+            Cxt.Set(Of PropertyCurrency)().Add(New PropertyCurrency With {.ClusterCode = Cluster, .PropertyCode = Prop, .CurrencyCode = "USD", .ExchangeRate = 1, .DefaultExchangeRate = True})
             Cxt.Set(Of EmployeeType)().Add(New EmployeeType With {.ClusterCode = Cluster, .PropertyCode = Prop, .EmployeeTypeCode = "E", .EmployeeTypeName = "Staff"})
             Cxt.Set(Of User)().Add(New User With {.ClusterCode = Cluster, .UserID = 1, .UserName = "admin", .LoginName = "admin", .DefaultPropertyCode = Prop, .Active = True})
             Cxt.Set(Of UserProperty)().Add(New UserProperty With {.ClusterCode = Cluster, .UserID = 1, .PropertyCode = Prop})
@@ -46,6 +47,33 @@ Friend Module TestData
             Cxt.Set(Of OccupationGrade)().Add(New OccupationGrade With {.ClusterCode = Cluster, .PropertyCode = Prop, .OccupationCode = "OC", .GradeCode = "G1"})
             Cxt.Set(Of UnitOccupation)().Add(New UnitOccupation With {.ClusterCode = Cluster, .PropertyCode = Prop, .UnitID = 1, .OccupationCode = "OC"})
             Cxt.Set(Of TKShift)().Add(New TKShift With {.ClusterCode = Cluster, .PropertyCode = Prop, .ShiftCode = "S1", .ShiftName = "Day"})
+            Cxt.SaveChanges()
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' One current employee of the property, on shift S1, paid 1000 USD a month since the start of 2024.
+    ''' </summary>
+    Sub SeedEmployee(ConnStr As String, Number As String)
+        Using Cxt As New BayanEntities(ConnStr)
+            Cxt.Set(Of Employee)().Add(New Employee With {.ClusterCode = Cluster, .PropertyCode = Prop, .EmployeeNumber = Number,
+                                       .EmployeeName1 = "Rana", .EmployeeName4 = "Saleh", .EmployeeTypeCode = "E", .EmployeeStateCode = "C",
+                                       .UnitID = 1, .PayrollUnitPropertyCode = Prop, .PayrollUnitID = 1, .OccupationCode = "OC", .GradeCode = "G1", .DefaultShiftCode = "S1",
+                                       .StartDate = #1/1/2024#, .CorporateStartDate = #1/1/2024#, .IndemnityStartDate = #1/1/2024#, .BirthDate = #3/3/1985#,
+                                       .GenderCode = "M", .MaritalStateCode = "M", .ReligionCode = "R", .CurrencyCode = "USD",
+                                       .StartBasicSalary = 1000D, .CurrentBasicSalary = 1000D})
+            Cxt.SaveChanges()
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Stores the given rows, each in the entity set of its type.
+    ''' </summary>
+    Sub Add(ConnStr As String, ParamArray Rows As Object())
+        Using Cxt As New BayanEntities(ConnStr)
+            For Each Row In Rows
+                Cxt.Set(Row.GetType()).Add(Row)
+            Next
             Cxt.SaveChanges()
         End Using
     End Sub

@@ -18,7 +18,7 @@ Public Class CurrencyAndThreeLevelGroupingAndEmployeeSortingReportProcessingMeth
     Inherits BaseReportProcessingDataBandMethod
 
     'Fields Initialization
-    Public Sub New(ByRef ControlDependOnReportTypeParameter As Dictionary(Of ReportControlType, List(Of String)))
+    Public Sub New(Optional ByRef ControlDependOnReportTypeParameter As Dictionary(Of ReportControlType, List(Of String)) = Nothing)
         ' The base constructor must run first; UseMultiCurrencyFlag is read only afterwards.
         MyBase.New(ControlDependOnReportTypeParameter)
         ' Currency goes into UsedGroupBandList, a separate list from the organisation levels in

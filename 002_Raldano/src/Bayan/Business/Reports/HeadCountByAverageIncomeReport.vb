@@ -95,7 +95,7 @@ Partial Public Class HeadCountByAverageIncomeReport
     End Property
 
     Public Overrides Function GetProcessMethod() As BaseProcessingMethod
-        Return New BaseReportProcessingDataBandMethod()
+        Return New BaseReportProcessingDataBandMethod(Nothing)
     End Function
 
     Public Overrides Sub RegisterDateOptions()

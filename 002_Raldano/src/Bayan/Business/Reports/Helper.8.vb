@@ -27,11 +27,11 @@ Partial Public Module Helper
                            .PropertyCode = E.PropertyCode,
                            .EmployeeNumber = E.EmployeeNumber,
                            .EmployeeName = If(DisplayAlternateNames,
-                                              If(EmployeeNamesMode = EmployeeNamesModeEnum.Short, E.EmployeeShortNameAlternate,
-                                                 If(EmployeeNamesMode = EmployeeNamesModeEnum.FullName, E.EmployeeFullNameAlternate,
+                                              If(EmployeeNamesMode = EmployeeNamesModeEnum.ShortNames, E.EmployeeShortNameAlternate,
+                                                 If(EmployeeNamesMode = EmployeeNamesModeEnum.FullNames, E.EmployeeFullNameAlternate,
                                                     E.EmployeeStandardNameAlternate)),
-                                              If(EmployeeNamesMode = EmployeeNamesModeEnum.Short, E.EmployeeShortName,
-                                                 If(EmployeeNamesMode = EmployeeNamesModeEnum.FullName, E.EmployeeFullName,
+                                              If(EmployeeNamesMode = EmployeeNamesModeEnum.ShortNames, E.EmployeeShortName,
+                                                 If(EmployeeNamesMode = EmployeeNamesModeEnum.FullNames, E.EmployeeFullName,
                                                     E.EmployeeStandardName)))
                        }).ToList
         Return GetEmployeesName

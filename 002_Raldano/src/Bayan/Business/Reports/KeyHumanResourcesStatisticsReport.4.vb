@@ -1,4 +1,4 @@
-Namespace Bayan.Business.Reports
+﻿Namespace Bayan.Business.Reports
     
     Partial Public Class KeyHumanResourcesStatisticsReport
         Inherits BayanReportBase
@@ -66,6 +66,20 @@ Namespace Bayan.Business.Reports
             Public Property TransferInByDate As Boolean
 
             Public Property MonthlyPayrollTerminated As Boolean
+
+            ''' <summary>The grade the statistics count the profile under.</summary>
+            Public ReadOnly Property EmpGradeCode As String
+                Get
+                    Return GradeCode
+                End Get
+            End Property
+
+            ''' <summary>1 for a local employee, 2 for a foreigner.</summary>
+            Public ReadOnly Property EmpNationalityGroupCode As Integer
+                Get
+                    Return If(Foreigner, 2, 1)
+                End Get
+            End Property
 
         End Class
 

@@ -3,7 +3,7 @@ Public Class ThreeLevelGroupingAndEmployeeSortingReportProcessingMethod
     Inherits BaseReportProcessingDataBandMethod
 
     'Fields Initialization
-    Public Sub New(ByRef ControlDependOnReportTypeParameter As Dictionary(Of ReportControlType, List(Of String)))
+    Public Sub New(Optional ByRef ControlDependOnReportTypeParameter As Dictionary(Of ReportControlType, List(Of String)) = Nothing)
         MyBase.New(ControlDependOnReportTypeParameter)
         GroupBandList.Add(New Level1GroupBand)
         GroupBandList.Add(New Level2GroupBand)

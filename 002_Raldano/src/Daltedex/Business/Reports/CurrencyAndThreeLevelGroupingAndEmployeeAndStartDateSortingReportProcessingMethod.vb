@@ -32,6 +32,11 @@ Public Class CurrencyAndThreeLevelGroupingAndEmployeeAndStartDateSortingReportPr
         DataCellList.Add(New StartDateDataCell())
 
     End Sub
+
+    ''' <summary>The Daltedex reports build it without report-type dependent controls.</summary>
+    Public Sub New()
+        Me.New(Nothing)
+    End Sub
     
 End Class
 End Namespace

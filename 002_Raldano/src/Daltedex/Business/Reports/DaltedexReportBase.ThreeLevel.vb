@@ -68,7 +68,7 @@ Partial Public MustInherit Class DaltedexReportBase
     ''' <summary>
     ''' Whether the user's selection of the given multi-selection array is considered (Me(Array)).
     ''' </summary>
-    Default Public ReadOnly Property Item(MultiSelectionArray As MultiSelectionArrays) As Boolean
+    Default Public ReadOnly Property ConsiderSelection(MultiSelectionArray As MultiSelectionArrays) As Boolean
         Get
             Return Helper.ConsiderSelectionArray(FilterCriteiraObj, MultiSelectionArray)
         End Get

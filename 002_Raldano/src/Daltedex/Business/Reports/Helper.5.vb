@@ -27,8 +27,8 @@ Partial Public Module Helper
                                   ByRef FilterView As IQueryable(Of FilterView)) As IQueryable(Of PayrollReportView)
         Dim EmployeeMonthlyPayrollPrst As _
         New MonthlyPayrollPrst(DataContext)
-        Dim MonthlyPayrollAllowance = New DBContext.MonthlyPayrollAllowancePrst(DataContext)
-        Dim AllowancePersistence = New DBContext.AllowancePrst(DataContext)
+        Dim MonthlyPayrollAllowance = New Persistence.DBContext.MonthlyPayrollAllowancePrst(DataContext)
+        Dim AllowancePersistence = New Persistence.DBContext.AllowancePrst(DataContext)
         ' Every returned row carries this code and the localized "Allowance" label as its record
         ' type.
         Dim RecordTypeCode = 7

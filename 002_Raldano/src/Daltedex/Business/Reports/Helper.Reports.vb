@@ -173,5 +173,13 @@ Partial Public Module Helper
     End Sub
 #End Region
 
+#Region "Session selections"
+    ''' <summary>The vacation type codes the user selected in this session (as the Bayan helper reads them).</summary>
+    Public Function GetVacationTypesArray(ByRef DataContext As DaltedexEntities, ClusterCode As String, PropertyCode As String, SessionID As String) As List(Of String)
+        Dim prst As New VacationTypesArrayPrst(DataContext)
+        Return (From E In prst.GetAll Where E.ClusterCode = ClusterCode AndAlso E.PropertyCode = PropertyCode AndAlso E.SessionID = SessionID Select E.VacationTypeCode).ToList
+    End Function
+#End Region
+
 End Module
 End Namespace

@@ -226,6 +226,8 @@ Namespace Daltedex.Business.Reports
         Cash = 1
         InKind = 2
         All = 3
+        ''' <summary>The payroll list's name for cash allowances.</summary>
+        Monetary = Cash
     End Enum
 
     Public Enum TaxEnum
@@ -428,6 +430,7 @@ Namespace Daltedex.Business.Reports
         Summarized = 2
     End Enum
     Public Enum ReportModeEnum
+        None = 0
         Report = 1
         Chart = 2
     End Enum
@@ -452,6 +455,8 @@ Namespace Daltedex.Business.Reports
     Public Enum ReportViewMode
         DesignMode = 1
         ViewMode = 2
+        Report = 3
+        Chart = 4
     End Enum
 
     Public Enum TicketOption

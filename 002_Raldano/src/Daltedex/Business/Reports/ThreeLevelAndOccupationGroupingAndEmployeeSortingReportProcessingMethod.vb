@@ -29,5 +29,10 @@ Public Class ThreeLevelAndOccupationGroupingAndEmployeeSortingReportProcessingMe
 
     End Sub
 
+    ''' <summary>The Daltedex reports build it without report-type dependent controls.</summary>
+    Public Sub New()
+        Me.New(Nothing)
+    End Sub
+
 End Class
 End Namespace

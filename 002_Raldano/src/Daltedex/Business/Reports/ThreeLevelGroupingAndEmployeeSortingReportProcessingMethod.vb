@@ -12,5 +12,10 @@ Public Class ThreeLevelGroupingAndEmployeeSortingReportProcessingMethod
         DataCellList.Add(New EmployeeDataCell())
 
     End Sub
+
+    ''' <summary>The Daltedex reports build it without report-type dependent controls.</summary>
+    Public Sub New()
+        Me.New(Nothing)
+    End Sub
 End Class
 End Namespace

@@ -58,14 +58,14 @@ Namespace Daltedex.Business.PR
             ' Vacations whose end date falls inside the period are counted by their payroll-month
             ' days, with off days left out.
             AllowanceVacation = AllowanceEmployeeVacationsAllowanceClosingDate.Where(Function(EV) EV.EndDate >= VacationPeriodStartDate AndAlso EV.EndDate <= VacationPeriodEndDate).  ' End Date within month
-                                                                     Select(Function(EV) EV.GetPayrollMonthVacationDaysExcludingOffDays(New SystemLexicon("Vacation") _
+                                                                     Select(Function(EV) EV.GetPayrollMonthVacationDaysExcludingOffDays(New AnonymousTypes.SystemLexicon("Vacation") _
                                                                      .LexiconValue)).Sum()
 
             ' Closing balance covers vacations that began before the period and end inside it.
             ' Their days are counted from the period start, and an empty result gives 0.
             AllowanceVacationExceedingEntitlementClosingBalance = AllowanceEmployeeVacationsAllowanceClosingDate.Where(Function(EV) EV.StartDate < VacationPeriodStartDate AndAlso
                                                                                              EV.EndDate >= VacationPeriodStartDate AndAlso EV.EndDate <= VacationPeriodEndDate) _
-                                                                          .Select(Function(EV) EV.GetPayrollMonthExceedingEntitlementVacationDaysFromMonthStartExcludingOffDays(New SystemLexicon("Vacation").LexiconValue,
+                                                                          .Select(Function(EV) EV.GetPayrollMonthExceedingEntitlementVacationDaysFromMonthStartExcludingOffDays(New AnonymousTypes.SystemLexicon("Vacation").LexiconValue,
                                                                                VacationPeriodStartDate)).Sum().GetValueOrDefault()
 
             ' Open balance covers vacations that begin inside the period and run past its end.
@@ -73,7 +73,7 @@ Namespace Daltedex.Business.PR
             AllowanceVacationExceedingEntitlementOpenBalance = AllowanceEmployeeVacationsAllowanceOpeningDate.Where(Function(EV) EV.StartDate >= VacationPeriodStartDate AndAlso
                                                                                                  EV.StartDate <= VacationPeriodEndDate AndAlso
                                                                               EV.EndDate IsNot Nothing AndAlso EV.EndDate > VacationPeriodEndDate).
-                                                                   Select(Function(EV) EV.GetPayrollMonthExceedingEntitlementVacationDaysToMonthEndExcludingOffDays(New SystemLexicon("Vacation").LexiconValue,
+                                                                   Select(Function(EV) EV.GetPayrollMonthExceedingEntitlementVacationDaysToMonthEndExcludingOffDays(New AnonymousTypes.SystemLexicon("Vacation").LexiconValue,
                                                                                                 VacationPeriodEndDate)).Sum().GetValueOrDefault()
 
             ' The closing and open balances are summed, for example 3 days carried in and 2
@@ -142,7 +142,7 @@ Namespace Daltedex.Business.PR
                                                                                                                    MonthDaysModeCode,
                                                                                                                    AccruedVacationsOnOffDaysPaid,
                                                                                                                    VacationPeriodEndDate,
-                                                                                                                   New SystemLexicon("Vacation").LexiconValue,
+                                                                                                                   New AnonymousTypes.SystemLexicon("Vacation").LexiconValue,
                                                                                                                    HRCal,
                                                                                                                    NormalDaysAffectingAllowanceCredit)).Sum()
 
@@ -171,7 +171,7 @@ Namespace Daltedex.Business.PR
                                                                                                                         MonthDaysModeCode,
                                                                                                                         AccruedVacationsOnOffDaysPaid,
                                                                                                                         VacationPeriodEndDate,
-                                                                                                                        New SystemLexicon("Vacation").LexiconValue,
+                                                                                                                        New AnonymousTypes.SystemLexicon("Vacation").LexiconValue,
                                                                                                                         HRCal,
                                                                                                                         OffDaysAffectingAllowanceCredit)).Sum()
 
@@ -184,7 +184,7 @@ Namespace Daltedex.Business.PR
                                                                                          EV.AllowanceVacationTypes.Any(Function(x) x.AllowanceCode = AllowanceCode AndAlso
                                                                                                                                     x.ExceedingEntitlementOnly = True) AndAlso
                                                                                          (VacationTypeCode Is Nothing OrElse EV.VacationTypeCode = VacationTypeCode)) _
-                                                                     .Select(Function(EV) EV.GetPayrollMonthExceedingEntitlementVacationDaysFromMonthStartExcludingOffDays(New SystemLexicon("Vacation").LexiconValue,
+                                                                     .Select(Function(EV) EV.GetPayrollMonthExceedingEntitlementVacationDaysFromMonthStartExcludingOffDays(New AnonymousTypes.SystemLexicon("Vacation").LexiconValue,
                                                                                                                                                                            VacationPeriodEndDate)).Sum()
 
             ' For example, 6 normal days minus 2 days ending on the month end plus 1 off day gives

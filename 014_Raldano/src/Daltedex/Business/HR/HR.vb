@@ -184,9 +184,9 @@ Partial Public Class HR
         If (String.IsNullOrEmpty(EmployeeDependant.DependantName)) Then
             Throw New Raldano.Daltedex.Entities.Extensions.RequiredFieldException(Raldano.Core.MainHelper.GetPropertyName(Of RaldanoEntities.EmployeeDependant, String)(Function(T As RaldanoEntities.EmployeeDependant) T.DependantName))
         End If
-        ' Names are trimmed on both sides, so "Ann " and "Ann" count as duplicates. Any match in
-        ' the given collection throws, and the dependant's own number is not excluded here.
-        If (Dependants.Where(Function(x) x.DependantName.Trim() = EmployeeDependant.DependantName.Trim()).Count() > 0) Then
+        ' Names are trimmed on both sides, so "Ann " and "Ann" count as duplicates. A match with
+        ' another dependant of the collection throws; the dependant's own row is not a duplicate.
+        If (Dependants.Where(Function(x) x.DependantName.Trim() = EmployeeDependant.DependantName.Trim() AndAlso x.DependantNumber <> EmployeeDependant.DependantNumber).Count() > 0) Then
             Throw New Raldano.Daltedex.Entities.Extensions.DuplicateNameException()
         End If
         If (String.IsNullOrEmpty(EmployeeDependant.DependantTypeCode)) Then

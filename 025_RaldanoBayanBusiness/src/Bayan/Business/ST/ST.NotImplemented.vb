@@ -1165,10 +1165,6 @@ Namespace Bayan.Business.ST
             Throw New NotImplementedException()
         End Sub
 
-        Public Function GetEmploymentCheckList(ByVal ClusterCode As String, ByVal PropertyCode As String) As IQueryable(Of EmploymentCheckList) Implements IST.GetEmploymentCheckList
-            Throw New NotImplementedException()
-        End Function
-
         Public Function GetEmploymentCheckListItem(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal CLCode As String) As EmploymentCheckList Implements IST.GetEmploymentCheckListItem
             Throw New NotImplementedException()
         End Function

@@ -24,6 +24,10 @@ Namespace Bayan.Business.ST
             Return Records(Of OfficialDocumentType)().FirstOrDefault(Function(D) D.ClusterCode = ClusterCode AndAlso D.PropertyCode = PropertyCode AndAlso D.DocumentTypeCode = OfficialDocumnetTypeCode)
         End Function
 
+        Public Function GetEmploymentCheckList(ByVal ClusterCode As String, ByVal PropertyCode As String) As IQueryable(Of EmploymentCheckList) Implements IST.GetEmploymentCheckList
+            Return Records(Of EmploymentCheckList)().Where(Function(C) C.ClusterCode = ClusterCode AndAlso C.PropertyCode = PropertyCode).OrderBy(Function(C) C.CLCode)
+        End Function
+
         Public Function GetTerminationReasons(ByVal ClusterCode As String, ByVal PropertyCode As String) As IQueryable(Of TerminationReason) Implements IST.GetTerminationReasons
             Return Records(Of TerminationReason)().Where(Function(R) R.ClusterCode = ClusterCode AndAlso R.PropertyCode = PropertyCode)
         End Function

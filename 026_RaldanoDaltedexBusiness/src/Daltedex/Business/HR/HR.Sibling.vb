@@ -1,7 +1,8 @@
 ' The Daltedex HR's helpers that the first commit's Daltedex files call and do not hold, following
 ' the Bayan line's members of the same names in Daltedex's types: the first commit's Bayan files, or
 ' the Bayan business project's own files (025), as named above each member. Where the Bayan member
-' reads columns or setup members the Daltedex schema does not have, it does not compile yet.
+' reads columns or setup members the Daltedex schema does not have, it is written in Daltedex's
+' terms; this file is edited by hand and is no longer regenerated.
 Imports Raldano.Daltedex.Entities
 Imports Raldano.Daltedex.Entities.Extensions
 Imports Raldano.Daltedex.Interfaces.HR

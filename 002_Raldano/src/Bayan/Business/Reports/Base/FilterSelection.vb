@@ -1,4 +1,4 @@
-' Bayan copy of the Daltedex report file Daltedex/Business/Reports/FilterSelection.vb (the sibling line's report base), in the Bayan types.
+﻿' Bayan copy of the Daltedex report file Daltedex/Business/Reports/FilterSelection.vb (the sibling line's report base), in the Bayan types.
 Namespace Bayan.Business.Reports
 ''' <summary>
 ''' One filter choice. Type tells which filter it is, and Value is untyped, so readers must cast it
@@ -70,6 +70,14 @@ Public Class DataSourceSelection(Of T, Y)
 
     Public Sub New(ByVal Type_ As T, ByVal Value_ As Object)
         MyBase.New(Type_, Value_)
+    End Sub
+    ''' <summary>A list of plain values (e.g. pay months): each item is its own text and value.</summary>
+    Public Sub New(ByVal Type_ As T, ByVal Value_ As Object, ByVal DataSource_ As List(Of Y))
+        Me.New(Type_, Value_, DataSource_, Nothing, Nothing, GetType(Y))
+    End Sub
+    ''' <summary>A list whose value field is read as text.</summary>
+    Public Sub New(ByVal Type_ As T, ByVal Value_ As Object, ByVal DataSource_ As List(Of Y), ByVal TextField_ As String, ByVal ValueField_ As String)
+        Me.New(Type_, Value_, DataSource_, TextField_, ValueField_, GetType(String))
     End Sub
     Public Sub New(ByVal Type_ As T, ByVal Value_ As Object, ByVal DataSource_ As List(Of Y), ByVal TextField_ As String, ByVal ValueField_ As String, ByVal ValueType_ As Type)
         MyBase.New(Type_, Value_)

@@ -68,7 +68,7 @@ Partial Public MustInherit Class BayanReportBase
     ''' <summary>
     ''' Whether the user's selection of the given multi-selection array is considered (Me(Array)).
     ''' </summary>
-    Default Public ReadOnly Property Item(MultiSelectionArray As MultiSelectionArrays) As Boolean
+    Default Public ReadOnly Property SelectionConsidered(MultiSelectionArray As MultiSelectionArrays) As Boolean
         Get
             Return Helper.ConsiderSelectionArray(FilterCriteiraObj, MultiSelectionArray)
         End Get

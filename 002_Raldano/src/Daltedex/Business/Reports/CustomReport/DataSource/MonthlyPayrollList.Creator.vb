@@ -5,6 +5,9 @@ Namespace Daltedex.Business.Reports.CustomReport.DataSource
     Partial Public Class MonthlyPayrollList
         Inherits Base.MonthlyPayroll
 
+        ''' <summary>The amount that HideZeroColumns drops.</summary>
+        Private Const ZeroValue As Decimal = 0
+
         ''' <summary>
         ''' Reads the hide-zero and report-view choices from the filter criteria; the design view
         ''' takes the detailed view with nothing hidden.

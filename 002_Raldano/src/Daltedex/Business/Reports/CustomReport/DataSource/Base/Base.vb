@@ -96,7 +96,7 @@ Namespace Daltedex.Business.Reports.CustomReport.DataSource.Base
                 Return CommonVeriables.UserID
             End Get
         End Property
-        Public ReadOnly Property EmployeeNumber As String Implements ICommonVeriables.EmployeeNumber
+        Public ReadOnly Property SessionEmployeeNumber As String Implements ICommonVeriables.EmployeeNumber
             Get
                 Return CommonVeriables.EmployeeNumber
             End Get
@@ -347,6 +347,14 @@ Namespace Daltedex.Business.Reports.CustomReport.DataSource.Base
                 End If
                 Return _PayMonth
             End Get: End Property
+        ''' <summary>
+        ''' The pay month ("MM/yyyy") before PayMonth: 01/2020 gives 12/2019.
+        ''' </summary>
+        Public ReadOnly Property GetPreviousPayMonth As String
+            Get
+                Return Date.ParseExact("01/" & PayMonth, "dd/MM/yyyy", Globalization.CultureInfo.InvariantCulture).AddMonths(-1).ToString("MM/yyyy", Globalization.CultureInfo.InvariantCulture)
+            End Get
+        End Property
         Public ReadOnly Property FromPayMonth As String
             Get
                 If _FromPayMonth Is Nothing Then
