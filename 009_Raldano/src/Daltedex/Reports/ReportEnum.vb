@@ -179,6 +179,7 @@ Public Enum ReportEnum
     Objects7 = AR2
     SocialSubscriptionForm = SocialSecuritySubscriptionForm
     MonthlyPayroll06_PayrollReconciliationReport = MonthlyPayrollReconciliation
+    MonthlyPayrollManagment = MonthlyPayrollManagement
     PaySlipReport = PaySlip
     PaySlipReport_Custom = PaySlipD
     RP_TK_AttendanceErrorLog = AttendanceErrorLog

@@ -49,6 +49,20 @@ Partial Public MustInherit Class DaltedexReportBase
         Return From U In Units Select New AdminUnitFilterView With {.ClusterCode = U.ClusterCode, .PropertyCode = U.PropertyCode, .UnitID = U.UnitID}
     End Function
 
+    Private _FilterView As IQueryable(Of FilterView)
+    ''' <summary>
+    ''' The report's employee filter: GetFilterView's rows unless the report has set its own.
+    ''' </summary>
+    Public Property FilterView As IQueryable(Of FilterView)
+        Get
+            If _FilterView Is Nothing Then _FilterView = GetFilterView()
+            Return _FilterView
+        End Get
+        Set(value As IQueryable(Of FilterView))
+            _FilterView = value
+        End Set
+    End Property
+
     ''' <summary>
     ''' The employees the report covers: the selected employees (a sample of the property's employees in
     ''' design view) of a selected admin unit and of an employee type the user may view.

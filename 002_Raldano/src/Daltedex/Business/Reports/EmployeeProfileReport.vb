@@ -153,7 +153,7 @@ Namespace Daltedex.Business.Reports
 
         Public Overrides ReadOnly Property ReportMainTitle() As String
             Get
-                Return Me.GetReportMainTitle(Raldano.Daltedex.Reports.ReportEnum.EmployeeProfile, Raldano.Daltedex.Business.DaltedexEnums.MainTitleDetailPartEnum.None)
+                Return Me.GetReportMainTitle(Raldano.Daltedex.Reports.ReportEnum.EmployeeProfile, Raldano.Daltedex.Business.Reports.MainTitleDetailPartEnum.None)
             End Get
         End Property
 

@@ -109,7 +109,7 @@ Public Class EmployeeServiceYearsReport
         Dim FilterCriteira As New List(Of String())
         ' The detailed view cross-tabs ServiceYear per employee. Any other view sums Amount, which
         ' is 1 for each employee, so it yields head counts per band.
-        If Helper.GetReportView(FilterCriteiraObj) = Entities.ReportType.Detailed Then
+        If Helper.GetReportView(FilterCriteiraObj) = Reports.ReportType.Detailed Then
             FilterCriteira.Add(New String() {"ServiceYear", 0.ToString, 3.ToString, Nothing})
         Else
             FilterCriteira.Add(New String() {"Amount", 5.ToString, 1.ToString, "D"})

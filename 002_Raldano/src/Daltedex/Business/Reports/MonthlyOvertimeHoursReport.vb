@@ -165,8 +165,8 @@ Namespace Daltedex.Business.Reports
 
             ' VB's And does not short-circuit, so both comparisons are always evaluated. The flag
             ' is true only when grouping is by Employee and the view is Summarized.
-            ReportVariables.Add("SummarizedAndGroupByEmployee", CBool(FilterCriteiraObj.GroupingSelectionOption.Value = GroupByOptions.Employee And Helper.GetReportView(FilterCriteiraObj) = TKReportsHelper.ReportType.Summarized))
-            ReportVariables.Add("DetailedReport", Helper.GetReportView(FilterCriteiraObj) = TKReportsHelper.ReportType.Detailed)
+            ReportVariables.Add("SummarizedAndGroupByEmployee", CBool(FilterCriteiraObj.GroupingSelectionOption.Value = GroupByOptions.Employee And Helper.GetReportView(FilterCriteiraObj) = Reports.ReportType.Summarized))
+            ReportVariables.Add("DetailedReport", Helper.GetReportView(FilterCriteiraObj) = Reports.ReportType.Detailed)
 
         End Sub
 

@@ -325,7 +325,7 @@ Partial Public Class MonthlyPayRollManagementReport
 #Region "Overrides Properity"
     Public Overrides ReadOnly Property ReportMainTitle As String
         Get
-            Return GetReportMainTitle(ReportEnum.MonthlyPayrollManagment, ReportViews.MainTitleDetailPartEnum.PayMonth)
+            Return GetReportMainTitle(ReportEnum.MonthlyPayrollManagment, MainTitleDetailPartEnum.PayMonth)
         End Get
     End Property
 

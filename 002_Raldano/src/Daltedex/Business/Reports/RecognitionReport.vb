@@ -107,7 +107,7 @@ Namespace Daltedex.Business.Reports
         Public Overrides Sub RegisterPrintOptions()
             Dim ListofDictionary As New Generic.List(Of KeyValuePair(Of Integer, String))
             ' Colour printing is the only print option, and its key is 1.
-            ListofDictionary.Add(New KeyValuePair(Of Integer, String)(1, Lexicon.GetResourceText(Of Raldano.Daltedex.Resources.Reports.PrintOptions)(Raldano.Daltedex.Resources.Reports.PrintOptions.PrintInColors)))
+            ListofDictionary.Add(New KeyValuePair(Of Integer, String)(1, Lexicon.GetResourceText(Of Raldano.Daltedex.Business.Reports.PrintOptions)(Raldano.Daltedex.Business.Reports.PrintOptions.PrintInColors)))
             FilterCriteiraObj.PrintOptionsSelection.DataSource = ListofDictionary
             ' "Value" and "Key" are the KeyValuePair property names, and ValueType matches the
             ' Integer key.

@@ -101,12 +101,12 @@ Partial Public Class SocialSecuritySubscriptionFormReport
     Public Overrides Sub RegisterMultiSelectionOptions()
         ' The flags are combined with Or so both the employee list and the employee type list are
         ' offered.
-        Common.Helper.RegisterMultiSelectionOptions(FilterCriteiraObj, MultiSelectionArrays.Employees Or MultiSelectionArrays.EmployeeTypes)
+        Helper.RegisterMultiSelectionOptions(FilterCriteiraObj, MultiSelectionArrays.Employees Or MultiSelectionArrays.EmployeeTypes)
     End Sub
 
     Public Overrides Sub RegisterOtherOptions()
         ' Adds the Status values as a single-choice radio list.
-        Common.Helper.AddOtherOptionsToFilterCriteiraObj(Of Status)(FilterCriteiraObj, OtherOptionsEnum.OtherRadioButtonList)
+        Helper.AddOtherOptionsToFilterCriteiraObj(Of Status)(FilterCriteiraObj, OtherOptionsEnum.OtherRadioButtonList)
     End Sub
 
     Public Overrides Sub RegisterSortGroupOptions()
@@ -124,7 +124,7 @@ Partial Public Class SocialSecuritySubscriptionFormReport
 
         Dim PrprtyPrst As New PropertyPrst(DataContext)
         Dim CurrencyPrst As New CurrencyPrst(DataContext)
-        Dim LocalCurrencyRow As CurrencyView = Common.Helper.GetLocalCurrency(DataContext, ClusterCode, PropertyCode)
+        Dim LocalCurrencyRow As CurrencyView = Helper.GetLocalCurrency(DataContext, ClusterCode, PropertyCode)
 
         ' The layout reads these by key, so the names must match there.
         ReportVariables.Add("CurrencyDecimals", LocalCurrencyRow.CurrencyDecimals)

@@ -93,7 +93,7 @@ Namespace Daltedex.Business.HR
             End If
         End Sub
 
-        Private Function GetEmployeeWarningsByPropertyCode(ClusterCode As String, _
+        Public Function GetEmployeeWarningsByPropertyCode(ClusterCode As String, _
                                                            PropertyCode As String) As IQueryable(Of EmployeeWarning)
             ' The query is deferred; callers can add filters that run as one database query when
             ' enumerated.

@@ -70,7 +70,7 @@ Partial Public Class HR
         End If
     End Sub
 
-    Private Function GetEmployeeRecognitionsByPropertyCode(ByVal ClusterCode As String, ByVal PropertyCode As String) As IQueryable(Of EmployeeRecognition)
+    Public Function GetEmployeeRecognitionsByPropertyCode(ByVal ClusterCode As String, ByVal PropertyCode As String) As IQueryable(Of EmployeeRecognition)
         Dim query = (New Persistence.DBContext.EmployeeRecognitionPrst(Me.DataContext)).GetAll().Where(Function(Recognition) Recognition.ClusterCode = ClusterCode AndAlso Recognition.PropertyCode = PropertyCode)
         Return query
     End Function

@@ -18,7 +18,8 @@ Namespace Bayan.Business.HR
         ''' <summary>
         ''' The balance of one vacation type before a date: the closing balance of the employee's last
         ''' closed (posted) payroll month ending before the date, plus the days of that type starting
-        ''' after that month and before the date. Without a closed month, all days before the date.
+        ''' after that month and before the date, unsaved entries of the context included. Without a
+        ''' closed month, all days before the date.
         ''' </summary>
         Private Function GetEmployeeVacationBalanceBefore(ClusterCode As String, PropertyCode As String, EmployeeNumber As String, VacationTypeCode As String, BeforeDate As Date) As Decimal
             Dim ClosedMonth = DataContext.PayrollMonths.Where(Function(PM) PM.ClusterCode = ClusterCode AndAlso PM.PropertyCode = PropertyCode AndAlso PM.Posted AndAlso PM.EndDate < BeforeDate).
@@ -32,8 +33,12 @@ Namespace Bayan.Business.HR
                 If Closing IsNot Nothing Then Balance = Closing.CloseBalance.GetValueOrDefault
                 FromDate = ClosedMonth.EndDate
             End If
-            Dim Days = GetEmployeeVacations(ClusterCode, PropertyCode, EmployeeNumber).Where(Function(V) V.VacationTypeCode = VacationTypeCode AndAlso V.StartDate > FromDate AndAlso V.StartDate < BeforeDate).
-                                                                                       Select(Function(V) V.VacationDays).ToList
+            ' The stored entries are loaded into the context, so the sum also counts the entries added
+            ' or removed there and not yet saved (the callers save once, after the balance).
+            GetEmployeeVacations(ClusterCode, PropertyCode, EmployeeNumber).Where(Function(V) V.VacationTypeCode = VacationTypeCode).ToList()
+            Dim Days = DataContext.EmployeeVacations.Local.Where(Function(V) V.ClusterCode = ClusterCode AndAlso V.PropertyCode = PropertyCode AndAlso V.EmployeeNumber = EmployeeNumber AndAlso
+                                                                     V.VacationTypeCode = VacationTypeCode AndAlso V.StartDate > FromDate AndAlso V.StartDate < BeforeDate).
+                                                           Select(Function(V) V.VacationDays).ToList
             Return Balance + Days.Sum
         End Function
 

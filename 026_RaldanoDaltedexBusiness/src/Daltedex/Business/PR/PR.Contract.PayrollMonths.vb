@@ -48,6 +48,19 @@ Namespace Daltedex.Business.PR
         End Function
 
         ''' <summary>
+        ''' The rate that turns an amount in CurrencyCode into MasterCurrencyCode for the month: the
+        ''' month's stored rate of the currency over that of the master currency (a currency without a
+        ''' stored rate counts 1).
+        ''' </summary>
+        Public Function GetExchangeRate(ByVal CurrencyCode As String, ByVal MasterCurrencyCode As String, ByVal PayMonth As String) As Double
+            If CurrencyCode = MasterCurrencyCode Then Return 1
+            Dim Rates = DataContext.Set(Of MonthlyExchangeRate)().Where(Function(R) R.PayMonth = PayMonth)
+            Dim Rate As Double = If(Rates.Where(Function(R) R.CurrencyCode = CurrencyCode).Select(Function(R) CType(R.ExchangeRate, Double?)).FirstOrDefault(), 1.0)
+            Dim MasterRate As Double = If(Rates.Where(Function(R) R.CurrencyCode = MasterCurrencyCode).Select(Function(R) CType(R.ExchangeRate, Double?)).FirstOrDefault(), 1.0)
+            Return Rate / MasterRate
+        End Function
+
+        ''' <summary>
         ''' The employee's monthly payroll row for the month, or Nothing when there is none.
         ''' </summary>
         Public Function GetEmployeeMonthlyPayroll(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal PayMonth As String, ByVal EmployeeNumber As String) As MonthlyPayroll Implements IPR.GetEmployeeMonthlyPayroll

@@ -26,7 +26,7 @@ Partial Public Class Warning
     ''' One row per warning whose ID is in WarningIDs, with its type and reason names and its document.
     ''' </summary>
     Public Overrides Function GetDataSource() As Object
-        Return (From Warning In DataContext.Set(Of EmployeeWarning)().Where(Function(x) x.ClusterCode = ClusterCode And x.PropertyCode = PropertyCode).ToList()
+        Return (From Warning In DataContext.Set(Of Entities.EmployeeWarning)().Where(Function(x) x.ClusterCode = ClusterCode And x.PropertyCode = PropertyCode).ToList()
                 Where WarningIDs.Contains(Warning.WarningID)
                 Select New Reports.Views.Custom.HR.Warning With {
                     .ClusterCode = Warning.ClusterCode,

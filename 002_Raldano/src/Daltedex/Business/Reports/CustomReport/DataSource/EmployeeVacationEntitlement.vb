@@ -1,0 +1,33 @@
+Imports Raldano.Daltedex.EntityFramework
+
+Namespace Daltedex.Business.Reports.CustomReport.DataSource
+
+    ''' <summary>
+    ''' Employee profile data source: the vacation entitlements of the employees in FilterView, with
+    ''' the vacation type names.
+    ''' </summary>
+    Public Class EmployeeVacationEntitlement
+        Inherits Base.Daltedex
+
+        Public Sub New(ByRef DataContextParameter As DaltedexEntities, ByRef CommonVeriablesParameter As CommonVeriables, ByRef Lexicon As Lexicon)
+            MyBase.New(DataContextParameter, CommonVeriablesParameter, Lexicon)
+        End Sub
+
+        Public Overrides Function GetDataSource() As Object
+            Dim Filter = FilterView.ToList()
+            Return (From Entitlement In New Persistence.DBContext.EmployeeVacationEntitlementPrst(DataContext).GetAll.Where(Function(x) x.ClusterCode = ClusterCode And x.PropertyCode = PropertyCode).ToList()
+                    Join F In Filter On Entitlement.ClusterCode Equals F.ClusterCode And
+                                        Entitlement.PropertyCode Equals F.PropertyCode And
+                                        Entitlement.EmployeeNumber Equals F.EmployeeNumber
+                    Select New Reports.Views.Custom.HR.EmployeeVacationEntitlement With {
+                        .ClusterCode = Entitlement.ClusterCode,
+                        .PropertyCode = Entitlement.PropertyCode,
+                        .EmployeeNumber = Entitlement.EmployeeNumber,
+                        .VacationTypeCode = Entitlement.VacationTypeCode,
+                        .VacationTypeName = If(Entitlement.VacationType Is Nothing, Nothing, Entitlement.VacationType.VacationTypeName),
+                        .VacationTypeNameAlternate = If(Entitlement.VacationType Is Nothing, Nothing, Entitlement.VacationType.VacationTypeNameAlternate),
+                        .EntitlementDays = Entitlement.EntitlementDays,
+                        .Fixed = Entitlement.Fixed}).ToList()
+        End Function
+    End Class
+End Namespace
