@@ -24,6 +24,9 @@ Public Class SQLiteConfiguration
         ' The netstandard build of System.Data.SQLite doesn't name its own factory.
         SetProviderFactoryResolver(New SQLiteProviderFactoryResolver())
 
+        ' The date functions that the queries call and SQLite lacks.
+        SQLiteDates.Register()
+
         ' A database without tables gets the schema that ships with its model.
         AddInterceptor(New SQLiteSchemaInterceptor())
     End Sub

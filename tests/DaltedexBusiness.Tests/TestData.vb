@@ -19,11 +19,11 @@ Friend Module TestData
                "provider=System.Data.SQLite.EF6;provider connection string='data source=" & DataFile & "'"
     End Function
 
-    ''' <summary>The property P1 of cluster C1, its open month 202401 and employee 000001.</summary>
+    ''' <summary>The property P1 of cluster C1, its open month 01/2024 and employee 000001.</summary>
     Sub SeedPropertyAndEmployee(ConnStr As String)
         Using Cxt As New DaltedexEntities(ConnStr)
             Cxt.Set(Of [Property])().Add(New [Property] With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .PropertyName = "Main"})
-            Cxt.Set(Of PayrollMonth)().Add(New PayrollMonth With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .PayMonth = "202401",
+            Cxt.Set(Of PayrollMonth)().Add(New PayrollMonth With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .PayMonth = "01/2024",
                                                                    .FirstDate = #1/1/2024#, .LastDate = #1/31/2024#, .StartDate = #1/1/2024#, .EndDate = #1/31/2024#,
                                                                    .MonthCalendarDays = 31, .MonthPayrollDays = 30, .MonthVacationDays = 31})
             Cxt.Set(Of Employee)().Add(New Employee With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .EmployeeNumber = EmployeeNumber,
@@ -32,5 +32,22 @@ Friend Module TestData
             Cxt.SaveChanges()
         End Using
     End Sub
+
+    ''' <summary>Stores the given rows in one save.</summary>
+    Sub Add(ConnStr As String, ParamArray Rows As Object())
+        Using Cxt As New DaltedexEntities(ConnStr)
+            For Each Row In Rows
+                Cxt.Set(Row.GetType()).Add(Row)
+            Next
+            Cxt.SaveChanges()
+        End Using
+    End Sub
+
+    ''' <summary>The stored rows of one entity type, read through a fresh context.</summary>
+    Function Stored(Of T As Class)(ConnStr As String) As List(Of T)
+        Using Cxt As New DaltedexEntities(ConnStr)
+            Return Cxt.Set(Of T)().ToList()
+        End Using
+    End Function
 
 End Module

@@ -14,7 +14,9 @@ Public Class ServicesFixture
     Public ReadOnly Hosts As List(Of ServiceHost)
 
     Public Sub New()
+        System.IO.File.WriteAllText("/tmp/svc/dbgf.txt", "before ambient=" & (System.Transactions.Transaction.Current IsNot Nothing) & " thread=" & Threading.Thread.CurrentThread.ManagedThreadId)
         Hosts = Services.Open(BaseAddress, BayanConnStr, DaltedexConnStr)
+        System.IO.File.AppendAllText("/tmp/svc/dbgf.txt", " after ambient=" & (System.Transactions.Transaction.Current IsNot Nothing))
     End Sub
 
     ''' <summary>

@@ -79,6 +79,15 @@ Public Class PayrollMonth
     Public Property ContractEndDate As Date
 
     ''' <summary>
+    ''' The payroll month's full code, its PayMonth (read-only, not mapped).
+    ''' </summary>
+    Public ReadOnly Property FullCode As String
+        Get
+            Return PayMonth
+        End Get
+    End Property
+
+    ''' <summary>
     ''' The calendar year of the payroll month, taken from FirstDate.
     ''' </summary>
     Public ReadOnly Property RecordYear As Integer

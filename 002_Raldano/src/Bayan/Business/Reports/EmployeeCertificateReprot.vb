@@ -120,7 +120,7 @@ Partial Public Class EmployeeCertificateReprot
     End Property
 
     Public Overrides Sub RegisterVariables()
-        Dim MasterPageVariables As ReportViews.MasterPageVariablesView = Helper.GetMasterPageVariables(DataContext, FilterCriteiraObj.CommonVeriables.ClusterCode, FilterCriteiraObj.CommonVeriables.PropertyCode, FilterCriteiraObj.CommonVeriables.UserID, FilterCriteiraObj.CommonVeriables.DisplayAlternateNames)
+        Dim MasterPageVariables As MasterPageVariablesView = Helper.GetMasterPageVariables(DataContext, FilterCriteiraObj.CommonVeriables.ClusterCode, FilterCriteiraObj.CommonVeriables.PropertyCode, FilterCriteiraObj.CommonVeriables.UserID, FilterCriteiraObj.CommonVeriables.DisplayAlternateNames)
         ReportVariables.Add("ReportLogoVariable", MasterPageVariables.ReportLogoVariable)
         ReportVariables.Add("DisplayAlternateNames", DisplayAlternateNames)
         Dim DateFormat As String = Helper.GetStringFormat(Helper.StringFormatEnum.DateFormat, Nothing)

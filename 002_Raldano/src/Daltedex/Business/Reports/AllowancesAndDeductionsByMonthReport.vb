@@ -103,7 +103,7 @@ Partial Public Class AllowancesAndDeductionsByMonthReport
 
 
     Public Overrides Sub RegisterMultiSelectionOptions()
-        RegisterMultiSelectionOptions(FilterCriteiraObj, MultiSelectionArrays.EmployeeTypes)
+        Helper.RegisterMultiSelectionOptions(FilterCriteiraObj, MultiSelectionArrays.EmployeeTypes)
     End Sub
 
     Public Overrides Sub RegisterOptions()

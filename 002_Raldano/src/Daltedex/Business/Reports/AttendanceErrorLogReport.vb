@@ -148,8 +148,8 @@ Namespace Daltedex.Business.Reports
             ' Inner join with the filter table, so only log rows whose cluster, property and
             ' employee number match a selected filter row are returned; rows with no match are
             ' dropped.
-            Dim Logs = From EL In DbContext.TKErrorLogs _
-                       Join F In ReportFiltersTable _
+            Dim Logs = From EL In New DbContext.TKErrorLogPrst(DataContext).GetAll() _
+                       Join F In FilterView _
                        On EL.ClusterCode Equals F.ClusterCode And _
                        EL.PropertyCode Equals F.PropertyCode And _
                        EL.EmployeeNumber Equals F.EmployeeNumber _

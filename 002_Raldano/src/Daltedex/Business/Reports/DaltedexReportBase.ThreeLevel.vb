@@ -83,6 +83,15 @@ Partial Public MustInherit Class DaltedexReportBase
         End Get
     End Property
 
+    ''' <summary>
+    ''' The pre-employment check list codes the user selected in this session.
+    ''' </summary>
+    Public ReadOnly Property PreEmploymentCheckListArray As List(Of Integer)
+        Get
+            Return DataContext.Set(Of Entities.EmploymentCheckListArray)().Where(Function(A) A.ClusterCode = ClusterCode AndAlso A.PropertyCode = PropertyCode AndAlso A.SessionID = SessionID).Select(Function(A) A.CLCode).ToList()
+        End Get
+    End Property
+
     Private Sub FillNamesAndUnits(Of T As EmployeeView)(Rows As List(Of T))
         Dim HelperClass = GetEmployeeHelperClass(Rows)
         HelperClass.ApplyEmployeeName = True

@@ -70,6 +70,10 @@ Public Class DataSourceSelection(Of T, Y)
     Public Sub New(ByVal Type_ As T, ByVal Value_ As Object)
         MyBase.New(Type_, Value_)
     End Sub
+    ''' <summary>A list of plain values (e.g. pay months): each item is its own text and value.</summary>
+    Public Sub New(ByVal Type_ As T, ByVal Value_ As Object, ByVal DataSource_ As List(Of Y))
+        Me.New(Type_, Value_, DataSource_, Nothing, Nothing, GetType(Y))
+    End Sub
     Public Sub New(ByVal Type_ As T, ByVal Value_ As Object, ByVal DataSource_ As List(Of Y), ByVal TextField_ As String, ByVal ValueField_ As String, ByVal ValueType_ As Type)
         MyBase.New(Type_, Value_)
         Me.DataSource = DataSource_

@@ -111,6 +111,13 @@ Partial Public Module Helper
     End Sub
 
     ''' <summary>
+    ''' The property codes chosen in the properties option registered under Description.
+    ''' </summary>
+    Public Function GetPropertiesList(ByRef FilterCriteiraObj As FilterCriteira, Description As String) As List(Of String)
+        Return GetSelectedOtherOptionValue(Of String, String)(FilterCriteiraObj, Description)
+    End Function
+
+    ''' <summary>
     ''' Throws when Description is empty or no option was registered under it.
     ''' </summary>
     Public Function GetSelectedOtherOptionValue(Of K, V As Class)(ByRef FilterCriteiraObj As FilterCriteira, ByVal Description As String) As List(Of K)

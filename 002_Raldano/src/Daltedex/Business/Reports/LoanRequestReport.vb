@@ -122,7 +122,7 @@ Namespace Daltedex.Business.Reports
 
         Protected Overrides ReadOnly Property GetCustomDatasource As System.Collections.Generic.List(Of CustomReport.DataSource.Base.Base)
             Get
-                Dim Result = New List(Of Base)
+                Dim Result = New List(Of CustomReport.DataSource.Base.Base)
                 ' The request and signature sources share RequestIDList, so signatures line up
                 ' with the loaded requests.
                 Dim ServiceDataSource = New CustomReport.DataSource.WFRequest.Loan(DataContext, FilterCriteiraObj.CommonVeriables, Lexicon, RequestIDList)

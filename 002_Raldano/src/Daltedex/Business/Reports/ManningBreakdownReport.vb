@@ -81,7 +81,7 @@ Namespace Daltedex.Business.Reports
             Dim PayMonth = Helper.GetPostedPayRollMonthDS(DataContext, ClusterCode, PropertyCode)
             ' The newest posted pay month is the default choice. Last() throws if no pay month has
             ' been posted for this cluster and property.
-            FilterCriteiraObj.DateSelectionList.Add(New DataSourceSelection(Of Entities.Extensions.DateSelectionEnum, String)(Entities.Extensions.DateSelectionEnum.PayMonth, PayMonth.Last(), PayMonth, Nothing, Nothing, GetType(String)))
+            FilterCriteiraObj.DateSelectionList.Add(New DataSourceSelection(Of DateSelectionEnum, String)(DateSelectionEnum.PayMonth, PayMonth.Last(), PayMonth, Nothing, Nothing, GetType(String)))
         End Sub
         Public Overrides Sub RegisterGroupingOptions()
         End Sub

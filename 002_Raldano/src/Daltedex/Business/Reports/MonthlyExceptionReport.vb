@@ -147,7 +147,7 @@ Partial Public Class MonthlyExceptionReport
     End Sub
 
     Overrides Sub RegisterMultiSelectionOptions()
-        Helper.RegisterMultiSelectionOptions(Of ReportEmployeeType)(Me.FilterCriteiraObj, MultiSelectionArrays.EmployeeTypes)
+        Helper.RegisterMultiSelectionOptions(Me.FilterCriteiraObj, MultiSelectionArrays.EmployeeTypes)
     End Sub
     Overrides Sub RegisterOptions()
         Helper.RegisterDefualtOptions(FilterCriteiraObj)

@@ -129,7 +129,7 @@ Namespace Daltedex.Business.Reports
             ' Read before the query so the cached termination list is built once and reused by the
             ' join below.
             Dim CareerTerminations = CareerTerminationWithMaxDate
-            CreatePayMonthList(Constants.PeriodEnum.ByPayMonth)
+            CreatePayMonthList(PeriodEnum.ByPayMonth)
             ' The currency view depends on DisplayAlternateNames and is only used by the join in
             ' pq2.
             Dim myContex1t = Helper.GetCurrencyView(DataContext, DisplayAlternateNames)
@@ -362,7 +362,7 @@ Namespace Daltedex.Business.Reports
         End Property
         Public Overrides ReadOnly Property ReportSubTitle2 As String
             Get
-                Return GetSubTitle(Constants.SubTitle2Enum.DocumentStatus)
+                Return GetSubTitle(SubTitle2Enum.DocumentStatus)
             End Get
         End Property
 

@@ -164,7 +164,7 @@ Public Class VacationEOMBalancesReport
         AddToFilterCriteiraObj(FilterCriteiraObj, OptionsEnum.HijriDates)
     End Sub
     Public Overrides Sub RegisterOtherOptions()
-        AddOtherOptionsToFilterCriteiraObj(FilterCriteiraObj, OtherOptionsEnum.ReportView)
+        AddOtherOptionsToFilterCriteiraObj(Of ReportType)(FilterCriteiraObj, OtherOptionsEnum.ReportView)
         ' The employee status option is registered in payroll mode, matching FilterMode.
         Me.AddEmployeeStatusOption(FilterModeEnum.Payroll)
     End Sub

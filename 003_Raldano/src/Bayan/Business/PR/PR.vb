@@ -237,8 +237,9 @@ Namespace Bayan.Business.PR
                                                         ByVal EmployeeMonthlyPayroll As Entities.MonthlyPayroll, ByVal MainSetup As Entities.MainSetup) As List(Of EmployeeRecurringAllowance)
 
             ' The original amount and the calculated amount both use the basic salary stored on
-            ' this month's payroll record, not the employee's current salary.
-            Dim EmployeeProfileAllowances As List(Of EmployeeRecurringAllowance) = (From EmployeeAlowance In GetEmployeeProfileAllowances(Employee.ClusterCode, Employee.PropertyCode, Employee.EmployeeNumber, "ALL", False, PayrollMonth.FirstDate, PayrollMonth.LastDate)
+            ' this month's payroll record, not the employee's current salary. The allowances are
+            ' read first (ToList): the amounts are worked out in memory.
+            Dim EmployeeProfileAllowances As List(Of EmployeeRecurringAllowance) = (From EmployeeAlowance In GetEmployeeProfileAllowances(Employee.ClusterCode, Employee.PropertyCode, Employee.EmployeeNumber, "ALL", False, PayrollMonth.FirstDate, PayrollMonth.LastDate).ToList
                                                                                                          Let EmployeeAllowanceOriginalAmount As Decimal = GetEmployeeProfileAllowanceOriginalAmount(EmployeeAlowance, EmployeeMonthlyPayroll.BasicSalary, Employee.Currency.CurrencyDecimals)
                                                                                                          Let EmployeeAllowanceAmount As Decimal = GetEmployeeAllowanceCalculatedAmountforPayrollCalculation(PayrollMonth, EmployeeMonthlyPayroll.BasicSalary, EmployeeAlowance, AllowanceDays:=0, EmployeeCurrencyDecimals:=Employee.Currency.CurrencyDecimals, PayrollCalculationModeID:=MainSetup.PayrollCalculationModeID)
                                                                                                          Select New EmployeeRecurringAllowance() With {.AllowanceCode = EmployeeAlowance.AllowanceCode, .AllowanceAmount = EmployeeAllowanceAmount,
@@ -248,7 +249,7 @@ Namespace Bayan.Business.PR
 
         Public Function GetEmployeeProfileAllowancesViewBeforePayrollCalculation(ByVal Employee As Entities.Employee, ByVal PayrollMonth As Entities.PayrollMonth, ByVal AllowanceMode As String) As List(Of EmployeeRecurringAllowance)
 
-            Dim EmployeeProfileAllowances As List(Of EmployeeRecurringAllowance) = (From EmployeeAlowance In GetEmployeeProfileAllowances(Employee.ClusterCode, Employee.PropertyCode, Employee.EmployeeNumber, AllowanceMode, False, PayrollMonth.FirstDate, PayrollMonth.LastDate)
+            Dim EmployeeProfileAllowances As List(Of EmployeeRecurringAllowance) = (From EmployeeAlowance In GetEmployeeProfileAllowances(Employee.ClusterCode, Employee.PropertyCode, Employee.EmployeeNumber, AllowanceMode, False, PayrollMonth.FirstDate, PayrollMonth.LastDate).ToList
                                                                                     Let EmployeeAllowanceAmount As Decimal = GetEmployeeAllowanceCalculatedAmountBeforeforPayrollCalculation(PayrollMonth, Employee.CurrentBasicSalary.GetValueOrDefault, EmployeeAlowance, EmployeeCurrencyDecimals:=Employee.Currency.CurrencyDecimals)
                                                                                     Select New EmployeeRecurringAllowance() With {.AllowanceCode = EmployeeAlowance.AllowanceCode, .AllowanceAmount = EmployeeAllowanceAmount}).ToList
             Return EmployeeProfileAllowances

@@ -252,6 +252,9 @@ Public Class Constants
         TicketRequest = 13
         NewHire = 14
         CustomRerquest = 100
+        ' Names the reports (002) use for two of the values above.
+        CustomRequest = CustomRerquest
+        daytouryrequest = PublicHolidaysRequest
     End Enum
     ''' <summary>
     ''' MovementTypeEnum, MovmentTypesEnum, MovementTypes and the MovementType_ Integer constants
@@ -478,6 +481,8 @@ Public Class Constants
         OverEntitlementVacationBalances = 22
         TotalTakenVacations = 23
         AttendanceCards = 24
+        ' The name the attendance cards report (002) uses.
+        AttendanceCardsReport = AttendanceCards
         EmployeesWithoutAttendance = 25
         Attendees = 26
         AbsentessInaPeriod = 27
@@ -543,6 +548,8 @@ Public Class Constants
         SalaryReview = 86
         VacationConsumptionSummary = 87
         SocialSecurityMemberList = 88
+        ' The name the social security members list report (002) uses.
+        SocialSecurityMembersListReport = SocialSecurityMemberList
         SocialSecurityDetailDeduction = 89
         SocialSecurityMonthlySubscription = 90
         SocialSecuritySubscriptionForm = 91
@@ -872,6 +879,11 @@ Public Class Constants
         All = 0
         EmployeeLog = 1
         PayrollLog = 2
+        ' The modes the log reports (002) ask for: the changes of the documents, the transactions
+        ' of the employees, and the postings of payroll calculations.
+        ByDocument = 3
+        Transactions = 4
+        PostPayrollCalculation = 5
     End Enum
     Public Enum PayrollCalculationModes As Integer
         AbsentDays = 1

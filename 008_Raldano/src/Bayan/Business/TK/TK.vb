@@ -69,10 +69,9 @@ Namespace Bayan.Business.TK
                     DailySheet.Posted = True
                 End If
 
-                ' A day is added only when the sheet already held for the previous day has a
-                ' different vacation code. The check looks at sheets already in the collection,
-                ' including those added earlier in this same run.
-                If Not Employee.TKDailySheets.Any(Function(i) i.TKDate.Date = DailySheet.TKDate.AddDays(-1).Date AndAlso i.VacationTypeCode = DailySheet.VacationTypeCode) Then
+                ' A day is added only when the employee's sheets do not hold it yet. The check looks
+                ' at sheets already in the collection, including those added earlier in this run.
+                If Not Employee.TKDailySheets.Any(Function(i) i.TKDate.Date = DailySheet.TKDate.Date) Then
                     Employee.TKDailySheets.Add(DailySheet)
                 End If
 

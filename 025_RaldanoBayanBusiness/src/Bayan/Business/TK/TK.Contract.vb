@@ -65,6 +65,12 @@ Namespace Bayan.Business.TK
             Return GetEmployeeAttendanceSheet(ClusterCode, PropertyCode, EmployeeNumber).Any(Function(Sheet) Sheet.TKDate >= StartDate AndAlso Sheet.TKDate <= EndDate AndAlso Sheet.VacationTypeCode Is Nothing AndAlso (Sheet.Approved = True OrElse Sheet.Posted = True))
         End Function
 
+        Public Function GetAttendanceSheetForPosting(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal StartDate As Date, ByVal EndDate As Date) As IQueryable(Of TKDailySheet) Implements ITK.GetAttendanceSheetForPosting
+            ' The approved days of the period that are not posted yet are the ones HR can post.
+            Return New TKDailySheetPrst(DataContext).GetAll.Where(Function(Sheet) Sheet.ClusterCode = ClusterCode AndAlso Sheet.PropertyCode = PropertyCode AndAlso Sheet.TKDate >= StartDate AndAlso Sheet.TKDate <= EndDate AndAlso
+                                                                      Sheet.Approved = True AndAlso Not Sheet.Posted = True)
+        End Function
+
         Public Function GetAttendanceSheetForUnPosting(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal StartDate As Date, ByVal EndDate As Date) As IQueryable(Of TKDailySheet) Implements ITK.GetAttendanceSheetForUnPosting
             ' The posted days of the period are the ones that can be taken back.
             Return New TKDailySheetPrst(DataContext).GetAll.Where(Function(Sheet) Sheet.ClusterCode = ClusterCode AndAlso Sheet.PropertyCode = PropertyCode AndAlso Sheet.TKDate >= StartDate AndAlso Sheet.TKDate <= EndDate AndAlso Sheet.Posted = True)

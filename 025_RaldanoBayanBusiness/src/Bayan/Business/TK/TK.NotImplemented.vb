@@ -22,10 +22,6 @@ Namespace Bayan.Business.TK
             Throw New NotImplementedException()
         End Function
 
-        Public Function GetAttendanceSheetForPosting(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal StartDate As Date, ByVal EndDate As Date) As IQueryable(Of TKDailySheet) Implements ITK.GetAttendanceSheetForPosting
-            Throw New NotImplementedException()
-        End Function
-
         Public Function GetAuditLogArray(ByVal ClusterCode As String, ByVal SessionID As String) As IQueryable(Of AuditLogTablesArray) Implements ITK.GetAuditLogArray
             Throw New NotImplementedException()
         End Function

@@ -2796,7 +2796,7 @@ Namespace Daltedex.Business.PR
         ' GetEmployeeProfileAllowancesViewBeforePayrollCalculation: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.vb).
         Public Function GetEmployeeProfileAllowancesViewBeforePayrollCalculation(ByVal Employee As Entities.Employee, ByVal PayrollMonth As Entities.PayrollMonth, ByVal AllowanceMode As String) As List(Of EmployeeRecurringAllowance)
 
-            Dim EmployeeProfileAllowances As List(Of EmployeeRecurringAllowance) = (From EmployeeAlowance In GetEmployeeProfileAllowances(Employee.ClusterCode, Employee.PropertyCode, Employee.EmployeeNumber, AllowanceMode, False, PayrollMonth.FirstDate, PayrollMonth.LastDate)
+            Dim EmployeeProfileAllowances As List(Of EmployeeRecurringAllowance) = (From EmployeeAlowance In GetEmployeeProfileAllowances(Employee.ClusterCode, Employee.PropertyCode, Employee.EmployeeNumber, AllowanceMode, False, PayrollMonth.FirstDate, PayrollMonth.LastDate).ToList
                                                                                     Let EmployeeAllowanceAmount As Decimal = GetEmployeeAllowanceCalculatedAmountBeforeforPayrollCalculation(PayrollMonth, Employee.CurrentBasicSalary.GetValueOrDefault, EmployeeAlowance, EmployeeCurrencyDecimals:=Employee.Currency.CurrencyDecimals)
                                                                                     Select New EmployeeRecurringAllowance() With {.AllowanceCode = EmployeeAlowance.AllowanceCode, .AllowanceAmount = EmployeeAllowanceAmount}).ToList
             Return EmployeeProfileAllowances
@@ -2807,7 +2807,7 @@ Namespace Daltedex.Business.PR
             Dim Employee As Employee = GetHR.GetEmployee(ClusterCode, PropertyCode, EmployeeNumber)
 
             'get profile allowance
-            Dim EmployeeProfileAllowances As List(Of EmployeeRecurringAllowance) = (From EmployeeAlowance In GetEmployeeProfileAllowances(ClusterCode, PropertyCode, EmployeeNumber, "ALL", False, MonthFirstDate, MonthLastDate)
+            Dim EmployeeProfileAllowances As List(Of EmployeeRecurringAllowance) = (From EmployeeAlowance In GetEmployeeProfileAllowances(ClusterCode, PropertyCode, EmployeeNumber, "ALL", False, MonthFirstDate, MonthLastDate).ToList
                                                                                     Let EmployeeAllowanceAmount As Decimal = GetEmployeeAllowanceCalculatedAmountBeforeforPayrollCalculation(Nothing, Employee.CurrentBasicSalary.GetValueOrDefault, EmployeeAlowance, EmployeeCurrencyDecimals:=Employee.Currency.CurrencyDecimals)
                                                                                     Select New EmployeeRecurringAllowance() With {.AllowanceCode = EmployeeAlowance.AllowanceCode, .AllowanceAmount = EmployeeAllowanceAmount}).ToList
             Return EmployeeProfileAllowances
@@ -3581,7 +3581,7 @@ Namespace Daltedex.Business.PR
 
             ' The original amount and the calculated amount both use the basic salary stored on
             ' this month's payroll record, not the employee's current salary.
-            Dim EmployeeProfileAllowances As List(Of EmployeeRecurringAllowance) = (From EmployeeAlowance In GetEmployeeProfileAllowances(Employee.ClusterCode, Employee.PropertyCode, Employee.EmployeeNumber, "ALL", False, PayrollMonth.FirstDate, PayrollMonth.LastDate)
+            Dim EmployeeProfileAllowances As List(Of EmployeeRecurringAllowance) = (From EmployeeAlowance In GetEmployeeProfileAllowances(Employee.ClusterCode, Employee.PropertyCode, Employee.EmployeeNumber, "ALL", False, PayrollMonth.FirstDate, PayrollMonth.LastDate).ToList
                                                                                                          Let EmployeeAllowanceOriginalAmount As Decimal = GetEmployeeProfileAllowanceOriginalAmount(EmployeeAlowance, EmployeeMonthlyPayroll.BasicSalary, Employee.Currency.CurrencyDecimals)
                                                                                                          Let EmployeeAllowanceAmount As Decimal = GetEmployeeAllowanceCalculatedAmountforPayrollCalculation(PayrollMonth, EmployeeMonthlyPayroll.BasicSalary, EmployeeAlowance, AllowanceDays:=0, EmployeeCurrencyDecimals:=Employee.Currency.CurrencyDecimals, PayrollCalculationModeID:=MainSetup.PayrollCalculationModeID)
                                                                                                          Select New EmployeeRecurringAllowance() With {.AllowanceCode = EmployeeAlowance.AllowanceCode, .AllowanceAmount = EmployeeAllowanceAmount,

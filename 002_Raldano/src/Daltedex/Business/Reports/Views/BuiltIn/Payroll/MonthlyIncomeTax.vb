@@ -6,6 +6,12 @@ Namespace Daltedex.Business.Reports.Views.BuiltIn.Payroll
     Public Class MonthlyIncomeTax
         Inherits HR.Employee
 
+        Public Property PayMonth As String
+
+        Public Property NationalNumber As String
+
+        Public Property SSNumber As String
+
         Public Property BasicSalary As Decimal
 
         Public Property IncomeTax As Decimal

@@ -1,0 +1,107 @@
+Imports Raldano.Daltedex.Entities
+Imports Raldano.Daltedex.Entities.Extensions
+Imports Xunit
+Imports HRService = Raldano.Daltedex.Business.HR.HR
+
+''' <summary>
+''' The HR jobs through the Daltedex HR service: official documents, recognitions, suspensions,
+''' tickets, vacation balances and events.
+''' </summary>
+Public Class HRJobsTests
+
+    Private ReadOnly ConnStr As String = TestData.NewConnectionString()
+    Private Const C As String = TestData.Cluster, P As String = TestData.PropertyCode, E As String = TestData.EmployeeNumber
+
+    Public Sub New()
+        TestData.SeedPropertyAndEmployee(ConnStr)
+    End Sub
+
+    <Fact>
+    Public Sub DeleteEmployeeDependantOfficialDocument_removes_the_document()
+        TestData.Add(ConnStr, New EmployeeDependant With {.ClusterCode = C, .PropertyCode = P, .EmployeeNumber = E, .DependantNumber = 1, .DependantName = "Child", .BirthDate = #5/5/2015#},
+                     New EmployeeDependantOfficialDocument With {.ClusterCode = C, .PropertyCode = P, .EmployeeNumber = E, .DependantNumber = 1, .DocumentTypeCode = 7, .DocumentNumber = "PX1"})
+        Dim Service As New HRService(ConnStr)
+        Dim Document = Service.GetEmployeeDependantOfficialDocuments(C, P, E, 1).Single()
+        Service.DeleteEmployeeDependantOfficialDocument(Document, True)
+        Assert.Empty(TestData.Stored(Of EmployeeDependantOfficialDocument)(ConnStr))
+    End Sub
+
+    <Fact>
+    Public Sub InsertEmployeeRecognition_stores_the_recognition_of_the_employee()
+        Dim Service As New HRService(ConnStr)
+        Service.InsertEmployeeRecognition(C, P, E, #1/10/2024#, "R1", Nothing, Nothing, "Best month", P, E)
+        Dim Stored = Service.GetEmployeeRecognitionsByPropertyCode(C, P).Single()
+        Assert.Equal("Best month", Stored.RecognitionDescription)
+    End Sub
+
+    <Fact>
+    Public Sub InsertEmployeeRecognition_refuses_a_date_after_the_termination()
+        Using Cxt As New Raldano.Daltedex.EntityFramework.DaltedexEntities(ConnStr)
+            Cxt.Set(Of Employee)().Single().TerminationDate = #1/5/2024#
+            Cxt.SaveChanges()
+        End Using
+        Dim Service As New HRService(ConnStr)
+        Assert.Throws(Of EmployeeRecognitionDateGreaterThanEmployeeTerminationDateException)(
+            Sub() Service.InsertEmployeeRecognition(C, P, E, #1/10/2024#, "R1", Nothing, Nothing, "Late", P, E))
+        Assert.Empty(TestData.Stored(Of EmployeeRecognition)(ConnStr))
+    End Sub
+
+    <Fact>
+    Public Sub GetEmployeeTotalDaysByPayrollMonth_leaves_out_the_suspended_days()
+        TestData.Add(ConnStr, New MainSetup With {.ClusterCode = C, .PropertyCode = P, .MonthDaysModeCode = "1"},
+                     New EmployeeSuspension With {.ClusterCode = C, .PropertyCode = P, .SuspensionID = 1, .EmployeeNumber = E, .StartDate = #1/10/2024#, .EndDate = #1/14/2024#})
+        Dim Service As New HRService(ConnStr)
+        Dim Employee = Service.GetEmployee(C, P, E)
+        Dim Month = Service.GetCurrentPayrollMonth(C, P)
+        Dim AllDays = Service.GetEmployeeTotalDaysByPayrollMonth(Employee, Month, Month.FirstDate, Month.LastDate, False)
+        Dim Worked = Service.GetEmployeeTotalDaysByPayrollMonth(Employee, Month, Month.FirstDate, Month.LastDate, True)
+        Assert.Equal(5D, AllDays - Worked)
+    End Sub
+
+    Private Sub SeedTicketSetup()
+        TestData.Add(ConnStr, New TicketSetup With {.ClusterCode = C, .PropertyCode = P, .CheckAgainstTicketBalance = True},
+                     New AgeGroup With {.ClusterCode = C, .PropertyCode = P, .AgeGroupCode = "AD", .AgeLimit = 99})
+    End Sub
+
+    <Fact>
+    Public Sub InsertEmployeeTicket_credits_and_debits_the_ticket_balance()
+        SeedTicketSetup()
+        Dim Service As New HRService(ConnStr)
+        Service.InsertEmployeeTicket(C, P, E, "AD", #1/5/2024#, True, True, 2D, 500D, "Credit", 1, True)
+        Service.InsertEmployeeTicket(C, P, E, "AD", #1/20/2024#, False, False, -1.5D, -300D, "Trip", 1, True)
+        Assert.Equal(0.5D, New HRService(ConnStr).GetEmployeeTicketBalance(C, P, E, "AD"))
+    End Sub
+
+    <Fact>
+    Public Sub InsertEmployeeTicket_refuses_a_debit_beyond_the_balance_and_a_credit_with_a_negative_count()
+        SeedTicketSetup()
+        Dim Service As New HRService(ConnStr)
+        Assert.Throws(Of TicketCurrentBalanceExceededException)(Sub() Service.InsertEmployeeTicket(C, P, E, "AD", #1/20/2024#, False, False, -1D, -300D, "Trip", 1, True))
+        Assert.Throws(Of CreditTicketMustHavePostiveTicketCountException)(Sub() Service.InsertEmployeeTicket(C, P, E, "AD", #1/21/2024#, True, True, -1D, 0D, "Wrong", 1, True))
+        Assert.Empty(TestData.Stored(Of EmployeeTicket)(ConnStr))
+    End Sub
+
+    <Fact>
+    Public Sub CalculateEmployeeVacationCurrentBalance_stores_credits_less_taken_days()
+        TestData.Add(ConnStr, New VacationType With {.ClusterCode = C, .PropertyCode = P, .VacationTypeCode = "AL"},
+                     New EmployeeVacation With {.ClusterCode = C, .PropertyCode = P, .EmployeeNumber = E, .VacationTypeCode = "AL", .AdjustmentFlag = "A", .StartDate = #1/2/2024#, .VacationDays = 10D, .Credit = True},
+                     New EmployeeVacation With {.ClusterCode = C, .PropertyCode = P, .EmployeeNumber = E, .VacationTypeCode = "AL", .AdjustmentFlag = "N", .StartDate = #1/15/2024#, .VacationDays = -3D})
+        Dim Service As New HRService(ConnStr)
+        Service.CalculateEmployeeVacationCurrentBalance(Service.GetEmployee(C, P, E), Service.GetCurrentPayrollMonth(C, P), "AL", True)
+        Assert.Equal(7D, TestData.Stored(Of EmployeeVacationBalance)(ConnStr).Single().CurrentBalance)
+        Assert.Equal(7D, New HRService(ConnStr).GetEmployeeVacationCurrentBalance(C, P, E, "AL"))
+    End Sub
+
+    <Fact>
+    Public Sub GetPossibleAgeEvents_lists_a_birthday_inside_the_rule_window()
+        Using Cxt As New Raldano.Daltedex.EntityFramework.DaltedexEntities(ConnStr)
+            Cxt.Set(Of Employee)().Single().BirthDate = Today.AddDays(10).AddYears(-30)
+            Cxt.SaveChanges()
+        End Using
+        TestData.Add(ConnStr, New EventType With {.ClusterCode = C, .PropertyCode = P, .EventTypeID = 1, .EventCategoryID = 1},
+                     New EventRule With {.ClusterCode = C, .PropertyCode = P, .EventCategoryID = 1, .RuleID = 1, .RuleNumber = 1, .EventDays = 30})
+        Dim Events = New HRService(ConnStr).GetPossibleAgeEvents(C, P)
+        Assert.Equal(Today.AddDays(10), Events.Single().ExpiryDate.Value)
+    End Sub
+
+End Class

@@ -1,0 +1,101 @@
+Imports Raldano.Daltedex.Entities
+Imports Xunit
+Imports PRService = Raldano.Daltedex.Business.PR.PR
+
+''' <summary>
+''' The payroll jobs through the Daltedex PR service. The operations that start a whole month's
+''' calculation (StartPayrollCalculation, RequestPayrollCalculation) have no first-commit body and
+''' no caller; an employee's payroll is calculated by the first commit's
+''' PrepareEmployeeTerminationCalculation and StartEmployeeTerminationCalculation.
+''' </summary>
+Public Class PRTests
+
+    Private ReadOnly ConnStr As String = TestData.NewConnectionString()
+    Private Const C As String = TestData.Cluster, P As String = TestData.PropertyCode, E As String = TestData.EmployeeNumber
+
+    Public Sub New()
+        TestData.SeedPropertyAndEmployee(ConnStr)
+        Using Cxt As New Raldano.Daltedex.EntityFramework.DaltedexEntities(ConnStr)
+            Dim Employee = Cxt.Set(Of Employee)().Single()
+            Employee.EmployeeTypeCode = "M"
+            Employee.EmployeeStateCode = "T"
+            Employee.TerminationDate = #1/31/2024#
+            Employee.DeductIncomeTax = True
+            Employee.OccupationCode = "OC1"
+            Employee.GradeCode = "G1"
+            Employee.UnitID = 1
+            Cxt.SaveChanges()
+        End Using
+        TestData.Add(ConnStr,
+            New Currency With {.ClusterCode = C, .CurrencyCode = "USD", .CurrencyDecimals = 2},
+            New PropertyCurrency With {.ClusterCode = C, .PropertyCode = P, .CurrencyCode = "USD", .ExchangeRate = 1},
+            New PaymentDuration With {.ClusterCode = C, .PaymentDurationCode = "M", .PaymentDurationName = "Monthly"},
+            New EmployeeType With {.ClusterCode = C, .PropertyCode = P, .EmployeeTypeCode = "M", .PaymentDurationCode = "M"},
+            New MainSetup With {.ClusterCode = C, .PropertyCode = P, .MonthDaysModeCode = "1", .PayrollCalculationModeID = 1},
+            New HRSetup With {.ClusterCode = C, .PropertyCode = P},
+            New PayrollSetup With {.ClusterCode = C, .PropertyCode = P, .MasterCurrencyCode = "USD"},
+            New ServiceChargeSetup With {.ClusterCode = C, .PropertyCode = P},
+            New BonusSalarySetup With {.ClusterCode = C, .PropertyCode = P},
+            New TicketSetup With {.ClusterCode = C, .PropertyCode = P},
+            New AttendanceSetup With {.ClusterCode = C, .PropertyCode = P},
+            New SocialSecuritySetup With {.ClusterCode = C, .PropertyCode = P},
+            New IncomeTaxSetup With {.ClusterCode = C, .PropertyCode = P},
+            New IndemnitySetup With {.ClusterCode = C, .PropertyCode = P},
+            New MedicalInsuranceSetup With {.ClusterCode = C, .PropertyCode = P},
+            New Allowance With {.ClusterCode = C, .PropertyCode = P, .AllowanceCode = "HSG", .AllowanceName = "Housing"},
+            New EmployeeAllowance With {.ClusterCode = C, .PropertyCode = P, .EmployeeNumber = E, .AllowanceCode = "HSG", .AllowanceAmount = 300D, .StartDate = #1/1/2020#},
+            New Deduction With {.ClusterCode = C, .PropertyCode = P, .DeductionCode = "UNI", .DeductionName = "Union", .Recurring = True},
+            New EmployeeDeduction With {.ClusterCode = C, .PropertyCode = P, .EmployeeNumber = E, .DeductionCode = "UNI", .DeductionAmount = 50D})
+        ' The significant allowances and deductions the calculation looks up by key, each mapped to its own code.
+        For Each Key In {"BSD", "OVT", "RTX", "RSS", "TOT"}
+            TestData.Add(ConnStr, New Allowance With {.ClusterCode = C, .PropertyCode = P, .AllowanceCode = Key, .AllowanceName = Key, .Recurring = False},
+                         New PropertySignificantAllowance With {.ClusterCode = C, .PropertyCode = P, .AllowanceKey = Key, .AllowanceCode = Key})
+        Next
+        For Each Key In {"BSD", "ADV", "CLD", "MDI", "SSD", "TAX"}
+            TestData.Add(ConnStr, New Deduction With {.ClusterCode = C, .PropertyCode = P, .DeductionCode = Key, .DeductionName = Key, .Recurring = False},
+                         New PropertySignificantDeduction With {.ClusterCode = C, .PropertyCode = P, .DeductionKey = Key, .DeductionCode = Key})
+        Next
+    End Sub
+
+    Private Function Calculate() As MonthlyPayroll
+        Try
+            Return Calculate0()
+        Catch Ex As Raldano.Daltedex.Entities.Extensions.PayrollCalculationException
+            Throw New Exception(Ex.MethodName & ": " & Ex.ExceptionMessage)
+        End Try
+    End Function
+
+    Private Function Calculate0() As MonthlyPayroll
+        Dim Service As New PRService(ConnStr)
+        Service.PrepareEmployeeTerminationCalculation(C, P, "01/2024", E)
+        Service = New PRService(ConnStr)
+        Service.StartEmployeeTerminationCalculation(C, P, "01/2024", E, New List(Of Raldano.Daltedex.Entities.Extensions.Views.Payroll.Sheets.AccuralPayment), Nothing, False, True, False)
+        Return New PRService(ConnStr).GetEmployeeMonthlyPayroll(C, P, "01/2024", E)
+    End Function
+
+    <Fact>
+    Public Sub StartEmployeeTerminationCalculation_pays_the_salary_and_enters_the_recurring_allowances_and_deductions()
+        Dim Payroll = Calculate()
+        Assert.True(Payroll.Calculated)
+        Assert.Equal(1000D, Payroll.DueSalary)
+        Dim Allowances = TestData.Stored(Of MonthlyPayrollAllowance)(ConnStr)
+        Assert.Equal(300D, Allowances.Single(Function(A) A.AllowanceCode = "HSG").OriginalAmount)
+        Dim Deductions = TestData.Stored(Of MonthlyPayrollDeduction)(ConnStr)
+        Assert.Equal(50D, Deductions.Single(Function(D) D.DeductionCode = "UNI").TotalAmount)
+    End Sub
+
+    <Fact>
+    Public Sub StartEmployeeTerminationCalculation_is_refused_while_a_significant_allowance_is_unmapped()
+        Using Cxt As New Raldano.Daltedex.EntityFramework.DaltedexEntities(ConnStr)
+            Cxt.Set(Of PropertySignificantAllowance)().Remove(Cxt.Set(Of PropertySignificantAllowance)().Single(Function(A) A.AllowanceKey = "OVT"))
+            Cxt.Set(Of SignificantAllowance)().Add(New SignificantAllowance With {.ClusterCode = C, .AllowanceKey = "OVT", .AllowanceDescription = "Overtime"})
+            Cxt.SaveChanges()
+        End Using
+        Dim Service As New PRService(ConnStr)
+        Service.PrepareEmployeeTerminationCalculation(C, P, "01/2024", E)
+        Assert.Throws(Of Raldano.Daltedex.Entities.Extensions.UnMappedSignificantData)(
+            Sub() Service.StartEmployeeTerminationCalculation(C, P, "01/2024", E, New List(Of Raldano.Daltedex.Entities.Extensions.Views.Payroll.Sheets.AccuralPayment), Nothing, False, True, False))
+        Assert.False(New PRService(ConnStr).GetEmployeeMonthlyPayroll(C, P, "01/2024", E).Calculated.GetValueOrDefault)
+    End Sub
+
+End Class
