@@ -1,4 +1,5 @@
 Imports System.ServiceModel
+Imports System.Transactions
 Imports Raldano.Bayan.EntityFramework
 Imports Raldano.Daltedex.EntityFramework
 
@@ -33,6 +34,9 @@ Public Module Services
         For Each Opening In Hosts
             Opening.Open()
         Next
+        ' Mono's ServiceHost.Open leaves an ambient transaction on this thread that nothing completes;
+        ' database work done here afterwards would join it and never be committed.
+        Transaction.Current = Nothing
         Return Hosts
     End Function
 

@@ -14,9 +14,7 @@ Public Class ServicesFixture
     Public ReadOnly Hosts As List(Of ServiceHost)
 
     Public Sub New()
-        System.IO.File.WriteAllText("/tmp/svc/dbgf.txt", "before ambient=" & (System.Transactions.Transaction.Current IsNot Nothing) & " thread=" & Threading.Thread.CurrentThread.ManagedThreadId)
         Hosts = Services.Open(BaseAddress, BayanConnStr, DaltedexConnStr)
-        System.IO.File.AppendAllText("/tmp/svc/dbgf.txt", " after ambient=" & (System.Transactions.Transaction.Current IsNot Nothing))
     End Sub
 
     ''' <summary>
@@ -36,7 +34,7 @@ Public Class ServicesFixture
 
     Public Sub Dispose() Implements IDisposable.Dispose
         For Each Host In Hosts
-            Host.Abort()
+            Host.Close()
         Next
     End Sub
 

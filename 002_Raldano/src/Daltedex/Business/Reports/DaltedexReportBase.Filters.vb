@@ -65,7 +65,8 @@ Partial Public MustInherit Class DaltedexReportBase
 
     ''' <summary>
     ''' The employees the report covers: the selected employees (a sample of the property's employees in
-    ''' design view) of a selected admin unit and of an employee type the user may view.
+    ''' design view) of a selected admin unit and of an employee type the user may view. The rows are set
+    ''' in the order the reports' own FilterView rows are (they union the two in one query).
     ''' </summary>
     Public Function GetFilterView(Optional GetEmployeeView As Boolean = True) As IQueryable(Of FilterView)
         Dim Employees = GetEmployeesFilter(True)
@@ -73,9 +74,8 @@ Partial Public MustInherit Class DaltedexReportBase
         Return From E In Employees
                Join A In GetAdminUnitsFilter() On E.ClusterCode Equals A.ClusterCode And E.PropertyCode Equals A.PropertyCode And E.UnitID Equals A.UnitID
                Join T In GetEmployeeTypesFilter() On E.ClusterCode Equals T.ClusterCode And E.PropertyCode Equals T.PropertyCode And E.EmployeeTypeCode Equals T.EmployeeTypeCode
-               Select New FilterView With {.ClusterCode = E.ClusterCode, .PropertyCode = E.PropertyCode, .EmployeeNumber = E.EmployeeNumber,
-                                           .EmployeeTypeCode = E.EmployeeTypeCode, .UnitID = E.UnitID, .OccupationCode = E.OccupationCode,
-                                           .CanViewSalaries = T.CanViewSalaries}
+               Select New FilterView With {.ClusterCode = E.ClusterCode, .PropertyCode = E.PropertyCode, .CanViewSalaries = T.CanViewSalaries, .PayMonth = "",
+                                           .EmployeeNumber = E.EmployeeNumber, .EmployeeTypeCode = E.EmployeeTypeCode, .UnitID = E.UnitID, .OccupationCode = E.OccupationCode}
     End Function
 
     ''' <summary>

@@ -238,12 +238,16 @@ Namespace Bayan.Business.PR
 
             ' The original amount and the calculated amount both use the basic salary stored on
             ' this month's payroll record, not the employee's current salary. The allowances are
-            ' read first (ToList): the amounts are worked out in memory.
+            ' read first (ToList): the amounts are worked out in memory, on the allowance's days in
+            ' the month (GetEmployeeAllowanceDaysByPayrollMonth).
             Dim EmployeeProfileAllowances As List(Of EmployeeRecurringAllowance) = (From EmployeeAlowance In GetEmployeeProfileAllowances(Employee.ClusterCode, Employee.PropertyCode, Employee.EmployeeNumber, "ALL", False, PayrollMonth.FirstDate, PayrollMonth.LastDate).ToList
                                                                                                          Let EmployeeAllowanceOriginalAmount As Decimal = GetEmployeeProfileAllowanceOriginalAmount(EmployeeAlowance, EmployeeMonthlyPayroll.BasicSalary, Employee.Currency.CurrencyDecimals)
-                                                                                                         Let EmployeeAllowanceAmount As Decimal = GetEmployeeAllowanceCalculatedAmountforPayrollCalculation(PayrollMonth, EmployeeMonthlyPayroll.BasicSalary, EmployeeAlowance, AllowanceDays:=0, EmployeeCurrencyDecimals:=Employee.Currency.CurrencyDecimals, PayrollCalculationModeID:=MainSetup.PayrollCalculationModeID)
+                                                                                                         Let AllowanceDays As Decimal = GetEmployeeAllowanceDaysByPayrollMonth(Employee, PayrollMonth, MainSetup.MonthDaysModeCode, MainSetup.AccruedVacationOnOffDaysPaid, EmployeeAlowance.Allowance,
+                                                                                                                                                                If(EmployeeAlowance.StartDate > PayrollMonth.FirstDate, EmployeeAlowance.StartDate, PayrollMonth.FirstDate),
+                                                                                                                                                                If(EmployeeAlowance.EndDate.HasValue AndAlso EmployeeAlowance.EndDate.Value < PayrollMonth.LastDate, EmployeeAlowance.EndDate.Value, PayrollMonth.LastDate), True)
+                                                                                                         Let EmployeeAllowanceAmount As Decimal = GetEmployeeAllowanceCalculatedAmountforPayrollCalculation(PayrollMonth, EmployeeMonthlyPayroll.BasicSalary, EmployeeAlowance, AllowanceDays:=AllowanceDays, EmployeeCurrencyDecimals:=Employee.Currency.CurrencyDecimals, PayrollCalculationModeID:=MainSetup.PayrollCalculationModeID)
                                                                                                          Select New EmployeeRecurringAllowance() With {.AllowanceCode = EmployeeAlowance.AllowanceCode, .AllowanceAmount = EmployeeAllowanceAmount,
-                                                                                                                                                               .AllowanceDays = 0, .OriginalAmount = EmployeeAllowanceOriginalAmount}).ToList
+                                                                                                                                                               .AllowanceDays = AllowanceDays, .OriginalAmount = EmployeeAllowanceOriginalAmount}).ToList
             Return EmployeeProfileAllowances
         End Function
 

@@ -37,6 +37,8 @@ Public Class AllowancesView
     Public Property PropertyCode As String
     Public Property AllowanceCode As String
     Public Property Recurring As Boolean
+    ''' <summary>The exemption's own description, read by the R10 report beside the code.</summary>
+    Public Property Description As String
 End Class
 
 ''' <summary>The income tax exemption types (ExemptionTypeID) the payroll calculation applies.</summary>

@@ -15,6 +15,14 @@ Public Class FilterSelection(Of T)
             Return Type
         End Get
     End Property
+    ''' <summary>
+    ''' The helpers read the filter's Type under this name too.
+    ''' </summary>
+    Public ReadOnly Property SelectionField() As T
+        Get
+            Return Type
+        End Get
+    End Property
     Public Property Value() As Object
     Public Property ReportAttributes() As ReportAttributes
     Public Property Description() As String

@@ -1,4 +1,4 @@
-' Bayan copy of the Daltedex report file Daltedex/Business/Reports/Helper.vb (the sibling line's report base), in the Bayan types.
+﻿' Bayan copy of the Daltedex report file Daltedex/Business/Reports/Helper.vb (the sibling line's report base), in the Bayan types.
 Imports Raldano.Bayan.Entities
 Imports Raldano.Bayan.Entities.Extensions.AnonymousTypes
 Imports Raldano.Bayan.Resources
@@ -133,6 +133,7 @@ Partial Public Module Helper
     ''' selected keys with PrintOptions values, so an entry is found only where its key equals that
     ''' enum value.
     ''' </summary>
+    <System.Runtime.CompilerServices.Extension()>
     Public Sub RegisterDefaultPrintOptions(ByRef FilterCriteiraObj As FilterCriteira)
         Dim List As New List(Of KeyValuePair(Of Integer, String))
         List.Add(New KeyValuePair(Of Integer, String)(1, GetResourceText(Of PrintOptions)(PrintOptions.PrintInColors)))
@@ -183,6 +184,7 @@ Partial Public Module Helper
     ''' bindings are created only on first use, so later calls append. There is no duplicate check,
     ''' so adding the same value twice lists it twice.
     ''' </summary>
+    <System.Runtime.CompilerServices.Extension()>
     Public Sub AddToFilterCriteiraObj(ByRef FilterCriteiraObj As FilterCriteira, OptionEnum As OptionsEnum)
         If FilterCriteiraObj.OptionsSelection.DataSource Is Nothing Then
             FilterCriteiraObj.OptionsSelection.DataSource = New List(Of KeyValuePair(Of Integer, String))

@@ -61,10 +61,11 @@ Partial Public Class EmployeeVacationDetailsReport
         Dim FirstDay = FromDate.Value.Date, LastDay = ToDate.Value.Date
         Dim Rows = (From V In HR.GetEmployeeVacationsByPropertyCode(ClusterCode, PropertyCode).
                         Where(Function(V) V.StartDate >= FirstDay AndAlso V.StartDate <= LastDay).ToList()
-                    Where Filter.Any(Function(F) F.ClusterCode = V.ClusterCode AndAlso F.PropertyCode = V.PropertyCode AndAlso F.EmployeeNumber = V.EmployeeNumber)
+                    Join F In Filter On F.ClusterCode Equals V.ClusterCode And F.PropertyCode Equals V.PropertyCode And F.EmployeeNumber Equals V.EmployeeNumber
                     Order By V.EmployeeNumber, V.StartDate
                     Select New EmployeeVacationDetailsView With {
                         .ClusterCode = V.ClusterCode, .PropertyCode = V.PropertyCode, .EmployeeNumber = V.EmployeeNumber,
+                        .UnitID = F.UnitID, .EmployeeTypeCode = F.EmployeeTypeCode, .OccupationCode = F.OccupationCode, .CanViewSalaries = F.CanViewSalaries,
                         .VacationTypeCode = V.VacationTypeCode,
                         .VacationTypeName = If(V.VacationType Is Nothing, Nothing, If(DisplayAlternateNames, V.VacationType.VacationTypeNameAlternate, V.VacationType.VacationTypeName)),
                         .EndDate = V.EndDate, .VacationDays = V.VacationDays,
