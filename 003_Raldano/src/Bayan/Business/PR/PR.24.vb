@@ -172,9 +172,10 @@ Namespace Bayan.Business.PR
         Public Sub ArchivedTerminatedEmployees(PayrollMonth As PayrollMonth, Commit As Boolean) Implements IPR.ArchivedTerminatedEmployees
             ' An employee qualifies only when they have at least one termination and every
             ' termination is on or before LastDate. Employees with no termination rows stay
-            ' unarchived.
+            ' unarchived. (The query runs in the store, where a collection is never Nothing and
+            ' cannot be compared with it.)
             Dim TerminatedEmployees = From Employee In GetHR.GetTerminatedEmployees(PayrollMonth.ClusterCode, PayrollMonth.PropertyCode, False)
-                                      Where Employee.CareerTerminations IsNot Nothing AndAlso Employee.CareerTerminations.Any _
+                                      Where Employee.CareerTerminations.Any _
                                                   AndAlso Employee.CareerTerminations _
                                                                   .All(Function(CareerTermination) CareerTermination.MovementDate <= PayrollMonth.LastDate)
                                       Select Employee

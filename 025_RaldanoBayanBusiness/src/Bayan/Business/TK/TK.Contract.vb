@@ -155,8 +155,8 @@ Namespace Bayan.Business.TK
         ''' PopulateDailySheetByEmployee with the employee's off days and vacations.
         ''' </summary>
         Private Sub PopulateDailySheetByEmployeeNumber(ClusterCode As String, PropertyCode As String, EmployeeNumber As String, FromPayMonth As String, ToPayMonth As String, Commit As Boolean)
-            Dim FromPayrollMonth = GetST().GetPayrollMonth(ClusterCode, PropertyCode, FromPayMonth)
-            Dim ToPayrollMonth = GetST().GetPayrollMonth(ClusterCode, PropertyCode, ToPayMonth)
+            Dim FromPayrollMonth = GetPayrollMonthWithUnsaved(ClusterCode, PropertyCode, FromPayMonth)
+            Dim ToPayrollMonth = GetPayrollMonthWithUnsaved(ClusterCode, PropertyCode, ToPayMonth)
             Dim Employee = GetEmployee(ClusterCode, PropertyCode, EmployeeNumber)
             If Employee Is Nothing OrElse FromPayrollMonth Is Nothing OrElse ToPayrollMonth Is Nothing Then Return
             Dim StartDate As Date = FromPayrollMonth.StartDate.Date
@@ -171,6 +171,15 @@ Namespace Bayan.Business.TK
             Dim EmployeeVacations = New EmployeeVacationPrst(DataContext).GetAll.Where(Function(V) V.ClusterCode = ClusterCode AndAlso V.PropertyCode = PropertyCode AndAlso V.EmployeeNumber = EmployeeNumber AndAlso V.Credit = False)
             PopulateDailySheetByEmployee(Employee, OffDays, StartDate, EndDate, MonthlyAutoCredit, OffdayVacationTypeCode, EmployeeVacations, Commit)
         End Sub
+
+        ''' <summary>
+        ''' The pay month, also when it is only added to the context and not saved yet (the month
+        ''' closure opens the next month and fills its daily sheet before its one save).
+        ''' </summary>
+        Private Function GetPayrollMonthWithUnsaved(ClusterCode As String, PropertyCode As String, PayMonth As String) As PayrollMonth
+            Dim Unsaved = DataContext.PayrollMonths.Local.FirstOrDefault(Function(M) M.ClusterCode = ClusterCode AndAlso M.PropertyCode = PropertyCode AndAlso M.PayMonth = PayMonth)
+            Return If(Unsaved, GetST().GetPayrollMonth(ClusterCode, PropertyCode, PayMonth))
+        End Function
 
 #End Region
 

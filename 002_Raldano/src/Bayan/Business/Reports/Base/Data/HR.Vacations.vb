@@ -314,18 +314,11 @@ Partial Public Class EOMVacationCostReport
             ToDictionary(Function(V) V.Key)
     End Function
 
-    ''' <summary>
-    ''' The employees' vacation profile, keyed by employee number: the start date and the off days a
-    ''' month (four for each weekly off day of the employee's default shift).
-    ''' </summary>
+    ''' <summary>The employees' vacation profile, keyed by employee number: the start date and the off days a month.</summary>
     Private Function GetEmployeeProfileDictionary() As Dictionary(Of String, EmployeeProfileView)
-        Dim Shifts = DataContext.Set(Of Entities.TKShift)().Where(Function(S) S.ClusterCode = ClusterCode And S.PropertyCode = PropertyCode).ToList()
         Return DataContext.Set(Of Entities.Employee)().Where(Function(E) E.ClusterCode = ClusterCode And E.PropertyCode = PropertyCode).ToList().
-            Select(Function(E)
-                       Dim Shift = Shifts.FirstOrDefault(Function(S) S.ShiftCode = E.DefaultShiftCode)
-                       Dim WeeklyOffDays = If(Shift Is Nothing, 0, If(If(Shift.Offday1, 0) > 0, 1, 0) + If(If(Shift.Offday2, 0) > 0, 1, 0))
-                       Return New EmployeeProfileView With {.Key = E.EmployeeNumber, .StartDate = E.StartDate, .OffdayPerMonth = 4 * WeeklyOffDays}
-                   End Function).ToDictionary(Function(P) P.Key)
+            Select(Function(E) New EmployeeProfileView With {.Key = E.EmployeeNumber, .StartDate = E.StartDate, .OffdayPerMonth = If(E.OffDaysPerMonth, 0)}).
+            ToDictionary(Function(P) P.Key)
     End Function
 
     ''' <summary>

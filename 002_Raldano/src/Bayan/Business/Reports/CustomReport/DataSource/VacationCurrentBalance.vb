@@ -65,7 +65,7 @@ Public Class VacationCurrentBalance
         Dim groupByOutput = From Employee In Employees
                             Join F In FilterView
                             On Employee.ClusterCode Equals F.ClusterCode And Employee.PropertyCode Equals F.PropertyCode And Employee.EmployeeNumber Equals F.EmployeeNumber
-                            Where DirectCast(Employee.EmployeeVacationBalances, IEnumerable(Of EmployeeVacationBalance)).Any(Function(x) x.ClusterCode = Employee.ClusterCode And x.PropertyCode = Employee.PropertyCode And x.EmployeeNumber = Employee.EmployeeNumber)
+                            Where DirectCast(Employee.EmployeeVacationBalances, IEnumerable(Of Entities.EmployeeVacationBalance)).Any(Function(x) x.ClusterCode = Employee.ClusterCode And x.PropertyCode = Employee.PropertyCode And x.EmployeeNumber = Employee.EmployeeNumber)
                             Select Employee
 
         Dim result As New List(Of Reports.Views.Custom.HR.VacationCurrentBalance)

@@ -57,7 +57,7 @@ Namespace Bayan.Business.Reports.CustomReport.DataSource
 
             ' Only employees with at least one valued deduction get rows. Years with no deductions
             ' still get a row of zeros.
-            For Each EmployeeNumber In (From Deduction In MonthylPayMonthlly Select DeductionEmployeeNumber = Deduction.EmployeeNumber).Distinct
+            For Each EmployeeNumber As String In (From Deduction In MonthylPayMonthlly Select DeductionEmployeeNumber = Deduction.EmployeeNumber).Distinct
                 ' The year range is inclusive. A start year of 2020 and an end year of 2022 give
                 ' three rows per employee. If the end year is before the start year, no rows are
                 ' added.

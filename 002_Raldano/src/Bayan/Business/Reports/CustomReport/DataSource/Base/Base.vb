@@ -347,6 +347,14 @@ Namespace Bayan.Business.Reports.CustomReport.DataSource.Base
                 End If
                 Return _PayMonth
             End Get: End Property
+        ''' <summary>
+        ''' The pay month ("MM/yyyy") before PayMonth: 01/2020 gives 12/2019.
+        ''' </summary>
+        Public ReadOnly Property GetPreviousPayMonth As String
+            Get
+                Return Date.ParseExact("01/" & PayMonth, "dd/MM/yyyy", Globalization.CultureInfo.InvariantCulture).AddMonths(-1).ToString("MM/yyyy", Globalization.CultureInfo.InvariantCulture)
+            End Get
+        End Property
         Public ReadOnly Property FromPayMonth As String
             Get
                 If _FromPayMonth Is Nothing Then

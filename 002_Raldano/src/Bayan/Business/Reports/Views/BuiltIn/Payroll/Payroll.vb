@@ -10,6 +10,12 @@ Namespace Bayan.Business.Reports.Views.BuiltIn.Payroll
         ''' Gets or sets the month.
         ''' </summary>
         Public Property PayMonth As String
+        ''' <summary>The pay month under the name the payroll list reads it by.</summary>
+        Public ReadOnly Property MonthCode As String
+            Get
+                Return PayMonth
+            End Get
+        End Property
 
         ''' <summary>
         ''' Gets or sets the national number.

@@ -42,6 +42,8 @@ Namespace Bayan.Business.Reports.Views.Custom.Payroll.MonthlyPayrollList
         ''' </summary>
         Public Property Amount As Decimal
 
+        ''' <summary>The employer lines that belong to this row, where a query nests them (the summed employer rows carry none).</summary>
+        Public Property EmployerRecords As List(Of Payroll)
     End Class
 
     ''' <summary>
