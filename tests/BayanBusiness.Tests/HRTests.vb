@@ -123,4 +123,45 @@ Public Class HRTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub ApprovedAttendanceIsPostedWithItsVacationDay()
+        TestData.SeedEmployee(ConnStr, "000002")
+        TestData.Add(ConnStr, New VacationType With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .VacationTypeCode = "SK", .VacationTypeName = "Sick"},
+                     New TKDailySheet With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .EmployeeNumber = "000002", .TKDate = #1/2/2024#, .ShiftCode = "S1", .ApprovedHours = 8D, .Approved = True},
+                     New TKDailySheet With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .EmployeeNumber = "000002", .TKDate = #1/3/2024#, .ShiftCode = "S1", .VacationTypeCode = "SK", .TKDStatusCode = "V", .Approved = True})
+        Call New HR(ConnStr).PostAttendanceSheet(TestData.Cluster, TestData.Prop, TestData.Month, #1/1/2024#, #1/31/2024#, "D1", New List(Of String) From {"000002"}, 1, True)
+
+        Using Cxt As New BayanEntities(ConnStr)
+            Assert.All(Cxt.TKDailySheets.ToList(), Sub(S) Assert.True(S.Posted))
+            Dim Vacation = Cxt.EmployeeVacations.Single()
+            Assert.Equal({"SK", "D1"}, {Vacation.VacationTypeCode, Vacation.DocumentNumber})
+            Assert.Equal(-1D, Vacation.VacationDays)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub MainDetailsOutOfOrderAreRefused()
+        Dim Service As New HR(ConnStr)
+        Dim BornAfterStart As MainDetails = NewMainDetails("000001") : BornAfterStart.BirthDate = #1/1/2024#
+        Assert.Throws(Of EmployeeBirthDateGreaterThanOrEqualEmployeeStartDateException)(Sub() Service.InsertEmployeeMainDetails(BornAfterStart, 1))
+        Dim LateCorporateStart As MainDetails = NewMainDetails("000001") : LateCorporateStart.CorporateStartDate = #2/1/2024#
+        Assert.Throws(Of CorporateStartDateGreaterThanEmployeeStartDateException)(Sub() Service.InsertEmployeeMainDetails(LateCorporateStart, 1))
+        Dim ShortNumber As MainDetails = NewMainDetails("01")
+        Assert.Throws(Of InvalidNumberOfCharctersException)(Sub() Service.InsertEmployeeMainDetails(ShortNumber, 1))
+    End Sub
+
+    <Fact>
+    Public Sub NoVacationIsTakenWhileHumanResourcesIsBlocked()
+        TestData.SeedEmployee(ConnStr, "000002")
+        TestData.Add(ConnStr, New VacationType With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .VacationTypeCode = "SK", .VacationTypeName = "Sick"})
+        Using Cxt As New BayanEntities(ConnStr)
+            Cxt.Set(Of [Property])().Single().HRBlocked = True
+            Cxt.SaveChanges()
+        End Using
+        Dim Service As New HR(ConnStr)
+        Dim Vacation As New EmployeeVacation With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .EmployeeNumber = "000002", .VacationTypeCode = "SK", .AdjustmentFlag = "N",
+                                                   .StartDate = #1/10/2024#, .EndDate = #1/10/2024#, .VacationDays = -1D}
+        Assert.Throws(Of HumanResourcesIsBlockedException)(Sub() Service.InsertEmployeeVacation(Service.GetEmployee(TestData.Cluster, TestData.Prop, "000002"), Vacation, 1, False, True, True))
+    End Sub
+
 End Class

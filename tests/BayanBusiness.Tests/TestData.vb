@@ -10,7 +10,7 @@ Friend Module TestData
 
     Public Const Cluster As String = "C1"
     Public Const Prop As String = "P1"
-    Public Const Month As String = "202401"
+    Public Const Month As String = "01/2024"
 
     Function NewConnectionString() As String
         Dim DataFile As String = Path.Combine(Path.GetTempPath(), "raldano-bayan-" & Guid.NewGuid().ToString("N") & ".db")
@@ -25,7 +25,7 @@ Friend Module TestData
         Using Cxt As New BayanEntities(ConnStr)
             Cxt.Set(Of Cluster)().Add(New Cluster With {.ClusterCode = Cluster, .ClusterName = "Cluster"})
             Cxt.Set(Of [Property])().Add(New [Property] With {.ClusterCode = Cluster, .PropertyCode = Prop, .PropertyName = "Property"})
-            Cxt.Set(Of AttendanceSetup)().Add(New AttendanceSetup With {.ClusterCode = Cluster, .PropertyCode = Prop})
+            Cxt.Set(Of AttendanceSetup)().Add(New AttendanceSetup With {.ClusterCode = Cluster, .PropertyCode = Prop, .OffdayVacationTypeCode = "OF"})
             Cxt.Set(Of PayrollMonth)().Add(New PayrollMonth With {.ClusterCode = Cluster, .PropertyCode = Prop, .PayMonth = Month,
                                            .FirstDate = #1/1/2024#, .LastDate = #1/31/2024#, .StartDate = #1/1/2024#, .EndDate = #1/31/2024#,
                                            .MonthCalendarDays = 31, .MonthPayrollDays = 30})
@@ -37,7 +37,8 @@ Friend Module TestData
             Cxt.Set(Of SocialSecuritySetup)().Add(New SocialSecuritySetup With {.ClusterCode = Cluster, .PropertyCode = Prop})
             Cxt.Set(Of Currency)().Add(New Currency With {.ClusterCode = Cluster, .CurrencyCode = "USD", .CurrencyName = "Dollar"})
             Cxt.Set(Of PropertyCurrency)().Add(New PropertyCurrency With {.ClusterCode = Cluster, .PropertyCode = Prop, .CurrencyCode = "USD", .ExchangeRate = 1, .DefaultExchangeRate = True})
-            Cxt.Set(Of EmployeeType)().Add(New EmployeeType With {.ClusterCode = Cluster, .PropertyCode = Prop, .EmployeeTypeCode = "E", .EmployeeTypeName = "Staff"})
+            Cxt.Set(Of PaymentDuration)().Add(New PaymentDuration With {.ClusterCode = Cluster, .PaymentDurationCode = "M", .PaymentDurationName = "Monthly"})
+            Cxt.Set(Of EmployeeType)().Add(New EmployeeType With {.ClusterCode = Cluster, .PropertyCode = Prop, .EmployeeTypeCode = "E", .EmployeeTypeName = "Staff", .PaymentDurationCode = "M"})
             Cxt.Set(Of User)().Add(New User With {.ClusterCode = Cluster, .UserID = 1, .UserName = "admin", .LoginName = "admin", .DefaultPropertyCode = Prop, .Active = True})
             Cxt.Set(Of UserProperty)().Add(New UserProperty With {.ClusterCode = Cluster, .UserID = 1, .PropertyCode = Prop})
             Cxt.Set(Of UserEmployeeType)().Add(New UserEmployeeType With {.ClusterCode = Cluster, .UserID = 1, .PropertyCode = Prop, .EmployeeTypeCode = "E", .CanAddSalaries = True, .CanViewSalaries = True, .CanModifySalaries = True})
@@ -46,7 +47,7 @@ Friend Module TestData
             Cxt.Set(Of Grade)().Add(New Grade With {.ClusterCode = Cluster, .PropertyCode = Prop, .GradeCode = "G1", .GradeName = "Grade 1"})
             Cxt.Set(Of OccupationGrade)().Add(New OccupationGrade With {.ClusterCode = Cluster, .PropertyCode = Prop, .OccupationCode = "OC", .GradeCode = "G1"})
             Cxt.Set(Of UnitOccupation)().Add(New UnitOccupation With {.ClusterCode = Cluster, .PropertyCode = Prop, .UnitID = 1, .OccupationCode = "OC"})
-            Cxt.Set(Of TKShift)().Add(New TKShift With {.ClusterCode = Cluster, .PropertyCode = Prop, .ShiftCode = "S1", .ShiftName = "Day"})
+            Cxt.Set(Of TKShift)().Add(New TKShift With {.ClusterCode = Cluster, .PropertyCode = Prop, .ShiftCode = "S1", .ShiftName = "Day", .WorkingHours = 8D, .Offday1 = DayOfWeek.Sunday})
             Cxt.SaveChanges()
         End Using
     End Sub
@@ -64,6 +65,28 @@ Friend Module TestData
                                        .StartBasicSalary = 1000D, .CurrentBasicSalary = 1000D})
             Cxt.SaveChanges()
         End Using
+    End Sub
+
+    ''' <summary>
+    ''' The payroll settings the calculation reads: no income tax, social security, service
+    ''' charge, bonus or tickets, and the property's overtime, basic salary and medical insurance
+    ''' allowances and deductions.
+    ''' </summary>
+    Sub SeedPayrollSetup(ConnStr As String)
+        Add(ConnStr, New IncomeTaxSetup With {.ClusterCode = Cluster, .PropertyCode = Prop},
+            New ServiceChargeSetup With {.ClusterCode = Cluster, .PropertyCode = Prop},
+            New BonusSalarySetup With {.ClusterCode = Cluster, .PropertyCode = Prop},
+            New MedicalInsuranceSetup With {.ClusterCode = Cluster, .PropertyCode = Prop},
+            New TicketSetup With {.ClusterCode = Cluster, .PropertyCode = Prop},
+            New BOSetup With {.ClusterCode = Cluster, .PropertyCode = Prop},
+            New Allowance With {.ClusterCode = Cluster, .PropertyCode = Prop, .AllowanceCode = "OT", .AllowanceName = "Overtime"},
+            New Allowance With {.ClusterCode = Cluster, .PropertyCode = Prop, .AllowanceCode = "BS", .AllowanceName = "Basic salary difference"},
+            New Deduction With {.ClusterCode = Cluster, .PropertyCode = Prop, .DeductionCode = "BS", .DeductionName = "Basic salary difference"},
+            New Deduction With {.ClusterCode = Cluster, .PropertyCode = Prop, .DeductionCode = "MI", .DeductionName = "Medical insurance"},
+            New PropertySignificantAllowance With {.ClusterCode = Cluster, .PropertyCode = Prop, .AllowanceKey = "OVT", .AllowanceCode = "OT"},
+            New PropertySignificantAllowance With {.ClusterCode = Cluster, .PropertyCode = Prop, .AllowanceKey = "BSD", .AllowanceCode = "BS"},
+            New PropertySignificantDeduction With {.ClusterCode = Cluster, .PropertyCode = Prop, .DeductionKey = "BSD", .DeductionCode = "BS"},
+            New PropertySignificantDeduction With {.ClusterCode = Cluster, .PropertyCode = Prop, .DeductionKey = "MDI", .DeductionCode = "MI"})
     End Sub
 
     ''' <summary>

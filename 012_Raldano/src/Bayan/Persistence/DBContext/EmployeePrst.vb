@@ -7,6 +7,7 @@ Namespace Bayan.Persistence.DBContext
 
 Public Class EmployeePrst
     Inherits PersistenceBase(Of Employee)
+    Implements IDisposable
 
     Public Sub New(ByVal pmCxt As System.Data.Entity.DbContext)
         DataContext = pmCxt
@@ -35,6 +36,14 @@ Public Class EmployeePrst
     End Sub
 
     Protected Overrides Sub ValidateUpdate(ByRef Entity As Employee)
+    End Sub
+
+    ''' <summary>
+    ''' Drops this object's hold on the context; the context belongs to the caller and stays open,
+    ''' so queries taken from GetAll still run after Dispose.
+    ''' </summary>
+    Public Sub Dispose() Implements IDisposable.Dispose
+        DataContext = Nothing
     End Sub
 
 End Class

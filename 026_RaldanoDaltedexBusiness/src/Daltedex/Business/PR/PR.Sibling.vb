@@ -3580,12 +3580,16 @@ Namespace Daltedex.Business.PR
                                                         ByVal EmployeeMonthlyPayroll As Entities.MonthlyPayroll, ByVal MainSetup As Entities.MainSetup) As List(Of EmployeeRecurringAllowance)
 
             ' The original amount and the calculated amount both use the basic salary stored on
-            ' this month's payroll record, not the employee's current salary.
+            ' this month's payroll record, not the employee's current salary; the amounts are
+            ' worked out on the allowance's days in the month (GetEmployeeAllowanceDaysByPayrollMonth).
             Dim EmployeeProfileAllowances As List(Of EmployeeRecurringAllowance) = (From EmployeeAlowance In GetEmployeeProfileAllowances(Employee.ClusterCode, Employee.PropertyCode, Employee.EmployeeNumber, "ALL", False, PayrollMonth.FirstDate, PayrollMonth.LastDate).ToList
                                                                                                          Let EmployeeAllowanceOriginalAmount As Decimal = GetEmployeeProfileAllowanceOriginalAmount(EmployeeAlowance, EmployeeMonthlyPayroll.BasicSalary, Employee.Currency.CurrencyDecimals)
-                                                                                                         Let EmployeeAllowanceAmount As Decimal = GetEmployeeAllowanceCalculatedAmountforPayrollCalculation(PayrollMonth, EmployeeMonthlyPayroll.BasicSalary, EmployeeAlowance, AllowanceDays:=0, EmployeeCurrencyDecimals:=Employee.Currency.CurrencyDecimals, PayrollCalculationModeID:=MainSetup.PayrollCalculationModeID)
+                                                                                                         Let AllowanceDays As Decimal = GetEmployeeAllowanceDaysByPayrollMonth(Employee, PayrollMonth, MainSetup.MonthDaysModeCode, MainSetup.AccruedVacationOnOffDaysPaid, EmployeeAlowance.Allowance,
+                                                                                                                                                                If(EmployeeAlowance.StartDate > PayrollMonth.FirstDate, EmployeeAlowance.StartDate, PayrollMonth.FirstDate),
+                                                                                                                                                                If(EmployeeAlowance.EndDate.HasValue AndAlso EmployeeAlowance.EndDate.Value < PayrollMonth.LastDate, EmployeeAlowance.EndDate.Value, PayrollMonth.LastDate), True)
+                                                                                                         Let EmployeeAllowanceAmount As Decimal = GetEmployeeAllowanceCalculatedAmountforPayrollCalculation(PayrollMonth, EmployeeMonthlyPayroll.BasicSalary, EmployeeAlowance, AllowanceDays:=AllowanceDays, EmployeeCurrencyDecimals:=Employee.Currency.CurrencyDecimals, PayrollCalculationModeID:=MainSetup.PayrollCalculationModeID)
                                                                                                          Select New EmployeeRecurringAllowance() With {.AllowanceCode = EmployeeAlowance.AllowanceCode, .AllowanceAmount = EmployeeAllowanceAmount,
-                                                                                                                                                               .AllowanceDays = 0, .OriginalAmount = EmployeeAllowanceOriginalAmount}).ToList
+                                                                                                                                                               .AllowanceDays = AllowanceDays, .OriginalAmount = EmployeeAllowanceOriginalAmount}).ToList
             Return EmployeeProfileAllowances
         End Function
 
@@ -4893,7 +4897,7 @@ Namespace Daltedex.Business.PR
             ' fixed and 250 fixed taxable give 1250. The result is 0 when nothing is selected.
             Return GetST() _
                 .GetAllowances(EmployeeMonthlyPayroll.ClusterCode, EmployeeMonthlyPayroll.PropertyCode) _
-                .Select(Function(X) X) _
+                .AsEnumerable() _
                 .Where(Function(X) X Is BonusSalaryAllowance OrElse _
                                    EmployeeMonthlyPayroll.MonthlyPayrollAllowances _
                                         .Select(Function(Y) Y.Allowance) _

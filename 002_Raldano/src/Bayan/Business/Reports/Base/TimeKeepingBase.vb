@@ -126,7 +126,8 @@ Partial Public MustInherit Class TimeKeepingBase
     Private Function GetEmployeesFilterDesignView() As IQueryable(Of EmployeeFilterView)
         Dim PayMonth = ""
         Dim Result As IQueryable(Of EmployeeFilterView) = Nothing
-        Using PR = New Persistence.DBContext.EmployeePrst(DataContext)
+        ' The persistence class holds no resource of its own (the context belongs to the report).
+        Dim PR = New Persistence.DBContext.EmployeePrst(DataContext)
             Dim EMployees = PR.GetAll().Where(Function(E) E.ClusterCode = ClusterCode AndAlso E.PropertyCode = PropertyCode)
             Result = EMployees.Select(Function(E) New EmployeeFilterView() With _
                  {
@@ -139,7 +140,6 @@ Partial Public MustInherit Class TimeKeepingBase
                        .OccupationCode = E.OccupationCode
                 }).Take(NumberOfRecordInDesignView)
 
-        End Using
         Return Result
     End Function
 #Region "Users Relation With Bayan"

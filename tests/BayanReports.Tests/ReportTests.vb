@@ -1,0 +1,142 @@
+Imports Raldano.Bayan.Entities
+Imports Raldano.Bayan.Business.Reports
+Imports Raldano.Bayan.Business.Reports.ReportViews
+Imports Stimulsoft.Report.Components
+Imports Stimulsoft.Report.CrossTab
+Imports Xunit
+
+''' <summary>
+''' The Bayan reports run from their own entries (getDatasource) on data each test makes, their rows and
+''' totals read back from the report engine's stand-in; then the rules they rest on.
+''' </summary>
+Public Class ReportTests
+
+    Private Shared Function Payroll(Number As String, Month As String, Currency As String, Basic As Decimal, Optional Net As Decimal = 0D) As MonthlyPayroll
+        Return New MonthlyPayroll With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .PayMonth = Month, .EmployeeNumber = Number, .UnitID = 1,
+                                        .EmployeeTypeCode = "S", .CurrencyCode = Currency, .BasicSalary = Basic, .GrossSalary = Basic, .NetSalary = Net,
+                                        .IncomeTax = Basic / 10D, .ExchangeRate = 1.0}
+    End Function
+
+    ' Payroll: the bank payroll list gives one row per transfer, with its bank and branch, ordered by
+    ' currency, bank, branch and employee.
+    <Fact>
+    Public Sub Bank_payroll_list_gives_each_transfer_with_its_bank_and_branch()
+        Dim ConnStr = NewConnectionString()
+        Seed(ConnStr, "000001", "000002")
+        Add(ConnStr,
+            New PayrollMonth With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .PayMonth = "03/2024", .FirstDate = #3/1/2024#, .LastDate = #3/31/2024#, .StartDate = #3/1/2024#, .EndDate = #3/31/2024#},
+            New Currency With {.ClusterCode = Cluster, .CurrencyCode = "USD", .CurrencyName = "Dollar", .CurrencyDecimals = 2},
+            New Bank With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .BankCode = "B1", .BankName = "First Bank"},
+            New Bank With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .BankCode = "B2", .BankName = "Second Bank"},
+            New BankBranch With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .BankBranchCode = "B1-01", .BankCode = "B1", .BankBranchName = "Downtown"},
+            New BankBranch With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .BankBranchCode = "B2-01", .BankCode = "B2", .BankBranchName = "Airport"},
+            Payroll("000001", "03/2024", "USD", 1000D, 900D), Payroll("000002", "03/2024", "USD", 2000D, 1800D),
+            New MonthlyPayrollBankTransfer With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .PayMonth = "03/2024", .EmployeeNumber = "000002", .TransferID = 1,
+                                                 .BankBranchCode = "B1-01", .BankAccountNumber = "ACC-2", .TransferAmount = 1800D},
+            New MonthlyPayrollBankTransfer With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .PayMonth = "03/2024", .EmployeeNumber = "000001", .TransferID = 1,
+                                                 .BankBranchCode = "B2-01", .BankAccountNumber = "ACC-1", .TransferAmount = 900D})
+        Dim Report = Prepare(New BankPayrollListReport(ConnStr, SourceEnum.None))
+        SetDate(Report, DateSelectionEnum.PayMonth, "03/2024")
+
+        Dim Rows = EngineRows(Of Raldano.Bayan.Business.Reports.Views.BuiltIn.Payroll.BankPayrollList)(Report, "BankPayrollList")
+
+        Assert.Equal({"B1|B1-01|000002|1800", "B2|B2-01|000001|900"},
+                     Rows.Select(Function(R) R.BankCode & "|" & R.BankBranchCode & "|" & R.EmployeeNumber & "|" & R.TransferAmount.ToString("0")).ToArray())
+        Assert.Equal({"First Bank", "Second Bank"}, Rows.Select(Function(R) R.BankName).ToArray())
+    End Sub
+
+    ' Income tax statements: AR1 sums each employee's payrolls of the year to the pay month.
+    <Fact>
+    Public Sub AR1_sums_the_years_salaries_and_income_tax_per_employee()
+        Dim ConnStr = NewConnectionString()
+        Seed(ConnStr, "000001")
+        Add(ConnStr,
+            New PayrollMonth With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .PayMonth = "03/2024", .FirstDate = #3/1/2024#, .LastDate = #3/31/2024#, .StartDate = #3/1/2024#, .EndDate = #3/31/2024#},
+            Payroll("000001", "03/2024", "USD", 1000D))
+        Dim Report = Prepare(New AR1Report(ConnStr, SourceEnum.None))
+        SetDate(Report, DateSelectionEnum.PayMonth, "03/2024")
+
+        Dim Row = Assert.Single(EngineRows(Of AR1View)(Report, "AR1View"))
+
+        Assert.Equal("000001", Row.EmployeeNumber)
+        Assert.Equal(1000D, Row.EmployeeTotalBasicSalary)
+        Assert.Equal(100D, Row.EmployeeTotalIncomeTax)
+        Assert.Equal(1, Row.EmployeeTotalMonth)
+    End Sub
+
+    ' Cross-tab: the deductions of the pay month, laid in a cross-tab by currency, total per currency.
+    <Fact>
+    Public Sub Deductions_cross_tab_totals_per_currency()
+        Dim ConnStr = NewConnectionString()
+        Seed(ConnStr, "000001:USD", "000002:USD", "000003:EUR")
+        Add(ConnStr,
+            New PayrollMonth With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .PayMonth = "03/2024", .FirstDate = #3/1/2024#, .LastDate = #3/31/2024#, .StartDate = #3/1/2024#, .EndDate = #3/31/2024#},
+            New Deduction With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .DeductionCode = "LN", .DeductionName = "Loan"},
+            Payroll("000001", "03/2024", "USD", 1000D), Payroll("000002", "03/2024", "USD", 1000D), Payroll("000003", "03/2024", "EUR", 1000D))
+        For Each D In {Tuple.Create("000001", 50D), Tuple.Create("000002", 20D), Tuple.Create("000003", 7D)}
+            Add(ConnStr, New MonthlyPayrollDeduction With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .PayMonth = "03/2024", .EmployeeNumber = D.Item1,
+                                                           .DeductionCode = "LN", .ForMonth = "03/2024", .TotalAmount = D.Item2})
+        Next
+        Dim Report = Prepare(New MonthlyDeductionsReport(ConnStr, SourceEnum.None))
+        SetDate(Report, DateSelectionEnum.PayMonth, "03/2024")
+
+        Dim Engine As New Stimulsoft.Report.StiReport()
+        Engine.RegData("PayrollReportView", Report.PayrollDedutionsDS(False, True, New List(Of String)))
+        Dim CrossTab As New StiCrossTab With {.Name = "ByCurrency", .DataSourceName = "PayrollReportView"}
+        CrossTab.Components.Add(New StiCrossRow With {.Name = "Currency", .DisplayValue = New StiCrossValueExpression("{PayrollReportView.CurrencyCode}")})
+        CrossTab.Components.Add(New StiCrossSummary With {.Name = "Amount", .Value = New StiCrossValueExpression("{PayrollReportView.Amount}")})
+        Dim Page As New StiPage()
+        Page.Components.Add(CrossTab)
+        Engine.Pages.Add(Page)
+        Engine.Render()
+
+        Dim Totals = Engine.RenderedLines.ToDictionary(Function(L) L.Item("Row"), Function(L) CDec(L.Item("Amount")))
+        Assert.Equal(70D, Totals("USD"))
+        Assert.Equal(7D, Totals("EUR"))
+    End Sub
+
+    ' Attendance: the monthly subtractive hours sum each employee's late, skipped and early hours of
+    ' the sheet; the actual total leaves out the hours already deducted.
+    <Fact>
+    Public Sub Monthly_subtractive_hours_total_each_employees_sheet()
+        Dim ConnStr = NewConnectionString()
+        Seed(ConnStr, "000001")
+        Add(ConnStr,
+            New TKDailySheet With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .EmployeeNumber = "000001", .TKDate = #3/4/2024#, .LateArrivalHours = 1D, .DeductedHours = 1D},
+            New TKDailySheet With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .EmployeeNumber = "000001", .TKDate = #3/5/2024#, .SkipHours = 0.5D, .EarlyDepartureHours = 2D},
+            New TKDailySheet With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .EmployeeNumber = "000001", .TKDate = #3/6/2024#, .TKHours = 8D})
+        Dim Report = Prepare(New MonthlySubtractiveHoursReport(ConnStr, SourceEnum.None))
+        Report.RegisterOtherOptions()
+        SetDate(Report, DateSelectionEnum.PayMonth, "03/2024")
+        SetDate(Report, DateSelectionEnum.FromDate, #3/1/2024#)
+        SetDate(Report, DateSelectionEnum.ToDate, #3/31/2024#)
+
+        Dim Engine = TestData.Engine(Report)
+        Dim Total = DirectCast(Assert.Single(Engine.GetRegisteredData("MonthlySubtractiveHoursView").Cast(Of Object)()), MonthlySubtractiveHoursView)
+
+        Assert.Equal(2, Engine.GetRegisteredData("MonthlySubtractiveHoursDetailsView").Cast(Of Object)().Count())
+        Assert.Equal(3.5D, Total.TotalSubtractiveHours)
+        Assert.Equal(2.5D, Total.ActualTotalSubtractiveHours)
+    End Sub
+
+    ' Vacations: the statement runs each employee's balance through credits and debits in date order.
+    <Fact>
+    Public Sub Vacation_statement_carries_the_running_balance()
+        Dim ConnStr = NewConnectionString()
+        Seed(ConnStr, "000001")
+        Add(ConnStr,
+            New VacationType With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .VacationTypeCode = "AL", .VacationTypeName = "Annual leave"},
+            New EmployeeVacation With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .EmployeeNumber = "000001", .VacationTypeCode = "AL", .AdjustmentFlag = "C",
+                                       .StartDate = #1/1/2024#, .VacationDays = 14D, .Credit = True},
+            New EmployeeVacation With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .EmployeeNumber = "000001", .VacationTypeCode = "AL", .AdjustmentFlag = "N",
+                                       .StartDate = #2/10/2024#, .EndDate = #2/14/2024#, .VacationDays = 5D})
+        Dim Report = Prepare(New VacationStatementReport(ConnStr, SourceEnum.None))
+        SetDate(Report, DateSelectionEnum.FromDate, #1/1/2024#)
+        SetDate(Report, DateSelectionEnum.ToDate, #12/31/2024#)
+
+        Dim Rows = EngineRows(Of VacationStatementView)(Report, "VacationStatementView")
+
+        Assert.Equal({"0>14", "14>9"}, Rows.Select(Function(R) R.BalanceBefore.Value.ToString("0") & ">" & R.BalanceAfter.Value.ToString("0")).ToArray())
+    End Sub
+
+End Class

@@ -1,0 +1,80 @@
+Imports System.IO
+Imports Raldano.Bayan.Entities
+Imports Raldano.Bayan.EntityFramework
+Imports Raldano.Bayan.Business.Reports
+
+''' <summary>
+''' A new SQLite database file for each test on the SQLite stand-in (stubs/SQLite, named in App.config),
+''' with the rows every report's filter reads: property P1 of cluster C1, one admin unit, employee type
+''' "S" that user 1 may view, and employees of that unit and type.
+''' </summary>
+Friend Module TestData
+
+    Public Const Cluster As String = "C1"
+    Public Const PropertyCode As String = "P1"
+    Public Const UserID As Integer = 1
+    Public Const Session As String = "S1"
+
+    Function NewConnectionString() As String
+        Dim DataFile As String = Path.Combine(Path.GetTempPath(), "raldano-brpt-" & Guid.NewGuid().ToString("N") & ".db")
+        Return "metadata=res://*/BayanModel.csdl|res://*/BayanModel.ssdl|res://*/BayanModel.msl;" &
+               "provider=System.Data.SQLite.EF6;provider connection string='data source=" & DataFile & "'"
+    End Function
+
+    ''' <summary>The property, unit 1, type "S" and the employees given ("000001:USD" = employee 000001 paid in USD), all of unit 1.</summary>
+    Sub Seed(ConnStr As String, ParamArray Employees As String())
+        Dim Rows As New List(Of Object) From {
+            New [Property] With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .PropertyName = "Main"},
+            New AdminUnit With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .UnitID = 1, .UnitCode = "U1", .UnitName = "Front Office"},
+            New EmployeeType With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .EmployeeTypeCode = "S", .EmployeeTypeName = "Staff"},
+            New UserEmployeeType With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .UserID = UserID, .EmployeeTypeCode = "S", .HasViewRight = True, .CanViewSalaries = True}}
+        For Each Spec In Employees
+            Dim Parts = Spec.Split(":"c)
+            Rows.Add(New Employee With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .EmployeeNumber = Parts(0), .EmployeeTypeCode = "S",
+                                        .UnitID = 1, .EmployeeStateCode = "A", .GenderCode = "M", .CurrencyCode = If(Parts.Length > 1, Parts(1), "USD"),
+                                        .EmployeeFullName = "Employee " & Parts(0), .EmployeeStandardName = "Employee " & Parts(0), .EmployeeShortName = "E" & Parts(0),
+                                        .StartDate = #1/1/2020#, .BirthDate = #1/1/1990#, .StartBasicSalary = 1000D, .AttendanceRecord = True})
+        Next
+        Add(ConnStr, Rows.ToArray())
+    End Sub
+
+    Sub Add(ConnStr As String, ParamArray Rows As Object())
+        Using Cxt As New BayanEntities(ConnStr)
+            For Each Row In Rows
+                Cxt.Set(Row.GetType()).Add(Row)
+            Next
+            Cxt.SaveChanges()
+        End Using
+    End Sub
+
+    ''' <summary>Gives the report its session (cluster, property, user, session) as the filter page does.</summary>
+    Function Prepare(Of T As ReportBaseNew)(Report As T) As T
+        Report.FilterCriteiraObj.CommonVeriables = New CommonVeriables With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .UserID = UserID, .SessionID = Session}
+        Return Report
+    End Function
+
+    ''' <summary>Sets a date choice of the filter page (PayMonth, FromDate, ToDate, ...).</summary>
+    Sub SetDate(Report As ReportBaseNew, Kind As DateSelectionEnum, Value As Object)
+        Report.FilterCriteiraObj.DateSelectionList.RemoveAll(Function(D) D.Key = Kind)
+        Report.FilterCriteiraObj.DateSelectionList.Add(New FilterSelection(Of DateSelectionEnum)(Kind, Value))
+    End Sub
+
+    ''' <summary>
+    ''' Runs the report as the viewer does: its data registered with the engine stand-in under each list's
+    ''' row type name; returns the engine.
+    ''' </summary>
+    Function Engine(Report As ReportBaseNew) As Stimulsoft.Report.StiReport
+        Dim Result As New Stimulsoft.Report.StiReport()
+        For Each DataList As IEnumerable In Report.getDatasource()
+            Result.RegData(DataList.GetType.GetGenericArguments()(0).Name, DataList)
+        Next
+        Return Result
+    End Function
+
+    ''' <summary>The rows the engine holds under a data name after the report ran.</summary>
+    Function EngineRows(Of T)(Report As ReportBaseNew, DataName As String) As List(Of T)
+        Dim Rows = Engine(Report).GetRegisteredData(DataName)
+        Return If(Rows Is Nothing, New List(Of T), Rows.Cast(Of T)().ToList())
+    End Function
+
+End Module
