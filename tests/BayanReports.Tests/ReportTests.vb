@@ -107,6 +107,7 @@ Public Class ReportTests
             New TKDailySheet With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .EmployeeNumber = "000001", .TKDate = #3/6/2024#, .TKHours = 8D})
         Dim Report = Prepare(New MonthlySubtractiveHoursReport(ConnStr, SourceEnum.None))
         Report.RegisterOtherOptions()
+        ChooseOther(Report, EmployeeStatus.ActiveEmployees)
         SetDate(Report, DateSelectionEnum.PayMonth, "03/2024")
         SetDate(Report, DateSelectionEnum.FromDate, #3/1/2024#)
         SetDate(Report, DateSelectionEnum.ToDate, #3/31/2024#)
@@ -137,6 +138,23 @@ Public Class ReportTests
         Dim Rows = EngineRows(Of VacationStatementView)(Report, "VacationStatementView")
 
         Assert.Equal({"0>14", "14>9"}, Rows.Select(Function(R) R.BalanceBefore.Value.ToString("0") & ">" & R.BalanceAfter.Value.ToString("0")).ToArray())
+    End Sub
+
+    ' Filter rule: a payroll report filters each pay month's payroll by that month's employee type, so a
+    ' month paid under a type the user may not view is left out.
+    <Fact>
+    Public Sub Payroll_reports_filter_by_the_months_own_employee_type()
+        Dim ConnStr = NewConnectionString()
+        Seed(ConnStr, "000001", "000002")
+        Dim Hidden = Payroll("000002", "03/2024", "USD", 2000D)
+        Hidden.EmployeeTypeCode = "M"
+        Add(ConnStr,
+            New EmployeeType With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .EmployeeTypeCode = "M", .EmployeeTypeName = "Management"},
+            Payroll("000001", "03/2024", "USD", 1000D), Hidden)
+        Dim Report = Prepare(New AR1Report(ConnStr, SourceEnum.None))
+        SetDate(Report, DateSelectionEnum.PayMonth, "03/2024")
+
+        Assert.Equal("000001", Assert.Single(EngineRows(Of AR1View)(Report, "AR1View")).EmployeeNumber)
     End Sub
 
 End Class

@@ -59,6 +59,13 @@ Friend Module TestData
         Report.FilterCriteiraObj.DateSelectionList.Add(New FilterSelection(Of DateSelectionEnum)(Kind, Value))
     End Sub
 
+    ''' <summary>Chooses one value of an "other option" the report registered (as the filter page's list does): the entry listing that key.</summary>
+    Sub ChooseOther(Report As ReportBaseNew, Key As Integer)
+        For Each O In Report.FilterCriteiraObj.OtherOptionsSelectionList.OfType(Of DataSourceSelection(Of OtherOptionsEnum, KeyValuePair(Of Integer, String)))()
+            If O.DataSource IsNot Nothing AndAlso O.DataSource.Any(Function(I) I.Key = Key) Then O.Value = O.DataSource.First(Function(I) I.Key = Key).Value
+        Next
+    End Sub
+
     ''' <summary>
     ''' Runs the report as the viewer does: its data registered with the engine stand-in under each list's
     ''' row type name; returns the engine.

@@ -104,4 +104,44 @@ Public Class HRJobsTests
         Assert.Equal(Today.AddDays(10), Events.Single().ExpiryDate.Value)
     End Sub
 
+    ''' <summary>A monthly-paid employee of four years' service, and the auto-credited vacation type AL whose entitlement is 21 days a year, 30 from three years on.</summary>
+    Private Sub SeedAutoCreditSetup()
+        Using Cxt As New Raldano.Daltedex.EntityFramework.DaltedexEntities(ConnStr)
+            Dim Employee = Cxt.Set(Of Employee)().Single()
+            Employee.EmployeeTypeCode = "M"
+            Employee.CorporateStartDate = Employee.StartDate
+            Cxt.SaveChanges()
+        End Using
+        TestData.Add(ConnStr, New PaymentDuration With {.ClusterCode = C, .PaymentDurationCode = "M", .PaymentDurationName = "Monthly"},
+                     New EmployeeType With {.ClusterCode = C, .PropertyCode = P, .EmployeeTypeCode = "M", .PaymentDurationCode = "M"},
+                     New MainSetup With {.ClusterCode = C, .PropertyCode = P, .MonthDaysModeCode = "1", .PayrollCalculationModeID = 1},
+                     New HRSetup With {.ClusterCode = C, .PropertyCode = P},
+                     New PayrollSetup With {.ClusterCode = C, .PropertyCode = P}, New AttendanceSetup With {.ClusterCode = C, .PropertyCode = P},
+                     New VacationType With {.ClusterCode = C, .PropertyCode = P, .VacationTypeCode = "AL", .MonthlyAutoCredit = True},
+                     New VacationEntitlement With {.ClusterCode = C, .PropertyCode = P, .VacationTypeCode = "AL", .RuleNumber = 1, .ServiceYears = 0, .EntitlementDays = 21D, .ServiceYearsTypeID = 1},
+                     New VacationEntitlement With {.ClusterCode = C, .PropertyCode = P, .VacationTypeCode = "AL", .RuleNumber = 2, .ServiceYears = 3, .EntitlementDays = 30D, .ServiceYearsTypeID = 1})
+    End Sub
+
+    <Fact>
+    Public Sub CalculateEmployeeMonthlyAutoCreditByPayMonth_credits_a_twelfth_of_the_service_band_once_per_month()
+        SeedAutoCreditSetup()
+        Dim Service As New HRService(ConnStr)
+        Dim Month = Service.GetCurrentPayrollMonth(C, P)
+        Service.CalculateEmployeeMonthlyAutoCreditByPayMonth(Service.GetEmployee(C, P, E), Month, True)
+        Service.CalculateEmployeeMonthlyAutoCreditByPayMonth(Service.GetEmployee(C, P, E), Month, True)
+        Dim Credit = TestData.Stored(Of EmployeeVacation)(ConnStr).Single()
+        Assert.Equal("C", Credit.AdjustmentFlag)
+        Assert.Equal(2.5D, Credit.VacationDays)
+        Assert.Equal(2.5D, New HRService(ConnStr).GetEmployeeActualMonthlyAutoCreditByPayrollMonth(C, P, E, "01/2024", "AL"))
+    End Sub
+
+    <Fact>
+    Public Sub GetEmployeeCalculatedMonthlyAutoCreditByPayrollMonth_takes_a_fixed_employee_entitlement_before_the_bands()
+        SeedAutoCreditSetup()
+        TestData.Add(ConnStr, New EmployeeVacationEntitlement With {.ClusterCode = C, .PropertyCode = P, .EmployeeNumber = E, .VacationTypeCode = "AL", .EntitlementDays = 18D, .Fixed = True})
+        Dim Service As New HRService(ConnStr)
+        Assert.Equal(1.5D, Service.GetEmployeeCalculatedMonthlyAutoCreditByPayrollMonth(C, P, E, "AL", Service.GetCurrentPayrollMonth(C, P)))
+        Assert.Empty(TestData.Stored(Of EmployeeVacation)(ConnStr))
+    End Sub
+
 End Class

@@ -80,6 +80,7 @@ Public Class PRTests
         Assert.Equal(1000D, Payroll.DueSalary)
         Dim Allowances = TestData.Stored(Of MonthlyPayrollAllowance)(ConnStr)
         Assert.Equal(300D, Allowances.Single(Function(A) A.AllowanceCode = "HSG").OriginalAmount)
+        Assert.Equal(300D, Allowances.Single(Function(A) A.AllowanceCode = "HSG").TotalAmount)
         Dim Deductions = TestData.Stored(Of MonthlyPayrollDeduction)(ConnStr)
         Assert.Equal(50D, Deductions.Single(Function(D) D.DeductionCode = "UNI").TotalAmount)
     End Sub
@@ -96,6 +97,34 @@ Public Class PRTests
         Assert.Throws(Of Raldano.Daltedex.Entities.Extensions.UnMappedSignificantData)(
             Sub() Service.StartEmployeeTerminationCalculation(C, P, "01/2024", E, New List(Of Raldano.Daltedex.Entities.Extensions.Views.Payroll.Sheets.AccuralPayment), Nothing, False, True, False))
         Assert.False(New PRService(ConnStr).GetEmployeeMonthlyPayroll(C, P, "01/2024", E).Calculated.GetValueOrDefault)
+    End Sub
+
+    <Fact>
+    Public Sub StartEmployeeTerminationCalculation_deducts_social_security_and_income_tax_by_their_rules()
+        Using Cxt As New Raldano.Daltedex.EntityFramework.DaltedexEntities(ConnStr)
+            Dim Employee = Cxt.Set(Of Employee)().Single()
+            Employee.SSMember = True
+            Employee.SSSalary = 1000D
+            Cxt.Set(Of [Property])().Single().CountryCode = "JO"
+            Cxt.Set(Of IncomeTaxSetup)().Single().UseIncomeTax = True
+            Cxt.Set(Of IncomeTaxSetup)().Single().TaxRoundingDecimals = 2
+            Cxt.Set(Of SocialSecuritySetup)().Single().UseSocialSecurity = True
+            Cxt.Set(Of SocialSecuritySetup)().Single().DeductionMinimumWorkingDays = 15
+            Cxt.SaveChanges()
+        End Using
+        ' Yearly slices: the first 6000 free, the rest at 10%; social security 7% of the employee, 12% of the employer.
+        TestData.Add(ConnStr, New Country With {.ClusterCode = C, .CountryCode = "JO", .CountryName = "Jordan", .LocalCurrencyCode = "USD"},
+                     New CareerTermination With {.ClusterCode = C, .PropertyCode = P, .EmployeeNumber = E, .MovementDate = #1/31/2024#, .PayMonth = "01/2024"},
+                     New IncomeTaxSlice With {.ClusterCode = C, .PropertyCode = P, .SliceNumber = 1, .SliceAmount = 6000D, .TaxPercent = 0D},
+                     New IncomeTaxSlice With {.ClusterCode = C, .PropertyCode = P, .SliceNumber = 2, .SliceAmount = 1000000D, .TaxPercent = 10D},
+                     New SSShareRule With {.ClusterCode = C, .PropertyCode = P, .RuleNumber = 1, .ShareTypeCode = 1, .EmployeeSharePercent = 7D, .EmployerSharePercent = 12D})
+        Dim Payroll = Calculate()
+        Dim Deductions = TestData.Stored(Of MonthlyPayrollDeduction)(ConnStr)
+        Dim SocialSecurity = Deductions.Single(Function(D) D.DeductionCode = "SSD")
+        Assert.Equal(70D, SocialSecurity.TotalAmount)
+        Assert.Equal(120D, SocialSecurity.EmployerShareAmount)
+        Assert.Equal(Payroll.IncomeTax, Deductions.Single(Function(D) D.DeductionCode = "TAX").TotalAmount)
+        Assert.Equal(50D, Payroll.IncomeTax)
     End Sub
 
 End Class

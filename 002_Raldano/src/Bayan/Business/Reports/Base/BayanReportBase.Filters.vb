@@ -1,4 +1,4 @@
-' The report base's filter builders that the Bayan reports call and that the first commit does not hold:
+﻿' The report base's filter builders that the Bayan reports call and that the first commit does not hold:
 ' the employees, employee types and admin units the report's filter screen selected for the session
 ' (the multi-selection arrays), and the filter view joining them (TrainingBase.GetFilterView shows the join).
 Imports Raldano.Bayan.Entities
@@ -56,12 +56,25 @@ Partial Public MustInherit Class BayanReportBase
     Public Function GetFilterView(Optional GetEmployeeView As Boolean = True) As IQueryable(Of FilterView)
         Dim Employees = GetEmployeesFilter(True)
         If DesignView Then Employees = Employees.Take(NumberOfRecordInDesignView)
+        If FilterMode = FilterModeEnum.Payroll Then
+            ' A payroll report filters payroll rows: one row per employee and considered pay month, with
+            ' the month's own unit and type (the pay month is what GetMonthlyPayrolls joins on).
+            Dim Months = If(ConsideredPayrollMonths.Count = 0, New List(Of String) From {PayMonth}, ConsideredPayrollMonths)
+            Return From MP In DataContext.Set(Of Entities.MonthlyPayroll)()
+                   Join E In Employees On MP.ClusterCode Equals E.ClusterCode And MP.PropertyCode Equals E.PropertyCode And MP.EmployeeNumber Equals E.EmployeeNumber
+                   Join A In GetAdminUnitsFilter() On MP.ClusterCode Equals A.ClusterCode And MP.PropertyCode Equals A.PropertyCode And MP.UnitID.Value Equals A.UnitID
+                   Join T In GetEmployeeTypesFilter() On MP.ClusterCode Equals T.ClusterCode And MP.PropertyCode Equals T.PropertyCode And MP.EmployeeTypeCode Equals T.EmployeeTypeCode
+                   Where Months.Contains(MP.PayMonth)
+                   Select New FilterView With {.ClusterCode = MP.ClusterCode, .PropertyCode = MP.PropertyCode, .EmployeeNumber = MP.EmployeeNumber,
+                                               .EmployeeTypeCode = MP.EmployeeTypeCode, .UnitID = MP.UnitID.Value, .OccupationCode = MP.OccupationCode,
+                                               .CanViewSalaries = T.CanViewSalaries, .PayMonth = MP.PayMonth}
+        End If
         Return From E In Employees
                Join A In GetAdminUnitsFilter() On E.ClusterCode Equals A.ClusterCode And E.PropertyCode Equals A.PropertyCode And E.UnitID Equals A.UnitID
                Join T In GetEmployeeTypesFilter() On E.ClusterCode Equals T.ClusterCode And E.PropertyCode Equals T.PropertyCode And E.EmployeeTypeCode Equals T.EmployeeTypeCode
                Select New FilterView With {.ClusterCode = E.ClusterCode, .PropertyCode = E.PropertyCode, .EmployeeNumber = E.EmployeeNumber,
                                            .EmployeeTypeCode = E.EmployeeTypeCode, .UnitID = E.UnitID, .OccupationCode = E.OccupationCode,
-                                           .CanViewSalaries = T.CanViewSalaries}
+                                           .CanViewSalaries = T.CanViewSalaries, .PayMonth = Nothing}
     End Function
 
 End Class
