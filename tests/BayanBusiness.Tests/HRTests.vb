@@ -164,4 +164,42 @@ Public Class HRTests
         Assert.Throws(Of HumanResourcesIsBlockedException)(Sub() Service.InsertEmployeeVacation(Service.GetEmployee(TestData.Cluster, TestData.Prop, "000002"), Vacation, 1, False, True, True))
     End Sub
 
+    <Fact>
+    Public Sub VacationsAgainstTheRulesAreRefused()
+        TestData.SeedEmployee(ConnStr, "000002")
+        TestData.Add(ConnStr, New VacationType With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .VacationTypeCode = "AN", .VacationTypeName = "Annual", .Accrued = True, .CheckAgainstVacationBalance = True},
+                     New VacationType With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .VacationTypeCode = "SK", .VacationTypeName = "Sick"},
+                     New EmployeeVacationBalance With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .EmployeeNumber = "000002", .VacationTypeCode = "AN", .CurrentBalance = 5D},
+                     New EmployeeVacation With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .EmployeeNumber = "000002", .VacationTypeCode = "SK", .AdjustmentFlag = "N",
+                                                .StartDate = #1/10/2024#, .EndDate = #1/12/2024#, .VacationDays = -3D})
+        Dim Service As New HR(ConnStr)
+        Dim Employee As Employee = Service.GetEmployee(TestData.Cluster, TestData.Prop, "000002")
+        Dim Annual = Function(StartDate As Date, EndDate As Date) New EmployeeVacation With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .EmployeeNumber = "000002", .VacationTypeCode = "AN",
+                                                                                             .AdjustmentFlag = "N", .StartDate = StartDate, .EndDate = EndDate, .VacationDays = -CDec((EndDate - StartDate).TotalDays + 1)}
+
+        Assert.Throws(Of VacationStartDateInClosedMonthException)(Sub() Service.InsertEmployeeVacation(Employee, Annual(#12/28/2023#, #12/29/2023#), 1, False, True, True))
+        Assert.Throws(Of ExceedCurrentBalanceException)(Sub() Service.InsertEmployeeVacation(Employee, Annual(#1/20/2024#, #1/25/2024#), 1, False, True, True))
+        Assert.Throws(Of VacationOverlappingException)(Sub() Service.InsertEmployeeVacation(Employee, Annual(#1/11/2024#, #1/13/2024#), 1, False, True, True))
+    End Sub
+
+    <Fact>
+    Public Sub ASecondMovementOnTheSameDateIsRefused()
+        TestData.SeedEmployee(ConnStr, "000002")
+        TestData.Add(ConnStr, New EmployeeMovement With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .EmployeeNumber = "000002", .MovementID = 1, .MovementDate = #1/15/2024#})
+        Dim Movement As New EmployeeMovement With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .EmployeeNumber = "000002", .MovementID = 2, .MovementDate = #1/15/2024#}
+
+        Assert.Throws(Of DuplicateMovementDateException)(Sub() Call New HR(ConnStr).InsertEmployeeMovement(Movement, 1))
+    End Sub
+
+    <Fact>
+    Public Sub NoAttendanceIsPostedWhileTimekeepingIsBlocked()
+        TestData.SeedEmployee(ConnStr, "000002")
+        Using Cxt As New BayanEntities(ConnStr)
+            Cxt.Set(Of [Property])().Single().TKBlocked = True
+            Cxt.SaveChanges()
+        End Using
+
+        Assert.Throws(Of TimeKeepingIsBlockedException)(Sub() Call New HR(ConnStr).PostAttendanceSheet(TestData.Cluster, TestData.Prop, TestData.Month, #1/1/2024#, #1/31/2024#, "D1", New List(Of String) From {"000002"}, 1, True))
+    End Sub
+
 End Class

@@ -42,6 +42,37 @@ Public Class PRTests
         Assert.Equal(1200D, Payroll.GrossSalary)
     End Sub
 
+    ''' <summary>
+    ''' Monthly (not incremental) income tax: the month's taxable income is the basic salary and the
+    ''' non-recurring allowances, so the recurring housing allowance stays out of it.
+    ''' </summary>
+    <Fact>
+    Public Sub IncomeTaxIsTakenOnTheMonthsTaxableIncomeAboveTheFreeSlice()
+        TestData.SeedIncomeTax(ConnStr)
+
+        Dim Payroll As MonthlyPayroll = Calculate()
+
+        Assert.Equal(1000D, Payroll.TaxableIncome)
+        Assert.Equal(50D, Payroll.IncomeTax)
+        Assert.Equal(50D, Payroll.MonthlyPayrollDeductions.Single(Function(D) D.DeductionCode = "TX").TotalAmount)
+        Assert.Equal(1100D, Payroll.NetSalary)
+    End Sub
+
+    <Fact>
+    Public Sub SocialSecuritySharesAreTakenOnTheSalaryWithItsAllowancesAndReturned()
+        TestData.SeedSocialSecurity(ConnStr)
+
+        Dim Payroll As MonthlyPayroll = Calculate()
+
+        Dim Share As MonthlyPayrollDeduction = Payroll.MonthlyPayrollDeductions.Single(Function(D) D.DeductionCode = "SS")
+        Assert.Equal({84D, 168D}, {Share.TotalAmount.Value, Share.EmployerShareAmount.Value})
+        Assert.Equal(84D, Payroll.MonthlyPayrollAllowances.Single(Function(A) A.AllowanceCode = "RS").TotalAmount)
+        Assert.Equal(1150D, Payroll.NetSalary)
+        Using Cxt As New BayanEntities(ConnStr)
+            Assert.Equal(1200D, Cxt.Employees.Single().SSSalary)
+        End Using
+    End Sub
+
     <Fact>
     Public Sub ClosingTheMonthPostsItAndOpensTheNext()
         Calculate()
@@ -59,6 +90,17 @@ Public Class PRTests
     <Fact>
     Public Sub AMonthNotCalculatedCannotBeClosed()
         Assert.Throws(Of Raldano.Bayan.Entities.Extensions.PayrollMonthNotCalculatedException)(Sub() Call New PR(ConnStr).StartMonthClosure(TestData.Cluster, TestData.Prop, TestData.Month, False, 1))
+    End Sub
+
+    <Fact>
+    Public Sub PayrollIsNotCalculatedWhileASignificantDeductionInUseIsUnmapped()
+        TestData.Add(ConnStr, New SignificantDeduction With {.ClusterCode = TestData.Cluster, .DeductionKey = "TAX", .DeductionDescription = "Income tax"})
+        Using Cxt As New BayanEntities(ConnStr)
+            Cxt.Set(Of IncomeTaxSetup)().Single().UseIncomeTax = True
+            Cxt.SaveChanges()
+        End Using
+
+        Assert.Throws(Of Raldano.Bayan.Entities.Extensions.UnMappedSignificantData)(Sub() Call New PR(ConnStr).PrepareForPayrollCalculation(TestData.Cluster, TestData.Prop, TestData.Month))
     End Sub
 
 End Class

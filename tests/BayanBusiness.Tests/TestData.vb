@@ -90,6 +90,54 @@ Friend Module TestData
     End Sub
 
     ''' <summary>
+    ''' Income tax in use for the property, in a country whose currency has 2 decimals: the first
+    ''' 6000 a year free, 10% above; the tax deduction TX and the return allowance RT mapped.
+    ''' </summary>
+    Sub SeedIncomeTax(ConnStr As String)
+        Add(ConnStr, New Country With {.ClusterCode = Cluster, .CountryCode = "LB", .CountryName = "Lebanon", .LocalCurrencyCode = "USD"},
+            New IncomeTaxSlice With {.ClusterCode = Cluster, .PropertyCode = Prop, .SliceNumber = 1, .SliceAmount = 6000D, .TaxPercent = 0D},
+            New IncomeTaxSlice With {.ClusterCode = Cluster, .PropertyCode = Prop, .SliceNumber = 2, .SliceAmount = 1000000D, .TaxPercent = 10D},
+            New Allowance With {.ClusterCode = Cluster, .PropertyCode = Prop, .AllowanceCode = "RT", .AllowanceName = "Income tax return"},
+            New Deduction With {.ClusterCode = Cluster, .PropertyCode = Prop, .DeductionCode = "TX", .DeductionName = "Income tax"},
+            New PropertySignificantAllowance With {.ClusterCode = Cluster, .PropertyCode = Prop, .AllowanceKey = "RTX", .AllowanceCode = "RT"},
+            New PropertySignificantDeduction With {.ClusterCode = Cluster, .PropertyCode = Prop, .DeductionKey = "TAX", .DeductionCode = "TX"})
+        Using Cxt As New BayanEntities(ConnStr)
+            Cxt.Set(Of [Property])().Single().CountryCode = "LB"
+            Cxt.Set(Of Currency)().Single().CurrencyDecimals = 2
+            With Cxt.Set(Of IncomeTaxSetup)().Single()
+                .UseIncomeTax = True
+                .TaxRoundingDecimals = 2
+            End With
+            Cxt.SaveChanges()
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Social security in use for the property on the employee's profile salary: 7% from the
+    ''' employee and 14% from the employer; the deduction SS and the return allowance RS mapped;
+    ''' employee 000002 a member whose share is returned.
+    ''' </summary>
+    Sub SeedSocialSecurity(ConnStr As String)
+        Add(ConnStr, New SSShareRule With {.ClusterCode = Cluster, .PropertyCode = Prop, .RuleNumber = 1, .ShareTypeCode = 1, .EmployeeSharePercent = 7D, .EmployerSharePercent = 14D},
+            New Allowance With {.ClusterCode = Cluster, .PropertyCode = Prop, .AllowanceCode = "RS", .AllowanceName = "Social security return"},
+            New Deduction With {.ClusterCode = Cluster, .PropertyCode = Prop, .DeductionCode = "SS", .DeductionName = "Social security"},
+            New PropertySignificantAllowance With {.ClusterCode = Cluster, .PropertyCode = Prop, .AllowanceKey = "RSS", .AllowanceCode = "RS"},
+            New PropertySignificantDeduction With {.ClusterCode = Cluster, .PropertyCode = Prop, .DeductionKey = "SSD", .DeductionCode = "SS"})
+        Using Cxt As New BayanEntities(ConnStr)
+            With Cxt.Set(Of SocialSecuritySetup)().Single()
+                .UseSocialSecurity = True
+                .DeductionMinimumWorkingDays = 1
+                .SalaryRoundingDecimals = 2
+            End With
+            With Cxt.Set(Of Employee)().Single(Function(E) E.EmployeeNumber = "000002")
+                .SSMember = True
+                .SSReturn = True
+            End With
+            Cxt.SaveChanges()
+        End Using
+    End Sub
+
+    ''' <summary>
     ''' Stores the given rows, each in the entity set of its type.
     ''' </summary>
     Sub Add(ConnStr As String, ParamArray Rows As Object())

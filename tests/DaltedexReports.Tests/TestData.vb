@@ -61,6 +61,12 @@ Friend Module TestData
         Report.FilterCriteiraObj.DateSelectionList.Add(New FilterSelection(Of DateSelectionEnum)(Kind, Value))
     End Sub
 
+    ''' <summary>Sets the pay month ("MM/yyyy") of the filter page.</summary>
+    Sub SetPayMonth(Report As ReportBaseNew, PayMonth As String)
+        Report.FilterCriteiraObj.DateSelectionList.RemoveAll(Function(D) D.Key = DateSelectionEnum.PayMonth)
+        Report.FilterCriteiraObj.DateSelectionList.Add(New FilterSelection(Of DateSelectionEnum)(DateSelectionEnum.PayMonth, PayMonth))
+    End Sub
+
     ''' <summary>
     ''' Runs the report as the viewer does: its data registered with the engine stand-in under each list's
     ''' row type name; returns the rows the engine holds for that name.

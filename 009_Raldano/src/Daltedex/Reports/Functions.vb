@@ -233,7 +233,7 @@ Public Class Functions
                 Return My.Resources.UnifiedSocialSecurityReport
             Case ReportEnum.MonthlyPaidVacations
                 Return My.Resources.MonthlyPaidVacations
-            Case ReportEnum.MonthlyCityLedger
+            Case ReportEnum.MonthlyCityLedger, ReportEnum.MonthlyCityLedgerReportHTML
                 Return My.Resources.MonthlyCityLedger
             Case ReportEnum.EOMVacationsCost
                 Return My.Resources.EOMVacationsCost

@@ -201,5 +201,7 @@ Public Enum ReportEnum
     SalaryDetailByAdminUnitAndEmployeeOtherCurrencyByAdminUnitLastLevelCode
     SalaryDetailStep1ReportEGYOtherCurrency
     SalaryDetailStep1ReportEGYOtherCurrencyByLastLevelCode
+    ''' <summary>The monthly city ledger for the web (HTML) viewer; it loads the city ledger template.</summary>
+    MonthlyCityLedgerReportHTML
 End Enum
 End Namespace

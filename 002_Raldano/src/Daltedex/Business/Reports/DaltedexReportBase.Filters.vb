@@ -71,6 +71,15 @@ Partial Public MustInherit Class DaltedexReportBase
     Public Function GetFilterView(Optional GetEmployeeView As Boolean = True) As IQueryable(Of FilterView)
         Dim Employees = GetEmployeesFilter(True)
         If DesignView Then Employees = Employees.Take(NumberOfRecordInDesignView)
+        If FilterMode = FilterModeEnum.Payroll Then
+            ' A payroll report filters payroll rows: one row per employee and considered pay month, with
+            ' the month's own unit and type (the pay month is what GetMonthlyPayrolls joins on).
+            Return From MP In PayrollRowsOf(Employees)
+                   Join A In GetAdminUnitsFilter() On MP.ClusterCode Equals A.ClusterCode And MP.PropertyCode Equals A.PropertyCode And MP.UnitID.Value Equals A.UnitID
+                   Join T In GetEmployeeTypesFilter() On MP.ClusterCode Equals T.ClusterCode And MP.PropertyCode Equals T.PropertyCode And MP.EmployeeTypeCode Equals T.EmployeeTypeCode
+                   Select New FilterView With {.ClusterCode = MP.ClusterCode, .PropertyCode = MP.PropertyCode, .CanViewSalaries = T.CanViewSalaries, .PayMonth = MP.PayMonth,
+                                               .EmployeeNumber = MP.EmployeeNumber, .EmployeeTypeCode = MP.EmployeeTypeCode, .UnitID = MP.UnitID.Value, .OccupationCode = MP.OccupationCode}
+        End If
         Return From E In Employees
                Join A In GetAdminUnitsFilter() On E.ClusterCode Equals A.ClusterCode And E.PropertyCode Equals A.PropertyCode And E.UnitID Equals A.UnitID
                Join T In GetEmployeeTypesFilter() On E.ClusterCode Equals T.ClusterCode And E.PropertyCode Equals T.PropertyCode And E.EmployeeTypeCode Equals T.EmployeeTypeCode
@@ -82,9 +91,27 @@ Partial Public MustInherit Class DaltedexReportBase
     ''' The selected employees (all when none is selected) whose type the user may see, as filter rows.
     ''' </summary>
     Public Function GetFilterEmployeeTypesView() As IQueryable(Of FilterView)
+        If FilterMode = FilterModeEnum.Payroll Then
+            Return From MP In PayrollRowsOf(GetEmployeesFilter(True))
+                   Join T In GetEmployeeTypesFilter() On MP.ClusterCode Equals T.ClusterCode And MP.PropertyCode Equals T.PropertyCode And MP.EmployeeTypeCode Equals T.EmployeeTypeCode
+                   Select New FilterView With {.ClusterCode = MP.ClusterCode, .PropertyCode = MP.PropertyCode, .CanViewSalaries = T.CanViewSalaries, .PayMonth = MP.PayMonth,
+                                               .EmployeeNumber = MP.EmployeeNumber, .EmployeeTypeCode = MP.EmployeeTypeCode, .UnitID = If(MP.UnitID, 0), .OccupationCode = MP.OccupationCode}
+        End If
         Return GetEmployeesFilter(True).Join(GetEmployeeTypesFilter(), Function(E) New With {E.ClusterCode, E.PropertyCode, E.EmployeeTypeCode}, Function(T) New With {T.ClusterCode, T.PropertyCode, T.EmployeeTypeCode},
                  Function(E, T) New FilterView() With {.ClusterCode = E.ClusterCode, .PropertyCode = E.PropertyCode, .CanViewSalaries = T.CanViewSalaries, .PayMonth = E.PayMonth,
                                                        .EmployeeNumber = E.EmployeeNumber, .EmployeeTypeCode = E.EmployeeTypeCode, .UnitID = E.UnitID, .OccupationCode = E.OccupationCode})
+    End Function
+
+    ''' <summary>
+    ''' The payroll rows of the given employees in the considered pay months (the pay month when none
+    ''' is considered yet).
+    ''' </summary>
+    Private Function PayrollRowsOf(Employees As IQueryable(Of EmployeeFilterView)) As IQueryable(Of MonthlyPayroll)
+        Dim Months = If(ConsideredPayrollMonths.Count = 0, New List(Of String) From {PayMonth}, ConsideredPayrollMonths.ToList())
+        Return From MP In DataContext.Set(Of MonthlyPayroll)()
+               Join E In Employees On MP.ClusterCode Equals E.ClusterCode And MP.PropertyCode Equals E.PropertyCode And MP.EmployeeNumber Equals E.EmployeeNumber
+               Where Months.Contains(MP.PayMonth)
+               Select MP
     End Function
 
 End Class

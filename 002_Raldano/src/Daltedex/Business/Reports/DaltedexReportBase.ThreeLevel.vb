@@ -56,7 +56,7 @@ Partial Public MustInherit Class DaltedexReportBase
                                     .NetSalary = If(MP.NetSalary, 0D), .BasicSalary = If(MP.BasicSalary, 0D), .ActualBasicSalary = If(MP.ActualBasicSalary, 0D),
                                     .SSSalary = If(MP.SSSalary, 0D), .TotalAllowances = If(MP.TotalAllowances, 0D), .TotalInKindAllowances = If(MP.TotalInkindAllowances, 0D),
                                     .GrossSalary = If(MP.GrossSalary, 0D), .DueSalary = If(MP.DueSalary, 0D), .TotalDeductions = If(MP.TotalDeductions, 0D),
-                                    .WorkingDays = If(MP.WorkingDays, 0D), .ExchangeRate = If(MP.ExchangeRate, 1.0), .SSDays = If(MP.SSDays, 0D), .PaidDays = If(MP.PaidDays, 0D),
+                                    .WorkingDays = If(MP.WorkingDays, 0D), .ExchangeRate = If(MP.ExchangeRate, 1.0), .SSDays = If(MP.SSDays, 0D), .PaidDays = If(MP.PaidDays, 0D), .MonthPayrollDays = CInt(If(MP.MonthPayrollDays, 0D)),
                                     .StartDate = MP.Employee.StartDate, .SSNumber = MP.Employee.SSNumber, .EmployeeStateCode = MP.Employee.EmployeeStateCode}).ToList()
                 FillNamesAndUnits(Payrolls)
                 _MonthlyPayRollInThreeLevelAdminUnits = Payrolls

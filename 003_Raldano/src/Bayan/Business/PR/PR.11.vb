@@ -34,7 +34,7 @@ Namespace Bayan.Business.PR
             ' fixed and 250 fixed taxable give 1250. The result is 0 when nothing is selected.
             Return GetST() _
                 .GetAllowances(EmployeeMonthlyPayroll.ClusterCode, EmployeeMonthlyPayroll.PropertyCode) _
-                .Select(Function(X) X) _
+                .AsEnumerable() _
                 .Where(Function(X) X Is BonusSalaryAllowance OrElse _
                                    EmployeeMonthlyPayroll.MonthlyPayrollAllowances _
                                         .Select(Function(Y) Y.Allowance) _

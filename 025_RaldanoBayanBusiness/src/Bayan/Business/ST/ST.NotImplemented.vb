@@ -321,10 +321,6 @@ Namespace Bayan.Business.ST
             Throw New NotImplementedException()
         End Sub
 
-        Public Function GetPublicHolidays(ByVal ClusterCode As String, ByVal PropertyCode As String) As IQueryable(Of PublicHoliday) Implements IST.GetPublicHolidays
-            Throw New NotImplementedException()
-        End Function
-
         Public Sub InsertPublicHoliday(ByVal PublicHoliday As PublicHoliday) Implements IST.InsertPublicHoliday
             Throw New NotImplementedException()
         End Sub
@@ -521,14 +517,6 @@ Namespace Bayan.Business.ST
             Throw New NotImplementedException()
         End Sub
 
-        Public Function GetServiceChargePointRules(ByVal ClusterCode As String, ByVal PropertyCode As String) As IQueryable(Of SCPointRule) Implements IST.GetServiceChargePointRules
-            Throw New NotImplementedException()
-        End Function
-
-        Public Function GetServiceChargePointRule(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal StartBasicSalary As Decimal) As SCPointRule Implements IST.GetServiceChargePointRule
-            Throw New NotImplementedException()
-        End Function
-
         Public Function GetNewServiceChargeRuleStartBasicSalary(ByVal ClusterCode As String, ByVal PropertyCode As String) As Decimal Implements IST.GetNewServiceChargeRuleStartBasicSalary
             Throw New NotImplementedException()
         End Function
@@ -662,10 +650,6 @@ Namespace Bayan.Business.ST
         End Sub
 
         Public Function GetTicketCosts(ByVal ClusterCode As String, ByVal PropertyCode As String) As IQueryable(Of TicketCost) Implements IST.GetTicketCosts
-            Throw New NotImplementedException()
-        End Function
-
-        Public Function GetTicketCost(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal SectorCode As String, ByVal ClassCode As String, ByVal AgeGroupCode As String) As TicketCost Implements IST.GetTicketCost
             Throw New NotImplementedException()
         End Function
 
@@ -1149,10 +1133,6 @@ Namespace Bayan.Business.ST
             Throw New NotImplementedException()
         End Sub
 
-        Public Function GetTerminationReason(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal TerminationReasonCode As String) As TerminationReason Implements IST.GetTerminationReason
-            Throw New NotImplementedException()
-        End Function
-
         Public Sub InsertTerminationReason(ByVal TerminationReason As TerminationReason) Implements IST.InsertTerminationReason
             Throw New NotImplementedException()
         End Sub
@@ -1385,10 +1365,6 @@ Namespace Bayan.Business.ST
             Throw New NotImplementedException()
         End Sub
 
-        Public Function GetBOTCodeSetups(ByVal ClusterCode As String, ByVal PropertyCode As String) As IQueryable(Of BOTCodeSetup) Implements IST.GetBOTCodeSetups
-            Throw New NotImplementedException()
-        End Function
-
         Public Function GetBOTCodeSetup(ByVal Clustercode As String, ByVal PropertyCode As String, ByVal TCode As String) As BOTCodeSetup Implements IST.GetBOTCodeSetup
             Throw New NotImplementedException()
         End Function
@@ -1448,10 +1424,6 @@ Namespace Bayan.Business.ST
         Public Sub UpdateBOMappingMainSetup(ByVal BOMappingMainSetup As Views.Setup.BackOffice.Mapping.Main) Implements IST.UpdateBOMappingMainSetup
             Throw New NotImplementedException()
         End Sub
-
-        Public Function GetBOAllowanceMappings(ByVal ClusterCode As String, ByVal PropertyCode As String) As IQueryable(Of BOAllowanceMapping) Implements IST.GetBOAllowanceMappings
-            Throw New NotImplementedException()
-        End Function
 
         Public Function GetBOAllowanceMappingsView(ByVal ClusterCode As String, ByVal PropertyCode As String) As List(Of Views.Setup.BackOffice.Mapping.Allowance) Implements IST.GetBOAllowanceMappingsView
             Throw New NotImplementedException()
@@ -2437,10 +2409,6 @@ Namespace Bayan.Business.ST
             Throw New NotImplementedException()
         End Function
 
-        Public Function GetAuditLogView(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal AuditLogMode As Extensions.Constants.AuditLogModes, ByVal StartDate As Date?, ByVal EndDate As Date?, ByVal TablesList As List(Of String), ByVal EmployeeNumberList As List(Of String), ByVal ActionTypeList As List(Of String), ByVal LoginNameList As List(Of String), ByVal FieldName As String, ByVal TimeStamp As Date?, ByVal PayMonth As String, ByVal DateFormat As String, ByVal DateTimeFormat As String) As List(Of Views.Setup.General.AuditLog) Implements IST.GetAuditLogView
-            Throw New NotImplementedException()
-        End Function
-
         Public Function GetScouterSetupView(ByVal ClusterCode As String, ByVal PropertyCode As String) As Views.Setup.Scouter.ScouterSetup Implements IST.GetScouterSetupView
             Throw New NotImplementedException()
         End Function
@@ -2705,10 +2673,6 @@ Namespace Bayan.Business.ST
             Throw New NotImplementedException()
         End Function
 
-        Public Function EmployeeIsBlocked(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal EmployeeNumber As String, ByVal PayMonth As String) As Boolean Implements IST.EmployeeIsBlocked
-            Throw New NotImplementedException()
-        End Function
-
         Public Sub PrepareEmployeeMonthlyPayrollForSheets(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal PayMonth As String, ByVal EmployeeNumber As String, ByVal Commit As Boolean) Implements IST.PrepareEmployeeMonthlyPayrollForSheets
             Throw New NotImplementedException()
         End Sub
@@ -2730,10 +2694,6 @@ Namespace Bayan.Business.ST
         End Function
 
         Public Function GetCustomReportsViewByTemplateReportIndex(ByVal ClusterCode As String, ByVal TemplateReportIndex As Integer) As List(Of Views.Setup.Report.Custom.Report) Implements IST.GetCustomReportsViewByTemplateReportIndex
-            Throw New NotImplementedException()
-        End Function
-
-        Public Function GetCustomReportView(ByVal ClusterCode As String, ByVal ReportID As Integer) As Views.Setup.Report.Custom.Report Implements IST.GetCustomReportView
             Throw New NotImplementedException()
         End Function
 

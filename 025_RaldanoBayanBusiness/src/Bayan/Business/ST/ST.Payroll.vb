@@ -198,6 +198,36 @@ Namespace Bayan.Business.ST
             Return Records(Of PropertyDeduction)().Where(Function(D) D.ClusterCode = ClusterCode AndAlso D.PropertyCode = PropertyCode)
         End Function
 
+        ''' <summary>
+        ''' The property's service charge point bands, lowest salary first.
+        ''' </summary>
+        Public Function GetServiceChargePointRules(ByVal ClusterCode As String, ByVal PropertyCode As String) As IQueryable(Of SCPointRule) Implements IST.GetServiceChargePointRules
+            Return Records(Of SCPointRule)().Where(Function(R) R.ClusterCode = ClusterCode AndAlso R.PropertyCode = PropertyCode).OrderBy(Function(R) R.StartBasicSalary)
+        End Function
+
+        ''' <summary>
+        ''' The band whose salary range (both ends included) holds the given basic salary; Nothing
+        ''' when no band covers it.
+        ''' </summary>
+        Public Function GetServiceChargePointRule(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal StartBasicSalary As Decimal) As SCPointRule Implements IST.GetServiceChargePointRule
+            Return GetServiceChargePointRules(ClusterCode, PropertyCode).FirstOrDefault(Function(R) R.StartBasicSalary <= StartBasicSalary AndAlso R.EndBasicSalary >= StartBasicSalary)
+        End Function
+
+        Public Function GetTicketCost(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal SectorCode As String, ByVal ClassCode As String, ByVal AgeGroupCode As String) As TicketCost Implements IST.GetTicketCost
+            Return Records(Of TicketCost)().FirstOrDefault(Function(C) C.ClusterCode = ClusterCode AndAlso C.PropertyCode = PropertyCode AndAlso C.SectorCode = SectorCode AndAlso C.ClassCode = ClassCode AndAlso C.AgeGroupCode = AgeGroupCode)
+        End Function
+
+        ''' <summary>
+        ''' The property's back office allowance mapping rules in their rule order.
+        ''' </summary>
+        Public Function GetBOAllowanceMappings(ByVal ClusterCode As String, ByVal PropertyCode As String) As IQueryable(Of BOAllowanceMapping) Implements IST.GetBOAllowanceMappings
+            Return Records(Of BOAllowanceMapping)().Where(Function(M) M.ClusterCode = ClusterCode AndAlso M.PropertyCode = PropertyCode).OrderBy(Function(M) M.RuleNumber)
+        End Function
+
+        Public Function GetBOTCodeSetups(ByVal ClusterCode As String, ByVal PropertyCode As String) As IQueryable(Of BOTCodeSetup) Implements IST.GetBOTCodeSetups
+            Return Records(Of BOTCodeSetup)().Where(Function(T) T.ClusterCode = ClusterCode AndAlso T.PropertyCode = PropertyCode)
+        End Function
+
     End Class
 
 End Namespace

@@ -44,6 +44,14 @@ Namespace Bayan.Business.ST
 
 #Region "Miscellaneous"
 
+        Public Function GetPublicHolidays(ByVal ClusterCode As String, ByVal PropertyCode As String) As IQueryable(Of PublicHoliday) Implements IST.GetPublicHolidays
+            Return Records(Of PublicHoliday)().Where(Function(H) H.ClusterCode = ClusterCode AndAlso H.PropertyCode = PropertyCode)
+        End Function
+
+        Public Function GetTerminationReason(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal TerminationReasonCode As String) As TerminationReason Implements IST.GetTerminationReason
+            Return Records(Of TerminationReason)().FirstOrDefault(Function(R) R.ClusterCode = ClusterCode AndAlso R.PropertyCode = PropertyCode AndAlso R.TerminationReasonCode = TerminationReasonCode)
+        End Function
+
         Public Function GetMainSetup(ByVal ClusterCode As String, ByVal PropertyCode As String) As MainSetup Implements IST.GetMainSetup
             Return Records(Of MainSetup)().FirstOrDefault(Function(S) S.ClusterCode = ClusterCode AndAlso S.PropertyCode = PropertyCode)
         End Function

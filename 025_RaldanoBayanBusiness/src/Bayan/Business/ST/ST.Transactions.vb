@@ -312,6 +312,13 @@ Namespace Bayan.Business.ST
         End Function
 
         ''' <summary>
+        ''' Whether the employee's payroll of the given month is already calculated.
+        ''' </summary>
+        Public Function EmployeeIsBlocked(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal EmployeeNumber As String, ByVal PayMonth As String) As Boolean Implements IST.EmployeeIsBlocked
+            Return GetMonthlyPayrolls(ClusterCode, PropertyCode, PayMonth).Any(Function(P) P.EmployeeNumber = EmployeeNumber AndAlso P.Calculated = True)
+        End Function
+
+        ''' <summary>
         ''' The employee's names in their three lengths: short (first and last), standard (first,
         ''' second and last) and full (all four), in both languages.
         ''' </summary>
@@ -420,7 +427,17 @@ Namespace Bayan.Business.ST
         ''' The cluster's custom report with this index as its view; Nothing when there is none.
         ''' </summary>
         Public Function GetCustomReportViewByReportIndex(ByVal ClusterCode As String, ByVal ReportIndex As Integer) As Views.Setup.Report.Custom.Report Implements IST.GetCustomReportViewByReportIndex
-            Dim R As CustomReport = Records(Of CustomReport)().FirstOrDefault(Function(X) X.ClusterCode = ClusterCode AndAlso X.ReportIndex = ReportIndex)
+            Return CreateCustomReportView(Records(Of CustomReport)().FirstOrDefault(Function(X) X.ClusterCode = ClusterCode AndAlso X.ReportIndex = ReportIndex))
+        End Function
+
+        ''' <summary>
+        ''' The cluster's custom report with this identifier as its view; Nothing when there is none.
+        ''' </summary>
+        Public Function GetCustomReportView(ByVal ClusterCode As String, ByVal ReportID As Integer) As Views.Setup.Report.Custom.Report Implements IST.GetCustomReportView
+            Return CreateCustomReportView(Records(Of CustomReport)().FirstOrDefault(Function(X) X.ClusterCode = ClusterCode AndAlso X.ReportID = ReportID))
+        End Function
+
+        Private Shared Function CreateCustomReportView(R As CustomReport) As Views.Setup.Report.Custom.Report
             If R Is Nothing Then Return Nothing
             Return New Views.Setup.Report.Custom.Report With {.ClusterCode = R.ClusterCode, .ReportID = R.ReportID, .ReportName = R.ReportName, .ReportMRT = R.ReportMRT,
                                                               .ReportIndex = R.ReportIndex, .TemplateReportIndex = R.TemplateReportIndex,
@@ -436,6 +453,92 @@ Namespace Bayan.Business.ST
                     Order By F.FieldPosition
                     Select New ComputedField With {.ClusterCode = F.ClusterCode, .ReportID = F.ReportID, .FieldID = F.FieldID, .FieldName = F.FieldName,
                                                    .Expression = F.Expression, .FieldPosition = F.FieldPosition, .Visible = F.Visible}).ToList
+        End Function
+
+#End Region
+
+#Region "Audit Log"
+
+        ''' <summary>
+        ''' The property's audit log, one line per changed field (a log without field details gives one
+        ''' line), oldest first, with the names of its table, field, action, employee and login
+        ''' employee. The mode narrows the tables: EmployeeLog to the employee tables, PayrollLog to
+        ''' the tables that affect the payroll calculation, PostPayrollCalculation to the changes of
+        ''' fields that affect it made after the pay month's last calculation (none before one); the
+        ''' other modes take the tables given. Every other filter applies when it is given. Old and
+        ''' new values that are dates are written with DateFormat, or DateTimeFormat when they hold a
+        ''' time of day.
+        ''' </summary>
+        Public Function GetAuditLogView(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal AuditLogMode As Extensions.Constants.AuditLogModes, ByVal StartDate As Date?, ByVal EndDate As Date?, ByVal TablesList As List(Of String), ByVal EmployeeNumberList As List(Of String), ByVal ActionTypeList As List(Of String), ByVal LoginNameList As List(Of String), ByVal FieldName As String, ByVal TimeStamp As Date?, ByVal PayMonth As String, ByVal DateFormat As String, ByVal DateTimeFormat As String) As List(Of Views.Setup.General.AuditLog) Implements IST.GetAuditLogView
+            Dim Result As New List(Of Views.Setup.General.AuditLog)
+            If Not String.IsNullOrEmpty(PayMonth) Then
+                Dim Month As PayrollMonth = GetPayrollMonth(ClusterCode, PropertyCode, PayMonth)
+                If Month Is Nothing OrElse Not Month.LastTrialDate.HasValue Then Return Result
+                StartDate = Month.LastTrialDate
+                If Month.Posted Then EndDate = Month.PostedOn
+            End If
+            Dim Logs As IQueryable(Of AuditLog) = DataContext.Set(Of AuditLog)().Include("AuditLogDetails").Where(Function(L) L.ClusterCode = ClusterCode AndAlso L.PropertyCode = PropertyCode)
+            If StartDate.HasValue Then Logs = Logs.Where(Function(L) L.LogTime >= StartDate.Value)
+            If EndDate.HasValue Then Logs = Logs.Where(Function(L) L.LogTime <= EndDate.Value)
+            If TimeStamp.HasValue Then Logs = Logs.Where(Function(L) L.LogTime = TimeStamp.Value)
+            If TablesList IsNot Nothing Then Logs = Logs.Where(Function(L) TablesList.Contains(L.TableName))
+            If EmployeeNumberList IsNot Nothing Then Logs = Logs.Where(Function(L) EmployeeNumberList.Contains(L.EmployeeNumber))
+            If ActionTypeList IsNot Nothing Then Logs = Logs.Where(Function(L) ActionTypeList.Contains(L.ActionTypeCode))
+            If LoginNameList IsNot Nothing Then Logs = Logs.Where(Function(L) LoginNameList.Contains(L.LoginName))
+
+            Dim Tables As List(Of AuditLogTable) = Records(Of AuditLogTable)().Where(Function(T) T.ClusterCode = ClusterCode).ToList
+            Dim Fields As List(Of AuditLogField) = Records(Of AuditLogField)().Where(Function(F) F.ClusterCode = ClusterCode).ToList
+            Dim Actions As List(Of AuditLogActionType) = Records(Of AuditLogActionType)().Where(Function(A) A.ClusterCode = ClusterCode).ToList
+            Dim Users As List(Of User) = Records(Of User)().Where(Function(U) U.ClusterCode = ClusterCode).ToList
+            Dim Basics As New Dictionary(Of String, Views.HR.EmployeeProfile.BasicDetails)
+            Dim BasicOf = Function(Number As String) As Views.HR.EmployeeProfile.BasicDetails
+                              If String.IsNullOrEmpty(Number) Then Return New Views.HR.EmployeeProfile.BasicDetails
+                              If Not Basics.ContainsKey(Number) Then
+                                  Dim E As Employee = GetEmployee(ClusterCode, PropertyCode, Number)
+                                  Basics(Number) = If(E Is Nothing, New Views.HR.EmployeeProfile.BasicDetails With {.EmployeeNumber = Number}, CreateEmployeeBasicView(E))
+                              End If
+                              Return Basics(Number)
+                          End Function
+            Dim Written = Function(Value As String) As String
+                              Dim D As Date
+                              If String.IsNullOrEmpty(Value) OrElse IsNumeric(Value) OrElse Not Date.TryParse(Value, Globalization.CultureInfo.InvariantCulture, Globalization.DateTimeStyles.None, D) Then Return Value
+                              Return D.ToString(If(D.TimeOfDay = TimeSpan.Zero, DateFormat, DateTimeFormat))
+                          End Function
+
+            For Each L As AuditLog In Logs.OrderBy(Function(X) X.LogTime).ThenBy(Function(X) X.LogID).ToList
+                Dim Table As AuditLogTable = Tables.FirstOrDefault(Function(T) T.TableName = L.TableName)
+                If AuditLogMode = Extensions.Constants.AuditLogModes.EmployeeLog AndAlso (Table Is Nothing OrElse Not Table.IsEmployeeTable) Then Continue For
+                If (AuditLogMode = Extensions.Constants.AuditLogModes.PayrollLog OrElse AuditLogMode = Extensions.Constants.AuditLogModes.PostPayrollCalculation) AndAlso
+                   (Table Is Nothing OrElse Not Table.AffectsPayrollCalculation) Then Continue For
+                Dim Action As AuditLogActionType = Actions.FirstOrDefault(Function(A) A.ActionTypeCode = L.ActionTypeCode)
+                Dim Employee = BasicOf(L.EmployeeNumber)
+                Dim LoginUser As User = Users.FirstOrDefault(Function(U) U.LoginName = L.LoginName)
+                Dim LoginEmployee = BasicOf(If(LoginUser Is Nothing, Nothing, LoginUser.EmployeeNumber))
+                Dim Details As List(Of AuditLogDetail) = L.AuditLogDetails.OrderBy(Function(D) D.FieldOrder).ToList
+                If Details.Count = 0 Then Details.Add(Nothing)
+                For Each D As AuditLogDetail In Details
+                    If FieldName IsNot Nothing AndAlso (D Is Nothing OrElse D.FieldName <> FieldName) Then Continue For
+                    Dim Field As AuditLogField = If(D Is Nothing, Nothing, Fields.FirstOrDefault(Function(F) F.TableName = L.TableName AndAlso F.FieldName = D.FieldName))
+                    If AuditLogMode = Extensions.Constants.AuditLogModes.PostPayrollCalculation AndAlso D IsNot Nothing AndAlso (Field Is Nothing OrElse Not Field.AffectsPayrollCalculation) Then Continue For
+                    Result.Add(New Views.Setup.General.AuditLog With {
+                        .LogID = L.LogID, .LoginName = L.LoginName, .LogTime = L.LogTime.GetValueOrDefault, .ComputerName = L.ComputerName,
+                        .ClusterCode = L.ClusterCode, .PropertyCode = L.PropertyCode, .TableName = L.TableName,
+                        .TableDescription = If(Table Is Nothing, L.TableName, Table.TableDescription), .TableDescriptionAlternate = If(Table Is Nothing, Nothing, Table.TableDescriptionAlternate),
+                        .IsEmployeeTable = Table IsNot Nothing AndAlso Table.IsEmployeeTable, .TableAffectsPayrollCalculation = Table IsNot Nothing AndAlso Table.AffectsPayrollCalculation,
+                        .FieldOrder = If(D Is Nothing, 0, D.FieldOrder), .FieldName = If(D Is Nothing, Nothing, D.FieldName),
+                        .FieldDescription = If(Field Is Nothing, If(D Is Nothing, Nothing, D.FieldName), Field.FieldDescription), .FieldDescriptionAlternate = If(Field Is Nothing, Nothing, Field.FieldDescriptionAlternate),
+                        .FieldAffectsPayrollCalculation = Field IsNot Nothing AndAlso Field.AffectsPayrollCalculation,
+                        .FieldOldValue = If(D Is Nothing, Nothing, Written(If(D.FieldOldValueDescription, D.FieldOldValue))),
+                        .FieldNewValue = If(D Is Nothing, Nothing, Written(If(D.FieldNewValueDescription, D.FieldNewValue))),
+                        .ActionTypeCode = L.ActionTypeCode, .ActionTypeName = If(Action Is Nothing, L.ActionTypeCode, Action.ActionTypeName), .ActionTypeNameAlternate = If(Action Is Nothing, Nothing, Action.ActionTypeNameAlternate),
+                        .EmployeeNumber = L.EmployeeNumber, .EmployeeShortName = Employee.EmployeeShortName, .EmployeeStandardName = Employee.EmployeeStandardName, .EmployeeFullName = Employee.EmployeeFullName,
+                        .EmployeeShortNameAlternate = Employee.EmployeeShortNameAlternate, .EmployeeStandardNameAlternate = Employee.EmployeeStandardNameAlternate, .EmployeeFullNameAlternate = Employee.EmployeeFullNameAlternate,
+                        .LoginEmployeeNumber = LoginEmployee.EmployeeNumber, .LoginEmployeeShortName = LoginEmployee.EmployeeShortName, .LoginEmployeeStandardName = LoginEmployee.EmployeeStandardName,
+                        .LoginEmployeeFullName = LoginEmployee.EmployeeFullName, .LoginEmployeeShortNameAlternate = LoginEmployee.EmployeeShortNameAlternate,
+                        .LoginEmployeeStandardNameAlternate = LoginEmployee.EmployeeStandardNameAlternate, .LoginEmployeeFullNameAlternate = LoginEmployee.EmployeeFullNameAlternate})
+                Next
+            Next
+            Return Result
         End Function
 
 #End Region

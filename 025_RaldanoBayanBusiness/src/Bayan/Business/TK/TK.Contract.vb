@@ -50,6 +50,13 @@ Namespace Bayan.Business.TK
             Return GetEmployeeAttendanceSheet(ClusterCode, PropertyCode, EmployeeNumber).Where(Function(Sheet) Sheet.TKDate = DatePrm).FirstOrDefault
         End Function
 
+        ''' <summary>
+        ''' The property's attendance days from FromDate to ToDate, both included.
+        ''' </summary>
+        Public Function GetTKDailySheetByPeriod(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal FromDate As Date, ByVal ToDate As Date) As IQueryable(Of Entities.TKDailySheet) Implements ITK.GetTKDailySheetByPeriod
+            Return New TKDailySheetPrst(DataContext).GetAll.Where(Function(Sheet) Sheet.ClusterCode = ClusterCode AndAlso Sheet.PropertyCode = PropertyCode AndAlso Sheet.TKDate >= FromDate AndAlso Sheet.TKDate <= ToDate)
+        End Function
+
         Public Function GetEmployeeAttendanceSheetByDate(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal EmployeeNumber As String, ByVal TargetDate As Date) As TKDailySheet Implements ITK.GetEmployeeAttendanceSheetByDate
             ' The first sheet of the date, or Nothing if the employee has none.
             Return GetEmployeeAttendanceSheet(ClusterCode, PropertyCode, EmployeeNumber).Where(Function(Sheet) Sheet.TKDate = TargetDate).FirstOrDefault

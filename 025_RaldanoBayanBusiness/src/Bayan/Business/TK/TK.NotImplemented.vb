@@ -150,10 +150,6 @@ Namespace Bayan.Business.TK
             Throw New NotImplementedException()
         End Function
 
-        Public Function GetTKDailySheetByPeriod(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal FromDate As Date, ByVal ToDate As Date) As IQueryable(Of Entities.TKDailySheet) Implements ITK.GetTKDailySheetByPeriod
-            Throw New NotImplementedException()
-        End Function
-
         Public Function GetTKDailySheetView(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal UserID As Integer, ByVal AttendenceView As Extensions.Constants.AttendenceSheetViewsEnum, ByVal TkFromDate As Date, ByVal TkToDate As Date, ByVal UnitID As Integer?, ByVal OccupationCode As List(Of String), ByVal EmployeeTypeCode As List(Of String), ByVal EmployeeStateCode As List(Of String), ByVal EmployeesList As List(Of String), ByVal EmployeeNameMode As Extensions.Constants.EmployeeNamesModeEnum) As IQueryable(Of AttendenceSheetView) Implements ITK.GetTKDailySheetView
             Throw New NotImplementedException()
         End Function

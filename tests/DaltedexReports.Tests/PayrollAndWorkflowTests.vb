@@ -1,0 +1,58 @@
+Imports Raldano.Daltedex.Entities
+Imports Raldano.Daltedex.Business.Reports
+Imports Raldano.Daltedex.Business.Reports.ReportViews
+Imports Xunit
+
+''' <summary>
+''' The Daltedex payroll sheets and workflow request reports run from their own entries on data each test
+''' makes, their rows read back from the report engine's stand-in.
+''' </summary>
+Public Class PayrollAndWorkflowTests
+
+    ' Payroll sheet: the cash payroll list gives the pay month's net salary of the employees paid in
+    ' cash (no bank branch), not of those paid through a bank, nor other months' payrolls.
+    <Fact>
+    Public Sub Cash_payroll_list_gives_the_net_salary_of_employees_paid_in_cash_in_the_pay_month()
+        Dim ConnStr = NewConnectionString()
+        Seed(ConnStr, "000001:S", "000002:S")
+        Add(ConnStr,
+            New Bank With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .BankCode = "B", .BankName = "Bank"},
+            New BankBranch With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .BankBranchCode = "B1", .BankCode = "B", .BankBranchName = "Branch"},
+            New PayrollMonth With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .PayMonth = "02/2024", .FirstDate = #2/1/2024#, .LastDate = #2/29/2024#, .StartDate = #2/1/2024#, .EndDate = #2/29/2024#},
+            New PayrollMonth With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .PayMonth = "03/2024", .FirstDate = #3/1/2024#, .LastDate = #3/31/2024#, .StartDate = #3/1/2024#, .EndDate = #3/31/2024#},
+            New MonthlyPayroll With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .PayMonth = "02/2024", .EmployeeNumber = "000001", .UnitID = 1, .PayrollUnitID = 1, .EmployeeTypeCode = "S", .CurrencyCode = "USD", .NetSalary = 800D, .Terminated = False},
+            New MonthlyPayroll With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .PayMonth = "03/2024", .EmployeeNumber = "000001", .UnitID = 1, .PayrollUnitID = 1, .EmployeeTypeCode = "S", .CurrencyCode = "USD", .NetSalary = 900D, .Terminated = False},
+            New MonthlyPayroll With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .PayMonth = "03/2024", .EmployeeNumber = "000002", .UnitID = 1, .PayrollUnitID = 1, .EmployeeTypeCode = "S", .CurrencyCode = "USD", .NetSalary = 1200D, .Terminated = False, .BankBranchCode = "B1"})
+        Dim Report = Prepare(New CashPayrollListReport(ConnStr, SourceEnum.Payroll))
+        SetPayMonth(Report, "03/2024")
+
+        Dim Row = DirectCast(Assert.Single(EngineRows(Report, "PayrollReportView")), PayrollReportView)
+
+        Assert.Equal("000001", Row.EmployeeNumber)
+        Assert.Equal(900D, Row.Amount)
+        Assert.Equal("Front Office", Row.Level1UnitName)
+    End Sub
+
+    ' Workflow: the loan request report gives one row a loan request, read from the request's details,
+    ' with the loan type's name and the number of monthly payments that cover the amount.
+    <Fact>
+    Public Sub Loan_request_report_reads_each_request_with_its_recovery_period()
+        Dim ConnStr = NewConnectionString()
+        Seed(ConnStr, "000001:S")
+        Dim Details = "<LoanRequest><InstallmentStartDate>" & #4/1/2024#.ToOADate() & "</InstallmentStartDate><LoanTypeID>1</LoanTypeID>" &
+                      "<Description>Car repair</Description><LoanAmount>1000</LoanAmount><MonthlyPayment>300</MonthlyPayment></LoanRequest>"
+        Add(ConnStr,
+            New LoanType With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .LoanTypeID = 1, .LoanTypeName = "Personal loan"},
+            New WFRequestType With {.ClusterCode = Cluster, .RequestTypeID = 7, .RequestTypeName = "Loan"},
+            New WFRequest With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .RequestID = 1, .RequestTypeID = 7, .EmployeeNumber = "000001",
+                                .RequestedByNumber = "000001", .RequestDate = #3/20/2024#, .RequestStateCode = "P", .RequestDetails = Details})
+
+        Dim Row = DirectCast(Assert.Single(EngineRows(Prepare(New LoanRequestReport(ConnStr, SourceEnum.WorkFlow)), "LoanRequest")), Views.BuiltIn.Workflow.LoanRequest)
+
+        Assert.Equal("Personal loan", Row.LoanTypeName)
+        Assert.Equal(1000D, Row.LoanAmount)
+        Assert.Equal(4, Row.RecoveryPeriod)
+        Assert.Equal(New Date?(#7/1/2024#), Row.ToDate)
+    End Sub
+
+End Class
