@@ -56,4 +56,26 @@ Public Class PRSheetsTests
         Assert.Equal(6D, TestData.Stored(Of Overtime)(ConnStr).Single().OTHours)
     End Sub
 
+    <Fact>
+    Public Sub GetMonthlyCasualSheetViewByEmployeeNumber_shows_the_stored_sheet_with_the_employee_separation()
+        Using Cxt As New Raldano.Daltedex.EntityFramework.DaltedexEntities(ConnStr)
+            Cxt.Set(Of Employee)().Single().UnitID = 1
+            Cxt.SaveChanges()
+        End Using
+        TestData.Add(ConnStr,
+            New TerminationReason With {.ClusterCode = C, .PropertyCode = P, .TerminationReasonCode = "RS", .TerminationReasonName = "Resigned"},
+            New CareerTermination With {.ClusterCode = C, .PropertyCode = P, .EmployeeNumber = E, .MovementDate = #1/20/2024#, .PayMonth = "01/2024", .TerminationReasonCode = "RS"},
+            New MonthlyPayroll With {.ClusterCode = C, .PropertyCode = P, .PayMonth = "01/2024", .EmployeeNumber = E, .PayrollUnitID = 1},
+            New MonthlyPayrollCasualSheet With {.ClusterCode = C, .PropertyCode = P, .PayMonth = "01/2024", .EmployeeNumber = E, .DailyRate = 50D,
+                                                .RegularDays = 20D, .OffDays = 4D, .RegularPaidLeavesDays = 2D, .Notes = "Leave in week 3"})
+        Dim View = New PRService(ConnStr).GetMonthlyCasualSheetViewByEmployeeNumber(C, P, "01/2024", E)
+        Assert.Equal(20D, View.WorkDays)
+        Assert.Equal(4D, View.RestDays)
+        Assert.Equal(2D, View.RegularPaidLeavesDays)
+        Assert.Equal("Leave in week 3", View.Notes)
+        Assert.Equal("Resigned", View.SeparationReason)
+        Assert.Equal(String.Empty, View.IqamaID)
+        Assert.Equal("USD", View.CurrencyCode)
+    End Sub
+
 End Class

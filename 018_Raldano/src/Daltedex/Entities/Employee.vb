@@ -565,5 +565,18 @@ Public Class Employee
         Dim MonthDays As Decimal = If(MonthDaysCode = "3", 365D / 12D, 30D)
         Return CurrentBasicSalary.GetValueOrDefault / MonthDays * Days
     End Function
+
+    ''' <summary>
+    ''' The reason of the employee's separation (PR.28's casual sheet): the termination reason of the
+    ''' last career termination that is not reverted; Nothing without one.
+    ''' </summary>
+    Public ReadOnly Property SeparationReason As TerminationReason
+        Get
+            Dim Termination As CareerTermination = LastCareerTermination
+            Return If(Termination Is Nothing, Nothing, Termination.TerminationReason)
+        End Get
+    End Property
+    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.28.vb; no store table of the first commit holds it (kept in memory, not mapped).
+    Public Property Resident As Resident
 End Class
 End Namespace

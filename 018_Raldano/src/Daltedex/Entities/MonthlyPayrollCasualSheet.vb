@@ -18,6 +18,67 @@ Public Class MonthlyPayrollCasualSheet
     Public Property SCAmount As Nullable(Of Decimal) = 0
 
     Public Overridable Property MonthlyPayroll As MonthlyPayroll
+    ''' <summary>
+    ''' The worked and rest days of the sheet (PR.28) are the regular and off days stored above.
+    ''' </summary>
+    Public ReadOnly Property WorkDays As Nullable(Of Decimal)
+        Get
+            Return RegularDays
+        End Get
+    End Property
+    Public ReadOnly Property RestDays As Nullable(Of Decimal)
+        Get
+            Return OffDays
+        End Get
+    End Property
+    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.28.vb; not a column of the first commit's store table.
+    Public Property RegularPaidLeavesCounterCredit As Nullable(Of Decimal)
+    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.28.vb; not a column of the first commit's store table.
+    Public Property RegularPaidLeavesDays As Nullable(Of Decimal)
+    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.28.vb; not a column of the first commit's store table.
+    Public Property RegularPaidLeavesAmount As Nullable(Of Decimal)
+    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.28.vb; not a column of the first commit's store table.
+    Public Property SpecialPaidLeavesCounterCredit As Nullable(Of Decimal)
+    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.28.vb; not a column of the first commit's store table.
+    Public Property SpecialPaidLeavesDays As Nullable(Of Decimal)
+    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.28.vb; not a column of the first commit's store table.
+    Public Property SpecialPaidLeavesAmount As Nullable(Of Decimal)
+    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.28.vb; not a column of the first commit's store table.
+    Public Property UnpaidLeavesCounterCredit As Nullable(Of Decimal)
+    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.28.vb; not a column of the first commit's store table.
+    Public Property UnpaidLeavesDays As Nullable(Of Decimal)
+    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.28.vb; not a column of the first commit's store table.
+    Public Property PaidHajjLeavesCounterCredit As Nullable(Of Decimal)
+    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.28.vb; not a column of the first commit's store table.
+    Public Property PaidHajjLeavesDays As Nullable(Of Decimal)
+    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.28.vb; not a column of the first commit's store table.
+    Public Property PaidHajjLeavesAmount As Nullable(Of Decimal)
+    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.28.vb; not a column of the first commit's store table.
+    Public Property PaidMartyrLeavesCounterCredit As Nullable(Of Decimal)
+    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.28.vb; not a column of the first commit's store table.
+    Public Property PaidMartyrLeavesDays As Nullable(Of Decimal)
+    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.28.vb; not a column of the first commit's store table.
+    Public Property PaidMartyrLeavesAmount As Nullable(Of Decimal)
+    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.28.vb; not a column of the first commit's store table.
+    Public Property WorkingHours As Nullable(Of Decimal)
+    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.28.vb; not a column of the first commit's store table.
+    Public Property Notes As String
+    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.28.vb; not a column of the first commit's store table.
+    Public Property TotalDaysMonthCount As Nullable(Of Decimal)
+    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.28.vb; not a column of the first commit's store table.
+    Public Property EntitledDaysLeftAllocated As Nullable(Of Decimal)
+    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.28.vb; not a column of the first commit's store table.
+    Public Property AddToAllocatedByDaysLeftAllocated As Nullable(Of Decimal)
+    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.28.vb; not a column of the first commit's store table.
+    Public Property AddToAllocatedForTotalDaysMonthCount As Nullable(Of Decimal)
+    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.28.vb; not a column of the first commit's store table.
+    Public Property GrosAmountTransfered_GeneralRules As Nullable(Of Decimal)
+    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.28.vb; not a column of the first commit's store table.
+    Public Property GrossAmountTransfered_SpecialRules As Nullable(Of Decimal)
+    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.28.vb; not a column of the first commit's store table.
+    Public Property NetAmountTransfered_SpecialRules As Nullable(Of Decimal)
+    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.28.vb; not a column of the first commit's store table.
+    Public Property NetAmountTransfered_GeneralRules As Nullable(Of Decimal)
 End Class
 
 End Namespace

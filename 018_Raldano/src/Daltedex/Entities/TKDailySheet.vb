@@ -68,6 +68,14 @@ Public Class TKDailySheet
         End Get
     End Property
     ''' <summary>
+    ''' Leave was added to the day (TK.9's absentees), as the VacationAddedByHR flag holds it.
+    ''' </summary>
+    Public ReadOnly Property VacationLeaveAddition As Boolean
+        Get
+            Return VacationAddedByHR
+        End Get
+    End Property
+    ''' <summary>
     ''' A vacation is recorded on this day and not posted yet.
     ''' </summary>
     Public ReadOnly Property HasUnpostedVacation As Boolean

@@ -18,6 +18,15 @@ Namespace Daltedex.Entities
         Public Property SSTerminationCode As String
         Public Property InterfaceCode As String
 
+        ''' <summary>
+        ''' The reason's name, as PR.28's casual sheet reads it.
+        ''' </summary>
+        Public ReadOnly Property Reason As String
+            Get
+                Return TerminationReasonName
+            End Get
+        End Property
+
         Public Overridable Property CareerTerminations As ICollection(Of CareerTermination)
         ''' <summary>
         ''' Bracketed because Property is a Visual Basic keyword; the type name needs the same

@@ -98,7 +98,7 @@ Partial Public MustInherit Class DaltedexReportBase
                                                .EmployeeNumber = MP.EmployeeNumber, .EmployeeTypeCode = MP.EmployeeTypeCode, .UnitID = If(MP.UnitID, 0), .OccupationCode = MP.OccupationCode}
         End If
         Return GetEmployeesFilter(True).Join(GetEmployeeTypesFilter(), Function(E) New With {E.ClusterCode, E.PropertyCode, E.EmployeeTypeCode}, Function(T) New With {T.ClusterCode, T.PropertyCode, T.EmployeeTypeCode},
-                 Function(E, T) New FilterView() With {.ClusterCode = E.ClusterCode, .PropertyCode = E.PropertyCode, .CanViewSalaries = T.CanViewSalaries, .PayMonth = E.PayMonth,
+                 Function(E, T) New FilterView() With {.ClusterCode = E.ClusterCode, .PropertyCode = E.PropertyCode, .CanViewSalaries = T.CanViewSalaries, .PayMonth = "",
                                                        .EmployeeNumber = E.EmployeeNumber, .EmployeeTypeCode = E.EmployeeTypeCode, .UnitID = E.UnitID, .OccupationCode = E.OccupationCode})
     End Function
 

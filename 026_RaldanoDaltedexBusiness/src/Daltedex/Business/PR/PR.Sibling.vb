@@ -5180,6 +5180,24 @@ Namespace Daltedex.Business.PR
 
         End Sub
 
+        ' GetEmployeeBasicSalaryByPayrollMonth: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.32.vb).
+        Private Function GetEmployeeBasicSalaryByPayrollMonth(ClusterCode As String, PropertyCode As String, PayMonth As String, EmployeeNumber As String) As Decimal
+
+            Dim EmployeeDetails = Me.GetHR.GetEmployee(ClusterCode, PropertyCode, EmployeeNumber)
+            ' A closed month uses the salary stored on that month's payroll, and falls back to the
+            ' current salary when the employee has no payroll row for it.
+            If PayrollMonthIsClosed(ClusterCode, PropertyCode, PayMonth) Then
+
+                Dim selectedMonthPayroll = GetEmployeeMonthlyPayroll(ClusterCode, PropertyCode, PayMonth, EmployeeNumber)
+
+                Return If(selectedMonthPayroll Is Nothing, EmployeeDetails.CurrentBasicSalary.GetValueOrDefault, selectedMonthPayroll.BasicSalary.GetValueOrDefault)
+
+            End If
+
+            ' An open month always uses the current basic salary.
+            Return EmployeeDetails.CurrentBasicSalary.GetValueOrDefault
+
+        End Function
 
     End Class
 

@@ -1,0 +1,12 @@
+Namespace Daltedex.Entities
+''' <summary>
+''' The residency identifiers of an employee (Employee.Resident), read by PR.28's casual sheet: the
+''' national (Nafees), iqama and border numbers. No store table of the first commit holds them, so
+''' they are kept in memory; an employee without them has no Resident.
+''' </summary>
+Public Class Resident
+    Public Property NationalID As String
+    Public Property IqamaID As String
+    Public Property BorderID As String
+End Class
+End Namespace
