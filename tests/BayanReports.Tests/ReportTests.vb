@@ -157,4 +157,34 @@ Public Class ReportTests
         Assert.Equal("000001", Assert.Single(EngineRows(Of AR1View)(Report, "AR1View")).EmployeeNumber)
     End Sub
 
+    ' Payslip: an employee's payslip carries the payroll's totals and bank, with its allowance and deduction lines.
+    <Fact>
+    Public Sub Payslip_gives_the_payroll_with_its_allowance_and_deduction()
+        Dim ConnStr = NewConnectionString()
+        Seed(ConnStr, "000001")
+        Add(ConnStr,
+            New PayrollMonth With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .PayMonth = "03/2024", .FirstDate = #3/1/2024#, .LastDate = #3/31/2024#, .StartDate = #3/1/2024#, .EndDate = #3/31/2024#, .MonthPayrollDays = 30D},
+            New Bank With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .BankCode = "B1", .BankName = "First Bank"},
+            New BankBranch With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .BankBranchCode = "B1-01", .BankCode = "B1", .BankBranchName = "Downtown"},
+            New Allowance With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .AllowanceCode = "HOU", .AllowanceName = "Housing"},
+            New Deduction With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .DeductionCode = "LON", .DeductionName = "Loan"},
+            Payroll("000001", "03/2024", "USD", 1000D, 1150D),
+            New Raldano.Bayan.Entities.MonthlyPayrollAllowance With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .PayMonth = "03/2024", .EmployeeNumber = "000001", .ForMonth = "03/2024", .AllowanceCode = "HOU", .AllowanceAmount = 200D, .TotalAmount = 200D},
+            New MonthlyPayrollDeduction With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .PayMonth = "03/2024", .EmployeeNumber = "000001", .ForMonth = "03/2024", .DeductionCode = "LON", .DeductionAmount = 50D, .TotalAmount = 50D, .DeductionDays = 1D},
+            New MonthlyPayrollBankTransfer With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .PayMonth = "03/2024", .EmployeeNumber = "000001", .TransferID = 1,
+                                                 .BankBranchCode = "B1-01", .BankAccountNumber = "ACC-1", .TransferAmount = 1150D})
+        Dim Report = Prepare(New PayslipReport(ConnStr, SourceEnum.Portal))
+        SetDate(Report, DateSelectionEnum.PayMonthFrom, "03/2024")
+        SetDate(Report, DateSelectionEnum.PayMonthTo, "03/2024")
+
+        Dim Engine = TestData.Engine(Report)
+        Dim Slip = Assert.Single(Engine.GetRegisteredData("Payslip").Cast(Of Raldano.Bayan.Business.Reports.Views.BuiltIn.Payroll.Payslip.Payslip)())
+        Dim Line = Assert.Single(Engine.GetRegisteredData("Allowance").Cast(Of Raldano.Bayan.Business.Reports.Views.BuiltIn.Payroll.Payslip.Allowance)())
+        Dim Cut = Assert.Single(Engine.GetRegisteredData("Deduction").Cast(Of Raldano.Bayan.Business.Reports.Views.BuiltIn.Payroll.Payslip.Deduction)())
+
+        Assert.Equal("000001|1000|1150|ACC-1|Downtown", Slip.EmployeeNumber & "|" & Slip.BasicSalary.ToString("0") & "|" & Slip.NetSalary.ToString("0") & "|" & Slip.BankAccountNumber & "|" & Slip.BankBranchName)
+        Assert.Equal("HOU|Housing|200", Line.AllowanceCode & "|" & Line.AllowanceName & "|" & Line.TotalAmount.ToString("0"))
+        Assert.Equal("Loan|50|1", Cut.DeductionName & "|" & Cut.DeductionValue.ToString("0") & "|" & Cut.Count.ToString("0"))
+    End Sub
+
 End Class

@@ -1455,6 +1455,7 @@ CREATE TABLE [EmployeeVacations] (
   [WFRequestID] integer,
   [PrepaymentID] int,
   [VacationAmount] decimal,
+  [Status] tinyint,
   [Accrued] bit,
   [CreditDays] decimal,
   [AddByReimbursement] decimal,

@@ -17,6 +17,14 @@ Public Class Allowance
     ''' start as Nothing.
     ''' </summary>
     Public Property Inkind As Boolean = False
+    ''' <summary>
+    ''' The payslip's in-kind test (PayslipReport.2.vb), read from Inkind.
+    ''' </summary>
+    Public ReadOnly Property IsInkind As Boolean
+        Get
+            Return Inkind
+        End Get
+    End Property
     Public Property Recurring As Boolean = True
     Public Property Taxable As Boolean = False
     Public Property FixedIncomeTax As Boolean = False

@@ -30,6 +30,8 @@ Public Class EmployeeVacation
     Public Property WFRequestID As Nullable(Of Long)
     Public Property PrepaymentID As Nullable(Of Integer)
     Public Property VacationAmount As Nullable(Of Decimal)
+    ' Read or written by 002_Raldano/src/Bayan/Business/Reports/PayslipReport.2.vb; not a column of the first commit's store table.
+    Public Property Status As Byte
 
     ''' <summary>
     ''' Navigations are Overridable so Entity Framework can lazy-load them through proxies.

@@ -50,6 +50,19 @@ Public Class MonthlyPayrollDeduction
         End Get
     End Property
     ''' <summary>
+    ''' The payslip's deduction value and count (PayslipReport.2.vb), read from TotalAmount and DeductionDays.
+    ''' </summary>
+    Public ReadOnly Property DeductionValue As Nullable(Of Decimal)
+        Get
+            Return TotalAmount
+        End Get
+    End Property
+    Public ReadOnly Property Count As Nullable(Of Decimal)
+        Get
+            Return DeductionDays
+        End Get
+    End Property
+    ''' <summary>
     ''' The employee's full name, read from the payroll row's employee.
     ''' </summary>
     Public ReadOnly Property FullName As String

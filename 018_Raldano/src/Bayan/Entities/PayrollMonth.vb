@@ -13,6 +13,14 @@ Public Class PayrollMonth
     Public Property StartDate As DateTime
     Public Property EndDate As DateTime
     ''' <summary>
+    ''' The pay month's start (PayslipReport.2.vb orders pay months by it), read from StartDate.
+    ''' </summary>
+    Public ReadOnly Property PayStart As DateTime
+        Get
+            Return StartDate
+        End Get
+    End Property
+    ''' <summary>
     ''' Whole days, while the two sums below are Decimal, so fractional days can be totalled.
     ''' </summary>
     Public Property MonthCalendarDays As Integer

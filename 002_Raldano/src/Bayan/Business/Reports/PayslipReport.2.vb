@@ -120,7 +120,7 @@ Namespace Bayan.Business.Reports
                           ' for in-kind allowance types.
                           Return p.AllowanceType.IsInkind AndAlso
                                  ((Me.FilterView.FilterCriteriaWhere(p.AllowanceType))(p))
-                      End Function).Select(Function(p) p.ToPaySlipView()).ToList()
+                      End Function).Select(Function(p) p.ToInkindPaySlipView()).ToList()
             Return data
         End Function
 

@@ -29,6 +29,11 @@ Public Class EmployeeVacationView
     Public Property AdjustmentFlag As String
     Public Property StartDate As Date
     Public Property Terminated As Boolean
+    ''' <summary>
+    ''' The employee vacation and the payroll row of this view (PayslipReport.2.vb).
+    ''' </summary>
+    Public Property Vacation As Raldano.Bayan.Entities.EmployeeVacation
+    Public Property Payslip As Raldano.Bayan.Entities.MonthlyPayroll
 
 End Class
 End Namespace

@@ -43,7 +43,7 @@ Namespace Bayan.Business.Reports
                     ' Keeps only payroll rows whose cluster, property, pay month and employee
                     ' number match a FilterView row. The LINQ join returns one result per matching
                     ' pair, so a duplicated filter row duplicates the payroll row.
-                    _MonthlyPayRollList = FunctionsModule.GetMonthlyPayrolls(DataContext, ClusterCode, PropertyCode, ConsideredPayrollMonths).Join(FilterView, Function(MonthlyPayroll)
+                    _MonthlyPayRollList = FunctionsModule.GetMonthlyPayrolls(DataContext, ClusterCode, PropertyCode, ConsideredPayrollMonths).AsEnumerable().Join(FilterView, Function(MonthlyPayroll)
                                                                                                                                                              Return New KeyFour(MonthlyPayroll.ClusterCode, MonthlyPayroll.PropertyCode, MonthlyPayroll.PayMonth, MonthlyPayroll.EmployeeNumber)
                                                                                                                                                          End Function, Function(Filter)
 
@@ -95,12 +95,12 @@ Namespace Bayan.Business.Reports
                         Case SourceEnum.Portal
                             _FilterView = GetFilterView(True)
                         Case SourceEnum.ESS
-                            _FilterView = FunctionsModule.GetMonthlyPayrolls(DataContext, ClusterCode, PropertyCode, ConsideredPayrollMonths).Where(Function(MonthlyPayroll)
+                            _FilterView = FunctionsModule.GetMonthlyPayrolls(DataContext, ClusterCode, PropertyCode, ConsideredPayrollMonths).AsEnumerable().Where(Function(MonthlyPayroll)
                                                                                                                                                         Return MonthlyPayroll.EmployeeNumber = FilterCriteiraObj.CommonVeriables.LoginEmployeeNumber
                                                                                                                                                     End Function).Select(Function(MonthlyPayroll)
                                                                                                                                                                              Return New FilterView() With {.ClusterCode = MonthlyPayroll.ClusterCode, .PropertyCode = MonthlyPayroll.PropertyCode, .CanViewSalaries = True, .PayMonth = MonthlyPayroll.PayMonth,
                                                                                                                                                                                                   .EmployeeNumber = MonthlyPayroll.EmployeeNumber, .EmployeeTypeCode = MonthlyPayroll.EmployeeTypeCode, .UnitID = MonthlyPayroll.UnitID, .OccupationCode = MonthlyPayroll.OccupationCode}
-                                                                                                                                                                         End Function)
+                                                                                                                                                                         End Function).AsQueryable()
                     End Select
                 End If
                 Return _FilterView

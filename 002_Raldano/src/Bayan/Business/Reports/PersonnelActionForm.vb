@@ -21,7 +21,7 @@ Partial Public Class PersonnelActionForm
     End Property
     Public Overrides ReadOnly Property ReportID() As Constants.ReportType
         Get
-            Return ReportType.PersonnelActionForm
+            Return Constants.ReportType.PersonnelActionForm
         End Get
     End Property
 
@@ -591,66 +591,66 @@ Partial Public Class PersonnelActionForm
             ' NameOf keeps only the last identifier, so these names are "Employee" and
             ' "GradeMovement". Each name must equal the data set name it refers to. Those names
             ' come from the bare type name, the same way DataSetNames builds them with Type.Name.
-            relations.Add(New Relation() With {.ParentName = NameOf(CustomReport.DataSource.Employee),
+            relations.Add(New Relation() With {.ParentName = NameOf(Views.BuiltIn.HR.PersonalActionForm.Employee),
                                                .ParentColumns = Relation.GetEmployeeKeyColumns,
                                                .ChildName = NameOf(Views.BuiltIn.HR.PersonalActionForm.GradeMovement),
                                                .ChildColumns = Relation.GetEmployeeKeyColumns
                                                })
-            relations.Add(New Relation() With {.ParentName = NameOf(CustomReport.DataSource.Employee),
+            relations.Add(New Relation() With {.ParentName = NameOf(Views.BuiltIn.HR.PersonalActionForm.Employee),
                                                .ParentColumns = Relation.GetEmployeeKeyColumns,
                                                .ChildName = NameOf(Views.BuiltIn.HR.PersonalActionForm.UnitMovement),
                                                .ChildColumns = Relation.GetEmployeeKeyColumns
                                                })
-            relations.Add(New Relation() With {.ParentName = NameOf(CustomReport.DataSource.Employee),
+            relations.Add(New Relation() With {.ParentName = NameOf(Views.BuiltIn.HR.PersonalActionForm.Employee),
                                                .ParentColumns = Relation.GetEmployeeKeyColumns,
                                                .ChildName = NameOf(Views.BuiltIn.HR.PersonalActionForm.OccupationMovement),
                                                .ChildColumns = Relation.GetEmployeeKeyColumns
                                                })
-            relations.Add(New Relation() With {.ParentName = NameOf(CustomReport.DataSource.Employee),
+            relations.Add(New Relation() With {.ParentName = NameOf(Views.BuiltIn.HR.PersonalActionForm.Employee),
                                                .ParentColumns = Relation.GetEmployeeKeyColumns,
                                                .ChildName = NameOf(Views.BuiltIn.HR.PersonalActionForm.SalaryMovement),
                                                .ChildColumns = Relation.GetEmployeeKeyColumns
                                                })
-            relations.Add(New Relation() With {.ParentName = NameOf(CustomReport.DataSource.Employee),
+            relations.Add(New Relation() With {.ParentName = NameOf(Views.BuiltIn.HR.PersonalActionForm.Employee),
                                                .ParentColumns = Relation.GetEmployeeKeyColumns,
                                                .ChildName = NameOf(CustomReport.DataSource.EmployeeDependant),
                                                .ChildColumns = Relation.GetEmployeeKeyColumns
                                                })
-            relations.Add(New Relation() With {.ParentName = NameOf(CustomReport.DataSource.Employee),
+            relations.Add(New Relation() With {.ParentName = NameOf(Views.BuiltIn.HR.PersonalActionForm.Employee),
                                                .ParentColumns = Relation.GetEmployeeKeyColumns,
                                                .ChildName = NameOf(CustomReport.DataSource.PersonalActionForm.EmployeeProfileAllowance),
                                                .ChildColumns = Relation.GetEmployeeKeyColumns
                                                })
-            relations.Add(New Relation() With {.ParentName = NameOf(CustomReport.DataSource.Employee),
+            relations.Add(New Relation() With {.ParentName = NameOf(Views.BuiltIn.HR.PersonalActionForm.Employee),
                                                .ParentColumns = Relation.GetEmployeeKeyColumns,
                                                .ChildName = NameOf(CustomReport.DataSource.PersonalActionForm.EmployeePropertyAllowance),
                                                .ChildColumns = Relation.GetEmployeeKeyColumns
                                                })
-            relations.Add(New Relation() With {.ParentName = NameOf(CustomReport.DataSource.Employee),
+            relations.Add(New Relation() With {.ParentName = NameOf(Views.BuiltIn.HR.PersonalActionForm.Employee),
                                                .ParentColumns = Relation.GetEmployeeKeyColumns,
                                                .ChildName = NameOf(CustomReport.DataSource.EmployeeTicketBalance),
                                                .ChildColumns = Relation.GetEmployeeKeyColumns
                                                })
-            relations.Add(New Relation() With {.ParentName = NameOf(CustomReport.DataSource.Employee),
+            relations.Add(New Relation() With {.ParentName = NameOf(Views.BuiltIn.HR.PersonalActionForm.Employee),
                                                .ParentColumns = Relation.GetEmployeeKeyColumns,
                                                .ChildName = "EmployeeVacationBalance",
                                                .ChildColumns = Relation.GetEmployeeKeyColumns
                                                })
-            relations.Add(New Relation() With {.ParentName = NameOf(CustomReport.DataSource.Employee),
+            relations.Add(New Relation() With {.ParentName = NameOf(Views.BuiltIn.HR.PersonalActionForm.Employee),
                                                .ParentColumns = Relation.GetEmployeeKeyColumns,
                                                .ChildName = NameOf(CustomReport.DataSource.EmployeeVacationEntitlement),
                                                .ChildColumns = Relation.GetEmployeeKeyColumns
                                                })
-            relations.Add(New Relation() With {.ParentName = NameOf(CustomReport.DataSource.Employee),
+            relations.Add(New Relation() With {.ParentName = NameOf(Views.BuiltIn.HR.PersonalActionForm.Employee),
                                                .ParentColumns = Relation.GetEmployeeKeyColumns,
                                                .ChildName = NameOf(CustomReport.DataSource.TerminationReason),
                                                .ChildColumns = Relation.GetEmployeeKeyColumns
                                                })
             ' Here the property source is the parent and Employee the child, the reverse of the
             ' relations above, and the link is on cluster and property only.
-            relations.Add(New Relation() With {.ParentName = NameOf(CustomReport.DataSource.PropertyView),
+            relations.Add(New Relation() With {.ParentName = NameOf(CustomReport.DataSource.AR3.PropertyView),
                                                .ParentColumns = {"ClusterCode", "ProeprtyCode"},
-                                               .ChildName = NameOf(CustomReport.DataSource.Employee),
+                                               .ChildName = NameOf(Views.BuiltIn.HR.PersonalActionForm.Employee),
                                                .ChildColumns = {"ClusterCode", "ProeprtyCode"}
                                                        })
 

@@ -17,7 +17,7 @@ Namespace Bayan.Business.Reports.ReportViews
         Public Property Accrued As Boolean
     End Class
 
-    Public Class MonthlyPayRollVacationView
+    Partial Public Class MonthlyPayRollVacationView
         Inherits EmployeeBaseView
         Public Property PayMonth As String
         Public Property VacationTypeCode As String

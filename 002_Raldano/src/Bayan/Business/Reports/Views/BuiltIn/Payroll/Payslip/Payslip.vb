@@ -55,7 +55,7 @@ Namespace Bayan.Business.Reports.Views.BuiltIn.Payroll.Payslip
     ''' <summary>
     ''' Represents the payslip deduction details.
     ''' </summary>
-    Public Class Deduction
+    Partial Public Class Deduction
         Public Property ClusterCode As String
 
         Public Property PropertyCode As String
