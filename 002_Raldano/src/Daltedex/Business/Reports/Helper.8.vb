@@ -140,7 +140,7 @@ Partial Public Module Helper
             Throw New Exception("Description is not filled")
         End If
 
-        Dim OtherOptionsObj As List(Of FilterSelection(Of OtherOptionsEnum)) = FilterCriteiraObj.OtherOptionsSelectionList.Where(Function(xRecord) xRecord Is Nothing = False And xRecord.Value Is Nothing = False).ToList()
+        Dim OtherOptionsObj As List(Of FilterSelection(Of OtherOptionsEnum)) = FilterCriteiraObj.OtherOptionsSelectionList.Where(Function(xRecord) TypeOf xRecord Is DataSourceSelection(Of OtherOptionsEnum, KeyValuePair(Of Integer, String)) And xRecord.Value Is Nothing = False).ToList()
         If OtherOptionsObj.Count = 0 Then
             Throw New Exception("Not Registed option")
         End If

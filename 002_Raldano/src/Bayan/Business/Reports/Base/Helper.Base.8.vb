@@ -150,7 +150,7 @@ Partial Public Module Helper
         ' True here means no entry with this description has been seen yet. It flips to False on
         ' the first match.
         Dim IsFound As Boolean = True
-        For Each RowItem In OtherOptionsObj
+        For Each RowItem In OtherOptionsObj.OfType(Of DataSourceSelection(Of OtherOptionsEnum, KeyValuePair(Of Integer, String)))()
             Dim CurrentItem = DirectCast(RowItem, DataSourceSelection(Of OtherOptionsEnum, KeyValuePair(Of Integer, String)))
             ' Every entry with this description adds to the result, not just the first one.
             If CurrentItem.Description = EnumTypeLexicon Then

@@ -268,12 +268,12 @@ Namespace Bayan.Business.Reports
                           Select New FilterView() With {
                               .ClusterCode = Employee.ClusterCode,
                               .PropertyCode = Employee.PropertyCode,
-                              .CanViewSalaries = EmployeeType.CanViewSalaries,
-                              .PayMonth = Employee.PayMonth,
                               .EmployeeNumber = Employee.EmployeeNumber,
                               .EmployeeTypeCode = Employee.EmployeeTypeCode,
                               .UnitID = Employee.UnitID,
-                              .OccupationCode = Employee.OccupationCode
+                              .OccupationCode = Employee.OccupationCode,
+                              .CanViewSalaries = EmployeeType.CanViewSalaries,
+                              .PayMonth = Employee.PayMonth
                           }
                         ).Distinct()
 
@@ -302,12 +302,12 @@ Namespace Bayan.Business.Reports
                     Select New FilterView() With {
                         .ClusterCode = Employee.ClusterCode,
                         .PropertyCode = Employee.PropertyCode,
-                        .CanViewSalaries = False,
-                        .PayMonth = SelectedPayMonth,
                         .EmployeeNumber = Employee.EmployeeNumber,
                         .EmployeeTypeCode = Employee.EmployeeTypeCode,
                         .UnitID = Employee.UnitID,
-                        .OccupationCode = Employee.OccupationCode
+                        .OccupationCode = Employee.OccupationCode,
+                        .CanViewSalaries = False,
+                        .PayMonth = SelectedPayMonth
                     }).Distinct()
         End Function
 

@@ -43,7 +43,7 @@ Partial Public Class TurnOverReport
         Dim LastDay = If(Month Is Nothing, Date.MaxValue, Month.EndDate)
         Dim Current = PayMonthPayrolls(PayMonth)
         Dim Previous = PayMonthPayrolls(GetPreviousPayMonth())
-        Dim YearNumber = CInt(Left(PayMonth, 4))
+        Dim YearNumber = CInt(Right(PayMonth, 4))
         Dim Budgets = DataContext.Set(Of Entities.Budget)().Where(Function(B) B.ClusterCode = ClusterCode And B.PropertyCode = PropertyCode And B.BudgetYear = YearNumber).ToList()
         Dim Employees = GetFilteredEmployeeEntities()
         Dim Numbers = Employees.Select(Function(E) E.EmployeeNumber).ToList()

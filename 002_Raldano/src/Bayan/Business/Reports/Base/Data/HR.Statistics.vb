@@ -93,7 +93,7 @@ Partial Public Class BudgetReport
     ''' count and pay range, and how far the employee's basic salary falls outside that range.
     ''' </summary>
     Private Function GetAnnualBudgetDiscrepancy() As List(Of AnuualBudgetDiscrepancyView)
-        Dim Year = CInt(Left(PayMonth, 4))
+        Dim Year = CInt(Right(PayMonth, 4))
         Dim Budgets = DataContext.Set(Of Entities.Budget)().Where(Function(B) B.ClusterCode = ClusterCode And B.PropertyCode = PropertyCode And B.BudgetYear = Year).ToList()
         Dim Units = Helper.GetThreeLevelAdminUnits(DataContext, ClusterCode, PropertyCode, DisplayAlternateNames)
         Dim Occupations = DataContext.Set(Of Entities.Occupation)().Where(Function(O) O.ClusterCode = ClusterCode And O.PropertyCode = PropertyCode).ToList()
@@ -231,13 +231,13 @@ Partial Public Class HeadCountByMonthReport
     Private Function GetHeadCountByMonthReport() As List(Of HeadCountByMonthView)
         Dim Numbers = GetFilterView().Select(Function(F) F.EmployeeNumber).Distinct().ToList()
         Dim Payrolls = DataContext.Set(Of Entities.MonthlyPayroll)().
-            Where(Function(P) P.ClusterCode = ClusterCode And P.PropertyCode = PropertyCode And P.PayMonth.StartsWith(Year) And Numbers.Contains(P.EmployeeNumber)).ToList()
+            Where(Function(P) P.ClusterCode = ClusterCode And P.PropertyCode = PropertyCode And P.PayMonth.EndsWith(Year) And Numbers.Contains(P.EmployeeNumber)).ToList()
         Dim Units = Helper.GetThreeLevelAdminUnits(DataContext, ClusterCode, PropertyCode, DisplayAlternateNames)
         Dim Rows As New List(Of HeadCountByMonthView)
         For Each G In Payrolls.GroupBy(Function(P) New With {Key P.PayMonth, Key .UnitID = If(P.UnitID, 0)})
             Dim Levels As New AdminUnitThreeLevelView
             FillUnitLevels(Levels, G.Key.UnitID, Units)
-            Dim MonthNumber = Right(G.Key.PayMonth, 2)
+            Dim MonthNumber = Left(G.Key.PayMonth, 2)
             Rows.Add(New HeadCountByMonthView With {.ClusterCode = ClusterCode, .PropertyCode = PropertyCode, .UnitID = G.Key.UnitID.ToString(),
                      .UnitCode = Levels.UnitCode, .UnitName = Levels.UnitName, .ParentUnitID = Levels.ParentUnitID,
                      .Level1UnitCode = Levels.Level1UnitCode, .Level1UnitName = Levels.Level1UnitName, .Level1RecordOrder = Levels.Level1RecordOrder,
@@ -296,7 +296,7 @@ Partial Public Class ManningReport
     ''' budgeted maximum count of the year.
     ''' </summary>
     Private Function GetManningDS() As List(Of ManningView)
-        Dim Year = Left(PayMonth, 4)
+        Dim Year = Right(PayMonth, 4)
         Dim YearNumber = CInt(Year)
         Dim Properties = If(PropertyList Is Nothing OrElse PropertyList.Count = 0, New List(Of String) From {PropertyCode}, PropertyList)
         Dim Rows As New List(Of ManningView)
@@ -306,7 +306,7 @@ Partial Public Class ManningReport
             Dim PropertyName = If(PropertyRow Is Nothing, Prop, If(DisplayAlternateNames, PropertyRow.PropertyNameAlternate, PropertyRow.PropertyName))
             Dim Units = Helper.GetThreeLevelAdminUnits(DataContext, ClusterCode, Prop, DisplayAlternateNames)
             Dim Payrolls = DataContext.Set(Of Entities.MonthlyPayroll)().
-                Where(Function(X) X.ClusterCode = ClusterCode And X.PropertyCode = Prop And X.PayMonth.StartsWith(Year)).ToList().
+                Where(Function(X) X.ClusterCode = ClusterCode And X.PropertyCode = Prop And X.PayMonth.EndsWith(Year)).ToList().
                 Where(Function(X) String.CompareOrdinal(X.PayMonth, PayMonth) <= 0).ToList()
             Dim Budgets = DataContext.Set(Of Entities.Budget)().Where(Function(B) B.ClusterCode = ClusterCode And B.PropertyCode = Prop And B.BudgetYear = YearNumber).ToList()
             Dim UnitIDs = Payrolls.Select(Function(X) If(X.UnitID, 0)).Union(Budgets.Select(Function(B) B.UnitID)).Distinct().ToList()

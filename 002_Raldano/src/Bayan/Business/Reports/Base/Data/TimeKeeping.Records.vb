@@ -166,9 +166,9 @@ Partial Public MustInherit Class BayanReportBase
     ''' and, for the year to the pay month, their sums.
     ''' </summary>
     Public Function GetMonthlyWorkingDaysDS() As List(Of MonthlyWorkingDaysView)
-        Dim Year = Left(PayMonth, 4)
+        Dim Year = Right(PayMonth, 4)
         Dim Payrolls = DataContext.Set(Of Entities.MonthlyPayroll)().
-            Where(Function(P) P.ClusterCode = ClusterCode And P.PropertyCode = PropertyCode And P.PayMonth.StartsWith(Year)).ToList().
+            Where(Function(P) P.ClusterCode = ClusterCode And P.PropertyCode = PropertyCode And P.PayMonth.EndsWith(Year)).ToList().
             Where(Function(P) String.CompareOrdinal(P.PayMonth, PayMonth) <= 0).ToList()
         Dim Employees = GetFilteredEmployeeEntities()
         Dim Currencies = DataContext.Set(Of Entities.Currency)().Where(Function(C) C.ClusterCode = ClusterCode).ToList()

@@ -27,7 +27,7 @@ Partial Public Class Warning
     ''' </summary>
     Public Overrides Function GetDataSource() As Object
         Return (From Warning In DataContext.Set(Of Entities.EmployeeWarning)().Where(Function(x) x.ClusterCode = ClusterCode And x.PropertyCode = PropertyCode).ToList()
-                Where WarningIDs.Contains(Warning.WarningID)
+                Where WarningIDs IsNot Nothing AndAlso WarningIDs.Contains(Warning.WarningID)
                 Select New Reports.Views.Custom.HR.Warning With {
                     .ClusterCode = Warning.ClusterCode,
                     .PropertyCode = Warning.PropertyCode,

@@ -516,8 +516,9 @@ Namespace Daltedex.Business.Reports.CustomReport.DataSource.Base
             Get
                 If _WFRequestEntities Is Nothing Then
                     ' Requests of the current property whose ID is in RequestIDList; an empty list
-                    ' gives no rows. Loaded once, then cached.
-                    _WFRequestEntities = DataContext.GetRequestsByPropertyCode(ClusterCode, PropertyCode).Where(Function(R) _RequestIDList.Contains(R.RequestID)).ToList()
+                    ' (or none) gives no rows. Loaded once, then cached.
+                    Dim Ids = If(_RequestIDList, New List(Of Int64))
+                    _WFRequestEntities = DataContext.GetRequestsByPropertyCode(ClusterCode, PropertyCode).Where(Function(R) Ids.Contains(R.RequestID)).ToList()
                 End If
                 Return _WFRequestEntities
             End Get
