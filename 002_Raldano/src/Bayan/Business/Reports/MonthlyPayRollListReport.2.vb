@@ -30,10 +30,10 @@ Partial Public Class MonthlyPayRollListReport
         Dim _PayRollListHelperView = GetMonthlyPayrollListHelperView(_MonthlyPayrolls, _Employees, _Occupations, _Grades, Me.FilterView)
 
         'Get Monthly Payroll Deduction
-        Dim Deductions = ST.GetDeductions(ClusterCode, PropertyCode)
+        Dim Deductions = ST.GetDeductions(ClusterCode, PropertyCode).ToList()
         ' Uses the same months and FilterView as the view above, so the join below matches on the
         ' same employee and month set.
-        Dim _MonthlyPayrollDeduction = FunctionsModule.GetMonthlyPayrollDeductions(DataContext, ClusterCode, PropertyCode, ConsideredPayrollMonths, FilterView)
+        Dim _MonthlyPayrollDeduction = FunctionsModule.GetMonthlyPayrollDeductions(DataContext, ClusterCode, PropertyCode, ConsideredPayrollMonths, FilterView).ToList()
 
         ' Cross join, so every deduction type is listed for every employee-month, even with no
         ' payroll record. For example, 3 employee-months and 4 deduction types give 12 rows before
@@ -74,7 +74,7 @@ Partial Public Class MonthlyPayRollListReport
                                 From MonthlyDeduction In MonthlyDeductionGroup.DefaultIfEmpty() _
                                     Where _
                                             If(HideZeroRecords, EmployeeDeduction.TotalDeductions <> 0, True) And _
-                                            If(HideZeroColumns = False, True, CBool(If(MonthlyDeduction.TotalAmount.HasValue, MonthlyDeduction.TotalAmount, 0))) _
+                                            If(HideZeroColumns = False, True, MonthlyDeduction IsNot Nothing AndAlso CBool(If(MonthlyDeduction.TotalAmount.HasValue, MonthlyDeduction.TotalAmount, 0))) _
                                 Select New Raldano.Bayan.Business.Reports.Views.BuiltIn.Payroll.MonthlyPayrollList.Payroll() With {
                                             .ClusterCode = EmployeeDeduction.ClusterCode,
                                             .PropertyCode = EmployeeDeduction.PropertyCode,

@@ -22,8 +22,8 @@ Partial Public Class MonthlyPayRollListReport
 		Dim Grades = ST.GetGrades(ClusterCode, PropertyCode)
 		Dim Occupations = ST.GetOccupations(ClusterCode, PropertyCode)
 		Dim MonthlyPayrollView = GetMonthlyPayrollListHelperView(MonthlyPayrolls, Employees, Occupations, Grades, FilterView)
-		Dim VariableAllowances = ST.GetAllowances(ClusterCode, PropertyCode)
-		Dim VariableAllowancesDetails = GetMonthlyPayrollAllowances(DataContext, ClusterCode, PropertyCode, ConsideredPayrollMonths, FilterView)
+		Dim VariableAllowances = ST.GetAllowances(ClusterCode, PropertyCode).ToList()
+		Dim VariableAllowancesDetails = GetMonthlyPayrollAllowances(DataContext, ClusterCode, PropertyCode, ConsideredPayrollMonths, FilterView).ToList()
 
 		' Pairs every employee pay month with every allowance type, so types with no recorded
 		' amount still produce rows. For example, 3 pay months times 4 allowance types gives 12
@@ -63,7 +63,7 @@ Partial Public Class MonthlyPayRollListReport
 		Dim GetPayrollAllowances = From EmployeeAllowance In EmployeeAllowances
 								   Group Join MonthlyAllowance In VariableAllowancesDetails On EmployeeAllowance.EmployeeNumber Equals MonthlyAllowance.EmployeeNumber And EmployeeAllowance.PayMonth Equals MonthlyAllowance.PayMonth And EmployeeAllowance.DetailCode Equals MonthlyAllowance.AllowanceCode Into MonthlyAllowanceGroup = Group
 								   From MonthlyAllowance In MonthlyAllowanceGroup.DefaultIfEmpty
-								   Where (If(HideZeroColumns = False, False, CBool(If(MonthlyAllowance.TotalAmount, 0))) <> If(HideZeroColumns = False, True, False)) AndAlso
+								   Where (If(HideZeroColumns = False, False, MonthlyAllowance IsNot Nothing AndAlso CBool(If(MonthlyAllowance.TotalAmount, 0))) <> If(HideZeroColumns = False, True, False)) AndAlso
 									   ((AllowanceType = AllowanceType.All Or (AllowanceType = AllowanceType.InKindAllowances And EmployeeAllowance.InKind)) Or (AllowanceType = AllowanceType.NonInKindAllowances And Not EmployeeAllowance.InKind)) And
 									   (((Not HideZeroRecords Or (HideZeroRecords And AllowanceType = AllowanceType.All And EmployeeAllowance.TotalInKindAllowances + EmployeeAllowance.TotalAllowances <> 0)) Or
 									   (HideZeroRecords And AllowanceType = AllowanceType.NonInKindAllowances And EmployeeAllowance.TotalAllowances <> 0)) Or

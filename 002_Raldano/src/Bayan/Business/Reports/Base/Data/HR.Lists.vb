@@ -79,7 +79,11 @@ Partial Public Class TurnOverReport
             Row.Index = If(Row.BudgetHeadCount.Value = 0, 0D, Math.Round(Row.CurrentMonthHeadCount.Value / Row.BudgetHeadCount.Value * 100D, 2))
             Rows.Add(Row)
         Next
-        Return WithNamesAndUnits(Rows)
+        ' The rows are per unit and carry no employee, so only the unit levels are filled.
+        Dim HelperClass = GetEmployeeHelperClass(Rows)
+        HelperClass.ApplyThreeLevelView = True
+        HelperClass.Execute()
+        Return Rows
     End Function
 
 End Class

@@ -22,7 +22,8 @@ Partial Public MustInherit Class BayanReportBase
         End If
         Dim ShowCash = Not DesignView AndAlso Helper.IsOptionSelected(FilterCriteiraObj, OptionsEnum.ShowCashList)
         Dim TransferType = BankTransferTypeEnum.All
-        If Not DesignView AndAlso FilterCriteiraObj.OtherOptionsSelectionList.Any(Function(x) x IsNot Nothing AndAlso x.Value IsNot Nothing) Then
+        Dim TransferTypeLexicon = Lexicon.GetLexicon(GetType(BankTransferTypeEnum).Name)
+        If Not DesignView AndAlso FilterCriteiraObj.OtherOptionsSelectionList.Any(Function(x) x IsNot Nothing AndAlso x.Value IsNot Nothing AndAlso x.Description = TransferTypeLexicon) Then
             Dim Selected = Helper.GetSelectedOtherOptionValue(Of BankTransferTypeEnum)(FilterCriteiraObj)
             If Selected.Count > 0 Then TransferType = Selected.First
         End If
