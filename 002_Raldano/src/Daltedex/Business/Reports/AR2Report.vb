@@ -55,7 +55,7 @@ Namespace Daltedex.Business.Reports
 
             ' Name and address switch to the alternate-language fields only when the alternate
             ' language code is "ARA"; other fields are always the primary values.
-            Dim PropertyDS = (From P In (New PropertyPrst(DataContext)).GetAll() Where P.ClusterCode = ClusterCode And P.PropertyCode = PropertyCode Select New PropertyView With {.ClusterCode = P.ClusterCode, .PropertyCode = P.PropertyCode, .SocialSecurityPropertyName = P.SocialSecurityPropertyName, .PropertyName = If(P.PropertyPreference.AlternateLanguageCode = "ARA", P.PropertyNameAlternate, P.PropertyName), .PropertyIncomeTaxNumber = P.PropertyIncomeTaxNumber, .PropertyAddress = If(P.PropertyPreference.AlternateLanguageCode = "ARA", P.PropertyAddressAlternate, P.PropertyAddress), .LocalCurrencyDecimals = P.Country.Currency.CurrencyDecimals}).ToList()
+            Dim PropertyDS = (From P In (New PropertyPrst(DataContext)).GetAll() Where P.ClusterCode = ClusterCode And P.PropertyCode = PropertyCode Select New PropertyView With {.ClusterCode = P.ClusterCode, .PropertyCode = P.PropertyCode, .SocialSecurityPropertyName = P.SocialSecurityPropertyName, .PropertyName = If(P.PropertyPreference.AlternateLanguageCode = "ARA", P.PropertyNameAlternate, P.PropertyName), .PropertyIncomeTaxNumber = P.PropertyIncomeTaxNumber, .PropertyAddress = If(P.PropertyPreference.AlternateLanguageCode = "ARA", P.PropertyAddressAlternate, P.PropertyAddress), .LocalCurrencyDecimals = If(CType(P.Country.Currency.CurrencyDecimals, Integer?), 0)}).ToList()
 
             ' If no property matches the cluster and property codes, indexing (0) throws. With 3
             ' currency decimals the format becomes "#,##0.000".

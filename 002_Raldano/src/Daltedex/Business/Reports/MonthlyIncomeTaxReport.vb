@@ -170,7 +170,7 @@ Namespace Daltedex.Business.Reports
         End Sub
 
         Public Overrides Sub RegisterOtherOptions()
-            Helper.AddOtherOptionsToFilterCriteiraObj(Of Constants.ReportType)(FilterCriteiraObj, OtherOptionsEnum.ReportView)
+            Helper.AddOtherOptionsToFilterCriteiraObj(Of ReportType)(FilterCriteiraObj, OtherOptionsEnum.ReportView)
             AddEmployeeStatusOption()
         End Sub
 

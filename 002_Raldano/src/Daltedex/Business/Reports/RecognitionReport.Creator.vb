@@ -97,6 +97,8 @@ Namespace Daltedex.Business.Reports
                                                    {
                                                    .ClusterCode = ByEmployee.ClusterCode,
                                                    .PropertyCode = ByEmployee.RequestedByPropertyCode,
+                                                   .CanViewSalaries = False,
+                                                   .PayMonth = "",
                                                    .EmployeeNumber = ByEmployee.RequestedByNumber,
                                                    .EmployeeTypeCode = ByEmployee.Employee.EmployeeTypeCode,
                                                    .UnitID = ByEmployee.RequestedBy.UnitID,

@@ -226,8 +226,6 @@ Namespace Daltedex.Business.Reports
         Cash = 1
         InKind = 2
         All = 3
-        ''' <summary>The payroll list's name for cash allowances.</summary>
-        Monetary = Cash
     End Enum
 
     Public Enum TaxEnum

@@ -53,7 +53,7 @@ Public Class Vacation : Inherits Base.WFRequest
     ''' </summary>
     Public Overrides Function GetDataSource() As Object
         Dim VacationTypes = ST.GetVacationTypes(ClusterCode, PropertyCode).Where(Function(x) x.UsedInWFRequests).ToList()
-        Dim UseTicketAccruals = ST.GetTicketSetup(ClusterCode, PropertyCode).UseTicketAccruals
+        Dim UseTicketAccruals = If(ST.GetTicketSetup(ClusterCode, PropertyCode)?.UseTicketAccruals, False)
         Dim UseAdvancePayment = ST.GetPayrollSetup(ClusterCode, PropertyCode).UseVacationAdvancePayment
         Dim Requests As New List(Of VacationRequest)
         _RequestDetails = New List(Of VacationRequestDetails)

@@ -24,7 +24,7 @@ Namespace Daltedex.Business.Reports.CustomReport.DataSource
         ''' </summary>
         Public Overrides Function GetDataSource() As Object
 
-            Dim EmpDegreePersistence = New Bayan.Persistence.DBContext.EmployeeDegreePrst(DataContext)
+            Dim EmpDegreePersistence = New Persistence.DBContext.EmployeeDegreePrst(DataContext)
 
             ' ToList loads this cluster and property's degrees into memory, so the join with
             ' FilterView below runs in memory.

@@ -25,7 +25,7 @@ Namespace Daltedex.Business.Reports.CustomReport.DataSource
         ''' </summary>
         Public Overrides Function GetDataSource() As Object
 
-            Dim EmpPreviousJobPersistence = New Bayan.Persistence.DBContext.EmployeePrevJobPrst(DataContext)
+            Dim EmpPreviousJobPersistence = New Persistence.DBContext.EmployeePrevJobPrst(DataContext)
 
             ' Loaded into memory first, so the join below runs in memory.
             Dim resultOfDB = EmpPreviousJobPersistence.GetAll.Where(Function(EP) EP.ClusterCode = ClusterCode And EP.PropertyCode = PropertyCode).ToList

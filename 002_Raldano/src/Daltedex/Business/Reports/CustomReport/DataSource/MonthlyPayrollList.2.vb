@@ -90,10 +90,10 @@ Namespace Daltedex.Business.Reports.CustomReport.DataSource
                         CDec(If(MonthlyAllowance.TotalAmount.HasValue, MonthlyAllowance.TotalAmount, 0)) <> 0) AndAlso
                     (CInt(AllowanceType) = AllowanceType.All Or
                         CInt(AllowanceType) = AllowanceType.InKind And EmployeeAllowance.InKind Or
-                        CInt(AllowanceType) = AllowanceType.Monetary And Not EmployeeAllowance.InKind) And
+                        CInt(AllowanceType) = AllowanceType.Cash And Not EmployeeAllowance.InKind) And
                     (Not HideZeroRecords Or
                         HideZeroRecords And CInt(AllowanceType) = AllowanceType.All And EmployeeAllowance.TotalInKindAllowances + EmployeeAllowance.TotalAllowances <> 0 Or
-                        HideZeroRecords And CInt(AllowanceType) = AllowanceType.Monetary And EmployeeAllowance.TotalAllowances <> 0 Or
+                        HideZeroRecords And CInt(AllowanceType) = AllowanceType.Cash And EmployeeAllowance.TotalAllowances <> 0 Or
                         HideZeroRecords And CInt(AllowanceType) = AllowanceType.InKind And EmployeeAllowance.TotalInKindAllowances <> 0)
                 Select New Reports.Views.Custom.Payroll.MonthlyPayrollList.Payroll() With
                 {
