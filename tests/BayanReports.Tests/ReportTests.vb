@@ -187,4 +187,86 @@ Public Class ReportTests
         Assert.Equal("Loan|50|1", Cut.DeductionName & "|" & Cut.DeductionValue.ToString("0") & "|" & Cut.Count.ToString("0"))
     End Sub
 
+    ' Attendance: the attendance sheet gives one row per timekeeping day of the period, in employee and date order.
+    <Fact>
+    Public Sub Attendance_sheet_gives_each_day_of_the_period()
+        Dim ConnStr = NewConnectionString()
+        Seed(ConnStr, "000001", "000002")
+        Add(ConnStr,
+            New TKDailySheet With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .EmployeeNumber = "000002", .TKDate = #3/4/2024#, .TKHours = 8D},
+            New TKDailySheet With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .EmployeeNumber = "000001", .TKDate = #3/5/2024#, .TKHours = 6D},
+            New TKDailySheet With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .EmployeeNumber = "000001", .TKDate = #3/4/2024#, .TKHours = 7D},
+            New TKDailySheet With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .EmployeeNumber = "000001", .TKDate = #4/2/2024#, .TKHours = 8D})
+        Dim Report = Prepare(New AttendanceSheetReport(ConnStr, SourceEnum.None))
+        Report.RegisterOtherOptions()
+        ChooseOther(Report, EmployeeStatus.ActiveEmployees)
+        ChooseOther(Report, AttendanceSheetMode.Attendance)
+        ChooseOther(Report, CellOption.OneCell)
+        SetMonth(Report, "03/2024")
+
+        Dim Rows = EngineRows(Of AttendanceSheetView)(Report, "AttendanceSheetView")
+
+        Assert.Equal({"000001|4|7", "000001|5|6", "000002|4|8"}, Rows.Select(Function(R) R.EmployeeNumber & "|" & R.TKDay & "|" & R.TKHours.ToString("0")).ToArray())
+    End Sub
+
+    ' HR statistics: the head count by month counts, per pay month of the chosen year, the employees paid.
+    <Fact>
+    Public Sub Head_count_by_month_counts_the_employees_paid_each_month()
+        Dim ConnStr = NewConnectionString()
+        Seed(ConnStr, "000001", "000002")
+        Add(ConnStr, Payroll("000001", "03/2024", "USD", 1000D), Payroll("000002", "03/2024", "USD", 1000D), Payroll("000001", "04/2024", "USD", 1000D),
+            Payroll("000002", "04/2023", "USD", 1000D))
+        Dim Report = Prepare(New HeadCountByMonthReport(ConnStr, SourceEnum.None))
+        ChooseSingle(Report, "Year", "2024")
+
+        Dim Rows = EngineRows(Of HeadCountByMonthView)(Report, "HeadCountByMonthView")
+
+        Assert.Equal({"03|2", "04|1"}, Rows.Select(Function(R) R.MonthNumber & "|" & R.EmployeeCount).ToArray())
+    End Sub
+
+    ' Social security: the monthly subscription counts this month's members against the previous month's,
+    ' with the social security salaries of those added.
+    <Fact>
+    Public Sub SS_monthly_subscription_counts_members_added_since_the_previous_month()
+        Dim ConnStr = NewConnectionString()
+        Seed(ConnStr, "000001", "000002", "000003")
+        Using Cxt As New Raldano.Bayan.EntityFramework.BayanEntities(ConnStr)
+            For Each E In Cxt.Set(Of Employee)().Where(Function(X) X.EmployeeNumber <> "000003") : E.SSMember = True : Next
+            Cxt.SaveChanges()
+        End Using
+        Dim Rows As New List(Of Object) From {
+            New PayrollMonth With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .PayMonth = "02/2024", .FirstDate = #2/1/2024#, .LastDate = #2/29/2024#, .StartDate = #2/1/2024#, .EndDate = #2/29/2024#},
+            New PayrollMonth With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .PayMonth = "03/2024", .FirstDate = #3/1/2024#, .LastDate = #3/31/2024#, .StartDate = #3/1/2024#, .EndDate = #3/31/2024#}}
+        For Each P In {Payroll("000001", "02/2024", "USD", 1000D), Payroll("000001", "03/2024", "USD", 1000D), Payroll("000002", "03/2024", "USD", 2000D), Payroll("000003", "03/2024", "USD", 3000D)}
+            P.SSSalary = P.BasicSalary
+            Rows.Add(P)
+        Next
+        Add(ConnStr, Rows.ToArray())
+        Dim Report = Prepare(New SocialSecurityMonthlySubscriptionReport(ConnStr, SourceEnum.None))
+        SetDate(Report, DateSelectionEnum.PayMonth, "03/2024")
+
+        Dim Row = Assert.Single(EngineRows(Of SSMonthlySubscriptionView)(Report, "SSMonthlySubscriptionView"))
+
+        Assert.Equal("02/2024|2|1|0|1000|3000|2000", Row.PrevPayMonth & "|" & Row.CurrentEmpCount & "|" & Row.AddedEmpCount & "|" & Row.RemovedEmpCount & "|" &
+                     Row.PrevBalanceAmount.ToString("0") & "|" & Row.CurrentBalanceAmount.ToString("0") & "|" & Row.AddedSSBalances.ToString("0"))
+    End Sub
+
+    ' Workflow: the ticket request report gives each ticket request of the filter's employees, read from its details.
+    <Fact>
+    Public Sub Ticket_request_report_gives_each_ticket_request_with_its_details()
+        Dim ConnStr = NewConnectionString()
+        Seed(ConnStr, "000001")
+        Dim Details = New Raldano.Bayan.Entities.Extensions.WFRequests.TicketsRequest With {.Description = "Home leave", .AdultTickets = 2D, .ChildTickets = 1D}.GetXML()
+        Add(ConnStr,
+            New WFRequest With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .RequestID = 7, .RequestTypeID = Raldano.Bayan.Entities.Extensions.Constants.RequestTypesEnum.TicketRequest, .RequestDate = #3/2/2024#,
+                                .EmployeeNumber = "000001", .RequestedByNumber = "000001", .RequestStateCode = "A", .RequestDetails = Details},
+            New WFRequest With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .RequestID = 8, .RequestTypeID = Raldano.Bayan.Entities.Extensions.Constants.RequestTypesEnum.LoanRequest, .RequestDate = #3/3/2024#,
+                                .EmployeeNumber = "000001", .RequestedByNumber = "000001", .RequestStateCode = "A", .RequestDetails = "<x/>"})
+        Dim Report = Prepare(New TicketRequest(ConnStr, SourceEnum.None))
+
+        Dim Row = Assert.Single(EngineRows(Of Raldano.Bayan.Business.Reports.Views.BuiltIn.Workflow.Ticket.TicketRequest)(Report, "TicketRequest"))
+
+        Assert.Equal("7|000001|Home leave|2|1|0", Row.RequestID & "|" & Row.EmployeeNumber & "|" & Row.Description & "|" & Row.AdultTicketCount.ToString("0") & "|" & Row.ChildTicketCount.ToString("0") & "|" & Row.InfantTicketCount.ToString("0"))
+    End Sub
+
 End Class

@@ -59,10 +59,25 @@ Friend Module TestData
         Report.FilterCriteiraObj.DateSelectionList.Add(New FilterSelection(Of DateSelectionEnum)(Kind, Value))
     End Sub
 
-    ''' <summary>Chooses one value of an "other option" the report registered (as the filter page's list does): the entry listing that key.</summary>
-    Sub ChooseOther(Report As ReportBaseNew, Key As Integer)
+    ''' <summary>The pay month and its first to last day, as the filter page sets them for a month's report.</summary>
+    Sub SetMonth(Report As ReportBaseNew, Month As String)
+        Dim First As New Date(CInt(Month.Substring(3)), CInt(Month.Substring(0, 2)), 1)
+        SetDate(Report, DateSelectionEnum.PayMonth, Month)
+        SetDate(Report, DateSelectionEnum.FromDate, First)
+        SetDate(Report, DateSelectionEnum.ToDate, First.AddMonths(1).AddDays(-1))
+    End Sub
+
+    ''' <summary>A single value the filter page adds for the report under its lexicon caption (e.g. "Year").</summary>
+    Sub ChooseSingle(Report As ReportBaseNew, Caption As String, Value As String)
+        Report.FilterCriteiraObj.OtherOptionsSelectionList.Add(New FilterSelection(Of OtherOptionsEnum)(OtherOptionsEnum.ComboBox, Value) With {.Description = New Lexicon().GetLexiconText(Caption)})
+    End Sub
+
+    ''' <summary>Chooses one value of an "other option" the report registered (as the filter page's list does): the entry of the option's list (named by its enum) listing that key.</summary>
+    Sub ChooseOther(Report As ReportBaseNew, Choice As [Enum])
+        Dim Caption = Lexicon.GetLexicon(Choice.GetType().Name)
+        Dim Key = Convert.ToInt32(Choice)
         For Each O In Report.FilterCriteiraObj.OtherOptionsSelectionList.OfType(Of DataSourceSelection(Of OtherOptionsEnum, KeyValuePair(Of Integer, String)))()
-            If O.DataSource IsNot Nothing AndAlso O.DataSource.Any(Function(I) I.Key = Key) Then O.Value = O.DataSource.First(Function(I) I.Key = Key).Value
+            If O.Description = Caption AndAlso O.DataSource IsNot Nothing AndAlso O.DataSource.Any(Function(I) I.Key = Key) Then O.Value = O.DataSource.First(Function(I) I.Key = Key).Value
         Next
     End Sub
 

@@ -229,6 +229,8 @@ Partial Public Class HeadCountByMonthReport
     ''' employees paid in that month.
     ''' </summary>
     Private Function GetHeadCountByMonthReport() As List(Of HeadCountByMonthView)
+        ' The filter view of a payroll report takes the considered pay months: here the months of the year.
+        If ConsideredPayrollMonths.Count = 0 Then ConsideredPayrollMonths.AddRange(Enumerable.Range(1, 12).Select(Function(M) M.ToString("00") & "/" & Year))
         Dim Numbers = GetFilterView().Select(Function(F) F.EmployeeNumber).Distinct().ToList()
         Dim Payrolls = DataContext.Set(Of Entities.MonthlyPayroll)().
             Where(Function(P) P.ClusterCode = ClusterCode And P.PropertyCode = PropertyCode And P.PayMonth.EndsWith(Year) And Numbers.Contains(P.EmployeeNumber)).ToList()
