@@ -40,4 +40,43 @@ Public Class HRStatisticsTests
         Assert.DoesNotContain(HeadCounts, Function(R) R.GroupCode = "3")
     End Sub
 
+    ' Attendance/TK: employees who keep no attendance record are listed once each; those who keep one
+    ' and those terminated are not.
+    <Fact>
+    Public Sub Employees_without_attendance_lists_each_current_employee_without_an_attendance_record_once()
+        Dim ConnStr = NewConnectionString()
+        Seed(ConnStr, "000001:S", "000002:S", "000003:S", "000004:S")
+        Using Cxt As New Raldano.Daltedex.EntityFramework.DaltedexEntities(ConnStr)
+            For Each E In Cxt.Set(Of Employee)().Where(Function(X) X.EmployeeNumber <> "000002").ToList()
+                E.AttendanceRecord = False
+            Next
+            Cxt.Set(Of Employee)().Single(Function(E) E.EmployeeNumber = "000003").EmployeeStateCode = "T"
+            Cxt.SaveChanges()
+        End Using
+
+        Dim Rows = EngineRows(Prepare(New EmployeesWithoutAttendanceReport(ConnStr, SourceEnum.TimeKeeping)), "EmployeeView")
+
+        Assert.Equal({"000001", "000004"}, Rows.Cast(Of EmployeeView)().Select(Function(R) R.EmployeeNumber).OrderBy(Function(N) N))
+    End Sub
+
+    ' Employee profile: a profile row per reported employee with its lookup names, and its sections
+    ' (here the dependants) hold only the rows of the reported employees.
+    <Fact>
+    Public Sub Employee_profile_gives_the_profile_and_dependants_of_the_reported_employees_only()
+        Dim ConnStr = NewConnectionString()
+        Seed(ConnStr, "000001:S", "000002:M")
+        Add(ConnStr,
+            New EmployeeDependant With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .EmployeeNumber = "000001", .DependantNumber = 1, .DependantName = "Sara", .BirthDate = #6/1/2015#, .MIBeneficiary = True},
+            New EmployeeDependant With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .EmployeeNumber = "000002", .DependantNumber = 1, .DependantName = "Omar", .BirthDate = #6/1/2016#})
+        Dim Report = Prepare(New EmployeeProfileReport(ConnStr, SourceEnum.HumanResources))
+
+        Dim Profile = DirectCast(Assert.Single(EngineRows(Report, "EmployeeProfileView")), EmployeeProfileView)
+        Dim Dependant = DirectCast(Assert.Single(EngineRows(Report, "EmployeeDependantView")), EmployeeDependantView)
+
+        Assert.Equal("000001", Profile.EmployeeNumber)
+        Assert.Equal("Staff", Profile.EmployeeTypeName)
+        Assert.Equal("Sara", Dependant.DependantName)
+        Assert.True(Dependant.CoveredByMedicalInsurance)
+    End Sub
+
 End Class

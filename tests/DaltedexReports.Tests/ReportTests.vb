@@ -67,6 +67,37 @@ Public Class ReportTests
         Assert.Equal("Annual leave", Row.VacationTypeName)
     End Sub
 
+    ' Training: the courses an employee took that start within the report's dates, with the course,
+    ' its subject and the attendance; courses not taken or starting outside the dates are left out.
+    <Fact>
+    Public Sub Training_course_attendance_lists_the_courses_taken_within_its_dates()
+        Dim ConnStr = NewConnectionString()
+        Seed(ConnStr, "000001:S")
+        Add(ConnStr,
+            New TRSubject With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .SubjectID = 1, .SubjectName = "Safety"},
+            New TRCours With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .CourseCode = "FA", .CourseName = "First aid", .SubjectID = 1},
+            Calendar(1, #3/4/2024#), Calendar(2, #3/11/2024#), Calendar(3, #5/6/2024#),
+            Taken(1, True, 90D), Taken(2, False, 0D), Taken(3, True, 100D))
+        Dim Report = Prepare(New TrainingCourseAttendanceReport(ConnStr, SourceEnum.None))
+        SetDate(Report, DateSelectionEnum.FromDate, #3/1/2024#)
+        SetDate(Report, DateSelectionEnum.ToDate, #3/31/2024#)
+
+        Dim Row = DirectCast(Assert.Single(EngineRows(Report, "TrainingCourseAttendance")), Views.BuiltIn.Training.TrainingCourseAttendance)
+
+        Assert.Equal("First aid", Row.CourseName)
+        Assert.Equal("Safety", Row.SubjectName)
+        Assert.Equal(#3/4/2024#, Row.StartDate)
+        Assert.Equal(New Decimal?(90D), Row.Attendance)
+    End Sub
+
+    Private Function Calendar(ID As Integer, StartDate As Date) As TRCourseCalendar
+        Return New TRCourseCalendar With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .CourseCalendarID = ID, .CourseCode = "FA", .StartDate = StartDate, .Cost = 50D}
+    End Function
+
+    Private Function Taken(CalendarID As Integer, IsTaken As Boolean, Attendance As Decimal) As TREmployeeCours
+        Return New TREmployeeCours With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .EmployeeNumber = "000001", .CourseCalendarID = CalendarID, .Taken = IsTaken, .Attendance = Attendance}
+    End Function
+
     ' Filter rule: an employee whose type the user may not view is in no report.
     <Fact>
     Public Sub Employees_of_a_type_the_user_may_not_view_are_left_out()

@@ -39,7 +39,8 @@ Public Class EmployeesWithoutAttendanceReport
                        On E.ClusterCode Equals F.ClusterCode _
                        And E.PropertyCode Equals F.PropertyCode _
                        And E.EmployeeTypeCode Equals F.EmployeeTypeCode _
-                       And E.UnitID Equals F.UnitID
+                       And E.UnitID Equals F.UnitID _
+                       And E.EmployeeNumber Equals F.EmployeeNumber
                    Where (E.ClusterCode = ClusterCode _
                           And E.PropertyCode = PropertyCode And E.AttendanceRecord = False And E.EmployeeStateCode <> "T")
                    Select New EmployeeView With {.ClusterCode = E.ClusterCode, _

@@ -21,7 +21,7 @@ Partial Public Class MonthlyPayrollReconciliationReport
                 Let E = EmployeesInThreeLevelAdminUnits.FirstOrDefault(Function(X) X.EmployeeNumber = MP.EmployeeNumber)
                 Where E IsNot Nothing
                 Let Rate = Rates.FirstOrDefault(Function(R) R.PayMonth = Month AndAlso R.CurrencyCode = MP.CurrencyCode)
-                Let Factor = If(Rate Is Nothing OrElse Rate.MExchangeRate = 0, 0D, CDec(If(MP.ExchangeRate, 1.0) / Rate.MExchangeRate))
+                Let Factor = If(Rate Is Nothing, 0D, CDec(Rate.ExchangeRate))
                 Order By MP.EmployeeNumber
                 Select Tuple.Create(MP, E, Factor)).ToList()
     End Function
@@ -39,6 +39,8 @@ Partial Public Class MonthlyPayrollReconciliationReport
         Dim Months = Helper.GetPayRollMonthDS(DataContext, ClusterCode, PropertyCode).Select(Function(M) M.PayMonth).ToList()
         Dim Index = Months.IndexOf(PayMonth)
         Dim PreviousMonth = If(Index > 0, Months(Index - 1), Nothing)
+        ' The filtered employees are those paid in the considered months: both, so leavers are kept.
+        ConsideredPayrollMonths.Clear() : ConsideredPayrollMonths.AddRange({PayMonth}.Concat(If(PreviousMonth Is Nothing, {}, {PreviousMonth})))
         Dim Rates = Helper.GetConvertedExchangeRates(PR, DataContext, ClusterCode, PropertyCode, MasterCurrency.CurrencyCode,
                                                      New List(Of String) From {PayMonth}.Concat(If(PreviousMonth Is Nothing, {}, {PreviousMonth})).ToList())
         Dim Current = PayrollsOf(PayMonth, Rates)
