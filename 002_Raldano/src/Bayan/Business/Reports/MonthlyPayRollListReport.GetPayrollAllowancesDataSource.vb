@@ -64,10 +64,10 @@ Partial Public Class MonthlyPayRollListReport
 								   Group Join MonthlyAllowance In VariableAllowancesDetails On EmployeeAllowance.EmployeeNumber Equals MonthlyAllowance.EmployeeNumber And EmployeeAllowance.PayMonth Equals MonthlyAllowance.PayMonth And EmployeeAllowance.DetailCode Equals MonthlyAllowance.AllowanceCode Into MonthlyAllowanceGroup = Group
 								   From MonthlyAllowance In MonthlyAllowanceGroup.DefaultIfEmpty
 								   Where (If(HideZeroColumns = False, False, MonthlyAllowance IsNot Nothing AndAlso CBool(If(MonthlyAllowance.TotalAmount, 0))) <> If(HideZeroColumns = False, True, False)) AndAlso
-									   ((AllowanceType = AllowanceType.All Or (AllowanceType = AllowanceType.InKindAllowances And EmployeeAllowance.InKind)) Or (AllowanceType = AllowanceType.NonInKindAllowances And Not EmployeeAllowance.InKind)) And
+									   ((AllowanceType = AllowanceType.All Or (AllowanceType = AllowanceType.InKind And EmployeeAllowance.InKind)) Or (AllowanceType = AllowanceType.Cash And Not EmployeeAllowance.InKind)) And
 									   (((Not HideZeroRecords Or (HideZeroRecords And AllowanceType = AllowanceType.All And EmployeeAllowance.TotalInKindAllowances + EmployeeAllowance.TotalAllowances <> 0)) Or
-									   (HideZeroRecords And AllowanceType = AllowanceType.NonInKindAllowances And EmployeeAllowance.TotalAllowances <> 0)) Or
-									   (HideZeroRecords And AllowanceType = AllowanceType.InKindAllowances And EmployeeAllowance.TotalInKindAllowances <> 0))
+									   (HideZeroRecords And AllowanceType = AllowanceType.Cash And EmployeeAllowance.TotalAllowances <> 0)) Or
+									   (HideZeroRecords And AllowanceType = AllowanceType.InKind And EmployeeAllowance.TotalInKindAllowances <> 0))
 								   Select New MonthlyPayrollList.Payroll() With {.ClusterCode = EmployeeAllowance.ClusterCode,
 																				  .PropertyCode = EmployeeAllowance.PropertyCode,
 																				  .EmployeeNumber = EmployeeAllowance.EmployeeNumber,

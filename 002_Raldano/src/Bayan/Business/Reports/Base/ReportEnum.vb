@@ -252,9 +252,6 @@ Namespace Bayan.Business.Reports
         Cash = 1
         InKind = 2
         All = 3
-        ' The names the allowance lists filter by.
-        InKindAllowances = InKind
-        NonInKindAllowances = Cash
     End Enum
 
     Public Enum TaxEnum
