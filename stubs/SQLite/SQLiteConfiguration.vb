@@ -14,7 +14,8 @@ Public Class SQLiteConfiguration
         ' The EF6 provider's services serve both invariant names: "System.Data.SQLite.EF6" is the
         ' one the models and connection strings name, "System.Data.SQLite" the one EF finds from
         ' an open SQLiteConnection.
-        Dim services As DbProviderServices = CType(CType(SQLiteProviderFactory.Instance, IServiceProvider).GetService(GetType(DbProviderServices)), DbProviderServices)
+        ' They also give the SQL Server store functions that the queries call (SQLiteSqlServerFunctions.vb).
+        Dim services As DbProviderServices = New SQLiteSqlServerProviderServices(CType(CType(SQLiteProviderFactory.Instance, IServiceProvider).GetService(GetType(DbProviderServices)), DbProviderServices))
 
         SetProviderFactory("System.Data.SQLite", SQLiteFactory.Instance)
         SetProviderFactory("System.Data.SQLite.EF6", SQLiteProviderFactory.Instance)

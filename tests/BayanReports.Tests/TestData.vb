@@ -81,6 +81,23 @@ Friend Module TestData
         Next
     End Sub
 
+    ''' <summary>A pay month's payroll of an employee of unit 1 and type "S" (income tax a tenth of the basic salary).</summary>
+    Function PayrollRow(Number As String, Month As String, Currency As String, Basic As Decimal) As MonthlyPayroll
+        Return New MonthlyPayroll With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .PayMonth = Month, .EmployeeNumber = Number, .UnitID = 1,
+                                        .EmployeeTypeCode = "S", .CurrencyCode = Currency, .BasicSalary = Basic, .GrossSalary = Basic, .IncomeTax = Basic / 10D, .ExchangeRate = 1.0}
+    End Function
+
+    ''' <summary>A deduction line of a pay month's payroll.</summary>
+    Function DeductionRow(Number As String, Month As String, Code As String, Amount As Decimal) As MonthlyPayrollDeduction
+        Return New MonthlyPayrollDeduction With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .PayMonth = Month, .EmployeeNumber = Number, .ForMonth = Month,
+                                                 .DeductionCode = Code, .DeductionAmount = Amount, .TotalAmount = Amount}
+    End Function
+
+    ''' <summary>Ticks options of the filter page's option list (ShowAllMenus, ...).</summary>
+    Sub ChooseOptions(Report As ReportBaseNew, ParamArray Options As OptionsEnum())
+        Report.FilterCriteiraObj.OptionsSelection.Value = Options.ToList()
+    End Sub
+
     ''' <summary>
     ''' Runs the report as the viewer does: its data registered with the engine stand-in under each list's
     ''' row type name; returns the engine.

@@ -615,6 +615,7 @@ CREATE TABLE [Companies] (
   [CompanyName] nvarchar,
   [CompanyNameAlternate] nvarchar,
   [MasterClusterCode] nvarchar,
+  [CompanyGrouping] uniqueidentifier,
   PRIMARY KEY ([CompanyCode])
 );
 CREATE TABLE [ContractTypes] (
@@ -2143,10 +2144,8 @@ CREATE TABLE [MonthlyPayrollAllowances] (
   [CalculationCostCenterType] nvarchar,
   [CalculationResponsibilityCenterType] nvarchar,
   [CalculationDepartmentType] nvarchar,
-  [FixedIncomeTax] bit,
-  [MonthlyAmount] decimal,
-  [FixedValue] decimal,
-  [FixedTaxableValue] decimal,
+  [FixedValue] decimal NOT NULL DEFAULT 0,
+  [FixedTaxableValue] decimal NOT NULL DEFAULT 0,
   PRIMARY KEY ([ClusterCode], [PropertyCode], [PayMonth], [ForMonth], [EmployeeNumber], [AllowanceCode])
 );
 CREATE TABLE [MonthlyPayrollBankTransfers] (

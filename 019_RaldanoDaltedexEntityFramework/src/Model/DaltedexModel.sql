@@ -2928,6 +2928,8 @@ CREATE TABLE [TKDailySheet] (
   [LastModifiedBy] nvarchar,
   [LastModifiedOn] datetime,
   [MovementTKID] int,
+  [FirstArrivalNumber] int,
+  [TransactionID] int,
   PRIMARY KEY ([ClusterCode], [PropertyCode], [EmployeeNumber], [TKDate])
 );
 CREATE TABLE [TKDevices] (
@@ -3124,6 +3126,8 @@ CREATE TABLE [TKRecords] (
   [LeaveLatencyCode] nvarchar,
   [IsDuty] bit,
   [RecordTypeCode] nvarchar,
+  [RecordNumber] int,
+  [MissionDestinationCode] nvarchar,
   PRIMARY KEY ([ClusterCode], [PropertyCode], [EmployeeNumber], [TransTypeCode], [StartDate])
 );
 CREATE TABLE [TKShifts] (
@@ -3139,6 +3143,7 @@ CREATE TABLE [TKShifts] (
   [ShiftHours] decimal,
   [WorkingHours] decimal NOT NULL,
   [OTRateHours] decimal NOT NULL,
+  [WorkTimePeriodCode] nvarchar,
   PRIMARY KEY ([ClusterCode], [PropertyCode], [ShiftCode])
 );
 CREATE TABLE [TKShiftBreaks] (
@@ -3167,6 +3172,19 @@ CREATE TABLE [TKTransTypes] (
   [TransTypeName] nvarchar,
   [TransTypeNameAlternate] nvarchar,
   PRIMARY KEY ([ClusterCode], [TransTypeCode])
+);
+CREATE TABLE [TKTransactionsArchives] (
+  [TransactionID] int NOT NULL,
+  [CardNumber] nvarchar,
+  [PostTypeCode] nvarchar,
+  [DateTime] datetime NOT NULL,
+  PRIMARY KEY ([TransactionID])
+);
+CREATE TABLE [MissionDestinations] (
+  [MissionDestinationCode] nvarchar NOT NULL,
+  [MissionDestinationName] nvarchar,
+  [MissionDestinationNameAlternate] nvarchar,
+  PRIMARY KEY ([MissionDestinationCode])
 );
 CREATE TABLE [TRCostItems] (
   [ClusterCode] nvarchar NOT NULL,

@@ -103,6 +103,9 @@ Public Enum ResourceType
     CalendarTypes
     NotificationStates
     TimekeepingInterfaces
+    ' The key HR statistics report's month captions and common texts (the Bayan resources of the same numbers).
+    HumanResourcesStatistics = 99
+    CommonText = 100
     ' The names that the views and reports use for the same resources.
     ReportSortingOption = ReportSortingOptions
     EmployeeStatus = EmployeeStatuses

@@ -44,14 +44,28 @@ Public Class MonthlyPayrollAllowance
     Public Property CalculationResponsibilityCenterType As String
     ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.28.vb; not a column of the first commit's store table.
     Public Property CalculationDepartmentType As String
-    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.9.vb; not a column of the first commit's store table.
-    Public Property FixedIncomeTax As Boolean
-    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.9.vb; not a column of the first commit's store table.
-    Public Property MonthlyAmount As Nullable(Of Decimal)
+    ''' <summary>
+    ''' The allowance's fixed-income-tax flag, under the name the current month's part of PR.9 reads
+    ''' it (its stored months read Allowance.FixedIncomeTax); False while the allowance is not loaded.
+    ''' </summary>
+    Public ReadOnly Property FixedIncomeTax As Boolean
+        Get
+            Return Allowance IsNot Nothing AndAlso Allowance.FixedIncomeTax
+        End Get
+    End Property
+    ''' <summary>
+    ''' The line's amount for the month, read from TotalAmount (PR.9 sums TotalAmount for the stored
+    ''' months and this for the month being calculated).
+    ''' </summary>
+    Public ReadOnly Property MonthlyAmount As Nullable(Of Decimal)
+        Get
+            Return TotalAmount
+        End Get
+    End Property
     ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.11.vb; not a column of the first commit's store table.
-    Public Property FixedValue As Nullable(Of Decimal)
+    Public Property FixedValue As Decimal
     ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.11.vb; not a column of the first commit's store table.
-    Public Property FixedTaxableValue As Nullable(Of Decimal)
+    Public Property FixedTaxableValue As Decimal
     ''' <summary>
     ''' The employee type of the payroll line (PR.28 reads it per allowance line).
     ''' </summary>

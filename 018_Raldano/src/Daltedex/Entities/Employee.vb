@@ -221,6 +221,14 @@ Public Class Employee
     Public Property AttendanceRecord() As Boolean
     Public Property TKNumber() As String
     Public Property TKNumber2() As String
+    ''' <summary>
+    ''' The attendance card number under the name TK.Queries reads; it is TKNumber.
+    ''' </summary>
+    Public ReadOnly Property CardNumber() As String
+        Get
+            Return TKNumber
+        End Get
+    End Property
     Public Property TKShortCode() As String
     Public Property EmployeePhoto() As Byte()
     Public Property LoginPassword() As String

@@ -83,5 +83,53 @@ Public Class TKDailySheet
             Return Not String.IsNullOrEmpty(VacationTypeCode) AndAlso Not Posted.GetValueOrDefault
         End Get
     End Property
+    ' Read or written by 008_Raldano/src/Daltedex/Business/TK/TK.Queries.vb; not a column of the first commit's store table.
+    Public Property FirstArrivalNumber As Nullable(Of Integer)
+    ' Read or written by 008_Raldano/src/Daltedex/Business/TK/TK.Queries.vb (the sheet's TKTransactionsArchive); not a column of the first commit's store table.
+    Public Property TransactionID As Nullable(Of Integer)
+    ''' <summary>
+    ''' The archived device transaction the sheet was opened from (through TransactionID); TK.Queries
+    ''' joins the sheet to its employee by this transaction's card number.
+    ''' </summary>
+    Public Overridable Property TKTransactionsArchive As TKTransactionsArchive
+    ''' <summary>
+    ''' FirstArrivalNumber under the name TK.Queries joins on: 0 while the sheet names no first arrival.
+    ''' </summary>
+    Public ReadOnly Property NotNullableFirstArrivalNumber As Integer
+        Get
+            Return FirstArrivalNumber.GetValueOrDefault
+        End Get
+    End Property
+    ''' <summary>
+    ''' The employee's attendance record whose RecordNumber is FirstArrivalNumber: the first record of
+    ''' the sheet's day; Nothing while the sheet names none.
+    ''' </summary>
+    Public ReadOnly Property FirstArrival As TKRecord
+        Get
+            If Not FirstArrivalNumber.HasValue OrElse Employee Is Nothing Then Return Nothing
+            Return Employee.TKRecords.FirstOrDefault(Function(R) R.RecordNumber = FirstArrivalNumber.Value)
+        End Get
+    End Property
+    ''' <summary>
+    ''' The sheet's shift under the name TK.Queries reads; it is TKShift.
+    ''' </summary>
+    Public ReadOnly Property Shift As TKShift
+        Get
+            Return TKShift
+        End Get
+    End Property
+    ''' <summary>
+    ''' The sheet's own start and end under the names TK.Queries reads; they are ArrivalTime and DepartureTime.
+    ''' </summary>
+    Public ReadOnly Property StartDateTime As Nullable(Of DateTime)
+        Get
+            Return ArrivalTime
+        End Get
+    End Property
+    Public ReadOnly Property EndDateTime As Nullable(Of DateTime)
+        Get
+            Return DepartureTime
+        End Get
+    End Property
 End Class
 End Namespace

@@ -67,5 +67,50 @@ Public Class TKRecord
             Return New Object() {ClusterCode, PropertyCode, EmployeeNumber, TransTypeCode, StartDate}
         End Get
     End Property
+    ' Read or written by 008_Raldano/src/Daltedex/Business/TK/TK.Queries.vb (the daily sheet's FirstArrivalNumber names it); not a column of the first commit's store table.
+    Public Property RecordNumber As Nullable(Of Integer)
+    ' Read or written by 008_Raldano/src/Daltedex/Business/TK/TK.Queries.vb; not a column of the first commit's store table.
+    Public Property MissionDestinationCode As String
+    ''' <summary>
+    ''' StartDate and EndDate under the names TK.Queries reads for a sheet's first arrival.
+    ''' </summary>
+    Public ReadOnly Property StartDateTime As Nullable(Of Date)
+        Get
+            Return StartDate
+        End Get
+    End Property
+    Public ReadOnly Property EndDateTime As Nullable(Of Date)
+        Get
+            Return EndDate
+        End Get
+    End Property
+    ''' <summary>
+    ''' The fingerprint's day and time of day as TK.Queries reads them: StartDate's date, and its
+    ''' time written as text (HH:mm:ss).
+    ''' </summary>
+    Public ReadOnly Property EffectiveDate As Date
+        Get
+            Return StartDate.Date
+        End Get
+    End Property
+    Public ReadOnly Property EffectiveTime As String
+        Get
+            Return StartDate.ToString("HH:mm:ss", Globalization.CultureInfo.InvariantCulture)
+        End Get
+    End Property
+    ''' <summary>
+    ''' The device the fingerprint was taken on, under the names TK.Queries reads; they are
+    ''' StartDeviceNumber and StartDevice.
+    ''' </summary>
+    Public ReadOnly Property DeviceNumber As Nullable(Of Integer)
+        Get
+            Return StartDeviceNumber
+        End Get
+    End Property
+    Public ReadOnly Property Device As TKDevice
+        Get
+            Return StartDevice
+        End Get
+    End Property
 End Class
 End Namespace

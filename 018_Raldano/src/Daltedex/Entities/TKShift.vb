@@ -27,5 +27,15 @@ Public Class TKShift
     Public Overridable Property TKShiftBreaks As ICollection(Of TKShiftBreak) = New HashSet(Of TKShiftBreak)
     Public Overridable Property Employees As ICollection(Of Employee) = New HashSet(Of Employee)
 
+    ' Read or written by 008_Raldano/src/Daltedex/Business/TK/TK.Queries.vb; not a column of the first commit's store table.
+    Public Property WorkTimePeriodCode As String
+    ''' <summary>
+    ''' WorkingHours under the name TK.Queries reads.
+    ''' </summary>
+    Public ReadOnly Property HoursPerDay As Decimal
+        Get
+            Return WorkingHours
+        End Get
+    End Property
 End Class
 End Namespace

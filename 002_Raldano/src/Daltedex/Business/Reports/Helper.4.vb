@@ -21,6 +21,8 @@ Partial Public Module Helper
                 From PayMonth As String In PayMonths
                 Select New ExchangeRateView With
                        {
+                           .ClusterCode = ClusterCode,
+                           .PropertyCode = PropertyCode,
                            .CurrencyCode = CurrencyCode,
                            .MasterCurrencyCode = MasterCurrencyCode,
                            .PayMonth = PayMonth,
@@ -39,6 +41,8 @@ Partial Public Module Helper
                 From CurrencyCode As String In Currencies
                 Select New ExchangeRateView With
                        {
+                           .ClusterCode = ClusterCode,
+                           .PropertyCode = PropertyCode,
                            .CurrencyCode = CurrencyCode,
                            .MasterCurrencyCode = MasterCurrencyCode,
                            .PayMonth = PayMonth,

@@ -302,6 +302,9 @@ Partial Public Module Helper
         Dim SelectedItem = FilterCriteiraObj.OtherOptionsSelectionList.FirstOrDefault(Function(o) o.Key = OtherOptionsEnum.ReportView)
         ' With no ReportView entry, the report falls back to the detailed view.
         If SelectedItem Is Nothing Then Return ReportType.Detailed
+        ' An option offered with its list (AddOtherOptionsToFilterCriteiraObj) holds the chosen text; the list gives its key.
+        Dim Choices = TryCast(SelectedItem, DataSourceSelection(Of OtherOptionsEnum, KeyValuePair(Of Integer, String)))
+        If Choices IsNot Nothing AndAlso Choices.DataSource IsNot Nothing Then Return CType(Choices.DataSource.FirstOrDefault(Function(D) D.Value = CStr(SelectedItem.Value)).Key, ReportType)
         Return CType(SelectedItem.Value, ReportType)
     End Function
     Public Function GetReportMode(ByRef FilterCriteiraObj As FilterCriteira) As ReportModeEnum

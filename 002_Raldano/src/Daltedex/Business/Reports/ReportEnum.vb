@@ -184,11 +184,12 @@ Namespace Daltedex.Business.Reports
         FromToDateSelection = 9
         Day = 10
         PeriodDate = 11
-        SelectedPayMonth = 12
+        ' The pay month choice under the names the payroll list, payslip and overtime reports offer it: the reports read it as PayMonth.
+        SelectedPayMonth = PayMonth
         AttendanceDate = 13
         BeginsEnds = 14
         ByTransactionsDate = 15
-        CurrentPayMonth = 16
+        CurrentPayMonth = PayMonth
         CurrentPeriod = 17
         Custom = 18
         CustomPeriod = 19

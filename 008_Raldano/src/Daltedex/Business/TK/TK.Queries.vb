@@ -368,7 +368,7 @@ Namespace Daltedex.Business.TK
                           End Function) _
                     .Where(Function(row) row.r.TransTypeCode = PublicConstants.ArrivalFingerCode) _
                     .GroupBy(Function(row) row.adminUnit) _
-                    .Select(Function(group) New With {.Unit = group.Key, .EmployeeCount = (From row In group Where row.s.Shift.WorkTimePeriodCode <> PublicConstants.FreeTimeCode Select row.EmployeeNumber).Distinct.Count, .DelayedArrivalCount = (From row In group Where row.s.Shift.WorkTimePeriodCode <> PublicConstants.FreeTimeCode And (row.r.EffectiveDateTime + CTimeSpan(row.r.EffectiveTime)) - row.s.FirstArrival.StartDateTime >= TimeSpan.FromMinutes(delayMinutes) Select row.EmployeeNumber).Distinct.Count}) _
+                    .Select(Function(group) New With {.Unit = group.Key, .EmployeeCount = (From row In group Where row.s.Shift.WorkTimePeriodCode <> PublicConstants.FreeTimeCode Select row.EmployeeNumber).Distinct.Count, .DelayedArrivalCount = (From row In group Where row.s.Shift.WorkTimePeriodCode <> PublicConstants.FreeTimeCode And (row.r.EffectiveDate + CTimeSpan(row.r.EffectiveTime)) - row.s.FirstArrival.StartDateTime >= TimeSpan.FromMinutes(delayMinutes) Select row.EmployeeNumber).Distinct.Count}) _
                      .Select(Function(result)
                                  ' EmployeesCount includes only employees who have an arrival
                                  ' fingerprint, because the Where before grouping removes the

@@ -1,51 +1,43 @@
-Imports Raldano.Daltedex.Entities
-Imports Raldano.Daltedex.Entities.Extensions
-Imports Raldano.Daltedex.Entities.Extensions.Views.Attendance
-Imports Raldano.Daltedex.Interfaces.TK
-
 Namespace Daltedex.Business.TK
 
     ''' <summary>
-    ''' The attendance monitor operations. The first commit's TK.Queries.vb holds them, written
-    ''' against a schema that is not there (TKTransactionsArchive, the sheet's FirstArrival, the
-    ''' record's EffectiveDate/EffectiveTime/Device, ContextManager); it is left out of the build.
+    ''' What the attendance monitor operations of the first commit's TK.Queries.vb read on the service
+    ''' and do not hold: the data helper over the service's context, the calendar the times are
+    ''' expected in, and the time conversions.
     ''' </summary>
     Partial Public Class TK
 
-#Region "Not implemented in the first commit"
+        Private _ContextManager As ContextManager
 
-        Public Function GetTodaysLateArrival(todayDate As Date, includeEmployeeSubordinates As Boolean, userNumber As Integer, adminUnitNumber As Integer?, containsEmployeeNumber As Integer?, searchCriteria As IEnumerable(Of Entities.Extensions.SearchCriterion), orderBy As IEnumerable(Of Entities.Extensions.OrderByOption), isReversedOrder As Boolean, startRowIndex As Integer, pageSize As Integer) As Entities.Extensions.SearchResult(Of Views.Attendance.Monitor.LateArrival) Implements ITK.GetTodaysLateArrival
-            Throw New NotImplementedException()
+        ''' <summary>The monitor's data (employees, units, daily sheets, shifts, records) over this service's context.</summary>
+        Private ReadOnly Property ContextManager As ContextManager
+            Get
+                If _ContextManager Is Nothing Then _ContextManager = New ContextManager(DataContext)
+                Return _ContextManager
+            End Get
+        End Property
+
+        ''' <summary>
+        ''' The calendar the monitor's expected times are given in, numbered as the calendar types are
+        ''' (1 Gregorian, 2 Hijri, 3 Um Al-Qura): with 2 the expected arrival and leave are the first
+        ''' arrival's own times, otherwise the shift's times on the day. Gregorian unless set.
+        ''' </summary>
+        Public Property HijriYear As Integer = 1
+
+        ''' <summary>A time of day written as text ("08:30", "8:30:15"), as Reports.StaticReports reads it.</summary>
+        Private Shared Function CTimeSpan(Value As String) As TimeSpan
+            Return Reports.StaticReports.CTimeSpan(Value)
         End Function
 
-        Public Function GetNowFingerprint(todayDate As Date, includeEmployeeSubordinates As Boolean, userNumber As Integer, adminUnitNumber As Integer?, containsEmployeeNumber As Integer?, searchCriteria As IEnumerable(Of Entities.Extensions.SearchCriterion), orderBy As IEnumerable(Of Entities.Extensions.OrderByOption), isReversedOrder As Boolean, startRowIndex As Integer, pageSize As Integer) As Entities.Extensions.SearchResult(Of Views.Attendance.Monitor.NowFingerprint) Implements ITK.GetNowFingerprint
-            Throw New NotImplementedException()
+        ''' <summary>The time of day of a stored time (a shift's start or end).</summary>
+        Private Shared Function CTimeSpan(Value As Date) As TimeSpan
+            Return Value.TimeOfDay
         End Function
 
-        Public Function GetImmediateLeave(todayDate As Date, includeEmployeeSubordinates As Boolean, userNumber As Integer, adminUnitNumber As Integer?, containsEmployeeNumber As Integer?, searchCriteria As IEnumerable(Of Entities.Extensions.SearchCriterion), orderBy As IEnumerable(Of Entities.Extensions.OrderByOption), isReversedOrder As Boolean, startRowIndex As Integer, pageSize As Integer) As Entities.Extensions.SearchResult(Of Views.Attendance.Monitor.ImmediateLeave) Implements ITK.GetImmediateLeave
-            Throw New NotImplementedException()
+        ''' <summary>A number of hours (a shift's hours per day) as a TimeSpan.</summary>
+        Private Shared Function CTimeSpan(Hours As Decimal) As TimeSpan
+            Return TimeSpan.FromHours(CDbl(Hours))
         End Function
-
-        Public Function GetTodaysAdminUnitDelayedArrival(todayDate As Date, includeEmployeeSubordinates As Boolean, userNumber As Integer, adminUnitNumber As Integer?, containsUnitNumber As Integer?, delayMinutes As Integer, searchCriteria As IEnumerable(Of Entities.Extensions.SearchCriterion), orderBy As IEnumerable(Of Entities.Extensions.OrderByOption), isReversedOrder As Boolean, startRowIndex As Integer, pageSize As Integer) As Entities.Extensions.SearchResult(Of Views.Attendance.Monitor.AdminUnitDelayedArrival) Implements ITK.GetTodaysAdminUnitDelayedArrival
-            Throw New NotImplementedException()
-        End Function
-
-        Public Function GetNowSectorFingerprint(todayDate As Date, includeEmployeeSubordinates As Boolean, userNumber As Integer, adminUnitNumber As Integer?, containsUnitNumber As Integer?, searchCriteria As IEnumerable(Of Entities.Extensions.SearchCriterion), orderBy As IEnumerable(Of Entities.Extensions.OrderByOption), isReversedOrder As Boolean, startRowIndex As Integer, pageSize As Integer) As Entities.Extensions.SearchResult(Of Views.Attendance.Monitor.NowSectorFingerprint) Implements ITK.GetNowSectorFingerprint
-            Throw New NotImplementedException()
-        End Function
-
-        Public Function GetIncludedInTodaysVacation(todayDate As Date, vacationTypeCode As String, includeEmployeeSubordinates As Boolean, userNumber As Integer, adminUnitNumber As Integer?, containsEmployeeNumber As Integer?, searchCriteria As IEnumerable(Of SearchCriterion), orderBy As IEnumerable(Of OrderByOption), isReversedOrder As Boolean, startRowIndex As Integer, pageSize As Integer) As SearchResult(Of Monitor.IncludedInTodaysVacation) Implements ITK.GetIncludedInTodaysVacation
-            Throw New NotImplementedException()
-        End Function
-
-        Public Function GetTodaysFinishIncludedInVacation(todayDate As Date, includeEmployeeSubordinates As Boolean, userNumber As Integer, adminUnitNumber As Integer?, containsEmployeeNumber As Integer?, searchCriteria As IEnumerable(Of Entities.Extensions.SearchCriterion), orderBy As IEnumerable(Of Entities.Extensions.OrderByOption), isReversedOrder As Boolean, startRowIndex As Integer, pageSize As Integer) As Entities.Extensions.SearchResult(Of Views.Attendance.Monitor.TodaysFinishIncludedInVacation) Implements ITK.GetTodaysFinishIncludedInVacation
-            Throw New NotImplementedException()
-        End Function
-
-        Public Function GetTomorrowMission(nextDate As Date, missionDestinationCode As String, includeEmployeeSubordinates As Boolean, userNumber As Integer, adminUnitNumber As Integer?, containsEmployeeNumber As Integer?, searchCriteria As IEnumerable(Of Entities.Extensions.SearchCriterion), orderBy As IEnumerable(Of Entities.Extensions.OrderByOption), isReversedOrder As Boolean, startRowIndex As Integer, pageSize As Integer) As Entities.Extensions.SearchResult(Of Views.Attendance.Monitor.TomorrowMission) Implements ITK.GetTomorrowMission
-            Throw New NotImplementedException()
-        End Function
-#End Region
 
     End Class
 

@@ -20,7 +20,15 @@ Public Class ExchangeRateView
 
     Public Property MasterCurrencyCode As String
 
+    ' GetConvertedExchangeRates fills the rate under this name; the reports read it as MExchangeRate.
     Public Property ExchangeRate As Double
+        Get
+            Return MExchangeRate
+        End Get
+        Set(value As Double)
+            MExchangeRate = value
+        End Set
+    End Property
 
 #End Region
 

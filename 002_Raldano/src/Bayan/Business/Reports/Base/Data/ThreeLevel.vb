@@ -41,7 +41,8 @@ Partial Public MustInherit Class BayanReportBase
     Private _MonthlyPayRollInThreeLevelAdminUnits As List(Of MonthlyPayrollEmployeeView)
     ''' <summary>
     ''' The monthly payrolls of the considered pay months for the employees the filter keeps, with
-    ''' the employee's name, the payroll's unit and its three levels; missing amounts read as zero.
+    ''' the employee's name, the payroll's unit and its three levels, and its payroll days (else the pay
+    ''' month's); missing amounts read as zero.
     ''' Loaded once.
     ''' </summary>
     Public ReadOnly Property MonthlyPayRollInThreeLevelAdminUnits As List(Of MonthlyPayrollEmployeeView)
@@ -57,6 +58,7 @@ Partial Public MustInherit Class BayanReportBase
                                     .SSSalary = If(MP.SSSalary, 0D), .TotalAllowances = If(MP.TotalAllowances, 0D), .TotalInKindAllowances = If(MP.TotalInkindAllowances, 0D),
                                     .GrossSalary = If(MP.GrossSalary, 0D), .DueSalary = If(MP.DueSalary, 0D), .TotalDeductions = If(MP.TotalDeductions, 0D),
                                     .WorkingDays = If(MP.WorkingDays, 0D), .ExchangeRate = If(MP.ExchangeRate, 1.0), .SSDays = If(MP.SSDays, 0D), .PaidDays = If(MP.PaidDays, 0D),
+                                    .MonthPayrollDays = If(If(MP.MonthPayrollDays, CType(MP.PayrollMonth.MonthPayrollDays, Decimal?)), 0D),
                                     .StartDate = MP.Employee.StartDate, .SSNumber = MP.Employee.SSNumber, .EmployeeStateCode = MP.Employee.EmployeeStateCode}).ToList()
                 FillNamesAndUnits(Payrolls)
                 _MonthlyPayRollInThreeLevelAdminUnits = Payrolls

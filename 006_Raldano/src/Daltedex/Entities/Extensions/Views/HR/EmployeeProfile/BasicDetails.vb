@@ -13,5 +13,10 @@ Namespace Daltedex.Entities.Extensions.Views.HR.EmployeeProfile
         Property EmployeeShortNameAlternate() As String
         Property EmployeeStandardNameAlternate() As String
         Property EmployeeFullNameAlternate() As String
+        ''' <summary>
+        ''' The employee's attendance card number; the attendance monitor (TK.Queries) joins the
+        ''' employees to their daily sheets by it.
+        ''' </summary>
+        Property CardNumber() As String
     End Class
 End Namespace

@@ -1,0 +1,129 @@
+Imports Raldano.Bayan.Entities
+Imports Raldano.Bayan.Business.Reports
+Imports Raldano.Bayan.Business.Reports.ReportViews
+Imports Xunit
+
+''' <summary>
+''' More Bayan report families run from their own entries on data each test makes (AR3, menu rights,
+''' vacation consumption, end of month vacation cost), their rows read back from the report engine's
+''' stand-in; then the rules they rest on.
+''' </summary>
+Public Class MoreReportTests
+
+    ' Income tax statements: AR3 sums each employee's payrolls and deductions of the year over the
+    ' months from and to, and formats amounts with the decimals of the property's currency.
+    <Fact>
+    Public Sub AR3_sums_the_years_payrolls_and_deductions_in_the_propertys_currency_format()
+        Dim ConnStr = NewConnectionString()
+        Seed(ConnStr, "000001")
+        Add(ConnStr,
+            New Currency With {.ClusterCode = Cluster, .CurrencyCode = "JOD", .CurrencyName = "Dinar", .CurrencyDecimals = 3},
+            New Country With {.ClusterCode = Cluster, .CountryCode = "JO", .CountryName = "Jordan", .NationalityName = "Jordanian", .LocalCurrencyCode = "JOD"},
+            New Deduction With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .DeductionCode = "SSD", .DeductionName = "Social security"},
+            New Deduction With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .DeductionCode = "ADV", .DeductionName = "Advance"},
+            PayrollRow("000001", "12/2023", "JOD", 900D), PayrollRow("000001", "01/2024", "JOD", 1000D), PayrollRow("000001", "03/2024", "JOD", 1000D),
+            DeductionRow("000001", "01/2024", "SSD", 30D), DeductionRow("000001", "01/2024", "ADV", 100D), DeductionRow("000001", "03/2024", "ADV", 50D))
+        Using Cxt As New Raldano.Bayan.EntityFramework.BayanEntities(ConnStr)
+            Cxt.Set(Of [Property])().Single().CountryCode = "JO"
+            Cxt.SaveChanges()
+        End Using
+        Dim Report = Prepare(New AR3Report(ConnStr, SourceEnum.None))
+        SetDate(Report, DateSelectionEnum.PayMonthFrom, "01/2024")
+        SetDate(Report, DateSelectionEnum.PayMonthTo, "03/2024")
+
+        Dim Row = Assert.Single(EngineRows(Of Raldano.Bayan.Business.Reports.Views.BuiltIn.Payroll.AR3)(Report, "AR3"))
+
+        Assert.Equal("2024|2000|200|2|30|150|#,##0.000", Row.Year & "|" & Row.EmployeeTotalBasicSalary & "|" & Row.EmployeeTotalIncomeTax & "|" & Row.EmployeeTotalMonth & "|" &
+                     Row.EmployeeSocialSecurityDeduction & "|" & Row.EmployeeAdvanceDeduction & "|" & Row.LocalCurrencyFormat)
+    End Sub
+
+    ' Security: the menu rights by role give, for each menu of the catalogue (the Workflow menus
+    ' left out), the rights the role's bit string holds at the menu's index; menus without a right
+    ' are left out unless all menus are asked for.
+    <Fact>
+    Public Sub Menu_rights_by_role_give_each_menu_the_right_the_roles_bit_string_holds()
+        Dim ConnStr = NewConnectionString()
+        Seed(ConnStr)
+        Add(ConnStr, New Role With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .RoleID = 1, .RoleName = "Clerk", .Active = True, .RoleMenuRights = "830197"})
+        Dim Report = Prepare(New MenuRightsByRoleReport(ConnStr, SourceEnum.None))
+        Report.RegisterOtherOptions()
+        ChooseOther(Report, ViewOptions.HierarchicalView)
+
+        Dim Rows = EngineRows(Of UserMenuRightsView)(Report, "UserMenuRightsView")
+
+        Assert.Equal({"Setup|V", "HumanResources|AEV", "Payroll|AV", "Training|AV"},
+                     Rows.Select(Function(R) R.MenuName & "|" & If(R.CanAdd, "A", "") & If(R.CanEdit, "E", "") & If(R.CanDelete, "D", "") & If(R.CanView, "V", "")).ToArray())
+    End Sub
+
+    ' Security: the levels view gives one row per menu and right (add, edit, delete, view), "1"
+    ' where granted; with all menus asked for, a menu without a right is there with "0" throughout.
+    <Fact>
+    Public Sub Menu_rights_levels_give_one_row_per_right_and_all_menus_when_asked()
+        Dim ConnStr = NewConnectionString()
+        Seed(ConnStr)
+        Add(ConnStr, New Role With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .RoleID = 1, .RoleName = "Clerk", .Active = True, .RoleMenuRights = "03"})
+        Dim Report = Prepare(New MenuRightsByRoleReport(ConnStr, SourceEnum.None))
+        Report.RegisterOtherOptions()
+        ChooseOther(Report, ViewOptions.TabularView)
+        ChooseOptions(Report, OptionsEnum.ShowAllMenus)
+
+        Dim Rows = EngineRows(Of MenuRightsLevelView)(Report, "MenuRightsLevelView")
+
+        Assert.Equal({"0:0000", "1:1101", "2:0000", "3:0000", "4:0000"},
+                     Rows.GroupBy(Function(R) R.Level1MenuIndex).Select(Function(G) G.Key & ":" & String.Concat(G.Select(Function(R) R.Value))).ToArray())
+    End Sub
+
+    ' Vacations: the consumption summary gives, per employee and vacation type, the yearly
+    ' entitlement, the days taken in the pay month and what the type's payment allowance paid.
+    <Fact>
+    Public Sub Vacation_consumption_summary_gives_entitlement_taken_and_paid()
+        Dim ConnStr = NewConnectionString()
+        Seed(ConnStr, "000001")
+        Add(ConnStr,
+            New Allowance With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .AllowanceCode = "VAC", .AllowanceName = "Vacation pay"},
+            New VacationType With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .VacationTypeCode = "AL", .VacationTypeName = "Annual leave", .Accrued = True, .PaymentAllowanceCode = "VAC"},
+            New EmployeeVacationEntitlement With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .EmployeeNumber = "000001", .VacationTypeCode = "AL", .EntitlementDays = 14D},
+            PayrollRow("000001", "03/2024", "USD", 1000D),
+            New MonthlyPayrollVacation With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .PayMonth = "03/2024", .EmployeeNumber = "000001", .VacationTypeCode = "AL", .Taken = 2D},
+            New Raldano.Bayan.Entities.MonthlyPayrollAllowance With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .PayMonth = "03/2024", .EmployeeNumber = "000001", .ForMonth = "03/2024", .AllowanceCode = "VAC", .AllowanceAmount = 120D, .TotalAmount = 120D})
+        Dim Report = Prepare(New VacationConsumptionSummaryReport(ConnStr, SourceEnum.None))
+        SetDate(Report, DateSelectionEnum.PayMonth, "03/2024")
+
+        Dim Rows = EngineRows(Of ReservedVacationsByMonthView)(Report, "ReservedVacationsByMonthView")
+
+        Assert.Equal({"AL|1|14", "AL|2|2", "AL|3|120"}, Rows.Select(Function(R) R.VacationTypeCode & "|" & R.RecordTypeLevel2Code & "|" & R.Amount.ToString("0")).ToArray())
+    End Sub
+
+    ' Vacations: the end of month vacation cost gives the month's vacation days (open, added, taken,
+    ' paid, adjusted, close and the share consumed) and their cost: at the type's day rate (cost
+    ' mode "4": the salary over 30 days), the days taken at the month's daily salary.
+    <Fact>
+    Public Sub EOM_vacation_cost_gives_the_months_days_and_their_cost()
+        Dim ConnStr = NewConnectionString()
+        Seed(ConnStr, "000001")
+        Dim Month = PayrollRow("000001", "03/2024", "USD", 3000D)
+        Month.MonthPayrollDays = 20D
+        Add(ConnStr,
+            New Currency With {.ClusterCode = Cluster, .CurrencyCode = "USD", .CurrencyName = "Dollar", .CurrencyDecimals = 2},
+            New PayrollSetup With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .MasterCurrencyCode = "USD"},
+            New MonthDaysMode With {.ClusterCode = Cluster, .MonthDaysModeCode = "4", .MonthDaysModeName = "Thirty days"},
+            New PayrollCalculationMode With {.ClusterCode = Cluster, .CalculationModeID = 1, .CalculationModeName = "Normal"},
+            New CalendarType With {.ClusterCode = Cluster, .CalendarTypeID = 1, .CalendarTypeName = "Gregorian"},
+            New MainSetup With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .MonthCutOffDay = 31, .MonthDaysModeCode = "4", .PayrollCalculationModeID = 1, .SystemCalendarTypeID = 1},
+            New PayrollMonth With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .PayMonth = "03/2024", .FirstDate = #3/1/2024#, .LastDate = #3/31/2024#, .StartDate = #3/1/2024#, .EndDate = #3/31/2024#, .MonthPayrollDays = 20D},
+            New VacationType With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .VacationTypeCode = "AL", .VacationTypeName = "Annual leave", .Accrued = True, .CostModeCode = "4"},
+            Month,
+            New MonthlyPayrollVacation With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .PayMonth = "03/2024", .EmployeeNumber = "000001", .VacationTypeCode = "AL",
+                                             .OpenBalance = 20D, .Added = 2D, .Taken = 3D, .Paid = 1D, .Adjustment = 0D, .CloseBalance = 18D})
+        Dim Report = Prepare(New EOMVacationCostReport(ConnStr, SourceEnum.None))
+        Report.RegisterOtherOptions()
+        ChooseOther(Report, VacationViewOption.ByDaysAndAmount)
+        SetDate(Report, DateSelectionEnum.PayMonth, "03/2024")
+
+        Dim Rows = EngineRows(Of EOMVacationCostView)(Report, "EOMVacationCostView")
+
+        Assert.Equal({"0|20", "0|2", "0|3", "0|1", "0|0", "0|18", "0|20", "1|2000", "1|200", "1|450", "1|100", "1|0", "1|1800", "1|27.5"},
+                     Rows.Select(Function(R) R.RecordTypeLevel3Code & "|" & R.Amount.ToString("0.##")).ToArray())
+    End Sub
+
+End Class

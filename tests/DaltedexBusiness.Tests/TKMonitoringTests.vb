@@ -1,0 +1,94 @@
+Imports Raldano.Daltedex.Entities
+Imports Raldano.Daltedex.Entities.Extensions
+Imports Raldano.Daltedex.Entities.Extensions.Views.Attendance.Monitor
+Imports Xunit
+Imports TKService = Raldano.Daltedex.Business.TK.TK
+
+''' <summary>
+''' The attendance monitor through the Daltedex TK service: today's late arrivals, the employees a
+''' user may watch, and the rule that only an arrival fingerprint opens a late arrival.
+''' </summary>
+Public Class TKMonitoringTests
+
+    Private ReadOnly ConnStr As String = TestData.NewConnectionString()
+    Private Const C As String = TestData.Cluster, P As String = TestData.PropertyCode, E As String = TestData.EmployeeNumber
+    Private Const UserID As Integer = 9
+
+    ''' <summary>
+    ''' Unit 1 "Front" with unit 2 "Kitchen" under it, user 9 watching unit 1, a cook's occupation and
+    ''' grade, the day shift 08:00-16:00, and employee 000001 in unit 1 with card C01.
+    ''' </summary>
+    Public Sub New()
+        TestData.SeedPropertyAndEmployee(ConnStr)
+        TestData.Add(ConnStr,
+                     New AdminUnit With {.ClusterCode = C, .PropertyCode = P, .UnitID = 1, .UnitName = "Front"},
+                     New AdminUnit With {.ClusterCode = C, .PropertyCode = P, .UnitID = 2, .UnitName = "Kitchen", .ParentUnitID = 1},
+                     New UserUnit With {.ClusterCode = C, .PropertyCode = P, .UserID = UserID, .UnitID = 1},
+                     New Occupation With {.ClusterCode = C, .PropertyCode = P, .OccupationCode = "CK", .OccupationName = "Cook"},
+                     New Grade With {.ClusterCode = C, .PropertyCode = P, .GradeCode = "G1", .GradeName = "One"},
+                     New OccupationGrade With {.ClusterCode = C, .PropertyCode = P, .OccupationCode = "CK", .GradeCode = "G1"},
+                     New UnitOccupation With {.ClusterCode = C, .PropertyCode = P, .UnitID = 1, .OccupationCode = "CK"},
+                     New UnitOccupation With {.ClusterCode = C, .PropertyCode = P, .UnitID = 2, .OccupationCode = "CK"},
+                     New EmployeeType With {.ClusterCode = C, .PropertyCode = P, .EmployeeTypeCode = "FT", .EmployeeTypeName = "Full time"},
+                     New TKShift With {.ClusterCode = C, .PropertyCode = P, .ShiftCode = "D", .ShiftName = "Day",
+                                       .StartTime = #1/1/2000 8:00:00 AM#, .EndTime = #1/1/2000 4:00:00 PM#, .ShiftHours = 8D, .WorkingHours = 8D})
+        Using Cxt As New Raldano.Daltedex.EntityFramework.DaltedexEntities(ConnStr)
+            Dim Employee = Cxt.Set(Of Employee)().Single()
+            Employee.UnitID = 1 : Employee.OccupationCode = "CK" : Employee.GradeCode = "G1" : Employee.EmployeeTypeCode = "FT" : Employee.TKNumber = "C01"
+            Cxt.SaveChanges()
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' The employee's sheet of 10/01/2024 on the day shift, opened from the archived transaction of his
+    ''' card, whose first arrival is his record of the given type at the given time.
+    ''' </summary>
+    Private Sub AddDay(EmployeeNumber As String, Number As Integer, Card As String, TransTypeCode As String, Arrival As Date)
+        TestData.Add(ConnStr,
+                     New TKTransactionsArchive With {.TransactionID = Number, .CardNumber = Card, .PostTypeCode = TransTypeCode, .DateTime = Arrival},
+                     New TKRecord With {.ClusterCode = C, .PropertyCode = P, .EmployeeNumber = EmployeeNumber, .TransTypeCode = TransTypeCode,
+                                        .StartDate = Arrival, .RecordNumber = Number},
+                     New TKDailySheet With {.ClusterCode = C, .PropertyCode = P, .EmployeeNumber = EmployeeNumber, .TKDate = #1/10/2024#, .ShiftCode = "D",
+                                            .TransactionID = Number, .FirstArrivalNumber = Number})
+    End Sub
+
+    ''' <summary>Employee 000002, a cook in unit 2 (under unit 1) with card C02.</summary>
+    Private Sub AddKitchenEmployee()
+        TestData.Add(ConnStr, New Employee With {.ClusterCode = C, .PropertyCode = P, .EmployeeNumber = "000002", .EmployeeStateCode = "C", .GenderCode = "M",
+                                                 .UnitID = 2, .OccupationCode = "CK", .GradeCode = "G1", .EmployeeTypeCode = "FT", .TKNumber = "C02"})
+    End Sub
+
+    Private Function LateArrivals(IncludeSubordinates As Boolean) As SearchResult(Of LateArrival)
+        Return New TKService(ConnStr).GetTodaysLateArrival(#1/10/2024#, IncludeSubordinates, UserID, Nothing, Nothing, Nothing, Nothing, False, 0, 0)
+    End Function
+
+    <Fact>
+    Public Sub GetTodaysLateArrival_lists_the_employee_with_his_arrival_fingerprint_and_unit()
+        AddDay(E, 1, "C01", "A", #1/10/2024 8:20:00 AM#)
+        Dim Result = LateArrivals(False)
+        Assert.Equal(1, Result.TotalCount)
+        Dim Row = Result.Rows.Single()
+        Assert.Equal(E, Row.EmployeeBasicDetails.EmployeeNumber)
+        Assert.Equal(#1/10/2024 8:20:00 AM#, Row.CheckInDate.Value)
+        Assert.Equal("Front", Row.UnitName)
+        Assert.Equal("Cook", Row.OccupationName)
+    End Sub
+
+    <Fact>
+    Public Sub GetTodaysLateArrival_leaves_out_an_employee_whose_first_record_is_no_arrival_fingerprint()
+        AddDay(E, 1, "C01", "L", #1/10/2024 8:20:00 AM#)
+        Dim Result = LateArrivals(False)
+        Assert.Equal(0, Result.TotalCount)
+        Assert.Empty(Result.Rows)
+    End Sub
+
+    <Fact>
+    Public Sub GetTodaysLateArrival_reaches_the_employees_of_the_units_under_the_users_unit_only_with_subordinates()
+        AddKitchenEmployee()
+        AddDay(E, 1, "C01", "A", #1/10/2024 8:20:00 AM#)
+        AddDay("000002", 2, "C02", "A", #1/10/2024 8:40:00 AM#)
+        Assert.Equal({E}, LateArrivals(False).Rows.Select(Function(R) R.EmployeeBasicDetails.EmployeeNumber).ToArray())
+        Assert.Equal({E, "000002"}, LateArrivals(True).Rows.Select(Function(R) R.EmployeeBasicDetails.EmployeeNumber).OrderBy(Function(N) N).ToArray())
+    End Sub
+
+End Class
