@@ -101,13 +101,22 @@ Public Class TKDailySheet
         End Get
     End Property
     ''' <summary>
-    ''' The employee's attendance record whose RecordNumber is FirstArrivalNumber: the first record of
-    ''' the sheet's day; Nothing while the sheet names none.
+    ''' The first record of the sheet's day (the employee's attendance record whose RecordNumber is
+    ''' FirstArrivalNumber) as TK.Queries reads it: a copy of the members it reads, where a vacation
+    ''' type or device the record names none of is an empty one, and an empty record while the sheet
+    ''' names no record. The monitor's joins run in memory and read these without checks, as the store
+    ''' they were written for reads a missing row as NULL.
     ''' </summary>
     Public ReadOnly Property FirstArrival As TKRecord
         Get
-            If Not FirstArrivalNumber.HasValue OrElse Employee Is Nothing Then Return Nothing
-            Return Employee.TKRecords.FirstOrDefault(Function(R) R.RecordNumber = FirstArrivalNumber.Value)
+            Dim Record As TKRecord = Nothing
+            If FirstArrivalNumber.HasValue AndAlso Employee IsNot Nothing Then Record = Employee.TKRecords.FirstOrDefault(Function(R) R.RecordNumber = FirstArrivalNumber.Value)
+            If Record Is Nothing Then Return New TKRecord With {.VacationType = New VacationType, .StartDevice = New TKDevice, .EndDevice = New TKDevice}
+            Return New TKRecord With {.StartDate = Record.StartDate, .EndDate = Record.EndDate,
+                                      .Closed = Record.Closed, .VacationTypeCode = Record.VacationTypeCode, .VacationType = If(Record.VacationType, New VacationType),
+                                      .StartDeviceNumber = Record.StartDeviceNumber, .StartDevice = If(Record.StartDevice, New TKDevice),
+                                      .EndDeviceNumber = Record.EndDeviceNumber, .EndDevice = If(Record.EndDevice, New TKDevice),
+                                      .MissionDestinationCode = Record.MissionDestinationCode}
         End Get
     End Property
     ''' <summary>

@@ -72,10 +72,12 @@ Public Class TKRecord
     ' Read or written by 008_Raldano/src/Daltedex/Business/TK/TK.Queries.vb; not a column of the first commit's store table.
     Public Property MissionDestinationCode As String
     ''' <summary>
-    ''' StartDate and EndDate under the names TK.Queries reads for a sheet's first arrival.
+    ''' StartDate and EndDate under the names TK.Queries reads for a sheet's first arrival (its actual
+    ''' check-in and check-out); Nothing for the empty record that a sheet naming no first arrival gives.
     ''' </summary>
     Public ReadOnly Property StartDateTime As Nullable(Of Date)
         Get
+            If StartDate = Date.MinValue Then Return Nothing
             Return StartDate
         End Get
     End Property

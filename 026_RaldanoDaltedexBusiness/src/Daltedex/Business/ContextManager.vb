@@ -13,6 +13,8 @@ Namespace Daltedex.Business
     Public Class ContextManager
 
         Private ReadOnly DataContext As DaltedexEntities
+        ' The card numbers of the sheets GetTodayTKDailySheetsData or GetNextTKDailySheetsData read last.
+        Private SheetCards As New HashSet(Of String)
 
         Public Sub New(DataContext As DaltedexEntities)
             Me.DataContext = DataContext
@@ -26,11 +28,14 @@ Namespace Daltedex.Business
 
         ''' <summary>
         ''' The employees the lookup found (Rows) and the same employees once each (Groups), the side
-        ''' the monitor joins the daily sheets onto.
+        ''' the monitor joins the daily sheets onto by card number. Groups is read when the monitor
+        ''' joins, after it has read the sheets, and holds only the employees whose card number is that
+        ''' of a sheet read then: the store's joins drop an employee without a sheet, whose empty group
+        ''' the monitor would otherwise read in memory.
         ''' </summary>
         Public Class DistinctEmployeesData
             Public Property Rows As List(Of EmployeeRow)
-            Public Property Groups As List(Of EmployeeRow)
+            Public Property Groups As IEnumerable(Of EmployeeRow)
         End Class
 
         ''' <summary>An admin unit found by the monitor's unit lookup.</summary>
@@ -61,7 +66,7 @@ Namespace Daltedex.Business
                                  Where(Function(Row) Matches(Row.BasicDetails, searchCriteria)).ToList()
             Dim Groups = Rows.GroupBy(Function(Row) New With {Key Row.Employee.ClusterCode, Key Row.Employee.PropertyCode, Key Row.Employee.EmployeeNumber}).
                               Select(Function(Group) Group.First()).ToList()
-            Return New DistinctEmployeesData With {.Rows = Rows, .Groups = Groups}
+            Return New DistinctEmployeesData With {.Rows = Rows, .Groups = Groups.Where(Function(Row) SheetCards.Contains(Row.BasicDetails.CardNumber))}
         End Function
 
         ''' <summary>
@@ -91,7 +96,9 @@ Namespace Daltedex.Business
         ''' The daily sheets of the day todayDate (today when it is the year-9999 value) and of the
         ''' dayCount - 1 days before it, newest first; of the given employees only, when a list is given;
         ''' and, for each name in requiredFields that is not empty, only the sheets whose archived
-        ''' transaction has that field set.
+        ''' transaction has that field set. Sheets read for given employees, whom the monitor joins them
+        ''' to by the card number of the archived transaction, are only those that have one: the store's
+        ''' join leaves the others out as well.
         ''' </summary>
         Public Function GetTodayTKDailySheetsData(employeeNumbers As IEnumerable(Of String), todayDate As Date, dayCount As Integer, requiredFields As IEnumerable(Of String)) As List(Of TKDailySheet)
             Dim LastDay As Date = If(todayDate = New Date(9999, 1, 1), Date.Now.Date, todayDate.Date)
@@ -132,8 +139,12 @@ Namespace Daltedex.Business
                 Sheets = Sheets.Where(Function(S) Numbers.Contains(S.EmployeeNumber))
             End If
             Dim Fields = If(requiredFields, Enumerable.Empty(Of String)()).Where(Function(F) Not String.IsNullOrEmpty(F)).ToList()
-            Return Sheets.ToList().Where(Function(S) Fields.All(Function(F) S.TKTransactionsArchive IsNot Nothing AndAlso
-                                                                         Not String.IsNullOrEmpty(CStr(CallByName(S.TKTransactionsArchive, F, CallType.Get))))).ToList()
+            Dim Result = Sheets.ToList().Where(Function(S) Fields.All(Function(F) S.TKTransactionsArchive IsNot Nothing AndAlso
+                                                                               Not String.IsNullOrEmpty(CStr(CallByName(S.TKTransactionsArchive, F, CallType.Get))))).ToList()
+            If employeeNumbers IsNot Nothing Then Result = Result.Where(Function(S) S.TKTransactionsArchive IsNot Nothing).ToList()
+            SheetCards = New HashSet(Of String)(Result.Where(Function(S) S.TKTransactionsArchive IsNot Nothing AndAlso S.TKTransactionsArchive.CardNumber IsNot Nothing).
+                                                       Select(Function(S) S.TKTransactionsArchive.CardNumber))
+            Return Result
         End Function
 
         ''' <summary>

@@ -106,13 +106,13 @@ Namespace Daltedex.Business.TK
                                 lateArrival.CheckOutDeviceName = If(row.todayDailySheets.FirstOrDefault().FirstArrival.EndDeviceNumber Is Nothing, Nothing, row.todayDailySheets.FirstOrDefault().FirstArrival.EndDevice.DeviceName)
                                 lateArrival.CheckOutDeviceNameAlternate = If(row.todayDailySheets.FirstOrDefault().FirstArrival.EndDeviceNumber Is Nothing, Nothing, row.todayDailySheets.FirstOrDefault().FirstArrival.EndDevice.DeviceNameAlternate)
                                 ' When HijriYear is not 2, the expected arrival is the first
-                                ' arrival's start plus the shift's StartTime. Otherwise it is
+                                ' arrival's day plus the shift's StartTime. Otherwise it is
                                 ' todayDate itself.
-                                lateArrival.ExpectedArrivalTime = If(HijriYear <> 2, row.todayDailySheets.FirstOrDefault().FirstArrival.StartDateTime + CTimeSpan(row.shift.StartTime), todayDate)
+                                lateArrival.ExpectedArrivalTime = If(HijriYear <> 2, row.todayDailySheets.FirstOrDefault().FirstArrival.StartDateTime.Value.Date + CTimeSpan(row.shift.StartTime), todayDate)
                                 ' Latency always uses the start-plus-shift expression, whatever
                                 ' HijriYear is. A change to the expected-arrival rule above must
                                 ' be made here too to keep the two fields in step.
-                                lateArrival.Latency = Calculator.EmployeeAttendanceLatency(row.record.EffectiveDate, CTimeSpan(row.record.EffectiveTime), row.todayDailySheets.FirstOrDefault().FirstArrival.StartDateTime + CTimeSpan(row.shift.StartTime))
+                                lateArrival.Latency = Calculator.EmployeeAttendanceLatency(row.record.EffectiveDate, CTimeSpan(row.record.EffectiveTime), row.todayDailySheets.FirstOrDefault().FirstArrival.StartDateTime.Value.Date + CTimeSpan(row.shift.StartTime))
                                 ' The OrderBy after this projection applies the mapped sort
                                 ' columns, the reverse flag and the page window to the built rows.
                                 Return lateArrival
@@ -179,17 +179,17 @@ Namespace Daltedex.Business.TK
                                         ' Closed, the vacation names and both device sets all come
                                         ' from the first arrival of the first sheet.
                                         _nowFingerprint.Closed = row.todayDailySheets.FirstOrDefault().FirstArrival.Closed
-                                        _nowFingerprint.VacationTypeCode = row.todayDailySheets.FirstOrDefault().FirstArrival.VacationType.LeaveName
+                                        _nowFingerprint.VacationTypeCode = row.todayDailySheets.FirstOrDefault().FirstArrival.VacationTypeCode
                                         _nowFingerprint.VacationTypeNameAlternate = row.todayDailySheets.FirstOrDefault().FirstArrival.VacationType.LeaveNameAlternate
                                         ' Actual check-in and check-out are the first arrival's
                                         ' StartDateTime and EndDateTime, not fingerprint records.
                                         _nowFingerprint.CheckInDate = row.todayDailySheets.FirstOrDefault().FirstArrival.StartDateTime
                                         _nowFingerprint.CheckInDeviceNumber = row.todayDailySheets.FirstOrDefault().FirstArrival.StartDeviceNumber
-                                        _nowFingerprint.CheckInDeviceName = If(row.todayDailySheets.FirstOrDefault().FirstArrival.StartDeviceNumber Is Nothing, Nothing, row.todayDailySheets.FirstOrDefault().FirstArrival.StartDevice.DeviceNameAlternate)
+                                        _nowFingerprint.CheckInDeviceName = If(row.todayDailySheets.FirstOrDefault().FirstArrival.StartDeviceNumber Is Nothing, Nothing, row.todayDailySheets.FirstOrDefault().FirstArrival.StartDevice.DeviceName)
                                         _nowFingerprint.CheckInDeviceNameAlternate = If(row.todayDailySheets.FirstOrDefault().FirstArrival.StartDeviceNumber Is Nothing, Nothing, row.todayDailySheets.FirstOrDefault().FirstArrival.StartDevice.DeviceNameAlternate)
                                         _nowFingerprint.CheckOutDate = If(todayDate = New Date(9999, 1, 1), row.todayDailySheets.FirstOrDefault().FirstArrival.EndDateTime, row.todayDailySheets.FirstOrDefault().FirstArrival.EndDateTime)
                                         _nowFingerprint.CheckOutDeviceNumber = row.todayDailySheets.FirstOrDefault().FirstArrival.EndDeviceNumber
-                                        _nowFingerprint.CheckOutDeviceName = If(row.todayDailySheets.FirstOrDefault().FirstArrival.EndDeviceNumber Is Nothing, Nothing, row.todayDailySheets.FirstOrDefault().FirstArrival.EndDevice.DeviceNameAlternate)
+                                        _nowFingerprint.CheckOutDeviceName = If(row.todayDailySheets.FirstOrDefault().FirstArrival.EndDeviceNumber Is Nothing, Nothing, row.todayDailySheets.FirstOrDefault().FirstArrival.EndDevice.DeviceName)
                                         _nowFingerprint.CheckOutDeviceNameAlternate = If(row.todayDailySheets.FirstOrDefault().FirstArrival.EndDeviceNumber Is Nothing, Nothing, row.todayDailySheets.FirstOrDefault().FirstArrival.EndDevice.DeviceNameAlternate)
                                         ' A todayDate equal to the year-9999 value is replaced by
                                         ' the current local date before the shift start is added.
@@ -272,7 +272,7 @@ Namespace Daltedex.Business.TK
                                         _immediateLeave.OccupationNameAlternate = row.dailySheets.FirstOrDefault().employee.UnitOccupation.Occupation.OccupationNameAlternate
                                         _immediateLeave.GradeCode = row.dailySheets.FirstOrDefault().employee.GradeCode
                                         _immediateLeave.GradeName = row.dailySheets.FirstOrDefault().employee.OccupationGrade.Grade.GradeName
-                                        _immediateLeave.GradeNameAlternate = row.dailySheets.FirstOrDefault().employee.OccupationGrade.Grade.GradeName
+                                        _immediateLeave.GradeNameAlternate = row.dailySheets.FirstOrDefault().employee.OccupationGrade.Grade.GradeNameAlternate
                                         _immediateLeave.EmployeeTypeCode = row.dailySheets.FirstOrDefault().employee.EmployeeTypeCode
                                         _immediateLeave.EmployeeTypeName = row.dailySheets.FirstOrDefault().employee.EmployeeType.EmployeeTypeName
                                         _immediateLeave.EmployeeTypeNameAlternate = row.dailySheets.FirstOrDefault().employee.EmployeeType.EmployeeTypeNameAlternate
@@ -281,7 +281,7 @@ Namespace Daltedex.Business.TK
                                         _immediateLeave.LeaveNameAlternate = If(row.dailySheets.FirstOrDefault().FirstArrival.VacationTypeCode Is Nothing, Nothing, row.dailySheets.FirstOrDefault().FirstArrival.VacationType.LeaveNameAlternate)
                                         _immediateLeave.CheckInDate = row.dailySheets.FirstOrDefault().FirstArrival.StartDateTime
                                         _immediateLeave.CheckInDeviceNumber = row.dailySheets.FirstOrDefault().FirstArrival.StartDeviceNumber
-                                        _immediateLeave.CheckInDeviceName = If(row.dailySheets.FirstOrDefault().FirstArrival.StartDeviceNumber Is Nothing, Nothing, row.dailySheets.FirstOrDefault().FirstArrival.StartDevice.DeviceNameAlternate)
+                                        _immediateLeave.CheckInDeviceName = If(row.dailySheets.FirstOrDefault().FirstArrival.StartDeviceNumber Is Nothing, Nothing, row.dailySheets.FirstOrDefault().FirstArrival.StartDevice.DeviceName)
                                         _immediateLeave.CheckInDeviceNameAlternate = If(row.dailySheets.FirstOrDefault().FirstArrival.StartDeviceNumber Is Nothing, Nothing, row.dailySheets.FirstOrDefault().FirstArrival.StartDevice.DeviceNameAlternate)
                                         ' With no departure record to read, check-out is built
                                         ' from the shift's EndTime on today. The current local
@@ -315,7 +315,7 @@ Namespace Daltedex.Business.TK
 
         ''' <summary>
         ''' For each admin unit, counts employees on a working shift today and how many of them
-        ''' arrived delayMinutes or more after their first arrival's start. A unit with no employee,
+        ''' arrived delayMinutes or more after their shift's start on the day. A unit with no employee,
         ''' sheet or arrival fingerprint drops out of the inner Joins and does not appear at all.
         ''' </summary>
         Public Function GetTodaysAdminUnitDelayedArrival(todayDate As Date,
@@ -368,7 +368,7 @@ Namespace Daltedex.Business.TK
                           End Function) _
                     .Where(Function(row) row.r.TransTypeCode = PublicConstants.ArrivalFingerCode) _
                     .GroupBy(Function(row) row.adminUnit) _
-                    .Select(Function(group) New With {.Unit = group.Key, .EmployeeCount = (From row In group Where row.s.Shift.WorkTimePeriodCode <> PublicConstants.FreeTimeCode Select row.EmployeeNumber).Distinct.Count, .DelayedArrivalCount = (From row In group Where row.s.Shift.WorkTimePeriodCode <> PublicConstants.FreeTimeCode And (row.r.EffectiveDate + CTimeSpan(row.r.EffectiveTime)) - row.s.FirstArrival.StartDateTime >= TimeSpan.FromMinutes(delayMinutes) Select row.EmployeeNumber).Distinct.Count}) _
+                    .Select(Function(group) New With {.Unit = group.Key, .EmployeeCount = (From row In group Where row.s.Shift.WorkTimePeriodCode <> PublicConstants.FreeTimeCode Select row.EmployeeNumber).Distinct.Count, .DelayedArrivalCount = (From row In group Where row.s.Shift.WorkTimePeriodCode <> PublicConstants.FreeTimeCode And (row.r.EffectiveDate + CTimeSpan(row.r.EffectiveTime)) - (row.s.FirstArrival.StartDateTime.Value.Date + CTimeSpan(row.s.Shift.StartTime)) >= TimeSpan.FromMinutes(delayMinutes) Select row.EmployeeNumber).Distinct.Count}) _
                      .Select(Function(result)
                                  ' EmployeesCount includes only employees who have an arrival
                                  ' fingerprint, because the Where before grouping removes the
@@ -508,7 +508,7 @@ Namespace Daltedex.Business.TK
                                 _includedInTodaysVacation.Closed = row.dailySheets.FirstOrDefault().FirstArrival.Closed
                                 ' Leave names are read only when the row has a vacation type code.
                                 ' Otherwise both stay Nothing.
-                                _includedInTodaysVacation.LeaveName = If(row.vacationTypeCode Is Nothing, Nothing, row.dailySheets.FirstOrDefault().FirstArrival.VacationType.LeaveNameAlternate)
+                                _includedInTodaysVacation.LeaveName = If(row.vacationTypeCode Is Nothing, Nothing, row.dailySheets.FirstOrDefault().FirstArrival.VacationType.LeaveName)
                                 _includedInTodaysVacation.LeaveNameAlternate = If(row.vacationTypeCode Is Nothing, Nothing, row.dailySheets.FirstOrDefault().FirstArrival.VacationType.LeaveNameAlternate)
                                 ' FromDate is the sheet's EndDateTime when the first arrival has
                                 ' no start, and otherwise the first arrival's EndDateTime. ToDate
@@ -578,7 +578,7 @@ Namespace Daltedex.Business.TK
                                 _todaysFinishIncludedInVacation.CheckInDeviceNameAlternate = If(row.dailySheets.FirstOrDefault().FirstArrival.StartDeviceNumber Is Nothing, Nothing, row.dailySheets.FirstOrDefault().FirstArrival.StartDevice.DeviceNameAlternate)
                                 _todaysFinishIncludedInVacation.CheckOutDate = row.dailySheets.FirstOrDefault().FirstArrival.EndDateTime
                                 _todaysFinishIncludedInVacation.CheckOutDeviceNumber = row.dailySheets.FirstOrDefault().FirstArrival.EndDeviceNumber
-                                _todaysFinishIncludedInVacation.CheckOutDeviceName = If(row.dailySheets.FirstOrDefault().FirstArrival.EndDeviceNumber Is Nothing, Nothing, row.dailySheets.FirstOrDefault().FirstArrival.EndDevice.DeviceNameAlternate)
+                                _todaysFinishIncludedInVacation.CheckOutDeviceName = If(row.dailySheets.FirstOrDefault().FirstArrival.EndDeviceNumber Is Nothing, Nothing, row.dailySheets.FirstOrDefault().FirstArrival.EndDevice.DeviceName)
                                 _todaysFinishIncludedInVacation.CheckOutDeviceNameAlternate = If(row.dailySheets.FirstOrDefault().FirstArrival.EndDeviceNumber Is Nothing, Nothing, row.dailySheets.FirstOrDefault().FirstArrival.EndDevice.DeviceNameAlternate)
                                 ' The span shown runs from the first arrival's end to the sheet's
                                 ' end, the same two values the filter requires to differ.

@@ -141,14 +141,15 @@ Partial Public Module Helper
 
                     If CheckObjectIfList(.Value) Then
                         For Each fs1 In .Value
-                            ' Matching is by reference, so each selected item must be the same
+                            ' Each selected item is an entry's key (the list's ValueField, as
+                            ' SetDefaultOptionsValue sets it) or, matched by reference, the very text
                             ' instance held in DataSource; a miss yields a default pair and adds
                             ' the default of K.
-                            Dim V1 = .DataSource.Where(Function(D) D.Value Is fs1).SingleOrDefault
+                            Dim V1 = .DataSource.Where(Function(D) Object.Equals(D.Key, fs1) OrElse D.Value Is fs1).SingleOrDefault
                             V0.Add(V1.Key)
                         Next
                     Else
-                        Dim V1 = .DataSource.Where(Function(D) D.Value Is .Value).SingleOrDefault
+                        Dim V1 = .DataSource.Where(Function(D) Object.Equals(D.Key, .Value) OrElse D.Value Is .Value).SingleOrDefault
                         V0.Add(V1.Key)
                     End If
 

@@ -158,16 +158,17 @@ Partial Public Module Helper
                 ' value is matched as a single selection.
                 If CheckObjectIfList(CurrentItem.Value) Then
                     For Each CurrentObj In CurrentItem.Value
-                        ' SingleOrDefault throws if two entries share the chosen text. If nothing
+                        ' The chosen entry is the one whose key (the list's ValueField, as
+                        ' SetDefaultOptionsValue sets it) or text is the chosen value. If nothing
                         ' matches, the default pair's Key of 0 is used.
-                        Dim CurrentValue = CurrentItem.DataSource.Where(Function(xRecord) xRecord.Value = CurrentObj).SingleOrDefault()
+                        Dim CurrentValue = CurrentItem.DataSource.Where(Function(xRecord) CStr(xRecord.Key) = CStr(CurrentObj) OrElse xRecord.Value = CStr(CurrentObj)).SingleOrDefault()
                         ' The Integer Key is late-bound to a string, and Enum.Parse accepts
                         ' numeric strings. For example, Key 3 parses to the member whose value is
                         ' 3.
                         ListEnum.Add(CType([Enum].Parse(GetType(EnumType), CurrentValue.Key), EnumType))
                     Next
                 Else
-                    Dim CurrentValue = CurrentItem.DataSource.Where(Function(xRecord) xRecord.Value = CurrentItem.Value).SingleOrDefault()
+                    Dim CurrentValue = CurrentItem.DataSource.Where(Function(xRecord) CStr(xRecord.Key) = CStr(CurrentItem.Value) OrElse xRecord.Value = CStr(CurrentItem.Value)).SingleOrDefault()
                     ListEnum.Add(CType([Enum].Parse(GetType(EnumType), CurrentValue.Key), EnumType))
                 End If
 

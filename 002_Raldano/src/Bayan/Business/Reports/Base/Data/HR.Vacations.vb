@@ -4,9 +4,12 @@ Namespace Bayan.Business.Reports
 
 Partial Public MustInherit Class BayanReportBase
 
-    ''' <summary>The property's vacation types (only the selected ones where the user chose some).</summary>
+    ''' <summary>
+    ''' The property's vacation types (only the selected ones where the user chose some); the vacation
+    ''' entitlements offer the same list as VacationTypeCodes.
+    ''' </summary>
     Protected Function SelectedVacationTypes() As List(Of Entities.VacationType)
-        Dim Selected = If(SelectionConsidered(MultiSelectionArrays.VacationTypes), VacationTypesArray, New List(Of String))
+        Dim Selected = If(SelectionConsidered(MultiSelectionArrays.VacationTypes) OrElse SelectionConsidered(MultiSelectionArrays.VacationTypeCodes), VacationTypesArray, New List(Of String))
         Return DataContext.Set(Of Entities.VacationType)().Where(Function(V) V.ClusterCode = ClusterCode And V.PropertyCode = PropertyCode).ToList().
             Where(Function(V) Selected.Count = 0 OrElse Selected.Contains(V.VacationTypeCode)).OrderBy(Function(V) V.VacationTypeCode).ToList()
     End Function
