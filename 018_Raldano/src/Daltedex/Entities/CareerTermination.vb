@@ -53,6 +53,13 @@ Public Class CareerTermination
 
     Public Overridable Property PayrollMonth As PayrollMonth
 
+    ' Read by 002_Raldano/src/Daltedex/Business/Reports/NewEmployeesReport.vb under this name: the terminated employee (Employee).
+    Public ReadOnly Property EmployeeSerialization As Employee
+        Get
+            Return Employee
+        End Get
+    End Property
+
 End Class
 
 End Namespace

@@ -68,11 +68,11 @@ Namespace Daltedex.Business.Reports
             ' its limits are the multiples of RankStep either side. For example, 12,000 days gives
             ' 32.88, so age 33; with RankStep 10 that is rank 4, lower limit 30 and upper limit
             ' 40. An age equal to a multiple, such as 40, starts the next band (40 to 50). The
-            ' join with the filter view keeps only employees whose type and unit match a selected
-            ' filter row. Amount is 1 per employee so that summing it counts heads.
+            ' join with the filter view keeps only employees whose type and unit match their own
+            ' filter row (one row per employee). Amount is 1 per employee so that summing it counts heads.
             Dim EmployeesByAge = (From E In EmployeesStatus.AsEnumerable()
                                   Join F In GetFilterView() On _
-                                                E.ClusterCode Equals F.ClusterCode And E.PropertyCode Equals F.PropertyCode And E.EmployeeTypeCode Equals F.EmployeeTypeCode And E.UnitID Equals F.UnitID
+                                                E.ClusterCode Equals F.ClusterCode And E.PropertyCode Equals F.PropertyCode And E.EmployeeTypeCode Equals F.EmployeeTypeCode And E.UnitID Equals F.UnitID And E.EmployeeNumber Equals F.EmployeeNumber
                                   Where E.ClusterCode = ClusterCode And E.PropertyCode = PropertyCode
                                   Select New EmployeesByAgeView() With {.ClusterCode = ClusterCode, .PropertyCode = E.PropertyCode, _
                                                                         .EmployeeNumber = E.EmployeeNumber, .Amount = 1, _

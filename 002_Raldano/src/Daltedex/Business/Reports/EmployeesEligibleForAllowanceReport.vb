@@ -39,9 +39,10 @@ Public Class EmployeesEligibleForAllowanceReport
                         Where allowance.ClusterCode = ClusterCode And allowance.PropertyCode = PropertyCode And allowance.AllowanceCode = AllowanceCode)
 
         ' Inner join: employees whose cluster, property, employee type and unit have no match in
-        ' the filter view are dropped here.
+        ' the filter view are dropped here. The view holds one row per employee, so each employee
+        ' is matched to its own row.
         Dim EmployeesDS = (From E In AllEmployees
-             Join F In GetFilterView() On E.ClusterCode Equals F.ClusterCode And E.PropertyCode Equals F.PropertyCode And E.EmployeeTypeCode Equals F.EmployeeTypeCode And E.UnitID Equals F.UnitID)
+             Join F In GetFilterView() On E.ClusterCode Equals F.ClusterCode And E.PropertyCode Equals F.PropertyCode And E.EmployeeTypeCode Equals F.EmployeeTypeCode And E.UnitID Equals F.UnitID And E.EmployeeNumber Equals F.EmployeeNumber)
 
         ' Inner join: an employee appears once for each allowance row with this code, and
         ' employees with no such row are left out.
@@ -204,6 +205,13 @@ Public Class EmployeesEligibleForAllowanceReport
     Public Overrides Sub RegisterOptions()
         Helper.AddToFilterCriteiraObj(FilterCriteiraObj, OptionsEnum.PrintGroupHeadersOnAllPages)
         Helper.AddToFilterCriteiraObj(FilterCriteiraObj, OptionsEnum.HijriDates)
+    End Sub
+    ''' <summary>
+    ''' The allowance the report lists, offered under the lexicon text "Allowance" that AllowanceCode reads back:
+    ''' one choice per allowance of the property, its code as both text and value (the chosen text is the value read).
+    ''' </summary>
+    Public Overrides Sub RegisterOtherOptions()
+        Helper.AddOtherOptionsToFilterCriteiraObj(FilterCriteiraObj, Helper.GetFilterSourceView(Of String, String)(ST.GetAllowances(ClusterCode, PropertyCode).Select(Function(A) New With {.Key = A.AllowanceCode, .Value = A.AllowanceCode}).ToList()), OtherOptionsEnum.ComboBox, Lexicon.GetLexiconText("Allowance"))
     End Sub
     Public Overrides Sub RegisterPrintOptions()
         Helper.RegisterDefaultPrintOptions(FilterCriteiraObj)

@@ -39,7 +39,7 @@ Public Class Pre_EmploymentCheckListReoprt : Inherits DaltedexReportBase
                    From EC In EmploymentCheckListPrsiter.GetAll()
                    Join F In GetFilterView()
                    On e.ClusterCode Equals F.ClusterCode And e.PropertyCode Equals F.PropertyCode And
-                      e.EmployeeTypeCode Equals F.EmployeeTypeCode And e.UnitID Equals CType(F.UnitID, Integer?)
+                      e.EmployeeTypeCode Equals F.EmployeeTypeCode And e.UnitID Equals CType(F.UnitID, Integer?) And e.EmployeeNumber Equals F.EmployeeNumber
                    Group Join CL In EmployeeCheckListPersister.GetAll()
                    On e.ClusterCode Equals CL.ClusterCode And e.PropertyCode Equals CL.PropertyCode And
                       e.EmployeeNumber Equals CL.EmployeeNumber And EC.CLCode Equals CL.CLCode

@@ -178,38 +178,40 @@ Namespace Daltedex.Business.Reports
         ShowOnlyInThisMonth = 4
         PayMonthFrom = 5
         PayMonthTo = 6
-        ' The other date choices the reports offer on the filter page.
-        PayDate = 7
-        AsOf = 8
+        ' The other date choices the reports offer on the filter page. A report that offers its one pay month, its
+        ' pay month range or its date range under another name (payroll list, payslip, overtime, allowances, tax,
+        ' city ledger, ticket cost, ...) reads it as PayMonth, PayMonthFrom/PayMonthTo or FromDate/ToDate: those
+        ' names take the same value. The choices between several periods (Day, Month, LastMonth, ...) keep their own.
+        PayDate = PayMonth
+        AsOf = PayMonth
         FromToDateSelection = 9
         Day = 10
-        PeriodDate = 11
-        ' The pay month choice under the names the payroll list, payslip and overtime reports offer it: the reports read it as PayMonth.
+        PeriodDate = PayMonth
         SelectedPayMonth = PayMonth
-        AttendanceDate = 13
+        AttendanceDate = PayMonth
         BeginsEnds = 14
-        ByTransactionsDate = 15
+        ByTransactionsDate = PayMonth
         CurrentPayMonth = PayMonth
-        CurrentPeriod = 17
-        Custom = 18
-        CustomPeriod = 19
-        DateRange = 20
-        From = 21
-        FromPayMonth = 22
+        CurrentPeriod = PayMonth
+        Custom = PayMonth
+        CustomPeriod = PayMonth
+        DateRange = PayMonth
+        From = FromDate
+        FromPayMonth = PayMonthFrom
         FromToDate = 23
         LastMonth = 24
         LastThreeMonths = 25
         LastTwoMonths = 26
         Month = 27
-        PayMonthPeriod = 28
+        PayMonthPeriod = PayMonth
         PaymentDate = 29
-        PayrollPeriod = 30
+        PayrollPeriod = PayMonth
         PeriodDates = 31
         ProcessingDate = 32
         SingleDate = 33
         StartEndDates = 34
-        [To] = 35
-        ToPayMonth = 36
+        [To] = ToDate
+        ToPayMonth = PayMonthTo
         Today = 37
         UpToDate = 38
         VacationType = 39
