@@ -93,6 +93,13 @@ Friend Module TestData
                                                  .DeductionCode = Code, .DeductionAmount = Amount, .TotalAmount = Amount}
     End Function
 
+    ''' <summary>A list the filter page offers under its lexicon caption ("AL:Annual leave" = code and text), its first entry chosen as the page's defaults do.</summary>
+    Sub OfferList(Report As ReportBaseNew, Caption As String, ParamArray Entries As String())
+        Dim Items = Entries.Select(Function(E) New FilterSource(Of String, String) With {.Key = E.Split(":"c)(0), .Value = E.Split(":"c)(1)}).ToList()
+        Helper.AddOtherOptionsToFilterCriteiraObj(Report.FilterCriteiraObj, Items, OtherOptionsEnum.ComboBox, New Lexicon().GetLexiconText(Caption))
+        Helper.SetDefaultOptionsValue(Report.FilterCriteiraObj, New Lexicon())
+    End Sub
+
     ''' <summary>Ticks options of the filter page's option list (ShowAllMenus, ...).</summary>
     Sub ChooseOptions(Report As ReportBaseNew, ParamArray Options As OptionsEnum())
         Report.FilterCriteiraObj.OptionsSelection.Value = Options.ToList()

@@ -33,7 +33,7 @@ Partial Public Module Helper
                                               If(EmployeeNamesMode = EmployeeNamesModeEnum.ShortNames, E.EmployeeShortName,
                                                  If(EmployeeNamesMode = EmployeeNamesModeEnum.FullNames, E.EmployeeFullName,
                                                     E.EmployeeStandardName)))
-                       }).ToList
+                       }).Distinct.ToList
         Return GetEmployeesName
     End Function
 

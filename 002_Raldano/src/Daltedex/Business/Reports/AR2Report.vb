@@ -79,7 +79,7 @@ Namespace Daltedex.Business.Reports
             ' 0.
             Dim MonthlyPayrollTK3DS = (From MP In MonthlyPayrollDSUpdated Group By MP.ClusterCode, MP.PropertyCode Into G = Group Select New MonthlyPayrollView With {.ClusterCode = ClusterCode, .PropertyCode = PropertyCode, .TotalGrossSalaries = G.Sum(Function(x) x.GrossSalary * x.ExchangeRate), .TotalIncomeTax = G.Sum(Function(x) x.IncomeTax * x.ExchangeRate), .TotalInKindAllowances = G.Sum(Function(x) x.TotalInKindAllowances * x.ExchangeRate), .EmployeesCount = 0}).ToList()
 
-            AllowancesDs = (From MPA In AllowanceDSupdated Group By MPA.ClusterCode, MPA.PropertyCode, MPA.EmployeeNumber Into G = Group Select New AllowancesView With {.ClusterCode = ClusterCode, .PropertyCode = PropertyCode, .TotalTaxableInkindAlloawnces = G.Sum(Function(x) x.AllowanceAmount * x.ExchangeRate)}).ToList()
+            AllowancesDs = (From MPA In AllowanceDSupdated Group By MPA.ClusterCode, MPA.PropertyCode Into G = Group Select New AllowancesView With {.ClusterCode = ClusterCode, .PropertyCode = PropertyCode, .TotalTaxableInkindAlloawnces = G.Sum(Function(x) x.AllowanceAmount * x.ExchangeRate)}).ToList()
 
             ' The inner join drops the whole result if the property row or the payroll total is
             ' missing. When no allowance group matches, MPA is Nothing and the taxable in-kind

@@ -363,21 +363,5 @@ Public Class Constants
         Item = 1
         Collection = 2
     End Enum
-    ''' <summary>
-    ''' How a report lists its months (the reports' PeriodEnum, same values).
-    ''' </summary>
-    Public Enum PeriodEnum
-        ByDate
-        ByPayMonth
-    End Enum
-    ''' <summary>
-    ''' A report's second subtitle (the reports' SubTitle2Enum, same values).
-    ''' </summary>
-    Public Enum SubTitle2Enum
-        None = 0
-        DocumentStatus = 1
-        EmployeesStatus = 2
-        DocumentStatusAndEmployeesStatus = 3
-    End Enum
 End Class
 End Namespace

@@ -1,13 +1,6 @@
 Namespace Daltedex.Entities.Extensions
 
     ''' <summary>
-    ''' A report's date choice on the filter page, numbered as the reports' DateSelectionEnum.
-    ''' </summary>
-    Public Enum DateSelectionEnum
-        PayMonth = 1
-    End Enum
-
-    ''' <summary>
     ''' Which module's filters a report offers, numbered as the reports' FilterModeEnum.
     ''' </summary>
     Public Enum FilterModeEnum

@@ -67,13 +67,13 @@ Partial Public Class HR
         AdminUnitsWithParents = ST.GetAdminUnitsWithParents(ClusterCode, PropertyCode, True)
 
         Log.WriteEntry("Get unit collections", EventLogEntryType.Information)
-        Dim UnitCollections = ST.GetSystemCollectionsByCollectionType(ClusterCode, Enums.CollectionTypes.UnitCollection).ToList
+        Dim UnitCollections = ST.GetSystemCollectionsByCollectionType(ClusterCode, Constants.SystemCollectionTypes.AdminUnits).ToList
 
         Log.WriteEntry("Get Occupation collections", EventLogEntryType.Information)
-        Dim OccupationCollections = ST.GetSystemCollectionsByCollectionType(ClusterCode, Enums.CollectionTypes.OccupationCollection).ToList
+        Dim OccupationCollections = ST.GetSystemCollectionsByCollectionType(ClusterCode, Constants.SystemCollectionTypes.Occupations).ToList
 
         Log.WriteEntry("Get role collections", EventLogEntryType.Information)
-        Dim RoleCollections = ST.GetSystemCollectionsByCollectionType(ClusterCode, Enums.CollectionTypes.RoleCollection).ToList
+        Dim RoleCollections = ST.GetSystemCollectionsByCollectionType(ClusterCode, Constants.SystemCollectionTypes.Roles).ToList
 
         'Create System Collection AdminUnit dictionary
         Log.WriteEntry("Create Dictionary(Of CollectionID, List(Of SystemCollectionAdminUnit))", EventLogEntryType.Information)

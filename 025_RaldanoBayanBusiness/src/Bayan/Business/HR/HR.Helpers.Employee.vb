@@ -17,16 +17,16 @@ Namespace Bayan.Business.HR
         ''' the movement details (Constants.MovementTypes). Type 5 carries no sub-record.
         ''' </summary>
         Private Enum MovementTypes As Integer
-            Increase = 1
-            Unit = 2
-            Occupation = 3
-            Grade = 4
-            Personal_Info = 5
-            Allowance = 6
-            Marital_state = 7
-            TicketEntitlement = 8
-            BonusEligibility = 9
-            ServiceCharge = 10
+            Increase = Constants.MovementTypes.Salary_Change
+            Unit = Constants.MovementTypes.AdminUnit_Change
+            Occupation = Constants.MovementTypes.Occupation_Change
+            Grade = Constants.MovementTypes.Grade_Change
+            Personal_Info = Constants.MovementTypes.EmployeeType_Change
+            Allowance = Constants.MovementTypes.Allowance_Change
+            Marital_state = Constants.MovementTypes.Contract_Marital_State_Change
+            TicketEntitlement = Constants.MovementTypes.Ticket_Entitlement_Change
+            BonusEligibility = Constants.MovementTypes.Bonus_Eligibility_Change
+            ServiceCharge = Constants.MovementTypes.Service_Charge_Change
         End Enum
 
         Private Function GetEmployeePrst() As EmployeePrst

@@ -18,16 +18,6 @@ Namespace Bayan.Business.HR
             End Sub
 
             ''' <summary>
-            ''' System collection types (SystemCollection.CollectionTypeID) of the recipients of
-            ''' event rule notifications.
-            ''' </summary>
-            Public Enum CollectionTypes As Integer
-                UnitCollection = 1
-                OccupationCollection = 2
-                RoleCollection = 3
-            End Enum
-
-            ''' <summary>
             ''' Notification states; a notification of a disabled event is closed.
             ''' </summary>
             Public Enum NotificationState As Integer

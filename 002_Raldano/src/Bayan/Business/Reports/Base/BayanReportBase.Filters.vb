@@ -8,8 +8,9 @@ Namespace Bayan.Business.Reports
 Partial Public MustInherit Class BayanReportBase
 
     ''' <summary>
-    ''' The employees of the cluster and property that the session selected. With no employee selected,
-    ''' every employee when AllWhenNoneSelected is True, else Nothing.
+    ''' The employees of the cluster and property that the session selected, each with the report's pay
+    ''' month (none in design view). With no employee selected, every employee when AllWhenNoneSelected
+    ''' is True, else Nothing.
     ''' </summary>
     Public Function GetEmployeesFilter(AllWhenNoneSelected As Boolean) As IQueryable(Of EmployeeFilterView)
         Dim Employees = New EmployeePrst(DataContext).GetAll.Where(Function(E) E.ClusterCode = ClusterCode AndAlso E.PropertyCode = PropertyCode)
@@ -19,9 +20,10 @@ Partial Public MustInherit Class BayanReportBase
         ElseIf Not AllWhenNoneSelected Then
             Return Nothing
         End If
+        Dim Month = If(DesignView, Nothing, PayMonth)
         Return From E In Employees
                Select New EmployeeFilterView With {.ClusterCode = E.ClusterCode, .PropertyCode = E.PropertyCode, .EmployeeNumber = E.EmployeeNumber,
-                                                   .EmployeeTypeCode = E.EmployeeTypeCode, .UnitID = E.UnitID, .OccupationCode = E.OccupationCode}
+                                                   .EmployeeTypeCode = E.EmployeeTypeCode, .UnitID = E.UnitID, .OccupationCode = E.OccupationCode, .PayMonth = Month}
     End Function
 
     ''' <summary>

@@ -251,21 +251,6 @@ Namespace Bayan.Business.PR
 
         End Function
 
-        ''' <summary>
-        ''' The value written in an exemption key's part that has no value.
-        ''' </summary>
-        Private Enum IncomeTaxExemptionDefault As Integer
-            NoValue = 0
-        End Enum
-
-        ''' <summary>
-        ''' The kind of a dependants' exemption, the second part of its key.
-        ''' </summary>
-        Private Enum IncomeTaxDependantsExemptionType As Integer
-            Student = 1
-            Familiy = 2
-        End Enum
-
     End Class
 
 End Namespace

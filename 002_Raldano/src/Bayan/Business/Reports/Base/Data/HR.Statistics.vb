@@ -59,6 +59,8 @@ Partial Public Class BasicSalaryVarianceReport
     ''' tells a new hire ("New"), a leaver ("Terminated"), an increase or a decrease.
     ''' </summary>
     Private Function GetBasicSalaryVarianceDS() As List(Of BasicSalaryVarianceView)
+        ' The filter covers the payrolls of both months, so a leaver paid only in the previous month stays in.
+        If ConsideredPayrollMonths.Count = 0 Then ConsideredPayrollMonths.AddRange({GetPreviousPayMonth(), PayMonth})
         Dim Current = PayMonthPayrolls(PayMonth)
         Dim Previous = PayMonthPayrolls(GetPreviousPayMonth())
         Dim Numbers = Current.Select(Function(P) P.EmployeeNumber).Union(Previous.Select(Function(P) P.EmployeeNumber)).Distinct().ToList()

@@ -99,14 +99,14 @@ End Class
 Partial Public Class OverEntitlementVacationBalancesReport
 
     ''' <summary>
-    ''' The employees of the filter whose current balance of an accrued vacation type is above the
+    ''' The employees of the filter whose current balance of the chosen accrued vacation type is above the
     ''' type's yearly entitlement (the employee's own, else the type's default days); ExtraDays is
     ''' the balance over it.
     ''' </summary>
     Private Function GetOverEntitlementVacationBalancesDS() As List(Of OverEntitlementVacationBalanceView)
         Dim Employees = GetFilteredEmployeeEntities()
         Dim Numbers = Employees.Select(Function(E) E.EmployeeNumber).ToList()
-        Dim Types = SelectedVacationTypes().Where(Function(V) V.Accrued).ToList()
+        Dim Types = SelectedVacationTypes().Where(Function(V) V.Accrued And V.VacationTypeCode = VacationTypeCode).ToList()
         Dim Codes = Types.Select(Function(V) V.VacationTypeCode).ToList()
         Dim Balances = DataContext.Set(Of Entities.EmployeeVacationBalance)().
             Where(Function(B) B.ClusterCode = ClusterCode And B.PropertyCode = PropertyCode And Numbers.Contains(B.EmployeeNumber) And Codes.Contains(B.VacationTypeCode)).ToList()

@@ -16,7 +16,7 @@ Partial Public MustInherit Class BayanReportBase
     Private _EmployeesInThreeLevelAdminUnits As List(Of EmployeeView)
     ''' <summary>
     ''' The employees the filter keeps (each once), with the name the names mode asks for, their
-    ''' unit and its three levels. Loaded once.
+    ''' unit and its three levels, and whether the user may view their salaries. Loaded once.
     ''' </summary>
     Public ReadOnly Property EmployeesInThreeLevelAdminUnits As List(Of EmployeeView)
         Get
@@ -31,6 +31,8 @@ Partial Public MustInherit Class BayanReportBase
                                      .EmployeeTypeCode = E.EmployeeTypeCode, .EmployeeStateCode = E.EmployeeStateCode, .DefaultShiftCode = E.DefaultShiftCode,
                                      .Archived = E.Archived, .TerminationDate = E.TerminationDate, .StartDate = E.StartDate,
                                      .StartBasicSalary = E.StartBasicSalary, .CurrentBasicSalary = E.CurrentBasicSalary}).ToList()
+                Dim SalariesSeen = Filter.Where(Function(F) F.CanViewSalaries).Select(Function(F) F.EmployeeNumber).ToList()
+                For Each E In Employees : E.CanViewSalaries = SalariesSeen.Contains(E.EmployeeNumber) : Next
                 FillNamesAndUnits(Employees)
                 _EmployeesInThreeLevelAdminUnits = Employees
             End If
