@@ -561,4 +561,37 @@ Public Class FamilyTests
         Assert.Equal("000002|Employee 000002|Cook|Grade one|Front Office", Row.EmployeeNumber & "|" & Row.EmployeeFullName & "|" & Row.OccupationName & "|" & Row.GradeName & "|" & Row.EmployeeUnitName)
     End Sub
 
+    ' Manning honours the report's filter: an employee the session did not select is not counted,
+    ' in the pay month nor in the year to date.
+    <Fact>
+    Public Sub Manning_counts_only_the_payrolls_of_the_filter()
+        Dim ConnStr = NewConnectionString()
+        Seed(ConnStr, "000001", "000002")
+        Add(ConnStr,
+            PayrollRow("000001", "01/2024", "USD", 1000D), PayrollRow("000002", "01/2024", "USD", 1000D),
+            PayrollRow("000001", "03/2024", "USD", 1000D), PayrollRow("000002", "03/2024", "USD", 1000D),
+            New EmployeesArray With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .SessionID = Session, .EmployeeNumber = "000001"})
+        Dim Report = Prepare(New ManningReport(ConnStr, SourceEnum.None))
+        OfferList(Report, "TheProperty", PropertyCode & ":Main")
+        SetDate(Report, DateSelectionEnum.PayMonth, "03/2024")
+
+        Dim Rows = EngineRows(Of ManningView)(Report, "ManningView").Where(Function(R) R.DetailName = "ActualManning")
+
+        Assert.Equal("ThisMonth|1 YTD|1", String.Join(" ", Rows.Select(Function(R) R.RecordName & "|" & R.Amount.ToString())))
+    End Sub
+
+    ' The income tax statement of a pay month sums the year only up to that month.
+    <Fact>
+    Public Sub PNA_tax_statement_leaves_out_the_months_after_the_pay_month()
+        Dim ConnStr = NewConnectionString()
+        Seed(ConnStr, "000001")
+        Add(ConnStr, PayrollRow("000001", "03/2024", "USD", 1200D), PayrollRow("000001", "04/2024", "USD", 5000D))
+        Dim Report = Prepare(New PNATaxReport(ConnStr, SourceEnum.None))
+        SetDate(Report, DateSelectionEnum.PayMonth, "03/2024")
+
+        Dim Row = Assert.Single(EngineRows(Of PNAIncomTaxView)(Report, "PNAIncomTaxView"))
+
+        Assert.Equal("1200|120", CDec(Row.GrossSalary).ToString("0") & "|" & CDec(Row.IncomeTax).ToString("0"))
+    End Sub
+
 End Class

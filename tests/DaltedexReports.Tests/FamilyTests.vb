@@ -90,8 +90,12 @@ Public Class FamilyTests
     Public Sub Social_security_subscription_forms_are_for_the_members_paid_in_the_pay_month()
         Dim ConnStr = NewConnectionString()
         Seed(ConnStr, "000001:S", "000002:S")
-        Add(ConnStr, Dollar(), New PropertyCurrency With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .CurrencyCode = "USD", .ExchangeRate = 1.0},
+        Add(ConnStr, Dollar(), New Country With {.ClusterCode = Cluster, .CountryCode = "JO", .CountryName = "Jordan", .LocalCurrencyCode = "USD"},
             Month("03/2024"), Payroll("03/2024", "000001", 1000D), Payroll("03/2024", "000002", 800D))
+        Using Cxt As New Raldano.Daltedex.EntityFramework.DaltedexEntities(ConnStr)
+            Cxt.Set(Of [Property])().Single().CountryCode = "JO"
+            Cxt.SaveChanges()
+        End Using
         Change(ConnStr, "000001", Sub(E)
                                       E.SSMember = True
                                       E.SSNumber = "SS-1"
@@ -103,6 +107,8 @@ Public Class FamilyTests
 
         Assert.Equal("SS-1", Row.SSNumber)
         Assert.Equal(1000D, Row.SSSalary)
+        ' The form's amounts take the format of the local currency, the currency of the property's country.
+        Assert.Equal("#,##0.00|2", Row.CurrencyFormat & "|" & Row.CurrencyDecimal)
     End Sub
 
     ' Tax forms: the AR2 declaration, one a pay month, totals the pay month's gross salaries, income tax
@@ -505,6 +511,29 @@ Public Class FamilyTests
             Edit(Cxt.Set(Of Employee)().Single(Function(E) E.EmployeeNumber = Number))
             Cxt.SaveChanges()
         End Using
+    End Sub
+
+    ' Payroll management's summary totals agree with its detail rows: calculated payrolls only, in the
+    ' master currency.
+    <Fact>
+    Public Sub Payroll_management_totals_agree_with_the_detail_rows()
+        Dim ConnStr = NewConnectionString()
+        Seed(ConnStr, "000001:S", "000002:S", "000003:S")
+        Change(ConnStr, "000002", Sub(E) E.CurrencyCode = "EUR")
+        Dim Uncalculated = Payroll("03/2024", "000003", 700D)
+        Uncalculated.Calculated = False
+        Add(ConnStr, Dollar(), New Currency With {.ClusterCode = Cluster, .CurrencyCode = "EUR", .CurrencyName = "Euro", .CurrencyDecimals = 2},
+            New PayrollSetup With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .MasterCurrencyCode = "USD"},
+            New MonthlyExchangeRate With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .PayMonth = "03/2024", .CurrencyCode = "USD", .ExchangeRate = 0.5},
+            Month("03/2024"), Payroll("03/2024", "000001", 1000D), Payroll("03/2024", "000002", 300D, 0D, 2.0), Uncalculated)
+        Dim Report = Prepare(New MonthlyPayRollManagementReport(ConnStr, SourceEnum.Payroll))
+        Report.RegisterOtherOptions()
+        ChooseOther(Report, EmployeeStatus.Current)
+        SetPayMonth(Report, "03/2024")
+
+        Dim Totals = DirectCast(Assert.Single(EngineRows(Report, "SummeryTotalsView")), SummeryTotalsView)
+
+        Assert.Equal(3200.0, Totals.TotalPayments, 6)
     End Sub
 
 End Class

@@ -60,10 +60,10 @@ Partial Public Module Helper
     ''' Nothing when the property has none.
     ''' </summary>
     Public Function GetLocalCurrency(ByRef DataContext As DaltedexEntities, ByVal ClusterCode As String, ByVal PropertyCode As String) As CurrencyView
-        Dim Local = (From PC In New PropertyCurrencyPrst(DataContext).GetAll()
-                     Where PC.ClusterCode = ClusterCode And PC.PropertyCode = PropertyCode And PC.ExchangeRate = 1.0
-                     Order By PC.CurrencyCode
-                     Select PC.Currency).FirstOrDefault()
+        ' The currency of the property's country, as the line's AR2 declaration reads it (P.Country.Currency).
+        Dim Local = (From P In New PropertyPrst(DataContext).GetAll()
+                     Where P.ClusterCode = ClusterCode And P.PropertyCode = PropertyCode
+                     Select P.Country.Currency).FirstOrDefault()
         If Local Is Nothing Then Return Nothing
         Return NewCurrencyView(Local, False)
     End Function

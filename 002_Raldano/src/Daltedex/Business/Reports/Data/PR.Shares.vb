@@ -90,7 +90,9 @@ Partial Public Class MonthlyPayRollManagementReport
     ''' <summary>
     ''' The pay month's payment totals of the employees in the filter: all net salaries, those paid
     ''' through a bank, in cash (no bank branch or the payroll setup's cash branch) and by check (its
-    ''' check branch), the advances paid in the month, and the net salaries suspended (unclaimed).
+    ''' check branch), the advances paid in the month, and the net salaries suspended (unclaimed). The
+    ''' totals agree with the detail rows: calculated payrolls only, in the master currency (the
+    ''' payroll's rate over the master currency's rate of the month).
     ''' </summary>
     Private Function GetSummeryTotalDS() As List(Of SummeryTotalsView)
         CreatePayMonthList(PeriodEnum.ByPayMonth)
@@ -98,21 +100,24 @@ Partial Public Class MonthlyPayRollManagementReport
         Dim Setup = DataContext.Set(Of PayrollSetup)().FirstOrDefault(Function(S) S.ClusterCode = ClusterCode AndAlso S.PropertyCode = PropertyCode)
         Dim CashBranch = If(Setup Is Nothing, Nothing, Setup.CashBankBranchCode)
         Dim CheckBranch = If(Setup Is Nothing, Nothing, Setup.CheckBankBranchCode)
-        Dim Payrolls = MonthlyPayRollInThreeLevelAdminUnits.Where(Function(MP) MP.PayMonth = Month).ToList()
-        Dim Numbers = Payrolls.Select(Function(MP) MP.EmployeeNumber).ToList()
+        Dim Payrolls = MonthlyPayRollInThreeLevelAdminUnits.Where(Function(MP) MP.PayMonth = Month AndAlso If(MP.Calculated, False) AndAlso Setup IsNot Nothing).ToList()
+        Dim MasterCode = If(Setup Is Nothing, Nothing, Setup.MasterCurrencyCode)
+        Dim Master = Helper.GetExchangeRates(DataContext, PR, ConsideredPayrollMonths, ClusterCode, PropertyCode).FirstOrDefault(Function(ER) ER.PayMonth = Month AndAlso ER.CurrencyCode = MasterCode)
+        Dim Rate = Payrolls.ToDictionary(Function(MP) MP.EmployeeNumber, Function(MP) CDec(MP.ExchangeRate / If(Master Is Nothing, 1.0, Master.MExchangeRate)))
+        Dim Net = Function(MP As MonthlyPayrollEmployeeView) MP.NetSalary * Rate(MP.EmployeeNumber)
         Dim Suspended = DataContext.Set(Of MonthlyPayroll)().Where(Function(MP) MP.ClusterCode = ClusterCode AndAlso MP.PropertyCode = PropertyCode AndAlso MP.PayMonth = Month AndAlso MP.SuspendSalary = True).
             Select(Function(MP) MP.EmployeeNumber).ToList()
         Dim Advances = DataContext.Set(Of MonthlyPayrollAdvance)().Where(Function(A) A.ClusterCode = ClusterCode AndAlso A.PropertyCode = PropertyCode AndAlso A.PayMonth = Month).ToList().
-            Where(Function(A) Numbers.Contains(A.EmployeeNumber)).Sum(Function(A) If(A.AdvanceAmount, 0D))
+            Where(Function(A) Rate.ContainsKey(A.EmployeeNumber)).Sum(Function(A) If(A.AdvanceAmount, 0D) * Rate(A.EmployeeNumber))
         Dim IsCash = Function(MP As MonthlyPayrollEmployeeView) String.IsNullOrEmpty(MP.BankBranchCode) OrElse MP.BankBranchCode = CashBranch
         Dim IsCheck = Function(MP As MonthlyPayrollEmployeeView) Not IsCash(MP) AndAlso MP.BankBranchCode = CheckBranch
         Return New List(Of SummeryTotalsView) From {New SummeryTotalsView With {
-            .TotalPayments = CDbl(Payrolls.Sum(Function(MP) MP.NetSalary)),
-            .TotalCashPayments = CDbl(Payrolls.Where(IsCash).Sum(Function(MP) MP.NetSalary)),
-            .TotalCheckPayments = CDbl(Payrolls.Where(IsCheck).Sum(Function(MP) MP.NetSalary)),
-            .TotalBankPayments = CDbl(Payrolls.Where(Function(MP) Not IsCash(MP) AndAlso Not IsCheck(MP)).Sum(Function(MP) MP.NetSalary)),
+            .TotalPayments = CDbl(Payrolls.Sum(Net)),
+            .TotalCashPayments = CDbl(Payrolls.Where(IsCash).Sum(Net)),
+            .TotalCheckPayments = CDbl(Payrolls.Where(IsCheck).Sum(Net)),
+            .TotalBankPayments = CDbl(Payrolls.Where(Function(MP) Not IsCash(MP) AndAlso Not IsCheck(MP)).Sum(Net)),
             .TotalAdvancePayments = CDbl(Advances),
-            .UnclaimedWages = CDbl(Payrolls.Where(Function(MP) Suspended.Contains(MP.EmployeeNumber)).Sum(Function(MP) MP.NetSalary))}}
+            .UnclaimedWages = CDbl(Payrolls.Where(Function(MP) Suspended.Contains(MP.EmployeeNumber)).Sum(Net))}}
     End Function
 End Class
 

@@ -297,11 +297,14 @@ Partial Public Class ManningReport
     ''' <summary>
     ''' The manning of each property of the report and unit: the actual head count of the pay month
     ''' (record ThisMonth) and of the year to date (record YTD, distinct employees paid), beside the
-    ''' budgeted maximum count of the year.
+    ''' budgeted maximum count of the year. The report's property counts only the payrolls its filter
+    ''' keeps (selected employees, units and employee types, per month of the year to date).
     ''' </summary>
     Private Function GetManningDS() As List(Of ManningView)
         Dim Year = Right(PayMonth, 4)
         Dim YearNumber = CInt(Year)
+        CreatePayMonthList(PeriodEnum.ByPayMonth)
+        Dim Kept = GetFilterView().Select(Function(F) F.PayMonth & "|" & F.EmployeeNumber).ToList()
         Dim Properties = If(PropertyList Is Nothing OrElse PropertyList.Count = 0, New List(Of String) From {PropertyCode}, PropertyList)
         Dim Rows As New List(Of ManningView)
         For Each P In Properties
@@ -311,7 +314,7 @@ Partial Public Class ManningReport
             Dim Units = Helper.GetThreeLevelAdminUnits(DataContext, ClusterCode, Prop, DisplayAlternateNames)
             Dim Payrolls = DataContext.Set(Of Entities.MonthlyPayroll)().
                 Where(Function(X) X.ClusterCode = ClusterCode And X.PropertyCode = Prop And X.PayMonth.EndsWith(Year)).ToList().
-                Where(Function(X) String.CompareOrdinal(X.PayMonth, PayMonth) <= 0).ToList()
+                Where(Function(X) String.CompareOrdinal(X.PayMonth, PayMonth) <= 0 AndAlso (Prop <> PropertyCode OrElse Kept.Contains(X.PayMonth & "|" & X.EmployeeNumber))).ToList()
             Dim Budgets = DataContext.Set(Of Entities.Budget)().Where(Function(B) B.ClusterCode = ClusterCode And B.PropertyCode = Prop And B.BudgetYear = YearNumber).ToList()
             Dim UnitIDs = Payrolls.Select(Function(X) If(X.UnitID, 0)).Union(Budgets.Select(Function(B) B.UnitID)).Distinct().ToList()
             For Each U In UnitIDs

@@ -311,14 +311,16 @@ End Class
 Partial Public Class PNATaxReport
 
     ''' <summary>
-    ''' The yearly income tax statement of the pay month's year per employee of the payroll: the
-    ''' year's gross salary and income tax, the children, with the property's and employee's details.
+    ''' The income tax statement of the pay month per employee of its payroll: the gross salary and
+    ''' income tax of the pay month's year up to the pay month, the children, with the property's and
+    ''' employee's details.
     ''' </summary>
     Private Function GetPNAIncomeTaxDS() As List(Of PNAIncomTaxView)
         Dim Year = PayMonthParts(PayMonth).Value
         Dim PropertyRow = DataContext.Set(Of Entities.Property)().FirstOrDefault(Function(P) P.ClusterCode = ClusterCode And P.PropertyCode = PropertyCode)
         Dim Payrolls = DataContext.Set(Of Entities.MonthlyPayroll)().
-            Where(Function(P) P.ClusterCode = ClusterCode And P.PropertyCode = PropertyCode And P.PayMonth.EndsWith(Year)).ToList()
+            Where(Function(P) P.ClusterCode = ClusterCode And P.PropertyCode = PropertyCode And P.PayMonth.EndsWith(Year)).ToList().
+            Where(Function(P) String.CompareOrdinal(P.PayMonth, PayMonth) <= 0).ToList()
         Dim MaritalStates = DataContext.Set(Of Entities.MaritalState)().Where(Function(M) M.ClusterCode = ClusterCode).ToList()
         Dim Dependants = DataContext.Set(Of Entities.EmployeeDependant)().Where(Function(D) D.ClusterCode = ClusterCode And D.PropertyCode = PropertyCode).ToList()
         Dim Rows As New List(Of PNAIncomTaxView)
