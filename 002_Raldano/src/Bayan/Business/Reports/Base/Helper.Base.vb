@@ -284,10 +284,9 @@ Partial Public Module Helper
         Return SelectedItem.Value
     End Function
     Public Function GetShowOnlyForThisMonth(ByRef FilterCriteiraObj As FilterCriteira) As Boolean
-        ' The check box is registered as ShowOnlyInThisMonth, or as InThisMonth (the free selection).
-        Dim SelectedItem = FilterCriteiraObj.DateSelectionList.FirstOrDefault(Function(o) o.Key = DateSelectionEnum.ShowOnlyInThisMonth OrElse o.Key = DateSelectionEnum.InThisMonth)
+        Dim SelectedItem = FilterCriteiraObj.DateSelectionList.FirstOrDefault(Function(o) o.Key = DateSelectionEnum.ShowOnlyInThisMonth)
         ' Unlike the other date getters, a missing entry throws instead of returning Nothing. Only
-        ' call this for screens that register the check box.
+        ' call this for screens that register ShowOnlyForThisMonth.
         If SelectedItem Is Nothing Then Throw New System.NotImplementedException
         Return SelectedItem.Value
     End Function

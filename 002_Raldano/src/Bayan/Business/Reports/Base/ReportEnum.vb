@@ -208,7 +208,8 @@ Namespace Bayan.Business.Reports
         FirstLastDate = 24
         FromRange = 25
         FromToDate = 26
-        InThisMonth = 27
+        ' The "in this month" check box under the name the free selection offers it: read as ShowOnlyInThisMonth.
+        InThisMonth = ShowOnlyInThisMonth
         Last5FiscalYears = 28
         LastXDays = 29
         LastXMonths = 30
