@@ -455,14 +455,6 @@ Public Class FamilyTests
         Return New EmployeeMovementIncreas With {.ClusterCode = Cluster, .MovementID = ID, .StartDate = #1/1/2023#, .OldBasicSalary = 1000D, .IncreaseAmount = Amount, .NewBasicSalary = 1000D + Amount}
     End Function
 
-    ''' <summary>Chooses a value of an option the report offers with its list, as the filter page does: the list's text for that value.</summary>
-    Private Sub ChooseOther(Report As ReportBaseNew, Choice As [Enum])
-        Dim Caption = Lexicon.GetLexicon(Choice.GetType().Name)
-        Dim Key = Convert.ToInt32(Choice)
-        For Each O In Report.FilterCriteiraObj.OtherOptionsSelectionList.OfType(Of DataSourceSelection(Of OtherOptionsEnum, KeyValuePair(Of Integer, String)))()
-            If O.Description = Caption AndAlso O.DataSource IsNot Nothing AndAlso O.DataSource.Any(Function(I) I.Key = Key) Then O.Value = O.DataSource.First(Function(I) I.Key = Key).Value
-        Next
-    End Sub
 
     Private Sub SetPayMonthRange(Report As ReportBaseNew, FromMonth As String, ToMonth As String)
         Report.FilterCriteiraObj.DateSelectionList.Add(New FilterSelection(Of DateSelectionEnum)(DateSelectionEnum.PayMonthFrom, FromMonth))
@@ -502,16 +494,7 @@ Public Class FamilyTests
                                           .StartDate = StartDate, .EndDate = StartDate.AddDays(CDbl(Days) - 1), .VacationDays = Days, .Credit = Credit}
     End Function
 
-    Private Function Dollar() As Currency
-        Return New Currency With {.ClusterCode = Cluster, .CurrencyCode = "USD", .CurrencyName = "Dollar", .CurrencyDecimals = 2}
-    End Function
 
-    Private Sub Change(ConnStr As String, Number As String, Edit As Action(Of Employee))
-        Using Cxt As New Raldano.Daltedex.EntityFramework.DaltedexEntities(ConnStr)
-            Edit(Cxt.Set(Of Employee)().Single(Function(E) E.EmployeeNumber = Number))
-            Cxt.SaveChanges()
-        End Using
-    End Sub
 
     ' Payroll management's summary totals agree with its detail rows: calculated payrolls only, in the
     ' master currency.

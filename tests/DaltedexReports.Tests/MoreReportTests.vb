@@ -118,14 +118,6 @@ Public Class MoreReportTests
         Assert.Equal({"1", "1"}, {NewHires.JanuaryValue, NewHires.FebruaryValue})
     End Sub
 
-    ''' <summary>Chooses a value of an option the report offers with its list, as the filter page does: the list's text for that value.</summary>
-    Private Sub ChooseOther(Report As ReportBaseNew, Choice As [Enum])
-        Dim Caption = Lexicon.GetLexicon(Choice.GetType().Name)
-        Dim Key = Convert.ToInt32(Choice)
-        For Each O In Report.FilterCriteiraObj.OtherOptionsSelectionList.OfType(Of DataSourceSelection(Of OtherOptionsEnum, KeyValuePair(Of Integer, String)))()
-            If O.Description = Caption AndAlso O.DataSource IsNot Nothing AndAlso O.DataSource.Any(Function(I) I.Key = Key) Then O.Value = O.DataSource.First(Function(I) I.Key = Key).Value
-        Next
-    End Sub
 
     Private Sub SetStart(ConnStr As String, Number As String, StartDate As Date, CorporateStartDate As Date?)
         Using Cxt As New Raldano.Daltedex.EntityFramework.DaltedexEntities(ConnStr)
@@ -140,10 +132,6 @@ Public Class MoreReportTests
                 New PayrollSetup With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .MasterCurrencyCode = "USD"}}
     End Function
 
-    Private Function Month(PayMonth As String) As PayrollMonth
-        Dim First = Date.ParseExact(PayMonth, "MM/yyyy", Globalization.CultureInfo.InvariantCulture)
-        Return New PayrollMonth With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .PayMonth = PayMonth, .FirstDate = First, .LastDate = First.AddMonths(1).AddDays(-1), .StartDate = First, .EndDate = First.AddMonths(1).AddDays(-1)}
-    End Function
 
     Private Function Payroll(PayMonth As String, Number As String, BasicSalary As Decimal, NetSalary As Decimal) As MonthlyPayroll
         Return New MonthlyPayroll With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .PayMonth = PayMonth, .EmployeeNumber = Number, .UnitID = 1, .PayrollUnitID = 1, .GradeCode = "G1",

@@ -124,10 +124,6 @@ Public Class PayrollMonthTests
                                   .DocumentNumber = OTDate.ToString("MMdd"), .OTTypeCode = "N", .PayRate = 10D, .OTHours = Hours, .OTAmount = Hours * 10D, .Accrued = Accrued}
     End Function
 
-    Private Function Month(PayMonth As String) As PayrollMonth
-        Dim First = Date.ParseExact(PayMonth, "MM/yyyy", Globalization.CultureInfo.InvariantCulture)
-        Return New PayrollMonth With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .PayMonth = PayMonth, .FirstDate = First, .LastDate = First.AddMonths(1).AddDays(-1), .StartDate = First, .EndDate = First.AddMonths(1).AddDays(-1)}
-    End Function
 
     Private Function Payroll(PayMonth As String, Number As String, BasicSalary As Decimal, Optional IncomeTax As Decimal = 0D) As MonthlyPayroll
         Return New MonthlyPayroll With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .PayMonth = PayMonth, .EmployeeNumber = Number, .UnitID = 1, .PayrollUnitID = 1,

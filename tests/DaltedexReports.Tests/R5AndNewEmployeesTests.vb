@@ -35,10 +35,6 @@ Public Class R5AndNewEmployeesTests
         Assert.Equal(200D, Assert.Single(Rows, Function(R) Not R.Inkind).TotalAmount)
     End Sub
 
-    Private Function Month(PayMonth As String) As PayrollMonth
-        Dim First = Date.ParseExact(PayMonth, "MM/yyyy", Globalization.CultureInfo.InvariantCulture)
-        Return New PayrollMonth With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .PayMonth = PayMonth, .FirstDate = First, .LastDate = First.AddMonths(1).AddDays(-1), .StartDate = First, .EndDate = First.AddMonths(1).AddDays(-1)}
-    End Function
 
     Private Function Tax(PayMonth As String, RecordNumber As Integer, RecordType As String, AllowanceCode As String, ExemptionTypeID As Integer?, ExemptionAmount As Decimal?) As MonthlyPayrollTaxCalculation
         Return New MonthlyPayrollTaxCalculation With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .PayMonth = PayMonth, .ForMonth = PayMonth, .EmployeeNumber = "000001", .RecordNumber = RecordNumber,
@@ -111,15 +107,6 @@ Public Class R5AndNewEmployeesTests
         Return Report
     End Function
 
-    Private Function Dollar() As Currency
-        Return New Currency With {.ClusterCode = Cluster, .CurrencyCode = "USD", .CurrencyName = "Dollar", .CurrencyDecimals = 2}
-    End Function
 
-    Private Sub Change(ConnStr As String, Number As String, Edit As Action(Of Employee))
-        Using Cxt As New Raldano.Daltedex.EntityFramework.DaltedexEntities(ConnStr)
-            Edit(Cxt.Set(Of Employee)().Single(Function(E) E.EmployeeNumber = Number))
-            Cxt.SaveChanges()
-        End Using
-    End Sub
 
 End Class

@@ -80,4 +80,31 @@ Friend Module TestData
         Return If(Rows Is Nothing, New List(Of Object), Rows.Cast(Of Object)().ToList())
     End Function
 
+    ''' <summary>Chooses a value of an option the report offers with its list, as the filter page does: the list's text for that value.</summary>
+    Sub ChooseOther(Report As ReportBaseNew, Choice As [Enum])
+        Dim Caption = Lexicon.GetLexicon(Choice.GetType().Name)
+        Dim Key = Convert.ToInt32(Choice)
+        For Each O In Report.FilterCriteiraObj.OtherOptionsSelectionList.OfType(Of DataSourceSelection(Of OtherOptionsEnum, KeyValuePair(Of Integer, String)))()
+            If O.Description = Caption AndAlso O.DataSource IsNot Nothing AndAlso O.DataSource.Any(Function(I) I.Key = Key) Then O.Value = O.DataSource.First(Function(I) I.Key = Key).Value
+        Next
+    End Sub
+
+    ''' <summary>The pay month ("MM/yyyy") from its first to its last day.</summary>
+    Function Month(PayMonth As String) As PayrollMonth
+        Dim First = Date.ParseExact(PayMonth, "MM/yyyy", Globalization.CultureInfo.InvariantCulture)
+        Return New PayrollMonth With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .PayMonth = PayMonth, .FirstDate = First, .LastDate = First.AddMonths(1).AddDays(-1), .StartDate = First, .EndDate = First.AddMonths(1).AddDays(-1)}
+    End Function
+
+    Function Dollar() As Currency
+        Return New Currency With {.ClusterCode = Cluster, .CurrencyCode = "USD", .CurrencyName = "Dollar", .CurrencyDecimals = 2}
+    End Function
+
+    ''' <summary>Changes a stored employee.</summary>
+    Sub Change(ConnStr As String, Number As String, Edit As Action(Of Employee))
+        Using Cxt As New DaltedexEntities(ConnStr)
+            Edit(Cxt.Set(Of Employee)().Single(Function(E) E.EmployeeNumber = Number))
+            Cxt.SaveChanges()
+        End Using
+    End Sub
+
 End Module
