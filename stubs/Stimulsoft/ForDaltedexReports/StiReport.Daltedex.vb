@@ -2,7 +2,8 @@
 ' What the Daltedex reports ask of a report beyond loading a template: its pages and components
 ' (read from the template's <Pages> element, or built in code), the data registered with RegData,
 ' the style sheet, and Render, which fills the pages from the registered data into plain lines
-' (RenderedLines) that can be read back: one line per printed band, holding its texts' values.
+' (RenderedLines) that can be read back: one line per printed band, holding its texts' values, after
+' a line for each variable and before a line for each row of a registered list that no band shows.
 ' Template pages: <Pages><Page Name="Page1"><DataBand Name="..." DataSourceName="..."><Text Name="..." Text="{Source.Field}" />
 ' ...; an element named X is the component StiX, its attributes set the properties of the same name.
 Imports System.IO
@@ -48,8 +49,11 @@ Namespace Stimulsoft.Report
             Return Nothing
         End Function
 
+        ''' <summary>True where the line shows each value with its name (a variable, a row of a list no band shows).</summary>
+        Public Property Named As Boolean
+
         Public Overrides Function ToString() As String
-            Return BandName & ": " & String.Join(" | ", Texts.Select(Function(t) t.Value))
+            Return BandName & ": " & String.Join(" | ", Texts.Select(Function(t) If(Named, t.Key & "=" & t.Value, t.Value)))
         End Function
     End Class
 
@@ -108,13 +112,56 @@ Namespace Stimulsoft.Report
             Return rows
         End Function
 
-        ''' <summary>Fills the pages from the registered data into RenderedLines.</summary>
+        ''' <summary>
+        ''' Fills RenderedLines: first a line for each variable the report was given ("Variable: Name=value"),
+        ''' then the pages filled from the registered data, then each registered list that no data band or
+        ''' cross-tab of the pages shows, a line a row with its plain fields ("ListName: Field=value | ...").
+        ''' </summary>
         Public Sub Render()
             RenderedLines.Clear()
+            For Each v In Dictionary.Variables
+                Dim line As New StiRenderedLine With {.BandName = "Variable", .BandType = "Variable", .Named = True}
+                line.Texts.Add(New KeyValuePair(Of String, String)(v.Name, New TextFormats.StiGeneralFormatService().Format(v.ValueObject)))
+                RenderedLines.Add(line)
+            Next
             For Each p In Pages
                 RenderContainer(p)
             Next
+            Dim shown As New HashSet(Of String)(StringComparer.OrdinalIgnoreCase)
+            For Each c In Pages.SelectMany(Function(p) p.GetComponentsList())
+                If TypeOf c Is StiDataBand Then shown.Add(CType(c, StiDataBand).DataSourceName)
+                If TypeOf c Is StiCrossTab Then
+                    shown.Add(CType(c, StiCrossTab).DataSourceName)
+                    For Each s In CType(c, StiCrossTab).GetComponentsList().OfType(Of StiCrossSummary)()
+                        shown.Add(SourceOf(s.Value.Value))
+                    Next
+                End If
+            Next
+            For Each list In _data.Where(Function(d) Not shown.Contains(d.Key))
+                For Each row In list.Value
+                    RenderedLines.Add(PlainLine(list.Key, row))
+                Next
+            Next
         End Sub
+
+        ''' <summary>A row of a list that no band shows: its fields of plain value (text, number, date, yes/no) by name.</summary>
+        Private Shared Function PlainLine(ByVal name As String, ByVal row As Object) As StiRenderedLine
+            Dim line As New StiRenderedLine With {.BandName = name, .BandType = "Data", .Named = True}
+            Dim format As New TextFormats.StiGeneralFormatService()
+            Dim dataRow = TryCast(row, DataRow)
+            If dataRow IsNot Nothing Then
+                For Each column As DataColumn In dataRow.Table.Columns
+                    line.Texts.Add(New KeyValuePair(Of String, String)(column.ColumnName, format.Format(If(IsDBNull(dataRow(column)), Nothing, dataRow(column)))))
+                Next
+                Return line
+            End If
+            For Each prop In row.GetType().GetProperties(BindingFlags.Public Or BindingFlags.Instance)
+                Dim t = If(Nullable.GetUnderlyingType(prop.PropertyType), prop.PropertyType)
+                If prop.GetIndexParameters().Length > 0 OrElse Not (t.IsPrimitive OrElse t.IsEnum OrElse t Is GetType(String) OrElse t Is GetType(Decimal) OrElse t Is GetType(Date)) Then Continue For
+                line.Texts.Add(New KeyValuePair(Of String, String)(prop.Name, format.Format(prop.GetValue(row, Nothing))))
+            Next
+            Return line
+        End Function
 
         Private Sub RenderContainer(ByVal container As StiContainer)
             Dim children = container.Components.Where(Function(c) c.Enabled).ToList()

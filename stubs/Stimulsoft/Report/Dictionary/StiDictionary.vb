@@ -10,8 +10,8 @@ Namespace Stimulsoft.Report.Dictionary
         Public ReadOnly Property Relations As New StiDataRelationsCollection
 
         ''' <summary>
-        ''' Brings the dictionary in line with the data registered with the report. No data can be
-        ''' registered with this stand-in yet, so the dictionary stays as its template declares it.
+        ''' Brings the dictionary in line with the data registered with the report. The stand-in reads
+        ''' registered data by name when it renders, so the dictionary stays as its template declares it.
         ''' </summary>
         Public Sub Synchronize()
         End Sub

@@ -182,10 +182,36 @@ Public MustInherit Class ReportBaseNew
     End Property
 
     ''' <summary>
-    ''' The base returns Nothing, so a report has to override this to produce a StiReport.
+    ''' The report of the template kind, put together from what the report hands its caller: the template
+    ''' of LoadReport, each list of its data registered under its row type's name, the values of
+    ''' GetVariables, and its processing method, which lays the template out and compiles it (without
+    ''' one the template is compiled as designed). A filter the report refuses stops here with the
+    ''' report's own exception. BaseReportBuilder overrides this for the built-in kind.
     ''' </summary>
     Public Overridable Function GenerateReport() As StiReport
-        Return Nothing
+        Dim MyReport As New StiReport
+        MyReport.Load(LoadReport())
+        For Each DataList As IEnumerable In DatasourceList
+            MyReport.RegData(DataList.GetType.GetGenericArguments()(0).Name, DataList)
+        Next
+        MyReport.Dictionary.Synchronize()
+        For Each Arr As KeyValuePair(Of String, Object) In GetVariables()
+            MyReport.Dictionary.Variables.Remove(Arr.Key)
+            MyReport.Dictionary.Variables.Add(New Stimulsoft.Report.Dictionary.StiVariable(Arr.Key, Arr.Value))
+        Next
+        Dim Method As BaseProcessingMethod = ProcessMethod
+        If Method Is Nothing Then
+            MyReport.Compile()
+            Return MyReport
+        End If
+        ' The method translates the template's labels with the session's lexicon.
+        Method.Lexicon = FilterCriteiraObj.CommonVeriables.Lexicon
+        If TypeOf Method Is ReportProcessingMethod Then
+            CType(Method, ReportProcessingMethod).Complie(MyReport, DataSetNames)
+        Else
+            Method.Complie(MyReport, DataSetNames(0))
+        End If
+        Return MyReport
     End Function
 
     Public Overridable ReadOnly Property ApplyLexicon As Boolean
