@@ -128,12 +128,12 @@ Namespace Stimulsoft.Report
                 RenderContainer(p)
             Next
             Dim shown As New HashSet(Of String)(StringComparer.OrdinalIgnoreCase)
-            For Each c In Pages.SelectMany(Function(p) p.GetComponentsList())
-                If TypeOf c Is StiDataBand Then shown.Add(CType(c, StiDataBand).DataSourceName)
+            ' A band shows a list when it prints a text of its rows; a cross-tab when it sums a value of them.
+            For Each c In Pages.SelectMany(Function(p) p.GetComponentsList()).Where(Function(x) x.Enabled)
+                If TypeOf c Is StiDataBand AndAlso CType(c, StiDataBand).GetComponentsList().OfType(Of StiText)().Any() Then shown.Add(CType(c, StiDataBand).DataSourceName)
                 If TypeOf c Is StiCrossTab Then
-                    shown.Add(CType(c, StiCrossTab).DataSourceName)
-                    For Each s In CType(c, StiCrossTab).GetComponentsList().OfType(Of StiCrossSummary)()
-                        shown.Add(SourceOf(s.Value.Value))
+                    For Each s In CType(c, StiCrossTab).GetComponentsList().OfType(Of StiCrossSummary)().Where(Function(x) x.Enabled AndAlso Not String.IsNullOrEmpty(x.Value.Value))
+                        shown.Add(If(String.IsNullOrEmpty(CType(c, StiCrossTab).DataSourceName), SourceOf(s.Value.Value), CType(c, StiCrossTab).DataSourceName))
                     Next
                 End If
             Next

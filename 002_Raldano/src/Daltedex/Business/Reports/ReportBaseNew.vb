@@ -204,8 +204,13 @@ Public MustInherit Class ReportBaseNew
         End If
         ' The method translates the template's labels with the session's lexicon.
         Method.Lexicon = FilterCriteiraObj.CommonVeriables.Lexicon
-        If TypeOf Method Is ReportProcessingMethod Then
-            CType(Method, ReportProcessingMethod).Complie(MyReport, DataSetNames)
+        Dim Layout = TryCast(Method, ReportProcessingMethod)
+        If Layout IsNot Nothing Then
+            ' The report's style: whether the method styles the layout, and the cell sizes it styles with.
+            Layout.LoadStyles = LoadStyles
+            Layout.ReportStyle = GetStyle
+            If Layout.CellSizeObject Is Nothing Then Layout.CellSizeObject = CellSize.GetDefualt(GetStyle)
+            Layout.Complie(MyReport, DataSetNames)
         Else
             Method.Complie(MyReport, DataSetNames(0))
         End If
