@@ -1,3 +1,4 @@
+' Part of the stand-in for xsp4 (the Mono ASP.NET web server), see Program.vb.
 ' One HttpListener request as ASP.NET sees it: request line, headers and body from the listener,
 ' status, headers and body back to it.
 Imports System.IO

@@ -1,3 +1,4 @@
+' Part of the stand-in for xsp4 (the Mono ASP.NET web server), see Program.vb.
 ' Lives in the site's ASP.NET application domain: listens on the given prefix and runs each
 ' request through ASP.NET until the process ends.
 Imports System.Net

@@ -21,14 +21,19 @@ End Namespace
 
 Namespace Stimulsoft.Report.Components
 
+    ''' <summary>
+    ''' The summary a group or total text prints. The numbers are the engine's, which the reports also give
+    ''' as numbers (13 is Sum: the sum of the values); None and Visibility, which the engine's list doesn't
+    ''' number, come after its last (14, SumTime).
+    ''' </summary>
     Public Enum StiGroupSummaryType
-        None
-        Sum
-        Count
-        Avg
-        Min
-        Max
-        Visibility
+        Avg = 0
+        Count = 3
+        Max = 7
+        Min = 10
+        Sum = 13
+        None = 15
+        Visibility = 16
     End Enum
 
     Public Enum StiDockStyle

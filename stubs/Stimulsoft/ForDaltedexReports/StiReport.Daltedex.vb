@@ -244,7 +244,8 @@ Namespace Stimulsoft.Report
                     line.Texts.Add(New KeyValuePair(Of String, String)(c.Name, Evaluate(check.Checked.Value, row, rows)))
                 End If
             Next
-            RenderedLines.Add(line)
+            ' A band with nothing to print (a plain template's empty band) prints no line.
+            If line.Texts.Count > 0 Then RenderedLines.Add(line)
         End Sub
 
         ''' <summary>Cross-tab: one line per row value, a cell per column value, holding the summary over their rows.</summary>
