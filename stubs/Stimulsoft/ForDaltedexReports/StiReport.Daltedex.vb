@@ -329,7 +329,7 @@ Namespace Stimulsoft.Report
 
         ''' <summary>
         ''' Fills an expression's "{...}" parts: {Source.Field} from the row, {Variable} from the
-        ''' dictionary, {Sum(Source.Field)}, {Count()}, {Avg|Min|Max(Source.Field)} over the rows in
+        ''' dictionary, {"text"} as its text, {Sum(Source.Field)}, {Count()}, {Avg|Min|Max(Source.Field)} over the rows in
         ''' scope. A part it can't resolve stays as written.
         ''' </summary>
         Private Function Evaluate(ByVal expression As String, ByVal row As Object, ByVal rows As List(Of Object),
@@ -353,6 +353,7 @@ Namespace Stimulsoft.Report
                             Case Else : Return format.Format(numbers.Sum())
                         End Select
                     End If
+                    If Regex.IsMatch(inner, "^""[^""]*""$") Then Return inner.Substring(1, inner.Length - 2)
                     If Dictionary.Variables.Contains(inner) Then Return format.Format(Dictionary.Variables(inner).ValueObject)
                     If row IsNot Nothing AndAlso Regex.IsMatch(inner, "^[A-Za-z_][A-Za-z0-9_]*(\.[A-Za-z_][A-Za-z0-9_]*)+$") Then
                         Dim found As Boolean

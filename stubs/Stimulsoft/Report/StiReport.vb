@@ -47,9 +47,8 @@ Namespace Stimulsoft.Report
             _IsCompiled = False
         End Sub
 
-        ''' <summary>Makes the loaded report ready to render.</summary>
+        ''' <summary>Makes the report ready to render (a report with no template loaded is an empty one).</summary>
         Public Sub Compile()
-            If _template Is Nothing Then Throw New InvalidOperationException("No report template has been loaded.")
             _IsCompiled = True
         End Sub
 

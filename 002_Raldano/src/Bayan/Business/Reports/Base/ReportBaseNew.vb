@@ -190,7 +190,9 @@ Public MustInherit Class ReportBaseNew
     ''' </summary>
     Public Overridable Function GenerateReport() As StiReport
         Dim MyReport As New StiReport
-        MyReport.Load(LoadReport())
+        ' A report with no template in the resources (LoadReport gives Nothing) keeps the engine's empty report.
+        Dim Template As Byte() = LoadReport()
+        If Template IsNot Nothing Then MyReport.Load(Template)
         For Each DataList As IEnumerable In DatasourceList
             MyReport.RegData(DataList.GetType.GetGenericArguments()(0).Name, DataList)
         Next
