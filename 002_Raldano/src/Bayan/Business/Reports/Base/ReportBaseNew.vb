@@ -206,8 +206,8 @@ Public MustInherit Class ReportBaseNew
             MyReport.Compile()
             Return MyReport
         End If
-        ' The method translates the template's labels with the session's lexicon.
-        Method.Lexicon = FilterCriteiraObj.CommonVeriables.Lexicon
+        ' The method writes and translates the labels with the session's lexicon (the line's own where the session gives none).
+        Method.Lexicon = If(FilterCriteiraObj.CommonVeriables.Lexicon, New Lexicon())
         Dim Layout = TryCast(Method, ReportProcessingMethod)
         If Layout IsNot Nothing Then
             ' The report's style: whether the method styles the layout, and the cell sizes it styles with.
