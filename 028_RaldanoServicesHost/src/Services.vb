@@ -9,9 +9,9 @@ Imports Raldano.Daltedex.EntityFramework
 Public Module Services
 
     ''' <summary>
-    ''' Creates the HR, PR, TK and ST services of each line on its connection string and opens each
-    ''' on BaseAddress & "&lt;Line&gt;/&lt;Service&gt;" (BaseAddress ends with "/"). A database that doesn't
-    ''' exist yet gets its model's schema first.
+    ''' Opens the HR, PR, TK and ST services of each line on BaseAddress & "&lt;Line&gt;/&lt;Service&gt;"
+    ''' (BaseAddress ends with "/"); each call is served by a new service on its line's connection string.
+    ''' A database that doesn't exist yet gets its model's schema first.
     ''' </summary>
     Public Function Open(BaseAddress As String, BayanConnStr As String, DaltedexConnStr As String) As List(Of ServiceHost)
         Using Context As New BayanEntities(BayanConnStr)
@@ -22,14 +22,14 @@ Public Module Services
         End Using
 
         Dim Hosts As New List(Of ServiceHost) From {
-            Host(New Bayan.Business.HR.HR(BayanConnStr), GetType(Bayan.Interfaces.HR.IHR), BaseAddress & "Bayan/HR"),
-            Host(New Bayan.Business.PR.PR(BayanConnStr), GetType(Bayan.Interfaces.PR.IPR), BaseAddress & "Bayan/PR"),
-            Host(New Bayan.Business.TK.TK(BayanConnStr), GetType(Bayan.Interfaces.TK.ITK), BaseAddress & "Bayan/TK"),
-            Host(New Bayan.Business.ST.ST(BayanConnStr), GetType(Bayan.Interfaces.ST.IST), BaseAddress & "Bayan/ST"),
-            Host(New Daltedex.Business.HR.HR(DaltedexConnStr), GetType(Daltedex.Interfaces.HR.IHR), BaseAddress & "Daltedex/HR"),
-            Host(New Daltedex.Business.PR.PR(DaltedexConnStr), GetType(Daltedex.Interfaces.PR.IPR), BaseAddress & "Daltedex/PR"),
-            Host(New Daltedex.Business.TK.TK(DaltedexConnStr), GetType(Daltedex.Interfaces.TK.ITK), BaseAddress & "Daltedex/TK"),
-            Host(New Daltedex.Business.ST.ST(DaltedexConnStr), GetType(Daltedex.Interfaces.ST.IST), BaseAddress & "Daltedex/ST")}
+            Host(GetType(Bayan.Business.HR.HR), BayanConnStr, GetType(Bayan.Interfaces.HR.IHR), BaseAddress & "Bayan/HR"),
+            Host(GetType(Bayan.Business.PR.PR), BayanConnStr, GetType(Bayan.Interfaces.PR.IPR), BaseAddress & "Bayan/PR"),
+            Host(GetType(Bayan.Business.TK.TK), BayanConnStr, GetType(Bayan.Interfaces.TK.ITK), BaseAddress & "Bayan/TK"),
+            Host(GetType(Bayan.Business.ST.ST), BayanConnStr, GetType(Bayan.Interfaces.ST.IST), BaseAddress & "Bayan/ST"),
+            Host(GetType(Daltedex.Business.HR.HR), DaltedexConnStr, GetType(Daltedex.Interfaces.HR.IHR), BaseAddress & "Daltedex/HR"),
+            Host(GetType(Daltedex.Business.PR.PR), DaltedexConnStr, GetType(Daltedex.Interfaces.PR.IPR), BaseAddress & "Daltedex/PR"),
+            Host(GetType(Daltedex.Business.TK.TK), DaltedexConnStr, GetType(Daltedex.Interfaces.TK.ITK), BaseAddress & "Daltedex/TK"),
+            Host(GetType(Daltedex.Business.ST.ST), DaltedexConnStr, GetType(Daltedex.Interfaces.ST.IST), BaseAddress & "Daltedex/ST")}
 
         For Each Opening In Hosts
             Opening.Open()
@@ -40,10 +40,14 @@ Public Module Services
         Return Hosts
     End Function
 
-    Private Function Host(Service As Object, Contract As Type, Address As String) As ServiceHost
+    Private Function Host(Service As Type, ConnStr As String, Contract As Type, Address As String) As ServiceHost
         Dim Result As New ServiceHost(Service, New Uri(Address))
-        ' The one instance created here serves every call, on its own context.
-        Result.Description.Behaviors.Find(Of ServiceBehaviorAttribute)().InstanceContextMode = InstanceContextMode.Single
+        ' Each call is served by an instance of its own (ServiceCallBehavior), and a refusal reaches
+        ' the client with its exception's type and message.
+        Dim Behavior = Result.Description.Behaviors.Find(Of ServiceBehaviorAttribute)()
+        Behavior.InstanceContextMode = InstanceContextMode.PerCall
+        Behavior.IncludeExceptionDetailInFaults = True
+        Result.Description.Behaviors.Add(New ServiceCallBehavior(Service, ConnStr))
         EntitySerializerBehavior.Apply(Result.AddServiceEndpoint(Contract, New BasicHttpBinding(), ""))
         Return Result
     End Function
