@@ -71,7 +71,9 @@ Public Class ServiceCallBehavior
     End Sub
 
     Public Function HandleError([error] As Exception) As Boolean Implements IErrorHandler.HandleError
-        Console.WriteLine(Date.Now.ToString("s") & " " & _serviceType.FullName & ": " & [error].ToString())
+        ' Mono hands the handlers the TargetInvocationException around the operation's own exception.
+        Dim Refusal As Exception = If(TypeOf [error] Is TargetInvocationException AndAlso [error].InnerException IsNot Nothing, [error].InnerException, [error])
+        Console.WriteLine(Date.Now.ToString("s") & " " & _serviceType.FullName & ": " & Refusal.ToString())
         Return False
     End Function
 

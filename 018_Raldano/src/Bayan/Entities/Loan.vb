@@ -23,6 +23,7 @@ Public Class Loan
     ''' <summary>
     ''' The payments of all the loan's installments.
     ''' </summary>
+    <System.Runtime.Serialization.IgnoreDataMember>
     Public ReadOnly Property LoanPayments As IEnumerable(Of LoanPayment)
         Get
             Return LoanInstallments.SelectMany(Function(x) x.LoanPayments)

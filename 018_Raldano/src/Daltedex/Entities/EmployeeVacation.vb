@@ -60,6 +60,7 @@ Public Class EmployeeVacation
     ''' <summary>
     ''' The allowance links of this vacation's type.
     ''' </summary>
+    <System.Runtime.Serialization.IgnoreDataMember>
     Public ReadOnly Property AllowanceVacationTypes As ICollection(Of AllowanceVacationType)
         Get
             Return VacationType.AllowanceVacationTypes

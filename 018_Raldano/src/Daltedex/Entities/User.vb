@@ -16,6 +16,7 @@ Public Class User
         UserSystemSettings = New HashSet(Of UserSystemSetting)()
     End Sub
 
+    <System.Runtime.Serialization.IgnoreDataMember>
     Public ReadOnly Property UserUnits As IEnumerable(Of UserUnit)
         Get
             ' This flattens units across all of the user's properties on each enumeration, so a
@@ -23,6 +24,7 @@ Public Class User
             Return UserProperties.SelectMany(Function(u) u.UserUnits)
         End Get
     End Property
+    <System.Runtime.Serialization.IgnoreDataMember>
     Public ReadOnly Property UserEmployeetypes As IEnumerable(Of UserEmployeeType)
         Get
             ' Employee types are flattened the same way, with the same duplicates.

@@ -71,6 +71,16 @@ Public Class PayrollCalculationException
     Me.ExceptionKeyWords.Add(New ExceptionKeyWord(ExceptionMessage, False))
   End Sub
 
+  ''' <summary>
+  ''' The step and the failure's own message. Core.ExceptionsBase gives no message of its own
+  ''' ("Exception of type ... was thrown"), so without this the failure's text reached no caller.
+  ''' </summary>
+  Public Overrides ReadOnly Property Message As String
+    Get
+      Return MethodName & ": " & ExceptionMessage
+    End Get
+  End Property
+
   Public Overrides ReadOnly Property ErrorNo As String
     Get
       Return "I00274"
