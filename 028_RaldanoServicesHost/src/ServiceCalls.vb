@@ -30,7 +30,6 @@ Public Class ServiceCallBehavior
             For Each Endpoint In Dispatcher.Endpoints
                 Endpoint.DispatchRuntime.InstanceProvider = Me
                 For Each Operation In Endpoint.DispatchRuntime.Operations
-                    Operation.ReleaseInstanceAfterCall = True
                     Operation.CallContextInitializers.Add(Me)
                 Next
             Next

@@ -48,7 +48,14 @@ Public Module Services
         Behavior.InstanceContextMode = InstanceContextMode.PerCall
         Behavior.IncludeExceptionDetailInFaults = True
         Result.Description.Behaviors.Add(New ServiceCallBehavior(Service, ConnStr))
-        EntitySerializerBehavior.Apply(Result.AddServiceEndpoint(Contract, New BasicHttpBinding(), ""))
+        Dim Endpoint = Result.AddServiceEndpoint(Contract, New BasicHttpBinding(), "")
+        EntitySerializerBehavior.Apply(Endpoint)
+        ' The operations' own behaviour sets when the instance is released: after each call.
+        For Each Operation In Endpoint.Contract.Operations
+            Dim Release = Operation.Behaviors.Find(Of OperationBehaviorAttribute)()
+            If Release Is Nothing Then Release = New OperationBehaviorAttribute() : Operation.Behaviors.Add(Release)
+            Release.ReleaseInstanceMode = ReleaseInstanceMode.AfterCall
+        Next
         Return Result
     End Function
 
