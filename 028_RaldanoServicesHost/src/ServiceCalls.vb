@@ -9,12 +9,12 @@ Imports System.ServiceModel.Dispatcher
 ''' <summary>
 ''' Serves each call on a service of its own, as a WCF host does with a service type: a new instance
 ''' of the service class on the configured connection string (so a new context), whose context is
-''' disposed once the answer has gone. Once the operation has returned, its context stops loading
-''' lazily, so the answer carries what the operation returns and what it loaded, not every record
-''' reachable from it. A refusal is written to the console.
+''' disposed once the answer has gone. Once the operation has returned (and a query it returns has
+''' run), its context stops loading lazily, so the answer carries what the operation returns and what
+''' it loaded, not every record reachable from it. A refusal is written to the console.
 ''' </summary>
 Public Class ServiceCallBehavior
-    Implements IServiceBehavior, IInstanceProvider, ICallContextInitializer, IErrorHandler
+    Implements IServiceBehavior, IInstanceProvider, IErrorHandler
 
     Private ReadOnly _serviceType As Type
     Private ReadOnly _connStr As String
@@ -30,7 +30,7 @@ Public Class ServiceCallBehavior
             For Each Endpoint In Dispatcher.Endpoints
                 Endpoint.DispatchRuntime.InstanceProvider = Me
                 For Each Operation In Endpoint.DispatchRuntime.Operations
-                    Operation.CallContextInitializers.Add(Me)
+                    Operation.Invoker = New AnswerInvoker(Operation.Invoker)
                 Next
             Next
         Next
@@ -61,14 +61,6 @@ Public Class ServiceCallBehavior
         Context(instance).Dispose()
     End Sub
 
-    Public Function BeforeInvoke(instanceContext As InstanceContext, channel As IClientChannel, message As Message) As Object Implements ICallContextInitializer.BeforeInvoke
-        Return instanceContext
-    End Function
-
-    Public Sub AfterInvoke(correlationState As Object) Implements ICallContextInitializer.AfterInvoke
-        Context(DirectCast(correlationState, InstanceContext).GetServiceInstance()).Configuration.LazyLoadingEnabled = False
-    End Sub
-
     Public Function HandleError([error] As Exception) As Boolean Implements IErrorHandler.HandleError
         ' Mono hands the handlers the TargetInvocationException around the operation's own exception.
         Dim Refusal As Exception = If(TypeOf [error] Is TargetInvocationException AndAlso [error].InnerException IsNot Nothing, [error].InnerException, [error])
@@ -78,5 +70,45 @@ Public Class ServiceCallBehavior
 
     Public Sub ProvideFault([error] As Exception, version As MessageVersion, ByRef fault As Message) Implements IErrorHandler.ProvideFault
     End Sub
+
+    ''' <summary>
+    ''' Runs the operation, then settles its answer: a query it returns is run at once, on the context
+    ''' as the operation left it, and then the context stops loading lazily.
+    ''' </summary>
+    Private Class AnswerInvoker
+        Implements IOperationInvoker
+
+        Private ReadOnly _operation As IOperationInvoker
+
+        Public Sub New(Operation As IOperationInvoker)
+            _operation = Operation
+        End Sub
+
+        Public ReadOnly Property IsSynchronous As Boolean Implements IOperationInvoker.IsSynchronous
+            Get
+                Return _operation.IsSynchronous
+            End Get
+        End Property
+
+        Public Function AllocateInputs() As Object() Implements IOperationInvoker.AllocateInputs
+            Return _operation.AllocateInputs()
+        End Function
+
+        Public Function Invoke(instance As Object, inputs() As Object, ByRef outputs() As Object) As Object Implements IOperationInvoker.Invoke
+            Dim Answer As Object = _operation.Invoke(instance, inputs, outputs)
+            Dim Query As Type = If(Answer Is Nothing, Nothing, Answer.GetType().GetInterfaces().FirstOrDefault(Function(I) QuerySerializer.RowType(I) IsNot Nothing))
+            If Query IsNot Nothing Then Answer = Queryable.AsQueryable(DirectCast(Activator.CreateInstance(GetType(List(Of )).MakeGenericType(QuerySerializer.RowType(Query)), Answer), IEnumerable))
+            Context(instance).Configuration.LazyLoadingEnabled = False
+            Return Answer
+        End Function
+
+        Public Function InvokeBegin(instance As Object, inputs() As Object, callback As AsyncCallback, state As Object) As IAsyncResult Implements IOperationInvoker.InvokeBegin
+            Return _operation.InvokeBegin(instance, inputs, callback, state)
+        End Function
+
+        Public Function InvokeEnd(instance As Object, ByRef outputs() As Object, result As IAsyncResult) As Object Implements IOperationInvoker.InvokeEnd
+            Return _operation.InvokeEnd(instance, outputs, result)
+        End Function
+    End Class
 
 End Class
