@@ -73,7 +73,7 @@ Public MustInherit Class PersistenceBase(Of T)
             Throw New ApplicationException("Entity doesn't exist in the repository")
         End If
         DataContext.Entry(ToBeDeleted)
-        DataContext.Entry(Entity).State = EntityState.Deleted
+        DataContext.Entry(ToBeDeleted).State = EntityState.Deleted
         If Commit Then
             DataContext.SaveChanges()
         End If
