@@ -27,11 +27,12 @@ Public Class HRJobsTests
     End Sub
 
     <Fact>
-    Public Sub InsertEmployeeRecognition_stores_the_recognition_of_the_employee()
-        Dim Service As New HRService(ConnStr)
-        Service.InsertEmployeeRecognition(C, P, E, #1/10/2024#, "R1", Nothing, Nothing, "Best month", P, E)
-        Dim Stored = Service.GetEmployeeRecognitionsByPropertyCode(C, P).Single()
-        Assert.Equal("Best month", Stored.RecognitionDescription)
+    Public Sub InsertEmployeeRecognition_stores_each_recognition_under_a_new_id()
+        Call New HRService(ConnStr).InsertEmployeeRecognition(C, P, E, #1/10/2024#, "R1", Nothing, Nothing, "Best month", P, E)
+        Call New HRService(ConnStr).InsertEmployeeRecognition(C, P, E, #1/20/2024#, "R1", Nothing, Nothing, "Best team", P, E)
+        Dim Stored = New HRService(ConnStr).GetEmployeeRecognitionsByPropertyCode(C, P).OrderBy(Function(R) R.RecognitionDate).ToList()
+        Assert.Equal({"Best month", "Best team"}, Stored.Select(Function(R) R.RecognitionDescription).ToArray())
+        Assert.NotEqual(Stored(0).RecognitionID, Stored(1).RecognitionID)
     End Sub
 
     <Fact>
@@ -125,14 +126,42 @@ Public Class HRJobsTests
     <Fact>
     Public Sub CalculateEmployeeMonthlyAutoCreditByPayMonth_credits_a_twelfth_of_the_service_band_once_per_month()
         SeedAutoCreditSetup()
-        Dim Service As New HRService(ConnStr)
-        Dim Month = Service.GetCurrentPayrollMonth(C, P)
-        Service.CalculateEmployeeMonthlyAutoCreditByPayMonth(Service.GetEmployee(C, P, E), Month, True)
-        Service.CalculateEmployeeMonthlyAutoCreditByPayMonth(Service.GetEmployee(C, P, E), Month, True)
+        ' Each run on a service of its own, with the month a client read before, as the host serves a call.
+        For Run = 1 To 2
+            Dim Month = New HRService(ConnStr).GetCurrentPayrollMonth(C, P)
+            Dim Service As New HRService(ConnStr)
+            Service.CalculateEmployeeMonthlyAutoCreditByPayMonth(Service.GetEmployee(C, P, E), Month, True)
+        Next
         Dim Credit = TestData.Stored(Of EmployeeVacation)(ConnStr).Single()
         Assert.Equal("C", Credit.AdjustmentFlag)
         Assert.Equal(2.5D, Credit.VacationDays)
         Assert.Equal(2.5D, New HRService(ConnStr).GetEmployeeActualMonthlyAutoCreditByPayrollMonth(C, P, E, "01/2024", "AL"))
+    End Sub
+
+    <Fact>
+    Public Sub InsertEmployeeVacation_takes_a_leave_from_the_balance_a_credit_gave()
+        TestData.Add(ConnStr, New MainSetup With {.ClusterCode = C, .PropertyCode = P, .MonthDaysModeCode = "1"}, New AttendanceSetup With {.ClusterCode = C, .PropertyCode = P},
+                     New VacationType With {.ClusterCode = C, .PropertyCode = P, .VacationTypeCode = "AL", .Accrued = True})
+        Call New HRService(ConnStr).InsertEmployeeVacation(C, P, E, "AL", #1/2/2024#, #1/2/2024#, False, 10D, True, "Credit", 1, True)
+        Call New HRService(ConnStr).InsertEmployeeVacation(C, P, E, "AL", #1/15/2024#, #1/17/2024#, False, -3D, False, "Leave", 1, True)
+        Assert.Equal(7D, New HRService(ConnStr).GetEmployeeVacationCurrentBalance(C, P, E, "AL"))
+    End Sub
+
+    <Fact>
+    Public Sub InsertEmployee_gives_a_new_hire_his_entitlement_and_annual_credit()
+        SeedAutoCreditSetup()
+        TestData.Add(ConnStr, New VacationType With {.ClusterCode = C, .PropertyCode = P, .VacationTypeCode = "AN", .AutoCredit = True},
+                     New VacationEntitlement With {.ClusterCode = C, .PropertyCode = P, .VacationTypeCode = "AN", .RuleNumber = 1, .ServiceYears = 0, .EntitlementDays = 14D, .ServiceYearsTypeID = 1})
+        ' One hire on the month's first day, one later in the month.
+        For Each Hire In {New With {.Number = "000002", .Start = #1/1/2024#}, New With {.Number = "000003", .Start = #1/11/2024#}}
+            Dim Employee As New Employee With {.ClusterCode = C, .PropertyCode = P, .EmployeeNumber = Hire.Number, .EmployeeTypeCode = "M", .EmployeeStateCode = "C",
+                                               .GenderCode = "M", .CurrencyCode = "USD", .StartDate = Hire.Start, .CorporateStartDate = Hire.Start, .BirthDate = #1/1/1995#}
+            Call New HRService(ConnStr).InsertEmployee(Employee, "Payroll", False, True)
+        Next
+        For Each Number In {"000002", "000003"}
+            Assert.Equal(14D, TestData.Stored(Of EmployeeVacationEntitlement)(ConnStr).Single(Function(V) V.EmployeeNumber = Number AndAlso V.VacationTypeCode = "AN").EntitlementDays)
+            Assert.Equal(14D, TestData.Stored(Of EmployeeVacation)(ConnStr).Single(Function(V) V.EmployeeNumber = Number AndAlso V.AdjustmentFlag = "C").VacationDays)
+        Next
     End Sub
 
     <Fact>

@@ -53,6 +53,14 @@ Public Class HRTests
     End Sub
 
     <Fact>
+    Public Sub The_store_refuses_an_empty_column_the_model_requires()
+        Using Cxt As New DaltedexEntities(ConnStr)
+            Assert.ThrowsAny(Of Exception)(Function() Cxt.Database.ExecuteSqlCommand("UPDATE [PayrollMonths] SET [ContractEndDate] = NULL"))
+            Assert.NotNull(Cxt.Set(Of PayrollMonth)().Single())
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub UpdateEmployeeDependantsMainDetails_is_refused_while_HR_is_blocked()
         Using Cxt As New DaltedexEntities(ConnStr)
             Cxt.Set(Of [Property])().Single().HRBlocked = True

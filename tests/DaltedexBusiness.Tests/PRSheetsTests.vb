@@ -78,4 +78,16 @@ Public Class PRSheetsTests
         Assert.Equal("USD", View.CurrencyCode)
     End Sub
 
+    <Fact>
+    Public Sub DeleteMonthlyPayrollCasualSheet_removes_the_sheet_and_keeps_the_payroll_row()
+        TestData.Add(ConnStr,
+            New MonthlyPayroll With {.ClusterCode = C, .PropertyCode = P, .PayMonth = "01/2024", .EmployeeNumber = E},
+            New MonthlyPayrollCasualSheet With {.ClusterCode = C, .PropertyCode = P, .PayMonth = "01/2024", .EmployeeNumber = E, .DailyRate = 50D, .RegularDays = 20D})
+        Dim Service As New PRService(ConnStr)
+        Service.GetEmployeeMonthlyPayroll(C, P, "01/2024", E)
+        Service.DeleteMonthlyPayrollCasualSheet(C, P, "01/2024", E, True)
+        Assert.Empty(TestData.Stored(Of MonthlyPayrollCasualSheet)(ConnStr))
+        Assert.Single(TestData.Stored(Of MonthlyPayroll)(ConnStr))
+    End Sub
+
 End Class

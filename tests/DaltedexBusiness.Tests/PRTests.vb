@@ -57,20 +57,20 @@ Public Class PRTests
         Next
     End Sub
 
-    Private Function Calculate() As MonthlyPayroll
+    Private Function Calculate(Optional Number As String = E) As MonthlyPayroll
         Try
-            Return Calculate0()
+            Return Calculate0(Number)
         Catch Ex As Raldano.Daltedex.Entities.Extensions.PayrollCalculationException
             Throw New Exception(Ex.MethodName & ": " & Ex.ExceptionMessage)
         End Try
     End Function
 
-    Private Function Calculate0() As MonthlyPayroll
+    Private Function Calculate0(Number As String) As MonthlyPayroll
         Dim Service As New PRService(ConnStr)
-        Service.PrepareEmployeeTerminationCalculation(C, P, "01/2024", E)
+        Service.PrepareEmployeeTerminationCalculation(C, P, "01/2024", Number)
         Service = New PRService(ConnStr)
-        Service.StartEmployeeTerminationCalculation(C, P, "01/2024", E, New List(Of Raldano.Daltedex.Entities.Extensions.Views.Payroll.Sheets.AccuralPayment), Nothing, False, True, False)
-        Return New PRService(ConnStr).GetEmployeeMonthlyPayroll(C, P, "01/2024", E)
+        Service.StartEmployeeTerminationCalculation(C, P, "01/2024", Number, New List(Of Raldano.Daltedex.Entities.Extensions.Views.Payroll.Sheets.AccuralPayment), Nothing, False, True, False)
+        Return New PRService(ConnStr).GetEmployeeMonthlyPayroll(C, P, "01/2024", Number)
     End Function
 
     <Fact>
@@ -83,6 +83,25 @@ Public Class PRTests
         Assert.Equal(300D, Allowances.Single(Function(A) A.AllowanceCode = "HSG").TotalAmount)
         Dim Deductions = TestData.Stored(Of MonthlyPayrollDeduction)(ConnStr)
         Assert.Equal(50D, Deductions.Single(Function(D) D.DeductionCode = "UNI").TotalAmount)
+    End Sub
+
+    <Fact>
+    Public Sub StartEmployeeTerminationCalculation_of_a_second_employee_keeps_the_lines_of_the_first()
+        Using Cxt As New Raldano.Daltedex.EntityFramework.DaltedexEntities(ConnStr)
+            Dim First = Cxt.Set(Of Employee)().Single()
+            Cxt.Set(Of Employee)().Add(New Employee With {.ClusterCode = C, .PropertyCode = P, .EmployeeNumber = "000002", .EmployeeTypeCode = "M", .EmployeeStateCode = "T",
+                                                          .TerminationDate = #1/31/2024#, .DeductIncomeTax = True, .OccupationCode = "OC1", .GradeCode = "G1", .UnitID = 1,
+                                                          .GenderCode = "M", .CurrencyCode = "USD", .StartDate = First.StartDate, .BirthDate = First.BirthDate, .CurrentBasicSalary = 800D})
+            Cxt.SaveChanges()
+        End Using
+        TestData.Add(ConnStr, New EmployeeAllowance With {.ClusterCode = C, .PropertyCode = P, .EmployeeNumber = "000002", .AllowanceCode = "HSG", .AllowanceAmount = 200D, .StartDate = #1/1/2020#},
+                     New CareerTermination With {.ClusterCode = C, .PropertyCode = P, .EmployeeNumber = "000002", .MovementDate = #1/31/2024#, .PayMonth = "01/2024"})
+        SeedTaxAndSocialSecurity()
+        Calculate()
+        Assert.True(Calculate("000002").Calculated)
+        Assert.Equal(300D, TestData.Stored(Of MonthlyPayrollAllowance)(ConnStr).Single(Function(A) A.EmployeeNumber = E AndAlso A.AllowanceCode = "HSG").TotalAmount)
+        Assert.Equal(50D, TestData.Stored(Of MonthlyPayrollDeduction)(ConnStr).Single(Function(D) D.EmployeeNumber = E AndAlso D.DeductionCode = "UNI").TotalAmount)
+        Assert.Equal(200D, TestData.Stored(Of MonthlyPayrollAllowance)(ConnStr).Single(Function(A) A.EmployeeNumber = "000002" AndAlso A.AllowanceCode = "HSG").TotalAmount)
     End Sub
 
     <Fact>
@@ -99,10 +118,10 @@ Public Class PRTests
         Assert.False(New PRService(ConnStr).GetEmployeeMonthlyPayroll(C, P, "01/2024", E).Calculated.GetValueOrDefault)
     End Sub
 
-    <Fact>
-    Public Sub StartEmployeeTerminationCalculation_deducts_social_security_and_income_tax_by_their_rules()
+    ''' <summary>Income tax and social security in use, with their slices and share rule.</summary>
+    Private Sub SeedTaxAndSocialSecurity()
         Using Cxt As New Raldano.Daltedex.EntityFramework.DaltedexEntities(ConnStr)
-            Dim Employee = Cxt.Set(Of Employee)().Single()
+            Dim Employee = Cxt.Set(Of Employee)().Single(Function(X) X.EmployeeNumber = E)
             Employee.SSMember = True
             Employee.SSSalary = 1000D
             Cxt.Set(Of [Property])().Single().CountryCode = "JO"
@@ -118,6 +137,11 @@ Public Class PRTests
                      New IncomeTaxSlice With {.ClusterCode = C, .PropertyCode = P, .SliceNumber = 1, .SliceAmount = 6000D, .TaxPercent = 0D},
                      New IncomeTaxSlice With {.ClusterCode = C, .PropertyCode = P, .SliceNumber = 2, .SliceAmount = 1000000D, .TaxPercent = 10D},
                      New SSShareRule With {.ClusterCode = C, .PropertyCode = P, .RuleNumber = 1, .ShareTypeCode = 1, .EmployeeSharePercent = 7D, .EmployerSharePercent = 12D})
+    End Sub
+
+    <Fact>
+    Public Sub StartEmployeeTerminationCalculation_deducts_social_security_and_income_tax_by_their_rules()
+        SeedTaxAndSocialSecurity()
         Dim Payroll = Calculate()
         Dim Deductions = TestData.Stored(Of MonthlyPayrollDeduction)(ConnStr)
         Dim SocialSecurity = Deductions.Single(Function(D) D.DeductionCode = "SSD")

@@ -67,10 +67,10 @@ CREATE TABLE [Allowances] (
   [IsExemptedFromIncomeTax] bit NOT NULL,
   [MaximumTaxExemptionAmount] decimal,
   [MaximumTaxExemptionPercent] decimal,
-  [AllowanceID] int,
+  [AllowanceID] int NOT NULL,
   [AllowanceType] int,
   [TaxRuleNumber] int,
-  [SeparatelyPaid] bit,
+  [SeparatelyPaid] bit NOT NULL,
   PRIMARY KEY ([ClusterCode], [PropertyCode], [AllowanceCode])
 );
 CREATE TABLE [AllowanceVacationTypes] (
@@ -488,7 +488,7 @@ CREATE TABLE [BonusSalarySetup] (
   [MinimumMonths] int,
   [DeductBonusSalaryIncomeTaxonMonthlyBasis] bit NOT NULL,
   [ProcessingMonth] nvarchar,
-  [ExcludeFixedProratedIncomeTaxAllowances] bit,
+  [ExcludeFixedProratedIncomeTaxAllowances] bit NOT NULL,
   PRIMARY KEY ([ClusterCode], [PropertyCode])
 );
 CREATE TABLE [Budgets] (
@@ -658,7 +658,7 @@ CREATE TABLE [Deductions] (
   [IsExemptedFromIncomeTax] bit NOT NULL,
   [ExemptedFromSocialSecurity] bit NOT NULL,
   [TaxRuleNumber] int,
-  [IncludeInSocialSecurityGrossSalary] bit,
+  [IncludeInSocialSecurityGrossSalary] bit NOT NULL,
   PRIMARY KEY ([ClusterCode], [PropertyCode], [DeductionCode])
 );
 CREATE TABLE [DeductionsArray] (
@@ -1284,7 +1284,7 @@ CREATE TABLE [EmployeeProperties] (
 );
 CREATE TABLE [EmployeeRecognitions] (
   [ClusterCode] nvarchar NOT NULL,
-  [RecognitionID] int NOT NULL,
+  [RecognitionID] integer PRIMARY KEY AUTOINCREMENT,
   [PropertyCode] nvarchar,
   [EmployeeNumber] nvarchar(6),
   [RecognitionDate] datetime NOT NULL,
@@ -1294,8 +1294,7 @@ CREATE TABLE [EmployeeRecognitions] (
   [RecognitionDescription] nvarchar,
   [WFRequestID] integer,
   [RequestedByPropertyCode] nvarchar,
-  [RequestedByNumber] nvarchar,
-  PRIMARY KEY ([ClusterCode], [RecognitionID])
+  [RequestedByNumber] nvarchar
 );
 CREATE TABLE [EmployeeRoles] (
   [ClusterCode] nvarchar NOT NULL,
@@ -1312,9 +1311,9 @@ CREATE TABLE [EmployeeStates] (
   [EmployeeStateCode] nvarchar NOT NULL,
   [EmployeeStateName] nvarchar,
   [EmployeeStateNameAlternate] nvarchar,
-  [NotHired] bit,
-  [Retirement] bit,
-  [Resignation] bit,
+  [NotHired] bit NOT NULL,
+  [Retirement] bit NOT NULL,
+  [Resignation] bit NOT NULL,
   PRIMARY KEY ([ClusterCode], [EmployeeStateCode])
 );
 CREATE TABLE [EmployeeSuspensions] (
@@ -1397,7 +1396,7 @@ CREATE TABLE [EmployeeVacations] (
   [WFRequestID] integer,
   [PrepaymentID] int,
   [VacationAmount] decimal,
-  [ExceedingEntitlementOnly] bit,
+  [ExceedingEntitlementOnly] bit NOT NULL,
   [DaysOffCount] decimal,
   [StartHalfDayOffCount] decimal,
   [EndHalfDayOffCount] decimal,
@@ -1423,7 +1422,7 @@ CREATE TABLE [EmployeeVacationEntitlements] (
 );
 CREATE TABLE [EmployeeWarnings] (
   [ClusterCode] nvarchar NOT NULL,
-  [WarningID] int NOT NULL,
+  [WarningID] integer PRIMARY KEY AUTOINCREMENT,
   [PropertyCode] nvarchar,
   [EmployeeNumber] nvarchar(6),
   [WarningDate] datetime NOT NULL,
@@ -1434,8 +1433,7 @@ CREATE TABLE [EmployeeWarnings] (
   [WarningDescription] nvarchar,
   [WFRequestID] integer,
   [RequestedByPropertyCode] nvarchar,
-  [RequestedByNumber] nvarchar,
-  PRIMARY KEY ([ClusterCode], [WarningID])
+  [RequestedByNumber] nvarchar
 );
 CREATE TABLE [EmployeesArray] (
   [ClusterCode] nvarchar NOT NULL,
@@ -1930,9 +1928,8 @@ CREATE TABLE [MessagesLog] (
   [PropertyCode] nvarchar NOT NULL,
   [EmployeeNumber] nvarchar(6) NOT NULL,
   [MessageTypeCode] nvarchar NOT NULL,
-  [MessageID] int NOT NULL,
-  [MessageDescription] nvarchar,
-  PRIMARY KEY ([ClusterCode], [PropertyCode], [EmployeeNumber], [MessageTypeCode], [MessageID])
+  [MessageID] integer PRIMARY KEY AUTOINCREMENT,
+  [MessageDescription] nvarchar
 );
 CREATE TABLE [MonthDaysModes] (
   [ClusterCode] nvarchar NOT NULL,
@@ -2061,11 +2058,11 @@ CREATE TABLE [MonthlyPayrollAllowances] (
   [CalculatedAmount] decimal,
   [TotalAmount] decimal,
   [OriginalAmount] decimal,
-  [AllowanceID] int,
-  [FixedIncomeTax] bit,
+  [AllowanceID] int NOT NULL,
+  [FixedIncomeTax] bit NOT NULL,
   [MonthlyAmount] decimal,
-  [FixedValue] decimal,
-  [FixedTaxableValue] decimal,
+  [FixedValue] decimal NOT NULL,
+  [FixedTaxableValue] decimal NOT NULL,
   PRIMARY KEY ([ClusterCode], [PropertyCode], [PayMonth], [ForMonth], [EmployeeNumber], [AllowanceCode])
 );
 CREATE TABLE [MonthlyPayrollBankTransfers] (
@@ -2073,14 +2070,13 @@ CREATE TABLE [MonthlyPayrollBankTransfers] (
   [PropertyCode] nvarchar NOT NULL,
   [PayMonth] nvarchar(7) NOT NULL,
   [EmployeeNumber] nvarchar(6) NOT NULL,
-  [TransferID] int NOT NULL,
+  [TransferID] integer PRIMARY KEY AUTOINCREMENT,
   [BankBranchCode] nvarchar,
   [BankAccountNumber] nvarchar,
   [TransferAmount] decimal,
   [BeneficiaryName] nvarchar,
   [SwiftCode] nvarchar,
-  [IBAN] nvarchar,
-  PRIMARY KEY ([ClusterCode], [PropertyCode], [PayMonth], [EmployeeNumber], [TransferID])
+  [IBAN] nvarchar
 );
 CREATE TABLE [MonthlyPayrollCasualSheet] (
   [ClusterCode] nvarchar NOT NULL,
@@ -2418,7 +2414,7 @@ CREATE TABLE [PayrollMonths] (
   [LastJVDate] datetime,
   [LastJVBy] nvarchar,
   [PayrollCalculated] bit NOT NULL,
-  [ContractEndDate] datetime,
+  [ContractEndDate] datetime NOT NULL,
   PRIMARY KEY ([ClusterCode], [PropertyCode], [PayMonth])
 );
 CREATE TABLE [PayrollSetup] (
@@ -2527,7 +2523,7 @@ CREATE TABLE [PropertyCurrencies] (
   [PropertyCode] nvarchar NOT NULL,
   [CurrencyCode] nvarchar NOT NULL,
   [ExchangeRate] float NOT NULL,
-  [DefaultExchangeRate] bit,
+  [DefaultExchangeRate] bit NOT NULL,
   PRIMARY KEY ([ClusterCode], [PropertyCode], [CurrencyCode])
 );
 CREATE TABLE [PropertyDeductions] (
@@ -3010,7 +3006,7 @@ CREATE TABLE [TKErrors] (
   PRIMARY KEY ([ClusterCode], [TKErrorCode])
 );
 CREATE TABLE [TKErrorLog] (
-  [LogID] int NOT NULL,
+  [LogID] integer PRIMARY KEY AUTOINCREMENT,
   [ClusterCode] nvarchar NOT NULL,
   [PropertyCode] nvarchar NOT NULL,
   [LogDate] datetime NOT NULL,
@@ -3018,8 +3014,7 @@ CREATE TABLE [TKErrorLog] (
   [EmployeeNumber] nvarchar(6),
   [DeviceNumber] int,
   [TKErrorCode] smallint,
-  [Notes] nvarchar,
-  PRIMARY KEY ([LogID], [ClusterCode], [PropertyCode])
+  [Notes] nvarchar
 );
 CREATE TABLE [TKErrorsArray] (
   [ClusterCode] nvarchar NOT NULL,
@@ -3047,7 +3042,7 @@ CREATE TABLE [TKInterfaces] (
   [SQLInterface] bit NOT NULL,
   [SystemCode] nvarchar,
   [TakeDirectionFromDevice] bit NOT NULL,
-  [UserBuidIn] bit,
+  [UserBuidIn] bit NOT NULL,
   PRIMARY KEY ([ClusterCode], [InterfaceID])
 );
 CREATE TABLE [TKInterfaceDetails] (
@@ -3124,7 +3119,7 @@ CREATE TABLE [TKRecords] (
   [LastModifiedBy] int,
   [LastModifiedOn] datetime,
   [LeaveLatencyCode] nvarchar,
-  [IsDuty] bit,
+  [IsDuty] bit NOT NULL,
   [RecordTypeCode] nvarchar,
   [RecordNumber] int,
   [MissionDestinationCode] nvarchar,
@@ -3586,7 +3581,7 @@ CREATE TABLE [VacationTypes] (
   [GenderCode] nvarchar,
   [CostModeCode] nvarchar,
   [ScouterLeaveTypeID] int,
-  [AffectedByExceedingEntitlement] bit,
+  [AffectedByExceedingEntitlement] bit NOT NULL,
   PRIMARY KEY ([ClusterCode], [PropertyCode], [VacationTypeCode])
 );
 CREATE TABLE [VacationTypesArray] (

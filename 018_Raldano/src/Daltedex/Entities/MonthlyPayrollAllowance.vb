@@ -27,11 +27,11 @@ Public Class MonthlyPayrollAllowance
     Public Overridable Property PayrollMonth As PayrollMonth
 
     ''' <summary>
-    ''' The payroll amount of this allowance line, read from AllowanceAmount (0 when it has none).
+    ''' The payroll amount of this allowance line: the entered amount plus the calculated one.
     ''' </summary>
     Public ReadOnly Property Amount As Decimal
         Get
-            Return AllowanceAmount.GetValueOrDefault
+            Return AllowanceAmount.GetValueOrDefault + CalculatedAmount.GetValueOrDefault
         End Get
     End Property
 
@@ -43,10 +43,10 @@ Public Class MonthlyPayrollAllowance
     Public Property FixedIncomeTax As Boolean
     ' Read or written by 026_RaldanoDaltedexBusiness/src/Daltedex/Business/PR/PR.Sibling.vb; not a column of the first commit's store table.
     Public Property MonthlyAmount As Nullable(Of Decimal)
-    ' Read or written by 026_RaldanoDaltedexBusiness/src/Daltedex/Business/PR/PR.Sibling.vb; not a column of the first commit's store table.
-    Public Property FixedValue As Nullable(Of Decimal)
-    ' Read or written by 026_RaldanoDaltedexBusiness/src/Daltedex/Business/PR/PR.Sibling.vb; not a column of the first commit's store table.
-    Public Property FixedTaxableValue As Nullable(Of Decimal)
+    ' Read by 026_RaldanoDaltedexBusiness/src/Daltedex/Business/PR/PR.Sibling.vb; not a column of the first commit's store table. 0 until set, as in the Bayan line.
+    Public Property FixedValue As Decimal
+    ' Read by 026_RaldanoDaltedexBusiness/src/Daltedex/Business/PR/PR.Sibling.vb; not a column of the first commit's store table. 0 until set, as in the Bayan line.
+    Public Property FixedTaxableValue As Decimal
 End Class
 
 End Namespace

@@ -41,11 +41,11 @@ Public Class MonthlyPayrollDeduction
     Public Overridable Property PayrollMonth As PayrollMonth
 
     ''' <summary>
-    ''' The payroll amount of this deduction line, read from DeductionAmount (0 when it has none).
+    ''' The payroll amount of this deduction line: the entered amount plus the calculated one.
     ''' </summary>
     Public ReadOnly Property Amount As Decimal
         Get
-            Return DeductionAmount.GetValueOrDefault
+            Return DeductionAmount.GetValueOrDefault + CalculatedAmount.GetValueOrDefault
         End Get
     End Property
 

@@ -26,7 +26,8 @@ Namespace Daltedex.Business.HR
             '****************************************************
             'Calculates Employee Vacation Current Balance
             '****************************************************
-            Employee = GetEmployee(pmEmployeeVacation.ClusterCode, pmEmployeeVacation.PropertyCode, pmEmployeeVacation.EmployeeNumber)
+            ' Find also sees a hire added to this context and not saved yet.
+            Employee = DataContext.Set(Of Entities.Employee)().Find(pmEmployeeVacation.ClusterCode, pmEmployeeVacation.PropertyCode, pmEmployeeVacation.EmployeeNumber)
 
             If (ValidateEmployeeVacation(Constants.TransTypeEnum.Insert, pmEmployeeVacation)) Then
 

@@ -1185,7 +1185,8 @@ Namespace Daltedex.Business.HR
             Employee.EmployeeVacationEntitlements.Remove(_EmployeeVacationEntitlement)
         Next
         For Each _VacationType In _VacationTypes
-            Dim _ExpectedValue = GetEmployeeExpectedVacationEntitlement(Employee.ClusterCode, Employee.PropertyCode, Employee.EmployeeNumber, _VacationType.VacationTypeCode, Employee.EmployeeTypeCode, Employee.GradeCode, Employee.StartDate, Employee.LevelStartDate, Employee.CorporateStartDate, PayrollMonth.FirstDate)
+            ' Service is measured at the month's first day, or at the start of a hire later in the month.
+            Dim _ExpectedValue = GetEmployeeExpectedVacationEntitlement(Employee.ClusterCode, Employee.PropertyCode, Employee.EmployeeNumber, _VacationType.VacationTypeCode, Employee.EmployeeTypeCode, Employee.GradeCode, Employee.StartDate, Employee.LevelStartDate, Employee.CorporateStartDate, If(Employee.StartDate > PayrollMonth.FirstDate, Employee.StartDate, PayrollMonth.FirstDate))
             Dim _CurrentEmployeeVacationEntitlement = Employee.EmployeeVacationEntitlements.Where(Function(V) V.VacationTypeCode = _VacationType.VacationTypeCode).FirstOrDefault
             If _CurrentEmployeeVacationEntitlement Is Nothing Then
                 _CurrentEmployeeVacationEntitlement = New EmployeeVacationEntitlement
@@ -1393,10 +1394,10 @@ Namespace Daltedex.Business.HR
         For Each VacationType As VacationType In GetST().GetVacationTypes(Employee.ClusterCode, Employee.PropertyCode).
             Where(Function(v) v.MonthlyAutoCredit = True)
 
-            ' The match uses reference equality ("Is"), so it needs the same PayrollMonth
-            ' instance. At most one record per auto-credit type is removed.
+            ' The credit is matched by its pay month, the one the insert stores. At most one
+            ' record per auto-credit type is removed.
             Dim EmployeeVacation As EmployeeVacation =
-                Employee.EmployeeVacations.Where(Function(ev) ev.PayrollMonth Is PayrollMonth AndAlso ev.VacationTypeCode = VacationType.VacationTypeCode).FirstOrDefault
+                Employee.EmployeeVacations.Where(Function(ev) ev.PayMonth = PayrollMonth.PayMonth AndAlso ev.VacationTypeCode = VacationType.VacationTypeCode).FirstOrDefault
 
             If EmployeeVacation IsNot Nothing Then
                 Employee.EmployeeVacations.Remove(EmployeeVacation)

@@ -1199,7 +1199,11 @@ Namespace Daltedex.Business.HR
                 If Closing IsNot Nothing Then Balance = Closing.CloseBalance.GetValueOrDefault
                 FromDate = ClosedMonth.EndDate
             End If
-            Dim Days = GetEmployeeVacations(ClusterCode, PropertyCode, EmployeeNumber).Where(Function(V) V.VacationTypeCode = VacationTypeCode AndAlso V.StartDate > FromDate AndAlso V.StartDate < BeforeDate).
+            ' The stored entries are loaded into the context, so the sum also counts the entries added
+            ' or removed there and not yet saved (the callers save once, after the balance).
+            GetEmployeeVacations(ClusterCode, PropertyCode, EmployeeNumber).Where(Function(V) V.VacationTypeCode = VacationTypeCode).ToList()
+            Dim Days = DataContext.Set(Of EmployeeVacation)().Local.Where(Function(V) V.ClusterCode = ClusterCode AndAlso V.PropertyCode = PropertyCode AndAlso V.EmployeeNumber = EmployeeNumber AndAlso
+                                                                     V.VacationTypeCode = VacationTypeCode AndAlso V.StartDate > FromDate AndAlso V.StartDate < BeforeDate).
                                                                                        Select(Function(V) V.VacationDays).ToList
             Return Balance + Days.Sum
         End Function
