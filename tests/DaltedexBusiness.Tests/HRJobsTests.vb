@@ -141,7 +141,7 @@ Public Class HRJobsTests
     <Fact>
     Public Sub InsertEmployeeVacation_takes_a_leave_from_the_balance_a_credit_gave()
         TestData.Add(ConnStr, New MainSetup With {.ClusterCode = C, .PropertyCode = P, .MonthDaysModeCode = "1"}, New AttendanceSetup With {.ClusterCode = C, .PropertyCode = P},
-                     New VacationType With {.ClusterCode = C, .PropertyCode = P, .VacationTypeCode = "AL", .Accrued = True})
+                     New VacationType With {.ClusterCode = C, .PropertyCode = P, .VacationTypeCode = "AL", .Accrued = True, .CheckAgainstVacationBalance = True})
         Call New HRService(ConnStr).InsertEmployeeVacation(C, P, E, "AL", #1/2/2024#, #1/2/2024#, False, 10D, True, "Credit", 1, True)
         Call New HRService(ConnStr).InsertEmployeeVacation(C, P, E, "AL", #1/15/2024#, #1/17/2024#, False, -3D, False, "Leave", 1, True)
         Assert.Equal(7D, New HRService(ConnStr).GetEmployeeVacationCurrentBalance(C, P, E, "AL"))

@@ -66,8 +66,11 @@ Public Class TKMonitoringTests
     End Function
 
     <Fact>
-    Public Sub GetTodaysLateArrival_lists_the_employee_with_his_arrival_fingerprint_and_unit()
+    Public Sub GetTodaysLateArrival_lists_the_employee_once_with_his_arrival_fingerprint_unit_and_his_propertys_shift()
         AddDay(E, 1, "C01", "A", #1/10/2024 8:20:00 AM#)
+        ' Another property's shift of the same code.
+        TestData.Add(ConnStr, New TKShift With {.ClusterCode = C, .PropertyCode = "P2", .ShiftCode = "D", .ShiftName = "Day",
+                                                .StartTime = #1/1/2000 9:00:00 AM#, .EndTime = #1/1/2000 5:00:00 PM#, .ShiftHours = 8D, .WorkingHours = 8D})
         Dim Result = LateArrivals(False)
         Assert.Equal(1, Result.TotalCount)
         Dim Row = Result.Rows.Single()

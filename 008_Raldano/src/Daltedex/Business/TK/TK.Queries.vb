@@ -56,8 +56,8 @@ Namespace Daltedex.Business.TK
                                    Return New With {employeeBasicDetails, todayDailySheets}
                                End Function) _
                     .Join(ContextManager.GetTKShiftsData,
-                          Function(e) e.todayDailySheets.FirstOrDefault().ShiftCode,
-                          Function(s) s.ShiftCode,
+                          Function(e) New With {Key e.todayDailySheets.FirstOrDefault().PropertyCode, Key e.todayDailySheets.FirstOrDefault().ShiftCode},
+                          Function(s) New With {Key s.PropertyCode, Key s.ShiftCode},
                           Function(e, shift)
                               Return New With {e.employeeBasicDetails, e.todayDailySheets, shift.ShiftCode, shift}
                           End Function) _
@@ -151,13 +151,13 @@ Namespace Daltedex.Business.TK
                                        Function(t) t.TKTransactionsArchive.CardNumber,
                                        Function(employeeBasicDetails, todayDailySheets)
                                            ' The first sheet's ShiftCode is lifted into the row so
-                                           ' it can serve as the Join key. The Join keeps only
-                                           ' employees whose code matches a shift.
+                                           ' it can serve as the Join key, with the sheet's property. The Join
+                                           ' keeps only employees whose code matches a shift of their property.
                                            Return New With {employeeBasicDetails, todayDailySheets.FirstOrDefault().ShiftCode, todayDailySheets}
                                        End Function) _
                             .Join(ContextManager.GetTKShiftsData,
-                                  Function(e) e.ShiftCode,
-                                  Function(s) s.ShiftCode,
+                                  Function(e) New With {Key e.todayDailySheets.FirstOrDefault().PropertyCode, Key e.ShiftCode},
+                                  Function(s) New With {Key s.PropertyCode, Key s.ShiftCode},
                                   Function(e, shift)
                                       Return New With {e.employeeBasicDetails, e.todayDailySheets, shift.ShiftCode, shift}
                                   End Function) _
@@ -238,13 +238,13 @@ Namespace Daltedex.Business.TK
                                        Function(t) t.TKTransactionsArchive.CardNumber,
                                        Function(employee, dailySheets)
                                            ' The first sheet's ShiftCode becomes the key for the
-                                           ' shift Join. Only employees whose code matches a shift
-                                           ' go on.
+                                           ' shift Join, with the sheet's property. Only employees whose code
+                                           ' matches a shift of their property go on.
                                            Return New With {employee, dailySheets.FirstOrDefault().ShiftCode, dailySheets}
                                        End Function) _
                             .Join(ContextManager.GetTKShiftsData,
-                                  Function(e) e.ShiftCode,
-                                  Function(s) s.ShiftCode,
+                                  Function(e) New With {Key e.dailySheets.FirstOrDefault().PropertyCode, Key e.ShiftCode},
+                                  Function(s) New With {Key s.PropertyCode, Key s.ShiftCode},
                                   Function(row, shift)
                                       Return New With {row.employee, row.dailySheets, row.ShiftCode, shift}
                                   End Function) _
