@@ -126,11 +126,10 @@ Public Class HRJobsTests
     <Fact>
     Public Sub CalculateEmployeeMonthlyAutoCreditByPayMonth_credits_a_twelfth_of_the_service_band_once_per_month()
         SeedAutoCreditSetup()
-        ' Each run on a service of its own, with the month a client read before, as the host serves a call.
+        ' Each run on a service of its own, with the employee and month a client read before, as the host serves a call.
         For Run = 1 To 2
-            Dim Month = New HRService(ConnStr).GetCurrentPayrollMonth(C, P)
-            Dim Service As New HRService(ConnStr)
-            Service.CalculateEmployeeMonthlyAutoCreditByPayMonth(Service.GetEmployee(C, P, E), Month, True)
+            Dim Reader As New HRService(ConnStr)
+            Call New HRService(ConnStr).CalculateEmployeeMonthlyAutoCreditByPayMonth(Reader.GetEmployee(C, P, E), Reader.GetCurrentPayrollMonth(C, P), True)
         Next
         Dim Credit = TestData.Stored(Of EmployeeVacation)(ConnStr).Single()
         Assert.Equal("C", Credit.AdjustmentFlag)
@@ -162,6 +161,25 @@ Public Class HRJobsTests
             Assert.Equal(14D, TestData.Stored(Of EmployeeVacationEntitlement)(ConnStr).Single(Function(V) V.EmployeeNumber = Number AndAlso V.VacationTypeCode = "AN").EntitlementDays)
             Assert.Equal(14D, TestData.Stored(Of EmployeeVacation)(ConnStr).Single(Function(V) V.EmployeeNumber = Number AndAlso V.AdjustmentFlag = "C").VacationDays)
         Next
+    End Sub
+
+    <Fact>
+    Public Sub UpdateEmployee_moves_a_new_hires_credit_to_his_changed_start()
+        SeedAutoCreditSetup()
+        TestData.Add(ConnStr, New VacationType With {.ClusterCode = C, .PropertyCode = P, .VacationTypeCode = "AN", .AutoCredit = True},
+                     New VacationEntitlement With {.ClusterCode = C, .PropertyCode = P, .VacationTypeCode = "AN", .RuleNumber = 1, .ServiceYears = 0, .EntitlementDays = 14D, .ServiceYearsTypeID = 1})
+        Dim Hire As New Employee With {.ClusterCode = C, .PropertyCode = P, .EmployeeNumber = "000002", .EmployeeTypeCode = "M", .EmployeeStateCode = "C",
+                                       .GenderCode = "M", .CurrencyCode = "USD", .StartDate = #1/1/2024#, .CorporateStartDate = #1/1/2024#, .BirthDate = #1/1/1995#}
+        Call New HRService(ConnStr).InsertEmployee(Hire, "Payroll", False, True)
+        ' The employee as a client sends him back: a plain object, his collections not loaded.
+        Using Cxt As New Raldano.Daltedex.EntityFramework.DaltedexEntities(ConnStr)
+            Cxt.Configuration.ProxyCreationEnabled = False
+            Hire = Cxt.Set(Of Employee)().AsNoTracking().Single(Function(X) X.EmployeeNumber = "000002")
+        End Using
+        Hire.StartDate = #1/8/2024#
+        Call New HRService(ConnStr).UpdateEmployee(Hire, "Payroll", Constants.EmployeeProfileDataSourceEnum.None, False, True)
+        Assert.Equal(#1/8/2024#, TestData.Stored(Of EmployeeVacation)(ConnStr).Single(Function(V) V.EmployeeNumber = "000002").StartDate)
+        Assert.Single(TestData.Stored(Of EmployeeVacationBalance)(ConnStr).Where(Function(B) B.EmployeeNumber = "000002" AndAlso B.VacationTypeCode = "AN"))
     End Sub
 
     <Fact>

@@ -338,7 +338,9 @@ Namespace Daltedex.Business.HR
             VacationBalance = GetCalculatedVacationCurrentBalance(pmEmployee, pmVacationTypeCode, pmCurrentPayrollMonth)
 
             ' Only the first row per vacation type is used. A new row is added to the employee's
-            ' collection so it is inserted on the next save.
+            ' collection so it is inserted on the next save. His stored balances are loaded first,
+            ' so they are in the collection also for an employee sent in by the caller.
+            GetEmployeeVacationBalances(pmEmployee.ClusterCode, pmEmployee.PropertyCode, pmEmployee.EmployeeNumber).ToList()
             EmployeeVacationBalance = (From VB In pmEmployee.EmployeeVacationBalances
                                           Where VB.VacationTypeCode = pmVacationTypeCode).FirstOrDefault
 

@@ -1394,13 +1394,14 @@ Namespace Daltedex.Business.HR
         For Each VacationType As VacationType In GetST().GetVacationTypes(Employee.ClusterCode, Employee.PropertyCode).
             Where(Function(v) v.MonthlyAutoCredit = True)
 
-            ' The credit is matched by its pay month, the one the insert stores. At most one
-            ' record per auto-credit type is removed.
+            ' The stored credit is matched by its pay month, the one the insert stores (the employee
+            ' given may come from another call, his vacations not loaded). At most one record per
+            ' auto-credit type is removed.
             Dim EmployeeVacation As EmployeeVacation =
-                Employee.EmployeeVacations.Where(Function(ev) ev.PayMonth = PayrollMonth.PayMonth AndAlso ev.VacationTypeCode = VacationType.VacationTypeCode).FirstOrDefault
+                GetEmployeeVacations(Employee.ClusterCode, Employee.PropertyCode, Employee.EmployeeNumber).Where(Function(ev) ev.PayMonth = PayrollMonth.PayMonth AndAlso ev.VacationTypeCode = VacationType.VacationTypeCode).FirstOrDefault
 
             If EmployeeVacation IsNot Nothing Then
-                Employee.EmployeeVacations.Remove(EmployeeVacation)
+                DataContext.Set(Of EmployeeVacation)().Remove(EmployeeVacation)
             End If
         Next
         ' Removals reach the database only through this SaveChanges call.
