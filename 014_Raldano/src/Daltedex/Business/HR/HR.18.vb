@@ -26,7 +26,8 @@ Namespace Daltedex.Business.HR
             '****************************************************
             'Calculates Employee Vacation Current Balance
             '****************************************************
-            Employee = GetEmployee(pmEmployeeVacation.ClusterCode, pmEmployeeVacation.PropertyCode, pmEmployeeVacation.EmployeeNumber)
+            ' Find also sees a hire added to this context and not saved yet.
+            Employee = DataContext.Set(Of Entities.Employee)().Find(pmEmployeeVacation.ClusterCode, pmEmployeeVacation.PropertyCode, pmEmployeeVacation.EmployeeNumber)
 
             If (ValidateEmployeeVacation(Constants.TransTypeEnum.Insert, pmEmployeeVacation)) Then
 
@@ -337,7 +338,9 @@ Namespace Daltedex.Business.HR
             VacationBalance = GetCalculatedVacationCurrentBalance(pmEmployee, pmVacationTypeCode, pmCurrentPayrollMonth)
 
             ' Only the first row per vacation type is used. A new row is added to the employee's
-            ' collection so it is inserted on the next save.
+            ' collection so it is inserted on the next save. His stored balances are loaded first,
+            ' so they are in the collection also for an employee sent in by the caller.
+            GetEmployeeVacationBalances(pmEmployee.ClusterCode, pmEmployee.PropertyCode, pmEmployee.EmployeeNumber).ToList()
             EmployeeVacationBalance = (From VB In pmEmployee.EmployeeVacationBalances
                                           Where VB.VacationTypeCode = pmVacationTypeCode).FirstOrDefault
 
