@@ -289,6 +289,9 @@ Public Interface IPR
     Sub PrepareForPayrollCalculation(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal PayMonth As String)
 
     <OperationContract()>
+    Sub StartPayrollCalculation(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal PayMonth As String, ByVal EmployeesList As List(Of String), ByVal ServiceChargeAmount As Decimal?, ByVal MealsAmount As Decimal?, ByVal CalculateSocialSecuritySalary As Boolean, ByVal CalculateSocialSecuritySalaryForNewHires As Boolean)
+
+    <OperationContract()>
     Function GetCurrentPayrollMonth(ClusterCode As String, PropertyCode As String) As PayrollMonth
 
     <OperationContract()>

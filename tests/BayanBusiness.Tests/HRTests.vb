@@ -191,11 +191,16 @@ Public Class HRTests
         Assert.Throws(Of DuplicateMovementDateException)(Sub() Call New HR(ConnStr).InsertEmployeeMovement(Movement, 1))
     End Sub
 
+    ''' <summary>
+    ''' The user may post vacations (flag 0) but not work while timekeeping is blocked (flag 11): each
+    ''' right reads its own flag.
+    ''' </summary>
     <Fact>
     Public Sub NoAttendanceIsPostedWhileTimekeepingIsBlocked()
         TestData.SeedEmployee(ConnStr, "000002")
         Using Cxt As New BayanEntities(ConnStr)
             Cxt.Set(Of [Property])().Single().TKBlocked = True
+            Cxt.Set(Of UserProperty)().Single().UserFlags = "1"
             Cxt.SaveChanges()
         End Using
 

@@ -6,7 +6,8 @@ Imports Xunit
 ''' <summary>
 ''' Monthly income tax on a bonus entered for the month: a non-recurring allowance is part of the
 ''' month's taxable income (PR.9 reads the line's amount as MonthlyAmount), unless its allowance is
-''' taxed at a fixed amount (read as the line's FixedIncomeTax).
+''' taxed at a fixed percent (read as the line's FixedIncomeTax): that line's tax (its FixedValue) is
+''' added to the tax on the slices.
 ''' </summary>
 Public Class PRTaxableAllowanceTests
 
@@ -18,7 +19,7 @@ Public Class PRTaxableAllowanceTests
         TestData.SeedPayrollSetup(ConnStr)
         TestData.SeedIncomeTax(ConnStr)
         TestData.Add(ConnStr, New Allowance With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .AllowanceCode = "BN", .AllowanceName = "Bonus", .Recurring = False, .Taxable = True},
-                     New Allowance With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .AllowanceCode = "FX", .AllowanceName = "Commission", .Recurring = False, .Taxable = True, .FixedIncomeTax = True})
+                     New Allowance With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .AllowanceCode = "FX", .AllowanceName = "Commission", .Recurring = False, .Taxable = True, .FixedIncomeTax = True, .FixedIncomeTaxPercent = 5D})
         Call New PR(ConnStr).PrepareForPayrollCalculation(TestData.Cluster, TestData.Prop, TestData.Month)
         For Each Line In {New With {.Code = "BN", .Amount = 500D}, New With {.Code = "FX", .Amount = 300D}}
             TestData.Add(ConnStr, New MonthlyPayrollAllowance With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .PayMonth = TestData.Month, .ForMonth = TestData.Month,
@@ -29,7 +30,7 @@ Public Class PRTaxableAllowanceTests
 
         Using Cxt As New BayanEntities(ConnStr)
             Dim Payroll As MonthlyPayroll = Cxt.MonthlyPayrolls.Single(Function(P) P.EmployeeNumber = "000002" AndAlso P.PayMonth = TestData.Month)
-            Assert.Equal({1500D, 100D}, {Payroll.TaxableIncome.Value, Payroll.IncomeTax.Value})
+            Assert.Equal({1500D, 115D}, {Payroll.TaxableIncome.Value, Payroll.IncomeTax.Value})
         End Using
     End Sub
 

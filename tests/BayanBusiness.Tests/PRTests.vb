@@ -21,13 +21,19 @@ Public Class PRTests
                      New EmployeeDeduction With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .EmployeeNumber = "000002", .DeductionCode = "CL", .DeductionAmount = 50D, .StartDate = #1/1/2024#})
     End Sub
 
-    Private Function Calculate() As MonthlyPayroll
-        Dim Service As New PR(ConnStr)
+    ''' <summary>
+    ''' The month's calculation as a client runs it through the PR contract; gives the payroll of the
+    ''' first employee listed.
+    ''' </summary>
+    Private Function Calculate(ParamArray Numbers As String()) As MonthlyPayroll
+        If Numbers.Length = 0 Then Numbers = {"000002"}
+        Dim Service As Raldano.Bayan.Interfaces.PR.IPR = New PR(ConnStr)
         Service.PrepareForPayrollCalculation(TestData.Cluster, TestData.Prop, TestData.Month)
-        Service.StartPayrollCalculation(TestData.Cluster, TestData.Prop, TestData.Month, New List(Of String) From {"000002"}, Nothing, Nothing, True, False)
+        Service.StartPayrollCalculation(TestData.Cluster, TestData.Prop, TestData.Month, Numbers.ToList(), Nothing, Nothing, True, False)
         Service.UpdatePayrollMonthCalculationData(TestData.Cluster, TestData.Prop, TestData.Month, 1)
+        Dim Number As String = Numbers(0)
         Using Cxt As New BayanEntities(ConnStr)
-            Return Cxt.MonthlyPayrolls.Include("MonthlyPayrollAllowances").Include("MonthlyPayrollDeductions").Single(Function(P) P.EmployeeNumber = "000002" AndAlso P.PayMonth = TestData.Month)
+            Return Cxt.MonthlyPayrolls.Include("MonthlyPayrollAllowances").Include("MonthlyPayrollDeductions").Single(Function(P) P.EmployeeNumber = Number AndAlso P.PayMonth = TestData.Month)
         End Using
     End Function
 
@@ -70,6 +76,82 @@ Public Class PRTests
         Assert.Equal(1150D, Payroll.NetSalary)
         Using Cxt As New BayanEntities(ConnStr)
             Assert.Equal(1200D, Cxt.Employees.Single().SSSalary)
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Two employees in one run, with income tax and social security in use: 000002 with his housing
+    ''' allowance, club deduction and returned social security share, 000003 on his salary alone.
+    ''' </summary>
+    <Fact>
+    Public Sub MonthIsCalculatedForTwoEmployeesWithTaxAndSocialSecurity()
+        TestData.SeedEmployee(ConnStr, "000003")
+        TestData.SeedIncomeTax(ConnStr)
+        TestData.SeedSocialSecurity(ConnStr)
+
+        Dim First As MonthlyPayroll = Calculate("000002", "000003")
+        Dim Second As MonthlyPayroll = Calculate("000003")
+
+        Assert.Equal({200D, 50D, 84D, 84D}, {First.MonthlyPayrollAllowances.Single(Function(A) A.AllowanceCode = "HA").TotalAmount.Value, First.MonthlyPayrollDeductions.Single(Function(D) D.DeductionCode = "CL").TotalAmount.Value,
+                                          First.MonthlyPayrollDeductions.Single(Function(D) D.DeductionCode = "SS").TotalAmount.Value, First.MonthlyPayrollAllowances.Single(Function(A) A.AllowanceCode = "RS").TotalAmount.Value})
+        Assert.Equal({50D, 1100D}, {First.IncomeTax.Value, First.NetSalary.Value})
+        Assert.Equal({50D, 950D}, {Second.IncomeTax.Value, Second.NetSalary.Value})
+    End Sub
+
+    ''' <summary>
+    ''' Two loan requests of the employee posted one after another: each becomes a loan with its
+    ''' installments, and each request gets its posting event.
+    ''' </summary>
+    <Fact>
+    Public Sub LoansArePostedOneAfterAnother()
+        TestData.Add(ConnStr, New LoanType With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .LoanTypeID = 1, .LoanTypeName = "Personal"},
+                     New WFRequest With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .RequestID = 1, .RequestTypeID = 1, .EmployeeNumber = "000002", .RequestDate = #1/5/2024#, .RequestStateCode = "A"},
+                     New WFRequest With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .RequestID = 2, .RequestTypeID = 1, .EmployeeNumber = "000002", .RequestDate = #1/6/2024#, .RequestStateCode = "A"})
+        For Each RequestID In {1, 2}
+            Dim Service As Raldano.Bayan.Interfaces.PR.IPR = New PR(ConnStr)
+            Service.PostLoanRequest(TestData.Cluster, TestData.Prop, "000002", RequestID, New Raldano.Bayan.Entities.Extensions.WFRequests.LoanRequest With {
+                                    .InstallmentStartDate = #2/1/2024#, .LoanTypeID = 1, .LoanAmount = 300D, .MonthlyPayment = 100D}, True)
+        Next
+
+        Using Cxt As New BayanEntities(ConnStr)
+            Assert.Equal({3, 3}, Cxt.Set(Of Loan)().OrderBy(Function(L) L.WFRequestID).Select(Function(L) L.LoanInstallments.Count).ToArray())
+            Assert.Equal({"P", "P"}, Cxt.Set(Of WFRequest)().Select(Function(R) R.RequestStateCode).ToArray())
+            Assert.Equal(2, Cxt.Set(Of WFRequestEvent)().Count())
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' The payroll voucher of a calculated month: due salary, housing allowance, club deduction and
+    ''' net salary each on the account its mapping gives, debits equal to credits.
+    ''' </summary>
+    <Fact>
+    Public Sub PayrollVoucherPostsEachLineToItsMappedAccount()
+        Calculate()
+        TestData.Add(ConnStr, New BOVouchType With {.ClusterCode = TestData.Cluster, .VouchTypeCode = "P", .VouchTypeName = "Payroll"},
+                     New BOVoucherTypeSetup With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .VoucherTypeCode = "P"},
+                     New BOAllowanceMapping With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .RuleID = 1, .RuleNumber = 1, .AllowanceCode = "HA", .AllowanceCollectionID = 0, .DBAccountNumber = "6200",
+                                                  .UnitID = 1, .UnitCollectionID = 0, .EmployeeTypeCode = "E", .EmployeeTypeCollectionID = 0, .GradeCode = "G1", .GradeCollectionID = 0, .OccupationCode = "OC", .OccupationCollectionID = 0, .EmployeeNumber = "000002"},
+                     New BODueSalaryMapping With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .RuleID = 1, .RuleNumber = 1, .DBAccountNumber = "6100",
+                                                  .UnitID = 1, .UnitCollectionID = 0, .EmployeeTypeCode = "E", .EmployeeTypeCollectionID = 0, .GradeCode = "G1", .GradeCollectionID = 0, .OccupationCode = "OC", .OccupationCollectionID = 0, .EmployeeNumber = "000002"},
+                     New BODeductionMapping With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .RuleID = 1, .RuleNumber = 1, .DeductionCode = "CL", .DeductionCollectionID = 0, .CRAccountNumber = "2100",
+                                                  .UnitID = 1, .UnitCollectionID = 0, .EmployeeTypeCode = "E", .EmployeeTypeCollectionID = 0, .GradeCode = "G1", .GradeCollectionID = 0, .OccupationCode = "OC", .OccupationCollectionID = 0, .EmployeeNumber = "000002"})
+        Using Cxt As New BayanEntities(ConnStr)
+            With Cxt.Set(Of BOSetup)().Single()
+                .NetSalaryAccountNumber = "4100"
+                .UnclaimedWagesAccountNumber = "4200"
+                .WagesReceivableAccountNumber = "4300"
+            End With
+            Cxt.SaveChanges()
+        End Using
+
+        Dim Service As Raldano.Bayan.Interfaces.PR.IPR = New PR(ConnStr)
+        Service.CreatePayrollVoucher(TestData.Cluster, TestData.Prop, TestData.Month, TestData.Prop, "000002")
+
+        Using Cxt As New BayanEntities(ConnStr)
+            Dim Lines = Cxt.Set(Of BOVoucherDetail)().ToList()
+            Assert.Equal({1000D, 200D, 50D, 1150D}, {Lines.Single(Function(D) D.AccountNumber = "6100").DBAmount, Lines.Single(Function(D) D.AccountNumber = "6200").DBAmount,
+                                                  Lines.Single(Function(D) D.AccountNumber = "2100").CRAmount, Lines.Single(Function(D) D.AccountNumber = "4100").CRAmount})
+            Assert.Equal(Lines.Sum(Function(D) D.DBAmount), Lines.Sum(Function(D) D.CRAmount))
         End Using
     End Sub
 

@@ -69,12 +69,12 @@ CREATE TABLE [Allowances] (
   [IsExemptedFromIncomeTax] bit NOT NULL,
   [MaximumTaxExemptionAmount] decimal,
   [MaximumTaxExemptionPercent] decimal,
-  [FamilyAllowance] bit,
-  [BasicSalaryReplacement] bit,
+  [FamilyAllowance] bit NOT NULL,
+  [BasicSalaryReplacement] bit NOT NULL,
   [BasicSalaryReplacementAllowance] int,
-  [SeparatelyPaid] bit,
+  [SeparatelyPaid] bit NOT NULL,
   [TaxRuleNumber] int,
-  [ActiveRecurring] bit,
+  [ActiveRecurring] bit NOT NULL,
   PRIMARY KEY ([ClusterCode], [PropertyCode], [AllowanceCode])
 );
 CREATE TABLE [AllowanceVacationTypes] (
@@ -553,7 +553,7 @@ CREATE TABLE [BonusSalarySetup] (
   [MinimumMonths] int,
   [DeductBonusSalaryIncomeTaxonMonthlyBasis] bit NOT NULL,
   [ProcessingMonth] nvarchar,
-  [ExcludeFixedProratedIncomeTaxAllowances] bit,
+  [ExcludeFixedProratedIncomeTaxAllowances] bit NOT NULL,
   PRIMARY KEY ([ClusterCode], [PropertyCode])
 );
 CREATE TABLE [Budgets] (
@@ -711,9 +711,9 @@ CREATE TABLE [Deductions] (
   [NotAffectedbyWorkingDays] bit NOT NULL,
   [IsExemptedFromIncomeTax] bit NOT NULL,
   [ExemptedFromSocialSecurity] bit NOT NULL,
-  [BasicSalaryReplacement] bit,
+  [BasicSalaryReplacement] bit NOT NULL,
   [TaxRuleNumber] int,
-  [ActiveRecurring] bit,
+  [ActiveRecurring] bit NOT NULL,
   [BasicSalaryReplacementAllowance] int,
   PRIMARY KEY ([ClusterCode], [PropertyCode], [DeductionCode])
 );
@@ -972,7 +972,7 @@ CREATE TABLE [EmployeeAllowances] (
 CREATE TABLE [EmployeeBanks] (
   [ClusterCode] nvarchar NOT NULL,
   [PropertyCode] nvarchar NOT NULL,
-  [TransferID] int NOT NULL,
+  [TransferID] INTEGER PRIMARY KEY AUTOINCREMENT,
   [EmployeeNumber] nvarchar(6) NOT NULL,
   [BankBranchCode] nvarchar NOT NULL,
   [BankAccountNumber] nvarchar,
@@ -982,7 +982,7 @@ CREATE TABLE [EmployeeBanks] (
   [TransferAmount] decimal,
   [Active] bit NOT NULL,
   [WFRequestID] integer,
-  PRIMARY KEY ([ClusterCode], [PropertyCode], [TransferID], [EmployeeNumber], [BankBranchCode])
+  UNIQUE ([ClusterCode], [PropertyCode], [TransferID], [EmployeeNumber], [BankBranchCode])
 );
 CREATE TABLE [EmployeeCheckList] (
   [ClusterCode] nvarchar NOT NULL,
@@ -1009,7 +1009,7 @@ CREATE TABLE [EmployeeDeductions] (
   [EmployeeNumber] nvarchar(6) NOT NULL,
   [DeductionCode] nvarchar NOT NULL,
   [DeductionAmount] decimal NOT NULL,
-  [StartDate] datetime,
+  [StartDate] datetime NOT NULL,
   [EndDate] datetime,
   PRIMARY KEY ([ClusterCode], [PropertyCode], [EmployeeNumber], [DeductionCode])
 );
@@ -1116,9 +1116,9 @@ CREATE TABLE [EmployeeMovements] (
   [Posted] bit NOT NULL,
   [PayMonth] nvarchar(7),
   [WFRequestID] integer,
-  [IsPassed] bit,
+  [IsPassed] bit NOT NULL,
   [ToEmployeeMovementServiceCharge] nvarchar,
-  [EmployeeMovementOperation] int,
+  [EmployeeMovementOperation] int NOT NULL,
   [EmployeeID] int,
   PRIMARY KEY ([ClusterCode], [MovementID])
 );
@@ -1263,7 +1263,7 @@ CREATE TABLE [EmployeeNationalities] (
 );
 CREATE TABLE [EmployeeNotifications] (
   [ClusterCode] nvarchar NOT NULL,
-  [NotificationID] int NOT NULL,
+  [NotificationID] INTEGER PRIMARY KEY AUTOINCREMENT,
   [NotificationMethodID] int NOT NULL,
   [PropertyCode] nvarchar,
   [EmployeeNumber] nvarchar(6),
@@ -1274,7 +1274,7 @@ CREATE TABLE [EmployeeNotifications] (
   [SentOn] datetime,
   [ClosedOn] datetime,
   [NotificationTypeID] int,
-  PRIMARY KEY ([ClusterCode], [NotificationID])
+  UNIQUE ([ClusterCode], [NotificationID])
 );
 CREATE TABLE [EmployeeOfficialDocuments] (
   [ClusterCode] nvarchar NOT NULL,
@@ -1346,7 +1346,7 @@ CREATE TABLE [EmployeeProperties] (
 );
 CREATE TABLE [EmployeeRecognitions] (
   [ClusterCode] nvarchar NOT NULL,
-  [RecognitionID] int NOT NULL,
+  [RecognitionID] INTEGER PRIMARY KEY AUTOINCREMENT,
   [PropertyCode] nvarchar,
   [EmployeeNumber] nvarchar(6),
   [RecognitionDate] datetime NOT NULL,
@@ -1357,7 +1357,7 @@ CREATE TABLE [EmployeeRecognitions] (
   [WFRequestID] integer,
   [RequestedByPropertyCode] nvarchar,
   [RequestedByNumber] nvarchar,
-  PRIMARY KEY ([ClusterCode], [RecognitionID])
+  UNIQUE ([ClusterCode], [RecognitionID])
 );
 CREATE TABLE [EmployeeRoles] (
   [ClusterCode] nvarchar NOT NULL,
@@ -1379,11 +1379,11 @@ CREATE TABLE [EmployeeStates] (
 CREATE TABLE [EmployeeSuspensions] (
   [ClusterCode] nvarchar NOT NULL,
   [PropertyCode] nvarchar NOT NULL,
-  [SuspensionID] int NOT NULL,
+  [SuspensionID] INTEGER PRIMARY KEY AUTOINCREMENT,
   [EmployeeNumber] nvarchar(6),
   [StartDate] datetime NOT NULL,
   [EndDate] datetime,
-  PRIMARY KEY ([ClusterCode], [PropertyCode], [SuspensionID])
+  UNIQUE ([ClusterCode], [PropertyCode], [SuspensionID])
 );
 CREATE TABLE [EmployeeSystemSettings] (
   [ClusterCode] nvarchar NOT NULL,
@@ -1456,8 +1456,8 @@ CREATE TABLE [EmployeeVacations] (
   [WFRequestID] integer,
   [PrepaymentID] int,
   [VacationAmount] decimal,
-  [Status] tinyint,
-  [Accrued] bit,
+  [Status] tinyint NOT NULL,
+  [Accrued] bit NOT NULL,
   [CreditDays] decimal,
   [AddByReimbursement] decimal,
   [RefVacationCreditDebit] int,
@@ -1471,7 +1471,7 @@ CREATE TABLE [EmployeeVacations] (
   [DaysOffCount] decimal,
   [StartHalfDayOffCount] decimal,
   [EndHalfDayOffCount] decimal,
-  [ExceedingEntitlementOnly] bit,
+  [ExceedingEntitlementOnly] bit NOT NULL,
   PRIMARY KEY ([ClusterCode], [PropertyCode], [EmployeeNumber], [VacationTypeCode], [AdjustmentFlag], [StartDate])
 );
 CREATE TABLE [EmployeeVacationBalances] (
@@ -1495,7 +1495,7 @@ CREATE TABLE [EmployeeVacationEntitlements] (
 );
 CREATE TABLE [EmployeeWarnings] (
   [ClusterCode] nvarchar NOT NULL,
-  [WarningID] int NOT NULL,
+  [WarningID] INTEGER PRIMARY KEY AUTOINCREMENT,
   [PropertyCode] nvarchar,
   [EmployeeNumber] nvarchar(6),
   [WarningDate] datetime NOT NULL,
@@ -1507,7 +1507,7 @@ CREATE TABLE [EmployeeWarnings] (
   [WFRequestID] integer,
   [RequestedByPropertyCode] nvarchar,
   [RequestedByNumber] nvarchar,
-  PRIMARY KEY ([ClusterCode], [WarningID])
+  UNIQUE ([ClusterCode], [WarningID])
 );
 CREATE TABLE [EmployeesArray] (
   [ClusterCode] nvarchar NOT NULL,
@@ -1567,8 +1567,8 @@ CREATE TABLE [EventRules] (
   [Age] int,
   [EventDays] int,
   [EventTypeIdentifier] int,
-  [Enabled] bit,
-  [Active] bit,
+  [Enabled] bit NOT NULL,
+  [Active] bit NOT NULL,
   PRIMARY KEY ([ClusterCode], [PropertyCode], [EventCategoryID], [RuleID])
 );
 CREATE TABLE [EventRuleNotifications] (
@@ -2144,7 +2144,6 @@ CREATE TABLE [MonthlyPayrollAllowances] (
   [CalculationCostCenterType] nvarchar,
   [CalculationResponsibilityCenterType] nvarchar,
   [CalculationDepartmentType] nvarchar,
-  [FixedValue] decimal NOT NULL DEFAULT 0,
   [FixedTaxableValue] decimal NOT NULL DEFAULT 0,
   PRIMARY KEY ([ClusterCode], [PropertyCode], [PayMonth], [ForMonth], [EmployeeNumber], [AllowanceCode])
 );
@@ -2362,7 +2361,7 @@ CREATE TABLE [Overtime] (
   [Posted] bit NOT NULL,
   [OTSalary] decimal,
   [Fixed] bit NOT NULL,
-  [AccruedConvertedToVacation] bit,
+  [AccruedConvertedToVacation] bit NOT NULL,
   [OTMode] nvarchar,
   [FromTime] datetime,
   [ToTime] datetime,
@@ -2425,7 +2424,7 @@ CREATE TABLE [PayrollCalculationModes] (
   PRIMARY KEY ([ClusterCode], [CalculationModeID])
 );
 CREATE TABLE [PayrollLog] (
-  [LogID] int NOT NULL,
+  [LogID] INTEGER PRIMARY KEY AUTOINCREMENT,
   [ClusterCode] nvarchar,
   [PropertyCode] nvarchar,
   [PayMonth] nvarchar(7),
@@ -2434,8 +2433,7 @@ CREATE TABLE [PayrollLog] (
   [EndTime] datetime,
   [Comments] nvarchar,
   [CalculateSocialSecuritySalary] bit NOT NULL,
-  [CalculateSocialSecuritySalaryForNewHires] bit NOT NULL,
-  PRIMARY KEY ([LogID])
+  [CalculateSocialSecuritySalaryForNewHires] bit NOT NULL
 );
 CREATE TABLE [PayrollLogEmployees] (
   [LogID] int NOT NULL,
@@ -2484,7 +2482,7 @@ CREATE TABLE [PayrollMonths] (
   [LastJVBy] nvarchar,
   [PayrollCalculated] bit NOT NULL,
   [ID] int,
-  [ContractEndDate] datetime,
+  [ContractEndDate] datetime NOT NULL,
   PRIMARY KEY ([ClusterCode], [PropertyCode], [PayMonth])
 );
 CREATE TABLE [PayrollSetup] (
@@ -2593,7 +2591,7 @@ CREATE TABLE [PropertyCurrencies] (
   [PropertyCode] nvarchar NOT NULL,
   [CurrencyCode] nvarchar NOT NULL,
   [ExchangeRate] float NOT NULL,
-  [DefaultExchangeRate] bit,
+  [DefaultExchangeRate] bit NOT NULL,
   PRIMARY KEY ([ClusterCode], [PropertyCode], [CurrencyCode])
 );
 CREATE TABLE [PropertyDeductions] (
@@ -2995,7 +2993,7 @@ CREATE TABLE [TKDailySheet] (
   [LastModifiedOn] datetime,
   [TKDStatusCode] nvarchar,
   [OTTypeCode] nvarchar,
-  [IsFridayOverTime] bit,
+  [IsFridayOverTime] bit NOT NULL,
   [PresentType] nvarchar,
   [LateCome] decimal,
   [EarlyLeave] decimal,
@@ -3086,7 +3084,7 @@ CREATE TABLE [TKErrors] (
   PRIMARY KEY ([ClusterCode], [TKErrorCode])
 );
 CREATE TABLE [TKErrorLog] (
-  [LogID] int NOT NULL,
+  [LogID] INTEGER PRIMARY KEY AUTOINCREMENT,
   [ClusterCode] nvarchar NOT NULL,
   [PropertyCode] nvarchar NOT NULL,
   [LogDate] datetime NOT NULL,
@@ -3095,7 +3093,7 @@ CREATE TABLE [TKErrorLog] (
   [DeviceNumber] int,
   [TKErrorCode] smallint,
   [Notes] nvarchar,
-  PRIMARY KEY ([LogID], [ClusterCode], [PropertyCode])
+  UNIQUE ([LogID], [ClusterCode], [PropertyCode])
 );
 CREATE TABLE [TKErrorLogBuffer] (
   [LogID] int NOT NULL,
@@ -3135,8 +3133,8 @@ CREATE TABLE [TKInterfaces] (
   [SQLInterface] bit NOT NULL,
   [SystemCode] nvarchar,
   [TakeDirectionFromDevice] bit NOT NULL,
-  [IsBuildIn] bit,
-  [UserBuidIn] bit,
+  [IsBuildIn] bit NOT NULL,
+  [UserBuidIn] bit NOT NULL,
   PRIMARY KEY ([ClusterCode], [InterfaceID])
 );
 CREATE TABLE [TKInterfaceDetails] (
@@ -3691,7 +3689,7 @@ CREATE TABLE [VacationTypes] (
   [GenderCode] nvarchar,
   [CostModeCode] nvarchar,
   [ScouterLeaveTypeID] int,
-  [AffectedByExceedingEntitlement] bit,
+  [AffectedByExceedingEntitlement] bit NOT NULL,
   PRIMARY KEY ([ClusterCode], [PropertyCode], [VacationTypeCode])
 );
 CREATE TABLE [VacationTypesArray] (
@@ -3822,7 +3820,7 @@ CREATE TABLE [WFRequestCurrentSignees] (
 );
 CREATE TABLE [WFRequestEvents] (
   [ClusterCode] nvarchar NOT NULL,
-  [EventID] int NOT NULL,
+  [EventID] INTEGER PRIMARY KEY AUTOINCREMENT,
   [PropertyCode] nvarchar,
   [RequestID] integer NOT NULL,
   [EventTypeID] int NOT NULL,
@@ -3834,7 +3832,7 @@ CREATE TABLE [WFRequestEvents] (
   [FromStateCode] nvarchar,
   [ToStateCode] nvarchar,
   [SignatureNumber] int,
-  PRIMARY KEY ([ClusterCode], [EventID])
+  UNIQUE ([ClusterCode], [EventID])
 );
 CREATE TABLE [WFRequestEventTypes] (
   [ClusterCode] nvarchar NOT NULL,

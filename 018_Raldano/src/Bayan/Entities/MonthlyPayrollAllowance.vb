@@ -62,8 +62,16 @@ Public Class MonthlyPayrollAllowance
             Return TotalAmount
         End Get
     End Property
-    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.11.vb; not a column of the first commit's store table.
-    Public Property FixedValue As Decimal
+    ''' <summary>
+    ''' The line's fixed income tax (PR.11 adds it to the month's tax): TotalAmount at the allowance's
+    ''' FixedIncomeTaxPercent when the allowance is taxable with fixed income tax, else 0.
+    ''' </summary>
+    Public ReadOnly Property FixedValue As Decimal
+        Get
+            If Not FixedIncomeTax OrElse Not Allowance.Taxable Then Return 0D
+            Return TotalAmount.GetValueOrDefault * Allowance.FixedIncomeTaxPercent.GetValueOrDefault / 100D
+        End Get
+    End Property
     ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.11.vb; not a column of the first commit's store table.
     Public Property FixedTaxableValue As Decimal
     ''' <summary>

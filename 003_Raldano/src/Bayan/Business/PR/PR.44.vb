@@ -47,7 +47,8 @@ Partial Public Class PR
                     OrElse Not String.IsNullOrEmpty(R.EmployeeNumber) AndAlso R.EmployeeNumber = MonthlyPayroll.EmployeeNumber _
                     OrElse R.EmployeeCollectionID.HasValue AndAlso EmployeeCollections.Where(Function(x) x.CollectionID = R.EmployeeCollectionID).FirstOrDefault().SystemCollectionEmployees.Any(Function(x) x.EmployeeNumber = MonthlyPayroll.EmployeeNumber))).Select(Function(R) R)
             Select Case MappingMode
-                Case BOVoucherMappingModes.Allowance
+                Case BOVoucherMappingModes.Allowance, BOVoucherMappingModes.PayrollTransaction, BOVoucherMappingModes.PayrollDetailsByEmployeeMapping
+                    ' One entry per payroll (due salary and head count pass their own mode names).
                     ' Credit and debit are picked independently, so they can come from two
                     ' different rules. For example, rule A holds only a credit account and rule B
                     ' only a debit account; the entry then gets A's credit and B's debit.

@@ -35,7 +35,7 @@ Partial Public Class PR
     ''' salary, salary before allowances, allowances before deductions, and net and gross come last.
     ''' A number listed twice is processed twice.
     ''' </summary>
-    Public Sub StartPayrollCalculation(ClusterCode As String, PropertyCode As String, PayMonth As String, EmployeesList As List(Of String), ServiceChargeAmount As Decimal?, MealsAmount As Decimal?, CalculateSocialSecuritySalary As Boolean, CalculateSocialSecuritySalaryForNewHires As Boolean)
+    Public Sub StartPayrollCalculation(ClusterCode As String, PropertyCode As String, PayMonth As String, EmployeesList As List(Of String), ServiceChargeAmount As Decimal?, MealsAmount As Decimal?, CalculateSocialSecuritySalary As Boolean, CalculateSocialSecuritySalaryForNewHires As Boolean) Implements Interfaces.PR.IPR.StartPayrollCalculation
         Dim PayrollMonth = GetPayrollMonth(ClusterCode, PropertyCode, PayMonth)
         Dim PayrollCalculationEmployees = GetHR().GetEmployees(ClusterCode, PropertyCode, False).Where(Function(x) EmployeesList.Contains(x.EmployeeNumber)).ToList()
         Dim MainSetup = GetST().GetMainSetup(ClusterCode, PropertyCode)

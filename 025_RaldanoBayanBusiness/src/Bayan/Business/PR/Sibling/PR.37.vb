@@ -23,8 +23,8 @@ Namespace Bayan.Business.PR
 
             Dim BOAllowanceMappings As IQueryable(Of BOAllowanceMapping) = STManager.GetBOAllowanceMappings(ClusterCode, PropertyCode)
             ' Only mappings with a debit account number become rules. They are sorted by
-            ' RuleNumber before being handed to GetBOEmployeesRule. Deduction and vacation fields
-            ' stay Nothing because these are allowance rules.
+            ' RuleNumber before being handed to GetBOEmployeesRule. Deduction, vacation and credit
+            ' fields stay Nothing because these are allowance rules with a debit account.
             Dim BOMappingRuleList As IQueryable(Of BOMappingRule) =
                         (From y In BOAllowanceMappings Where Not String.IsNullOrEmpty(y.DBAccountNumber) Order By y.RuleNumber Select New BOMappingRule() With {
                             .AllowanceCode = y.AllowanceCode,
@@ -45,7 +45,9 @@ Namespace Bayan.Business.PR
                             .VacationTypeCode = Nothing,
                             .VacationTypeCollectionID = Nothing,
                             .DBAccountNumber = y.DBAccountNumber,
-                            .DBTValues = y.DBTValues
+                            .DBTValues = y.DBTValues,
+                            .CRAccountNumber = Nothing,
+                            .CRTvalues = Nothing
                         })
 
             ' Leaves out in-kind allowances and any total of zero or below, so only positive cash
@@ -56,11 +58,12 @@ Namespace Bayan.Business.PR
                     A.Allowance.Inkind = False AndAlso
                     A.TotalAmount > 0D)
             Dim AllowanceBOVouchers As List(Of Extensions.SystemViews.BOVoucherEmployeeMappingRule) =
-                GetBOEmployeesRule(MonthlyPayrolls, BOMappingRuleList, UnitCollections, OccupationCollections, GradeCollections, EmployeeTypeCollections, EmployeeCollections, AllowanceCollections, Nothing, Nothing, Nothing, MonthlyPayrollAllowances, Nothing, BOVoucherMappingModes.Allowance, False)
+                GetBOEmployeesRule(MonthlyPayrolls, BOMappingRuleList, UnitCollections, OccupationCollections, GradeCollections, EmployeeTypeCollections, EmployeeCollections, AllowanceCollections, Nothing, Nothing, Nothing, MonthlyPayrollAllowances, Nothing, BOVoucherMappingModes.AllowanceDefinition, False)
 
             Dim MonthlyPayrollAllowance As MonthlyPayrollAllowance
             Dim Description As String = ""
 
+            ' One entry per allowance row of the employee (AllowanceDefinition), each with its code.
             For Each AllowanceBOVoucher In AllowanceBOVouchers
                 ' Finds the allowance row by employee and allowance code. If several rows share
                 ' both, only the first one's amount is used.
