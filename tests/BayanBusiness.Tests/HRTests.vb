@@ -207,4 +207,33 @@ Public Class HRTests
         Assert.Throws(Of TimeKeepingIsBlockedException)(Sub() Call New HR(ConnStr).PostAttendanceSheet(TestData.Cluster, TestData.Prop, TestData.Month, #1/1/2024#, #1/31/2024#, "D1", New List(Of String) From {"000002"}, 1, True))
     End Sub
 
+    ''' <summary>
+    ''' A user whose flags allow overtime posting (flag 5) and nothing else posts the approved
+    ''' overtime of the employee's 16 January sheet.
+    ''' </summary>
+    <Fact>
+    Public Sub ApprovedOvertimeIsPostedByAUserAllowedToPostIt()
+        TestData.SeedEmployee(ConnStr, "000002")
+        TestData.SeedPayrollSetup(ConnStr)
+        Call New Raldano.Bayan.Business.TK.TK(ConnStr).PopulateDailySheetByEmployeeNumber(TestData.Cluster, TestData.Prop, "000002", TestData.Month, TestData.Month)
+        TestData.Add(ConnStr, New OvertimeType With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .OTTypeCode = "N", .OTTypeName = "Normal", .OTRate = 1.5D},
+                     New OvertimeSetup With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop})
+        Using Cxt As New BayanEntities(ConnStr)
+            Cxt.Set(Of UserProperty)().Single().UserFlags = "000001"
+            Cxt.Set(Of TKShift)().Single().OTRateHours = 8D
+            With Cxt.TKDailySheets.Single(Function(S) S.TKDate = #1/16/2024#)
+                .Approved = True : .ApprovedHours = 10D : .TKDStatusCode = "A" : .OTTypeCode = "N" : .OTHours = 2D
+            End With
+            Cxt.SaveChanges()
+        End Using
+
+        Call New HR(ConnStr).PostOvertimeSheetInOneDate(TestData.Cluster, TestData.Prop, TestData.Month, #1/1/2024#, #1/31/2024#, #1/16/2024#, "OT1", New List(Of String) From {"000002"}, 1, True)
+
+        Using Cxt As New BayanEntities(ConnStr)
+            Dim Overtime = Cxt.Set(Of Overtime)().Single()
+            Assert.Equal({"OT1", "N"}, {Overtime.DocumentNumber, Overtime.OTTypeCode})
+            Assert.Equal(2D, Overtime.OTHours)
+        End Using
+    End Sub
+
 End Class

@@ -99,6 +99,23 @@ Public Class PRTests
     End Sub
 
     ''' <summary>
+    ''' A penalty entered on the month's deduction sheet is taken in the calculation.
+    ''' </summary>
+    <Fact>
+    Public Sub DeductionEnteredOnTheSheetIsTakenFromTheNetSalary()
+        TestData.Add(ConnStr, New Deduction With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .DeductionCode = "PN", .DeductionName = "Penalty"})
+        Dim Service As Raldano.Bayan.Interfaces.PR.IPR = New PR(ConnStr)
+        Service.PrepareForPayrollCalculation(TestData.Cluster, TestData.Prop, TestData.Month)
+        Service.UpdateMonthlyDeductionSheet(New Raldano.Bayan.Entities.Extensions.Views.Payroll.Sheets.Deduction With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .EmployeeNumber = "000002",
+                                            .PayMonth = TestData.Month, .DeductionList = New Dictionary(Of String, Decimal?) From {{"PN", 30D}}}, True)
+
+        Dim Payroll As MonthlyPayroll = Calculate()
+
+        Assert.Equal(30D, Payroll.MonthlyPayrollDeductions.Single(Function(D) D.DeductionCode = "PN").TotalAmount)
+        Assert.Equal(1120D, Payroll.NetSalary)
+    End Sub
+
+    ''' <summary>
     ''' Two loan requests of the employee posted one after another: each becomes a loan with its
     ''' installments, and each request gets its posting event.
     ''' </summary>

@@ -37,4 +37,22 @@ Public Class TKTests
         Assert.Equal(CType(#1/11/2024 7:55:00 AM#, Date?), Service.GetTKEmployeeArrivalDate(TestData.Cluster, TestData.Prop, "000002", #1/11/2024#))
     End Sub
 
+    ''' <summary>
+    ''' The attendance monitor of the property's location on 17 January at nine: 000002 swiped in
+    ''' at 8:05 and is present (and late), 000003 has no swipe and is absent, nobody is on leave.
+    ''' </summary>
+    <Fact>
+    Public Sub AttendanceMonitorCountsTheDaysAttendeesAndAbsentees()
+        TestData.SeedEmployee(ConnStr, "000003")
+        Dim Service As New TK(ConnStr)
+        Service.PopulateDailySheet(TestData.Cluster, TestData.Prop, TestData.Month, TestData.Month, False)
+        TestData.Add(ConnStr, New TKLocation With {.ClusterCode = TestData.Cluster, .LocationID = 1, .LocationName = "Main"},
+                     New TKLocationProperty With {.ClusterCode = TestData.Cluster, .LocationID = 1, .PropertyCode = TestData.Prop},
+                     New TKRecord With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .EmployeeNumber = "000002", .TransTypeCode = "A", .StartDate = #1/17/2024 8:05:00 AM#})
+        Dim Moment As Date = #1/17/2024 9:00:00 AM#
+
+        Assert.Equal("000002", Assert.Single(Service.GetattendeesView(TestData.Cluster, 1, Moment)).EmployeeNumber)
+        Assert.Equal({1, 0, 1}, {Service.GetAbsetneesCount(TestData.Cluster, 1, Moment), Service.GetOnLeaveCount(TestData.Cluster, 1, Moment), Service.GetLateArrivalEmployeesCount(TestData.Cluster, 1, Moment)})
+    End Sub
+
 End Class

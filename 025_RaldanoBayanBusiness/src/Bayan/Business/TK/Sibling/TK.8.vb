@@ -63,7 +63,7 @@ Namespace Bayan.Business.TK
                           Employee.StartDate <= CurrentDate AndAlso
                           (Employee.TerminationDate Is Nothing OrElse
                            Employee.TerminationDate >= CurrentDate) AndAlso
-                          DailySheet IsNot Nothing AndAlso
+                          DailySheet IsNot Nothing AndAlso DailySheet.TransactionStatusCode IsNot Nothing AndAlso
                           CType([Enum].Parse(GetType(Enums.TKDailySheetRecordTransactionStatus),
                           DailySheet.TransactionStatusCode), Enums.TKDailySheetRecordTransactionStatus) =
                          Enums.TKDailySheetRecordTransactionStatus.Leave AndAlso
@@ -105,9 +105,9 @@ Namespace Bayan.Business.TK
             ' This filter must stay in step with CreateOnLeaveEmployeesView, or the view and this
             ' helper will disagree about who is on leave. The daily sheet is matched with
             ' FirstOrDefault, so only the first sheet per employee counts, and an employee without
-            ' a sheet is dropped. The null check must come before Enum.Parse, because AndAlso then
-            ' skips the parse when there is no sheet. Enum.Parse throws when TransactionStatusCode
-            ' names no member of the enum.
+            ' a sheet is dropped. The null checks must come before Enum.Parse, because AndAlso then
+            ' skips the parse when there is no sheet or no transaction status on it. Enum.Parse
+            ' throws when TransactionStatusCode names no member of the enum.
             Dim onLeave As IEnumerable(Of Employee) = (From Employee As Employee In TheST.GetEmployees(ClusterCode, PropertyCode, False).AsEnumerable
                                                        Let DailySheet = TKDailySheetView.FirstOrDefault(Function(x) x.EmployeeNumber = Employee.EmployeeNumber),
                                                            Shift = If(DailySheet IsNot Nothing, DailySheet.TKShift, Nothing)
@@ -115,7 +115,7 @@ Namespace Bayan.Business.TK
                                                              Employee.StartDate <= CurrentDate AndAlso
                                                              (Employee.TerminationDate Is Nothing OrElse
                                                               Employee.TerminationDate >= CurrentDate) AndAlso
-                                                             DailySheet IsNot Nothing AndAlso
+                                                             DailySheet IsNot Nothing AndAlso DailySheet.TransactionStatusCode IsNot Nothing AndAlso
                                                              CType([Enum].Parse(GetType(Enums.TKDailySheetRecordTransactionStatus),
                                                              DailySheet.TransactionStatusCode), Enums.TKDailySheetRecordTransactionStatus) =
                                                             Enums.TKDailySheetRecordTransactionStatus.Leave AndAlso

@@ -35,7 +35,9 @@ Namespace Bayan.Business.TK
 
         'CurrentEmployee Not in TKD and TkR and hd And V And Termination 
 
-        Dim UnplannedLeave = From Employee In SecurityBusiness.GetEmployees(ClusterCode, PropertyCode, False)
+        ' Filtered in memory: the record and vacation look-ups per employee would make the store
+        ' join with APPLY, which SQLite does not do.
+        Dim UnplannedLeave = From Employee In SecurityBusiness.GetEmployees(ClusterCode, PropertyCode, False).AsEnumerable()
                              Where CBool(Employee.AttendanceRecord AndAlso Employee.StartDate <= CurrentDate.Date) _
                              AndAlso (Employee.TerminationDate Is Nothing OrElse Employee.TerminationDate > CurrentDate) _
                              AndAlso TKRecordStartDate.Where(Function(x) x.EmployeeNumber = Employee.EmployeeNumber).FirstOrDefault() Is Nothing _
