@@ -83,6 +83,24 @@ Public Class ServicesHostTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub Daltedex_HR_deletes_a_document_the_client_read_and_sent_back()
+        SeedDaltedex(New D.Employee With {.ClusterCode = "C1", .PropertyCode = "P1", .EmployeeNumber = "000003", .EmployeeStateCode = "C", .GenderCode = "M",
+                                          .CurrencyCode = "USD", .StartDate = #1/1/2020#, .BirthDate = #1/1/1990#, .CurrentBasicSalary = 1000D},
+                     New D.EmployeeDependant With {.ClusterCode = "C1", .PropertyCode = "P1", .EmployeeNumber = "000003", .DependantNumber = 1, .DependantTypeCode = "C",
+                                                   .DependantName = "Child", .BirthDate = #5/5/2015#},
+                     New D.EmployeeDependantOfficialDocument With {.ClusterCode = "C1", .PropertyCode = "P1", .EmployeeNumber = "000003", .DependantNumber = 1,
+                                                                   .DocumentTypeCode = 1, .DocumentNumber = "X1"})
+        Dim HR = _services.Channel(Of Raldano.Daltedex.Interfaces.HR.IHR)("Daltedex/HR")
+        Dim Document = HR.GetEmployeeDependantOfficialDocuments("C1", "P1", "000003", 1).Single()
+
+        HR.DeleteEmployeeDependantOfficialDocument(Document, True)
+
+        Using Context As New DaltedexEntities(_services.DaltedexConnStr)
+            Assert.False(Context.Set(Of D.EmployeeDependantOfficialDocument)().Any(Function(R) R.EmployeeNumber = "000003"))
+        End Using
+    End Sub
+
     ''' <summary>
     ''' Stores the rows in the Daltedex database, with its property P1 of cluster C1 the first time.
     ''' </summary>
