@@ -240,11 +240,12 @@ Partial Public Module Helper
     End Function
     Public Function GetSortGroupByOption(ByRef FilterCriteiraObj As FilterCriteira) As GroupBySortingOptions?
         If FilterCriteiraObj.SortGroupSelectionOption Is Nothing OrElse FilterCriteiraObj.SortGroupSelectionOption.Value Is Nothing Then Return Nothing
-        Return FilterCriteiraObj.SortGroupSelectionOption.Value
+        ' The page's defaults (SetDefaultOptionsValue) store the entry's Integer key.
+        Return CType(CInt(FilterCriteiraObj.SortGroupSelectionOption.Value), GroupBySortingOptions)
     End Function
     Public Function GetSortByOption(ByRef FilterCriteiraObj As FilterCriteira) As ReportSortingOption?
         If FilterCriteiraObj.SortingSelectionOption Is Nothing OrElse FilterCriteiraObj.SortingSelectionOption.Value Is Nothing Then Return Nothing
-        Return FilterCriteiraObj.SortingSelectionOption.Value
+        Return CType(CInt(FilterCriteiraObj.SortingSelectionOption.Value), ReportSortingOption)
     End Function
 #End Region
 
