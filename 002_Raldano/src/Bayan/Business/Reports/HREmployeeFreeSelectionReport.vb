@@ -163,6 +163,16 @@ Namespace Bayan.Business.Reports
             FilterCriteiraObj.MultiSelectionList.Add(New DataSourceSelection(Of MultiSelectionArrays, BaseRunTimeDataCell)(MultiSelectionArrays.DynamicFields, Nothing, FillDynamicFields(), Nothing, Nothing, GetType(Integer)))
         End Sub
 
+        Public Overrides Sub RegisterOtherOptions()
+            ' The six single values the report reads (GradeCode ... ReligionCode), each a list of its table's codes.
+            AddSingleValueOption("Grade", DataContext.Set(Of Entities.Grade)().Where(Function(X) X.ClusterCode = ClusterCode And X.PropertyCode = PropertyCode).Select(Function(X) New With {.Key = X.GradeCode, .Value = X.GradeName}).ToList())
+            AddSingleValueOption("MaritalState", DataContext.Set(Of Entities.MaritalState)().Where(Function(X) X.ClusterCode = ClusterCode).Select(Function(X) New With {.Key = X.MaritalStateCode, .Value = X.MaritalStateNameM}).ToList())
+            AddSingleValueOption("Gender", DataContext.Set(Of Entities.Gender)().Where(Function(X) X.ClusterCode = ClusterCode).Select(Function(X) New With {.Key = X.GenderCode, .Value = X.GenderName}).ToList())
+            AddSingleValueOption("BloodType", DataContext.Set(Of Entities.BloodType)().Where(Function(X) X.ClusterCode = ClusterCode).Select(Function(X) New With {.Key = X.BloodTypeCode, .Value = X.BloodTypeCode}).ToList())
+            AddSingleValueOption("Nationality", DataContext.Set(Of Entities.Country)().Where(Function(X) X.ClusterCode = ClusterCode).Select(Function(X) New With {.Key = X.CountryCode, .Value = X.NationalityName}).ToList())
+            AddSingleValueOption("Religion", DataContext.Set(Of Entities.Religion)().Where(Function(X) X.ClusterCode = ClusterCode).Select(Function(X) New With {.Key = X.ReligionCode, .Value = X.ReligionName}).ToList())
+        End Sub
+
         Public Overrides Sub RegisterOptions()
             AddToFilterCriteiraObj(FilterCriteiraObj, OptionsEnum.PageBreak)
             AddToFilterCriteiraObj(FilterCriteiraObj, OptionsEnum.PrintGroupHeadersOnAllPages)

@@ -141,6 +141,18 @@ Partial Public Class PREmployeeFreeSelectionReport
         FilterCriteiraObj.MultiSelectionList.Add(New DataSourceSelection(Of MultiSelectionArrays, BaseRunTimeDataCell)(MultiSelectionArrays.DynamicFields, Nothing, FillDynamicFields(), Nothing, Nothing, GetType(Integer)))
     End Sub
 
+    Public Overrides Sub RegisterOtherOptions()
+        ' The single values the report reads, each a list of its table's codes; registered before
+        ' RegisterMultiSelectionOptions, whose FillDynamicFields reads the allowances and deduction.
+        AddSingleValueOption("Gender", DataContext.Set(Of Entities.Gender)().Where(Function(X) X.ClusterCode = ClusterCode).Select(Function(X) New With {.Key = X.GenderCode, .Value = X.GenderName}).ToList())
+        AddSingleValueOption("MaritalState", DataContext.Set(Of Entities.MaritalState)().Where(Function(X) X.ClusterCode = ClusterCode).Select(Function(X) New With {.Key = X.MaritalStateCode, .Value = X.MaritalStateNameM}).ToList())
+        Dim Allowances = DataContext.Set(Of Entities.Allowance)().Where(Function(X) X.ClusterCode = ClusterCode And X.PropertyCode = PropertyCode).ToList()
+        AddSingleValueOption("CashAllowane", Allowances.Where(Function(X) Not X.Inkind).Select(Function(X) New With {.Key = X.AllowanceCode, .Value = X.AllowanceName}).ToList())
+        AddSingleValueOption("InkindAllowance", Allowances.Where(Function(X) X.Inkind).Select(Function(X) New With {.Key = X.AllowanceCode, .Value = X.AllowanceName}).ToList())
+        AddSingleValueOption("Deduction", DataContext.Set(Of Entities.Deduction)().Where(Function(X) X.ClusterCode = ClusterCode And X.PropertyCode = PropertyCode).Select(Function(X) New With {.Key = X.DeductionCode, .Value = X.DeductionName}).ToList())
+        AddSingleValueOption("Sponser", DataContext.Set(Of Entities.Sponser)().Where(Function(X) X.ClusterCode = ClusterCode And X.PropertyCode = PropertyCode).Select(Function(X) New With {.Key = X.SponserCode, .Value = X.SponserName}).ToList())
+    End Sub
+
     Public Overrides Sub RegisterOptions()
         Helper.AddToFilterCriteiraObj(FilterCriteiraObj, OptionsEnum.PageBreak)
         Helper.AddToFilterCriteiraObj(FilterCriteiraObj, OptionsEnum.PrintGroupHeadersOnAllPages)

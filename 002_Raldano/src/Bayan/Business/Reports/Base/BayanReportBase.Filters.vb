@@ -79,5 +79,18 @@ Partial Public MustInherit Class BayanReportBase
                                            .CanViewSalaries = T.CanViewSalaries, .PayMonth = Nothing}
     End Function
 
+    ''' <summary>
+    ''' Offers a single value the report reads by its lexicon caption (GetStringSingleValue): a combo box
+    ''' of the codes given (Key and Value) after an empty entry, which the option holds until the user
+    ''' chooses, so that it reads as "any" from the start, as the report's own registration may read it.
+    ''' </summary>
+    Protected Sub AddSingleValueOption(Caption As String, Codes As IEnumerable)
+        Dim Description = Lexicon.GetLexiconText(Caption)
+        Helper.AddOtherOptionsToFilterCriteiraObj(FilterCriteiraObj, Helper.GetFilterSourceViewWithEmptyRecord(Of String, String)(Codes, New FilterSource(Of String, String) With {.Key = "", .Value = ""}), OtherOptionsEnum.ComboBox, Description)
+        For Each O In FilterCriteiraObj.OtherOptionsSelectionList.Where(Function(X) X.Description = Description AndAlso X.Value Is Nothing)
+            O.Value = ""
+        Next
+    End Sub
+
 End Class
 End Namespace
