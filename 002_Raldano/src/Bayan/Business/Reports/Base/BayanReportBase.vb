@@ -31,7 +31,19 @@ Namespace Bayan.Business.Reports
 
         Public Overrides ReadOnly Property ProcessMethod As BaseProcessingMethod
             Get
-                Return GetProcessMethod()
+                Dim Method = GetProcessMethod()
+                ' What the report page handed a layout: the grouping and sorting chosen, the property's
+                ' admin unit level names for its captions and, where the report sets none, the default
+                ' cell sizes of the report's style.
+                Dim Layout = TryCast(Method, ReportProcessingMethod)
+                If Layout IsNot Nothing Then
+                    Layout.GroupByOption = GetGroupByOption(FilterCriteiraObj).GetValueOrDefault()
+                    Layout.ReportSortingValue = GetSortByOption(FilterCriteiraObj).GetValueOrDefault()
+                    Layout.GroupBySortingValue = GetSortGroupByOption(FilterCriteiraObj).GetValueOrDefault()
+                    Layout.AdminUnitsLevelName = AdminUnitsLevelName
+                    If Layout.CellSizeObject Is Nothing Then Layout.CellSizeObject = CellSize.GetDefualt(GetStyle)
+                End If
+                Return Method
             End Get
         End Property
 
