@@ -79,9 +79,9 @@ Namespace Daltedex.Business.Reports
         End Property
         Public Overrides Sub RegisterDateOptions()
             Dim PayMonth = Helper.GetPostedPayRollMonthDS(DataContext, ClusterCode, PropertyCode)
-            ' The newest posted pay month is the default choice. Last() throws if no pay month has
-            ' been posted for this cluster and property.
-            FilterCriteiraObj.DateSelectionList.Add(New DataSourceSelection(Of DateSelectionEnum, String)(DateSelectionEnum.PayMonth, PayMonth.Last(), PayMonth, Nothing, Nothing, GetType(String)))
+            ' The newest posted pay month is the default choice; with none posted there is no
+            ' default, and the report refuses to run until a pay month is chosen.
+            FilterCriteiraObj.DateSelectionList.Add(New DataSourceSelection(Of DateSelectionEnum, String)(DateSelectionEnum.PayMonth, PayMonth.LastOrDefault(), PayMonth, Nothing, Nothing, GetType(String)))
         End Sub
         Public Overrides Sub RegisterGroupingOptions()
         End Sub
