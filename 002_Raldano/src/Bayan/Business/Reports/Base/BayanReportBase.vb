@@ -32,16 +32,14 @@ Namespace Bayan.Business.Reports
         Public Overrides ReadOnly Property ProcessMethod As BaseProcessingMethod
             Get
                 Dim Method = GetProcessMethod()
-                ' What the report page handed a layout: the grouping and sorting chosen, the property's
-                ' admin unit level names for its captions and, where the report sets none, the default
-                ' cell sizes of the report's style.
+                ' What the report page handed a layout: the grouping and sorting chosen and the
+                ' property's admin unit level names for its captions.
                 Dim Layout = TryCast(Method, ReportProcessingMethod)
                 If Layout IsNot Nothing Then
                     Layout.GroupByOption = GetGroupByOption(FilterCriteiraObj).GetValueOrDefault()
                     Layout.ReportSortingValue = GetSortByOption(FilterCriteiraObj).GetValueOrDefault()
                     Layout.GroupBySortingValue = GetSortGroupByOption(FilterCriteiraObj).GetValueOrDefault()
                     Layout.AdminUnitsLevelName = AdminUnitsLevelName
-                    If Layout.CellSizeObject Is Nothing Then Layout.CellSizeObject = CellSize.GetDefualt(GetStyle)
                 End If
                 Return Method
             End Get
