@@ -18,15 +18,12 @@ Public Class FamilyTests
         Dim Month = PayrollRow("000001", "03/2024", "USD", 1000D)
         Month.NetSalary = 1150D : Month.TotalAllowances = 200D : Month.TotalDeductions = 50D : Month.WorkingDays = 30D
         Add(ConnStr,
-            New Currency With {.ClusterCode = Cluster, .CurrencyCode = "USD", .CurrencyName = "Dollar", .CurrencyDecimals = 2},
-            New PayrollSetup With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .MasterCurrencyCode = "USD"},
             New Allowance With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .AllowanceCode = "HOU", .AllowanceName = "Housing"},
             New Deduction With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .DeductionCode = "LON", .DeductionName = "Loan"},
             Month,
             New Raldano.Bayan.Entities.MonthlyPayrollAllowance With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .PayMonth = "03/2024", .EmployeeNumber = "000001", .ForMonth = "03/2024", .AllowanceCode = "HOU", .AllowanceAmount = 200D, .TotalAmount = 200D},
             DeductionRow("000001", "03/2024", "LON", 50D))
         Dim Report = Prepare(New MonthlyPayRollListReport(ConnStr, SourceEnum.None))
-        Report.RegisterOtherOptions()
         ChooseOther(Report, EmployeeStatus.ActiveEmployees)
         SetDate(Report, DateSelectionEnum.PayMonth, "03/2024")
 
@@ -48,7 +45,6 @@ Public Class FamilyTests
             PayrollRow("000001", "03/2024", "USD", 1000D),
             DeductionRow("000001", "03/2024", "SSD", 30D), DeductionRow("000001", "03/2024", "LON", 50D), DeductionRow("000001", "03/2024", "CAR", 20D))
         Dim Report = Prepare(New CPAMonthlyDeductionsBySection(ConnStr, SourceEnum.None))
-        Report.RegisterOtherOptions()
         ChooseOther(Report, EmployeeStatus.ActiveEmployees)
         SetDate(Report, DateSelectionEnum.PayMonth, "03/2024")
 
@@ -108,7 +104,6 @@ Public Class FamilyTests
         Dim Details = New Raldano.Bayan.Entities.Extensions.WFRequests.NewHireRequest With {.Description = "Night auditor"}.GetXML()
         Add(ConnStr,
             New Gender With {.ClusterCode = Cluster, .GenderCode = "M", .GenderName = "Male"},
-            New PayrollSetup With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .MasterCurrencyCode = "USD"},
             New PayrollMonth With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .PayMonth = "03/2024", .FirstDate = #3/1/2024#, .LastDate = #3/31/2024#, .StartDate = #3/1/2024#, .EndDate = #3/31/2024#},
             New WFRequest With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .RequestID = 5, .RequestTypeID = Raldano.Bayan.Entities.Extensions.Constants.RequestTypesEnum.NewHire, .RequestDate = #3/2/2024#,
                                 .EmployeeNumber = "000001", .RequestedByNumber = "000001", .RequestStateCode = "A", .RequestDetails = Details},
@@ -140,6 +135,7 @@ Public Class FamilyTests
             New EmployeeMovement With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .MovementID = 2, .EmployeeNumber = "000001", .MovementDate = #3/1/2024#},
             New EmployeeMovementIncreas With {.ClusterCode = Cluster, .MovementID = 2, .OldBasicSalary = 1000D, .IncreaseAmount = 200D, .NewBasicSalary = 1200D, .StartDate = #3/1/2024#})
         Dim Report = Prepare(New PersonnelActionForm(ConnStr, SourceEnum.None))
+        ChooseSingle(Report, "PAFType", "1")
 
         Dim Rows = EngineRows(Of Raldano.Bayan.Business.Reports.Views.BuiltIn.HR.PersonalActionForm.SalaryMovement)(Report, "SalaryMovement")
 
@@ -157,7 +153,6 @@ Public Class FamilyTests
             New EmployeeDependant With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .EmployeeNumber = "000001", .DependantNumber = 1, .DependantTypeCode = "C", .DependantName = "Sara", .BirthDate = #5/1/2015#},
             New EmployeeDependant With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .EmployeeNumber = "000001", .DependantNumber = 2, .DependantTypeCode = "C", .DependantName = "Omar", .BirthDate = #1/1/2010#})
         Dim Report = Prepare(New DependantsByAge(ConnStr, SourceEnum.None))
-        Report.RegisterOtherOptions()
         ChooseOther(Report, EmployeeStatus.ActiveEmployees)
         SetDate(Report, DateSelectionEnum.ToDate, #3/31/2024#)
 
@@ -220,7 +215,6 @@ Public Class FamilyTests
             New EmployeeVacation With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .EmployeeNumber = "000001", .VacationTypeCode = "AL", .AdjustmentFlag = "C", .StartDate = #1/1/2024#, .VacationDays = 14D, .Credit = True},
             New EmployeeVacation With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .EmployeeNumber = "000001", .VacationTypeCode = "AL", .AdjustmentFlag = "N", .StartDate = #2/28/2024#, .EndDate = #3/2/2024#, .VacationDays = 4D})
         Dim Report = Prepare(New VacationSheetReport(ConnStr, SourceEnum.None))
-        Report.RegisterOtherOptions()
         ChooseOther(Report, EmployeeStatus.ActiveEmployees)
         SetMonth(Report, "03/2024")
 
@@ -244,7 +238,6 @@ Public Class FamilyTests
             New EmployeeVacationBalance With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .EmployeeNumber = "000002", .VacationTypeCode = "AL", .CurrentBalance = 16D},
             New EmployeeVacationBalance With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .EmployeeNumber = "000003", .VacationTypeCode = "AL", .CurrentBalance = 10D})
         Dim Report = Prepare(New OverEntitlementVacationBalancesReport(ConnStr, SourceEnum.None))
-        Report.RegisterOtherOptions()
         OfferList(Report, "VacationType", "AL:Annual leave", "SL:Sick leave")
         ChooseOther(Report, EmployeeStatus.ActiveEmployees)
 
@@ -311,7 +304,6 @@ Public Class FamilyTests
             New TKRecord With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .EmployeeNumber = "000001", .TransTypeCode = "L", .VacationTypeCode = "SL", .StartDate = #3/5/2024 9:00:00 AM#, .EndDate = #3/5/2024 11:00:00 AM#},
             New TKRecord With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .EmployeeNumber = "000001", .TransTypeCode = "A", .StartDate = #4/1/2024 8:00:00 AM#, .EndDate = #4/1/2024 4:00:00 PM#})
         Dim Report = Prepare(New AttendanceCardsReport(ConnStr, SourceEnum.None))
-        Report.RegisterOtherOptions()
         ChooseOther(Report, EmployeeStatus.ActiveEmployees)
         SetMonth(Report, "03/2024")
 
@@ -338,7 +330,6 @@ Public Class FamilyTests
             New MonthlyPayrollBankTransfer With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .PayMonth = "03/2024", .EmployeeNumber = "000001", .TransferID = 1,
                                                  .BankBranchCode = "B1-01", .BankAccountNumber = "ACC-1", .TransferAmount = 900D})
         Dim Report = Prepare(New BankPayrollListReport(ConnStr, SourceEnum.None))
-        Report.RegisterOtherOptions()
         ChooseOther(Report, BankTransferTypeEnum.Transfer)
         SetDate(Report, DateSelectionEnum.PayMonth, "03/2024")
 
@@ -395,7 +386,6 @@ Public Class FamilyTests
             New EmployeeDegree With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .EmployeeNumber = "000001", .DegreeYear = 2015, .DegreeCode = "MA"},
             New EmployeeDegree With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .EmployeeNumber = "000001", .DegreeYear = 2010, .DegreeCode = "BA"})
         Dim Report = Prepare(New MOLReport(ConnStr, SourceEnum.None))
-        Report.RegisterOtherOptions()
         ChooseOther(Report, EmployeeStatus.ActiveEmployees)
 
         Dim Row = Assert.Single(EngineRows(Of CustomMOLView)(Report, "CustomMOLView"))
@@ -435,8 +425,6 @@ Public Class FamilyTests
             Cxt.SaveChanges()
         End Using
         Add(ConnStr,
-            New Currency With {.ClusterCode = Cluster, .CurrencyCode = "USD", .CurrencyName = "Dollar", .CurrencyDecimals = 2},
-            New PayrollSetup With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .MasterCurrencyCode = "USD"},
             New Gender With {.ClusterCode = Cluster, .GenderCode = "F", .GenderName = "Female"},
             New Gender With {.ClusterCode = Cluster, .GenderCode = "M", .GenderName = "Male"},
             New PayrollMonth With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .PayMonth = "01/2024", .FirstDate = #1/1/2024#, .LastDate = #1/31/2024#, .StartDate = #1/1/2024#, .EndDate = #1/31/2024#},
@@ -458,6 +446,7 @@ Public Class FamilyTests
         Dim ConnStr = NewConnectionString()
         Seed(ConnStr, "000001", "000002")
         Add(ConnStr,
+            PayMonthRow("03/2024"),
             New Budget With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .BudgetYear = 2024, .UnitID = 1, .MaxCount = 3},
             PayrollRow("000001", "01/2024", "USD", 1000D), PayrollRow("000002", "01/2024", "USD", 1000D), PayrollRow("000001", "03/2024", "USD", 1000D),
             PayrollRow("000001", "04/2024", "USD", 1000D), PayrollRow("000002", "04/2024", "USD", 1000D))
@@ -481,6 +470,7 @@ Public Class FamilyTests
             Cxt.SaveChanges()
         End Using
         Add(ConnStr,
+            PayMonthRow("03/2024"),
             New EmployeeMovement With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .MovementID = 1, .EmployeeNumber = "000001", .MovementDate = #6/1/2023#},
             New EmployeeMovementDetail With {.ClusterCode = Cluster, .MovementID = 1, .MovementTypeID = Raldano.Bayan.Entities.Extensions.Constants.MovementTypeEnum.SalaryChange},
             New EmployeeMovementIncreas With {.ClusterCode = Cluster, .MovementID = 1, .OldBasicSalary = 1000D, .IncreaseAmount = 200D, .NewBasicSalary = 1200D, .StartDate = #6/1/2023#})
@@ -532,7 +522,6 @@ Public Class FamilyTests
             New EmployeeDependant With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .EmployeeNumber = "000001", .DependantNumber = 3, .DependantTypeCode = "C", .DependantName = "Omar", .BirthDate = #5/1/2016#},
             New EmployeeDependant With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .EmployeeNumber = "000003", .DependantNumber = 1, .DependantTypeCode = "C", .DependantName = "Hadi", .BirthDate = #5/1/2016#, .MIBeneficiary = True})
         Dim Report = Prepare(New MedicalInsuranceMemberShipListReport(ConnStr, SourceEnum.None))
-        Report.RegisterOtherOptions()
         ChooseOther(Report, EmployeeStatus.ActiveEmployees)
 
         Dim Rows = EngineRows(Of MedicalInsuranceMemberShipListView)(Report, "MedicalInsuranceMemberShipListView")
@@ -568,6 +557,7 @@ Public Class FamilyTests
         Dim ConnStr = NewConnectionString()
         Seed(ConnStr, "000001", "000002")
         Add(ConnStr,
+            PayMonthRow("03/2024"),
             PayrollRow("000001", "01/2024", "USD", 1000D), PayrollRow("000002", "01/2024", "USD", 1000D),
             PayrollRow("000001", "03/2024", "USD", 1000D), PayrollRow("000002", "03/2024", "USD", 1000D),
             New EmployeesArray With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .SessionID = Session, .EmployeeNumber = "000001"})

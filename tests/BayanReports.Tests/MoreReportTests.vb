@@ -17,6 +17,7 @@ Public Class MoreReportTests
         Dim ConnStr = NewConnectionString()
         Seed(ConnStr, "000001")
         Add(ConnStr,
+            PayMonthRow("03/2024"),
             New Currency With {.ClusterCode = Cluster, .CurrencyCode = "JOD", .CurrencyName = "Dinar", .CurrencyDecimals = 3},
             New Country With {.ClusterCode = Cluster, .CountryCode = "JO", .CountryName = "Jordan", .NationalityName = "Jordanian", .LocalCurrencyCode = "JOD"},
             New Deduction With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .DeductionCode = "SSD", .DeductionName = "Social security"},
@@ -46,7 +47,6 @@ Public Class MoreReportTests
         Seed(ConnStr)
         Add(ConnStr, New Role With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .RoleID = 1, .RoleName = "Clerk", .Active = True, .RoleMenuRights = "830197"})
         Dim Report = Prepare(New MenuRightsByRoleReport(ConnStr, SourceEnum.None))
-        Report.RegisterOtherOptions()
         ChooseOther(Report, ViewOptions.HierarchicalView)
 
         Dim Rows = EngineRows(Of UserMenuRightsView)(Report, "UserMenuRightsView")
@@ -63,7 +63,6 @@ Public Class MoreReportTests
         Seed(ConnStr)
         Add(ConnStr, New Role With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .RoleID = 1, .RoleName = "Clerk", .Active = True, .RoleMenuRights = "03"})
         Dim Report = Prepare(New MenuRightsByRoleReport(ConnStr, SourceEnum.None))
-        Report.RegisterOtherOptions()
         ChooseOther(Report, ViewOptions.TabularView)
         ChooseOptions(Report, OptionsEnum.ShowAllMenus)
 
@@ -104,8 +103,6 @@ Public Class MoreReportTests
         Dim Month = PayrollRow("000001", "03/2024", "USD", 3000D)
         Month.MonthPayrollDays = 20D
         Add(ConnStr,
-            New Currency With {.ClusterCode = Cluster, .CurrencyCode = "USD", .CurrencyName = "Dollar", .CurrencyDecimals = 2},
-            New PayrollSetup With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .MasterCurrencyCode = "USD"},
             New MonthDaysMode With {.ClusterCode = Cluster, .MonthDaysModeCode = "4", .MonthDaysModeName = "Thirty days"},
             New PayrollCalculationMode With {.ClusterCode = Cluster, .CalculationModeID = 1, .CalculationModeName = "Normal"},
             New CalendarType With {.ClusterCode = Cluster, .CalendarTypeID = 1, .CalendarTypeName = "Gregorian"},
@@ -116,7 +113,6 @@ Public Class MoreReportTests
             New MonthlyPayrollVacation With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .PayMonth = "03/2024", .EmployeeNumber = "000001", .VacationTypeCode = "AL",
                                              .OpenBalance = 20D, .Added = 2D, .Taken = 3D, .Paid = 1D, .Adjustment = 0D, .CloseBalance = 18D})
         Dim Report = Prepare(New EOMVacationCostReport(ConnStr, SourceEnum.None))
-        Report.RegisterOtherOptions()
         ChooseOther(Report, VacationViewOption.ByDaysAndAmount)
         SetDate(Report, DateSelectionEnum.PayMonth, "03/2024")
 

@@ -18,8 +18,6 @@ Public Class OptionTests
         Seed(ConnStr)
         Add(ConnStr, New Role With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .RoleID = 1, .RoleName = "Clerk", .Active = True, .RoleMenuRights = "830197"})
         Dim Report = Prepare(New MenuRightsByRoleReport(ConnStr, SourceEnum.None))
-        Report.InitializeFilterSelection()
-        Helper.SetDefaultOptionsValue(Report.FilterCriteiraObj, New Lexicon())
 
         Dim Rows = EngineRows(Of UserMenuRightsView)(Report, "UserMenuRightsView")
 
@@ -38,7 +36,6 @@ Public Class OptionTests
             New Loan With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .LoanID = 1, .EmployeeNumber = "000001", .LoanTypeID = 1, .LoanAmount = 500D, .Active = True},
             New Loan With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .LoanID = 2, .EmployeeNumber = "000001", .LoanTypeID = 2, .LoanAmount = 900D, .Active = True})
         Dim Report = Prepare(New LoanStatusReport(ConnStr, SourceEnum.None))
-        Report.InitializeFilterSelection()
         Dim Types As New List(Of FilterSource(Of Integer, String)) From {New FilterSource(Of Integer, String) With {.Key = 1, .Value = "Personal"},
                                                                          New FilterSource(Of Integer, String) With {.Key = 2, .Value = "Car"}}
         Helper.AddOtherOptionsToFilterCriteiraObj(Report.FilterCriteiraObj, Types, OtherOptionsEnum.ComboBox, New Lexicon().GetLexiconText("LoanType"))
@@ -57,10 +54,6 @@ Public Class OptionTests
         Seed(ConnStr, "000001", "000002")
         Add(ConnStr, PayrollRow("000002", "03/2024", "USD", 1000D))
         Dim Report = Prepare(New HREmployeeFreeSelectionReport(ConnStr))
-        Report.InitializeFilterSelection()
-        For Each Caption In {"Grade", "MaritalState", "Gender", "BloodType", "Nationality", "Religion"}
-            ChooseSingle(Report, Caption, "")
-        Next
         SetDate(Report, DateSelectionEnum.PayMonth, "03/2024")
         Report.FilterCriteiraObj.DateSelectionList.Single(Function(D) D.Key = DateSelectionEnum.InThisMonth).Value = True
 
@@ -82,7 +75,6 @@ Public Class OptionTests
             New EmployeeVacationEntitlement With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .EmployeeNumber = "000001", .VacationTypeCode = "SL", .EntitlementDays = 10D},
             New VacationTypesArray With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .SessionID = Session, .VacationTypeCode = "AL"})
         Dim Report = Prepare(New EmployeeVacationEntitlementsReport(ConnStr, SourceEnum.None))
-        Report.InitializeFilterSelection()
         Report.FilterCriteiraObj.MultiSelectionList.Single(Function(M) M.Key = MultiSelectionArrays.VacationTypeCodes).Value = True
 
         Dim Rows = EngineRows(Of EmployeeVacationEntitlementView)(Report, "EmployeeVacationEntitlementView")

@@ -1,8 +1,6 @@
 Imports Raldano.Bayan.Entities
 Imports Raldano.Bayan.Business.Reports
 Imports Raldano.Bayan.Business.Reports.ReportViews
-Imports Stimulsoft.Report.Components
-Imports Stimulsoft.Report.CrossTab
 Imports Xunit
 
 ''' <summary>
@@ -25,7 +23,6 @@ Public Class ReportTests
         Seed(ConnStr, "000001", "000002")
         Add(ConnStr,
             New PayrollMonth With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .PayMonth = "03/2024", .FirstDate = #3/1/2024#, .LastDate = #3/31/2024#, .StartDate = #3/1/2024#, .EndDate = #3/31/2024#},
-            New Currency With {.ClusterCode = Cluster, .CurrencyCode = "USD", .CurrencyName = "Dollar", .CurrencyDecimals = 2},
             New Bank With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .BankCode = "B1", .BankName = "First Bank"},
             New Bank With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .BankCode = "B2", .BankName = "Second Bank"},
             New BankBranch With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .BankBranchCode = "B1-01", .BankCode = "B1", .BankBranchName = "Downtown"},
@@ -64,13 +61,15 @@ Public Class ReportTests
         Assert.Equal(1, Row.EmployeeTotalMonth)
     End Sub
 
-    ' Cross-tab: the deductions of the pay month, laid in a cross-tab by currency, total per currency.
+    ' Cross-tab: the deductions of the pay month laid in the report's cross-tab, a row an employee, its
+    ' rows in each employee's currency, totalling per currency.
     <Fact>
     Public Sub Deductions_cross_tab_totals_per_currency()
         Dim ConnStr = NewConnectionString()
         Seed(ConnStr, "000001:USD", "000002:USD", "000003:EUR")
         Add(ConnStr,
             New PayrollMonth With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .PayMonth = "03/2024", .FirstDate = #3/1/2024#, .LastDate = #3/31/2024#, .StartDate = #3/1/2024#, .EndDate = #3/31/2024#},
+            New Currency With {.ClusterCode = Cluster, .CurrencyCode = "EUR", .CurrencyName = "Euro", .CurrencyDecimals = 2},
             New Deduction With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .DeductionCode = "LN", .DeductionName = "Loan"},
             Payroll("000001", "03/2024", "USD", 1000D), Payroll("000002", "03/2024", "USD", 1000D), Payroll("000003", "03/2024", "EUR", 1000D))
         For Each D In {Tuple.Create("000001", 50D), Tuple.Create("000002", 20D), Tuple.Create("000003", 7D)}
@@ -78,21 +77,15 @@ Public Class ReportTests
                                                            .DeductionCode = "LN", .ForMonth = "03/2024", .TotalAmount = D.Item2})
         Next
         Dim Report = Prepare(New MonthlyDeductionsReport(ConnStr, SourceEnum.None))
+        ChooseOther(Report, EmployeeStatus.ActiveEmployees)
         SetDate(Report, DateSelectionEnum.PayMonth, "03/2024")
 
-        Dim Engine As New Stimulsoft.Report.StiReport()
-        Engine.RegData("PayrollReportView", Report.PayrollDedutionsDS(False, True, New List(Of String)))
-        Dim CrossTab As New StiCrossTab With {.Name = "ByCurrency", .DataSourceName = "PayrollReportView"}
-        CrossTab.Components.Add(New StiCrossRow With {.Name = "Currency", .DisplayValue = New StiCrossValueExpression("{PayrollReportView.CurrencyCode}")})
-        CrossTab.Components.Add(New StiCrossSummary With {.Name = "Amount", .Value = New StiCrossValueExpression("{PayrollReportView.Amount}")})
-        Dim Page As New StiPage()
-        Page.Components.Add(CrossTab)
-        Engine.Pages.Add(Page)
-        Engine.Render()
+        Dim Engine = TestData.Engine(Report)
 
-        Dim Totals = Engine.RenderedLines.ToDictionary(Function(L) L.Item("Row"), Function(L) CDec(L.Item("Amount")))
-        Assert.Equal(70D, Totals("USD"))
-        Assert.Equal(7D, Totals("EUR"))
+        Assert.Equal("000001:50 000002:20 000003:7", String.Join(" ", Engine.RenderedLines.Where(Function(L) L.BandName = "Cross_Tab1").
+                     Select(Function(L) L.Item("Row").TrimEnd("/"c).Split("/"c).Last() & ":" & L.Item("Cross_Tab1_Sum1"))))
+        Assert.Equal("USD:70 EUR:7", String.Join(" ", Engine.GetRegisteredData("PayrollReportView").Cast(Of PayrollReportView)().
+                     GroupBy(Function(R) R.CurrencyCode).Select(Function(G) G.Key & ":" & G.Sum(Function(R) R.Amount).ToString("0"))))
     End Sub
 
     ' Attendance: the monthly subtractive hours sum each employee's late, skipped and early hours of
@@ -106,7 +99,6 @@ Public Class ReportTests
             New TKDailySheet With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .EmployeeNumber = "000001", .TKDate = #3/5/2024#, .SkipHours = 0.5D, .EarlyDepartureHours = 2D},
             New TKDailySheet With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .EmployeeNumber = "000001", .TKDate = #3/6/2024#, .TKHours = 8D})
         Dim Report = Prepare(New MonthlySubtractiveHoursReport(ConnStr, SourceEnum.None))
-        Report.RegisterOtherOptions()
         ChooseOther(Report, EmployeeStatus.ActiveEmployees)
         SetDate(Report, DateSelectionEnum.PayMonth, "03/2024")
         SetDate(Report, DateSelectionEnum.FromDate, #3/1/2024#)
@@ -198,7 +190,6 @@ Public Class ReportTests
             New TKDailySheet With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .EmployeeNumber = "000001", .TKDate = #3/4/2024#, .TKHours = 7D},
             New TKDailySheet With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .EmployeeNumber = "000001", .TKDate = #4/2/2024#, .TKHours = 8D})
         Dim Report = Prepare(New AttendanceSheetReport(ConnStr, SourceEnum.None))
-        Report.RegisterOtherOptions()
         ChooseOther(Report, EmployeeStatus.ActiveEmployees)
         ChooseOther(Report, AttendanceSheetMode.Attendance)
         ChooseOther(Report, CellOption.OneCell)

@@ -2,11 +2,13 @@ Imports System.IO
 Imports Raldano.Bayan.Entities
 Imports Raldano.Bayan.EntityFramework
 Imports Raldano.Bayan.Business.Reports
+Imports Xunit
 
 ''' <summary>
 ''' A new SQLite database file for each test on the SQLite stand-in (stubs/SQLite, named in App.config),
-''' with the rows every report's filter reads: property P1 of cluster C1, one admin unit, employee type
-''' "S" that user 1 may view, and employees of that unit and type.
+''' with the rows every report's filter reads: property P1 of cluster C1 (in country US, its payroll setup's
+''' master currency USD, its admin unit levels Department and Section), one admin unit, employee type "S"
+''' that user 1 may view, and employees of that unit and type.
 ''' </summary>
 Friend Module TestData
 
@@ -24,10 +26,15 @@ Friend Module TestData
     ''' <summary>The property, unit 1, type "S" and the employees given ("000001:USD" = employee 000001 paid in USD), all of unit 1.</summary>
     Sub Seed(ConnStr As String, ParamArray Employees As String())
         Dim Rows As New List(Of Object) From {
-            New [Property] With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .PropertyName = "Main"},
+            New Country With {.ClusterCode = Cluster, .CountryCode = "US", .CountryName = "United States", .NationalityName = "American", .LocalCurrencyCode = "USD"},
+            New [Property] With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .PropertyName = "Main", .CountryCode = "US"},
+            New AdminUnitLevel With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .LevelNumber = 1, .LevelName = "Department"},
+            New AdminUnitLevel With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .LevelNumber = 2, .LevelName = "Section"},
             New AdminUnit With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .UnitID = 1, .UnitCode = "U1", .UnitName = "Front Office"},
             New EmployeeType With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .EmployeeTypeCode = "S", .EmployeeTypeName = "Staff"},
-            New UserEmployeeType With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .UserID = UserID, .EmployeeTypeCode = "S", .HasViewRight = True, .CanViewSalaries = True}}
+            New UserEmployeeType With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .UserID = UserID, .EmployeeTypeCode = "S", .HasViewRight = True, .CanViewSalaries = True},
+            New Currency With {.ClusterCode = Cluster, .CurrencyCode = "USD", .CurrencyName = "Dollar", .CurrencyDecimals = 2},
+            New PayrollSetup With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .MasterCurrencyCode = "USD"}}
         For Each Spec In Employees
             Dim Parts = Spec.Split(":"c)
             Rows.Add(New Employee With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .EmployeeNumber = Parts(0), .EmployeeTypeCode = "S",
@@ -47,9 +54,14 @@ Friend Module TestData
         End Using
     End Sub
 
-    ''' <summary>Gives the report its session (cluster, property, user, session) as the filter page does.</summary>
+    ''' <summary>
+    ''' Opens the report's filter page: the session (cluster, property, user, session, lexicon), the report's
+    ''' own options registered (InitializeFilterSelection) and the page's defaults set on them.
+    ''' </summary>
     Function Prepare(Of T As ReportBaseNew)(Report As T) As T
-        Report.FilterCriteiraObj.CommonVeriables = New CommonVeriables With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .UserID = UserID, .SessionID = Session}
+        Report.FilterCriteiraObj.CommonVeriables = New CommonVeriables With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .UserID = UserID, .SessionID = Session, .Lexicon = New Lexicon()}
+        Report.InitializeFilterSelection()
+        Helper.SetDefaultOptionsValue(Report.FilterCriteiraObj, New Lexicon())
         Return Report
     End Function
 
@@ -67,9 +79,15 @@ Friend Module TestData
         SetDate(Report, DateSelectionEnum.ToDate, First.AddMonths(1).AddDays(-1))
     End Sub
 
-    ''' <summary>A single value the filter page adds for the report under its lexicon caption (e.g. "Year").</summary>
+    ''' <summary>A single value the filter page sets under its lexicon caption (e.g. "Year"): on the report's own option where it registered one, else added.</summary>
     Sub ChooseSingle(Report As ReportBaseNew, Caption As String, Value As String)
-        Report.FilterCriteiraObj.OtherOptionsSelectionList.Add(New FilterSelection(Of OtherOptionsEnum)(OtherOptionsEnum.ComboBox, Value) With {.Description = New Lexicon().GetLexiconText(Caption)})
+        Dim Description = New Lexicon().GetLexiconText(Caption)
+        Dim Registered = Report.FilterCriteiraObj.OtherOptionsSelectionList.FirstOrDefault(Function(O) O.Description = Description)
+        If Registered IsNot Nothing Then
+            Registered.Value = Value
+        Else
+            Report.FilterCriteiraObj.OtherOptionsSelectionList.Add(New FilterSelection(Of OtherOptionsEnum)(OtherOptionsEnum.ComboBox, Value) With {.Description = Description})
+        End If
     End Sub
 
     ''' <summary>Chooses one value of an "other option" the report registered (as the filter page's list does): the entry of the option's list (named by its enum) listing that key.</summary>
@@ -85,6 +103,13 @@ Friend Module TestData
     Function PayrollRow(Number As String, Month As String, Currency As String, Basic As Decimal) As MonthlyPayroll
         Return New MonthlyPayroll With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .PayMonth = Month, .EmployeeNumber = Number, .UnitID = 1,
                                         .EmployeeTypeCode = "S", .CurrencyCode = Currency, .BasicSalary = Basic, .GrossSalary = Basic, .IncomeTax = Basic / 10D, .ExchangeRate = 1.0}
+    End Function
+
+    ''' <summary>A pay month ("MM/yyyy") of the property from its first to its last day, posted unless told.</summary>
+    Function PayMonthRow(Month As String, Optional Posted As Boolean = True) As PayrollMonth
+        Dim First As New Date(CInt(Month.Substring(3)), CInt(Month.Substring(0, 2)), 1)
+        Return New PayrollMonth With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .PayMonth = Month, .FirstDate = First, .LastDate = First.AddMonths(1).AddDays(-1),
+                                      .StartDate = First, .EndDate = First.AddMonths(1).AddDays(-1), .Posted = Posted}
     End Function
 
     ''' <summary>A deduction line of a pay month's payroll.</summary>
@@ -106,18 +131,17 @@ Friend Module TestData
     End Sub
 
     ''' <summary>
-    ''' Runs the report as the viewer does: its data registered with the engine stand-in under each list's
-    ''' row type name; returns the engine.
+    ''' Runs the report as its page does: GenerateReport(), then the engine stand-in renders what it returns;
+    ''' returns the rendered report.
     ''' </summary>
     Function Engine(Report As ReportBaseNew) As Stimulsoft.Report.StiReport
-        Dim Result As New Stimulsoft.Report.StiReport()
-        For Each DataList As IEnumerable In Report.getDatasource()
-            Result.RegData(DataList.GetType.GetGenericArguments()(0).Name, DataList)
-        Next
+        Dim Result = Report.GenerateReport()
+        Assert.NotNull(Result)
+        Result.Render()
         Return Result
     End Function
 
-    ''' <summary>The rows the engine holds under a data name after the report ran.</summary>
+    ''' <summary>The rows the rendered report holds under a data name.</summary>
     Function EngineRows(Of T)(Report As ReportBaseNew, DataName As String) As List(Of T)
         Dim Rows = Engine(Report).GetRegisteredData(DataName)
         Return If(Rows Is Nothing, New List(Of T), Rows.Cast(Of T)().ToList())
