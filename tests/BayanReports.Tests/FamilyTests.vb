@@ -4,8 +4,8 @@ Imports Raldano.Bayan.Business.Reports.ReportViews
 Imports Xunit
 
 ''' <summary>
-''' One test a Bayan report family not tested elsewhere, run from the report's own entry on data the
-''' test makes, its rows and totals read back from the report engine's stand-in.
+''' One test a Bayan report family not tested elsewhere, generated and rendered on data the test makes,
+''' its rows and totals read back from the report the engine's stand-in rendered.
 ''' </summary>
 Public Class FamilyTests
 
@@ -30,6 +30,22 @@ Public Class FamilyTests
         Dim Rows = EngineRows(Of Raldano.Bayan.Business.Reports.Views.BuiltIn.Payroll.MonthlyPayrollList.Payroll)(Report, "Payroll")
 
         Assert.Equal("10:LON:50 7:HOU:200 1::1 2::30 3::1000 4::0 5::0 8::200 9::1000 11::50 12::1150", String.Join(" ", Rows.Select(Function(R) CInt(R.RecordTypeCode) & ":" & R.DetailCode & ":" & R.Amount.ToString("0"))))
+    End Sub
+
+    ' Payroll free selection: the pay month's payroll employees with their salary columns, the totals
+    ' summing each column.
+    <Fact>
+    Public Sub Payroll_free_selection_lists_the_months_payrolls_with_their_totals()
+        Dim ConnStr = NewConnectionString()
+        Seed(ConnStr, "000001", "000002")
+        Add(ConnStr, PayrollRow("000001", "03/2024", "USD", 1000D), PayrollRow("000002", "03/2024", "USD", 1500D))
+        Dim Report = Prepare(New PREmployeeFreeSelectionReport(ConnStr))
+        SetDate(Report, DateSelectionEnum.PayMonth, "03/2024")
+
+        Dim Lines = Engine(Report).RenderedLines
+
+        Assert.Equal("000001|1000 000002|1500", String.Join(" ", Lines.Where(Function(L) L.BandName = "MainDataBand").Select(Function(L) L.Texts(0).Value & "|" & L.Texts(2).Value)))
+        Assert.Equal("2500", Lines.Single(Function(L) L.BandName = "MainFooterBand").Texts(2).Value)
     End Sub
 
     ' CPA lists: the deductions by section list the CPA's own deduction codes one by one and fold

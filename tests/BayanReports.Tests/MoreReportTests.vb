@@ -4,7 +4,7 @@ Imports Raldano.Bayan.Business.Reports.ReportViews
 Imports Xunit
 
 ''' <summary>
-''' More Bayan report families run from their own entries on data each test makes (AR3, menu rights,
+''' More Bayan report families generated and rendered on data each test makes (AR3, menu rights,
 ''' vacation consumption, end of month vacation cost), their rows read back from the report engine's
 ''' stand-in; then the rules they rest on.
 ''' </summary>

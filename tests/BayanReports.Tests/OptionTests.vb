@@ -6,7 +6,7 @@ Imports Xunit
 ''' <summary>
 ''' Bayan report options read back in the name and form in which the filter page gives them: the reports'
 ''' own options registered (InitializeFilterSelection), the page's choices set on them (SetDefaultOptionsValue
-''' gives a list option the key of its entry), then the report run from its own entry.
+''' gives a list option the key of its entry), then the report generated and rendered.
 ''' </summary>
 Public Class OptionTests
 
@@ -57,9 +57,9 @@ Public Class OptionTests
         SetDate(Report, DateSelectionEnum.PayMonth, "03/2024")
         Report.FilterCriteiraObj.DateSelectionList.Single(Function(D) D.Key = DateSelectionEnum.InThisMonth).Value = True
 
-        Dim Rows = EngineRows(Of EmployeeFreeSelectionView)(Report, "EmployeeFreeSelectionView")
+        Dim Lines = Engine(Report).RenderedLines.Where(Function(L) L.BandName = "MainDataBand")
 
-        Assert.Equal({"000002"}, Rows.Select(Function(R) R.EmployeeNumber).ToArray())
+        Assert.Equal({"000002"}, Lines.Select(Function(L) L.Texts(0).Value).ToArray())
     End Sub
 
     ' The vacation entitlements offer the vacation types as VacationTypeCodes: with the user's choice

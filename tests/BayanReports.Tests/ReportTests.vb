@@ -4,8 +4,8 @@ Imports Raldano.Bayan.Business.Reports.ReportViews
 Imports Xunit
 
 ''' <summary>
-''' The Bayan reports run from their own entries (getDatasource) on data each test makes, their rows and
-''' totals read back from the report engine's stand-in; then the rules they rest on.
+''' The Bayan reports generated (GenerateReport) and rendered by the report engine's stand-in on data each
+''' test makes, their rows and totals read back from the report it returns; then the rules they rest on.
 ''' </summary>
 Public Class ReportTests
 

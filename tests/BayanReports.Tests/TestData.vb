@@ -138,6 +138,7 @@ Friend Module TestData
         Dim Result = Report.GenerateReport()
         Assert.NotNull(Result)
         Result.Render()
+        Assert.NotEmpty(Result.RenderedLines)
         Return Result
     End Function
 
