@@ -61,6 +61,16 @@ Public Class ReportTests
         Assert.Equal(1, Row.EmployeeTotalMonth)
     End Sub
 
+    ' A filter the report refuses (AR1 with no pay month chosen) answers with the report's own exception.
+    <Fact>
+    Public Sub AR1_without_a_pay_month_is_refused_with_a_report_exception()
+        Dim ConnStr = NewConnectionString()
+        Seed(ConnStr, "000001")
+        Dim Report = Prepare(New AR1Report(ConnStr, SourceEnum.None))
+
+        Assert.Throws(Of Raldano.Bayan.Entities.Extensions.ReportException)(Function() Report.GenerateReport())
+    End Sub
+
     ' Cross-tab: the deductions of the pay month laid in the report's cross-tab, a row an employee, its
     ' rows in each employee's currency, totalling per currency.
     <Fact>
