@@ -81,8 +81,8 @@ Partial Public MustInherit Class BayanReportBase
 
     ''' <summary>
     ''' Offers a single value the report reads by its lexicon caption (GetStringSingleValue): a combo box
-    ''' of the codes given (Key and Value) after an empty entry, which the option holds until the user
-    ''' chooses, so that it reads as "any" from the start, as the report's own registration may read it.
+    ''' of the codes given (Key and Value) after an empty entry. The option holds the empty entry until the
+    ''' user chooses, so it reads as "any" even while the report is still registering its options.
     ''' </summary>
     Protected Sub AddSingleValueOption(Caption As String, Codes As IEnumerable)
         Dim Description = Lexicon.GetLexiconText(Caption)
