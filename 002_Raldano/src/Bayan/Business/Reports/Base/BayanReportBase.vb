@@ -32,14 +32,20 @@ Namespace Bayan.Business.Reports
         Public Overrides ReadOnly Property ProcessMethod As BaseProcessingMethod
             Get
                 Dim Method = GetProcessMethod()
-                ' What the report page handed a layout: the grouping and sorting chosen and the
-                ' property's admin unit level names for its captions.
+                ' What the report page handed a layout: the grouping and sorting chosen, the property's
+                ' admin unit level names for its captions and the payroll setup's multi-currency flag (as
+                ' the Daltedex report base does).
                 Dim Layout = TryCast(Method, ReportProcessingMethod)
                 If Layout IsNot Nothing Then
                     Layout.GroupByOption = GetGroupByOption(FilterCriteiraObj).GetValueOrDefault()
                     Layout.ReportSortingValue = GetSortByOption(FilterCriteiraObj).GetValueOrDefault()
                     Layout.GroupBySortingValue = GetSortGroupByOption(FilterCriteiraObj).GetValueOrDefault()
                     Layout.AdminUnitsLevelName = AdminUnitsLevelName
+                    Layout.UseMultiCurrencyFlag = UseMultiCurrency
+                    ' The regular cell style's sizes where the report sets none: GetStyle names a report's style
+                    ' sheet, CellSize names component styles only for the cell styles (Regular, Small, XSmall),
+                    ' and the cross-tab group rows format that name (ArgumentNullException with none).
+                    If Layout.CellSizeObject Is Nothing Then Layout.CellSizeObject = CellSize.GetDefualt(ReportStyle.Regular)
                 End If
                 Return Method
             End Get
