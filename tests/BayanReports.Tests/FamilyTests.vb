@@ -27,7 +27,7 @@ Public Class FamilyTests
         ChooseOther(Report, EmployeeStatus.ActiveEmployees)
         SetDate(Report, DateSelectionEnum.PayMonth, "03/2024")
 
-        Dim Rows = EngineRows(Of Raldano.Bayan.Business.Reports.Views.BuiltIn.Payroll.MonthlyPayrollList.Payroll)(Report, "Payroll")
+        Dim Rows = RenderedRows(Of Raldano.Bayan.Business.Reports.Views.BuiltIn.Payroll.MonthlyPayrollList.Payroll)(Report, "Payroll")
 
         Assert.Equal("10:LON:50 7:HOU:200 1::1 2::30 3::1000 4::0 5::0 8::200 9::1000 11::50 12::1150", String.Join(" ", Rows.Select(Function(R) CInt(R.RecordTypeCode) & ":" & R.DetailCode & ":" & R.Amount.ToString("0"))))
     End Sub
@@ -42,7 +42,7 @@ Public Class FamilyTests
         Dim Report = Prepare(New PREmployeeFreeSelectionReport(ConnStr))
         SetDate(Report, DateSelectionEnum.PayMonth, "03/2024")
 
-        Dim Lines = Engine(Report).RenderedLines
+        Dim Lines = Rendered(Report).RenderedLines
 
         Assert.Equal("000001|1000 000002|1500", String.Join(" ", Lines.Where(Function(L) L.BandName = "MainDataBand").Select(Function(L) L.Texts(0).Value & "|" & L.Texts(2).Value)))
         Assert.Equal("2500", Lines.Single(Function(L) L.BandName = "MainFooterBand").Texts(2).Value)
@@ -64,7 +64,7 @@ Public Class FamilyTests
         ChooseOther(Report, EmployeeStatus.ActiveEmployees)
         SetDate(Report, DateSelectionEnum.PayMonth, "03/2024")
 
-        Dim Rows = EngineRows(Of PayrollReportView)(Report, "PayrollReportView")
+        Dim Rows = RenderedRows(Of PayrollReportView)(Report, "PayrollReportView")
 
         Assert.Equal("SSD:30 ZZOthers:70", String.Join(" ", Rows.Select(Function(R) R.DetailCode & ":" & R.Amount.ToString("0"))))
     End Sub
@@ -86,7 +86,7 @@ Public Class FamilyTests
         Dim Report = Prepare(New BudgetReport(ConnStr, SourceEnum.None))
         SetDate(Report, DateSelectionEnum.PayMonth, "03/2024")
 
-        Dim Rows = EngineRows(Of AnuualBudgetDiscrepancyView)(Report, "AnuualBudgetDiscrepancyView")
+        Dim Rows = RenderedRows(Of AnuualBudgetDiscrepancyView)(Report, "AnuualBudgetDiscrepancyView")
 
         Assert.Equal("Cook|000001|2/3|-100 Cook|000002|2/3|300", String.Join(" ", Rows.Select(Function(R) R.OccupationName & "|" & R.EmployeeNumber & "|" & R.EmpCount & "/" & R.MaxCount & "|" & R.PayDiff.Value.ToString("0"))))
     End Sub
@@ -106,7 +106,7 @@ Public Class FamilyTests
         Dim Report = Prepare(New BasicSalaryVarianceReport(ConnStr, SourceEnum.None))
         SetDate(Report, DateSelectionEnum.PayMonth, "03/2024")
 
-        Dim Rows = EngineRows(Of BasicSalaryVarianceView)(Report, "BasicSalaryVarianceView")
+        Dim Rows = RenderedRows(Of BasicSalaryVarianceView)(Report, "BasicSalaryVarianceView")
 
         Assert.Equal("000001|Increase|1000>1100|100 000004|New|0>700|700 000003|Terminated|800>0|-800", String.Join(" ", Rows.Select(Function(R) R.EmployeeNumber & "|" & R.Type & "|" & R.PreviousMonthBasicSalary.ToString("0") & ">" & R.CurrentMonthBasicSalary.ToString("0") & "|" & R.SalaryDifference.ToString("0"))))
     End Sub
@@ -128,9 +128,9 @@ Public Class FamilyTests
         Dim Report = Prepare(New NewHireRequestReport(ConnStr, SourceEnum.None))
         Report.FilterCriteiraObj.CommonVeriables.RequestIDList = New List(Of Long) From {5}
 
-        Dim Engine = TestData.Engine(Report)
-        Dim Request = Assert.Single(Engine.GetRegisteredData("Employee").Cast(Of Raldano.Bayan.Business.Reports.Views.BuiltIn.Workflow.NewHire.Employee)())
-        Dim Dependant = Assert.Single(Engine.GetRegisteredData("EmployeeDependant").Cast(Of Raldano.Bayan.Business.Reports.Views.Custom.HR.EmployeeDependant)())
+        Dim Result = Rendered(Report)
+        Dim Request = Assert.Single(Result.GetRegisteredData("Employee").Cast(Of Raldano.Bayan.Business.Reports.Views.BuiltIn.Workflow.NewHire.Employee)())
+        Dim Dependant = Assert.Single(Result.GetRegisteredData("EmployeeDependant").Cast(Of Raldano.Bayan.Business.Reports.Views.Custom.HR.EmployeeDependant)())
 
         Assert.Equal("5|000001|Night auditor|Sara", Request.RequestID & "|" & Request.EmployeeNumber & "|" & Request.Description & "|" & Dependant.DependantName)
     End Sub
@@ -153,7 +153,7 @@ Public Class FamilyTests
         Dim Report = Prepare(New PersonnelActionForm(ConnStr, SourceEnum.None))
         ChooseSingle(Report, "PAFType", "1")
 
-        Dim Rows = EngineRows(Of Raldano.Bayan.Business.Reports.Views.BuiltIn.HR.PersonalActionForm.SalaryMovement)(Report, "SalaryMovement")
+        Dim Rows = RenderedRows(Of Raldano.Bayan.Business.Reports.Views.BuiltIn.HR.PersonalActionForm.SalaryMovement)(Report, "SalaryMovement")
 
         Assert.Equal("000001|1000|200|1200 000002|1000|0|0", String.Join(" ", Rows.Select(Function(R) R.EmployeeNumber & "|" & R.PreviousSalary.ToString() & "|" & R.IncreaseAmount.ToString() & "|" & R.NewSalary.ToString())))
     End Sub
@@ -172,7 +172,7 @@ Public Class FamilyTests
         ChooseOther(Report, EmployeeStatus.ActiveEmployees)
         SetDate(Report, DateSelectionEnum.ToDate, #3/31/2024#)
 
-        Dim Rows = EngineRows(Of DependantsByAgeView)(Report, "DependantsByAgeView")
+        Dim Rows = RenderedRows(Of DependantsByAgeView)(Report, "DependantsByAgeView")
 
         Assert.Equal("Sara|Child|8|1|0-10 Omar|Child|14|2|10-20", String.Join(" ", Rows.Select(Function(R) R.DependantName & "|" & R.DependantTypeName & "|" & R.Age & "|" & R.Rank & "|" & R.LowerLimit & "-" & R.UpperLimit)))
     End Sub
@@ -196,7 +196,7 @@ Public Class FamilyTests
         Dim Report = Prepare(New TurnOverReport(ConnStr, SourceEnum.None))
         SetDate(Report, DateSelectionEnum.PayMonth, "03/2024")
 
-        Dim Row = Assert.Single(EngineRows(Of TurnOverForMonthView)(Report, "TurnOverForMonthView"))
+        Dim Row = Assert.Single(RenderedRows(Of TurnOverForMonthView)(Report, "TurnOverForMonthView"))
 
         Assert.Equal("U1|2|2|1|1|1|50", Row.UnitCode & "|" & Row.PrevMonthHeadCount & "|" & Row.CurrentMonthHeadCount & "|" & Row.Hires & "|" & Row.Termination & "|" & Row.VolTermination & "|" & Row.Turn.Value.ToString("0.##"))
     End Sub
@@ -215,7 +215,7 @@ Public Class FamilyTests
         Dim Report = Prepare(New FTEByGradeReport(ConnStr, SourceEnum.None))
         SetDate(Report, DateSelectionEnum.PayMonth, "03/2024")
 
-        Dim Rows = EngineRows(Of FTEByGradeView)(Report, "FTEByGradeView")
+        Dim Rows = RenderedRows(Of FTEByGradeView)(Report, "FTEByGradeView")
 
         Assert.Equal("000001|Grade one|1 000002|Grade one|0.5", String.Join(" ", Rows.Select(Function(R) R.EmployeeNumber & "|" & R.GradeName & "|" & R.Amount.ToString("0.##"))))
     End Sub
@@ -234,7 +234,7 @@ Public Class FamilyTests
         ChooseOther(Report, EmployeeStatus.ActiveEmployees)
         SetMonth(Report, "03/2024")
 
-        Dim Rows = EngineRows(Of VacationSheetView)(Report, "VacationSheetView")
+        Dim Rows = RenderedRows(Of VacationSheetView)(Report, "VacationSheetView")
 
         Assert.Equal("000001|1|A 000001|2|A", String.Join(" ", Rows.Select(Function(R) R.EmployeeNumber & "|" & R.TKDay & "|" & R.VacationSymbol)))
     End Sub
@@ -257,7 +257,7 @@ Public Class FamilyTests
         OfferList(Report, "VacationType", "AL:Annual leave", "SL:Sick leave")
         ChooseOther(Report, EmployeeStatus.ActiveEmployees)
 
-        Dim Rows = EngineRows(Of OverEntitlementVacationBalanceView)(Report, "OverEntitlementVacationBalanceView")
+        Dim Rows = RenderedRows(Of OverEntitlementVacationBalanceView)(Report, "OverEntitlementVacationBalanceView")
 
         Assert.Equal("000001|25|21|4 000002|16|14|2", String.Join(" ", Rows.Select(Function(R) R.EmployeeNumber & "|" & CDec(R.CurrentBalance).ToString("0") & "|" & CDec(R.EntitlementDays).ToString("0") & "|" & CDec(R.ExtraDays).ToString("0"))))
     End Sub
@@ -275,7 +275,7 @@ Public Class FamilyTests
         Dim Report = Prepare(New PNATaxReport(ConnStr, SourceEnum.None))
         SetDate(Report, DateSelectionEnum.PayMonth, "03/2024")
 
-        Dim Row = Assert.Single(EngineRows(Of PNAIncomTaxView)(Report, "PNAIncomTaxView"))
+        Dim Row = Assert.Single(RenderedRows(Of PNAIncomTaxView)(Report, "PNAIncomTaxView"))
 
         Assert.Equal("000001|2024|1|2200|220", Row.EmployeeNumber & "|" & Row.Year & "|" & Row.Children & "|" & CDec(Row.GrossSalary).ToString("0") & "|" & CDec(Row.IncomeTax).ToString("0"))
     End Sub
@@ -303,7 +303,7 @@ Public Class FamilyTests
         Dim Report = Prepare(New UnifiedSocialSecurityReport(ConnStr, SourceEnum.None))
         SetDate(Report, DateSelectionEnum.PayMonth, "03/2024")
 
-        Dim Lines = EngineRows(Of UnifiedSocialSecurityView)(Report, "UnifiedSocialSecurityView")
+        Dim Lines = RenderedRows(Of UnifiedSocialSecurityView)(Report, "UnifiedSocialSecurityView")
 
         Assert.Equal("000001||1000 000002|N|800 000003|T|900", String.Join(" ", Lines.Select(Function(R) R.EmployeeNumber & "|" & R.RecordStatus & "|" & CDec(R.SSSalary).ToString("0"))))
     End Sub
@@ -323,7 +323,7 @@ Public Class FamilyTests
         ChooseOther(Report, EmployeeStatus.ActiveEmployees)
         SetMonth(Report, "03/2024")
 
-        Dim Rows = EngineRows(Of Raldano.Bayan.Business.Reports.Views.BuiltIn.TimeKeeping.AttendanceCard)(Report, "AttendanceCard")
+        Dim Rows = RenderedRows(Of Raldano.Bayan.Business.Reports.Views.BuiltIn.TimeKeeping.AttendanceCard)(Report, "AttendanceCard")
 
         Assert.Equal("Monday|A|08:00:00|8.5|0| Tuesday|L|09:00:00|2|2|Sick leave", String.Join(" ", Rows.Select(Function(R) R.WeekDay & "|" & R.TransTypeCode & "|" & R.TimeIn.ToString() & "|" & CDec(R.HourDiff).ToString("0.#") & "|" & If(R.VacationHoursDiff, 0D).ToString("0.#") & "|" & R.VacationTypeName)))
     End Sub
@@ -377,7 +377,7 @@ Public Class FamilyTests
         ChooseSingle(Report, "Deduction", "SSD")
         SetDate(Report, DateSelectionEnum.PayMonth, "03/2024")
 
-        Dim Row = Assert.Single(EngineRows(Of YTDDeductionView)(Report, "YTDDeductionView"))
+        Dim Row = Assert.Single(RenderedRows(Of YTDDeductionView)(Report, "YTDDeductionView"))
 
         Assert.Equal("30|60|60|120|180", CDec(Row.EmployeeShare).ToString("0") & "|" & CDec(Row.EmployerShare).ToString("0") & "|" & CDec(Row.YearEmployeeShare).ToString("0") & "|" & CDec(Row.YearEmployerShare).ToString("0") & "|" & CDec(Row.TotalYearToDate).ToString("0"))
     End Sub
@@ -404,7 +404,7 @@ Public Class FamilyTests
         Dim Report = Prepare(New MOLReport(ConnStr, SourceEnum.None))
         ChooseOther(Report, EmployeeStatus.ActiveEmployees)
 
-        Dim Row = Assert.Single(EngineRows(Of CustomMOLView)(Report, "CustomMOLView"))
+        Dim Row = Assert.Single(RenderedRows(Of CustomMOLView)(Report, "CustomMOLView"))
 
         Assert.Equal("000001|Main|Cook|Female|Single (f)|Master", Row.EmployeeNumber & "|" & Row.PropertyName & "|" & Row.EmpJob & "|" & Row.GenderName & "|" & Row.MaritalStateName & "|" & Row.DegreeName)
     End Sub
@@ -425,7 +425,7 @@ Public Class FamilyTests
         OfferList(Report, "Action", "U:Update")
         SetMonth(Report, "03/2024")
 
-        Dim Rows = EngineRows(Of Raldano.Bayan.Entities.Extensions.Views.Setup.General.AuditLog)(Report, "AuditLog")
+        Dim Rows = RenderedRows(Of Raldano.Bayan.Entities.Extensions.Views.Setup.General.AuditLog)(Report, "AuditLog")
 
         Assert.Equal("1|Address|Old street>New street 1|HomePhone|111>222", String.Join(" ", Rows.Select(Function(R) R.LogID & "|" & R.FieldName & "|" & R.FieldOldValue & ">" & R.FieldNewValue)))
     End Sub
@@ -450,7 +450,7 @@ Public Class FamilyTests
         OfferList(Report, "VacationType", "SL:Sick leave")
         SetDate(Report, DateSelectionEnum.PayMonth, "03/2024")
 
-        Dim Rows = EngineRows(Of KeyHumanResourcesStatisticsView)(Report, "KeyHumanResourcesStatisticsView").Where(Function(R) R.SubGroupCode = KeyHumanResourcesStatisticsReport.SubGroupName.ByGender)
+        Dim Rows = RenderedRows(Of KeyHumanResourcesStatisticsView)(Report, "KeyHumanResourcesStatisticsView").Where(Function(R) R.SubGroupCode = KeyHumanResourcesStatisticsReport.SubGroupName.ByGender)
 
         Assert.Equal("Female|0|1|50.0 % Male|1|1|50.0 %", String.Join(" ", Rows.Select(Function(R) R.Decription & "|" & R.JanuaryValue & "|" & R.MarchValue & "|" & R.MarchPercent)))
     End Sub
@@ -470,7 +470,7 @@ Public Class FamilyTests
         OfferList(Report, "TheProperty", PropertyCode & ":Main")
         SetDate(Report, DateSelectionEnum.PayMonth, "03/2024")
 
-        Dim Rows = EngineRows(Of ManningView)(Report, "ManningView")
+        Dim Rows = RenderedRows(Of ManningView)(Report, "ManningView")
 
         Assert.Equal("Main|ThisMonth|ActualManning|1 Main|ThisMonth|BudgetedManning|3 Main|YTD|ActualManning|2 Main|YTD|BudgetedManning|3", String.Join(" ", Rows.Select(Function(R) R.PropertyName & "|" & R.RecordName & "|" & R.DetailName & "|" & R.Amount.ToString())))
     End Sub
@@ -494,7 +494,7 @@ Public Class FamilyTests
         ChooseSingle(Report, "Year", "2024")
         ChooseSingle(Report, "IncreasePercent", "5")
 
-        Dim Row = Assert.Single(EngineRows(Of SalaryReviewView)(Report, "SalaryReviewView"))
+        Dim Row = Assert.Single(RenderedRows(Of SalaryReviewView)(Report, "SalaryReviewView"))
 
         Assert.Equal("000001|1000|1200|200|V|1260", Row.EmployeeNumber & "|" & CDec(Row.PrevBasicSalary).ToString("0") & "|" & CDec(Row.NewBasicSalary).ToString("0") & "|" & CDec(Row.IncreaseAmount).ToString("0") & "|" & Row.RecStatus & "|" & CDec(Row.ProposedSalary).ToString("0"))
     End Sub
@@ -515,7 +515,7 @@ Public Class FamilyTests
         OfferList(Report, "VouchType", "1:Payroll")
         SetDate(Report, DateSelectionEnum.PayMonth, "03/2024")
 
-        Dim Rows = EngineRows(Of JournalVoucherByAccountView)(Report, "JournalVoucherByAccountView")
+        Dim Rows = RenderedRows(Of JournalVoucherByAccountView)(Report, "JournalVoucherByAccountView")
 
         Assert.Equal("2100||0|2500 5100|Salaries|2500|0", String.Join(" ", Rows.Select(Function(R) R.AccountNumber & "|" & R.AccountName & "|" & CDec(R.DBAmount).ToString("0") & "|" & CDec(R.CRAmount).ToString("0"))))
     End Sub
@@ -540,7 +540,7 @@ Public Class FamilyTests
         Dim Report = Prepare(New MedicalInsuranceMemberShipListReport(ConnStr, SourceEnum.None))
         ChooseOther(Report, EmployeeStatus.ActiveEmployees)
 
-        Dim Rows = EngineRows(Of MedicalInsuranceMemberShipListView)(Report, "MedicalInsuranceMemberShipListView")
+        Dim Rows = RenderedRows(Of MedicalInsuranceMemberShipListView)(Report, "MedicalInsuranceMemberShipListView")
 
         Assert.Equal("000001|Lina| 000001||Sara 000002||", String.Join(" ", Rows.Select(Function(R) R.EmployeeNumber & "|" & R.SpouseName & "|" & R.DependantName)))
     End Sub
@@ -561,7 +561,7 @@ Public Class FamilyTests
             New EmployeesArray With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .SessionID = Session, .EmployeeNumber = "000002"})
         Dim Report = Prepare(New SalariesTransferReport(ConnStr, SourceEnum.None))
 
-        Dim Row = Assert.Single(EngineRows(Of Raldano.Bayan.Business.Reports.Views.BuiltIn.HR.Employee)(Report, "Employee"))
+        Dim Row = Assert.Single(RenderedRows(Of Raldano.Bayan.Business.Reports.Views.BuiltIn.HR.Employee)(Report, "Employee"))
 
         Assert.Equal("000002|Employee 000002|Cook|Grade one|Front Office", Row.EmployeeNumber & "|" & Row.EmployeeFullName & "|" & Row.OccupationName & "|" & Row.GradeName & "|" & Row.EmployeeUnitName)
     End Sub
@@ -581,7 +581,7 @@ Public Class FamilyTests
         OfferList(Report, "TheProperty", PropertyCode & ":Main")
         SetDate(Report, DateSelectionEnum.PayMonth, "03/2024")
 
-        Dim Rows = EngineRows(Of ManningView)(Report, "ManningView").Where(Function(R) R.DetailName = "ActualManning")
+        Dim Rows = RenderedRows(Of ManningView)(Report, "ManningView").Where(Function(R) R.DetailName = "ActualManning")
 
         Assert.Equal("ThisMonth|1 YTD|1", String.Join(" ", Rows.Select(Function(R) R.RecordName & "|" & R.Amount.ToString())))
     End Sub
@@ -595,7 +595,7 @@ Public Class FamilyTests
         Dim Report = Prepare(New PNATaxReport(ConnStr, SourceEnum.None))
         SetDate(Report, DateSelectionEnum.PayMonth, "03/2024")
 
-        Dim Row = Assert.Single(EngineRows(Of PNAIncomTaxView)(Report, "PNAIncomTaxView"))
+        Dim Row = Assert.Single(RenderedRows(Of PNAIncomTaxView)(Report, "PNAIncomTaxView"))
 
         Assert.Equal("1200|120", CDec(Row.GrossSalary).ToString("0") & "|" & CDec(Row.IncomeTax).ToString("0"))
     End Sub

@@ -32,7 +32,7 @@ Public Class MoreReportTests
         SetDate(Report, DateSelectionEnum.PayMonthFrom, "01/2024")
         SetDate(Report, DateSelectionEnum.PayMonthTo, "03/2024")
 
-        Dim Row = Assert.Single(EngineRows(Of Raldano.Bayan.Business.Reports.Views.BuiltIn.Payroll.AR3)(Report, "AR3"))
+        Dim Row = Assert.Single(RenderedRows(Of Raldano.Bayan.Business.Reports.Views.BuiltIn.Payroll.AR3)(Report, "AR3"))
 
         Assert.Equal("2024|2000|200|2|30|150|#,##0.000", Row.Year & "|" & Row.EmployeeTotalBasicSalary & "|" & Row.EmployeeTotalIncomeTax & "|" & Row.EmployeeTotalMonth & "|" &
                      Row.EmployeeSocialSecurityDeduction & "|" & Row.EmployeeAdvanceDeduction & "|" & Row.LocalCurrencyFormat)
@@ -49,7 +49,7 @@ Public Class MoreReportTests
         Dim Report = Prepare(New MenuRightsByRoleReport(ConnStr, SourceEnum.None))
         ChooseOther(Report, ViewOptions.HierarchicalView)
 
-        Dim Rows = EngineRows(Of UserMenuRightsView)(Report, "UserMenuRightsView")
+        Dim Rows = RenderedRows(Of UserMenuRightsView)(Report, "UserMenuRightsView")
 
         Assert.Equal({"Setup|V", "HumanResources|AEV", "Payroll|AV", "Training|AV"},
                      Rows.Select(Function(R) R.MenuName & "|" & If(R.CanAdd, "A", "") & If(R.CanEdit, "E", "") & If(R.CanDelete, "D", "") & If(R.CanView, "V", "")).ToArray())
@@ -66,7 +66,7 @@ Public Class MoreReportTests
         ChooseOther(Report, ViewOptions.TabularView)
         ChooseOptions(Report, OptionsEnum.ShowAllMenus)
 
-        Dim Rows = EngineRows(Of MenuRightsLevelView)(Report, "MenuRightsLevelView")
+        Dim Rows = RenderedRows(Of MenuRightsLevelView)(Report, "MenuRightsLevelView")
 
         Assert.Equal({"0:0000", "1:1101", "2:0000", "3:0000", "4:0000"},
                      Rows.GroupBy(Function(R) R.Level1MenuIndex).Select(Function(G) G.Key & ":" & String.Concat(G.Select(Function(R) R.Value))).ToArray())
@@ -88,7 +88,7 @@ Public Class MoreReportTests
         Dim Report = Prepare(New VacationConsumptionSummaryReport(ConnStr, SourceEnum.None))
         SetDate(Report, DateSelectionEnum.PayMonth, "03/2024")
 
-        Dim Rows = EngineRows(Of ReservedVacationsByMonthView)(Report, "ReservedVacationsByMonthView")
+        Dim Rows = RenderedRows(Of ReservedVacationsByMonthView)(Report, "ReservedVacationsByMonthView")
 
         Assert.Equal({"AL|1|14", "AL|2|2", "AL|3|120"}, Rows.Select(Function(R) R.VacationTypeCode & "|" & R.RecordTypeLevel2Code & "|" & R.Amount.ToString("0")).ToArray())
     End Sub
@@ -116,7 +116,7 @@ Public Class MoreReportTests
         ChooseOther(Report, VacationViewOption.ByDaysAndAmount)
         SetDate(Report, DateSelectionEnum.PayMonth, "03/2024")
 
-        Dim Rows = EngineRows(Of EOMVacationCostView)(Report, "EOMVacationCostView")
+        Dim Rows = RenderedRows(Of EOMVacationCostView)(Report, "EOMVacationCostView")
 
         Assert.Equal({"0|20", "0|2", "0|3", "0|1", "0|0", "0|18", "0|20", "1|2000", "1|200", "1|450", "1|100", "1|0", "1|1800", "1|27.5"},
                      Rows.Select(Function(R) R.RecordTypeLevel3Code & "|" & R.Amount.ToString("0.##")).ToArray())

@@ -19,7 +19,7 @@ Public Class OptionTests
         Add(ConnStr, New Role With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .RoleID = 1, .RoleName = "Clerk", .Active = True, .RoleMenuRights = "830197"})
         Dim Report = Prepare(New MenuRightsByRoleReport(ConnStr, SourceEnum.None))
 
-        Dim Rows = EngineRows(Of UserMenuRightsView)(Report, "UserMenuRightsView")
+        Dim Rows = RenderedRows(Of UserMenuRightsView)(Report, "UserMenuRightsView")
 
         Assert.Equal({"Setup", "HumanResources", "Payroll", "Training"}, Rows.Select(Function(R) R.MenuName).ToArray())
     End Sub
@@ -41,7 +41,7 @@ Public Class OptionTests
         Helper.AddOtherOptionsToFilterCriteiraObj(Report.FilterCriteiraObj, Types, OtherOptionsEnum.ComboBox, New Lexicon().GetLexiconText("LoanType"))
         Helper.SetDefaultOptionsValue(Report.FilterCriteiraObj, New Lexicon())
 
-        Dim Rows = EngineRows(Of LoanStatusView)(Report, "LoanStatusView")
+        Dim Rows = RenderedRows(Of LoanStatusView)(Report, "LoanStatusView")
 
         Assert.Equal({"1|Personal"}, Rows.Select(Function(R) R.LoanID & "|" & R.LoanTypeName).ToArray())
     End Sub
@@ -57,7 +57,7 @@ Public Class OptionTests
         SetDate(Report, DateSelectionEnum.PayMonth, "03/2024")
         Report.FilterCriteiraObj.DateSelectionList.Single(Function(D) D.Key = DateSelectionEnum.InThisMonth).Value = True
 
-        Dim Lines = Engine(Report).RenderedLines.Where(Function(L) L.BandName = "MainDataBand")
+        Dim Lines = Rendered(Report).RenderedLines.Where(Function(L) L.BandName = "MainDataBand")
 
         Assert.Equal({"000002"}, Lines.Select(Function(L) L.Texts(0).Value).ToArray())
     End Sub
@@ -77,7 +77,7 @@ Public Class OptionTests
         Dim Report = Prepare(New EmployeeVacationEntitlementsReport(ConnStr, SourceEnum.None))
         Report.FilterCriteiraObj.MultiSelectionList.Single(Function(M) M.Key = MultiSelectionArrays.VacationTypeCodes).Value = True
 
-        Dim Rows = EngineRows(Of EmployeeVacationEntitlementView)(Report, "EmployeeVacationEntitlementView")
+        Dim Rows = RenderedRows(Of EmployeeVacationEntitlementView)(Report, "EmployeeVacationEntitlementView")
 
         Assert.Equal({"AL|14"}, Rows.Select(Function(R) R.VacationTypeCode & "|" & R.EntitlementDays.Value.ToString("0")).ToArray())
     End Sub

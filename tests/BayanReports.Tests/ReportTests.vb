@@ -35,7 +35,7 @@ Public Class ReportTests
         Dim Report = Prepare(New BankPayrollListReport(ConnStr, SourceEnum.None))
         SetDate(Report, DateSelectionEnum.PayMonth, "03/2024")
 
-        Dim Rows = EngineRows(Of Raldano.Bayan.Business.Reports.Views.BuiltIn.Payroll.BankPayrollList)(Report, "BankPayrollList")
+        Dim Rows = RenderedRows(Of Raldano.Bayan.Business.Reports.Views.BuiltIn.Payroll.BankPayrollList)(Report, "BankPayrollList")
 
         Assert.Equal({"B1|B1-01|000002|1800", "B2|B2-01|000001|900"},
                      Rows.Select(Function(R) R.BankCode & "|" & R.BankBranchCode & "|" & R.EmployeeNumber & "|" & R.TransferAmount.ToString("0")).ToArray())
@@ -53,7 +53,7 @@ Public Class ReportTests
         Dim Report = Prepare(New AR1Report(ConnStr, SourceEnum.None))
         SetDate(Report, DateSelectionEnum.PayMonth, "03/2024")
 
-        Dim Row = Assert.Single(EngineRows(Of AR1View)(Report, "AR1View"))
+        Dim Row = Assert.Single(RenderedRows(Of AR1View)(Report, "AR1View"))
 
         Assert.Equal("000001", Row.EmployeeNumber)
         Assert.Equal(1000D, Row.EmployeeTotalBasicSalary)
@@ -90,11 +90,11 @@ Public Class ReportTests
         ChooseOther(Report, EmployeeStatus.ActiveEmployees)
         SetDate(Report, DateSelectionEnum.PayMonth, "03/2024")
 
-        Dim Engine = TestData.Engine(Report)
+        Dim Result = Rendered(Report)
 
-        Assert.Equal("000001:50 000002:20 000003:7", String.Join(" ", Engine.RenderedLines.Where(Function(L) L.BandName = "Cross_Tab1").
+        Assert.Equal("000001:50 000002:20 000003:7", String.Join(" ", Result.RenderedLines.Where(Function(L) L.BandName = "Cross_Tab1").
                      Select(Function(L) L.Item("Row").TrimEnd("/"c).Split("/"c).Last() & ":" & L.Item("Cross_Tab1_Sum1"))))
-        Assert.Equal("USD:70 EUR:7", String.Join(" ", Engine.GetRegisteredData("PayrollReportView").Cast(Of PayrollReportView)().
+        Assert.Equal("USD:70 EUR:7", String.Join(" ", Result.GetRegisteredData("PayrollReportView").Cast(Of PayrollReportView)().
                      GroupBy(Function(R) R.CurrencyCode).Select(Function(G) G.Key & ":" & G.Sum(Function(R) R.Amount).ToString("0"))))
     End Sub
 
@@ -114,10 +114,10 @@ Public Class ReportTests
         SetDate(Report, DateSelectionEnum.FromDate, #3/1/2024#)
         SetDate(Report, DateSelectionEnum.ToDate, #3/31/2024#)
 
-        Dim Engine = TestData.Engine(Report)
-        Dim Total = DirectCast(Assert.Single(Engine.GetRegisteredData("MonthlySubtractiveHoursView").Cast(Of Object)()), MonthlySubtractiveHoursView)
+        Dim Result = Rendered(Report)
+        Dim Total = DirectCast(Assert.Single(Result.GetRegisteredData("MonthlySubtractiveHoursView").Cast(Of Object)()), MonthlySubtractiveHoursView)
 
-        Assert.Equal(2, Engine.GetRegisteredData("MonthlySubtractiveHoursDetailsView").Cast(Of Object)().Count())
+        Assert.Equal(2, Result.GetRegisteredData("MonthlySubtractiveHoursDetailsView").Cast(Of Object)().Count())
         Assert.Equal(3.5D, Total.TotalSubtractiveHours)
         Assert.Equal(2.5D, Total.ActualTotalSubtractiveHours)
     End Sub
@@ -137,7 +137,7 @@ Public Class ReportTests
         SetDate(Report, DateSelectionEnum.FromDate, #1/1/2024#)
         SetDate(Report, DateSelectionEnum.ToDate, #12/31/2024#)
 
-        Dim Rows = EngineRows(Of VacationStatementView)(Report, "VacationStatementView")
+        Dim Rows = RenderedRows(Of VacationStatementView)(Report, "VacationStatementView")
 
         Assert.Equal({"0>14", "14>9"}, Rows.Select(Function(R) R.BalanceBefore.Value.ToString("0") & ">" & R.BalanceAfter.Value.ToString("0")).ToArray())
     End Sub
@@ -156,7 +156,7 @@ Public Class ReportTests
         Dim Report = Prepare(New AR1Report(ConnStr, SourceEnum.None))
         SetDate(Report, DateSelectionEnum.PayMonth, "03/2024")
 
-        Assert.Equal("000001", Assert.Single(EngineRows(Of AR1View)(Report, "AR1View")).EmployeeNumber)
+        Assert.Equal("000001", Assert.Single(RenderedRows(Of AR1View)(Report, "AR1View")).EmployeeNumber)
     End Sub
 
     ' Payslip: an employee's payslip carries the payroll's totals and bank, with its allowance and deduction lines.
@@ -179,10 +179,10 @@ Public Class ReportTests
         SetDate(Report, DateSelectionEnum.PayMonthFrom, "03/2024")
         SetDate(Report, DateSelectionEnum.PayMonthTo, "03/2024")
 
-        Dim Engine = TestData.Engine(Report)
-        Dim Slip = Assert.Single(Engine.GetRegisteredData("Payslip").Cast(Of Raldano.Bayan.Business.Reports.Views.BuiltIn.Payroll.Payslip.Payslip)())
-        Dim Line = Assert.Single(Engine.GetRegisteredData("Allowance").Cast(Of Raldano.Bayan.Business.Reports.Views.BuiltIn.Payroll.Payslip.Allowance)())
-        Dim Cut = Assert.Single(Engine.GetRegisteredData("Deduction").Cast(Of Raldano.Bayan.Business.Reports.Views.BuiltIn.Payroll.Payslip.Deduction)())
+        Dim Result = Rendered(Report)
+        Dim Slip = Assert.Single(Result.GetRegisteredData("Payslip").Cast(Of Raldano.Bayan.Business.Reports.Views.BuiltIn.Payroll.Payslip.Payslip)())
+        Dim Line = Assert.Single(Result.GetRegisteredData("Allowance").Cast(Of Raldano.Bayan.Business.Reports.Views.BuiltIn.Payroll.Payslip.Allowance)())
+        Dim Cut = Assert.Single(Result.GetRegisteredData("Deduction").Cast(Of Raldano.Bayan.Business.Reports.Views.BuiltIn.Payroll.Payslip.Deduction)())
 
         Assert.Equal("000001|1000|1150|ACC-1|Downtown", Slip.EmployeeNumber & "|" & Slip.BasicSalary.ToString("0") & "|" & Slip.NetSalary.ToString("0") & "|" & Slip.BankAccountNumber & "|" & Slip.BankBranchName)
         Assert.Equal("HOU|Housing|200", Line.AllowanceCode & "|" & Line.AllowanceName & "|" & Line.TotalAmount.ToString("0"))
@@ -205,7 +205,7 @@ Public Class ReportTests
         ChooseOther(Report, CellOption.OneCell)
         SetMonth(Report, "03/2024")
 
-        Dim Rows = EngineRows(Of AttendanceSheetView)(Report, "AttendanceSheetView")
+        Dim Rows = RenderedRows(Of AttendanceSheetView)(Report, "AttendanceSheetView")
 
         Assert.Equal({"000001|4|7", "000001|5|6", "000002|4|8"}, Rows.Select(Function(R) R.EmployeeNumber & "|" & R.TKDay & "|" & R.TKHours.ToString("0")).ToArray())
     End Sub
@@ -220,7 +220,7 @@ Public Class ReportTests
         Dim Report = Prepare(New HeadCountByMonthReport(ConnStr, SourceEnum.None))
         ChooseSingle(Report, "Year", "2024")
 
-        Dim Rows = EngineRows(Of HeadCountByMonthView)(Report, "HeadCountByMonthView")
+        Dim Rows = RenderedRows(Of HeadCountByMonthView)(Report, "HeadCountByMonthView")
 
         Assert.Equal({"03|2", "04|1"}, Rows.Select(Function(R) R.MonthNumber & "|" & R.EmployeeCount).ToArray())
     End Sub
@@ -246,7 +246,7 @@ Public Class ReportTests
         Dim Report = Prepare(New SocialSecurityMonthlySubscriptionReport(ConnStr, SourceEnum.None))
         SetDate(Report, DateSelectionEnum.PayMonth, "03/2024")
 
-        Dim Row = Assert.Single(EngineRows(Of SSMonthlySubscriptionView)(Report, "SSMonthlySubscriptionView"))
+        Dim Row = Assert.Single(RenderedRows(Of SSMonthlySubscriptionView)(Report, "SSMonthlySubscriptionView"))
 
         Assert.Equal("02/2024|2|1|0|1000|3000|2000", Row.PrevPayMonth & "|" & Row.CurrentEmpCount & "|" & Row.AddedEmpCount & "|" & Row.RemovedEmpCount & "|" &
                      Row.PrevBalanceAmount.ToString("0") & "|" & Row.CurrentBalanceAmount.ToString("0") & "|" & Row.AddedSSBalances.ToString("0"))
@@ -265,7 +265,7 @@ Public Class ReportTests
                                 .EmployeeNumber = "000001", .RequestedByNumber = "000001", .RequestStateCode = "A", .RequestDetails = "<x/>"})
         Dim Report = Prepare(New TicketRequest(ConnStr, SourceEnum.None))
 
-        Dim Row = Assert.Single(EngineRows(Of Raldano.Bayan.Business.Reports.Views.BuiltIn.Workflow.Ticket.TicketRequest)(Report, "TicketRequest"))
+        Dim Row = Assert.Single(RenderedRows(Of Raldano.Bayan.Business.Reports.Views.BuiltIn.Workflow.Ticket.TicketRequest)(Report, "TicketRequest"))
 
         Assert.Equal("7|000001|Home leave|2|1|0", Row.RequestID & "|" & Row.EmployeeNumber & "|" & Row.Description & "|" & Row.AdultTicketCount.ToString("0") & "|" & Row.ChildTicketCount.ToString("0") & "|" & Row.InfantTicketCount.ToString("0"))
     End Sub

@@ -134,7 +134,7 @@ Friend Module TestData
     ''' Runs the report as its page does: GenerateReport(), then the engine stand-in renders what it returns;
     ''' returns the rendered report.
     ''' </summary>
-    Function Engine(Report As ReportBaseNew) As Stimulsoft.Report.StiReport
+    Function Rendered(Report As ReportBaseNew) As Stimulsoft.Report.StiReport
         Dim Result = Report.GenerateReport()
         Assert.NotNull(Result)
         Result.Render()
@@ -143,8 +143,8 @@ Friend Module TestData
     End Function
 
     ''' <summary>The rows the rendered report holds under a data name.</summary>
-    Function EngineRows(Of T)(Report As ReportBaseNew, DataName As String) As List(Of T)
-        Dim Rows = Engine(Report).GetRegisteredData(DataName)
+    Function RenderedRows(Of T)(Report As ReportBaseNew, DataName As String) As List(Of T)
+        Dim Rows = Rendered(Report).GetRegisteredData(DataName)
         Return If(Rows Is Nothing, New List(Of T), Rows.Cast(Of T)().ToList())
     End Function
 
