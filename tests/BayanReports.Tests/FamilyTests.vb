@@ -4,8 +4,8 @@ Imports Raldano.Bayan.Business.Reports.ReportViews
 Imports Xunit
 
 ''' <summary>
-''' One test a Bayan report family not tested elsewhere, run from the report's own entry on data the
-''' test makes, its rows and totals read back from the report engine's stand-in.
+''' One test a Bayan report family not tested elsewhere, generated and rendered on data the test makes,
+''' its rows and totals read back from the report the engine's stand-in rendered.
 ''' </summary>
 Public Class FamilyTests
 
@@ -18,21 +18,34 @@ Public Class FamilyTests
         Dim Month = PayrollRow("000001", "03/2024", "USD", 1000D)
         Month.NetSalary = 1150D : Month.TotalAllowances = 200D : Month.TotalDeductions = 50D : Month.WorkingDays = 30D
         Add(ConnStr,
-            New Currency With {.ClusterCode = Cluster, .CurrencyCode = "USD", .CurrencyName = "Dollar", .CurrencyDecimals = 2},
-            New PayrollSetup With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .MasterCurrencyCode = "USD"},
             New Allowance With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .AllowanceCode = "HOU", .AllowanceName = "Housing"},
             New Deduction With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .DeductionCode = "LON", .DeductionName = "Loan"},
             Month,
             New Raldano.Bayan.Entities.MonthlyPayrollAllowance With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .PayMonth = "03/2024", .EmployeeNumber = "000001", .ForMonth = "03/2024", .AllowanceCode = "HOU", .AllowanceAmount = 200D, .TotalAmount = 200D},
             DeductionRow("000001", "03/2024", "LON", 50D))
         Dim Report = Prepare(New MonthlyPayRollListReport(ConnStr, SourceEnum.None))
-        Report.RegisterOtherOptions()
         ChooseOther(Report, EmployeeStatus.ActiveEmployees)
         SetDate(Report, DateSelectionEnum.PayMonth, "03/2024")
 
-        Dim Rows = EngineRows(Of Raldano.Bayan.Business.Reports.Views.BuiltIn.Payroll.MonthlyPayrollList.Payroll)(Report, "Payroll")
+        Dim Rows = RenderedRows(Of Raldano.Bayan.Business.Reports.Views.BuiltIn.Payroll.MonthlyPayrollList.Payroll)(Report, "Payroll")
 
         Assert.Equal("10:LON:50 7:HOU:200 1::1 2::30 3::1000 4::0 5::0 8::200 9::1000 11::50 12::1150", String.Join(" ", Rows.Select(Function(R) CInt(R.RecordTypeCode) & ":" & R.DetailCode & ":" & R.Amount.ToString("0"))))
+    End Sub
+
+    ' Payroll free selection: the pay month's payroll employees with their salary columns, the totals
+    ' summing each column.
+    <Fact>
+    Public Sub Payroll_free_selection_lists_the_months_payrolls_with_their_totals()
+        Dim ConnStr = NewConnectionString()
+        Seed(ConnStr, "000001", "000002")
+        Add(ConnStr, PayrollRow("000001", "03/2024", "USD", 1000D), PayrollRow("000002", "03/2024", "USD", 1500D))
+        Dim Report = Prepare(New PREmployeeFreeSelectionReport(ConnStr))
+        SetDate(Report, DateSelectionEnum.PayMonth, "03/2024")
+
+        Dim Lines = Rendered(Report).RenderedLines
+
+        Assert.Equal("000001|1000 000002|1500", String.Join(" ", Lines.Where(Function(L) L.BandName = "MainDataBand").Select(Function(L) L.Texts(0).Value & "|" & L.Texts(2).Value)))
+        Assert.Equal("2500", Lines.Single(Function(L) L.BandName = "MainFooterBand").Texts(2).Value)
     End Sub
 
     ' CPA lists: the deductions by section list the CPA's own deduction codes one by one and fold
@@ -48,11 +61,10 @@ Public Class FamilyTests
             PayrollRow("000001", "03/2024", "USD", 1000D),
             DeductionRow("000001", "03/2024", "SSD", 30D), DeductionRow("000001", "03/2024", "LON", 50D), DeductionRow("000001", "03/2024", "CAR", 20D))
         Dim Report = Prepare(New CPAMonthlyDeductionsBySection(ConnStr, SourceEnum.None))
-        Report.RegisterOtherOptions()
         ChooseOther(Report, EmployeeStatus.ActiveEmployees)
         SetDate(Report, DateSelectionEnum.PayMonth, "03/2024")
 
-        Dim Rows = EngineRows(Of PayrollReportView)(Report, "PayrollReportView")
+        Dim Rows = RenderedRows(Of PayrollReportView)(Report, "PayrollReportView")
 
         Assert.Equal("SSD:30 ZZOthers:70", String.Join(" ", Rows.Select(Function(R) R.DetailCode & ":" & R.Amount.ToString("0"))))
     End Sub
@@ -74,7 +86,7 @@ Public Class FamilyTests
         Dim Report = Prepare(New BudgetReport(ConnStr, SourceEnum.None))
         SetDate(Report, DateSelectionEnum.PayMonth, "03/2024")
 
-        Dim Rows = EngineRows(Of AnuualBudgetDiscrepancyView)(Report, "AnuualBudgetDiscrepancyView")
+        Dim Rows = RenderedRows(Of AnuualBudgetDiscrepancyView)(Report, "AnuualBudgetDiscrepancyView")
 
         Assert.Equal("Cook|000001|2/3|-100 Cook|000002|2/3|300", String.Join(" ", Rows.Select(Function(R) R.OccupationName & "|" & R.EmployeeNumber & "|" & R.EmpCount & "/" & R.MaxCount & "|" & R.PayDiff.Value.ToString("0"))))
     End Sub
@@ -94,7 +106,7 @@ Public Class FamilyTests
         Dim Report = Prepare(New BasicSalaryVarianceReport(ConnStr, SourceEnum.None))
         SetDate(Report, DateSelectionEnum.PayMonth, "03/2024")
 
-        Dim Rows = EngineRows(Of BasicSalaryVarianceView)(Report, "BasicSalaryVarianceView")
+        Dim Rows = RenderedRows(Of BasicSalaryVarianceView)(Report, "BasicSalaryVarianceView")
 
         Assert.Equal("000001|Increase|1000>1100|100 000004|New|0>700|700 000003|Terminated|800>0|-800", String.Join(" ", Rows.Select(Function(R) R.EmployeeNumber & "|" & R.Type & "|" & R.PreviousMonthBasicSalary.ToString("0") & ">" & R.CurrentMonthBasicSalary.ToString("0") & "|" & R.SalaryDifference.ToString("0"))))
     End Sub
@@ -108,7 +120,6 @@ Public Class FamilyTests
         Dim Details = New Raldano.Bayan.Entities.Extensions.WFRequests.NewHireRequest With {.Description = "Night auditor"}.GetXML()
         Add(ConnStr,
             New Gender With {.ClusterCode = Cluster, .GenderCode = "M", .GenderName = "Male"},
-            New PayrollSetup With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .MasterCurrencyCode = "USD"},
             New PayrollMonth With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .PayMonth = "03/2024", .FirstDate = #3/1/2024#, .LastDate = #3/31/2024#, .StartDate = #3/1/2024#, .EndDate = #3/31/2024#},
             New WFRequest With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .RequestID = 5, .RequestTypeID = Raldano.Bayan.Entities.Extensions.Constants.RequestTypesEnum.NewHire, .RequestDate = #3/2/2024#,
                                 .EmployeeNumber = "000001", .RequestedByNumber = "000001", .RequestStateCode = "A", .RequestDetails = Details},
@@ -117,9 +128,9 @@ Public Class FamilyTests
         Dim Report = Prepare(New NewHireRequestReport(ConnStr, SourceEnum.None))
         Report.FilterCriteiraObj.CommonVeriables.RequestIDList = New List(Of Long) From {5}
 
-        Dim Engine = TestData.Engine(Report)
-        Dim Request = Assert.Single(Engine.GetRegisteredData("Employee").Cast(Of Raldano.Bayan.Business.Reports.Views.BuiltIn.Workflow.NewHire.Employee)())
-        Dim Dependant = Assert.Single(Engine.GetRegisteredData("EmployeeDependant").Cast(Of Raldano.Bayan.Business.Reports.Views.Custom.HR.EmployeeDependant)())
+        Dim Result = Rendered(Report)
+        Dim Request = Assert.Single(Result.GetRegisteredData("Employee").Cast(Of Raldano.Bayan.Business.Reports.Views.BuiltIn.Workflow.NewHire.Employee)())
+        Dim Dependant = Assert.Single(Result.GetRegisteredData("EmployeeDependant").Cast(Of Raldano.Bayan.Business.Reports.Views.Custom.HR.EmployeeDependant)())
 
         Assert.Equal("5|000001|Night auditor|Sara", Request.RequestID & "|" & Request.EmployeeNumber & "|" & Request.Description & "|" & Dependant.DependantName)
     End Sub
@@ -140,8 +151,9 @@ Public Class FamilyTests
             New EmployeeMovement With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .MovementID = 2, .EmployeeNumber = "000001", .MovementDate = #3/1/2024#},
             New EmployeeMovementIncreas With {.ClusterCode = Cluster, .MovementID = 2, .OldBasicSalary = 1000D, .IncreaseAmount = 200D, .NewBasicSalary = 1200D, .StartDate = #3/1/2024#})
         Dim Report = Prepare(New PersonnelActionForm(ConnStr, SourceEnum.None))
+        ChooseSingle(Report, "PAFType", "1")
 
-        Dim Rows = EngineRows(Of Raldano.Bayan.Business.Reports.Views.BuiltIn.HR.PersonalActionForm.SalaryMovement)(Report, "SalaryMovement")
+        Dim Rows = RenderedRows(Of Raldano.Bayan.Business.Reports.Views.BuiltIn.HR.PersonalActionForm.SalaryMovement)(Report, "SalaryMovement")
 
         Assert.Equal("000001|1000|200|1200 000002|1000|0|0", String.Join(" ", Rows.Select(Function(R) R.EmployeeNumber & "|" & R.PreviousSalary.ToString() & "|" & R.IncreaseAmount.ToString() & "|" & R.NewSalary.ToString())))
     End Sub
@@ -157,11 +169,10 @@ Public Class FamilyTests
             New EmployeeDependant With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .EmployeeNumber = "000001", .DependantNumber = 1, .DependantTypeCode = "C", .DependantName = "Sara", .BirthDate = #5/1/2015#},
             New EmployeeDependant With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .EmployeeNumber = "000001", .DependantNumber = 2, .DependantTypeCode = "C", .DependantName = "Omar", .BirthDate = #1/1/2010#})
         Dim Report = Prepare(New DependantsByAge(ConnStr, SourceEnum.None))
-        Report.RegisterOtherOptions()
         ChooseOther(Report, EmployeeStatus.ActiveEmployees)
         SetDate(Report, DateSelectionEnum.ToDate, #3/31/2024#)
 
-        Dim Rows = EngineRows(Of DependantsByAgeView)(Report, "DependantsByAgeView")
+        Dim Rows = RenderedRows(Of DependantsByAgeView)(Report, "DependantsByAgeView")
 
         Assert.Equal("Sara|Child|8|1|0-10 Omar|Child|14|2|10-20", String.Join(" ", Rows.Select(Function(R) R.DependantName & "|" & R.DependantTypeName & "|" & R.Age & "|" & R.Rank & "|" & R.LowerLimit & "-" & R.UpperLimit)))
     End Sub
@@ -185,7 +196,7 @@ Public Class FamilyTests
         Dim Report = Prepare(New TurnOverReport(ConnStr, SourceEnum.None))
         SetDate(Report, DateSelectionEnum.PayMonth, "03/2024")
 
-        Dim Row = Assert.Single(EngineRows(Of TurnOverForMonthView)(Report, "TurnOverForMonthView"))
+        Dim Row = Assert.Single(RenderedRows(Of TurnOverForMonthView)(Report, "TurnOverForMonthView"))
 
         Assert.Equal("U1|2|2|1|1|1|50", Row.UnitCode & "|" & Row.PrevMonthHeadCount & "|" & Row.CurrentMonthHeadCount & "|" & Row.Hires & "|" & Row.Termination & "|" & Row.VolTermination & "|" & Row.Turn.Value.ToString("0.##"))
     End Sub
@@ -204,7 +215,7 @@ Public Class FamilyTests
         Dim Report = Prepare(New FTEByGradeReport(ConnStr, SourceEnum.None))
         SetDate(Report, DateSelectionEnum.PayMonth, "03/2024")
 
-        Dim Rows = EngineRows(Of FTEByGradeView)(Report, "FTEByGradeView")
+        Dim Rows = RenderedRows(Of FTEByGradeView)(Report, "FTEByGradeView")
 
         Assert.Equal("000001|Grade one|1 000002|Grade one|0.5", String.Join(" ", Rows.Select(Function(R) R.EmployeeNumber & "|" & R.GradeName & "|" & R.Amount.ToString("0.##"))))
     End Sub
@@ -220,11 +231,10 @@ Public Class FamilyTests
             New EmployeeVacation With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .EmployeeNumber = "000001", .VacationTypeCode = "AL", .AdjustmentFlag = "C", .StartDate = #1/1/2024#, .VacationDays = 14D, .Credit = True},
             New EmployeeVacation With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .EmployeeNumber = "000001", .VacationTypeCode = "AL", .AdjustmentFlag = "N", .StartDate = #2/28/2024#, .EndDate = #3/2/2024#, .VacationDays = 4D})
         Dim Report = Prepare(New VacationSheetReport(ConnStr, SourceEnum.None))
-        Report.RegisterOtherOptions()
         ChooseOther(Report, EmployeeStatus.ActiveEmployees)
         SetMonth(Report, "03/2024")
 
-        Dim Rows = EngineRows(Of VacationSheetView)(Report, "VacationSheetView")
+        Dim Rows = RenderedRows(Of VacationSheetView)(Report, "VacationSheetView")
 
         Assert.Equal("000001|1|A 000001|2|A", String.Join(" ", Rows.Select(Function(R) R.EmployeeNumber & "|" & R.TKDay & "|" & R.VacationSymbol)))
     End Sub
@@ -244,11 +254,10 @@ Public Class FamilyTests
             New EmployeeVacationBalance With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .EmployeeNumber = "000002", .VacationTypeCode = "AL", .CurrentBalance = 16D},
             New EmployeeVacationBalance With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .EmployeeNumber = "000003", .VacationTypeCode = "AL", .CurrentBalance = 10D})
         Dim Report = Prepare(New OverEntitlementVacationBalancesReport(ConnStr, SourceEnum.None))
-        Report.RegisterOtherOptions()
         OfferList(Report, "VacationType", "AL:Annual leave", "SL:Sick leave")
         ChooseOther(Report, EmployeeStatus.ActiveEmployees)
 
-        Dim Rows = EngineRows(Of OverEntitlementVacationBalanceView)(Report, "OverEntitlementVacationBalanceView")
+        Dim Rows = RenderedRows(Of OverEntitlementVacationBalanceView)(Report, "OverEntitlementVacationBalanceView")
 
         Assert.Equal("000001|25|21|4 000002|16|14|2", String.Join(" ", Rows.Select(Function(R) R.EmployeeNumber & "|" & CDec(R.CurrentBalance).ToString("0") & "|" & CDec(R.EntitlementDays).ToString("0") & "|" & CDec(R.ExtraDays).ToString("0"))))
     End Sub
@@ -266,7 +275,7 @@ Public Class FamilyTests
         Dim Report = Prepare(New PNATaxReport(ConnStr, SourceEnum.None))
         SetDate(Report, DateSelectionEnum.PayMonth, "03/2024")
 
-        Dim Row = Assert.Single(EngineRows(Of PNAIncomTaxView)(Report, "PNAIncomTaxView"))
+        Dim Row = Assert.Single(RenderedRows(Of PNAIncomTaxView)(Report, "PNAIncomTaxView"))
 
         Assert.Equal("000001|2024|1|2200|220", Row.EmployeeNumber & "|" & Row.Year & "|" & Row.Children & "|" & CDec(Row.GrossSalary).ToString("0") & "|" & CDec(Row.IncomeTax).ToString("0"))
     End Sub
@@ -294,7 +303,7 @@ Public Class FamilyTests
         Dim Report = Prepare(New UnifiedSocialSecurityReport(ConnStr, SourceEnum.None))
         SetDate(Report, DateSelectionEnum.PayMonth, "03/2024")
 
-        Dim Lines = EngineRows(Of UnifiedSocialSecurityView)(Report, "UnifiedSocialSecurityView")
+        Dim Lines = RenderedRows(Of UnifiedSocialSecurityView)(Report, "UnifiedSocialSecurityView")
 
         Assert.Equal("000001||1000 000002|N|800 000003|T|900", String.Join(" ", Lines.Select(Function(R) R.EmployeeNumber & "|" & R.RecordStatus & "|" & CDec(R.SSSalary).ToString("0"))))
     End Sub
@@ -311,11 +320,10 @@ Public Class FamilyTests
             New TKRecord With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .EmployeeNumber = "000001", .TransTypeCode = "L", .VacationTypeCode = "SL", .StartDate = #3/5/2024 9:00:00 AM#, .EndDate = #3/5/2024 11:00:00 AM#},
             New TKRecord With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .EmployeeNumber = "000001", .TransTypeCode = "A", .StartDate = #4/1/2024 8:00:00 AM#, .EndDate = #4/1/2024 4:00:00 PM#})
         Dim Report = Prepare(New AttendanceCardsReport(ConnStr, SourceEnum.None))
-        Report.RegisterOtherOptions()
         ChooseOther(Report, EmployeeStatus.ActiveEmployees)
         SetMonth(Report, "03/2024")
 
-        Dim Rows = EngineRows(Of Raldano.Bayan.Business.Reports.Views.BuiltIn.TimeKeeping.AttendanceCard)(Report, "AttendanceCard")
+        Dim Rows = RenderedRows(Of Raldano.Bayan.Business.Reports.Views.BuiltIn.TimeKeeping.AttendanceCard)(Report, "AttendanceCard")
 
         Assert.Equal("Monday|A|08:00:00|8.5|0| Tuesday|L|09:00:00|2|2|Sick leave", String.Join(" ", Rows.Select(Function(R) R.WeekDay & "|" & R.TransTypeCode & "|" & R.TimeIn.ToString() & "|" & CDec(R.HourDiff).ToString("0.#") & "|" & If(R.VacationHoursDiff, 0D).ToString("0.#") & "|" & R.VacationTypeName)))
     End Sub
@@ -338,7 +346,6 @@ Public Class FamilyTests
             New MonthlyPayrollBankTransfer With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .PayMonth = "03/2024", .EmployeeNumber = "000001", .TransferID = 1,
                                                  .BankBranchCode = "B1-01", .BankAccountNumber = "ACC-1", .TransferAmount = 900D})
         Dim Report = Prepare(New BankPayrollListReport(ConnStr, SourceEnum.None))
-        Report.RegisterOtherOptions()
         ChooseOther(Report, BankTransferTypeEnum.Transfer)
         SetDate(Report, DateSelectionEnum.PayMonth, "03/2024")
 
@@ -370,7 +377,7 @@ Public Class FamilyTests
         ChooseSingle(Report, "Deduction", "SSD")
         SetDate(Report, DateSelectionEnum.PayMonth, "03/2024")
 
-        Dim Row = Assert.Single(EngineRows(Of YTDDeductionView)(Report, "YTDDeductionView"))
+        Dim Row = Assert.Single(RenderedRows(Of YTDDeductionView)(Report, "YTDDeductionView"))
 
         Assert.Equal("30|60|60|120|180", CDec(Row.EmployeeShare).ToString("0") & "|" & CDec(Row.EmployerShare).ToString("0") & "|" & CDec(Row.YearEmployeeShare).ToString("0") & "|" & CDec(Row.YearEmployerShare).ToString("0") & "|" & CDec(Row.TotalYearToDate).ToString("0"))
     End Sub
@@ -395,10 +402,9 @@ Public Class FamilyTests
             New EmployeeDegree With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .EmployeeNumber = "000001", .DegreeYear = 2015, .DegreeCode = "MA"},
             New EmployeeDegree With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .EmployeeNumber = "000001", .DegreeYear = 2010, .DegreeCode = "BA"})
         Dim Report = Prepare(New MOLReport(ConnStr, SourceEnum.None))
-        Report.RegisterOtherOptions()
         ChooseOther(Report, EmployeeStatus.ActiveEmployees)
 
-        Dim Row = Assert.Single(EngineRows(Of CustomMOLView)(Report, "CustomMOLView"))
+        Dim Row = Assert.Single(RenderedRows(Of CustomMOLView)(Report, "CustomMOLView"))
 
         Assert.Equal("000001|Main|Cook|Female|Single (f)|Master", Row.EmployeeNumber & "|" & Row.PropertyName & "|" & Row.EmpJob & "|" & Row.GenderName & "|" & Row.MaritalStateName & "|" & Row.DegreeName)
     End Sub
@@ -419,7 +425,7 @@ Public Class FamilyTests
         OfferList(Report, "Action", "U:Update")
         SetMonth(Report, "03/2024")
 
-        Dim Rows = EngineRows(Of Raldano.Bayan.Entities.Extensions.Views.Setup.General.AuditLog)(Report, "AuditLog")
+        Dim Rows = RenderedRows(Of Raldano.Bayan.Entities.Extensions.Views.Setup.General.AuditLog)(Report, "AuditLog")
 
         Assert.Equal("1|Address|Old street>New street 1|HomePhone|111>222", String.Join(" ", Rows.Select(Function(R) R.LogID & "|" & R.FieldName & "|" & R.FieldOldValue & ">" & R.FieldNewValue)))
     End Sub
@@ -435,8 +441,6 @@ Public Class FamilyTests
             Cxt.SaveChanges()
         End Using
         Add(ConnStr,
-            New Currency With {.ClusterCode = Cluster, .CurrencyCode = "USD", .CurrencyName = "Dollar", .CurrencyDecimals = 2},
-            New PayrollSetup With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .MasterCurrencyCode = "USD"},
             New Gender With {.ClusterCode = Cluster, .GenderCode = "F", .GenderName = "Female"},
             New Gender With {.ClusterCode = Cluster, .GenderCode = "M", .GenderName = "Male"},
             New PayrollMonth With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .PayMonth = "01/2024", .FirstDate = #1/1/2024#, .LastDate = #1/31/2024#, .StartDate = #1/1/2024#, .EndDate = #1/31/2024#},
@@ -446,7 +450,7 @@ Public Class FamilyTests
         OfferList(Report, "VacationType", "SL:Sick leave")
         SetDate(Report, DateSelectionEnum.PayMonth, "03/2024")
 
-        Dim Rows = EngineRows(Of KeyHumanResourcesStatisticsView)(Report, "KeyHumanResourcesStatisticsView").Where(Function(R) R.SubGroupCode = KeyHumanResourcesStatisticsReport.SubGroupName.ByGender)
+        Dim Rows = RenderedRows(Of KeyHumanResourcesStatisticsView)(Report, "KeyHumanResourcesStatisticsView").Where(Function(R) R.SubGroupCode = KeyHumanResourcesStatisticsReport.SubGroupName.ByGender)
 
         Assert.Equal("Female|0|1|50.0 % Male|1|1|50.0 %", String.Join(" ", Rows.Select(Function(R) R.Decription & "|" & R.JanuaryValue & "|" & R.MarchValue & "|" & R.MarchPercent)))
     End Sub
@@ -458,6 +462,7 @@ Public Class FamilyTests
         Dim ConnStr = NewConnectionString()
         Seed(ConnStr, "000001", "000002")
         Add(ConnStr,
+            PayMonthRow("03/2024"),
             New Budget With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .BudgetYear = 2024, .UnitID = 1, .MaxCount = 3},
             PayrollRow("000001", "01/2024", "USD", 1000D), PayrollRow("000002", "01/2024", "USD", 1000D), PayrollRow("000001", "03/2024", "USD", 1000D),
             PayrollRow("000001", "04/2024", "USD", 1000D), PayrollRow("000002", "04/2024", "USD", 1000D))
@@ -465,7 +470,7 @@ Public Class FamilyTests
         OfferList(Report, "TheProperty", PropertyCode & ":Main")
         SetDate(Report, DateSelectionEnum.PayMonth, "03/2024")
 
-        Dim Rows = EngineRows(Of ManningView)(Report, "ManningView")
+        Dim Rows = RenderedRows(Of ManningView)(Report, "ManningView")
 
         Assert.Equal("Main|ThisMonth|ActualManning|1 Main|ThisMonth|BudgetedManning|3 Main|YTD|ActualManning|2 Main|YTD|BudgetedManning|3", String.Join(" ", Rows.Select(Function(R) R.PropertyName & "|" & R.RecordName & "|" & R.DetailName & "|" & R.Amount.ToString())))
     End Sub
@@ -481,6 +486,7 @@ Public Class FamilyTests
             Cxt.SaveChanges()
         End Using
         Add(ConnStr,
+            PayMonthRow("03/2024"),
             New EmployeeMovement With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .MovementID = 1, .EmployeeNumber = "000001", .MovementDate = #6/1/2023#},
             New EmployeeMovementDetail With {.ClusterCode = Cluster, .MovementID = 1, .MovementTypeID = Raldano.Bayan.Entities.Extensions.Constants.MovementTypeEnum.SalaryChange},
             New EmployeeMovementIncreas With {.ClusterCode = Cluster, .MovementID = 1, .OldBasicSalary = 1000D, .IncreaseAmount = 200D, .NewBasicSalary = 1200D, .StartDate = #6/1/2023#})
@@ -488,7 +494,7 @@ Public Class FamilyTests
         ChooseSingle(Report, "Year", "2024")
         ChooseSingle(Report, "IncreasePercent", "5")
 
-        Dim Row = Assert.Single(EngineRows(Of SalaryReviewView)(Report, "SalaryReviewView"))
+        Dim Row = Assert.Single(RenderedRows(Of SalaryReviewView)(Report, "SalaryReviewView"))
 
         Assert.Equal("000001|1000|1200|200|V|1260", Row.EmployeeNumber & "|" & CDec(Row.PrevBasicSalary).ToString("0") & "|" & CDec(Row.NewBasicSalary).ToString("0") & "|" & CDec(Row.IncreaseAmount).ToString("0") & "|" & Row.RecStatus & "|" & CDec(Row.ProposedSalary).ToString("0"))
     End Sub
@@ -509,7 +515,7 @@ Public Class FamilyTests
         OfferList(Report, "VouchType", "1:Payroll")
         SetDate(Report, DateSelectionEnum.PayMonth, "03/2024")
 
-        Dim Rows = EngineRows(Of JournalVoucherByAccountView)(Report, "JournalVoucherByAccountView")
+        Dim Rows = RenderedRows(Of JournalVoucherByAccountView)(Report, "JournalVoucherByAccountView")
 
         Assert.Equal("2100||0|2500 5100|Salaries|2500|0", String.Join(" ", Rows.Select(Function(R) R.AccountNumber & "|" & R.AccountName & "|" & CDec(R.DBAmount).ToString("0") & "|" & CDec(R.CRAmount).ToString("0"))))
     End Sub
@@ -532,10 +538,9 @@ Public Class FamilyTests
             New EmployeeDependant With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .EmployeeNumber = "000001", .DependantNumber = 3, .DependantTypeCode = "C", .DependantName = "Omar", .BirthDate = #5/1/2016#},
             New EmployeeDependant With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .EmployeeNumber = "000003", .DependantNumber = 1, .DependantTypeCode = "C", .DependantName = "Hadi", .BirthDate = #5/1/2016#, .MIBeneficiary = True})
         Dim Report = Prepare(New MedicalInsuranceMemberShipListReport(ConnStr, SourceEnum.None))
-        Report.RegisterOtherOptions()
         ChooseOther(Report, EmployeeStatus.ActiveEmployees)
 
-        Dim Rows = EngineRows(Of MedicalInsuranceMemberShipListView)(Report, "MedicalInsuranceMemberShipListView")
+        Dim Rows = RenderedRows(Of MedicalInsuranceMemberShipListView)(Report, "MedicalInsuranceMemberShipListView")
 
         Assert.Equal("000001|Lina| 000001||Sara 000002||", String.Join(" ", Rows.Select(Function(R) R.EmployeeNumber & "|" & R.SpouseName & "|" & R.DependantName)))
     End Sub
@@ -556,7 +561,7 @@ Public Class FamilyTests
             New EmployeesArray With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .SessionID = Session, .EmployeeNumber = "000002"})
         Dim Report = Prepare(New SalariesTransferReport(ConnStr, SourceEnum.None))
 
-        Dim Row = Assert.Single(EngineRows(Of Raldano.Bayan.Business.Reports.Views.BuiltIn.HR.Employee)(Report, "Employee"))
+        Dim Row = Assert.Single(RenderedRows(Of Raldano.Bayan.Business.Reports.Views.BuiltIn.HR.Employee)(Report, "Employee"))
 
         Assert.Equal("000002|Employee 000002|Cook|Grade one|Front Office", Row.EmployeeNumber & "|" & Row.EmployeeFullName & "|" & Row.OccupationName & "|" & Row.GradeName & "|" & Row.EmployeeUnitName)
     End Sub
@@ -568,6 +573,7 @@ Public Class FamilyTests
         Dim ConnStr = NewConnectionString()
         Seed(ConnStr, "000001", "000002")
         Add(ConnStr,
+            PayMonthRow("03/2024"),
             PayrollRow("000001", "01/2024", "USD", 1000D), PayrollRow("000002", "01/2024", "USD", 1000D),
             PayrollRow("000001", "03/2024", "USD", 1000D), PayrollRow("000002", "03/2024", "USD", 1000D),
             New EmployeesArray With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .SessionID = Session, .EmployeeNumber = "000001"})
@@ -575,7 +581,7 @@ Public Class FamilyTests
         OfferList(Report, "TheProperty", PropertyCode & ":Main")
         SetDate(Report, DateSelectionEnum.PayMonth, "03/2024")
 
-        Dim Rows = EngineRows(Of ManningView)(Report, "ManningView").Where(Function(R) R.DetailName = "ActualManning")
+        Dim Rows = RenderedRows(Of ManningView)(Report, "ManningView").Where(Function(R) R.DetailName = "ActualManning")
 
         Assert.Equal("ThisMonth|1 YTD|1", String.Join(" ", Rows.Select(Function(R) R.RecordName & "|" & R.Amount.ToString())))
     End Sub
@@ -589,7 +595,7 @@ Public Class FamilyTests
         Dim Report = Prepare(New PNATaxReport(ConnStr, SourceEnum.None))
         SetDate(Report, DateSelectionEnum.PayMonth, "03/2024")
 
-        Dim Row = Assert.Single(EngineRows(Of PNAIncomTaxView)(Report, "PNAIncomTaxView"))
+        Dim Row = Assert.Single(RenderedRows(Of PNAIncomTaxView)(Report, "PNAIncomTaxView"))
 
         Assert.Equal("1200|120", CDec(Row.GrossSalary).ToString("0") & "|" & CDec(Row.IncomeTax).ToString("0"))
     End Sub

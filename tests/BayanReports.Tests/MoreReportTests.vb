@@ -4,7 +4,7 @@ Imports Raldano.Bayan.Business.Reports.ReportViews
 Imports Xunit
 
 ''' <summary>
-''' More Bayan report families run from their own entries on data each test makes (AR3, menu rights,
+''' More Bayan report families generated and rendered on data each test makes (AR3, menu rights,
 ''' vacation consumption, end of month vacation cost), their rows read back from the report engine's
 ''' stand-in; then the rules they rest on.
 ''' </summary>
@@ -17,6 +17,7 @@ Public Class MoreReportTests
         Dim ConnStr = NewConnectionString()
         Seed(ConnStr, "000001")
         Add(ConnStr,
+            PayMonthRow("03/2024"),
             New Currency With {.ClusterCode = Cluster, .CurrencyCode = "JOD", .CurrencyName = "Dinar", .CurrencyDecimals = 3},
             New Country With {.ClusterCode = Cluster, .CountryCode = "JO", .CountryName = "Jordan", .NationalityName = "Jordanian", .LocalCurrencyCode = "JOD"},
             New Deduction With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .DeductionCode = "SSD", .DeductionName = "Social security"},
@@ -31,7 +32,7 @@ Public Class MoreReportTests
         SetDate(Report, DateSelectionEnum.PayMonthFrom, "01/2024")
         SetDate(Report, DateSelectionEnum.PayMonthTo, "03/2024")
 
-        Dim Row = Assert.Single(EngineRows(Of Raldano.Bayan.Business.Reports.Views.BuiltIn.Payroll.AR3)(Report, "AR3"))
+        Dim Row = Assert.Single(RenderedRows(Of Raldano.Bayan.Business.Reports.Views.BuiltIn.Payroll.AR3)(Report, "AR3"))
 
         Assert.Equal("2024|2000|200|2|30|150|#,##0.000", Row.Year & "|" & Row.EmployeeTotalBasicSalary & "|" & Row.EmployeeTotalIncomeTax & "|" & Row.EmployeeTotalMonth & "|" &
                      Row.EmployeeSocialSecurityDeduction & "|" & Row.EmployeeAdvanceDeduction & "|" & Row.LocalCurrencyFormat)
@@ -46,10 +47,9 @@ Public Class MoreReportTests
         Seed(ConnStr)
         Add(ConnStr, New Role With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .RoleID = 1, .RoleName = "Clerk", .Active = True, .RoleMenuRights = "830197"})
         Dim Report = Prepare(New MenuRightsByRoleReport(ConnStr, SourceEnum.None))
-        Report.RegisterOtherOptions()
         ChooseOther(Report, ViewOptions.HierarchicalView)
 
-        Dim Rows = EngineRows(Of UserMenuRightsView)(Report, "UserMenuRightsView")
+        Dim Rows = RenderedRows(Of UserMenuRightsView)(Report, "UserMenuRightsView")
 
         Assert.Equal({"Setup|V", "HumanResources|AEV", "Payroll|AV", "Training|AV"},
                      Rows.Select(Function(R) R.MenuName & "|" & If(R.CanAdd, "A", "") & If(R.CanEdit, "E", "") & If(R.CanDelete, "D", "") & If(R.CanView, "V", "")).ToArray())
@@ -63,11 +63,10 @@ Public Class MoreReportTests
         Seed(ConnStr)
         Add(ConnStr, New Role With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .RoleID = 1, .RoleName = "Clerk", .Active = True, .RoleMenuRights = "03"})
         Dim Report = Prepare(New MenuRightsByRoleReport(ConnStr, SourceEnum.None))
-        Report.RegisterOtherOptions()
         ChooseOther(Report, ViewOptions.TabularView)
         ChooseOptions(Report, OptionsEnum.ShowAllMenus)
 
-        Dim Rows = EngineRows(Of MenuRightsLevelView)(Report, "MenuRightsLevelView")
+        Dim Rows = RenderedRows(Of MenuRightsLevelView)(Report, "MenuRightsLevelView")
 
         Assert.Equal({"0:0000", "1:1101", "2:0000", "3:0000", "4:0000"},
                      Rows.GroupBy(Function(R) R.Level1MenuIndex).Select(Function(G) G.Key & ":" & String.Concat(G.Select(Function(R) R.Value))).ToArray())
@@ -89,7 +88,7 @@ Public Class MoreReportTests
         Dim Report = Prepare(New VacationConsumptionSummaryReport(ConnStr, SourceEnum.None))
         SetDate(Report, DateSelectionEnum.PayMonth, "03/2024")
 
-        Dim Rows = EngineRows(Of ReservedVacationsByMonthView)(Report, "ReservedVacationsByMonthView")
+        Dim Rows = RenderedRows(Of ReservedVacationsByMonthView)(Report, "ReservedVacationsByMonthView")
 
         Assert.Equal({"AL|1|14", "AL|2|2", "AL|3|120"}, Rows.Select(Function(R) R.VacationTypeCode & "|" & R.RecordTypeLevel2Code & "|" & R.Amount.ToString("0")).ToArray())
     End Sub
@@ -104,8 +103,6 @@ Public Class MoreReportTests
         Dim Month = PayrollRow("000001", "03/2024", "USD", 3000D)
         Month.MonthPayrollDays = 20D
         Add(ConnStr,
-            New Currency With {.ClusterCode = Cluster, .CurrencyCode = "USD", .CurrencyName = "Dollar", .CurrencyDecimals = 2},
-            New PayrollSetup With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .MasterCurrencyCode = "USD"},
             New MonthDaysMode With {.ClusterCode = Cluster, .MonthDaysModeCode = "4", .MonthDaysModeName = "Thirty days"},
             New PayrollCalculationMode With {.ClusterCode = Cluster, .CalculationModeID = 1, .CalculationModeName = "Normal"},
             New CalendarType With {.ClusterCode = Cluster, .CalendarTypeID = 1, .CalendarTypeName = "Gregorian"},
@@ -116,11 +113,10 @@ Public Class MoreReportTests
             New MonthlyPayrollVacation With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .PayMonth = "03/2024", .EmployeeNumber = "000001", .VacationTypeCode = "AL",
                                              .OpenBalance = 20D, .Added = 2D, .Taken = 3D, .Paid = 1D, .Adjustment = 0D, .CloseBalance = 18D})
         Dim Report = Prepare(New EOMVacationCostReport(ConnStr, SourceEnum.None))
-        Report.RegisterOtherOptions()
         ChooseOther(Report, VacationViewOption.ByDaysAndAmount)
         SetDate(Report, DateSelectionEnum.PayMonth, "03/2024")
 
-        Dim Rows = EngineRows(Of EOMVacationCostView)(Report, "EOMVacationCostView")
+        Dim Rows = RenderedRows(Of EOMVacationCostView)(Report, "EOMVacationCostView")
 
         Assert.Equal({"0|20", "0|2", "0|3", "0|1", "0|0", "0|18", "0|20", "1|2000", "1|200", "1|450", "1|100", "1|0", "1|1800", "1|27.5"},
                      Rows.Select(Function(R) R.RecordTypeLevel3Code & "|" & R.Amount.ToString("0.##")).ToArray())

@@ -6,7 +6,7 @@ Imports Xunit
 ''' <summary>
 ''' Bayan report options read back in the name and form in which the filter page gives them: the reports'
 ''' own options registered (InitializeFilterSelection), the page's choices set on them (SetDefaultOptionsValue
-''' gives a list option the key of its entry), then the report run from its own entry.
+''' gives a list option the key of its entry), then the report generated and rendered.
 ''' </summary>
 Public Class OptionTests
 
@@ -18,10 +18,8 @@ Public Class OptionTests
         Seed(ConnStr)
         Add(ConnStr, New Role With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .RoleID = 1, .RoleName = "Clerk", .Active = True, .RoleMenuRights = "830197"})
         Dim Report = Prepare(New MenuRightsByRoleReport(ConnStr, SourceEnum.None))
-        Report.InitializeFilterSelection()
-        Helper.SetDefaultOptionsValue(Report.FilterCriteiraObj, New Lexicon())
 
-        Dim Rows = EngineRows(Of UserMenuRightsView)(Report, "UserMenuRightsView")
+        Dim Rows = RenderedRows(Of UserMenuRightsView)(Report, "UserMenuRightsView")
 
         Assert.Equal({"Setup", "HumanResources", "Payroll", "Training"}, Rows.Select(Function(R) R.MenuName).ToArray())
     End Sub
@@ -38,13 +36,12 @@ Public Class OptionTests
             New Loan With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .LoanID = 1, .EmployeeNumber = "000001", .LoanTypeID = 1, .LoanAmount = 500D, .Active = True},
             New Loan With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .LoanID = 2, .EmployeeNumber = "000001", .LoanTypeID = 2, .LoanAmount = 900D, .Active = True})
         Dim Report = Prepare(New LoanStatusReport(ConnStr, SourceEnum.None))
-        Report.InitializeFilterSelection()
         Dim Types As New List(Of FilterSource(Of Integer, String)) From {New FilterSource(Of Integer, String) With {.Key = 1, .Value = "Personal"},
                                                                          New FilterSource(Of Integer, String) With {.Key = 2, .Value = "Car"}}
         Helper.AddOtherOptionsToFilterCriteiraObj(Report.FilterCriteiraObj, Types, OtherOptionsEnum.ComboBox, New Lexicon().GetLexiconText("LoanType"))
         Helper.SetDefaultOptionsValue(Report.FilterCriteiraObj, New Lexicon())
 
-        Dim Rows = EngineRows(Of LoanStatusView)(Report, "LoanStatusView")
+        Dim Rows = RenderedRows(Of LoanStatusView)(Report, "LoanStatusView")
 
         Assert.Equal({"1|Personal"}, Rows.Select(Function(R) R.LoanID & "|" & R.LoanTypeName).ToArray())
     End Sub
@@ -57,16 +54,12 @@ Public Class OptionTests
         Seed(ConnStr, "000001", "000002")
         Add(ConnStr, PayrollRow("000002", "03/2024", "USD", 1000D))
         Dim Report = Prepare(New HREmployeeFreeSelectionReport(ConnStr))
-        Report.InitializeFilterSelection()
-        For Each Caption In {"Grade", "MaritalState", "Gender", "BloodType", "Nationality", "Religion"}
-            ChooseSingle(Report, Caption, "")
-        Next
         SetDate(Report, DateSelectionEnum.PayMonth, "03/2024")
         Report.FilterCriteiraObj.DateSelectionList.Single(Function(D) D.Key = DateSelectionEnum.InThisMonth).Value = True
 
-        Dim Rows = EngineRows(Of EmployeeFreeSelectionView)(Report, "EmployeeFreeSelectionView")
+        Dim Lines = Rendered(Report).RenderedLines.Where(Function(L) L.BandName = "MainDataBand")
 
-        Assert.Equal({"000002"}, Rows.Select(Function(R) R.EmployeeNumber).ToArray())
+        Assert.Equal({"000002"}, Lines.Select(Function(L) L.Texts(0).Value).ToArray())
     End Sub
 
     ' The vacation entitlements offer the vacation types as VacationTypeCodes: with the user's choice
@@ -82,10 +75,9 @@ Public Class OptionTests
             New EmployeeVacationEntitlement With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .EmployeeNumber = "000001", .VacationTypeCode = "SL", .EntitlementDays = 10D},
             New VacationTypesArray With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .SessionID = Session, .VacationTypeCode = "AL"})
         Dim Report = Prepare(New EmployeeVacationEntitlementsReport(ConnStr, SourceEnum.None))
-        Report.InitializeFilterSelection()
         Report.FilterCriteiraObj.MultiSelectionList.Single(Function(M) M.Key = MultiSelectionArrays.VacationTypeCodes).Value = True
 
-        Dim Rows = EngineRows(Of EmployeeVacationEntitlementView)(Report, "EmployeeVacationEntitlementView")
+        Dim Rows = RenderedRows(Of EmployeeVacationEntitlementView)(Report, "EmployeeVacationEntitlementView")
 
         Assert.Equal({"AL|14"}, Rows.Select(Function(R) R.VacationTypeCode & "|" & R.EntitlementDays.Value.ToString("0")).ToArray())
     End Sub

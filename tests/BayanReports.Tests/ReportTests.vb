@@ -1,13 +1,11 @@
 Imports Raldano.Bayan.Entities
 Imports Raldano.Bayan.Business.Reports
 Imports Raldano.Bayan.Business.Reports.ReportViews
-Imports Stimulsoft.Report.Components
-Imports Stimulsoft.Report.CrossTab
 Imports Xunit
 
 ''' <summary>
-''' The Bayan reports run from their own entries (getDatasource) on data each test makes, their rows and
-''' totals read back from the report engine's stand-in; then the rules they rest on.
+''' The Bayan reports generated (GenerateReport) and rendered by the report engine's stand-in on data each
+''' test makes, their rows and totals read back from the report it returns; then the rules they rest on.
 ''' </summary>
 Public Class ReportTests
 
@@ -25,7 +23,6 @@ Public Class ReportTests
         Seed(ConnStr, "000001", "000002")
         Add(ConnStr,
             New PayrollMonth With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .PayMonth = "03/2024", .FirstDate = #3/1/2024#, .LastDate = #3/31/2024#, .StartDate = #3/1/2024#, .EndDate = #3/31/2024#},
-            New Currency With {.ClusterCode = Cluster, .CurrencyCode = "USD", .CurrencyName = "Dollar", .CurrencyDecimals = 2},
             New Bank With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .BankCode = "B1", .BankName = "First Bank"},
             New Bank With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .BankCode = "B2", .BankName = "Second Bank"},
             New BankBranch With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .BankBranchCode = "B1-01", .BankCode = "B1", .BankBranchName = "Downtown"},
@@ -38,7 +35,7 @@ Public Class ReportTests
         Dim Report = Prepare(New BankPayrollListReport(ConnStr, SourceEnum.None))
         SetDate(Report, DateSelectionEnum.PayMonth, "03/2024")
 
-        Dim Rows = EngineRows(Of Raldano.Bayan.Business.Reports.Views.BuiltIn.Payroll.BankPayrollList)(Report, "BankPayrollList")
+        Dim Rows = RenderedRows(Of Raldano.Bayan.Business.Reports.Views.BuiltIn.Payroll.BankPayrollList)(Report, "BankPayrollList")
 
         Assert.Equal({"B1|B1-01|000002|1800", "B2|B2-01|000001|900"},
                      Rows.Select(Function(R) R.BankCode & "|" & R.BankBranchCode & "|" & R.EmployeeNumber & "|" & R.TransferAmount.ToString("0")).ToArray())
@@ -56,7 +53,7 @@ Public Class ReportTests
         Dim Report = Prepare(New AR1Report(ConnStr, SourceEnum.None))
         SetDate(Report, DateSelectionEnum.PayMonth, "03/2024")
 
-        Dim Row = Assert.Single(EngineRows(Of AR1View)(Report, "AR1View"))
+        Dim Row = Assert.Single(RenderedRows(Of AR1View)(Report, "AR1View"))
 
         Assert.Equal("000001", Row.EmployeeNumber)
         Assert.Equal(1000D, Row.EmployeeTotalBasicSalary)
@@ -64,13 +61,25 @@ Public Class ReportTests
         Assert.Equal(1, Row.EmployeeTotalMonth)
     End Sub
 
-    ' Cross-tab: the deductions of the pay month, laid in a cross-tab by currency, total per currency.
+    ' A filter the report refuses (AR1 with no pay month chosen) answers with the report's own exception.
+    <Fact>
+    Public Sub AR1_without_a_pay_month_is_refused_with_a_report_exception()
+        Dim ConnStr = NewConnectionString()
+        Seed(ConnStr, "000001")
+        Dim Report = Prepare(New AR1Report(ConnStr, SourceEnum.None))
+
+        Assert.Throws(Of Raldano.Bayan.Entities.Extensions.ReportException)(Function() Report.GenerateReport())
+    End Sub
+
+    ' Cross-tab: the deductions of the pay month laid in the report's cross-tab, a row an employee, its
+    ' rows in each employee's currency, totalling per currency.
     <Fact>
     Public Sub Deductions_cross_tab_totals_per_currency()
         Dim ConnStr = NewConnectionString()
         Seed(ConnStr, "000001:USD", "000002:USD", "000003:EUR")
         Add(ConnStr,
             New PayrollMonth With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .PayMonth = "03/2024", .FirstDate = #3/1/2024#, .LastDate = #3/31/2024#, .StartDate = #3/1/2024#, .EndDate = #3/31/2024#},
+            New Currency With {.ClusterCode = Cluster, .CurrencyCode = "EUR", .CurrencyName = "Euro", .CurrencyDecimals = 2},
             New Deduction With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .DeductionCode = "LN", .DeductionName = "Loan"},
             Payroll("000001", "03/2024", "USD", 1000D), Payroll("000002", "03/2024", "USD", 1000D), Payroll("000003", "03/2024", "EUR", 1000D))
         For Each D In {Tuple.Create("000001", 50D), Tuple.Create("000002", 20D), Tuple.Create("000003", 7D)}
@@ -78,21 +87,15 @@ Public Class ReportTests
                                                            .DeductionCode = "LN", .ForMonth = "03/2024", .TotalAmount = D.Item2})
         Next
         Dim Report = Prepare(New MonthlyDeductionsReport(ConnStr, SourceEnum.None))
+        ChooseOther(Report, EmployeeStatus.ActiveEmployees)
         SetDate(Report, DateSelectionEnum.PayMonth, "03/2024")
 
-        Dim Engine As New Stimulsoft.Report.StiReport()
-        Engine.RegData("PayrollReportView", Report.PayrollDedutionsDS(False, True, New List(Of String)))
-        Dim CrossTab As New StiCrossTab With {.Name = "ByCurrency", .DataSourceName = "PayrollReportView"}
-        CrossTab.Components.Add(New StiCrossRow With {.Name = "Currency", .DisplayValue = New StiCrossValueExpression("{PayrollReportView.CurrencyCode}")})
-        CrossTab.Components.Add(New StiCrossSummary With {.Name = "Amount", .Value = New StiCrossValueExpression("{PayrollReportView.Amount}")})
-        Dim Page As New StiPage()
-        Page.Components.Add(CrossTab)
-        Engine.Pages.Add(Page)
-        Engine.Render()
+        Dim Result = Rendered(Report)
 
-        Dim Totals = Engine.RenderedLines.ToDictionary(Function(L) L.Item("Row"), Function(L) CDec(L.Item("Amount")))
-        Assert.Equal(70D, Totals("USD"))
-        Assert.Equal(7D, Totals("EUR"))
+        Assert.Equal("000001:50 000002:20 000003:7", String.Join(" ", Result.RenderedLines.Where(Function(L) L.BandName = "Cross_Tab1").
+                     Select(Function(L) L.Item("Row").TrimEnd("/"c).Split("/"c).Last() & ":" & L.Item("Cross_Tab1_Sum1"))))
+        Assert.Equal("USD:70 EUR:7", String.Join(" ", Result.GetRegisteredData("PayrollReportView").Cast(Of PayrollReportView)().
+                     GroupBy(Function(R) R.CurrencyCode).Select(Function(G) G.Key & ":" & G.Sum(Function(R) R.Amount).ToString("0"))))
     End Sub
 
     ' Attendance: the monthly subtractive hours sum each employee's late, skipped and early hours of
@@ -106,16 +109,15 @@ Public Class ReportTests
             New TKDailySheet With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .EmployeeNumber = "000001", .TKDate = #3/5/2024#, .SkipHours = 0.5D, .EarlyDepartureHours = 2D},
             New TKDailySheet With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .EmployeeNumber = "000001", .TKDate = #3/6/2024#, .TKHours = 8D})
         Dim Report = Prepare(New MonthlySubtractiveHoursReport(ConnStr, SourceEnum.None))
-        Report.RegisterOtherOptions()
         ChooseOther(Report, EmployeeStatus.ActiveEmployees)
         SetDate(Report, DateSelectionEnum.PayMonth, "03/2024")
         SetDate(Report, DateSelectionEnum.FromDate, #3/1/2024#)
         SetDate(Report, DateSelectionEnum.ToDate, #3/31/2024#)
 
-        Dim Engine = TestData.Engine(Report)
-        Dim Total = DirectCast(Assert.Single(Engine.GetRegisteredData("MonthlySubtractiveHoursView").Cast(Of Object)()), MonthlySubtractiveHoursView)
+        Dim Result = Rendered(Report)
+        Dim Total = DirectCast(Assert.Single(Result.GetRegisteredData("MonthlySubtractiveHoursView").Cast(Of Object)()), MonthlySubtractiveHoursView)
 
-        Assert.Equal(2, Engine.GetRegisteredData("MonthlySubtractiveHoursDetailsView").Cast(Of Object)().Count())
+        Assert.Equal(2, Result.GetRegisteredData("MonthlySubtractiveHoursDetailsView").Cast(Of Object)().Count())
         Assert.Equal(3.5D, Total.TotalSubtractiveHours)
         Assert.Equal(2.5D, Total.ActualTotalSubtractiveHours)
     End Sub
@@ -135,7 +137,7 @@ Public Class ReportTests
         SetDate(Report, DateSelectionEnum.FromDate, #1/1/2024#)
         SetDate(Report, DateSelectionEnum.ToDate, #12/31/2024#)
 
-        Dim Rows = EngineRows(Of VacationStatementView)(Report, "VacationStatementView")
+        Dim Rows = RenderedRows(Of VacationStatementView)(Report, "VacationStatementView")
 
         Assert.Equal({"0>14", "14>9"}, Rows.Select(Function(R) R.BalanceBefore.Value.ToString("0") & ">" & R.BalanceAfter.Value.ToString("0")).ToArray())
     End Sub
@@ -154,7 +156,7 @@ Public Class ReportTests
         Dim Report = Prepare(New AR1Report(ConnStr, SourceEnum.None))
         SetDate(Report, DateSelectionEnum.PayMonth, "03/2024")
 
-        Assert.Equal("000001", Assert.Single(EngineRows(Of AR1View)(Report, "AR1View")).EmployeeNumber)
+        Assert.Equal("000001", Assert.Single(RenderedRows(Of AR1View)(Report, "AR1View")).EmployeeNumber)
     End Sub
 
     ' Payslip: an employee's payslip carries the payroll's totals and bank, with its allowance and deduction lines.
@@ -177,10 +179,10 @@ Public Class ReportTests
         SetDate(Report, DateSelectionEnum.PayMonthFrom, "03/2024")
         SetDate(Report, DateSelectionEnum.PayMonthTo, "03/2024")
 
-        Dim Engine = TestData.Engine(Report)
-        Dim Slip = Assert.Single(Engine.GetRegisteredData("Payslip").Cast(Of Raldano.Bayan.Business.Reports.Views.BuiltIn.Payroll.Payslip.Payslip)())
-        Dim Line = Assert.Single(Engine.GetRegisteredData("Allowance").Cast(Of Raldano.Bayan.Business.Reports.Views.BuiltIn.Payroll.Payslip.Allowance)())
-        Dim Cut = Assert.Single(Engine.GetRegisteredData("Deduction").Cast(Of Raldano.Bayan.Business.Reports.Views.BuiltIn.Payroll.Payslip.Deduction)())
+        Dim Result = Rendered(Report)
+        Dim Slip = Assert.Single(Result.GetRegisteredData("Payslip").Cast(Of Raldano.Bayan.Business.Reports.Views.BuiltIn.Payroll.Payslip.Payslip)())
+        Dim Line = Assert.Single(Result.GetRegisteredData("Allowance").Cast(Of Raldano.Bayan.Business.Reports.Views.BuiltIn.Payroll.Payslip.Allowance)())
+        Dim Cut = Assert.Single(Result.GetRegisteredData("Deduction").Cast(Of Raldano.Bayan.Business.Reports.Views.BuiltIn.Payroll.Payslip.Deduction)())
 
         Assert.Equal("000001|1000|1150|ACC-1|Downtown", Slip.EmployeeNumber & "|" & Slip.BasicSalary.ToString("0") & "|" & Slip.NetSalary.ToString("0") & "|" & Slip.BankAccountNumber & "|" & Slip.BankBranchName)
         Assert.Equal("HOU|Housing|200", Line.AllowanceCode & "|" & Line.AllowanceName & "|" & Line.TotalAmount.ToString("0"))
@@ -198,13 +200,12 @@ Public Class ReportTests
             New TKDailySheet With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .EmployeeNumber = "000001", .TKDate = #3/4/2024#, .TKHours = 7D},
             New TKDailySheet With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .EmployeeNumber = "000001", .TKDate = #4/2/2024#, .TKHours = 8D})
         Dim Report = Prepare(New AttendanceSheetReport(ConnStr, SourceEnum.None))
-        Report.RegisterOtherOptions()
         ChooseOther(Report, EmployeeStatus.ActiveEmployees)
         ChooseOther(Report, AttendanceSheetMode.Attendance)
         ChooseOther(Report, CellOption.OneCell)
         SetMonth(Report, "03/2024")
 
-        Dim Rows = EngineRows(Of AttendanceSheetView)(Report, "AttendanceSheetView")
+        Dim Rows = RenderedRows(Of AttendanceSheetView)(Report, "AttendanceSheetView")
 
         Assert.Equal({"000001|4|7", "000001|5|6", "000002|4|8"}, Rows.Select(Function(R) R.EmployeeNumber & "|" & R.TKDay & "|" & R.TKHours.ToString("0")).ToArray())
     End Sub
@@ -219,7 +220,7 @@ Public Class ReportTests
         Dim Report = Prepare(New HeadCountByMonthReport(ConnStr, SourceEnum.None))
         ChooseSingle(Report, "Year", "2024")
 
-        Dim Rows = EngineRows(Of HeadCountByMonthView)(Report, "HeadCountByMonthView")
+        Dim Rows = RenderedRows(Of HeadCountByMonthView)(Report, "HeadCountByMonthView")
 
         Assert.Equal({"03|2", "04|1"}, Rows.Select(Function(R) R.MonthNumber & "|" & R.EmployeeCount).ToArray())
     End Sub
@@ -245,7 +246,7 @@ Public Class ReportTests
         Dim Report = Prepare(New SocialSecurityMonthlySubscriptionReport(ConnStr, SourceEnum.None))
         SetDate(Report, DateSelectionEnum.PayMonth, "03/2024")
 
-        Dim Row = Assert.Single(EngineRows(Of SSMonthlySubscriptionView)(Report, "SSMonthlySubscriptionView"))
+        Dim Row = Assert.Single(RenderedRows(Of SSMonthlySubscriptionView)(Report, "SSMonthlySubscriptionView"))
 
         Assert.Equal("02/2024|2|1|0|1000|3000|2000", Row.PrevPayMonth & "|" & Row.CurrentEmpCount & "|" & Row.AddedEmpCount & "|" & Row.RemovedEmpCount & "|" &
                      Row.PrevBalanceAmount.ToString("0") & "|" & Row.CurrentBalanceAmount.ToString("0") & "|" & Row.AddedSSBalances.ToString("0"))
@@ -264,7 +265,7 @@ Public Class ReportTests
                                 .EmployeeNumber = "000001", .RequestedByNumber = "000001", .RequestStateCode = "A", .RequestDetails = "<x/>"})
         Dim Report = Prepare(New TicketRequest(ConnStr, SourceEnum.None))
 
-        Dim Row = Assert.Single(EngineRows(Of Raldano.Bayan.Business.Reports.Views.BuiltIn.Workflow.Ticket.TicketRequest)(Report, "TicketRequest"))
+        Dim Row = Assert.Single(RenderedRows(Of Raldano.Bayan.Business.Reports.Views.BuiltIn.Workflow.Ticket.TicketRequest)(Report, "TicketRequest"))
 
         Assert.Equal("7|000001|Home leave|2|1|0", Row.RequestID & "|" & Row.EmployeeNumber & "|" & Row.Description & "|" & Row.AdultTicketCount.ToString("0") & "|" & Row.ChildTicketCount.ToString("0") & "|" & Row.InfantTicketCount.ToString("0"))
     End Sub

@@ -79,5 +79,18 @@ Partial Public MustInherit Class BayanReportBase
                                            .CanViewSalaries = T.CanViewSalaries, .PayMonth = Nothing}
     End Function
 
+    ''' <summary>
+    ''' Offers a single value the report reads by its lexicon caption (GetStringSingleValue): a combo box
+    ''' of the codes given (Key and Value) after an empty entry. The option holds the empty entry until the
+    ''' user chooses, so it reads as "any" even while the report is still registering its options.
+    ''' </summary>
+    Protected Sub AddSingleValueOption(Caption As String, Codes As IEnumerable)
+        Dim Description = Lexicon.GetLexiconText(Caption)
+        Helper.AddOtherOptionsToFilterCriteiraObj(FilterCriteiraObj, Helper.GetFilterSourceViewWithEmptyRecord(Of String, String)(Codes, New FilterSource(Of String, String) With {.Key = "", .Value = ""}), OtherOptionsEnum.ComboBox, Description)
+        For Each O In FilterCriteiraObj.OtherOptionsSelectionList.Where(Function(X) X.Description = Description AndAlso X.Value Is Nothing)
+            O.Value = ""
+        Next
+    End Sub
+
 End Class
 End Namespace
