@@ -7,11 +7,11 @@ Partial Public MustInherit Class DaltedexReportBase
 
     Private _UseMultiCurrency As Boolean?
     ''' <summary>
-    ''' The payroll setup's multi-currency flag, read once per report instance.
+    ''' The payroll setup's multi-currency flag, read once per report instance; False where the property has no setup.
     ''' </summary>
     Public ReadOnly Property UseMultiCurrency As Boolean
         Get
-            If _UseMultiCurrency Is Nothing Then _UseMultiCurrency = ST.GetPayrollSetup(ClusterCode, PropertyCode).UseMutiCurrency
+            If _UseMultiCurrency Is Nothing Then _UseMultiCurrency = If(ST.GetPayrollSetup(ClusterCode, PropertyCode)?.UseMutiCurrency, False)
             Return _UseMultiCurrency
         End Get
     End Property
@@ -50,8 +50,9 @@ Partial Public MustInherit Class DaltedexReportBase
     End Sub
 
     Protected Sub AddMasterCurrencyFormatVeriables()
-        ReportVariables("CurrencyFormat") = MasterCurrency.CurrencyFormat
-        ReportVariables("CurrencyDecimals") = MasterCurrency.CurrencyDecimals
+        ' Nothing where the property has no master currency (see MasterCurrency).
+        ReportVariables("CurrencyFormat") = MasterCurrency?.CurrencyFormat
+        ReportVariables("CurrencyDecimals") = MasterCurrency?.CurrencyDecimals
     End Sub
 
 End Class

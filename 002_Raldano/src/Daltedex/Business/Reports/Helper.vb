@@ -228,20 +228,20 @@ Partial Public Module Helper
 
 #Region "Group By"
     ''' <summary>
-    ''' Returns Nothing only when the option object itself is missing. The stored Value is returned
-    ''' as it is.
+    ''' Returns Nothing when the option object is missing or holds no value. The stored Value (the
+    ''' enum, or the Integer key the page stores) is returned as the enum.
     ''' </summary>
     Public Function GetGroupByOption(ByRef FilterCriteiraObj As FilterCriteira) As GroupByOptions?
-        If FilterCriteiraObj.GroupingSelectionOption Is Nothing Then Return Nothing
-        Return FilterCriteiraObj.GroupingSelectionOption.Value
+        If FilterCriteiraObj.GroupingSelectionOption Is Nothing OrElse FilterCriteiraObj.GroupingSelectionOption.Value Is Nothing Then Return Nothing
+        Return CType(FilterCriteiraObj.GroupingSelectionOption.Value, GroupByOptions)
     End Function
     Public Function GetSortGroupByOption(ByRef FilterCriteiraObj As FilterCriteira) As GroupBySortingOptions?
         If FilterCriteiraObj.SortGroupSelectionOption Is Nothing OrElse FilterCriteiraObj.SortGroupSelectionOption.Value Is Nothing Then Return Nothing
-        Return FilterCriteiraObj.SortGroupSelectionOption.Value
+        Return CType(FilterCriteiraObj.SortGroupSelectionOption.Value, GroupBySortingOptions)
     End Function
     Public Function GetSortByOption(ByRef FilterCriteiraObj As FilterCriteira) As ReportSortingOption?
         If FilterCriteiraObj.SortingSelectionOption Is Nothing OrElse FilterCriteiraObj.SortingSelectionOption.Value Is Nothing Then Return Nothing
-        Return FilterCriteiraObj.SortingSelectionOption.Value
+        Return CType(FilterCriteiraObj.SortingSelectionOption.Value, ReportSortingOption)
     End Function
 #End Region
 

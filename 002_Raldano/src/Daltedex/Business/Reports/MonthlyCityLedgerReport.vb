@@ -131,7 +131,7 @@ Public Class MonthlyCityLedgerReport
 
     Public Overrides Sub RegisterVariables()
         ' True only when the chosen sort option is EmployeeNumber.
-        ReportVariables.Add("SortByCode", Helper.GetSortByOption(FilterCriteiraObj).Value = ReportSortingOption.EmployeeNumber)
+        ReportVariables.Add("SortByCode", Helper.GetSortByOption(FilterCriteiraObj).GetValueOrDefault() = ReportSortingOption.EmployeeNumber)
 
         ReportVariables.Add("IsSummarized", Helper.GetReportView(FilterCriteiraObj) = ReportType.Summarized)
 

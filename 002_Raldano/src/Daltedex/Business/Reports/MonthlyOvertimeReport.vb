@@ -160,7 +160,7 @@ Partial Public Class MonthlyOvertimeReport
 
     Public Overrides Sub RegisterVariables()
         ' Only an employee-number sort sets this True, so sorting by name passes False.
-        ReportVariables.Add("SortByCode", (Helper.GetSortByOption(FilterCriteiraObj).Value = ReportSortingOption.EmployeeNumber))
+        ReportVariables.Add("SortByCode", (Helper.GetSortByOption(FilterCriteiraObj).GetValueOrDefault() = ReportSortingOption.EmployeeNumber))
         ReportVariables.Add("GroupByDocument", (Helper.GetGroupByOption(FilterCriteiraObj).Value = GroupByOptions.Document))
         ' And evaluates both sides, so the group-by option is read even for a detailed view. The
         ' flag is True only for a summarized view grouped by employee.
