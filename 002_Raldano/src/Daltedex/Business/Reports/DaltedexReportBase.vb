@@ -35,7 +35,19 @@ Partial Public MustInherit Class DaltedexReportBase
 
     Public Overrides ReadOnly Property ProcessMethod As BaseProcessingMethod
         Get
-            Return GetProcessMethod()
+            Dim Method = GetProcessMethod()
+            ' What the report page handed a layout: the grouping and sorting chosen, the property's admin
+            ' unit level names for its captions and the payroll setup's multi-currency flag (as the Bayan
+            ' report base does).
+            Dim Layout = TryCast(Method, ReportProcessingMethod)
+            If Layout IsNot Nothing Then
+                Layout.GroupByOption = Helper.GetGroupByOption(FilterCriteiraObj).GetValueOrDefault()
+                Layout.ReportSortingValue = Helper.GetSortByOption(FilterCriteiraObj).GetValueOrDefault()
+                Layout.GroupBySortingValue = Helper.GetSortGroupByOption(FilterCriteiraObj).GetValueOrDefault()
+                Layout.AdminUnitsLevelName = Helper.GetLevelNames(DataContext, ClusterCode, PropertyCode, DisplayAlternateNames)
+                Layout.UseMultiCurrencyFlag = UseMultiCurrency
+            End If
+            Return Method
         End Get
     End Property
 
