@@ -38,7 +38,6 @@ Public Class FamilyTests
         Add(ConnStr, Termination("000001", #3/15/2024#, "03/2024", False), Termination("000002", #3/20/2024#, "03/2024", True),
             Termination("000003", #2/10/2024#, "02/2024", False))
         Dim Report = Prepare(New TerminatedEmployeesReport(ConnStr, SourceEnum.HumanResources))
-        Report.RegisterDateOptions()
         SetPayMonth(Report, "03/2024")
 
         Dim Row = DirectCast(Assert.Single(EngineRows(Report, "EmployeeView")), EmployeeView)
@@ -147,7 +146,7 @@ Public Class FamilyTests
         Seed(ConnStr, "000001:S", "000002:S", "000003:S")
         Add(ConnStr, New Country With {.ClusterCode = Cluster, .CountryCode = "JO", .NationalityName = "Jordanian"},
             New Country With {.ClusterCode = Cluster, .CountryCode = "EG", .NationalityName = "Egyptian"},
-            Month("03/2024"), Payroll("03/2024", "000001", 1000D), Payroll("03/2024", "000002", 1000D))
+            Posted(Month("03/2024")), Payroll("03/2024", "000001", 1000D), Payroll("03/2024", "000002", 1000D))
         For Each Number In {"000001", "000003"}
             Change(ConnStr, Number, Sub(E) E.NationalityCode = "JO")
         Next
@@ -264,7 +263,6 @@ Public Class FamilyTests
             New MonthlyExchangeRate With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .PayMonth = "03/2024", .CurrencyCode = "USD", .ExchangeRate = 0.5},
             Month("03/2024"), Payroll("03/2024", "000001", 1000D), Payroll("03/2024", "000002", 300D, 0D, 2.0), Uncalculated)
         Dim Report = Prepare(New MonthlyPayRollManagementReport(ConnStr, SourceEnum.Payroll))
-        Report.RegisterOtherOptions()
         ChooseOther(Report, EmployeeStatus.Current)
         SetPayMonth(Report, "03/2024")
 
@@ -279,6 +277,7 @@ Public Class FamilyTests
     Public Sub Allowances_and_deductions_by_month_sum_each_line_per_month_of_the_year()
         Dim ConnStr = NewConnectionString()
         Seed(ConnStr, "000001:S")
+        Add(ConnStr, Master())
         Add(ConnStr, Month("12/2023"), Month("01/2024"), Month("02/2024"),
             Payroll("12/2023", "000001", 1000D), Payroll("01/2024", "000001", 1000D), Payroll("02/2024", "000001", 1000D),
             New Allowance With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .AllowanceCode = "HSG", .AllowanceName = "Housing"},
@@ -302,7 +301,6 @@ Public Class FamilyTests
         Seed(ConnStr, "000001:S")
         Change(ConnStr, "000001", Sub(E) E.BirthDate = Date.Today.AddDays(-33 * 365))
         Dim Report = Prepare(New EmployeesByAgeReport(ConnStr, SourceEnum.HumanResources))
-        Report.RegisterOtherOptions()
 
         Dim Row = DirectCast(Assert.Single(EngineRows(Report, "EmployeesByAgeView")), EmployeesByAgeView)
 
@@ -457,6 +455,7 @@ Public Class FamilyTests
 
 
     Private Sub SetPayMonthRange(Report As ReportBaseNew, FromMonth As String, ToMonth As String)
+        Report.FilterCriteiraObj.DateSelectionList.RemoveAll(Function(D) D.Key = DateSelectionEnum.PayMonthFrom Or D.Key = DateSelectionEnum.PayMonthTo)
         Report.FilterCriteiraObj.DateSelectionList.Add(New FilterSelection(Of DateSelectionEnum)(DateSelectionEnum.PayMonthFrom, FromMonth))
         Report.FilterCriteiraObj.DateSelectionList.Add(New FilterSelection(Of DateSelectionEnum)(DateSelectionEnum.PayMonthTo, ToMonth))
     End Sub
@@ -510,7 +509,6 @@ Public Class FamilyTests
             New MonthlyExchangeRate With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .PayMonth = "03/2024", .CurrencyCode = "USD", .ExchangeRate = 0.5},
             Month("03/2024"), Payroll("03/2024", "000001", 1000D), Payroll("03/2024", "000002", 300D, 0D, 2.0), Uncalculated)
         Dim Report = Prepare(New MonthlyPayRollManagementReport(ConnStr, SourceEnum.Payroll))
-        Report.RegisterOtherOptions()
         ChooseOther(Report, EmployeeStatus.Current)
         SetPayMonth(Report, "03/2024")
 

@@ -21,7 +21,7 @@ Public Class HRStatisticsTests
                                .UnitID = 1, .EmployeeStateCode = "C", .GenderCode = "F", .CurrencyCode = "USD", .GradeCode = "G1",
                                .EmployeeFullName = "Employee 000002", .EmployeeStandardName = "Employee 000002", .EmployeeShortName = "E000002",
                                .StartDate = #3/10/2024#, .BirthDate = #1/1/1995#, .CurrentBasicSalary = 1000D},
-            New PayrollMonth With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .PayMonth = "03/2024", .FirstDate = #3/1/2024#, .LastDate = #3/31/2024#, .StartDate = #3/1/2024#, .EndDate = #3/31/2024#},
+            New PayrollMonth With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .PayMonth = "03/2024", .FirstDate = #3/1/2024#, .LastDate = #3/31/2024#, .StartDate = #3/1/2024#, .EndDate = #3/31/2024#, .Posted = True},
             New MonthlyPayroll With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .PayMonth = "03/2024", .EmployeeNumber = "000001", .UnitID = 1, .PayrollUnitID = 1, .EmployeeTypeCode = "S", .CurrencyCode = "USD"},
             New MonthlyPayroll With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .PayMonth = "03/2024", .EmployeeNumber = "000002", .UnitID = 1, .PayrollUnitID = 1, .EmployeeTypeCode = "S", .CurrencyCode = "USD"})
         Using Cxt As New Raldano.Daltedex.EntityFramework.DaltedexEntities(ConnStr)
@@ -70,8 +70,10 @@ Public Class HRStatisticsTests
             New EmployeeDependant With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .EmployeeNumber = "000002", .DependantNumber = 1, .DependantName = "Omar", .BirthDate = #6/1/2016#})
         Dim Report = Prepare(New EmployeeProfileReport(ConnStr, SourceEnum.HumanResources))
 
-        Dim Profile = DirectCast(Assert.Single(EngineRows(Report, "EmployeeProfileView")), EmployeeProfileView)
-        Dim Dependant = DirectCast(Assert.Single(EngineRows(Report, "EmployeeDependantView")), EmployeeDependantView)
+        Dim Engine = Generate(Report)
+
+        Dim Profile = DirectCast(Assert.Single(Rows(Engine, "EmployeeProfileView")), EmployeeProfileView)
+        Dim Dependant = DirectCast(Assert.Single(Rows(Engine, "EmployeeDependantView")), EmployeeDependantView)
 
         Assert.Equal("000001", Profile.EmployeeNumber)
         Assert.Equal("Staff", Profile.EmployeeTypeName)

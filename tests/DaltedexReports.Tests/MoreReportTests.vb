@@ -20,7 +20,6 @@ Public Class MoreReportTests
             Allowance("OVT"), Allowance("HSG"), Allowance("FUL"),
             PaidAllowance("OVT", 100D), PaidAllowance("HSG", 50D), PaidAllowance("FUL", 25D))
         Dim Report = Prepare(New CPAMonthlyAllowancesBySection(ConnStr, SourceEnum.Payroll))
-        Report.RegisterOtherOptions()
         ChooseOther(Report, ReportType.Summarized)
         ChooseOther(Report, EmployeeStatus.Current)
         SetPayMonth(Report, "03/2024")
@@ -58,7 +57,6 @@ Public Class MoreReportTests
         Add(ConnStr, Month("03/2024"), Payroll("03/2024", "000001", 1000D, 900D),
             Overtime("02/2024", #2/20/2024#), Overtime("03/2024", #3/4/2024#))
         Dim Report = Prepare(New MonthlyOvertimeReport(ConnStr, SourceEnum.Payroll))
-        Report.RegisterDateOptions()
         Report.FilterCriteiraObj.DateSelectionList.Single(Function(D) D.Key = DateSelectionEnum.CurrentPayMonth).Value = "03/2024"
 
         Dim Row = DirectCast(Assert.Single(EngineRows(Report, "EmployeeOvertimeView")), EmployeeOvertimeView)
@@ -127,10 +125,6 @@ Public Class MoreReportTests
         End Using
     End Sub
 
-    Private Function Master() As Object()
-        Return {New Currency With {.ClusterCode = Cluster, .CurrencyCode = "USD", .CurrencyName = "Dollar", .CurrencyDecimals = 2},
-                New PayrollSetup With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .MasterCurrencyCode = "USD"}}
-    End Function
 
 
     Private Function Payroll(PayMonth As String, Number As String, BasicSalary As Decimal, NetSalary As Decimal) As MonthlyPayroll

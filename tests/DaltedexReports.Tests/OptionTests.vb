@@ -20,7 +20,6 @@ Public Class OptionTests
             New Allowance With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .AllowanceCode = "TA", .AllowanceName = "Transport"},
             Holds("000001", "HA", 250D), Holds("000002", "TA", 80D))
         Dim Report = Prepare(New EmployeesEligibleForAllowanceReport(ConnStr, SourceEnum.HumanResources))
-        Report.InitializeFilterSelection()
         Choose(Report, "Allowance", "HA")
 
         Dim Row = DirectCast(Assert.Single(EngineRows(Report, "EmployeesEligibleForAllowanceView")), EmployeesEligibleForAllowanceView)
@@ -35,11 +34,11 @@ Public Class OptionTests
     Public Sub EOM_vacation_cost_by_month_reads_the_year_chosen_in_its_own_choice()
         Dim ConnStr = NewConnectionString()
         Seed(ConnStr, "000001:S")
+        Add(ConnStr, Master())
         Add(ConnStr, New VacationType With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .VacationTypeCode = "AL", .VacationTypeName = "Annual leave", .Accrued = True},
             Month("03/2023"), Month("03/2024"), Payroll("03/2023", 900D), Payroll("03/2024", 3000D),
             Balance("03/2023", 4D), Balance("03/2024", 10D))
         Dim Report = Prepare(New SummaryEOMVacationCostByMonthReport(ConnStr, SourceEnum.Payroll))
-        Report.InitializeFilterSelection()
         Choose(Report, "Year", "2024")
 
         Dim Row = DirectCast(Assert.Single(EngineRows(Report, "SummaryEOMVacationCostByMonthView")), SummaryEOMVacationCostByMonthView)
@@ -54,16 +53,18 @@ Public Class OptionTests
     Public Sub Income_tax_by_period_reads_its_own_from_and_to_pay_month_choices()
         Dim ConnStr = NewConnectionString()
         Seed(ConnStr, "000001:S")
+        Add(ConnStr, Dollar())
+        InCountry(ConnStr)
         Add(ConnStr, Month("01/2024"), Month("02/2024"), Month("03/2024"),
             Payroll("01/2024", 1000D, 40D), Payroll("02/2024", 1000D, 45D), Payroll("03/2024", 1000D, 50D))
         Dim Report = Prepare(New IncomeTaxbyPeriodReport(ConnStr, SourceEnum.Payroll))
-        Report.InitializeFilterSelection()
         Report.FilterCriteiraObj.DateSelectionList.Single(Function(D) D.Key = DateSelectionEnum.FromPayMonth).Value = "02/2024"
         Report.FilterCriteiraObj.DateSelectionList.Single(Function(D) D.Key = DateSelectionEnum.ToPayMonth).Value = "03/2024"
 
         Dim Rows = EngineRows(Report, "PayrollReportView").Cast(Of PayrollReportView)().ToList()
 
         Assert.Equal({"02/2024", "03/2024"}, Rows.Select(Function(R) R.DetailCode))
+        Assert.Equal(95D, Rows.Sum(Function(R) R.Amount))
     End Sub
 
     ' A date range offered under other names (training course attendance: From, To) is read as the
@@ -80,7 +81,6 @@ Public Class OptionTests
             New TREmployeeCours With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .EmployeeNumber = "000001", .CourseCalendarID = 1, .Taken = True, .Attendance = 90D},
             New TREmployeeCours With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .EmployeeNumber = "000001", .CourseCalendarID = 2, .Taken = True, .Attendance = 100D})
         Dim Report = Prepare(New TrainingCourseAttendanceReport(ConnStr, SourceEnum.None))
-        Report.InitializeFilterSelection()
         Report.FilterCriteiraObj.DateSelectionList.Single(Function(D) D.Key = DateSelectionEnum.From).Value = #3/1/2024#
         Report.FilterCriteiraObj.DateSelectionList.Single(Function(D) D.Key = DateSelectionEnum.To).Value = #3/31/2024#
 

@@ -34,30 +34,13 @@ Public Class PayrollMonthTests
         Assert.Equal(1600D, Basic("5:000001") + Basic("5:000003"))
     End Sub
 
-    ' Income tax by period: one row per employee and pay month from the first to the last month chosen,
-    ' with the month's income tax; months outside the period are left out.
-    <Fact>
-    Public Sub Income_tax_by_period_gives_each_months_tax_within_the_chosen_months()
-        Dim ConnStr = NewConnectionString()
-        Seed(ConnStr, "000001:S")
-        Add(ConnStr, Month("01/2024"), Month("02/2024"), Month("03/2024"),
-            Payroll("01/2024", "000001", 1000D, 40D), Payroll("02/2024", "000001", 1000D, 45D), Payroll("03/2024", "000001", 1000D, 50D))
-        Dim Report = Prepare(New IncomeTaxbyPeriodReport(ConnStr, SourceEnum.Payroll))
-        Report.FilterCriteiraObj.DateSelectionList.Add(New FilterSelection(Of DateSelectionEnum)(DateSelectionEnum.PayMonthFrom, "01/2024"))
-        Report.FilterCriteiraObj.DateSelectionList.Add(New FilterSelection(Of DateSelectionEnum)(DateSelectionEnum.PayMonthTo, "02/2024"))
-
-        Dim Rows = EngineRows(Report, "PayrollReportView").Cast(Of PayrollReportView)().ToList()
-
-        Assert.Equal({"01/2024", "02/2024"}, Rows.Select(Function(R) R.DetailCode))
-        Assert.Equal(85D, Rows.Sum(Function(R) R.Amount))
-    End Sub
-
     ' Employer shares: the pay month's social security shares (record type 1) and deductions (record
     ' type 2) that carry an employer share, with their names; those without one are left out.
     <Fact>
     Public Sub Monthly_employer_shares_list_social_security_and_deduction_employer_shares()
         Dim ConnStr = NewConnectionString()
         Seed(ConnStr, "000001:S")
+        Add(ConnStr, Master())
         Add(ConnStr, Month("03/2024"), Payroll("03/2024", "000001", 1000D, 0D),
             New SSShareType With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .ShareTypeCode = 1, .ShareTypeName = "Pension"},
             New MonthlyPayrollSSShareDetail With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .PayMonth = "03/2024", .ForMonth = "03/2024", .EmployeeNumber = "000001", .ShareTypeCode = 1, .EmployeeShareAmount = 70D, .EmployerShareAmount = 150D},

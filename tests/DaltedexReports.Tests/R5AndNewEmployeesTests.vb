@@ -16,6 +16,8 @@ Public Class R5AndNewEmployeesTests
     Public Sub R5_lists_the_years_in_kind_and_other_exemptions_of_each_employee()
         Dim ConnStr = NewConnectionString()
         Seed(ConnStr, "000001:S")
+        Add(ConnStr, Dollar())
+        InCountry(ConnStr)
         Add(ConnStr, Month("12/2023"), Month("01/2024"), Month("02/2024"),
             New Allowance With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .AllowanceCode = "TRN", .AllowanceName = "Transport", .Recurring = True},
             New IncomeTaxExemptionType With {.ClusterCode = Cluster, .ExemptionTypeID = 1, .ExemptionTypeName = "Benefit"},
@@ -23,7 +25,6 @@ Public Class R5AndNewEmployeesTests
             Tax("01/2024", 1, "T", Nothing, Nothing, Nothing), Tax("01/2024", 2, "E", "TRN", 1, -600D), Tax("01/2024", 3, "E", Nothing, 5, -200D),
             Tax("12/2023", 1, "E", Nothing, 5, -900D))
         Dim Report = Prepare(New R5Report(ConnStr, SourceEnum.Payroll))
-        Report.RegisterOtherOptions()
         Report.FilterCriteiraObj.OtherOptionsSelectionList.Single().Value = "2024"
 
         Dim Rows = EngineRows(Report, "ExemptionView").Cast(Of ExemptionView)().ToList()
@@ -85,7 +86,6 @@ Public Class R5AndNewEmployeesTests
         Seed(ConnStr, "000001:S", "000002:S", "000003:S")
         Add(ConnStr, Dollar(), Month("03/2024"), Termination("000001", False), Termination("000002", True))
         Dim Report = Prepare(New NewEmployeesReport(ConnStr, SourceEnum.None))
-        Report.RegisterDateOptions()
         SetPayMonth(Report, "03/2024")
 
         Dim Row = DirectCast(Assert.Single(EngineRows(Report, "NewEmployeeReportView")), NewEmployeeReportView)
@@ -100,7 +100,6 @@ Public Class R5AndNewEmployeesTests
     ''' <summary>The report in date-range mode for February 2024 (this-month switched off).</summary>
     Private Function ForDates(ConnStr As String) As NewEmployeesReport
         Dim Report = Prepare(New NewEmployeesReport(ConnStr, SourceEnum.None))
-        Report.RegisterDateOptions()
         Report.FilterCriteiraObj.DateSelectionList.Single(Function(D) D.Key = DateSelectionEnum.ShowOnlyInThisMonth).Value = False
         SetDate(Report, DateSelectionEnum.FromDate, #2/1/2024#)
         SetDate(Report, DateSelectionEnum.ToDate, #3/1/2024#)

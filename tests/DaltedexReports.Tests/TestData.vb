@@ -49,9 +49,13 @@ Friend Module TestData
         End Using
     End Sub
 
-    ''' <summary>Gives the report its session (cluster, property, user, session) as the filter page does.</summary>
+    ''' <summary>
+    ''' As the report page does: gives the report its session (cluster, property, user, session, lexicon), then
+    ''' has it register its choices (InitializeFilterSelection), which the test then fills.
+    ''' </summary>
     Function Prepare(Of T As ReportBaseNew)(Report As T) As T
-        Report.FilterCriteiraObj.CommonVeriables = New CommonVeriables With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .UserID = UserID, .SessionID = Session}
+        Report.FilterCriteiraObj.CommonVeriables = New CommonVeriables With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .UserID = UserID, .SessionID = Session, .Lexicon = New Lexicon()}
+        Report.InitializeFilterSelection()
         Return Report
     End Function
 
@@ -68,16 +72,35 @@ Friend Module TestData
     End Sub
 
     ''' <summary>
-    ''' Runs the report as the viewer does: its data registered with the engine stand-in under each list's
-    ''' row type name; returns the rows the engine holds for that name.
+    ''' Runs the report as the report page does: GenerateReport() puts it together (template, data, variables,
+    ''' processing method) and the engine stand-in renders it. Returns the rendered report.
     ''' </summary>
+    Function Generate(Report As ReportBaseNew) As Stimulsoft.Report.StiReport
+        Dim Engine = Report.GenerateReport()
+        Engine.Render()
+        Return Engine
+    End Function
+
+    ''' <summary>The rendered report's lines, one a line, as the stand-in prints them.</summary>
+    Function Rendered(Report As ReportBaseNew) As String
+        Return String.Join(vbLf, Generate(Report).RenderedLines.Select(Function(L) L.ToString()))
+    End Function
+
+    ''' <summary>The rows the rendered report holds under a list name (a row type's name).</summary>
     Function EngineRows(Report As ReportBaseNew, DataName As String) As List(Of Object)
-        Dim Engine As New Stimulsoft.Report.StiReport()
-        For Each DataList As IEnumerable In Report.getDatasource()
-            Engine.RegData(DataList.GetType.GetGenericArguments()(0).Name, DataList)
-        Next
-        Dim Rows = Engine.GetRegisteredData(DataName)
-        Return If(Rows Is Nothing, New List(Of Object), Rows.Cast(Of Object)().ToList())
+        Return Rows(Generate(Report), DataName)
+    End Function
+
+    ''' <summary>The rows a generated report holds under a list name.</summary>
+    Function Rows(Engine As Stimulsoft.Report.StiReport, DataName As String) As List(Of Object)
+        Dim Data = Engine.GetRegisteredData(DataName)
+        Return If(Data Is Nothing, New List(Of Object), Data.Cast(Of Object)().ToList())
+    End Function
+
+    ''' <summary>A pay month posted (closed), as the months the page offers for a posted-month choice.</summary>
+    Function Posted(Month As PayrollMonth) As PayrollMonth
+        Month.Posted = True
+        Return Month
     End Function
 
     ''' <summary>Chooses a value of an option the report offers with its list, as the filter page does: the list's text for that value.</summary>
@@ -94,6 +117,20 @@ Friend Module TestData
         Dim First = Date.ParseExact(PayMonth, "MM/yyyy", Globalization.CultureInfo.InvariantCulture)
         Return New PayrollMonth With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .PayMonth = PayMonth, .FirstDate = First, .LastDate = First.AddMonths(1).AddDays(-1), .StartDate = First, .EndDate = First.AddMonths(1).AddDays(-1)}
     End Function
+
+    ''' <summary>The dollar and the property's payroll setup naming it the master currency.</summary>
+    Function Master() As Object()
+        Return {Dollar(), New PayrollSetup With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .MasterCurrencyCode = "USD"}}
+    End Function
+
+    ''' <summary>Puts the property in country JO, whose local currency is the dollar (which the caller adds).</summary>
+    Sub InCountry(ConnStr As String)
+        Add(ConnStr, New Country With {.ClusterCode = Cluster, .CountryCode = "JO", .CountryName = "Jordan", .LocalCurrencyCode = "USD"})
+        Using Cxt As New DaltedexEntities(ConnStr)
+            Cxt.Set(Of [Property])().Single().CountryCode = "JO"
+            Cxt.SaveChanges()
+        End Using
+    End Sub
 
     Function Dollar() As Currency
         Return New Currency With {.ClusterCode = Cluster, .CurrencyCode = "USD", .CurrencyName = "Dollar", .CurrencyDecimals = 2}

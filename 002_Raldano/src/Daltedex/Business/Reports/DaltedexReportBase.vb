@@ -46,6 +46,10 @@ Partial Public MustInherit Class DaltedexReportBase
                 Layout.GroupBySortingValue = Helper.GetSortGroupByOption(FilterCriteiraObj).GetValueOrDefault()
                 Layout.AdminUnitsLevelName = Helper.GetLevelNames(DataContext, ClusterCode, PropertyCode, DisplayAlternateNames)
                 Layout.UseMultiCurrencyFlag = UseMultiCurrency
+                ' The regular cell style's sizes where the report sets none: GetStyle names a report's style
+                ' sheet, CellSize names component styles only for the cell styles (Regular, Small, XSmall),
+                ' and the cross-tab group rows format that name (ArgumentNullException with none).
+                If Layout.CellSizeObject Is Nothing Then Layout.CellSizeObject = CellSize.GetDefualt(ReportStyle.Regular)
             End If
             Return Method
         End Get

@@ -18,9 +18,13 @@ Namespace Daltedex.Business.Reports
     Public Enum ReportHorizatalColumnTypeEnum
         Employee = CrossTabComponentValueFormatType.Count
     End Enum
-    ''' <summary>Where a summary sits beside its row (entry 1) and its total (entry 2).</summary>
-    Public Enum RelativePosEnum
-        Sum2Left
-        Total
-    End Enum
+    ''' <summary>
+    ''' Where a summary sits beside its row (entry 1: summed) and its total (entry 2: its format is entry 3).
+    ''' The reports pass these with ToString and the processing method reads the entries as numbers, so they
+    ''' are Integer constants (an Enum's ToString gives its name: "Total" is no number).
+    ''' </summary>
+    Public NotInheritable Class RelativePosEnum
+        Public Const Sum2Left As Integer = ReportAggregateMode.Sum
+        Public Const Total As Integer = CrossTabComponentValueFormatType.Expression
+    End Class
 End Namespace
