@@ -287,10 +287,14 @@ Public Class FamilyTests
         Dim Report = Prepare(New AllowancesAndDeductionsByMonthReport(ConnStr, SourceEnum.Payroll))
         SetPayMonth(Report, "02/2024")
 
-        Dim Rows = EngineRows(Report, "PayrollReportView").Cast(Of PayrollReportView)().ToList()
+        Dim Engine = Generate(Report)
+        Dim Rows = RowsOf(Engine, "PayrollReportView").Cast(Of PayrollReportView)().ToList()
 
         Assert.Equal({"7:Housing:01/2024:80", "7:Housing:02/2024:90", "8:Loan:02/2024:30"},
                      Rows.Select(Function(R) R.RecordTypeCode & ":" & R.DetailName & ":" & R.PayMonth & ":" & R.Amount.ToString("0")))
+        ' The rendered cross-tab sums each line over its months.
+        Assert.EndsWith("| 170", RenderedLine(Engine, "Housing").TrimEnd(" "c, "|"c))
+        Assert.EndsWith("| 30", RenderedLine(Engine, "Loan").TrimEnd(" "c, "|"c))
     End Sub
 
     ' Age bands: each employee's age in whole years and its band of the report's rank step (10 years

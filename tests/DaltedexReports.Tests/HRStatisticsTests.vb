@@ -72,8 +72,8 @@ Public Class HRStatisticsTests
 
         Dim Engine = Generate(Report)
 
-        Dim Profile = DirectCast(Assert.Single(Rows(Engine, "EmployeeProfileView")), EmployeeProfileView)
-        Dim Dependant = DirectCast(Assert.Single(Rows(Engine, "EmployeeDependantView")), EmployeeDependantView)
+        Dim Profile = DirectCast(Assert.Single(RowsOf(Engine, "EmployeeProfileView")), EmployeeProfileView)
+        Dim Dependant = DirectCast(Assert.Single(RowsOf(Engine, "EmployeeDependantView")), EmployeeDependantView)
 
         Assert.Equal("000001", Profile.EmployeeNumber)
         Assert.Equal("Staff", Profile.EmployeeTypeName)

@@ -64,6 +64,16 @@ Public Class MoreReportTests
         Assert.Equal(4D, Row.PaidHours)
     End Sub
 
+    ' A filter the report refuses (no pay month chosen) answers GenerateReport with the report's own exception.
+    <Fact>
+    Public Sub Overtime_without_a_pay_month_is_refused_with_the_reports_own_exception()
+        Dim ConnStr = NewConnectionString()
+        Seed(ConnStr, "000001:S")
+        Dim Report = Prepare(New MonthlyOvertimeReport(ConnStr, SourceEnum.Payroll))
+
+        Assert.Throws(Of Raldano.Daltedex.Entities.Extensions.ReportException)(Function() Report.GenerateReport())
+    End Sub
+
     ' Key HR statistics: the head count of each month up to the pay month, its split by years of service
     ' (share of the head count), last year's head count and the growth over it.
     <Fact>

@@ -61,10 +61,12 @@ Public Class OptionTests
         Report.FilterCriteiraObj.DateSelectionList.Single(Function(D) D.Key = DateSelectionEnum.FromPayMonth).Value = "02/2024"
         Report.FilterCriteiraObj.DateSelectionList.Single(Function(D) D.Key = DateSelectionEnum.ToPayMonth).Value = "03/2024"
 
-        Dim Rows = EngineRows(Report, "PayrollReportView").Cast(Of PayrollReportView)().ToList()
+        Dim Engine = Generate(Report)
+        Dim Rows = RowsOf(Engine, "PayrollReportView").Cast(Of PayrollReportView)().ToList()
 
         Assert.Equal({"02/2024", "03/2024"}, Rows.Select(Function(R) R.DetailCode))
-        Assert.Equal(95D, Rows.Sum(Function(R) R.Amount))
+        ' The rendered cross-tab gives the employee's tax over the chosen months.
+        Assert.EndsWith("| 95", RenderedLine(Engine, "000001").TrimEnd(" "c, "|"c))
     End Sub
 
     ' A date range offered under other names (training course attendance: From, To) is read as the

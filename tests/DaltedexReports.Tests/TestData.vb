@@ -81,18 +81,18 @@ Friend Module TestData
         Return Engine
     End Function
 
-    ''' <summary>The rendered report's lines, one a line, as the stand-in prints them.</summary>
-    Function Rendered(Report As ReportBaseNew) As String
-        Return String.Join(vbLf, Generate(Report).RenderedLines.Select(Function(L) L.ToString()))
+    ''' <summary>The rendered line that holds a text (Nothing where none does), as the stand-in prints it.</summary>
+    Function RenderedLine(Engine As Stimulsoft.Report.StiReport, Text As String) As String
+        Return Engine.RenderedLines.Select(Function(L) L.ToString()).FirstOrDefault(Function(L) L.Contains(Text))
     End Function
 
     ''' <summary>The rows the rendered report holds under a list name (a row type's name).</summary>
     Function EngineRows(Report As ReportBaseNew, DataName As String) As List(Of Object)
-        Return Rows(Generate(Report), DataName)
+        Return RowsOf(Generate(Report), DataName)
     End Function
 
     ''' <summary>The rows a generated report holds under a list name.</summary>
-    Function Rows(Engine As Stimulsoft.Report.StiReport, DataName As String) As List(Of Object)
+    Function RowsOf(Engine As Stimulsoft.Report.StiReport, DataName As String) As List(Of Object)
         Dim Data = Engine.GetRegisteredData(DataName)
         Return If(Data Is Nothing, New List(Of Object), Data.Cast(Of Object)().ToList())
     End Function
