@@ -89,12 +89,8 @@ Public Class FamilyTests
     Public Sub Social_security_subscription_forms_are_for_the_members_paid_in_the_pay_month()
         Dim ConnStr = NewConnectionString()
         Seed(ConnStr, "000001:S", "000002:S")
-        Add(ConnStr, Dollar(), New Country With {.ClusterCode = Cluster, .CountryCode = "JO", .CountryName = "Jordan", .LocalCurrencyCode = "USD"},
-            Month("03/2024"), Payroll("03/2024", "000001", 1000D), Payroll("03/2024", "000002", 800D))
-        Using Cxt As New Raldano.Daltedex.EntityFramework.DaltedexEntities(ConnStr)
-            Cxt.Set(Of [Property])().Single().CountryCode = "JO"
-            Cxt.SaveChanges()
-        End Using
+        Add(ConnStr, Dollar(), Month("03/2024"), Payroll("03/2024", "000001", 1000D), Payroll("03/2024", "000002", 800D))
+        InCountry(ConnStr)
         Change(ConnStr, "000001", Sub(E)
                                       E.SSMember = True
                                       E.SSNumber = "SS-1"
@@ -117,16 +113,12 @@ Public Class FamilyTests
         Dim ConnStr = NewConnectionString()
         Seed(ConnStr, "000001:S", "000002:S")
         Add(ConnStr, Dollar(),
-            New Country With {.ClusterCode = Cluster, .CountryCode = "JO", .CountryName = "Jordan", .LocalCurrencyCode = "USD"},
             New PropertyPreference With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .AlternateLanguageCode = "ENG", .MinimumAdminUnitLevel = 1, .MaximumAdminUnitLevel = 3},
             Month("03/2024"), Payroll("03/2024", "000001", 1000D, 50D, 1.0), Payroll("03/2024", "000002", 2000D, 80D, 0.5),
             New Allowance With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .AllowanceCode = "CAR", .AllowanceName = "Car", .Inkind = True, .Taxable = True},
             New Allowance With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .AllowanceCode = "MEAL", .AllowanceName = "Meal", .Inkind = True, .Taxable = False},
             PaidAllowance("03/2024", "CAR", 200D), PaidAllowance("03/2024", "MEAL", 40D), PaidAllowance("03/2024", "CAR", 100D, "000002"))
-        Using Cxt As New Raldano.Daltedex.EntityFramework.DaltedexEntities(ConnStr)
-            Cxt.Set(Of [Property])().Single().CountryCode = "JO"
-            Cxt.SaveChanges()
-        End Using
+        InCountry(ConnStr)
         Dim Report = Prepare(New AR2Report(ConnStr, SourceEnum.Payroll))
         SetPayMonth(Report, "03/2024")
 
