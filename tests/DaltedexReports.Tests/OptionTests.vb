@@ -91,6 +91,24 @@ Public Class OptionTests
         Assert.Equal(#3/4/2024#, Row.StartDate)
     End Sub
 
+    ' The sort and the grouping the page chooses are stored as their lists' Integer keys; the report reads
+    ' them as its sort and grouping (overtime: sorted by number, grouped by document).
+    <Fact>
+    Public Sub Overtime_reads_the_sort_and_grouping_chosen_by_their_keys()
+        Dim ConnStr = NewConnectionString()
+        Seed(ConnStr, "000001:S")
+        Add(ConnStr, Month("03/2024"))
+        Dim Report = Prepare(New MonthlyOvertimeReport(ConnStr, SourceEnum.Payroll))
+        Report.FilterCriteiraObj.DateSelectionList.Single(Function(D) D.Key = DateSelectionEnum.CurrentPayMonth).Value = "03/2024"
+        Report.FilterCriteiraObj.SortingSelectionOption.Value = CInt(ReportSortingOption.EmployeeNumber)
+        Report.FilterCriteiraObj.GroupingSelectionOption.Value = CInt(GroupByOptions.Document)
+
+        Dim Engine = Generate(Report)
+
+        Assert.NotNull(RenderedLine(Engine, "SortByCode=True"))
+        Assert.NotNull(RenderedLine(Engine, "GroupByDocument=True"))
+    End Sub
+
     ''' <summary>As the filter page does: the listed choice registered under the caption takes the text of the item with the key.</summary>
     Private Sub Choose(Report As ReportBaseNew, CaptionKey As String, Key As String)
         Dim Choice = Report.FilterCriteiraObj.OtherOptionsSelectionList.OfType(Of DataSourceSelection(Of OtherOptionsEnum, KeyValuePair(Of String, String)))().
