@@ -38,7 +38,6 @@ Public Class FamilyTests
         Add(ConnStr, Termination("000001", #3/15/2024#, "03/2024", False), Termination("000002", #3/20/2024#, "03/2024", True),
             Termination("000003", #2/10/2024#, "02/2024", False))
         Dim Report = Prepare(New TerminatedEmployeesReport(ConnStr, SourceEnum.HumanResources))
-        Report.RegisterDateOptions()
         SetPayMonth(Report, "03/2024")
 
         Dim Row = DirectCast(Assert.Single(EngineRows(Report, "EmployeeView")), EmployeeView)
@@ -90,12 +89,8 @@ Public Class FamilyTests
     Public Sub Social_security_subscription_forms_are_for_the_members_paid_in_the_pay_month()
         Dim ConnStr = NewConnectionString()
         Seed(ConnStr, "000001:S", "000002:S")
-        Add(ConnStr, Dollar(), New Country With {.ClusterCode = Cluster, .CountryCode = "JO", .CountryName = "Jordan", .LocalCurrencyCode = "USD"},
-            Month("03/2024"), Payroll("03/2024", "000001", 1000D), Payroll("03/2024", "000002", 800D))
-        Using Cxt As New Raldano.Daltedex.EntityFramework.DaltedexEntities(ConnStr)
-            Cxt.Set(Of [Property])().Single().CountryCode = "JO"
-            Cxt.SaveChanges()
-        End Using
+        Add(ConnStr, Dollar(), Month("03/2024"), Payroll("03/2024", "000001", 1000D), Payroll("03/2024", "000002", 800D))
+        InCountry(ConnStr)
         Change(ConnStr, "000001", Sub(E)
                                       E.SSMember = True
                                       E.SSNumber = "SS-1"
@@ -118,16 +113,12 @@ Public Class FamilyTests
         Dim ConnStr = NewConnectionString()
         Seed(ConnStr, "000001:S", "000002:S")
         Add(ConnStr, Dollar(),
-            New Country With {.ClusterCode = Cluster, .CountryCode = "JO", .CountryName = "Jordan", .LocalCurrencyCode = "USD"},
             New PropertyPreference With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .AlternateLanguageCode = "ENG", .MinimumAdminUnitLevel = 1, .MaximumAdminUnitLevel = 3},
             Month("03/2024"), Payroll("03/2024", "000001", 1000D, 50D, 1.0), Payroll("03/2024", "000002", 2000D, 80D, 0.5),
             New Allowance With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .AllowanceCode = "CAR", .AllowanceName = "Car", .Inkind = True, .Taxable = True},
             New Allowance With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .AllowanceCode = "MEAL", .AllowanceName = "Meal", .Inkind = True, .Taxable = False},
             PaidAllowance("03/2024", "CAR", 200D), PaidAllowance("03/2024", "MEAL", 40D), PaidAllowance("03/2024", "CAR", 100D, "000002"))
-        Using Cxt As New Raldano.Daltedex.EntityFramework.DaltedexEntities(ConnStr)
-            Cxt.Set(Of [Property])().Single().CountryCode = "JO"
-            Cxt.SaveChanges()
-        End Using
+        InCountry(ConnStr)
         Dim Report = Prepare(New AR2Report(ConnStr, SourceEnum.Payroll))
         SetPayMonth(Report, "03/2024")
 
@@ -147,7 +138,7 @@ Public Class FamilyTests
         Seed(ConnStr, "000001:S", "000002:S", "000003:S")
         Add(ConnStr, New Country With {.ClusterCode = Cluster, .CountryCode = "JO", .NationalityName = "Jordanian"},
             New Country With {.ClusterCode = Cluster, .CountryCode = "EG", .NationalityName = "Egyptian"},
-            Month("03/2024"), Payroll("03/2024", "000001", 1000D), Payroll("03/2024", "000002", 1000D))
+            Posted(Month("03/2024")), Payroll("03/2024", "000001", 1000D), Payroll("03/2024", "000002", 1000D))
         For Each Number In {"000001", "000003"}
             Change(ConnStr, Number, Sub(E) E.NationalityCode = "JO")
         Next
@@ -264,7 +255,6 @@ Public Class FamilyTests
             New MonthlyExchangeRate With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .PayMonth = "03/2024", .CurrencyCode = "USD", .ExchangeRate = 0.5},
             Month("03/2024"), Payroll("03/2024", "000001", 1000D), Payroll("03/2024", "000002", 300D, 0D, 2.0), Uncalculated)
         Dim Report = Prepare(New MonthlyPayRollManagementReport(ConnStr, SourceEnum.Payroll))
-        Report.RegisterOtherOptions()
         ChooseOther(Report, EmployeeStatus.Current)
         SetPayMonth(Report, "03/2024")
 
@@ -279,6 +269,7 @@ Public Class FamilyTests
     Public Sub Allowances_and_deductions_by_month_sum_each_line_per_month_of_the_year()
         Dim ConnStr = NewConnectionString()
         Seed(ConnStr, "000001:S")
+        Add(ConnStr, Master())
         Add(ConnStr, Month("12/2023"), Month("01/2024"), Month("02/2024"),
             Payroll("12/2023", "000001", 1000D), Payroll("01/2024", "000001", 1000D), Payroll("02/2024", "000001", 1000D),
             New Allowance With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .AllowanceCode = "HSG", .AllowanceName = "Housing"},
@@ -288,10 +279,14 @@ Public Class FamilyTests
         Dim Report = Prepare(New AllowancesAndDeductionsByMonthReport(ConnStr, SourceEnum.Payroll))
         SetPayMonth(Report, "02/2024")
 
-        Dim Rows = EngineRows(Report, "PayrollReportView").Cast(Of PayrollReportView)().ToList()
+        Dim Engine = Generate(Report)
+        Dim Rows = RowsOf(Engine, "PayrollReportView").Cast(Of PayrollReportView)().ToList()
 
         Assert.Equal({"7:Housing:01/2024:80", "7:Housing:02/2024:90", "8:Loan:02/2024:30"},
                      Rows.Select(Function(R) R.RecordTypeCode & ":" & R.DetailName & ":" & R.PayMonth & ":" & R.Amount.ToString("0")))
+        ' The rendered cross-tab sums each line over its months.
+        Assert.EndsWith("| 170", RenderedLine(Engine, "Housing").TrimEnd(" "c, "|"c))
+        Assert.EndsWith("| 30", RenderedLine(Engine, "Loan").TrimEnd(" "c, "|"c))
     End Sub
 
     ' Age bands: each employee's age in whole years and its band of the report's rank step (10 years
@@ -302,7 +297,6 @@ Public Class FamilyTests
         Seed(ConnStr, "000001:S")
         Change(ConnStr, "000001", Sub(E) E.BirthDate = Date.Today.AddDays(-33 * 365))
         Dim Report = Prepare(New EmployeesByAgeReport(ConnStr, SourceEnum.HumanResources))
-        Report.RegisterOtherOptions()
 
         Dim Row = DirectCast(Assert.Single(EngineRows(Report, "EmployeesByAgeView")), EmployeesByAgeView)
 
@@ -457,6 +451,7 @@ Public Class FamilyTests
 
 
     Private Sub SetPayMonthRange(Report As ReportBaseNew, FromMonth As String, ToMonth As String)
+        Report.FilterCriteiraObj.DateSelectionList.RemoveAll(Function(D) D.Key = DateSelectionEnum.PayMonthFrom Or D.Key = DateSelectionEnum.PayMonthTo)
         Report.FilterCriteiraObj.DateSelectionList.Add(New FilterSelection(Of DateSelectionEnum)(DateSelectionEnum.PayMonthFrom, FromMonth))
         Report.FilterCriteiraObj.DateSelectionList.Add(New FilterSelection(Of DateSelectionEnum)(DateSelectionEnum.PayMonthTo, ToMonth))
     End Sub
@@ -510,7 +505,6 @@ Public Class FamilyTests
             New MonthlyExchangeRate With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .PayMonth = "03/2024", .CurrencyCode = "USD", .ExchangeRate = 0.5},
             Month("03/2024"), Payroll("03/2024", "000001", 1000D), Payroll("03/2024", "000002", 300D, 0D, 2.0), Uncalculated)
         Dim Report = Prepare(New MonthlyPayRollManagementReport(ConnStr, SourceEnum.Payroll))
-        Report.RegisterOtherOptions()
         ChooseOther(Report, EmployeeStatus.Current)
         SetPayMonth(Report, "03/2024")
 

@@ -35,7 +35,23 @@ Partial Public MustInherit Class DaltedexReportBase
 
     Public Overrides ReadOnly Property ProcessMethod As BaseProcessingMethod
         Get
-            Return GetProcessMethod()
+            Dim Method = GetProcessMethod()
+            ' What the report page handed a layout: the grouping and sorting chosen, the property's admin
+            ' unit level names for its captions and the payroll setup's multi-currency flag (as the Bayan
+            ' report base does).
+            Dim Layout = TryCast(Method, ReportProcessingMethod)
+            If Layout IsNot Nothing Then
+                Layout.GroupByOption = Helper.GetGroupByOption(FilterCriteiraObj).GetValueOrDefault()
+                Layout.ReportSortingValue = Helper.GetSortByOption(FilterCriteiraObj).GetValueOrDefault()
+                Layout.GroupBySortingValue = Helper.GetSortGroupByOption(FilterCriteiraObj).GetValueOrDefault()
+                Layout.AdminUnitsLevelName = Helper.GetLevelNames(DataContext, ClusterCode, PropertyCode, DisplayAlternateNames)
+                Layout.UseMultiCurrencyFlag = UseMultiCurrency
+                ' The regular cell style's sizes where the report sets none: GetStyle names a report's style
+                ' sheet, CellSize names component styles only for the cell styles (Regular, Small, XSmall),
+                ' and the cross-tab group rows format that name (ArgumentNullException with none).
+                If Layout.CellSizeObject Is Nothing Then Layout.CellSizeObject = CellSize.GetDefualt(ReportStyle.Regular)
+            End If
+            Return Method
         End Get
     End Property
 
