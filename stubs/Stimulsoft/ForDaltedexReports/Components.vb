@@ -349,6 +349,8 @@ Namespace Stimulsoft.Report.Components.TextFormats
         End Sub
         Public Property StringFormat As String
         Public Overrides Function Format(ByVal value As Object) As String
+            ' "D" formats whole numbers; a sum the cross-tab makes reaches it as a Decimal.
+            If TypeOf value Is Decimal AndAlso If(StringFormat, "").StartsWith("D", StringComparison.OrdinalIgnoreCase) Then value = Decimal.ToInt64(Decimal.Truncate(CDec(value)))
             Dim f = TryCast(value, IFormattable)
             If f Is Nothing OrElse String.IsNullOrEmpty(StringFormat) Then Return MyBase.Format(value)
             Return f.ToString(StringFormat, Globalization.CultureInfo.InvariantCulture)

@@ -188,7 +188,7 @@ Public MustInherit Class ReportBaseNew
     ''' </summary>
     Public Overridable Function GenerateReport() As StiReport
         Dim MyReport As New StiReport
-        ' A report with no template in the resources (LoadReport gives Nothing) keeps the engine's empty report.
+        ' A report with no template in the resources (LoadReport gives Nothing) keeps the engine's empty report, with no layout to lay out.
         Dim Template As Byte() = LoadReport()
         If Template IsNot Nothing Then MyReport.Load(Template)
         For Each DataList As IEnumerable In DatasourceList
@@ -200,7 +200,7 @@ Public MustInherit Class ReportBaseNew
             MyReport.Dictionary.Variables.Add(New Stimulsoft.Report.Dictionary.StiVariable(Arr.Key, Arr.Value))
         Next
         Dim Method As BaseProcessingMethod = ProcessMethod
-        If Method Is Nothing Then
+        If Method Is Nothing OrElse Template Is Nothing Then
             MyReport.Compile()
             Return MyReport
         End If
