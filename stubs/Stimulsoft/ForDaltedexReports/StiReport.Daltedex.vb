@@ -86,6 +86,7 @@ Namespace Stimulsoft.Report
         Public Function GetComponents() As StiComponentsCollection
             Dim all As New StiComponentsCollection()
             For Each p In Pages
+                all.Add(p)
                 For Each c In p.GetComponentsList()
                     all.Add(c)
                 Next
