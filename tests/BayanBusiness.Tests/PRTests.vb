@@ -49,6 +49,37 @@ Public Class PRTests
     End Sub
 
     ''' <summary>
+    ''' A ticket every 12 months, given by a movement, accrues 1/12 of the 600 ticket each month and
+    ''' is paid as the ticket allowance; applying the movement keeps its new months per ticket.
+    ''' </summary>
+    <Fact>
+    Public Sub TicketEntitlementAccruesAndIsPaidAsTheTicketAllowance()
+        Dim C As String = TestData.Cluster, P As String = TestData.Prop
+        TestData.Add(ConnStr, New AgeGroup With {.ClusterCode = C, .PropertyCode = P, .AgeGroupCode = "AD", .AgeGroupName = "Adult", .AgeLimit = 120D},
+                     New TicketSector With {.ClusterCode = C, .PropertyCode = P, .SectorCode = "BEY", .SectorName = "Beirut"},
+                     New TicketClass With {.ClusterCode = C, .PropertyCode = P, .ClassCode = "EC", .ClassName = "Economy"},
+                     New TicketCost With {.ClusterCode = C, .PropertyCode = P, .SectorCode = "BEY", .ClassCode = "EC", .AgeGroupCode = "AD", .Cost = 600D},
+                     New Allowance With {.ClusterCode = C, .PropertyCode = P, .AllowanceCode = "TK", .AllowanceName = "Ticket"},
+                     New PropertySignificantAllowance With {.ClusterCode = C, .PropertyCode = P, .AllowanceKey = "TKT", .AllowanceCode = "TK"})
+        Using Cxt As New BayanEntities(ConnStr)
+            Cxt.Set(Of TicketSetup)().Single().UseTicketAccruals = True
+            Cxt.SaveChanges()
+        End Using
+        Dim Movement As New EmployeeMovement With {.ClusterCode = C, .PropertyCode = P, .EmployeeNumber = "000002", .MovementID = 1, .MovementDate = #1/1/2024#,
+            .EmployeeMovementTicketEntitlement = New EmployeeMovementTicketEntitlement With {.ClusterCode = C, .PropertyCode = P, .MovementID = 1,
+                .NewTicketEntitlement = True, .NewMonthsPerTicketEntitlement = 12, .NewTicketSectorCode = "BEY", .NewTicketClassCode = "EC"}}
+        Movement.EmployeeMovementDetails.Add(New EmployeeMovementDetail With {.ClusterCode = C, .MovementID = 1, .MovementTypeID = 8})
+        Call New Raldano.Bayan.Business.HR.HR(ConnStr).InsertEmployeeMovement(Movement, 1)
+
+        Dim Payroll As MonthlyPayroll = Calculate()
+
+        Assert.Equal(50D, Payroll.MonthlyPayrollAllowances.Single(Function(A) A.AllowanceCode = "TK").TotalAmount)
+        Using Cxt As New BayanEntities(ConnStr)
+            Assert.Equal(12, Cxt.Employees.Single(Function(E) E.EmployeeNumber = "000002").MonthsPerTicketEntitlement)
+        End Using
+    End Sub
+
+    ''' <summary>
     ''' Monthly (not incremental) income tax: the month's taxable income is the basic salary and the
     ''' non-recurring allowances, so the recurring housing allowance stays out of it.
     ''' </summary>

@@ -141,7 +141,7 @@ Namespace Bayan.Business.PR
                         Case MovementTypeEnum.TicketEntitlementChange
                             'Apply employee ticket
                             If movement.EmployeeMovementTicketEntitlement IsNot Nothing Then
-                                GetHR().UpdateEmployeeTicketDetails(EmpData, movement.EmployeeMovementTicketEntitlement.StartDate, movement.EmployeeMovementTicketEntitlement.NewTicketEntitlement, movement.EmployeeMovementTicketEntitlement.OldMonthsPerTicketEntitlement, movement.EmployeeMovementTicketEntitlement.NewTicketSectorCode, movement.EmployeeMovementTicketEntitlement.NewTicketClassCode, PayrollMonth, False)
+                                GetHR().UpdateEmployeeTicketDetails(EmpData, movement.EmployeeMovementTicketEntitlement.StartDate, movement.EmployeeMovementTicketEntitlement.NewTicketEntitlement, movement.EmployeeMovementTicketEntitlement.NewMonthsPerTicketEntitlement, movement.EmployeeMovementTicketEntitlement.NewTicketSectorCode, movement.EmployeeMovementTicketEntitlement.NewTicketClassCode, PayrollMonth, False)
                             End If
 
                             'Apply dependant ticket
