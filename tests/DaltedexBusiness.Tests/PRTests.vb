@@ -105,6 +105,20 @@ Public Class PRTests
     End Sub
 
     <Fact>
+    Public Sub PrepareEmployeeTerminationCalculation_applies_the_months_new_ticket_entitlement()
+        TestData.Add(ConnStr, New EmployeeMovement With {.ClusterCode = C, .PropertyCode = P, .EmployeeNumber = E, .MovementID = 1, .MovementDate = #1/10/2024#, .PayMonth = "01/2024"},
+                     New EmployeeMovementDetail With {.ClusterCode = C, .MovementID = 1, .MovementTypeID = 8},
+                     New EmployeeMovementTicketEntitlement With {.ClusterCode = C, .PropertyCode = P, .MovementID = 1, .StartDate = #1/10/2024#, .OldTicketEntitlement = False,
+                                                                 .NewTicketEntitlement = True, .NewMonthsPerTicketEntitlement = 12})
+
+        Calculate()
+
+        Dim Employee = TestData.Stored(Of Employee)(ConnStr).Single(Function(X) X.EmployeeNumber = E)
+        Assert.True(Employee.TicketEntitlement)
+        Assert.Equal(12, Employee.MonthsPerTicketEntitlement)
+    End Sub
+
+    <Fact>
     Public Sub StartEmployeeTerminationCalculation_is_refused_while_a_significant_allowance_is_unmapped()
         Using Cxt As New Raldano.Daltedex.EntityFramework.DaltedexEntities(ConnStr)
             Cxt.Set(Of PropertySignificantAllowance)().Remove(Cxt.Set(Of PropertySignificantAllowance)().Single(Function(A) A.AllowanceKey = "OVT"))

@@ -185,7 +185,7 @@ Partial Public Class PR
                         Case MovementTypes.TicketMovements
                             'Apply employee ticket
                             If movement.EmployeeMovementTicketEntitlement IsNot Nothing Then
-                                GetHR().UpdateEmployeeTicketDetails(EmpData, movement.EmployeeMovementTicketEntitlement.StartDate, movement.EmployeeMovementTicketEntitlement.NewTicketEntitlement, movement.EmployeeMovementTicketEntitlement.OldMonthsPerTicketEntitlement, movement.EmployeeMovementTicketEntitlement.NewTicketSectorCode, movement.EmployeeMovementTicketEntitlement.NewTicketClassCode, PayrollMonth, False)
+                                GetHR().UpdateEmployeeTicketDetails(EmpData, movement.EmployeeMovementTicketEntitlement.StartDate, movement.EmployeeMovementTicketEntitlement.NewTicketEntitlement, movement.EmployeeMovementTicketEntitlement.NewMonthsPerTicketEntitlement, movement.EmployeeMovementTicketEntitlement.NewTicketSectorCode, movement.EmployeeMovementTicketEntitlement.NewTicketClassCode, PayrollMonth, False)
                             End If
 
                             'Apply dependant ticket
