@@ -242,7 +242,8 @@ Public Class FamilyTests
     End Sub
 
     ' Payroll management: the calculated payrolls of the pay month in the master currency (the
-    ' payroll's rate over the master currency's rate of the month); a payroll not calculated is left out.
+    ' payroll's rate over the master currency's rate of the month); a payroll not calculated is left out,
+    ' and the summary totals agree with the detail rows.
     <Fact>
     Public Sub Payroll_management_gives_the_calculated_payrolls_in_the_master_currency()
         Dim ConnStr = NewConnectionString()
@@ -261,6 +262,9 @@ Public Class FamilyTests
         Dim Rows = EngineRows(Report, "MonthlyPayRollManagementView").Cast(Of MonthlyPayRollManagementView)().OrderBy(Function(R) R.EmployeeNumber).ToList()
 
         Assert.Equal({"000001:2000", "000002:1200"}, Rows.Select(Function(R) R.EmployeeNumber & ":" & R.NetSalary.ToString("0")))
+        ' The summary totals agree with the detail rows.
+        Dim Totals = DirectCast(Assert.Single(EngineRows(Report, "SummeryTotalsView")), SummeryTotalsView)
+        Assert.Equal(3200.0, Totals.TotalPayments, 6)
     End Sub
 
     ' Allowances and deductions by month: each allowance and deduction summed over the employees per pay
@@ -488,29 +492,5 @@ Public Class FamilyTests
         Return New EmployeeVacation With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .EmployeeNumber = "000001", .VacationTypeCode = "AL", .AdjustmentFlag = If(Credit, "C", "N"),
                                           .StartDate = StartDate, .EndDate = StartDate.AddDays(CDbl(Days) - 1), .VacationDays = Days, .Credit = Credit}
     End Function
-
-
-
-    ' Payroll management's summary totals agree with its detail rows: calculated payrolls only, in the
-    ' master currency.
-    <Fact>
-    Public Sub Payroll_management_totals_agree_with_the_detail_rows()
-        Dim ConnStr = NewConnectionString()
-        Seed(ConnStr, "000001:S", "000002:S", "000003:S")
-        Change(ConnStr, "000002", Sub(E) E.CurrencyCode = "EUR")
-        Dim Uncalculated = Payroll("03/2024", "000003", 700D)
-        Uncalculated.Calculated = False
-        Add(ConnStr, Dollar(), New Currency With {.ClusterCode = Cluster, .CurrencyCode = "EUR", .CurrencyName = "Euro", .CurrencyDecimals = 2},
-            New PayrollSetup With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .MasterCurrencyCode = "USD"},
-            New MonthlyExchangeRate With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .PayMonth = "03/2024", .CurrencyCode = "USD", .ExchangeRate = 0.5},
-            Month("03/2024"), Payroll("03/2024", "000001", 1000D), Payroll("03/2024", "000002", 300D, 0D, 2.0), Uncalculated)
-        Dim Report = Prepare(New MonthlyPayRollManagementReport(ConnStr, SourceEnum.Payroll))
-        ChooseOther(Report, EmployeeStatus.Current)
-        SetPayMonth(Report, "03/2024")
-
-        Dim Totals = DirectCast(Assert.Single(EngineRows(Report, "SummeryTotalsView")), SummeryTotalsView)
-
-        Assert.Equal(3200.0, Totals.TotalPayments, 6)
-    End Sub
 
 End Class
