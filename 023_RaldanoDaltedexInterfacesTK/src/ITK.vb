@@ -211,6 +211,24 @@ Public Interface ITK
     <OperationContract()>
     Function AttendancePeriodIsApproved(ClusterCode As String, PropertyCode As String, EmployeeNumber As String, StartDate As Date, EndDate As Date) As Boolean
 
+    <OperationContract()>
+    Function ProcessTKRecordFromDevice(ByVal ClusterCode As String, ByVal SwipeDate As Date, ByVal DirectionCode As String, ByVal TKNumber As String, ByVal DeviceNumber As String, ByVal FunctionKey As String) As String
+
+    <OperationContract()>
+    Function GetSummationApprovedTKDailySheet(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal PayRollMonth As String, ByVal TkFromDate As Date, ByVal TkToDate As Date, ByVal AdminUnitID As Integer, ByVal OccupationCode As String, ByVal EmployeeTypeCode As String) As List(Of Entities.Extensions.AnonymousTypes.MonthlyLatencisView)
+
+    <OperationContract()>
+    Function IFTKRecordApprovedInDailySheet(ByVal TKRecordEntity As TKRecord) As Boolean
+
+    <OperationContract()>
+    Function GetEmployeeMaxMonthlyLeaveHours(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal VactionTypeCode As String) As Decimal
+
+    <OperationContract()>
+    Sub DeleteVacationTypeArray(ByVal VacationTypesArray As VacationTypesArray, Optional ByVal Commit As Boolean = False)
+
+    <OperationContract()>
+    Sub SaveDegreeArraysSelection(ByVal ClusterCode As String, ByVal SessionID As String, ByVal DegreeCodes As List(Of String))
+
 #Region "Called through GetTK()"
 
     <OperationContract()>

@@ -102,7 +102,7 @@ Namespace Daltedex.Business.PR
 
         End Sub
 
-        Private Function GetVacationTypesForAccuralPayment(ClusterCode As String, PropertyCode As String) As IQueryable(Of VacationType)
+        Private Function GetVacationTypesForAccuralPayment(ClusterCode As String, PropertyCode As String) As IQueryable(Of VacationType) Implements IPR.GetVacationTypesForAccuralPaymentsSheet
 
             Dim upperresult = Me.GetST().GetVacationTypes(ClusterCode, PropertyCode)
 

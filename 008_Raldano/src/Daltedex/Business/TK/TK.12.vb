@@ -81,7 +81,7 @@ Partial Public Class TK
                                               RecordDirectionCode As String, _
                                               TKNumber As String, _
                                               DeviceNumber As String, _
-                                              FunctionKey As String) As String
+                                              FunctionKey As String) As String Implements Raldano.Daltedex.Interfaces.TK.ITK.ProcessTKRecordFromDevice
 
         ' Set only when AdjustStartTimeToShiftStartTime is on. Otherwise it keeps the DateTime
         ' default, and the same flag is passed with it to UpdateEmployeeAttendance.

@@ -11,7 +11,7 @@ Partial Public Class TK
         ''' <summary>
         ''' With Commit left False, the deletion is not committed here.
         ''' </summary>
-        Public Sub DeleteVacationTypeArray(ByVal VacationTypesArray As Entities.VacationTypesArray, Optional ByVal Commit As Boolean = False) 
+        Public Sub DeleteVacationTypeArray(ByVal VacationTypesArray As Entities.VacationTypesArray, Optional ByVal Commit As Boolean = False) Implements ITK.DeleteVacationTypeArray
 
             Dim PST As New Persistence.DBContext.VacationTypesArrayPrst(DataContext)
             Dim LstVacationTypeArray As Entities.VacationTypesArray

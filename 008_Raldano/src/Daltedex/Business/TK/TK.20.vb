@@ -10,7 +10,7 @@ Partial Public Class TK
 
 #Region "Blocking"
 
-    Public Sub SaveDegreeArraysSelection(ClusterCode As String, SessionID As String, DegreeCodes As List(Of String))
+    Public Sub SaveDegreeArraysSelection(ClusterCode As String, SessionID As String, DegreeCodes As List(Of String)) Implements Interfaces.TK.ITK.SaveDegreeArraysSelection
         Dim DegreesArrayTobeSaved = (From i In GetDegreesArray(ClusterCode, SessionID) Select i.DegreeCode).ToList
 
         ' Except is a set difference, so duplicate codes in DegreeCodes are added only once. A

@@ -16,7 +16,7 @@ Namespace Daltedex.Business.TK
         ''' Returns one row per employee with at least one approved sheet in the range. A null or
         ''' empty OccupationCode or EmployeeTypeCode means no filter on that field.
         ''' </summary>
-        Public Function GetSummationApprovedTKDailySheet(ClusterCode As String, PropertyCode As String, PayRollMonth As String, TkFromDate As Date, TkToDate As Date, AdminUnitID As Integer, OccupationCode As String, EmployeeTypeCode As String) As List(Of MonthlyLatencisView)
+        Public Function GetSummationApprovedTKDailySheet(ClusterCode As String, PropertyCode As String, PayRollMonth As String, TkFromDate As Date, TkToDate As Date, AdminUnitID As Integer, OccupationCode As String, EmployeeTypeCode As String) As List(Of MonthlyLatencisView) Implements ITK.GetSummationApprovedTKDailySheet
             Dim dbTKDailySheets = New Persistence.DBContext.TKDailySheetPrst(DataContext)
             ' The unit itself goes into the list before SetUnitIDsList runs, so the unit filter
             ' matches its own employees.

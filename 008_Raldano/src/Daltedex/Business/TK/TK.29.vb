@@ -20,7 +20,7 @@ Partial Public Class TK
     ''' <summary>
     ''' Returns True if any such row exists for the record's cluster, property, employee and day.
     ''' </summary>
-    Public Function IFTKRecordApprovedInDailySheet(TKRecordEntity As TKRecord) As Boolean
+    Public Function IFTKRecordApprovedInDailySheet(TKRecordEntity As TKRecord) As Boolean Implements ITK.IFTKRecordApprovedInDailySheet
         ' A sheet row counts if it is posted, even without approval, or if it is approved with
         ' both an approver and an approval time set. Only the calendar day of StartDate is
         ' matched, so its time of day is ignored.

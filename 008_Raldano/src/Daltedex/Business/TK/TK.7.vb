@@ -38,7 +38,7 @@ Namespace Daltedex.Business.TK
             Return res
         End Function
 
-        Public Function GetEmployeeMaxMonthlyLeaveHours(ClusterCode As String, PropertyCode As String, VactionTypeCode As String) As Decimal
+        Public Function GetEmployeeMaxMonthlyLeaveHours(ClusterCode As String, PropertyCode As String, VactionTypeCode As String) As Decimal Implements ITK.GetEmployeeMaxMonthlyLeaveHours
             Dim pstVactionType = New VacationTypePrst(DataContext)
             ' With no matching vacation type, this yields the default value rather than an error.
             ' Duplicate type rows throw.

@@ -6,6 +6,8 @@ Imports Raldano.Daltedex.Entities.Extensions.WFRequests
 Imports Raldano.Daltedex.Interfaces.HR
 
 ' IHR members that the first commit's HR holds under the same name and signature without an Implements clause: the contract reaches them here.
+' Below them, IHR members that the first commit's HR (or PR) holds under another name or form: each calls that body, with
+' the entity its keys give where the body takes the entity.
 Namespace Daltedex.Business.HR
     Partial Public Class HR
 
@@ -64,6 +66,78 @@ Namespace Daltedex.Business.HR
         Private Sub IHR_DeleteEmployee(ClusterCode As String, PropertyCode As String, EmployeeNumber As String) Implements IHR.DeleteEmployee
             DeleteEmployee(ClusterCode, PropertyCode, EmployeeNumber)
         End Sub
+
+        Public Function GetEmployeeVacationsView(ClusterCode As String, PropertyCode As String, EmployeeNumber As String, VacationYear As Integer?) As List(Of Views.HR.Transactions.Vacation) Implements IHR.GetEmployeeVacationsView
+            Return CreateEmployeeVacationsView(GetEmployeeVacations(ClusterCode, PropertyCode, EmployeeNumber), VacationYear)
+        End Function
+
+        Public Function GetEmployeeVacationsViewByVacationTypeCode(ClusterCode As String, PropertyCode As String, EmployeeNumber As String, VacationTypeCode As String, VacationYear As Integer?) As List(Of Views.HR.Transactions.Vacation) Implements IHR.GetEmployeeVacationsViewByVacationTypeCode
+            Return CreateEmployeeVacationsView(GetEmployeeVacations(ClusterCode, PropertyCode, EmployeeNumber).Where(Function(V) V.VacationTypeCode = VacationTypeCode), VacationYear)
+        End Function
+
+        ''' <summary>
+        ''' The tickets of each age group, then the vacation (HR.20), in the order the Bayan HR posts a vacation request; the
+        ''' Daltedex line holds no prepayment vacation posting, so the vacation is posted by PostEmployeeVacationRequest.
+        ''' </summary>
+        Public Sub PostVacationRequest(ClusterCode As String, PropertyCode As String, RequestID As Integer, EmployeeNumber As String, VacationRequest As VacationRequest, TicketDate As DateTime?, UserID As Integer, Commit As Boolean) Implements IHR.PostVacationRequest
+            If VacationRequest.AdultTickets > 0 Or VacationRequest.ChildTickets > 0 Or VacationRequest.InfantTickets > 0 Then ValidatePostTicketRequest(ClusterCode, PropertyCode, EmployeeNumber)
+            If VacationRequest.AdultTickets > 0 Then PostTicketRequest(ClusterCode, PropertyCode, EmployeeNumber, "A", TicketDate, VacationRequest.TicketClass, VacationRequest.TicketSector, VacationRequest.AdultTickets, RequestID, VacationRequest.Description, UserID, False)
+            If VacationRequest.ChildTickets > 0 Then PostTicketRequest(ClusterCode, PropertyCode, EmployeeNumber, "C", TicketDate, VacationRequest.TicketClass, VacationRequest.TicketSector, VacationRequest.ChildTickets, RequestID, VacationRequest.Description, UserID, False)
+            If VacationRequest.InfantTickets > 0 Then PostTicketRequest(ClusterCode, PropertyCode, EmployeeNumber, "I", TicketDate, VacationRequest.TicketClass, VacationRequest.TicketSector, VacationRequest.InfantTickets, RequestID, VacationRequest.Description, UserID, False)
+            PostEmployeeVacationRequest(ClusterCode, PropertyCode, RequestID, EmployeeNumber, VacationRequest, UserID, False)
+            SaveChanges(Commit)
+        End Sub
+
+        ''' <summary>The months and the setup flag that TerminateEmployee (HR.11) checks a termination date against.</summary>
+        Public Sub ValidateEmployeeTerminationDate(ClusterCode As String, PropertyCode As String, EmployeeNumber As String, TerminationDate As Date) Implements IHR.ValidateEmployeeTerminationDate
+            Dim CurrentPayrollMonth = GetCurrentPayrollMonth(ClusterCode, PropertyCode)
+            ValidateEmployeeTerminationDate(ClusterCode, PropertyCode, EmployeeNumber, TerminationDate, GetST.GetPreviousPayrollMonthByFirstDate(ClusterCode, PropertyCode, CurrentPayrollMonth.FirstDate), CurrentPayrollMonth, GetST.GetProperty(ClusterCode, PropertyCode).HRSetup.AllowTerminationOnClosedMonth)
+        End Sub
+
+        Public Sub CheckTransactionsAfterTerminationDate(ClusterCode As String, PropertyCode As String, EmployeeNumber As String, TerminationDate As Date) Implements IHR.CheckTransactionsAfterTerminationDate
+            CheckTransactionsAfterTerminationDate(GetEmployee(ClusterCode, PropertyCode, EmployeeNumber), TerminationDate)
+        End Sub
+
+        Public Sub DeleteEmployeeSuspension(ClusterCode As String, PropertyCode As String, SuspensionID As Integer, UserID As Integer) Implements IHR.DeleteEmployeeSuspension
+            DeleteEmployeeSuspension(DataContext.Set(Of Entities.EmployeeSuspension)().Find(ClusterCode, PropertyCode, SuspensionID), UserID)
+        End Sub
+
+        ''' <summary>The document of the view, with its pages, for the employee of the keys.</summary>
+        Public Sub InsertEmployeeOfficialDocument(ClusterCode As String, PropertyCode As String, EmployeeNumber As String, OfficalDocumentView As Raldano.Daltedex.Entities.Extensions.Views.HR.EmployeeProfile.OfficialDocument, Commit As Boolean) Implements IHR.InsertEmployeeOfficialDocument
+            Dim Document As New Entities.EmployeeOfficialDocument With {.ClusterCode = ClusterCode, .PropertyCode = PropertyCode, .EmployeeNumber = EmployeeNumber,
+                .DocumentTypeCode = OfficalDocumentView.DocumentTypeCode, .DocumentNumber = OfficalDocumentView.DocumentNumber,
+                .IssueDate = OfficalDocumentView.IssueDate, .IssuePlace = OfficalDocumentView.IssuePlace, .ExpiryDate = OfficalDocumentView.ExpiryDate}
+            If OfficalDocumentView.AttachmentsView IsNot Nothing Then
+                For Each AttachmentView In OfficalDocumentView.AttachmentsView
+                    Document.EmployeeOfficialDocumentAttachments.Add(New Entities.EmployeeOfficialDocumentAttachment With {.ClusterCode = ClusterCode, .PropertyCode = PropertyCode, .EmployeeNumber = EmployeeNumber,
+                        .DocumentTypeCode = OfficalDocumentView.DocumentTypeCode, .PageNumber = AttachmentView.PageNumber, .Attachment = AttachmentView.Attachment, .AttachmentType = AttachmentView.AttachmentType})
+                Next
+            End If
+            InsertEmployeeOfficialDocument(Document, Commit)
+        End Sub
+
+        Public Sub DeleteEmployeeOfficialDocument(ClusterCode As String, PropertyCode As String, EmployeeNumber As String, DocumentTypeCode As Integer, Commit As Boolean) Implements IHR.DeleteEmployeeOfficialDocument
+            DeleteEmployeeOfficialDocument(GetEmployeeOfficialDocument(ClusterCode, PropertyCode, EmployeeNumber, DocumentTypeCode), Commit)
+        End Sub
+
+        ''' <summary>The dependant's document of the view, with its pages, for the employee and dependant of the keys.</summary>
+        Public Sub InsertEmployeeDependantOfficialDocument(ClusterCode As String, PropertyCode As String, EmployeeNumber As String, DependantNumber As Integer, OfficalDocumentView As Raldano.Daltedex.Entities.Extensions.Views.HR.EmployeeProfile.OfficialDocument, Commit As Boolean) Implements IHR.InsertEmployeeDependantOfficialDocument
+            Dim Document As New Entities.EmployeeDependantOfficialDocument With {.ClusterCode = ClusterCode, .PropertyCode = PropertyCode, .EmployeeNumber = EmployeeNumber, .DependantNumber = DependantNumber,
+                .DocumentTypeCode = OfficalDocumentView.DocumentTypeCode, .DocumentNumber = OfficalDocumentView.DocumentNumber,
+                .IssueDate = OfficalDocumentView.IssueDate, .IssuePlace = OfficalDocumentView.IssuePlace, .ExpiryDate = OfficalDocumentView.ExpiryDate}
+            If OfficalDocumentView.AttachmentsView IsNot Nothing Then
+                For Each AttachmentView In OfficalDocumentView.AttachmentsView
+                    Document.EmployeeDependantOfficialDocumentAttachments.Add(New Entities.EmployeeDependantOfficialDocumentAttachment With {.ClusterCode = ClusterCode, .PropertyCode = PropertyCode, .EmployeeNumber = EmployeeNumber, .DependantNumber = DependantNumber,
+                        .DocumentTypeCode = OfficalDocumentView.DocumentTypeCode, .PageNumber = AttachmentView.PageNumber, .Attachment = AttachmentView.Attachment, .AttachmentType = AttachmentView.AttachmentType})
+                Next
+            End If
+            InsertEmployeeDependantOfficialDocument(Document, Commit)
+        End Sub
+
+        ''' <summary>The overtime sheet of the employee's pay month as PR (PR.31) gives it.</summary>
+        Public Function GetOvertimeSheetViewByEmployee(ClusterCode As String, PropertyCode As String, PayMonth As String, EmployeeNumber As String) As List(Of Raldano.Daltedex.Entities.Extensions.Views.Payroll.Sheets.Overtime) Implements IHR.GetOvertimeSheetViewByEmployee
+            Return New PR.PR(DataContext).GetOvertimeSheetViewByEmployee(ClusterCode, PropertyCode, PayMonth, EmployeeNumber)
+        End Function
 
     End Class
 End Namespace

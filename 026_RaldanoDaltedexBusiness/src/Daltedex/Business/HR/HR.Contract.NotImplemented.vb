@@ -259,25 +259,13 @@ Namespace Daltedex.Business.HR
             Throw New NotImplementedException()
         End Function
 
-        Public Sub InsertEmployeeOfficialDocument(ClusterCode As String, PropertyCode As String, EmployeeNumber As String, OfficalDocumentView As Raldano.Daltedex.Entities.Extensions.Views.HR.EmployeeProfile.OfficialDocument, Commit As Boolean) Implements IHR.InsertEmployeeOfficialDocument
-            Throw New NotImplementedException()
-        End Sub
-
         Public Sub UpdateEmployeeOfficialDocument(ClusterCode As String, PropertyCode As String, EmployeeNumber As String, OfficalDocumentView As Raldano.Daltedex.Entities.Extensions.Views.HR.EmployeeProfile.OfficialDocument, OriginalDocumentTypeCode As String, Commit As Boolean) Implements IHR.UpdateEmployeeOfficialDocument
-            Throw New NotImplementedException()
-        End Sub
-
-        Public Sub DeleteEmployeeOfficialDocument(ClusterCode As String, PropertyCode As String, EmployeeNumber As String, DocumentTypeCode As Integer, Commit As Boolean) Implements IHR.DeleteEmployeeOfficialDocument
             Throw New NotImplementedException()
         End Sub
 
         Public Function GetEmployeeDependantsOfficialDocumentsView(ClusterCode As String, PropertyCode As String, EmployeeNumber As String) As List(Of Raldano.Daltedex.Entities.Extensions.Views.HR.EmployeeProfile.DependantOfficialDocumentDetails) Implements IHR.GetEmployeeDependantsOfficialDocumentsView
             Throw New NotImplementedException()
         End Function
-
-        Public Sub InsertEmployeeDependantOfficialDocument(ClusterCode As String, PropertyCode As String, EmployeeNumber As String, DependantNumber As Integer, OfficalDocumentView As Raldano.Daltedex.Entities.Extensions.Views.HR.EmployeeProfile.OfficialDocument, Commit As Boolean) Implements IHR.InsertEmployeeDependantOfficialDocument
-            Throw New NotImplementedException()
-        End Sub
 
         Public Sub UpdateEmployeeDependantOfficialDocument(ClusterCode As String, PropertyCode As String, EmployeeNumber As String, DependantNumber As Integer, OfficalDocumentView As Raldano.Daltedex.Entities.Extensions.Views.HR.EmployeeProfile.OfficialDocument, OriginalDocumentTypeCode As String, Commit As Boolean) Implements IHR.UpdateEmployeeDependantOfficialDocument
             Throw New NotImplementedException()
@@ -335,14 +323,6 @@ Namespace Daltedex.Business.HR
             Throw New NotImplementedException()
         End Function
 
-        Public Sub ValidateEmployeeTerminationDate(ClusterCode As String, PropertyCode As String, EmployeeNumber As String, TerminationDate As Date) Implements IHR.ValidateEmployeeTerminationDate
-            Throw New NotImplementedException()
-        End Sub
-
-        Public Sub CheckTransactionsAfterTerminationDate(ClusterCode As String, PropertyCode As String, EmployeeNumber As String, TerminationDate As Date) Implements IHR.CheckTransactionsAfterTerminationDate
-            Throw New NotImplementedException()
-        End Sub
-
         Public Sub TerminateEmployee(ClusterCode As String, PropertyCode As String, EmployeeNumber As String, TerminationDate As Date, InformDate As Date, TerminationCalculationDate As Date, TerminationReasonCode As String, TerminationNotes As String, InternalRelocation As Boolean, ExternalRelocation As Boolean, Voluntary As Boolean, EligibelForRehiring As Boolean, UserID As Integer) Implements IHR.TerminateEmployee
             Throw New NotImplementedException()
         End Sub
@@ -368,14 +348,6 @@ Namespace Daltedex.Business.HR
         End Function
 
         Public Function GetEmployeeVacationYears(ClusterCode As String, PropertyCode As String) As List(Of Integer) Implements IHR.GetEmployeeVacationYears
-            Throw New NotImplementedException()
-        End Function
-
-        Public Function GetEmployeeVacationsView(ClusterCode As String, PropertyCode As String, EmployeeNumber As String, VacationYear As Integer?) As List(Of Views.HR.Transactions.Vacation) Implements IHR.GetEmployeeVacationsView
-            Throw New NotImplementedException()
-        End Function
-
-        Public Function GetEmployeeVacationsViewByVacationTypeCode(ClusterCode As String, PropertyCode As String, EmployeeNumber As String, VacationTypeCode As String, VacationYear As Integer?) As List(Of Views.HR.Transactions.Vacation) Implements IHR.GetEmployeeVacationsViewByVacationTypeCode
             Throw New NotImplementedException()
         End Function
 
@@ -406,10 +378,6 @@ Namespace Daltedex.Business.HR
         Public Function GetEmployeeRecognitionsView(ClusterCode As String, PropertyCode As String, EmployeeNumber As String) As List(Of Views.HR.Transactions.Recognition) Implements IHR.GetEmployeeRecognitionsView
             Throw New NotImplementedException()
         End Function
-
-        Public Sub PostVacationRequest(ClusterCode As String, PropertyCode As String, RequestID As Integer, EmployeeNumber As String, VacationRequest As VacationRequest, TicketDate As DateTime?, UserID As Integer, Commit As Boolean) Implements IHR.PostVacationRequest
-            Throw New NotImplementedException()
-        End Sub
 
         Public Sub PostWarningRequest(ClusterCode As String, PropertyCode As String, RequestID As Integer, EmployeeNumber As String, WarningRequest As WarningRequest, Commit As Boolean) Implements IHR.PostWarningRequest
             Throw New NotImplementedException()
@@ -519,10 +487,6 @@ Namespace Daltedex.Business.HR
             Throw New NotImplementedException()
         End Sub
 
-        Public Sub DeleteEmployeeSuspension(ClusterCode As String, PropertyCode As String, SuspensionID As Integer, UserID As Integer) Implements IHR.DeleteEmployeeSuspension
-            Throw New NotImplementedException()
-        End Sub
-
         Public Function GetEmployeePrepaymentsViewForReturnFromVacation(ClusterCode As String, PropertyCode As String, EmployeeNumber As String) As List(Of Views.HR.Transactions.Prepayment) Implements IHR.GetEmployeePrepaymentsViewForReturnFromVacation
             Throw New NotImplementedException()
         End Function
@@ -544,10 +508,6 @@ Namespace Daltedex.Business.HR
         End Function
 
         Public Function GetOvertimeSheetViewByDocumentNumber(ClusterCode As String, PropertyCode As String, PayMonth As String, OvertimeDate As DateTime, DocumentNumber As String, UserID As Integer) As List(Of Raldano.Daltedex.Entities.Extensions.Views.Payroll.Sheets.Overtime) Implements IHR.GetOvertimeSheetViewByDocumentNumber
-            Throw New NotImplementedException()
-        End Function
-
-        Public Function GetOvertimeSheetViewByEmployee(ClusterCode As String, PropertyCode As String, PayMonth As String, EmployeeNumber As String) As List(Of Raldano.Daltedex.Entities.Extensions.Views.Payroll.Sheets.Overtime) Implements IHR.GetOvertimeSheetViewByEmployee
             Throw New NotImplementedException()
         End Function
 

@@ -141,10 +141,6 @@ Namespace Daltedex.Business.PR
             Throw New NotImplementedException()
         End Sub
 
-        Public Function GetVacationTypesForAccuralPaymentsSheet(ByVal ClusterCode As String, ByVal PropertyCode As String) As IQueryable(Of VacationType) Implements IPR.GetVacationTypesForAccuralPaymentsSheet
-            Throw New NotImplementedException()
-        End Function
-
         Public Function GetEmployeeTypesForAccuralPaymentsSheet(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal LoginEmployeePropertyCode As String, ByVal LoginEmployeeNumber As String) As IQueryable(Of EmployeeType) Implements IPR.GetEmployeeTypesForAccuralPaymentsSheet
             Throw New NotImplementedException()
         End Function
