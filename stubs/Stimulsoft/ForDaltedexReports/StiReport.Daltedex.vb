@@ -257,15 +257,18 @@ Namespace Stimulsoft.Report
             Dim summaries = fields.OfType(Of StiCrossSummary)().Where(Function(f) f.Enabled).ToList()
             Dim rows = RowsOf(crossTab.DataSourceName)
             If rows.Count = 0 AndAlso summaries.Count > 0 Then rows = RowsOf(SourceOf(summaries(0).Value.Value))
-            Dim colKeys = rows.Select(Function(r) String.Join("/", colHeaders.Select(Function(h) Evaluate(h.DisplayValue.Value, r, rows)))).Distinct().ToList()
-            Dim rowGroups = rows.GroupBy(Function(r) String.Join("/", rowHeaders.Select(Function(h) Evaluate(h.DisplayValue.Value, r, rows))))
+            ' Headers group the rows on their Value and show their DisplayValue.
+            Dim keyOf = Function(headers As IEnumerable(Of StiCrossHeader), r As Object) String.Join("/", headers.Select(Function(h) Evaluate(h.Value.Value, r, rows)))
+            Dim textOf = Function(headers As IEnumerable(Of StiCrossHeader), r As Object) String.Join("/", headers.Select(Function(h) Evaluate(h.DisplayValue.Value, r, rows)))
+            Dim columns = rows.GroupBy(Function(r) keyOf(colHeaders, r)).Select(Function(c) New KeyValuePair(Of String, String)(c.Key, textOf(colHeaders, c.First()))).ToList()
+            Dim rowGroups = rows.GroupBy(Function(r) keyOf(rowHeaders, r))
             For Each g In rowGroups
                 Dim line As New StiRenderedLine With {.BandName = crossTab.Name, .BandType = "StiCrossTab"}
-                line.Texts.Add(New KeyValuePair(Of String, String)("Row", g.Key))
-                For Each colKey In colKeys
-                    Dim cellRows = g.Where(Function(r) String.Join("/", colHeaders.Select(Function(h) Evaluate(h.DisplayValue.Value, r, rows))) = colKey).ToList()
+                line.Texts.Add(New KeyValuePair(Of String, String)("Row", textOf(rowHeaders, g.First())))
+                For Each column In columns
+                    Dim cellRows = g.Where(Function(r) keyOf(colHeaders, r) = column.Key).ToList()
                     For Each s In summaries
-                        line.Texts.Add(New KeyValuePair(Of String, String)(If(colKey = "", s.Name, colKey & "/" & s.Name), CellText(crossTab, s, cellRows)))
+                        line.Texts.Add(New KeyValuePair(Of String, String)(If(column.Value = "", s.Name, column.Value & "/" & s.Name), CellText(crossTab, s, cellRows)))
                     Next
                 Next
                 RenderedLines.Add(line)
