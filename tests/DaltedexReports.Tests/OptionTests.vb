@@ -65,8 +65,9 @@ Public Class OptionTests
         Dim Rows = RowsOf(Engine, "PayrollReportView").Cast(Of PayrollReportView)().ToList()
 
         Assert.Equal({"02/2024", "03/2024"}, Rows.Select(Function(R) R.DetailCode))
-        ' The rendered cross-tab gives the employee's tax over the chosen months.
-        Assert.EndsWith("| 95", RenderedLine(Engine, "000001").TrimEnd(" "c, "|"c))
+        ' The rendered cross-tab gives the employee's tax of each chosen month in its own column.
+        Dim Line = Engine.RenderedLines.Single(Function(L) L.BandName = "Cross_Tab1")
+        Assert.Equal({"45", "50"}, {Line.Item("02/2024/Cross_Tab1_Sum1"), Line.Item("03/2024/Cross_Tab1_Sum1")})
     End Sub
 
     ' A date range offered under other names (training course attendance: From, To) is read as the

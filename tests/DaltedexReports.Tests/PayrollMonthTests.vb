@@ -24,7 +24,8 @@ Public Class PayrollMonthTests
         Dim Report = Prepare(New MonthlyPayrollReconciliationReport(ConnStr, SourceEnum.Payroll))
         SetPayMonth(Report, "03/2024")
 
-        Dim Basic = EngineRows(Report, "MonthlyPayrollReconciliationView").Cast(Of MonthlyPayrollReconciliationView)().
+        Dim Engine = Generate(Report)
+        Dim Basic = RowsOf(Engine, "MonthlyPayrollReconciliationView").Cast(Of MonthlyPayrollReconciliationView)().
                     Where(Function(R) R.DetailCode = "2").ToDictionary(Function(R) R.GroupCode & ":" & R.EmployeeNumber, Function(R) R.Amount)
 
         Assert.Equal(1700D, Basic("1:000001") + Basic("1:000002"))
@@ -32,6 +33,9 @@ Public Class PayrollMonthTests
         Assert.Equal(700D, Basic("4:000002"))
         Assert.Equal(100D, Basic("2:000001"))
         Assert.Equal(1600D, Basic("5:000001") + Basic("5:000003"))
+        ' The cross-tab gives each detail its own column: last month's head count and basic salary apart.
+        Dim LastMonth = Engine.RenderedLines.Single(Function(L) L.Item("Row") IsNot Nothing AndAlso L.Item("Row").Contains("Total Last Month"))
+        Assert.Equal({"2", "1700"}, {LastMonth.Item("Head Count/Cross_Tab1_Sum1"), LastMonth.Item("Basic Salary/Cross_Tab1_Sum1")})
     End Sub
 
     ' Employer shares: the pay month's social security shares (record type 1) and deductions (record
@@ -51,9 +55,13 @@ Public Class PayrollMonthTests
         Dim Report = Prepare(New MonthlyEmployerSharesReport(ConnStr, SourceEnum.Payroll))
         SetPayMonth(Report, "03/2024")
 
-        Dim Rows = EngineRows(Report, "MonthlyEmployerSharesView").Cast(Of MonthlyEmployerSharesView)().ToList()
+        Dim Engine = Generate(Report)
+        Dim Rows = RowsOf(Engine, "MonthlyEmployerSharesView").Cast(Of MonthlyEmployerSharesView)().ToList()
 
         Assert.Equal({"1:Pension:150", "2:Health fund:50"}, Rows.Select(Function(R) R.RecordTypeCode & ":" & R.DetailName & ":" & R.Amount.ToString("0")))
+        ' The cross-tab gives each share its own column.
+        Dim Line = Engine.RenderedLines.Single(Function(L) L.BandName = "Cross_Tab1")
+        Assert.Equal({"150", "50"}, {Line.Item("Pension/Cross_Tab1_Sum1"), Line.Item("Health fund/Cross_Tab1_Sum1")})
     End Sub
 
     ' Overtime: the pay month's overtime records, their hours split into paid and accrued (time off);
