@@ -78,6 +78,15 @@ Module Program
         Filter.CommonVeriables = New D.CommonVeriables With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .UserID = UserID,
                                                              .SessionID = Guid.NewGuid().ToString("N"), .Lexicon = New D.Lexicon()}
         Report.InitializeFilterSelection()
+        ' The page's defaults, as Bayan's Helper.SetDefaultOptionsValue sets them: the first sort group and sorting, and
+        ' the first entry of the employee statuses (current) and of the report view (detailed), which the Daltedex page
+        ' keeps as the entry's text.
+        If Filter.SortGroupSelectionOption.DataSource IsNot Nothing Then Filter.SortGroupSelectionOption.Value = 1
+        If Filter.SortingSelectionOption.DataSource IsNot Nothing Then Filter.SortingSelectionOption.Value = Filter.SortingSelectionOption.DataSource.First().Key
+        For Each Choice In Filter.OtherOptionsSelectionList.OfType(Of D.DataSourceSelection(Of D.OtherOptionsEnum, KeyValuePair(Of Integer, String)))()
+            If (Choice.Type = D.OtherOptionsEnum.EmployeeStatuses OrElse Choice.Type = D.OtherOptionsEnum.ReportView) AndAlso Choice.DataSource IsNot Nothing AndAlso
+               Choice.DataSource.Any(Function(I) I.Key = 1) Then Choice.Value = Choice.DataSource.First(Function(I) I.Key = 1).Value
+        Next
         ' The pay month and its first to last day, as the page's date choices give them.
         If FirstDay.HasValue Then
             For Each Choice In {D.DateSelectionEnum.PayMonth, D.DateSelectionEnum.PayMonthFrom, D.DateSelectionEnum.PayMonthTo,
