@@ -93,7 +93,7 @@ Public Class ReportTests
         Dim Result = Rendered(Report)
 
         Assert.Equal("000001:50 000002:20 000003:7", String.Join(" ", Result.RenderedLines.Where(Function(L) L.BandName = "Cross_Tab1").
-                     Select(Function(L) L.Item("Row").TrimEnd("/"c).Split("/"c).Last() & ":" & L.Item("Cross_Tab1_Sum1"))))
+                     Select(Function(L) L.Item("Row").TrimEnd("/"c).Split("/"c).Last() & ":" & L.Item("Loan/Cross_Tab1_Sum1"))))
         Assert.Equal("USD:70 EUR:7", String.Join(" ", Result.GetRegisteredData("PayrollReportView").Cast(Of PayrollReportView)().
                      GroupBy(Function(R) R.CurrencyCode).Select(Function(G) G.Key & ":" & G.Sum(Function(R) R.Amount).ToString("0"))))
     End Sub

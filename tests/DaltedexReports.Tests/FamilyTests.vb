@@ -288,9 +288,10 @@ Public Class FamilyTests
 
         Assert.Equal({"7:Housing:01/2024:80", "7:Housing:02/2024:90", "8:Loan:02/2024:30"},
                      Rows.Select(Function(R) R.RecordTypeCode & ":" & R.DetailName & ":" & R.PayMonth & ":" & R.Amount.ToString("0")))
-        ' The rendered cross-tab sums each line over its months.
-        Assert.EndsWith("| 170", RenderedLine(Engine, "Housing").TrimEnd(" "c, "|"c))
-        Assert.EndsWith("| 30", RenderedLine(Engine, "Loan").TrimEnd(" "c, "|"c))
+        ' The rendered cross-tab gives each line's month its own column.
+        Dim Housing = Engine.RenderedLines.Single(Function(L) L.BandName = "Cross_Tab1" AndAlso L.Item("Row").Contains("Housing"))
+        Dim Loan = Engine.RenderedLines.Single(Function(L) L.BandName = "Cross_Tab1" AndAlso L.Item("Row").Contains("Loan"))
+        Assert.Equal({"80", "90", "", "30"}, {Housing.Item("01/2024/Cross_Tab1_Sum1"), Housing.Item("02/2024/Cross_Tab1_Sum1"), Loan.Item("01/2024/Cross_Tab1_Sum1"), Loan.Item("02/2024/Cross_Tab1_Sum1")})
     End Sub
 
     ' Age bands: each employee's age in whole years and its band of the report's rank step (10 years
