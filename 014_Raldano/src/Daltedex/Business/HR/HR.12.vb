@@ -122,24 +122,24 @@ Partial Public Class HR
         TransactionsStatus.Add("A")
         TransactionsStatus.Add("D")
         TransactionsStatus.Add("M")
-        If Employee.EmployeeVacations.Where(Function(V) Math.Max(0, If(DbFunctions.DiffDays(V.EndDate, TerminationDate) * -1, 0)) > 0).Count > 0 Then TransactionsList.Add("Vacation")
+        If Employee.EmployeeVacations.Where(Function(V) Math.Max(0, If(DiffDays(V.EndDate, TerminationDate) * -1, 0)) > 0).Count > 0 Then TransactionsList.Add("Vacation")
         ' Only sheets without a movement ID count here, and only from the current month or from
         ' the termination month onward.
-        If Employee.TKDailySheets.Where(Function(T) (T.MovementTKID Is Nothing) AndAlso (T.TKMonth.FirstDate >= CurrentMonth.FirstDate OrElse T.TKMonth.FirstDate >= DbFunctions.TruncateTime(TerminationDate)) AndAlso T.HasUnpostedVacation).Count > 0 Then
+        If Employee.TKDailySheets.Where(Function(T) (T.MovementTKID Is Nothing) AndAlso (T.TKMonth.FirstDate >= CurrentMonth.FirstDate OrElse T.TKMonth.FirstDate >= TruncateTime(TerminationDate)) AndAlso T.HasUnpostedVacation).Count > 0 Then
             If Not TransactionsList.Contains("UnpostedVacationInDailySheet") Then TransactionsList.Add("UnpostedVacationInDailySheet")
         End If
-        If Employee.TKRecords.Where(Function(T) Math.Max(0, If(DbFunctions.DiffDays(TruncateTime(T.RecordDate), TerminationDate) * -1, 0)) > 0).Count > 0 Then TransactionsList.Add("Attendance")
-        If Employee.EmployeeTickets.Where(Function(T) DbFunctions.DiffDays(T.TicketDate, TerminationDate) * -1 > 0).Count > 0 Then TransactionsList.Add("Ticket")
+        If Employee.TKRecords.Where(Function(T) Math.Max(0, If(DiffDays(TruncateTime(T.RecordDate), TerminationDate) * -1, 0)) > 0).Count > 0 Then TransactionsList.Add("Attendance")
+        If Employee.EmployeeTickets.Where(Function(T) DiffDays(T.TicketDate, TerminationDate) * -1 > 0).Count > 0 Then TransactionsList.Add("Ticket")
         ' Attendance may already be listed from TK records, so it is added only once.
-        If Employee.TKDailySheets.Where(Function(T) T.TKMonth.FirstDate >= DbFunctions.TruncateTime(TerminationDate)).Count > 0 Then
+        If Employee.TKDailySheets.Where(Function(T) T.TKMonth.FirstDate >= TruncateTime(TerminationDate)).Count > 0 Then
             If Not TransactionsList.Contains("Attendance") Then TransactionsList.Add("Attendance")
         End If
         ' Overtime is dated here by its linked TK day, not by OvertimeFromDate.
-        If Employee.Overtimes.Where(Function(O) (Math.Max(0, If(DbFunctions.DiffDays(IIf(Not O.OvertimeTKID Is Nothing, DbFunctions.TruncateTime(O.TK.TKDate), Nothing), TerminationDate) * -1, 0)) > 0)
+        If Employee.Overtimes.Where(Function(O) (Math.Max(0, If(DiffDays(If(Not O.OvertimeTKID Is Nothing, TruncateTime(O.TK.TKDate), Nothing), TerminationDate) * -1, 0)) > 0)
         ).Count > 0 Then TransactionsList.Add("Overtime")
-        If Employee.EmployeeMovements.Where(Function(M) (Math.Max(0, If(DbFunctions.DiffDays(DbFunctions.TruncateTime(M.MovementDate), TerminationDate) * -1, 0)) > 0)).Count > 0 Then TransactionsList.Add("Movement")
+        If Employee.EmployeeMovements.Where(Function(M) (Math.Max(0, If(DiffDays(TruncateTime(M.MovementDate), TerminationDate) * -1, 0)) > 0)).Count > 0 Then TransactionsList.Add("Movement")
 
-        If Employee.EmployeeAllowances.Where(Function(A) (Math.Max(0, If(DbFunctions.DiffDays(DbFunctions.TruncateTime(A.EndDate), TerminationDate) * -1, 0)) > 0)).Count > 0 Then TransactionsList.Add("Allowance")
+        If Employee.EmployeeAllowances.Where(Function(A) (Math.Max(0, If(DiffDays(TruncateTime(A.EndDate), TerminationDate) * -1, 0)) > 0)).Count > 0 Then TransactionsList.Add("Allowance")
 
         Dim i As Integer
         For i = 0 To TransactionsList.Count - 1

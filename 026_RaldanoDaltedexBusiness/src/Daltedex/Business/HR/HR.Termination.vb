@@ -7,13 +7,22 @@ Namespace Daltedex.Business.HR
     ''' CheckTransactionsAfterTerminationDate, UpdateMonthlyPayroll) calls and no file holds, written
     ''' from those calls: deletes of one row by its key values (the entities' *Key members, in the
     ''' order DbSet.Find takes them) through the existing deletes where HR has one, the payroll
-    ''' calculation's cancelling, and the date part of a date-time.
+    ''' calculation's cancelling, the date part of a date-time and the days between two dates.
     ''' </summary>
     Partial Public Class HR
 
         ''' <summary>The date part of the value (time 00:00); Nothing stays Nothing.</summary>
         Private Shared Function TruncateTime(ByVal Value As Date?) As Date?
             If Value.HasValue Then Return Value.Value.Date
+            Return Nothing
+        End Function
+
+        ''' <summary>
+        ''' The days from the first date to the second, counted by their date parts (negative when the
+        ''' second is earlier); Nothing when either is Nothing.
+        ''' </summary>
+        Private Shared Function DiffDays(ByVal Value1 As Date?, ByVal Value2 As Date?) As Integer?
+            If Value1.HasValue AndAlso Value2.HasValue Then Return (Value2.Value.Date - Value1.Value.Date).Days
             Return Nothing
         End Function
 
