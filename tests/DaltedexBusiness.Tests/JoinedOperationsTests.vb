@@ -76,11 +76,12 @@ Public Class JoinedOperationsTests
     Public Sub GetSummationApprovedTKDailySheet_sums_the_approved_sheets_and_IFTKRecordApprovedInDailySheet_finds_them()
         UpdateEmployee(Sub(X) X.UnitID = 1)
         TestData.Add(ConnStr, New AdminUnit With {.ClusterCode = C, .PropertyCode = P, .UnitID = 1, .UnitName = "All"},
-                     New TKDailySheet With {.ClusterCode = C, .PropertyCode = P, .EmployeeNumber = E, .TKDate = #1/10/2024#, .Approved = True, .ApprovedBy = 1, .ApprovedOn = #1/11/2024#, .LateArrivalHours = 1.5D},
+                     New TKDailySheet With {.ClusterCode = C, .PropertyCode = P, .EmployeeNumber = E, .TKDate = #1/10/2024#, .Approved = True, .ApprovedBy = 1, .ApprovedOn = #1/11/2024#, .LateArrivalHours = 1.5D, .SkipHours = 1D},
                      New TKDailySheet With {.ClusterCode = C, .PropertyCode = P, .EmployeeNumber = E, .TKDate = #1/11/2024#, .Approved = True, .ApprovedBy = 1, .ApprovedOn = #1/12/2024#, .LateArrivalHours = 2D},
                      New TKDailySheet With {.ClusterCode = C, .PropertyCode = P, .EmployeeNumber = E, .TKDate = #1/12/2024#, .Approved = False, .LateArrivalHours = 4D})
         Dim Sum = TK().GetSummationApprovedTKDailySheet(C, P, "01/2024", #1/1/2024#, #1/31/2024#, 1, Nothing, Nothing).Single()
         Assert.Equal("3.5", Sum.LateArrivalHours)
+        Assert.Equal("4.5", Sum.TotalHours)
         Dim Record As New TKRecord With {.ClusterCode = C, .PropertyCode = P, .EmployeeNumber = E, .StartDate = #1/10/2024 8:00:00 AM#}
         Assert.True(TK().IFTKRecordApprovedInDailySheet(Record))
         Record.StartDate = #1/12/2024 8:00:00 AM#
@@ -133,6 +134,11 @@ Public Class JoinedOperationsTests
         HR().ValidateEmployeeTerminationDate(C, P, E, #1/20/2024#)
         Assert.Throws(Of EmployeeTerminationDateInClosedMonthException)(Sub() HR().ValidateEmployeeTerminationDate(C, P, E, #12/20/2023#))
         HR().CheckTransactionsAfterTerminationDate(C, P, E, #1/20/2024#)
+        TestData.Add(ConnStr, New VacationType With {.ClusterCode = C, .PropertyCode = P, .VacationTypeCode = "AL"},
+                     New EmployeeVacation With {.ClusterCode = C, .PropertyCode = P, .EmployeeNumber = E, .VacationTypeCode = "AL", .AdjustmentFlag = "N", .StartDate = #1/15/2024#, .EndDate = #1/17/2024#, .VacationDays = -3D},
+                     New Overtime With {.ClusterCode = C, .PropertyCode = P, .EmployeeNumber = E, .OTDate = #1/10/2024#, .DocumentNumber = "1", .PayMonth = "01/2024", .OTTypeCode = "N"})
+        HR().CheckTransactionsAfterTerminationDate(C, P, E, #1/20/2024#)
+        Assert.Throws(Of EmployeeHasTransactionsAfterTerminationDateException)(Sub() HR().CheckTransactionsAfterTerminationDate(C, P, E, #1/16/2024#))
     End Sub
 
     <Fact>
