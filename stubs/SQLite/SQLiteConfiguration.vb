@@ -30,6 +30,9 @@ Public Class SQLiteConfiguration
 
         ' A database without tables gets the schema that ships with its model.
         AddInterceptor(New SQLiteSchemaInterceptor())
+
+        ' A disposed connection reports Closed, as SQL Server's does (SQLiteDisposedConnectionInterceptor.vb).
+        AddInterceptor(New SQLiteDisposedConnectionInterceptor())
     End Sub
 
 End Class
