@@ -51,14 +51,16 @@ Namespace Bayan.Business.HR
         End Function
 
         ''' <summary>
-        ''' Stores the current balance of one vacation type on the employee (a new balance row when
-        ''' he has none).
+        ''' Stores the current balance of one vacation type in the employee's balance row (a new row
+        ''' when he has none). The row is found and added through the context, as the employee given
+        ''' may come from another call, his balances not loaded.
         ''' </summary>
         Private Sub CalculateEmployeeVacationCurrentBalance(Employee As Employee, CurrentPayrollMonth As PayrollMonth, VacationTypeCode As String, Commit As Boolean)
             Dim VacationBalance As Decimal = GetCalculatedVacationCurrentBalance(Employee, VacationTypeCode)
-            Dim EmployeeVacationBalance = Employee.EmployeeVacationBalances.Where(Function(VB) VB.VacationTypeCode = VacationTypeCode).FirstOrDefault
+            ' Find gives the row the context holds, added and not yet saved included, else the stored one.
+            Dim EmployeeVacationBalance = DataContext.EmployeeVacationBalances.Find(Employee.ClusterCode, Employee.PropertyCode, Employee.EmployeeNumber, VacationTypeCode)
             If EmployeeVacationBalance Is Nothing Then
-                Employee.EmployeeVacationBalances.Add(New EmployeeVacationBalance With {.ClusterCode = Employee.ClusterCode,
+                DataContext.EmployeeVacationBalances.Add(New EmployeeVacationBalance With {.ClusterCode = Employee.ClusterCode,
                                                                                        .PropertyCode = Employee.PropertyCode,
                                                                                        .EmployeeNumber = Employee.EmployeeNumber,
                                                                                        .VacationTypeCode = VacationTypeCode,
