@@ -9,9 +9,10 @@ Public Class VacationDetails
   ''' </summary>
   Public Property VacationDays As Decimal
   Public Property VacationAmount As Decimal
+    ' Filled by 025's PR.5.vb (GetEmployeePayrollCalculationDetails): the dates formatted dd/MM/yyyy.
     Public Property VacationName As String
-    Public Property StartDate As Date?
-    Public Property EndDate As Date?
+    Public Property StartDate As String
+    Public Property EndDate As String
     Public Property PayMonth As String
     Public Property DueDays As Decimal?
 End Class
