@@ -418,8 +418,8 @@ CREATE TABLE [BOVoucherDetails] (
   [PayMonth] nvarchar(7) NOT NULL,
   [VoucherTypeCode] nvarchar NOT NULL,
   [RecordNumber] int NOT NULL,
-  [EmployeeNumber] nvarchar(6) NOT NULL,
-  [AccountNumber] nvarchar NOT NULL,
+  [EmployeeNumber] nvarchar(6),
+  [AccountNumber] nvarchar,
   [TValues] nvarchar,
   [VacationTypeCode] nvarchar,
   [AllowanceCode] nvarchar,
@@ -480,7 +480,7 @@ CREATE TABLE [BOVoucherDetails] (
   [LastPayrollDate] datetime,
   [FinancialGroupCode] nvarchar,
   [MonthlyPayrollID] nvarchar,
-  PRIMARY KEY ([ClusterCode], [PropertyCode], [PayMonth], [VoucherTypeCode], [RecordNumber], [EmployeeNumber], [AccountNumber])
+  PRIMARY KEY ([ClusterCode], [PropertyCode], [PayMonth], [VoucherTypeCode], [RecordNumber])
 );
 CREATE TABLE [BOVoucherTypeSetup] (
   [ClusterCode] nvarchar NOT NULL,
