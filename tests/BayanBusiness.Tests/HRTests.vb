@@ -3,6 +3,7 @@ Imports Raldano.Bayan.Entities
 Imports Raldano.Bayan.EntityFramework
 Imports Raldano.Bayan.Entities.Extensions
 Imports Raldano.Bayan.Entities.Extensions.Views.HR.EmployeeProfile
+Imports Raldano.ServicesHost
 Imports Xunit
 
 ''' <summary>
@@ -33,14 +34,23 @@ Public Class HRTests
         Assert.Throws(Of CurrenctBasicSalaryMustBeEqualToStartBasicSalaryException)(Sub() Service.InsertEmployeeMainDetails(View, 1))
     End Sub
 
+    ''' <summary>
+    ''' The insert and the update each on a service that the host creates for the call and releases
+    ''' (its context disposed) once it has answered, as the services host serves them.
+    ''' </summary>
     <Fact>
     Public Sub InsertedEmployeeIsUpdatedAndReadBackThroughTheProfileView()
-        Call New HR(ConnStr).InsertEmployeeMainDetails(NewMainDetails("000001"), 1)
+        Dim Host As New ServiceCallBehavior(GetType(HR), ConnStr)
+        Dim Serve = Sub(Job As Action(Of HR))
+                        Dim Service As HR = DirectCast(Host.GetInstance(Nothing), HR)
+                        Job(Service)
+                        Host.ReleaseInstance(Nothing, Service)
+                    End Sub
+        Serve(Sub(Service) Service.InsertEmployeeMainDetails(NewMainDetails("000001"), 1))
 
-        Dim Editor As New HR(ConnStr)
-        Dim Edited As MainDetails = Editor.GetEmployeeMainDetailsView(TestData.Cluster, TestData.Prop, "000001")
+        Dim Edited As MainDetails = New HR(ConnStr).GetEmployeeMainDetailsView(TestData.Cluster, TestData.Prop, "000001")
         Edited.EmployeeName4 = "Khoury"
-        Editor.UpdateEmployeeMainDetails(Edited, 1)
+        Serve(Sub(Service) Service.UpdateEmployeeMainDetails(Edited, 1))
 
         Dim Stored As MainDetails = New HR(ConnStr).GetEmployeeMainDetailsView(TestData.Cluster, TestData.Prop, "000001")
         Assert.Equal("Khoury", Stored.EmployeeName4)
@@ -113,8 +123,8 @@ Public Class HRTests
         TestData.Add(ConnStr, New VacationType With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .VacationTypeCode = "AN", .VacationTypeName = "Annual", .Accrued = True},
                      New EmployeeVacation With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .EmployeeNumber = "000002", .VacationTypeCode = "AN", .AdjustmentFlag = "A",
                                                 .StartDate = #1/1/2024#, .EndDate = #1/1/2024#, .VacationDays = 10D, .Credit = True, .AddedBySystem = True})
-        Dim Service As New HR(ConnStr)
-        Service.InsertEmployeeVacation(Service.GetEmployee(TestData.Cluster, TestData.Prop, "000002"),
+        ' The employee as a client sends him, read by another call.
+        Call New HR(ConnStr).InsertEmployeeVacation(New HR(ConnStr).GetEmployee(TestData.Cluster, TestData.Prop, "000002"),
                                        New EmployeeVacation With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .EmployeeNumber = "000002", .VacationTypeCode = "AN", .AdjustmentFlag = "N",
                                                                   .StartDate = #1/10/2024#, .EndDate = #1/12/2024#, .VacationDays = -3D}, 1, False, True, True)
 

@@ -203,6 +203,52 @@ Public Class PRTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' Only the due salary mapped: the voucher's debits (due salary 1000) and credits (net salary
+    ''' 1150) differ by 150, which goes on the difference account in a line of no employee.
+    ''' </summary>
+    <Fact>
+    Public Sub PayrollVoucherWithADifferenceIsStoredWithItsDifferenceLine()
+        Calculate()
+        TestData.Add(ConnStr, New BOVouchType With {.ClusterCode = TestData.Cluster, .VouchTypeCode = "P", .VouchTypeName = "Payroll"},
+                     New BOVoucherTypeSetup With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .VoucherTypeCode = "P"},
+                     New BODueSalaryMapping With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .RuleID = 1, .RuleNumber = 1, .DBAccountNumber = "6100",
+                                                  .UnitID = 1, .UnitCollectionID = 0, .EmployeeTypeCode = "E", .EmployeeTypeCollectionID = 0, .GradeCode = "G1", .GradeCollectionID = 0, .OccupationCode = "OC", .OccupationCollectionID = 0, .EmployeeNumber = "000002"})
+        Using Cxt As New BayanEntities(ConnStr)
+            With Cxt.Set(Of BOSetup)().Single()
+                .NetSalaryAccountNumber = "4100"
+                .VouchDifferenceAccountNumber = "9900"
+            End With
+            Cxt.SaveChanges()
+        End Using
+
+        Dim Service As Raldano.Bayan.Interfaces.PR.IPR = New PR(ConnStr)
+        Service.CreatePayrollVoucher(TestData.Cluster, TestData.Prop, TestData.Month, TestData.Prop, "000002")
+
+        Using Cxt As New BayanEntities(ConnStr)
+            Dim Line = Cxt.Set(Of BOVoucherDetail)().Single(Function(D) D.AccountNumber = "9900")
+            Assert.Null(Line.EmployeeNumber)
+            Assert.Equal(150D, Line.DBAmount + Line.CRAmount)
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' A paid vacation of the month is listed in the employee's calculation details with its dates
+    ''' as the dd/MM/yyyy texts the details give.
+    ''' </summary>
+    <Fact>
+    Public Sub CalculationDetailsListTheMonthsPaidVacationWithItsDates()
+        TestData.Add(ConnStr, New VacationType With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .VacationTypeCode = "AN", .VacationTypeName = "Annual", .Paid = True},
+                     New EmployeeVacation With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .EmployeeNumber = "000002", .VacationTypeCode = "AN", .AdjustmentFlag = "N",
+                                                .StartDate = #1/15/2024#, .EndDate = #1/16/2024#, .VacationDays = -2D})
+        Calculate()
+
+        Dim Details = New PR(ConnStr).GetEmployeePayrollCalculationDetails(TestData.Cluster, TestData.Prop, TestData.Month, "000002")
+
+        Dim Vacation = Assert.Single(Details.VacationDetailsList)
+        Assert.Equal({"Annual", "15/01/2024", "16/01/2024"}, {Vacation.VacationName, Vacation.StartDate, Vacation.EndDate})
+    End Sub
+
     <Fact>
     Public Sub ClosingTheMonthPostsItAndOpensTheNext()
         Calculate()
