@@ -575,6 +575,50 @@ Public Interface IHR
     <OperationContract()>
     Function GetPayrollMonth(pmClusterCode As String, pmPropertyCode As String) As IQueryable(Of PayrollMonth)
 
+#Region "Declared as the Daltedex contract declares them"
+
+    <OperationContract()>
+    Function GetNextEmployeeNumberByEmployeeTypeCode(ClusterCode As String, PropertyCode As String, EmployeeTypeCode As String) As String
+
+    <OperationContract(Name:="UpdateEmployeeDependantOfficialDocument2")>
+    Sub UpdateEmployeeDependantOfficialDocument(ClusterCode As String, PropertyCode As String, EmployeeNumber As String, DependantNumber As Integer, OfficalDocumentView As Entities.Extensions.Views.HR.EmployeeProfile.OfficialDocument, OriginalDocumentTypeCode As String, Commit As Boolean)
+
+    <OperationContract()>
+    Sub DeleteEmployeeDependantOfficialDocument(ClusterCode As String, PropertyCode As String, EmployeeNumber As String, DependantNumber As Integer, DocumentTypeCode As Integer, Commit As Boolean)
+
+    <OperationContract()>
+    Sub ProcessEvents(ClusterCode As String, PropertyCode As String)
+
+    <OperationContract()>
+    Sub UpdateEmployeeVacation(ClusterCode As String, PropertyCode As String, EmployeeNumber As String, VacationTypeCode As String, StartDate As DateTime, EndDate As DateTime, Adjustment As Boolean, Credit As Boolean, VacationDays As Decimal, Description As String, OriginalAdjustmentFlag As String, OriginalStartDate As Date, OriginalEndDate As Date, UserID As Integer, Commit As Boolean)
+
+    <OperationContract()>
+    Sub UpdateEmployeePrepaymentVacation(ClusterCode As String, PropertyCode As String, EmployeeNumber As String, VacationTypeCode As String, StartDate As DateTime, EndDate As DateTime, VacationDays As Decimal, Description As String, PrepaymentID As Integer, UserID As Integer, Commit As Boolean)
+
+    <OperationContract()>
+    Function GetUsedMovementTypesByLoginEmployeeNumber(ClusterCode As String, PropertyCode As String, EmployeePropertyCode As String,
+                                                       LoginEmployeeNumber As String, EmployeeNumber As String) As IQueryable(Of MovementType)
+
+    <OperationContract()>
+    Function GetEmployeePrepaymentsViewForReturnFromVacation(ClusterCode As String, PropertyCode As String, EmployeeNumber As String) As List(Of Entities.Extensions.Views.HR.Transactions.Prepayment)
+
+    <OperationContract()>
+    Sub UpdateEmployeePrepaymentActualReturnDate(ClusterCode As String, PropertyCode As String, PrepaymentID As Integer, ActualReturnDate As Date, UserID As Integer)
+
+    <OperationContract()>
+    Sub InsertOvertime(ClusterCode As String, PropertyCode As String, PayMonth As String, OvertimeDate As DateTime, DocumentNumber As String, EmployeeNumber As String, OvertimeTypeCode As String, OvertimeRate As Decimal, OvertimeHours As Decimal, Accrued As Boolean, UserID As Integer, Commit As Boolean)
+
+    <OperationContract()>
+    Sub UpdateOvertime(ClusterCode As String, PropertyCode As String, PayMonth As String, OvertimeDate As DateTime, DocumentNumber As String, OriginalEmployeeNumber As String, NewEmployeeNumber As String, OvertimeTypeCode As String, OvertimeRate As Decimal, OvertimeHours As Decimal, Accrued As Boolean, UserID As Integer, Commit As Boolean)
+
+    <OperationContract()>
+    Sub DeleteOvertime(ClusterCode As String, PropertyCode As String, OvertimeDate As DateTime, DocumentNumber As String, EmployeeNumber As String, UserID As Integer, Commit As Boolean)
+
+    <OperationContract()>
+    Sub PostOvertimeSheetDayByDay(ClusterCode As String, PropertyCode As String, PayMonth As String, StartDate As Date, EndDate As Date, DocumentNumber As String, EmployeeList As List(Of String), UserID As Integer, Commit As Boolean)
+
+#End Region
+
 #Region "Called through GetHR()"
 
     <OperationContract()>

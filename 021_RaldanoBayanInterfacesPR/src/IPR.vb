@@ -315,6 +315,25 @@ Public Interface IPR
     <OperationContract()>
     Function GetEmployeeTypesForAccuralPaymentsSheet(ClusterCode As String, PropertyCode As String, LoginEmployeePropertyCode As String, LoginEmployeeNumber As String) As IQueryable(Of EmployeeType)
 
+#Region "Declared as the Daltedex contract declares them"
+
+    <OperationContract()>
+    Function GetSalaryIncreasesSheetView(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal PayMonth As String, ByVal EmployeeTypes As List(Of String), ByVal EmployeeStateCode As String, ByVal CurrencyCode As String, ByVal LoginEmployeePropertyCode As String, ByVal LoginEmployeeNumber As String) As List(Of Entities.Extensions.Views.Payroll.Sheets.SalaryIncrease)
+
+    <OperationContract()>
+    Function GetEmployeesSalaryIncreasesSheetView(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal PayMonth As String, ByVal EmployeeTypes As List(Of String), ByVal EmployeeStateCode As String, ByVal CurrencyCode As String, ByVal LoginEmployeePropertyCode As String, ByVal LoginEmployeeNumber As String) As List(Of Entities.Extensions.Views.Payroll.Sheets.SalaryIncrease)
+
+    <OperationContract()>
+    Function ImportSalaryIncreasesSheet(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal PayMonth As String, ByVal EmployeeTypes As List(Of String), ByVal EmployeeStateCode As String, ByVal CurrencyCode As String, ByVal LoginEmployeePropertyCode As String, ByVal LoginEmployeeNumber As String, ByVal SalaryIncreases As List(Of Entities.Extensions.Views.Payroll.Sheets.SalaryIncrease)) As List(Of Entities.Extensions.Views.Payroll.Sheets.SalaryIncrease)
+
+    <OperationContract()>
+    Function EmployeeHasMonthlyPayrollInClosedMonth(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal EmployeeNumber As String) As Boolean
+
+    <OperationContract()>
+    Function GetNonRecurringAllowances(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal AllowanceType As Entities.Extensions.Constants.AllowanceTypes?) As IQueryable(Of Allowance)
+
+#End Region
+
 #Region "Called through GetPR()"
 
     <OperationContract()>

@@ -13,7 +13,7 @@ Namespace Bayan.Business.PR
 
 #Region "Income Tax Slices"
 
-        Private Function GetIncomeTaxSlices(ByVal ClusterCode As String, ByVal PropertyCode As String) As IQueryable(Of IncomeTaxSlice)
+        Friend Function GetIncomeTaxSlices(ByVal ClusterCode As String, ByVal PropertyCode As String) As IQueryable(Of IncomeTaxSlice)
 
             ' Keeps only slices whose cluster and property codes equal the given ones. The query
             ' is deferred and runs only when enumerated.

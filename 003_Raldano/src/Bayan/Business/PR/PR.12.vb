@@ -28,18 +28,18 @@ Namespace Bayan.Business.PR
             Return (From ExemptionType In GetIncomeTaxExemptionTypes(Employee.ClusterCode)
                     Where ExemptionType.IncomeTaxExemptionEmployeeTypes.Any(Function(x) x.EmployeeTypeCode = Employee.EmployeeTypeCode))
         End Function
-        Private Function GetIncomeTaxExemptionTypes(ByVal ClusterCode As String) As Linq.IQueryable(Of IncomeTaxExemptionType)
+        Friend Function GetIncomeTaxExemptionTypes(ByVal ClusterCode As String) As Linq.IQueryable(Of IncomeTaxExemptionType)
 
             Return (From ExemptionType In New IncomeTaxExemptionTypePrst(DataContext).GetAll() _
                      Where ExemptionType.ClusterCode = ClusterCode)
         End Function
-        Private Function GetIncomeTaxSalaryExemptions(ByVal ClusterCode As String, ByVal PropertyCode As String) As Linq.IQueryable(Of IncomeTaxSalaryExemption)
+        Friend Function GetIncomeTaxSalaryExemptions(ByVal ClusterCode As String, ByVal PropertyCode As String) As Linq.IQueryable(Of IncomeTaxSalaryExemption)
 
             Return (From SalaryExemption In New IncomeTaxSalaryExemptionPrst(DataContext).GetAll _
                      Where SalaryExemption.ClusterCode = ClusterCode AndAlso SalaryExemption.PropertyCode = PropertyCode)
         End Function
 
-        Private Function GetIncomeTaxPersonalExemptions(ByVal ClusterCode As String, ByVal PropertyCode As String) As Linq.IQueryable(Of IncomeTaxPersonalExemption)
+        Friend Function GetIncomeTaxPersonalExemptions(ByVal ClusterCode As String, ByVal PropertyCode As String) As Linq.IQueryable(Of IncomeTaxPersonalExemption)
 
             Return (From PersonalExemption In New IncomeTaxPersonalExemptionPrst(DataContext).GetAll _
                      Where PersonalExemption.ClusterCode = ClusterCode AndAlso PersonalExemption.PropertyCode = PropertyCode)

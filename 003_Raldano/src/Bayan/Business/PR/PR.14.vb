@@ -74,7 +74,7 @@ Namespace Bayan.Business.PR
          Return employeePayroll
       End Function
 
-      Public Function EmployeeHasMonthlyPayrollInClosedMonth(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal EmployeeNumber As String) As Boolean
+      Public Function EmployeeHasMonthlyPayrollInClosedMonth(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal EmployeeNumber As String) As Boolean Implements Interfaces.PR.IPR.EmployeeHasMonthlyPayrollInClosedMonth
          Dim foundEmployee = GetHR().GetEmployee(ClusterCode, PropertyCode, EmployeeNumber)
 
          Return EmployeeHasMonthlyPayrollInClosedMonth(foundEmployee)
@@ -119,7 +119,7 @@ Namespace Bayan.Business.PR
       End Function
 
       '---------------------------------------- Prepare ----------------------------------------
-      Private Sub PrepareEmployeeMonthlyPayrollForSheets(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal PayMonth As String, ByVal EmployeeNumber As String, ByVal Commit As Boolean)
+      Friend Sub PrepareEmployeeMonthlyPayrollForSheets(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal PayMonth As String, ByVal EmployeeNumber As String, ByVal Commit As Boolean)
          Dim employeePayroll = GetEmployeeMonthlyPayroll(ClusterCode, PropertyCode, PayMonth, EmployeeNumber)
 
          ' An existing record is left as it is. Unlike the calculation path, nothing is updated

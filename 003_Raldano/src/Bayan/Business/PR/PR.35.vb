@@ -144,7 +144,7 @@ Partial Public Class PR
                                            EmployeeStateCode As String,
                                            CurrencyCode As String,
                                            LoginEmployeePropertyCode As String,
-                                           LoginEmployeeNumber As String) As List(Of Views.Payroll.Sheets.SalaryIncrease)
+                                           LoginEmployeeNumber As String) As List(Of Views.Payroll.Sheets.SalaryIncrease) Implements Interfaces.PR.IPR.GetSalaryIncreasesSheetView
 
         Dim SalaryIncreasesSheetView As List(Of Views.Payroll.Sheets.SalaryIncrease)
 
@@ -191,7 +191,7 @@ Partial Public Class PR
                                            EmployeeStateCode As String,
                                            CurrencyCode As String,
                                            LoginEmployeePropertyCode As String,
-                                           LoginEmployeeNumber As String) As List(Of Views.Payroll.Sheets.SalaryIncrease)
+                                           LoginEmployeeNumber As String) As List(Of Views.Payroll.Sheets.SalaryIncrease) Implements Interfaces.PR.IPR.GetEmployeesSalaryIncreasesSheetView
 
         Dim EmployeesSalaryIncreasesSheetView As List(Of Views.Payroll.Sheets.SalaryIncrease)
 
@@ -231,7 +231,7 @@ Partial Public Class PR
                                                LoginEmployeePropertyCode As String,
                                                LoginEmployeeNumber As String,
                                                SalaryIncreases As List(Of Views.Payroll.Sheets.SalaryIncrease)) _
-                                               As List(Of Views.Payroll.Sheets.SalaryIncrease)
+                                               As List(Of Views.Payroll.Sheets.SalaryIncrease) Implements Interfaces.PR.IPR.ImportSalaryIncreasesSheet
         Dim ImportedSalaryIncrease As New List(Of Views.Payroll.Sheets.SalaryIncrease)
         ' This stays a query, so each Any call in the loop below goes to the database once per
         ' imported row.

@@ -174,7 +174,7 @@ Partial Public Class PR
 
     End Function
 
-    Public Function GetNonRecurringAllowances(ClusterCode As String, PropertyCode As String, AllowanceType As AllowanceTypes?) As IQueryable(Of Entities.Allowance)
+    Public Function GetNonRecurringAllowances(ClusterCode As String, PropertyCode As String, AllowanceType As AllowanceTypes?) As IQueryable(Of Entities.Allowance) Implements IPR.GetNonRecurringAllowances
 
         ' Passing Nothing returns all non-recurring allowances. Any type other than Inkind keeps
         ' only the allowances whose Inkind is False.

@@ -109,7 +109,7 @@ Partial Public Class HR
 #End Region
 
 #Region "GetNextEmployeeNumberByEmployeeTypeCode"
-    Public Function GetNextEmployeeNumberByEmployeeTypeCode(ClusterCode As String, PropertyCode As String, EmployeetypeCode As String) As String
+    Public Function GetNextEmployeeNumberByEmployeeTypeCode(ClusterCode As String, PropertyCode As String, EmployeetypeCode As String) As String Implements Interfaces.HR.IHR.GetNextEmployeeNumberByEmployeeTypeCode
         Dim EmployeeType As EmployeeType = GetST().GetEmployeeType(ClusterCode, PropertyCode, EmployeetypeCode)
         Dim MaximumEmployeeNumber As String
         ' Segmented types take the maximum number within their own type. Other types share one
@@ -315,7 +315,7 @@ Partial Public Class HR
     ''' <summary>
     ''' The query is deferred and runs only when the caller enumerates it.
     ''' </summary>
-    Private Function GetUsersEmployeeTypes(ClusterCode As String, PropertyCode As String, UserID As Integer) As IQueryable(Of UserEmployeeType)
+    Friend Function GetUsersEmployeeTypes(ClusterCode As String, PropertyCode As String, UserID As Integer) As IQueryable(Of UserEmployeeType)
         Dim EmployeeTypePrst As New UserEmployeeTypePrst(DataContext)
         Return (From U In EmployeeTypePrst.GetAll
                  Where U.ClusterCode = ClusterCode AndAlso

@@ -22,7 +22,7 @@ Namespace Bayan.Business.HR
 
 #Region "Methods"
 
-        Public Sub UpdateEmployeeDependantOfficialDocument(ClusterCode As String, PropertyCode As String, EmployeeNumber As String, DependantNumber As Integer, OfficalDocumentView As OfficialDocument, OriginalDocumentTypeCode As String, Commit As Boolean)
+        Public Sub UpdateEmployeeDependantOfficialDocument(ClusterCode As String, PropertyCode As String, EmployeeNumber As String, DependantNumber As Integer, OfficalDocumentView As OfficialDocument, OriginalDocumentTypeCode As String, Commit As Boolean) Implements IHR.UpdateEmployeeDependantOfficialDocument
             ' The lookup uses the original type code, because the view may carry a changed one.
             Dim Document As EmployeeDependantOfficialDocument = GetEmployeeDependantOfficialDocument(ClusterCode, PropertyCode, EmployeeNumber, OriginalDocumentTypeCode, DependantNumber)
             EmployeeProfileCommonValidation(ClusterCode, PropertyCode, EmployeeNumber)
@@ -87,7 +87,7 @@ Namespace Bayan.Business.HR
         ''' <summary>
         ''' Throws EntityNotExistException when no document matches the given keys.
         ''' </summary>
-        Public Sub DeleteEmployeeDependantOfficialDocument(ClusterCode As String, PropertyCode As String, EmployeeNumber As String, DependantNumber As Integer, DocumentTypeCode As Integer, Commit As Boolean)
+        Public Sub DeleteEmployeeDependantOfficialDocument(ClusterCode As String, PropertyCode As String, EmployeeNumber As String, DependantNumber As Integer, DocumentTypeCode As Integer, Commit As Boolean) Implements IHR.DeleteEmployeeDependantOfficialDocument
             Dim Document As EmployeeDependantOfficialDocument = GetEmployeeDependantOfficialDocument(ClusterCode, PropertyCode, EmployeeNumber, CStr(DocumentTypeCode), DependantNumber)
             If Document IsNot Nothing Then
                 DeleteEmployeeDependantOfficialDocument(Document, Commit)

@@ -233,7 +233,7 @@ Partial Public Class HR
     ''' </summary>
     ''' <param name="ClusterCode">Cluster Code</param>
     ''' <param name="PropertyCode">Property Code</param>
-    Public Sub ProcessEvents(ClusterCode As String, PropertyCode As String)
+    Public Sub ProcessEvents(ClusterCode As String, PropertyCode As String) Implements Interfaces.HR.IHR.ProcessEvents
         Log.WriteEntry("Get possible events", 1)
         Dim PossibleEvents = GetPossibleEvents(ClusterCode, PropertyCode)
         Log.WriteEntry("Insert events", 1)

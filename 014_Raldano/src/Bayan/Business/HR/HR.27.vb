@@ -15,7 +15,7 @@ Namespace Bayan.Business.HR
         Implements IHR
 
 
-        Public Sub PostOvertimeSheetDayByDay(ClusterCode As String, PropertyCode As String, PayMonth As String, StartDate As Date, EndDate As Date, DocumentNumber As String, EmployeeList As List(Of String), UserID As Integer, Commit As Boolean)
+        Public Sub PostOvertimeSheetDayByDay(ClusterCode As String, PropertyCode As String, PayMonth As String, StartDate As Date, EndDate As Date, DocumentNumber As String, EmployeeList As List(Of String), UserID As Integer, Commit As Boolean) Implements IHR.PostOvertimeSheetDayByDay
             Dim Property1 As [Property]
             Dim CurrencyDecimals As Integer
 

@@ -152,7 +152,7 @@ Namespace Bayan.Business.HR
         ''' UseTicketAccruals, and 9 unless UseBonuSalary.
         ''' </summary>
         Public Function GetUsedMovementTypesByLoginEmployeeNumber(ClusterCode As String, PropertyCode As String, EmployeePropertyCode As String,
-                                                                  LoginEmployeeNumber As String, EmployeeNumber As String) As IQueryable(Of MovementType)
+                                                                  LoginEmployeeNumber As String, EmployeeNumber As String) As IQueryable(Of MovementType) Implements Interfaces.HR.IHR.GetUsedMovementTypesByLoginEmployeeNumber
 
             Dim STManager As IST = Me.GetST()
             Dim UseServiceCharge As Boolean = STManager.GetServiceChargeSetup(ClusterCode, PropertyCode).UseServiceCharge

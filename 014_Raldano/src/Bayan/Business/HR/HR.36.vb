@@ -341,7 +341,7 @@ Namespace Bayan.Business.HR
     ''' <summary>
     ''' Rejects a posted month or an employee blocked for that month.
     ''' </summary>
-    Private Sub ValidatePayrollMonthTransaction(ClusterCode As String, PropertyCode As String, PayMonth As String, EmployeeNumber As String)
+    Friend Sub ValidatePayrollMonthTransaction(ClusterCode As String, PropertyCode As String, PayMonth As String, EmployeeNumber As String)
 
       ValidatePayrollMonth(ClusterCode, PropertyCode, PayMonth)
       If IsEmployeeBlocked(ClusterCode, PropertyCode, EmployeeNumber, PayMonth) Then

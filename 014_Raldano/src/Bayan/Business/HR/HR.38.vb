@@ -18,7 +18,7 @@ Namespace Bayan.Business.HR
 
 #Region "SalaryAdvance"
 
-        Public Function GetEmployeePrepaymentsViewForReturnFromVacation(ClusterCode As String, PropertyCode As String, EmployeeNumber As String) As List(Of Prepayment)
+        Public Function GetEmployeePrepaymentsViewForReturnFromVacation(ClusterCode As String, PropertyCode As String, EmployeeNumber As String) As List(Of Prepayment) Implements Interfaces.HR.IHR.GetEmployeePrepaymentsViewForReturnFromVacation
 
             ' Lists only advances with no actual return date yet. A missing amount comes back as
             ' 0.
@@ -53,7 +53,7 @@ Namespace Bayan.Business.HR
         ''' <summary>
         ''' Updated employee prepayment actual return date.
         ''' </summary>
-        Public Sub UpdateEmployeePrepaymentActualReturnDate(ClusterCode As String, PropertyCode As String, PrepaymentID As Integer, ActualReturnDate As Date, UserID As Integer)
+        Public Sub UpdateEmployeePrepaymentActualReturnDate(ClusterCode As String, PropertyCode As String, PrepaymentID As Integer, ActualReturnDate As Date, UserID As Integer) Implements Interfaces.HR.IHR.UpdateEmployeePrepaymentActualReturnDate
             Dim EmployeePrepaymentPrst As EmployeePrepaymentPrst
 
             Dim EmployeePrepayment As EmployeePrepayment = GetEmployeePrepayment(ClusterCode, PropertyCode, PrepaymentID)

@@ -126,7 +126,7 @@ Namespace Bayan.Business.HR
             Overtime.OTSalary = SalaryAmount
             SaveChanges(Commit)
         End Sub
-        Public Sub InsertOvertime(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal PayMonth As String, ByVal OvertimeDate As Date, ByVal DocumentNumber As String, ByVal EmployeeNumber As String, ByVal OvertimeTypeCode As String, ByVal OvertimeRate As Decimal, ByVal OvertimeHours As Decimal, ByVal Accrued As Boolean, ByVal UserID As Integer, ByVal Commit As Boolean)
+        Public Sub InsertOvertime(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal PayMonth As String, ByVal OvertimeDate As Date, ByVal DocumentNumber As String, ByVal EmployeeNumber As String, ByVal OvertimeTypeCode As String, ByVal OvertimeRate As Decimal, ByVal OvertimeHours As Decimal, ByVal Accrued As Boolean, ByVal UserID As Integer, ByVal Commit As Boolean) Implements IHR.InsertOvertime
             ' CompansationMethodID is 1 when not accrued and 2 when accrued.
             Dim comp = If(Accrued = False, 1, 2)
             Dim Overtime = InstantiateOvertime(ClusterCode, PropertyCode, PayMonth, OvertimeDate, DocumentNumber, EmployeeNumber, OvertimeTypeCode, OvertimeRate, OvertimeHours, comp, Nothing, False, False, False)
@@ -155,7 +155,7 @@ Namespace Bayan.Business.HR
             If Overtime.CompansationMethodID = 2 Then ConvertAccruedOvertime(ClusterCode, PropertyCode, PayMonth, EmployeeNumber, Overtime.OTDays, UserID, False)
             SaveChanges(Commit)
         End Sub
-        Public Sub UpdateOvertime(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal PayMonth As String, ByVal OvertimeDate As Date, ByVal DocumentNumber As String, ByVal OriginalEmployeeNumber As String, ByVal NewEmployeeNumber As String, ByVal OvertimeTypeCode As String, ByVal OvertimeRate As Decimal, ByVal OvertimeHours As Decimal, ByVal Accrued As Boolean, ByVal UserID As Integer, ByVal Commit As Boolean)
+        Public Sub UpdateOvertime(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal PayMonth As String, ByVal OvertimeDate As Date, ByVal DocumentNumber As String, ByVal OriginalEmployeeNumber As String, ByVal NewEmployeeNumber As String, ByVal OvertimeTypeCode As String, ByVal OvertimeRate As Decimal, ByVal OvertimeHours As Decimal, ByVal Accrued As Boolean, ByVal UserID As Integer, ByVal Commit As Boolean) Implements IHR.UpdateOvertime
             Dim Overtime = GetOvertime(ClusterCode, PropertyCode, OvertimeDate, DocumentNumber, OriginalEmployeeNumber)
             Dim comp = If(Accrued, 2, 1)
             ' Changing the employee is done as a delete followed by an insert. The delete takes
@@ -176,7 +176,7 @@ Namespace Bayan.Business.HR
             End If
             SaveChanges(Commit)
         End Sub
-        Public Sub DeleteOvertime(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal OvertimeDate As Date, ByVal DocumentNumber As String, ByVal EmployeeNumber As String, ByVal UserID As Integer, ByVal Commit As Boolean)
+        Public Sub DeleteOvertime(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal OvertimeDate As Date, ByVal DocumentNumber As String, ByVal EmployeeNumber As String, ByVal UserID As Integer, ByVal Commit As Boolean) Implements IHR.DeleteOvertime
             Dim Overtime = GetOvertime(ClusterCode, PropertyCode, OvertimeDate, DocumentNumber, EmployeeNumber)
             ' These values are read before the record is deleted, because they are needed
             ' afterwards for the balance.

@@ -63,7 +63,7 @@ Namespace Bayan.Business.HR
         ''' A change to the flag, start or end is done by deleting and reinserting. Only credit,
         ''' days and description are edited in place.
         ''' </summary>
-        Public Sub UpdateEmployeeVacation(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal EmployeeNumber As String, ByVal VacationTypeCode As String, ByVal StartDate As Date, ByVal EndDate As Date, ByVal Adjustment As Boolean, ByVal Credit As Boolean, ByVal VacationDays As Decimal, ByVal Description As String, ByVal OriginalAdjustmentFlag As String, ByVal OriginalStartDate As Date, ByVal OriginalEndDate As Date, ByVal UserID As Integer, ByVal Commit As Boolean)
+        Public Sub UpdateEmployeeVacation(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal EmployeeNumber As String, ByVal VacationTypeCode As String, ByVal StartDate As Date, ByVal EndDate As Date, ByVal Adjustment As Boolean, ByVal Credit As Boolean, ByVal VacationDays As Decimal, ByVal Description As String, ByVal OriginalAdjustmentFlag As String, ByVal OriginalStartDate As Date, ByVal OriginalEndDate As Date, ByVal UserID As Integer, ByVal Commit As Boolean) Implements IHR.UpdateEmployeeVacation
 
             Dim AdjustmentFlag As String
             Dim Vacation As EmployeeVacation
@@ -161,7 +161,7 @@ Namespace Bayan.Business.HR
         ''' The entry is found by flag "N" and start date, so the start date cannot change here.
         ''' Only the end date, days and description are replaced.
         ''' </summary>
-        Public Sub UpdateEmployeePrepaymentVacation(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal EmployeeNumber As String, ByVal VacationTypeCode As String, ByVal StartDate As Date, ByVal EndDate As Date, ByVal VacationDays As Decimal, ByVal Description As String, ByVal PrepaymentID As Integer, ByVal UserID As Integer, ByVal Commit As Boolean)
+        Public Sub UpdateEmployeePrepaymentVacation(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal EmployeeNumber As String, ByVal VacationTypeCode As String, ByVal StartDate As Date, ByVal EndDate As Date, ByVal VacationDays As Decimal, ByVal Description As String, ByVal PrepaymentID As Integer, ByVal UserID As Integer, ByVal Commit As Boolean) Implements IHR.UpdateEmployeePrepaymentVacation
 
             Dim Vacation As EmployeeVacation = GetEmployeeVacation(ClusterCode, PropertyCode, EmployeeNumber, VacationTypeCode, "N", StartDate)
 

@@ -265,10 +265,6 @@ Namespace Bayan.Business.ST
             Throw New NotImplementedException()
         End Sub
 
-        Public Function GetShifts(ByVal ClusterCode As String, ByVal PropertyCode As String) As IQueryable(Of Entities.TKShift) Implements IST.GetShifts
-            Throw New NotImplementedException()
-        End Function
-
         Public Sub InsertShift(ByVal Shift As Entities.TKShift) Implements IST.InsertShift
             Throw New NotImplementedException()
         End Sub
@@ -765,10 +761,6 @@ Namespace Bayan.Business.ST
             Throw New NotImplementedException()
         End Sub
 
-        Public Function GetIncomeTaxSlices(ByVal ClusterCode As String, ByVal PropertyCode As String) As IQueryable(Of IncomeTaxSlice) Implements IST.GetIncomeTaxSlices
-            Throw New NotImplementedException()
-        End Function
-
         Public Function GetIncomeTaxSlice(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal SliceNumber As Integer) As IncomeTaxSlice Implements IST.GetIncomeTaxSlice
             Throw New NotImplementedException()
         End Function
@@ -793,10 +785,6 @@ Namespace Bayan.Business.ST
             Throw New NotImplementedException()
         End Sub
 
-        Public Function GetIncomeTaxPersonalExemptions(ClusterCode As String, ByVal PropertyCode As String) As IQueryable(Of IncomeTaxPersonalExemption) Implements IST.GetIncomeTaxPersonalExemptions
-            Throw New NotImplementedException()
-        End Function
-
         Public Function GetIncomeTaxPersonalExemption(ClusterCode As String, ByVal PropertyCode As String, ByVal RuleNumber As Integer) As IncomeTaxPersonalExemption Implements IST.GetIncomeTaxPersonalExemption
             Throw New NotImplementedException()
         End Function
@@ -816,10 +804,6 @@ Namespace Bayan.Business.ST
         Public Sub DeleteIncomeTaxPersonalExemption(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal RuleNumber As Integer, ByVal Commit As Boolean) Implements IST.DeleteIncomeTaxPersonalExemption
             Throw New NotImplementedException()
         End Sub
-
-        Public Function GetIncomeTaxExemptionTypes(ByVal ClusterCode As String) As IQueryable(Of IncomeTaxExemptionType) Implements IST.GetIncomeTaxExemptionTypes
-            Throw New NotImplementedException()
-        End Function
 
         Public Function GetIncomeTaxExemptionType(ByVal ClusterCode As String, ByVal ExemptionTypeID As Integer) As IncomeTaxExemptionType Implements IST.GetIncomeTaxExemptionType
             Throw New NotImplementedException()
@@ -856,10 +840,6 @@ Namespace Bayan.Business.ST
         Public Sub DeleteIncomeTaxSpecialExemption(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal ExemptionID As Integer, Commit As Boolean) Implements IST.DeleteIncomeTaxSpecialExemption
             Throw New NotImplementedException()
         End Sub
-
-        Public Function GetIncomeTaxSalaryExemptions(ByVal ClusterCode As String, ByVal PropertyCode As String) As IQueryable(Of IncomeTaxSalaryExemption) Implements IST.GetIncomeTaxSalaryExemptions
-            Throw New NotImplementedException()
-        End Function
 
         Public Function GetIncomeTaxSalaryExemption(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal RuleNumber As Integer) As IncomeTaxSalaryExemption Implements IST.GetIncomeTaxSalaryExemption
             Throw New NotImplementedException()
@@ -1300,10 +1280,6 @@ Namespace Bayan.Business.ST
         Public Sub DeleteBank(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal BankCode As String) Implements IST.DeleteBank
             Throw New NotImplementedException()
         End Sub
-
-        Public Function GetBankBranchs(ByVal ClusterCode As String, ByVal PropertyCode As String) As IQueryable(Of BankBranch) Implements IST.GetBankBranchs
-            Throw New NotImplementedException()
-        End Function
 
         Public Function GetBankBranch(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal BankBranchCode As String) As BankBranch Implements IST.GetBankBranch
             Throw New NotImplementedException()
@@ -2061,10 +2037,6 @@ Namespace Bayan.Business.ST
             Throw New NotImplementedException()
         End Function
 
-        Public Function GetUserEmployeeTypes(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal UserID As Integer) As List(Of Views.Setup.Security.UserEmployeeType) Implements IST.GetUserEmployeeTypes
-            Throw New NotImplementedException()
-        End Function
-
         Public Function GetUserPropertyMenuRightsByMenuIndex(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal UserID As Integer, ByVal MenuIndex As Integer) As Extensions.SystemViews.Rights.MenuRights Implements IST.GetUserPropertyMenuRightsByMenuIndex
             Throw New NotImplementedException()
         End Function
@@ -2661,10 +2633,6 @@ Namespace Bayan.Business.ST
             Throw New NotImplementedException()
         End Sub
 
-        Public Sub ValidatePayrollMonthTransaction(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal PayMonth As String, ByVal EmployeeNumber As String) Implements IST.ValidatePayrollMonthTransaction
-            Throw New NotImplementedException()
-        End Sub
-
         Public Function GetClosedPayrollMonths(ByVal ClusterCode As String, ByVal PropertyCode As String) As IQueryable(Of PayrollMonth) Implements IST.GetClosedPayrollMonths
             Throw New NotImplementedException()
         End Function
@@ -2672,10 +2640,6 @@ Namespace Bayan.Business.ST
         Public Function IsFutureMonth(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal PayMonth As String) As Boolean Implements IST.IsFutureMonth
             Throw New NotImplementedException()
         End Function
-
-        Public Sub PrepareEmployeeMonthlyPayrollForSheets(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal PayMonth As String, ByVal EmployeeNumber As String, ByVal Commit As Boolean) Implements IST.PrepareEmployeeMonthlyPayrollForSheets
-            Throw New NotImplementedException()
-        End Sub
 
         Public Sub PopulateWFRequestEventAndEmployeeNotifications(ByVal WFRequest As WFRequest, ByVal Signature As WFRequestSignature, ByVal EventTypeID As Integer, ByVal ChangedRequestStateFrom As String, ByVal ChangedRequestStateTo As String, ByVal ToEmployee As Employee, ByVal Commit As Boolean, ByVal FromEmployeePropertyCode As String, ByVal FromEmployeeNumber As String, ByVal ForwardFromEmployee As Employee) Implements IST.PopulateWFRequestEventAndEmployeeNotifications
             Throw New NotImplementedException()
@@ -2880,10 +2844,6 @@ Namespace Bayan.Business.ST
         Public Sub DeleteSystemLexicon(ByRef SystemLexicon As Entities.SystemLexicon, ByVal Commit As Boolean) Implements IST.DeleteSystemLexicon
             Throw New NotImplementedException()
         End Sub
-
-        Public Function GetRolesByClusterCode(ByVal ClusterCode As String) As IQueryable(Of Role) Implements IST.GetRolesByClusterCode
-            Throw New NotImplementedException()
-        End Function
 
         Public Function GetCountries() As IQueryable(Of Country) Implements IST.GetCountries
             Throw New NotImplementedException()

@@ -255,10 +255,10 @@ Namespace Bayan.Business.ST
         End Function
 
         ''' <summary>
-        ''' True when one of the employee's payrolls belongs to a posted (closed) month.
+        ''' The rule of PR: True when one of the employee's payrolls belongs to a month whose setup has a closed month name.
         ''' </summary>
         Public Function EmployeeHasMonthlyPayrollInClosedMonth(ByVal Employee As Employee) As Boolean Implements IST.EmployeeHasMonthlyPayrollInClosedMonth
-            Return Employee.MonthlyPayrolls.Any(Function(P) P.PayrollMonth IsNot Nothing AndAlso P.PayrollMonth.Posted)
+            Return New PR.PR(DataContext).EmployeeHasMonthlyPayrollInClosedMonth(Employee)
         End Function
 
         ''' <summary>

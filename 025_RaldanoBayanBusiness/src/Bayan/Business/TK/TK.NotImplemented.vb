@@ -10,6 +10,24 @@ Namespace Bayan.Business.TK
 
     Partial Public Class TK
 
+#Region "Attendance records"
+
+        ''' <summary>
+        ''' The record delete of the first commit (DeleteTkAttendenceRecord), under the contract's name.
+        ''' </summary>
+        Public Sub DeleteTKAttendanceRecord(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal EmployeeNumber As String, ByVal TransTypeCode As String, ByVal StartDate As DateTime, Optional ByVal Commit As Boolean = True) Implements ITK.DeleteTKAttendanceRecord
+            DeleteTkAttendenceRecord(ClusterCode, PropertyCode, EmployeeNumber, TransTypeCode, StartDate, Commit)
+        End Sub
+
+        ''' <summary>
+        ''' The contract's form without Commit, with the other overload's default (True).
+        ''' </summary>
+        Public Sub DeleteTKAttendanceRecord(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal EmployeeNumber As String, ByVal TransTypeCode As String, ByVal StartDate As DateTime) Implements ITK.DeleteTKAttendanceRecord
+            DeleteTkAttendenceRecord(ClusterCode, PropertyCode, EmployeeNumber, TransTypeCode, StartDate, True)
+        End Sub
+
+#End Region
+
 #Region "Not implemented in the first commit"
 
         ' ITK members that no code of the project calls and that no file of the first commit implements.
@@ -207,14 +225,6 @@ Namespace Bayan.Business.TK
         End Sub
 
         Public Sub DeleteEmployeesTypeArray(ByVal EmployeeTypeArrays As EmployeeTypesArray, Optional ByVal Commit As Boolean = False) Implements ITK.DeleteEmployeesTypeArray
-            Throw New NotImplementedException()
-        End Sub
-
-        Public Sub DeleteTKAttendanceRecord(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal EmployeeNumber As String, ByVal TransTypeCode As String, ByVal StartDate As DateTime) Implements ITK.DeleteTKAttendanceRecord
-            Throw New NotImplementedException()
-        End Sub
-
-        Public Sub DeleteTKAttendanceRecord(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal EmployeeNumber As String, ByVal TransTypeCode As String, ByVal StartDate As DateTime, Optional ByVal Commit As Boolean = True) Implements ITK.DeleteTKAttendanceRecord
             Throw New NotImplementedException()
         End Sub
 
