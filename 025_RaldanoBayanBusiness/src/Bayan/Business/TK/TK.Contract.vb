@@ -73,9 +73,10 @@ Namespace Bayan.Business.TK
         End Function
 
         Public Function GetAttendanceSheetForPosting(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal StartDate As Date, ByVal EndDate As Date) As IQueryable(Of TKDailySheet) Implements ITK.GetAttendanceSheetForPosting
-            ' The approved days of the period that are not posted yet are the ones HR can post.
+            ' The approved days of the period, posted or not: HR posts their attendance, and the overtime
+            ' of those whose attendance is posted (PostOvertimeSheetDayByDay keeps only these).
             Return New TKDailySheetPrst(DataContext).GetAll.Where(Function(Sheet) Sheet.ClusterCode = ClusterCode AndAlso Sheet.PropertyCode = PropertyCode AndAlso Sheet.TKDate >= StartDate AndAlso Sheet.TKDate <= EndDate AndAlso
-                                                                      Sheet.Approved = True AndAlso Not Sheet.Posted = True)
+                                                                      Sheet.Approved = True)
         End Function
 
         Public Function GetAttendanceSheetForUnPosting(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal StartDate As Date, ByVal EndDate As Date) As IQueryable(Of TKDailySheet) Implements ITK.GetAttendanceSheetForUnPosting
