@@ -97,7 +97,7 @@ Public Class JoinedOperationsTests
 
     ''' <summary>
     ''' An age rule gives an event to the employee who reaches the age within its days, with none for
-    ''' the employee who doesn't.
+    ''' the employee who doesn't; processing again adds no second event.
     ''' </summary>
     <Fact>
     Public Sub EventsOfTheAgeRulesAreProcessed()
@@ -110,6 +110,7 @@ Public Class JoinedOperationsTests
             Cxt.SaveChanges()
         End Using
 
+        HR().ProcessEvents(C, P)
         HR().ProcessEvents(C, P)
 
         Using Cxt As New BayanEntities(ConnStr)
