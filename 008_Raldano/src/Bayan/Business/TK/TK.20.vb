@@ -30,8 +30,7 @@ Namespace Bayan.Business.TK
             If TKRecord IsNot Nothing Then
                 EndDate = CDate(TKRecord.EndDate)
             Else
-                ' Assigning Nothing to a Date yields Date.MinValue, so callers see the same value
-                ' used for open records.
+                ' Assigning Nothing to a Date yields Date.MinValue: no such record.
                 EndDate = Nothing
             End If
 
@@ -91,9 +90,8 @@ Namespace Bayan.Business.TK
                     End If
                     .EndDeviceNumber = IIf(String.IsNullOrEmpty(EndDeviceNumber), "", EndDeviceNumber)
                 Else
-                    ' Not a full record, so the record stays open with the Date.MinValue end and
-                    ' no end device.
-                    .EndDate = Date.MinValue
+                    ' Not a full record, so the record stays open with no end and no end device.
+                    .EndDate = Nothing
                 End If
                 .StartDeviceNumber = IIf(String.IsNullOrEmpty(StartDeviceNumber), "", StartDeviceNumber)
                 ' The in code is checked first, so if both codes are equal the record is treated

@@ -111,8 +111,8 @@ Namespace Bayan.Business.TK
 
         ''' <summary>
         ''' Writes the imported records: ChangeType "I" a new record, "U" a stored record (found by
-        ''' employee, type and start) that was closed by a later punch; others are unchanged. An open
-        ''' record's Date.MinValue end is stored as no end. All is saved at once.
+        ''' employee, type and start) that was closed by a later punch; others are unchanged. A
+        ''' Date.MinValue end is stored as no end. All is saved at once.
         ''' </summary>
         Private Sub AppendTKRecordsToDB(ByVal TKRecordsList As List(Of TKRecords))
             Dim TKRecorddb As New TKRecordPrst(DataContext)
