@@ -46,7 +46,7 @@ Public Class TKImportTests
     Private Function StoredRecords() As String()
         Using Cxt As New BayanEntities(ConnStr)
             Return Cxt.Set(Of TKRecord)().OrderBy(Function(R) R.EmployeeNumber).ThenBy(Function(R) R.StartDate).ToList().
-                Select(Function(R) String.Format("{0} {1:dd/MM HH:mm}-{2:HH:mm} {3}", R.EmployeeNumber, R.StartDate, R.EndDate, R.Closed)).ToArray()
+                Select(Function(R) String.Format("{0} {1} {2:dd/MM HH:mm}-{3:HH:mm} {4}", R.EmployeeNumber, R.TransTypeCode, R.StartDate, R.EndDate, R.Closed)).ToArray()
         End Using
     End Function
 
@@ -60,7 +60,7 @@ Public Class TKImportTests
                              "T1,2024-03-05 08:05,I,1", "T1,2024-03-05 17:10,O,1", "T2,2024-03-05 08:20,I,1", "T2,2024-03-05 16:45,O,1",
                              "T9,2024-03-05 09:00,I,1")
 
-        Assert.Equal({"000001 04/03 08:00-17:00 True", "000001 05/03 08:05-17:10 True", "000002 04/03 08:30-16:30 True", "000002 05/03 08:20-16:45 True"}, StoredRecords())
+        Assert.Equal({"000001 A 04/03 08:00-17:00 True", "000001 A 05/03 08:05-17:10 True", "000002 A 04/03 08:30-16:30 True", "000002 A 05/03 08:20-16:45 True"}, StoredRecords())
         Assert.Equal("T9,2024-03-05 09:00,I,1", Assert.Single(Summary, Function(S) S.Status = "Invalid").TKRecordString)
         Assert.Empty(New TK(ConnStr).ImportAttendanceData(TestData.Cluster, 2, New List(Of TKSummary)))
     End Sub
@@ -73,7 +73,20 @@ Public Class TKImportTests
         Import("T1,2024-03-06 08:00,I,1")
         Import("T1,2024-03-06 17:00,O,1", "T2,2024-03-06 08:30,I,1", "T2,2024-03-06 16:30,O,1")
 
-        Assert.Equal({"000001 06/03 08:00-17:00 True", "000002 06/03 08:30-16:30 True"}, StoredRecords())
+        Assert.Equal({"000001 A 06/03 08:00-17:00 True", "000002 A 06/03 08:30-16:30 True"}, StoredRecords())
+    End Sub
+
+    ''' <summary>
+    ''' A leave key (SL: out LO, back LI) closes the employee's attendance and opens his leave; the
+    ''' key back closes the leave and opens his attendance again.
+    ''' </summary>
+    <Fact>
+    Public Sub LeaveKeysCloseTheAttendanceAndOpenItAgain()
+        TestData.Add(ConnStr, New TKInterfaceLeaf With {.ClusterCode = TestData.Cluster, .InterfaceID = 1, .PropertyCode = TestData.Prop, .VacationTypeCode = "SL",
+                                                        .InRecordCode = "LI", .OutRecordCode = "LO", .OTInRecord = "LI", .OTOutRecord = "LO"})
+        Import("T1,2024-03-08 08:00,I,1", "T1,2024-03-08 10:00,LO,1", "T1,2024-03-08 12:00,LI,1", "T1,2024-03-08 17:00,O,1")
+
+        Assert.Equal({"000001 A 08/03 08:00-10:00 True", "000001 L 08/03 10:00-12:00 True", "000001 A 08/03 12:00-17:00 True"}, StoredRecords())
     End Sub
 
 End Class

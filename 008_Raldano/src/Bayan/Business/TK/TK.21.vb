@@ -148,7 +148,7 @@ Namespace Bayan.Business.TK
                             CloseRecord(ClusterCode, PropertyCode, NewTKRecord, OldLeaveTKRecord, InRecordCode, OutRecordCode, TKRecordsList, True)
                             ' Rebuilds the record with InRecordCode as record type, so the entry
                             ' added below is attendance starting at the leave punch.
-                            NewTKRecord = GetTkNewRecord(NewTKRecord.ClusterCode, NewTKRecord.PropertyCode, NewTKRecord.TKNumber, NewTKRecord.EmployeeNumber, NewTKRecord.StartDate, NewTKRecord.EndDate, NewTKRecord.StartDeviceNumber, NewTKRecord.EndDeviceNumber _
+                            NewTKRecord = GetTkNewRecord(NewTKRecord.ClusterCode, NewTKRecord.PropertyCode, NewTKRecord.TKNumber, NewTKRecord.EmployeeNumber, NewTKRecord.StartDate, NewTKRecord.EndDate.GetValueOrDefault, NewTKRecord.StartDeviceNumber, NewTKRecord.EndDeviceNumber _
                                                           , InRecordCode, InRecordCode, OutRecordCode, TKInterfacesLeaves, IsFullRecord, DefaultDateOutToDateIn, False)
                             TKRecordsList.Add(NewTKRecord)
                         End If
