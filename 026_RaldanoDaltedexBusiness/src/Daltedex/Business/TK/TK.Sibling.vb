@@ -286,8 +286,7 @@ Namespace Daltedex.Business.TK
             If TKRecord IsNot Nothing Then
                 EndDate = CDate(TKRecord.EndDate)
             Else
-                ' Assigning Nothing to a Date yields Date.MinValue, so callers see the same value
-                ' used for open records.
+                ' Assigning Nothing to a Date yields Date.MinValue: no such record.
                 EndDate = Nothing
             End If
 
@@ -989,7 +988,7 @@ Namespace Daltedex.Business.TK
                             CloseRecord(ClusterCode, PropertyCode, NewTKRecord, OldLeaveTKRecord, InRecordCode, OutRecordCode, TKRecordsList, True)
                             ' Rebuilds the record with InRecordCode as record type, so the entry
                             ' added below is attendance starting at the leave punch.
-                            NewTKRecord = GetTkNewRecord(NewTKRecord.ClusterCode, NewTKRecord.PropertyCode, NewTKRecord.TKNumber, NewTKRecord.EmployeeNumber, NewTKRecord.StartDate, NewTKRecord.EndDate, NewTKRecord.StartDeviceNumber, NewTKRecord.EndDeviceNumber _
+                            NewTKRecord = GetTkNewRecord(NewTKRecord.ClusterCode, NewTKRecord.PropertyCode, NewTKRecord.TKNumber, NewTKRecord.EmployeeNumber, NewTKRecord.StartDate, NewTKRecord.EndDate.GetValueOrDefault, NewTKRecord.StartDeviceNumber, NewTKRecord.EndDeviceNumber _
                                                           , InRecordCode, InRecordCode, OutRecordCode, TKInterfacesLeaves, IsFullRecord, DefaultDateOutToDateIn, False)
                             TKRecordsList.Add(NewTKRecord)
                         End If
@@ -1196,9 +1195,8 @@ Namespace Daltedex.Business.TK
                     End If
                     .EndDeviceNumber = IIf(String.IsNullOrEmpty(EndDeviceNumber), "", EndDeviceNumber)
                 Else
-                    ' Not a full record, so the record stays open with the Date.MinValue end and
-                    ' no end device.
-                    .EndDate = Date.MinValue
+                    ' Not a full record, so the record stays open with no end and no end device.
+                    .EndDate = Nothing
                 End If
                 .StartDeviceNumber = IIf(String.IsNullOrEmpty(StartDeviceNumber), "", StartDeviceNumber)
                 ' The in code is checked first, so if both codes are equal the record is treated
