@@ -169,31 +169,38 @@ Public Class PRTests
     End Sub
 
     ''' <summary>
+    ''' The payroll voucher of the calculated month, with the payroll voucher type, the given account
+    ''' mappings and the accounts SetAccounts gives the voucher setup.
+    ''' </summary>
+    Private Sub CreateVoucher(SetAccounts As Action(Of BOSetup), ParamArray Mappings As Object())
+        Calculate()
+        TestData.Add(ConnStr, New Object() {New BOVouchType With {.ClusterCode = TestData.Cluster, .VouchTypeCode = "P", .VouchTypeName = "Payroll"},
+                                            New BOVoucherTypeSetup With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .VoucherTypeCode = "P"}}.Concat(Mappings).ToArray())
+        Using Cxt As New BayanEntities(ConnStr)
+            SetAccounts(Cxt.Set(Of BOSetup)().Single())
+            Cxt.SaveChanges()
+        End Using
+        Dim Service As Raldano.Bayan.Interfaces.PR.IPR = New PR(ConnStr)
+        Service.CreatePayrollVoucher(TestData.Cluster, TestData.Prop, TestData.Month, TestData.Prop, "000002")
+    End Sub
+
+    ''' <summary>
     ''' The payroll voucher of a calculated month: due salary, housing allowance, club deduction and
     ''' net salary each on the account its mapping gives, debits equal to credits.
     ''' </summary>
     <Fact>
     Public Sub PayrollVoucherPostsEachLineToItsMappedAccount()
-        Calculate()
-        TestData.Add(ConnStr, New BOVouchType With {.ClusterCode = TestData.Cluster, .VouchTypeCode = "P", .VouchTypeName = "Payroll"},
-                     New BOVoucherTypeSetup With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .VoucherTypeCode = "P"},
-                     New BOAllowanceMapping With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .RuleID = 1, .RuleNumber = 1, .AllowanceCode = "HA", .AllowanceCollectionID = 0, .DBAccountNumber = "6200",
-                                                  .UnitID = 1, .UnitCollectionID = 0, .EmployeeTypeCode = "E", .EmployeeTypeCollectionID = 0, .GradeCode = "G1", .GradeCollectionID = 0, .OccupationCode = "OC", .OccupationCollectionID = 0, .EmployeeNumber = "000002"},
-                     New BODueSalaryMapping With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .RuleID = 1, .RuleNumber = 1, .DBAccountNumber = "6100",
-                                                  .UnitID = 1, .UnitCollectionID = 0, .EmployeeTypeCode = "E", .EmployeeTypeCollectionID = 0, .GradeCode = "G1", .GradeCollectionID = 0, .OccupationCode = "OC", .OccupationCollectionID = 0, .EmployeeNumber = "000002"},
-                     New BODeductionMapping With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .RuleID = 1, .RuleNumber = 1, .DeductionCode = "CL", .DeductionCollectionID = 0, .CRAccountNumber = "2100",
-                                                  .UnitID = 1, .UnitCollectionID = 0, .EmployeeTypeCode = "E", .EmployeeTypeCollectionID = 0, .GradeCode = "G1", .GradeCollectionID = 0, .OccupationCode = "OC", .OccupationCollectionID = 0, .EmployeeNumber = "000002"})
-        Using Cxt As New BayanEntities(ConnStr)
-            With Cxt.Set(Of BOSetup)().Single()
-                .NetSalaryAccountNumber = "4100"
-                .UnclaimedWagesAccountNumber = "4200"
-                .WagesReceivableAccountNumber = "4300"
-            End With
-            Cxt.SaveChanges()
-        End Using
-
-        Dim Service As Raldano.Bayan.Interfaces.PR.IPR = New PR(ConnStr)
-        Service.CreatePayrollVoucher(TestData.Cluster, TestData.Prop, TestData.Month, TestData.Prop, "000002")
+        CreateVoucher(Sub(Setup)
+                          Setup.NetSalaryAccountNumber = "4100"
+                          Setup.UnclaimedWagesAccountNumber = "4200"
+                          Setup.WagesReceivableAccountNumber = "4300"
+                      End Sub,
+                      New BOAllowanceMapping With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .RuleID = 1, .RuleNumber = 1, .AllowanceCode = "HA", .AllowanceCollectionID = 0, .DBAccountNumber = "6200",
+                                                    .UnitID = 1, .UnitCollectionID = 0, .EmployeeTypeCode = "E", .EmployeeTypeCollectionID = 0, .GradeCode = "G1", .GradeCollectionID = 0, .OccupationCode = "OC", .OccupationCollectionID = 0, .EmployeeNumber = "000002"},
+                      New BODueSalaryMapping With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .RuleID = 1, .RuleNumber = 1, .DBAccountNumber = "6100",
+                                                    .UnitID = 1, .UnitCollectionID = 0, .EmployeeTypeCode = "E", .EmployeeTypeCollectionID = 0, .GradeCode = "G1", .GradeCollectionID = 0, .OccupationCode = "OC", .OccupationCollectionID = 0, .EmployeeNumber = "000002"},
+                      New BODeductionMapping With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .RuleID = 1, .RuleNumber = 1, .DeductionCode = "CL", .DeductionCollectionID = 0, .CRAccountNumber = "2100",
+                                                    .UnitID = 1, .UnitCollectionID = 0, .EmployeeTypeCode = "E", .EmployeeTypeCollectionID = 0, .GradeCode = "G1", .GradeCollectionID = 0, .OccupationCode = "OC", .OccupationCollectionID = 0, .EmployeeNumber = "000002"})
 
         Using Cxt As New BayanEntities(ConnStr)
             Dim Lines = Cxt.Set(Of BOVoucherDetail)().ToList()
@@ -209,21 +216,12 @@ Public Class PRTests
     ''' </summary>
     <Fact>
     Public Sub PayrollVoucherWithADifferenceIsStoredWithItsDifferenceLine()
-        Calculate()
-        TestData.Add(ConnStr, New BOVouchType With {.ClusterCode = TestData.Cluster, .VouchTypeCode = "P", .VouchTypeName = "Payroll"},
-                     New BOVoucherTypeSetup With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .VoucherTypeCode = "P"},
-                     New BODueSalaryMapping With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .RuleID = 1, .RuleNumber = 1, .DBAccountNumber = "6100",
-                                                  .UnitID = 1, .UnitCollectionID = 0, .EmployeeTypeCode = "E", .EmployeeTypeCollectionID = 0, .GradeCode = "G1", .GradeCollectionID = 0, .OccupationCode = "OC", .OccupationCollectionID = 0, .EmployeeNumber = "000002"})
-        Using Cxt As New BayanEntities(ConnStr)
-            With Cxt.Set(Of BOSetup)().Single()
-                .NetSalaryAccountNumber = "4100"
-                .VouchDifferenceAccountNumber = "9900"
-            End With
-            Cxt.SaveChanges()
-        End Using
-
-        Dim Service As Raldano.Bayan.Interfaces.PR.IPR = New PR(ConnStr)
-        Service.CreatePayrollVoucher(TestData.Cluster, TestData.Prop, TestData.Month, TestData.Prop, "000002")
+        CreateVoucher(Sub(Setup)
+                          Setup.NetSalaryAccountNumber = "4100"
+                          Setup.VouchDifferenceAccountNumber = "9900"
+                      End Sub,
+                      New BODueSalaryMapping With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .RuleID = 1, .RuleNumber = 1, .DBAccountNumber = "6100",
+                                                    .UnitID = 1, .UnitCollectionID = 0, .EmployeeTypeCode = "E", .EmployeeTypeCollectionID = 0, .GradeCode = "G1", .GradeCollectionID = 0, .OccupationCode = "OC", .OccupationCollectionID = 0, .EmployeeNumber = "000002"})
 
         Using Cxt As New BayanEntities(ConnStr)
             Dim Line = Cxt.Set(Of BOVoucherDetail)().Single(Function(D) D.AccountNumber = "9900")
