@@ -158,6 +158,23 @@ Public Class JoinedOperationsTests
     End Sub
 
     <Fact>
+    Public Sub InsertEmployeeOfficialDocument_refuses_a_document_without_the_number_its_type_requires()
+        TestData.Add(ConnStr, New OfficialDocumentType With {.ClusterCode = C, .PropertyCode = P, .DocumentTypeCode = 7, .DocumentTypeName = "Passport", .DocumentNumberRequired = True, .ExpiryDateRequired = False})
+        Dim Refused = Assert.Throws(Of RequiredFieldException)(Sub() HR().InsertEmployeeOfficialDocument(C, P, E, New OfficialDocument With {.DocumentTypeCode = 7}, True))
+        Assert.Equal("DocumentNumber", Refused.FieldName)
+        Assert.Empty(TestData.Stored(Of EmployeeOfficialDocument)(ConnStr))
+    End Sub
+
+    <Fact>
+    Public Sub InsertEmployeeDependantOfficialDocument_refuses_a_second_document_of_a_type_for_the_dependant()
+        TestData.Add(ConnStr, New OfficialDocumentType With {.ClusterCode = C, .PropertyCode = P, .DocumentTypeCode = 7, .DocumentTypeName = "Passport", .ExpiryDateRequired = False},
+                     New EmployeeDependant With {.ClusterCode = C, .PropertyCode = P, .EmployeeNumber = E, .DependantNumber = 1, .DependantName = "Child", .BirthDate = #5/5/2015#})
+        HR().InsertEmployeeDependantOfficialDocument(C, P, E, 1, New OfficialDocument With {.DocumentTypeCode = 7, .DocumentNumber = "PX1"}, True)
+        Assert.Throws(Of DuplicateKeyException)(Sub() HR().InsertEmployeeDependantOfficialDocument(C, P, E, 1, New OfficialDocument With {.DocumentTypeCode = 7, .DocumentNumber = "PX2"}, True))
+        Assert.Equal("PX1", TestData.Stored(Of EmployeeDependantOfficialDocument)(ConnStr).Single().DocumentNumber)
+    End Sub
+
+    <Fact>
     Public Sub DeleteEmployeeSuspension_removes_the_suspension_of_the_keys_and_refuses_one_of_a_closed_month()
         TestData.Add(ConnStr, New EmployeeSuspension With {.ClusterCode = C, .PropertyCode = P, .SuspensionID = 1, .EmployeeNumber = E, .StartDate = #1/10/2024#, .EndDate = #1/14/2024#},
                      New EmployeeSuspension With {.ClusterCode = C, .PropertyCode = P, .SuspensionID = 2, .EmployeeNumber = E, .StartDate = #12/10/2023#, .EndDate = #12/14/2023#})

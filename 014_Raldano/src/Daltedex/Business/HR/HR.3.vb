@@ -95,13 +95,13 @@ Namespace Daltedex.Business.HR
             ' Runs the shared employee-profile checks before the document-type rules.
             EmployeeProfileCommonValidation(OfficialDocument.ClusterCode, OfficialDocument.PropertyCode, OfficialDocument.EmployeeNumber)
 
+            Dim officialDocumentTypeYY = GetST.GetOfficialDocumentType(OfficialDocument.ClusterCode, OfficialDocument.PropertyCode, OfficialDocument.DocumentTypeCode)
             ' Document number is required only when the document type demands it. IsNullOrEmpty
             ' means a whitespace-only number passes here, unlike the key fields checked on insert.
-            If String.IsNullOrEmpty(OfficialDocument.DocumentNumber) AndAlso OfficialDocument.OfficialDocumentType.DocumentNumberRequired Then
+            If String.IsNullOrEmpty(OfficialDocument.DocumentNumber) AndAlso officialDocumentTypeYY.DocumentNumberRequired Then
                 Throw New RequiredFieldException(MainHelper.GetPropertyName(Of EmployeeOfficialDocument, String)(Function(T) T.DocumentNumber))
             End If
 
-            Dim officialDocumentTypeYY = GetST.GetOfficialDocumentType(OfficialDocument.ClusterCode, OfficialDocument.PropertyCode, OfficialDocument.DocumentTypeCode)
             ' Expiry date counts as missing when it has no value or holds the default Date
             ' (Nothing). It is checked against the type loaded from GetST, and only types with
             ' ExpiryDateRequired reject it.
@@ -126,7 +126,7 @@ Namespace Daltedex.Business.HR
         End Sub
 
         Private Sub InsertEmployeeDependantOfficialDocument(EmployeeDependantOfficialDocument As EmployeeDependantOfficialDocument, Commit As Boolean)
-            ValidateEmployeeDependantOfficialDocument(EmployeeDependantOfficialDocument)
+            ValidateInsertEmployeeDependantOfficialDocument(EmployeeDependantOfficialDocument)
             Dim officialDocumentPrst As New DBContext.EmployeeDependantOfficialDocumentPrst(Me.DataContext)
             officialDocumentPrst.Insert(EmployeeDependantOfficialDocument, Commit)
         End Sub
