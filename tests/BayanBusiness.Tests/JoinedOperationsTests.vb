@@ -101,14 +101,7 @@ Public Class JoinedOperationsTests
     ''' </summary>
     <Fact>
     Public Sub EventsOfTheAgeRulesAreProcessed()
-        TestData.SeedEmployee(ConnStr, "000003")
-        TestData.Add(ConnStr, New EventCategory With {.ClusterCode = C, .EventCategoryID = Constants.EventCategories.Age, .EventCategoryName = "Age"},
-                     New EventType With {.ClusterCode = C, .PropertyCode = P, .EventTypeID = 1, .EventCategoryID = Constants.EventCategories.Age},
-                     New EventRule With {.ClusterCode = C, .PropertyCode = P, .EventCategoryID = Constants.EventCategories.Age, .RuleID = 1, .RuleNumber = 1, .Age = 60, .EventDays = 10, .EventTypeIdentifier = 1})
-        Using Cxt As New BayanEntities(ConnStr)
-            Cxt.Set(Of Employee)().Single(Function(E) E.EmployeeNumber = "000002").BirthDate = Date.Today.AddDays(2).AddYears(-60)
-            Cxt.SaveChanges()
-        End Using
+        SeedAgeRule()
 
         HR().ProcessEvents(C, P)
         HR().ProcessEvents(C, P)
@@ -117,6 +110,48 @@ Public Class JoinedOperationsTests
             Dim Stored = Cxt.Set(Of [Event])().Single()
             Assert.Equal({"000002", "1"}, {Stored.EmployeeNumber, CStr(Stored.EventTypeID)})
             Assert.True(Stored.Enabled)
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' When the age moves from one employee to the other, the next run stores the other's event
+    ''' under a number of its own, keeps it, and disables the first event with its notification.
+    ''' </summary>
+    <Fact>
+    Public Sub AgeEventMovedToAnotherEmployeeIsStoredAndTheOldOneDisabled()
+        SeedAgeRule()
+        HR().ProcessEvents(C, P)
+        SetBirthDate("000002", Date.Today.AddDays(-2).AddYears(-60))
+        SetBirthDate("000003", Date.Today.AddDays(2).AddYears(-60))
+
+        HR().ProcessEvents(C, P)
+
+        Using Cxt As New BayanEntities(ConnStr)
+            Dim Stored = Cxt.Set(Of [Event])().OrderBy(Function(E) E.EventID).ToList()
+            Assert.Equal({"000002", "000003"}, Stored.Select(Function(E) E.EmployeeNumber))
+            Assert.Equal({False, True}, Stored.Select(Function(E) E.Enabled))
+            Assert.Equal(New Constants.NotificationStates() {Constants.NotificationStates.Closed, Constants.NotificationStates.Pending},
+                         Stored.Select(Function(E) CType(E.EmployeeNotifications.Single().NotificationStateID, Constants.NotificationStates)).ToArray())
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' An age rule (60, within 10 days) that notifies the event's employee, a second employee, and
+    ''' 000002 reaching the age in two days.
+    ''' </summary>
+    Private Sub SeedAgeRule()
+        TestData.SeedEmployee(ConnStr, "000003")
+        TestData.Add(ConnStr, New EventCategory With {.ClusterCode = C, .EventCategoryID = Constants.EventCategories.Age, .EventCategoryName = "Age"},
+                     New EventType With {.ClusterCode = C, .PropertyCode = P, .EventTypeID = 1, .EventCategoryID = Constants.EventCategories.Age},
+                     New EventRule With {.ClusterCode = C, .PropertyCode = P, .EventCategoryID = Constants.EventCategories.Age, .RuleID = 1, .RuleNumber = 1, .Age = 60, .EventDays = 10, .EventTypeIdentifier = 1},
+                     New EventRuleNotification With {.ClusterCode = C, .PropertyCode = P, .EventCategoryID = Constants.EventCategories.Age, .RuleID = 1, .NotificationID = 1, .NotificationNumber = 1, .RecipientPropertyCode = P, .IsEmployee = True})
+        SetBirthDate("000002", Date.Today.AddDays(2).AddYears(-60))
+    End Sub
+
+    Private Sub SetBirthDate(EmployeeNumber As String, BirthDate As Date)
+        Using Cxt As New BayanEntities(ConnStr)
+            Cxt.Set(Of Employee)().Single(Function(E) E.EmployeeNumber = EmployeeNumber).BirthDate = BirthDate
+            Cxt.SaveChanges()
         End Using
     End Sub
 

@@ -1534,14 +1534,14 @@ CREATE TABLE [EmploymentCheckListArray] (
 CREATE TABLE [Events] (
   [ClusterCode] nvarchar NOT NULL,
   [PropertyCode] nvarchar NOT NULL,
-  [EventID] int NOT NULL,
+  [EventID] INTEGER PRIMARY KEY AUTOINCREMENT,
   [EventTypeID] int NOT NULL,
   [EmployeeNumber] nvarchar(6),
   [DependantNumber] int,
   [ExpiryDate] datetime,
   [Enabled] bit NOT NULL,
   [EventDetails] nvarchar,
-  PRIMARY KEY ([ClusterCode], [PropertyCode], [EventID])
+  UNIQUE ([ClusterCode], [PropertyCode], [EventID])
 );
 CREATE TABLE [EventCategories] (
   [ClusterCode] nvarchar NOT NULL,

@@ -118,9 +118,9 @@ Partial Public Class HR
 
         'Disable events that is not there in events to be disabled & exist in active events
         For Each E In StoredEvents
-            ' Events lists the events to keep. Every stored active event whose EventID is missing
-            ' from it gets disabled, so an empty list disables them all.
-            If Not Events.Exists(Function(EL) EL.EventID = E.EventID) Then
+            ' Events lists the events to keep. A stored active event none of them matches by ID (cluster,
+            ' property, event type, employee, dependant) gets disabled, so an empty list disables them all.
+            If Not Events.Exists(Function(EL) EL.ID = E.ID) Then
                 ' StoredEvents holds view rows, so Enabled is changed on the matching [Event] in
                 ' CurrentProperty.Events. If no entity matches, the event is skipped and not
                 ' counted.
