@@ -211,10 +211,10 @@ Partial Public Class AR3Report
     Private Function GetAR3Deductions() As IQueryable(Of AR3DeductionsView)
         Dim YTDDeductions = GetYTDDeductions()
         ' Inside this Select, ClusterCode, PropertyCode, EmployeeNumber and Year are the group key
-        ' fields, which shadow the report's own filter properties. Each deduction field sums only
-        ' the rows with its key and ignores every other key. For example, rows ADV 100, ADV 50 and
-        ' SSD 30 give EmployeeAdvanceDeduction 150, EmployeeSocialSecurityDeduction 30 and zero
-        ' for the rest.
+        ' fields, which shadow the report's own filter properties. Each per-key deduction field sums
+        ' only the rows with its key and ignores every other key, and EmployeeTotalDeductions sums
+        ' every row. For example, rows ADV 100, ADV 50 and SSD 30 give EmployeeAdvanceDeduction 150,
+        ' EmployeeSocialSecurityDeduction 30, EmployeeTotalDeductions 180 and zero for the rest.
         Return From YTDDeduction In YTDDeductions
                Group YTDDeduction By YTDDeduction.ClusterCode, YTDDeduction.PropertyCode, YTDDeduction.EmployeeNumber, YTDDeduction.Year Into YTDDeductionGroup = Group
                Select New AR3DeductionsView With {
@@ -222,6 +222,7 @@ Partial Public Class AR3Report
                    .PropertyCode = PropertyCode,
                    .EmployeeNumber = EmployeeNumber,
                    .Year = Year,
+                   .EmployeeTotalDeductions = YTDDeductionGroup.Sum(Function(x) x.Amount),
                    .EmployeeAdvanceDeduction = YTDDeductionGroup.Sum(Function(x) If(x.DeductionKey = "ADV", x.Amount, 0)),
                    .EmployeeBankLoanDeductions = YTDDeductionGroup.Sum(Function(x) If(x.DeductionKey = "CLD", x.Amount, 0)),
                    .EmployeeMedicalInsuranceDeduction = YTDDeductionGroup.Sum(Function(x) If(x.DeductionKey = "MDI", x.Amount, 0)),
