@@ -258,8 +258,9 @@ Partial Public Class AttendanceCardsReport
             dsAttendanceCard.FilterView = FilterView
             Dim dsEmployeeBasicDetails As New Business.Reports.CustomReport.DataSource.EmployeeBasicDetails(DataContext, FilterCriteiraObj.CommonVeriables, Lexicon)
             dsEmployeeBasicDetails.FilterView = FilterView
+            ds.Add(dsAttendanceCard)
+            ds.Add(dsEmployeeBasicDetails)
 
-           
             Return ds
         End Get
     End Property
