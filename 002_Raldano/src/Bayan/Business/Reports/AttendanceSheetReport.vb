@@ -325,7 +325,7 @@ Partial Public Class AttendanceSheetReport
         End If
         If PageBreak Then
             ' GroupBy is passed as the numeric value of the group option, as a string.
-            ReportVariables.Add("GroupBy", CInt(Helper.GetGroupByOption(FilterCriteiraObj)).ToString)
+            ReportVariables.Add("GroupBy", CInt(Helper.GetGroupByOption(FilterCriteiraObj).GetValueOrDefault()).ToString)
             ' Any sorting option other than EmployeeNumber is sent as "Name".
             ReportVariables.Add("SortBy", If(FilterCriteiraObj.SortingSelectionOption.Value = ReportSortingOption.EmployeeNumber, "Code", "Name"))
             ' Any group sorting other than Code or Name is sent as "RecordOrder".
