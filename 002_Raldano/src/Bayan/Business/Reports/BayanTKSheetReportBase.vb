@@ -93,7 +93,7 @@ Namespace Bayan.Business.Reports
             Dim TKRecordDBContext As New Persistence.DBContext.TKRecordPrst(DataContext)
             Dim TKRecords As List(Of TKRecord) = (From TK In TKRecordDBContext.GetAll()
                                              Where TK.ClusterCode = ClusterCode And TK.PropertyCode = PropertyCode And
-                                            Not TK.EndDate.HasValue And TK.TransTypeCode = "A" Or TK.TransTypeCode = "L").ToList
+                                            Not TK.EndDate.HasValue And (TK.TransTypeCode = "A" Or TK.TransTypeCode = "L")).ToList
             Return TKRecords
         End Function
 
