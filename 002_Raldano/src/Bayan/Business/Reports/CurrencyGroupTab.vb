@@ -35,7 +35,7 @@ Public Class CurrencyGroupTab
             Case GroupBySortingOptions.NameAscending
                 Return FieldName.CurrencyName.ToString()
 
-            ' Any other option, including a name-descending one, gives Nothing, meaning no sort
+            ' Any other option gives Nothing, meaning no sort
             ' column.
             Case Else
                 Return Nothing
