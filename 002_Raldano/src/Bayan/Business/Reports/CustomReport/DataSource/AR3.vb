@@ -63,7 +63,7 @@ Namespace Bayan.Business.Reports.CustomReport.DataSource
         ''' <summary>
         ''' Collapses the year-to-date deduction lines into one row per cluster, property, employee
         ''' and year. Each amount column is a conditional sum over one deduction key. Keys other
-        ''' than the five listed add to no column.
+        ''' than the five listed add only to the total column, which sums every line.
         ''' </summary>
         Private Function GetAR3Deductions() As IQueryable(Of AR3DeductionsView)
             Dim YTDDeductions As IQueryable(Of YTDDeductionsView) = GetYTDDeductions()
@@ -72,10 +72,10 @@ Namespace Bayan.Business.Reports.CustomReport.DataSource
             ' EmployeeAdvanceDeduction 150 and EmployeeSocialSecurityDeduction 30. The CLD, MDI
             ' and BSD columns are 0. A group always holds at least one line, so every sum has
             ' something to add. Key matching is exact equality on DeductionKey.
-            Return YTDDeductions.GroupBy(Function(MPP) New With {MPP.ClusterCode,
-                                                                 MPP.PropertyCode,
-                                                                 MPP.EmployeeNumber,
-                                                                 MPP.Year
+            Return YTDDeductions.GroupBy(Function(MPP) New With {Key MPP.ClusterCode,
+                                                                 Key MPP.PropertyCode,
+                                                                 Key MPP.EmployeeNumber,
+                                                                 Key MPP.Year
                                                                 },
                                          Function(GP, PP) New With {
                                             GP.ClusterCode,
@@ -92,7 +92,8 @@ Namespace Bayan.Business.Reports.CustomReport.DataSource
                                                                          .EmployeeBankLoanDeductions = Deduction.PP.Sum(Function(x) If(x.DeductionKey = "CLD", x.Amount, 0)),
                                                                          .EmployeeMedicalInsuranceDeduction = Deduction.PP.Sum(Function(x) If(x.DeductionKey = "MDI", x.Amount, 0)),
                                                                          .EmployeeSalaryDifferanceDeduction = Deduction.PP.Sum(Function(x) If(x.DeductionKey = "BSD", x.Amount, 0)),
-                                                                          .EmployeeSocialSecurityDeduction = Deduction.PP.Sum(Function(x) If(x.DeductionKey = "SSD", x.Amount, 0))
+                                                                          .EmployeeSocialSecurityDeduction = Deduction.PP.Sum(Function(x) If(x.DeductionKey = "SSD", x.Amount, 0)),
+                                                                         .EmployeeTotalDeductions = Deduction.PP.Sum(Function(x) x.Amount)
                                                                          })
         End Function
         ''' <summary>
