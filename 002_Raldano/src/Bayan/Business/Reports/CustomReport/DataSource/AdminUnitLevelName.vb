@@ -26,7 +26,7 @@ Namespace Bayan.Business.Reports.CustomReport.DataSource
                 Dim dc1 As DataColumn = New DataColumn(AdminUnitLevels(i).LevelName, GetType(System.String))
                 myTable.Columns.Add(dc1)
 
-                If String.IsNullOrEmpty(AdminUnitLevels(i).LevelNameAlternate) Then
+                If Not String.IsNullOrEmpty(AdminUnitLevels(i).LevelNameAlternate) Then
                     Dim dc As DataColumn = New DataColumn(AdminUnitLevels(i).LevelNameAlternate, GetType(System.String))
                     myTable.Columns.Add(dc)
                 End If
@@ -34,11 +34,14 @@ Namespace Bayan.Business.Reports.CustomReport.DataSource
             Next
 
             Dim a As Object() = New Object(myTable.Columns.Count - 1) {}
+            Dim k As Integer = 0
             For j As Integer = 0 To AdminUnitLevels.Count - 1
-                a(j) = AdminUnitLevels(j).LevelName
+                a(k) = AdminUnitLevels(j).LevelName
+                k += 1
 
-                If String.IsNullOrEmpty(AdminUnitLevels(j).LevelNameAlternate) Then
-                    a(j) = AdminUnitLevels(j).LevelNameAlternate
+                If Not String.IsNullOrEmpty(AdminUnitLevels(j).LevelNameAlternate) Then
+                    a(k) = AdminUnitLevels(j).LevelNameAlternate
+                    k += 1
                 End If
             Next
 
