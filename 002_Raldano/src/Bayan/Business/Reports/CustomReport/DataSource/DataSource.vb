@@ -225,12 +225,14 @@ Namespace Bayan.Business.Reports.CustomReport.DataSource.WFRequest
         Public Overrides Function GetDataSource() As Object
             Dim ListOfColumns As New Dictionary(Of String, Type)
             Dim ListOfFieldsValue As New Dictionary(Of String, String)
+            Dim ListOfRecordsValues As New List(Of Dictionary(Of String, String))
 
+            ListOfColumns.Add("ClusterCode", GetType(String))
+            ListOfColumns.Add("PropertyCode", GetType(String))
+            ListOfColumns.Add("EmployeeNumber", GetType(String))
+            ListOfColumns.Add("RequestID", GetType(Integer))
             For Each request In WFRequestEntities
-                ListOfColumns.Add("ClusterCode", GetType(String))
-                ListOfColumns.Add("PropertyCode", GetType(String))
-                ListOfColumns.Add("EmployeeNumber", GetType(String))
-                ListOfColumns.Add("RequestID", GetType(Integer))
+                ListOfFieldsValue = New Dictionary(Of String, String)
                 ListOfFieldsValue.Add("ClusterCode", request.ClusterCode)
                 ListOfFieldsValue.Add("PropertyCode", request.PropertyCode)
                 ListOfFieldsValue.Add("EmployeeNumber", request.EmployeeNumber)
@@ -242,12 +244,15 @@ Namespace Bayan.Business.Reports.CustomReport.DataSource.WFRequest
                 CustomeRequestObject.FillDetails(request.RequestDetails)
                 For Each field In CustomeRequestObject.CustomFields
                     Dim ControlType As String = field.ControlType
-                    ListOfColumns.Add(field.FieldName, GetType(String))
+                    If Not ListOfColumns.ContainsKey(field.FieldName) Then
+                        ListOfColumns.Add(field.FieldName, GetType(String))
+                    End If
 
                     ListOfFieldsValue.Add(field.FieldName, field.FieldValue)
 
 
                 Next
+                ListOfRecordsValues.Add(ListOfFieldsValue)
 
             Next
 
@@ -256,21 +261,27 @@ Namespace Bayan.Business.Reports.CustomReport.DataSource.WFRequest
             ' time. Custom field names become String properties next to the four fixed keys.
             Dim Type As Type = Helper.CreateClass("CustomRequestDetails", ListOfColumns)
             Dim Props = Type.GetProperties()
-            For i As Integer = 0 To Props.Length - 1 Step 1
-
-                Dim Propinfo = Props(i)
+            Dim Records = CType(Activator.CreateInstance(GetType(List(Of )).MakeGenericType(Type)), System.Collections.IList)
+            For Each RecordValues In ListOfRecordsValues
 
                 Dim _Object = Activator.CreateInstance(Type)
 
-                ' A property with no matching key gets Nothing.
-                Dim FieldValue = (From item In ListOfFieldsValue Where item.Key = Propinfo.Name _
-                                                Select item.Value).SingleOrDefault()
+                For i As Integer = 0 To Props.Length - 1 Step 1
 
-                Propinfo.SetValue(_Object, FieldValue)
+                    Dim Propinfo = Props(i)
 
+                    ' A property with no matching key gets Nothing.
+                    Dim FieldValue = (From item In RecordValues Where item.Key = Propinfo.Name _
+                                                    Select item.Value).SingleOrDefault()
+
+                    Propinfo.SetValue(_Object, Convert.ChangeType(FieldValue, Propinfo.PropertyType))
+
+                Next
+
+                Records.Add(_Object)
             Next
 
-            Return Type
+            Return Records
         End Function
     End Class
 
