@@ -232,9 +232,13 @@ Namespace Bayan.Business.Reports.CustomReport.DataSource
                 Dim DT As New DataTable
                 sqlDataAdpter.SelectCommand.CommandTimeout = 600
                 ''تنفيذ الاستعلام وملء الجدول
-                sqlDataAdpter.Fill(DT)
-                ''إغلاق الاتصال بقاعدة البيانات
-                sqlConnection.Close()
+                Try
+                    sqlDataAdpter.Fill(DT)
+                Finally
+                    ''إغلاق الاتصال بقاعدة البيانات
+                    sqlConnection.Close()
+                    sqlDataAdpter.Dispose()
+                End Try
                 Result.Merge(DT)
 
             Next
