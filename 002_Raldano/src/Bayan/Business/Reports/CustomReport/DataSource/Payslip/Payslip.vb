@@ -63,7 +63,7 @@ Namespace Bayan.Business.Reports.CustomReport.DataSource.Payslip
                                                           .BankAccountNumber = If(T Is Nothing, Nothing, T.BankAccountNumber),
                                                           .BasicSalary = If(MP.BasicSalary, 0),
                                                           .BankBranchName = If(B Is Nothing OrElse B.BankBranchCode Is Nothing, Nothing, B.BankBranchName),
-                                                          .BankBranchNameAlternate = If(B Is Nothing OrElse B.BankBranchCode Is Nothing, Nothing, B.BankBranchName),
+                                                          .BankBranchNameAlternate = If(B Is Nothing OrElse B.BankBranchCode Is Nothing, Nothing, B.BankBranchNameAlternate),
                                                           .BankName = If(B Is Nothing OrElse B.BankCode Is Nothing, Nothing, If(DisplayAlternateNames = False, B.Bank.BankName, B.Bank.BankNameAlternate)),
                                                           .TotalDays = If(MP.TotalDays, 0),
                                                           .ActualBasicSalary = If(MP.ActualBasicSalary, 0),
