@@ -34,7 +34,7 @@ Namespace Bayan.Business.Reports.CustomReport.DataSource.Payslip
                          .PayMonth = MV.PayMonth,
                          .VacationTypeCode = MV.VacationTypeCode,
                          .VacationTypeName = If(MV.VacationTypeCode IsNot Nothing, MV.VacationType.VacationTypeName, Nothing),
-                         .VacationTypeNameAlternate = If(MV.VacationTypeCode IsNot Nothing, MV.VacationType.VacationTypeName, Nothing),
+                         .VacationTypeNameAlternate = If(MV.VacationTypeCode IsNot Nothing, MV.VacationType.VacationTypeNameAlternate, Nothing),
                          .CloseBalance = If(MV.CloseBalance.HasValue, MV.CloseBalance, CDec(0)),
                          .OpenBalance = If(MV.OpenBalance.HasValue, MV.OpenBalance, CDec(0)),
                          .Taken = If(MV.Taken.HasValue, MV.Taken, CDec(0)),
