@@ -27,10 +27,11 @@ Public Class RequestSignatures : Inherits Base.WFRequest
             If SignatureItem.LastComment IsNot Nothing Then
                 Dim Employee As Entities.Employee = Nothing
                 ReaderFollowup = New System.IO.StringReader(SignatureItem.LastComment)
+                DataSetFollowup = New DataSet
                 DataSetFollowup.ReadXml(ReaderFollowup)
-                ' If the XML yields no table, LastComment keeps the raw text. Otherwise it takes
+                ' If the XML yields no table or no rows in the first table, LastComment keeps the raw text. Otherwise it takes
                 ' the Comment column of the last row in the first table.
-                If DataSetFollowup.Tables.Count > 0 Then
+                If DataSetFollowup.Tables.Count > 0 AndAlso DataSetFollowup.Tables(0).Rows.Count > 0 Then
                     SignatureItem.LastComment = DataSetFollowup.Tables(0).Rows(DataSetFollowup.Tables(0).Rows.Count - 1)("Comment")
                 End If
             End If
