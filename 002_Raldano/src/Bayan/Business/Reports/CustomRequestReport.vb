@@ -37,8 +37,8 @@ Namespace Bayan.Business.Reports
                 Throw New ReportException
             End If
             Dim Result As New List(Of Collections.IEnumerable)
-            ' Requests is never cleared, so each call appends to the rows already held and a
-            ' second call repeats them.
+            ' Requests starts from an empty list on each call, so rows are built afresh.
+            Requests = New List(Of Views.BuiltIn.Workflow.CustomRequest)
             FillCustomRequestDetails()
             Result.Add(Requests)
             Return Result
