@@ -35,6 +35,7 @@ Namespace Bayan.Business.Reports
             ' RegisterMultiSelectionOptions. These are the only two read here.
             ConsiderEmployeeTypesArray = Me(MultiSelectionArrays.EmployeeTypes)
             ConsiderEmployeesArray = Me(MultiSelectionArrays.Employees)
+            EmployeeStatus.Clear()
             EmployeeStatus.Add("C")
             EmployeeStatus.Add("T")
 
@@ -118,8 +119,9 @@ Namespace Bayan.Business.Reports
             ' gives an empty list.
             Dim ShiftBreakList As List(Of TKShiftBreak)
 
-            ' Work periods run from each break's end to the start of another break of the same
-            ' shift (a later StartTime), so the time between breaks is covered. BreakNumber is 0,
+            ' Work periods run from each break's end to the start of the next break of the same
+            ' shift (the earliest later StartTime), or to the shift end after the last break, so
+            ' the time between breaks is covered. BreakNumber is 0,
             ' Paid is True and IsBreak is False because this is worked time, not a break.
             Dim Shift_Period_list As List(Of ShiftPeriodView)
             ' Any time whose hour is earlier than the shift's start hour is moved to the next day,
@@ -127,24 +129,22 @@ Namespace Bayan.Business.Reports
             ' and a break starting at 01:00, 1 < 22, so the break is dated TheDate + 1 day at
             ' 01:00. A 23:00 break stays on TheDate.
             Dim Break_Period_list As List(Of ShiftPeriodView)
-            ' These periods start at the break's own StartTime on TheDate, never moved to the next
-            ' day. They end at the earliest later break start of the same shift, because of the
+            ' These periods start at the break's own StartTime, moved to the next day by the same
+            ' hour rule. They end at the earliest later break start of the same shift, because of the
             ' Order By.
             Dim Break_Period_list2 As List(Of ShiftPeriodView)
             Dim Aggregate_Period_list As List(Of ShiftPeriodView)
 
             Dim ShiftBrkCxt As New TKShiftBreakPrst(Me.DataContext)
 
-            ' Times are joined with the date by text: the first 10 characters of
-            ' TheDate.ToString() plus everything after character 10 of the break time. This needs
-            ' the current culture to print the date in exactly 10 characters, followed by the
-            ' time. Otherwise CDate gets a mixed string and either fails or reads the wrong date.
+            ' Times are joined with the date by taking the date part of TheDate and the time of
+            ' day of the break time, so the result does not depend on the current culture.
             ShiftBreakList = (From SB In ShiftBrkCxt.GetAll
                               Where SB.ClusterCode = Me.ClusterCode And SB.PropertyCode = Me.PropertyCode).ToList
 
             ' {} Shift Breack
             Shift_Period_list = (From shift In ShiftBreakList
-                                 Select (New With {.B = shift, ._StartTime = (From TS In ShiftBreakList Where TS.ClusterCode = shift.ClusterCode And TS.PropertyCode = shift.PropertyCode And TS.ShiftCode = shift.ShiftCode And TS.StartTime > shift.StartTime Select TS.StartTime).FirstOrDefault()}
+                                 Select (New With {.B = shift, ._StartTime = (From TS In ShiftBreakList Where TS.ClusterCode = shift.ClusterCode And TS.PropertyCode = shift.PropertyCode And TS.ShiftCode = shift.ShiftCode And TS.StartTime > shift.StartTime Order By TS.StartTime Select TS.StartTime).DefaultIfEmpty(shift.TKShift.EndTime).FirstOrDefault()}
                                   )).Select(Function(k) New ShiftPeriodView() With {.ClusterCode = k.B.ClusterCode,
                                                                                        .PropertyCode = k.B.PropertyCode,
                                                                                        .BreakNumber = 0,
@@ -152,11 +152,11 @@ Namespace Bayan.Business.Reports
                                                                                         .IsBreak = False,
                                                                                        .ShiftCode = k.B.ShiftCode,
                                                                                        .StartTime = If(DatePart(DateInterval.Hour, k.B.EndTime) < DatePart(DateInterval.Hour, k.B.TKShift.StartTime),
-                                                                                                       DateAdd(DateInterval.Day, 1, CDate((TheDate.ToString.Substring(0, 10) + k.B.EndTime.ToString.Substring(10)))),
-                                                                                       CDate((TheDate.ToString.Substring(0, 10) + k.B.EndTime.ToString.Substring(10)))),
+                                                                                                       DateAdd(DateInterval.Day, 1, JoinDateTime(TheDate, k.B.EndTime)),
+                                                                                       JoinDateTime(TheDate, k.B.EndTime)),
                                                                                        .EndTime = If(DatePart(DateInterval.Hour, k._StartTime) < DatePart(DateInterval.Hour, k.B.TKShift.StartTime),
-                                                                                                       DateAdd(DateInterval.Day, 1, CDate((TheDate.ToString.Substring(0, 10) + k._StartTime.ToString.Substring(10)))),
-                                                                                       CDate((TheDate.ToString.Substring(0, 10) + k._StartTime.ToString.Substring(10))))
+                                                                                                       DateAdd(DateInterval.Day, 1, JoinDateTime(TheDate, k._StartTime)),
+                                                                                       JoinDateTime(TheDate, k._StartTime))
                                                                                        }).ToList()
 
             ' {All Shift Break}
@@ -168,11 +168,11 @@ Namespace Bayan.Business.Reports
                                                                      .IsBreak = True,
                                                                     .ShiftCode = SB.ShiftCode,
                                                                     .StartTime = If(DatePart(DateInterval.Hour, SB.StartTime) < DatePart(DateInterval.Hour, SB.TKShift.StartTime),
-                                                                                   DateAdd(DateInterval.Day, 1, CDate(TheDate.ToString.Substring(0, 10) + SB.StartTime.ToString.Substring(10))),
-                                                                                   CDate((TheDate.ToString.Substring(0, 10) + SB.StartTime.ToString.Substring(10)))),
-                                                                    .EndTime = If(DatePart(DateInterval.Hour, SB.EndTime) < DatePart(DateInterval.Hour, SB.TKShift.EndTime),
-                                                                                  DateAdd(DateInterval.Day, 1, CDate((TheDate.ToString.Substring(0, 10) + SB.EndTime.ToString.Substring(10)))),
-                                                                                  CDate((TheDate.ToString.Substring(0, 10) + SB.EndTime.ToString.Substring(10))))})).ToList()
+                                                                                   DateAdd(DateInterval.Day, 1, JoinDateTime(TheDate, SB.StartTime)),
+                                                                                   JoinDateTime(TheDate, SB.StartTime)),
+                                                                    .EndTime = If(DatePart(DateInterval.Hour, SB.EndTime) < DatePart(DateInterval.Hour, SB.TKShift.StartTime),
+                                                                                  DateAdd(DateInterval.Day, 1, JoinDateTime(TheDate, SB.EndTime)),
+                                                                                  JoinDateTime(TheDate, SB.EndTime))})).ToList()
 
             ' {} Shift Breack
             Break_Period_list2 = (From shift In ShiftBreakList
@@ -183,10 +183,12 @@ Namespace Bayan.Business.Reports
                                                                                         .Paid = True,
                                                                                         .IsBreak = False,
                                                                                         .ShiftCode = k.B.ShiftCode,
-                                                                                        .StartTime = CDate((TheDate.ToString.Substring(0, 10) + k.B.StartTime.ToString.Substring(10))),
+                                                                                        .StartTime = If(DatePart(DateInterval.Hour, k.B.StartTime) < DatePart(DateInterval.Hour, k.B.TKShift.StartTime),
+                                                                                                        DateAdd(DateInterval.Day, 1, JoinDateTime(TheDate, k.B.StartTime)),
+                                                                                        JoinDateTime(TheDate, k.B.StartTime)),
                                                                                         .EndTime = If(DatePart(DateInterval.Hour, k._StartTime) < DatePart(DateInterval.Hour, k.B.TKShift.StartTime),
-                                                                                                        DateAdd(DateInterval.Day, 1, CDate((TheDate.ToString.Substring(0, 10) + k._StartTime.ToString.Substring(10)))),
-                                                                                        CDate((TheDate.ToString.Substring(0, 10) + k._StartTime.ToString.Substring(10))))
+                                                                                                        DateAdd(DateInterval.Day, 1, JoinDateTime(TheDate, k._StartTime)),
+                                                                                        JoinDateTime(TheDate, k._StartTime))
                                                              }).ToList()
             ' The three lists are joined as they are: work periods, then breaks, then the second
             ' set of periods. Nothing is sorted or de-duplicated. A caller that needs time order
@@ -198,6 +200,10 @@ Namespace Bayan.Business.Reports
 
             Return Aggregate_Period_list
 
+        End Function
+
+        Private Function JoinDateTime(TheDate As DateTime, TheTime As DateTime) As DateTime
+            Return TheDate.Date.Add(TheTime.TimeOfDay)
         End Function
 
         Private Function GetDailySubtractiveHoursDS() As List(Of DailySubtractiveHoursView)
