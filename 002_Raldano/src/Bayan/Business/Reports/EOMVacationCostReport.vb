@@ -154,8 +154,8 @@ Namespace Bayan.Business.Reports
             Dim AmountCloseResult As EOMVacationCostView = Nothing
             Dim AmountConsumedResult As EOMVacationCostView = Nothing
 
-            ' Declared outside the employee loop, so the total rows sum over every employee and
-            ' every vacation type of the run, not per employee.
+            ' Started afresh for each employee, so the total rows sum the employee's vacation
+            ' types and are added after them.
             Dim DaysMasterTotal As EOMVacationCostView = Nothing
             Dim DaysAddedTotal As EOMVacationCostView = Nothing
             Dim DaysTakenTotal As EOMVacationCostView = Nothing
@@ -254,6 +254,8 @@ Namespace Bayan.Business.Reports
 
                 'Init Container HeaderObj for every employee
                 HeaderObjContainer = New EOMVacationCostView()
+                DaysMasterTotal = Nothing
+                AmountMasterTotal = Nothing
                 With HeaderObjContainer
                     .ClusterCode = EmployeeObj.ClusterCode
                     .PropertyCode = EmployeeObj.PropertyCode
@@ -475,7 +477,7 @@ Namespace Bayan.Business.Reports
                                         ' previous payroll's days and basic salary. When either
                                         ' previous record is missing, AmountMasterResult keeps the
                                         ' amount it was cloned with.
-                                        Dim PrevVacationTypeRate = GetEmployeeVacationDayRate(VacationTypeObj.CostModeCode, MonthDaysModeCode, OffDayPerMonth, PrevPayrollObj.MonthPayrollDays, EmployeeEntitlementDays, AmountDecimalPoints, PrevPayrollObj.BasicSalary)
+                                        Dim PrevVacationTypeRate = GetEmployeeVacationDayRate(VacationTypeObj.CostModeCode, MonthDaysModeCode, OffDayPerMonth, PrevPayrollObj.MonthPayrollDays, EmployeeEntitlementDays, AmountDecimalPoints, PrevPayrollObj.BasicSalary * ExchangeRate)
                                         'Amount Master = Close date balance of the previous month * ( Salary rate of the previous month )
                                         AmountMasterResult.Amount = PrevMonthlyPayrollVacationView.CloseBalance * PrevVacationTypeRate
                                     End If
@@ -552,7 +554,11 @@ Namespace Bayan.Business.Reports
                                     DaysPaidTotal.Amount += DaysPaidResult.Amount
                                     DaysAdjustTotal.Amount += DaysAdjustResult.Amount
                                     DaysCloseTotal.Amount += DaysCloseResult.Amount
-                                    DaysConsumedTotal.Amount += DaysConsumedResult.Amount
+                                    If DaysMasterTotal.Amount <> 0 Then
+                                        DaysConsumedTotal.Amount = Math.Round(((DaysTakenTotal.Amount + DaysPaidTotal.Amount + DaysAdjustTotal.Amount) * 100) / DaysMasterTotal.Amount, 2, MidpointRounding.AwayFromZero)
+                                    Else
+                                        DaysConsumedTotal.Amount = 0
+                                    End If
 
                                 End If
 
@@ -595,7 +601,11 @@ Namespace Bayan.Business.Reports
                                     AmountPaidTotal.Amount += AmountPaidResult.Amount
                                     AmountAdjustTotal.Amount += AmountAdjustResult.Amount
                                     AmountCloseTotal.Amount += AmountCloseResult.Amount
-                                    AmountConsumedTotal.Amount += AmountConsumedResult.Amount
+                                    If AmountMasterTotal.Amount <> 0 Then
+                                        AmountConsumedTotal.Amount = Math.Round(((AmountTakenTotal.Amount + AmountPaidTotal.Amount + AmountAdjustTotal.Amount) * 100) / AmountMasterTotal.Amount, 2, MidpointRounding.AwayFromZero)
+                                    Else
+                                        AmountConsumedTotal.Amount = 0
+                                    End If
                                 End If
                             End If
                         End If
@@ -650,20 +660,24 @@ Namespace Bayan.Business.Reports
                 If ShowTotalVacationBalances Then
                     ' Skipped when no accrued vacation type passed the filter.
                     If VacationTypeList.Count > 0 Then
-                        FinalResult.Add(DaysMasterTotal)
-                        FinalResult.Add(DaysAddedTotal)
-                        FinalResult.Add(DaysTakenTotal)
-                        FinalResult.Add(DaysPaidTotal)
-                        FinalResult.Add(DaysAdjustTotal)
-                        FinalResult.Add(DaysCloseTotal)
-                        FinalResult.Add(DaysConsumedTotal)
-                        FinalResult.Add(AmountMasterTotal)
-                        FinalResult.Add(AmountAddedTotal)
-                        FinalResult.Add(AmountTakenTotal)
-                        FinalResult.Add(AmountPaidTotal)
-                        FinalResult.Add(AmountAdjustTotal)
-                        FinalResult.Add(AmountCloseTotal)
-                        FinalResult.Add(AmountConsumedTotal)
+                        If DaysMasterTotal IsNot Nothing Then
+                            FinalResult.Add(DaysMasterTotal)
+                            FinalResult.Add(DaysAddedTotal)
+                            FinalResult.Add(DaysTakenTotal)
+                            FinalResult.Add(DaysPaidTotal)
+                            FinalResult.Add(DaysAdjustTotal)
+                            FinalResult.Add(DaysCloseTotal)
+                            FinalResult.Add(DaysConsumedTotal)
+                        End If
+                        If AmountMasterTotal IsNot Nothing Then
+                            FinalResult.Add(AmountMasterTotal)
+                            FinalResult.Add(AmountAddedTotal)
+                            FinalResult.Add(AmountTakenTotal)
+                            FinalResult.Add(AmountPaidTotal)
+                            FinalResult.Add(AmountAdjustTotal)
+                            FinalResult.Add(AmountCloseTotal)
+                            FinalResult.Add(AmountConsumedTotal)
+                        End If
                     End If
                 End If
             Next
