@@ -167,8 +167,8 @@ Partial Public Class EmployeeChangeOfStatusReport
         ' The currency format uses the master currency's number of decimals.
         ReportVariables.Add("CurrencyFormat", Helper.GetStringFormatExpression(Helper.StringFormatEnum.CurrenyFormat, MasterCurrency.CurrencyDecimals))
 
-        ' True only when the chosen sort option is All.
-        ReportVariables.Add("SortByCode", Helper.GetSortByOption(FilterCriteiraObj) = ReportSortingOption.All)
+        ' True only when the chosen sort option is EmployeeNumber.
+        ReportVariables.Add("SortByCode", Helper.GetSortByOption(FilterCriteiraObj) = ReportSortingOption.EmployeeNumber)
 
         Dim Movements = Helper.GetMovementTypesList( FilterCriteiraObj, Lexicon.GetLexiconText("MovementType"))
         ' The template receives a single movement type. An empty selection becomes 0, and
