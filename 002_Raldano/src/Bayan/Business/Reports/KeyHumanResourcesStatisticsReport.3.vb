@@ -144,7 +144,7 @@ Partial Public Class KeyHumanResourcesStatisticsReport
                     .MainGroupName = GetRecordName(MainGroupName.FINANCIALRATIOS),
                     .SubGroupCode = 1,
                     .SubGroupName = GetRecordName(SubGroupName.NoGroup),
-                    .Key = 25,
+                    .Key = 33,
                     .Decription = GetRecordName(KeyName.EBITDA)
                 }
         EBITDA.FillCaptions(MasterCurrency.CurrencyName)
