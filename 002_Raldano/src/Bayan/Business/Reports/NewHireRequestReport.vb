@@ -392,6 +392,7 @@ Namespace Bayan.Business.Reports
                 DatasourceList.Add(EmployeeSignature)
                 DatasourceList.Add(EmployeeVacationEntitlement)
                 DatasourceList.Add(EmployeeProfileAllowance)
+                DatasourceList.Add(EmployeePropertyAllowance)
                 DatasourceList.Add(EmployeeDependant)
                 DatasourceList.Add(EmployeeBank)
                 DatasourceList.Add(CustomProperty)
