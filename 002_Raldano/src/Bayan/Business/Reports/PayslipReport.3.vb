@@ -31,7 +31,7 @@ Namespace Bayan.Business.Reports
                                                                 .PayMonth = MonthlyVacation.PayMonth,
                                                                 .VacationTypeCode = MonthlyVacation.VacationTypeCode,
                                                                 .VacationTypeName = If(MonthlyVacation.VacationTypeCode IsNot Nothing, MonthlyVacation.VacationType.VacationTypeName, Nothing),
-                                                                .VacationTypeNameAlternate = If(MonthlyVacation.VacationTypeCode IsNot Nothing, MonthlyVacation.VacationType.VacationTypeName, Nothing),
+                                                                .VacationTypeNameAlternate = If(MonthlyVacation.VacationTypeCode IsNot Nothing, MonthlyVacation.VacationType.VacationTypeNameAlternate, Nothing),
                                                                 .CloseBalance = If(MonthlyVacation.CloseBalance.HasValue, MonthlyVacation.CloseBalance, 0),
                                                                 .OpenBalance = If(MonthlyVacation.OpenBalance.HasValue, MonthlyVacation.OpenBalance, 0),
                                                                 .Taken = If(MonthlyVacation.Taken.HasValue, MonthlyVacation.Taken, 0),
