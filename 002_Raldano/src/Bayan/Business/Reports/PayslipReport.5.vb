@@ -37,7 +37,7 @@ Namespace Bayan.Business.Reports
                                              .BankAccountNumber = If(BankTransfer Is Nothing, Nothing, BankTransfer.BankAccountNumber),
                                              .BasicSalary = If(MonthlyPayroll.BasicSalary, 0),
                                              .BankBranchName = If(BankBranch Is Nothing OrElse BankBranch.BankBranchCode Is Nothing, Nothing, BankBranch.BankBranchName),
-                                             .BankBranchNameAlternate = If(BankBranch Is Nothing OrElse BankBranch.BankBranchCode Is Nothing, Nothing, BankBranch.BankBranchName),
+                                             .BankBranchNameAlternate = If(BankBranch Is Nothing OrElse BankBranch.BankBranchCode Is Nothing, Nothing, BankBranch.BankBranchNameAlternate),
                                              .BankName = If(BankBranch Is Nothing OrElse BankBranch.BankCode Is Nothing, Nothing, If(Not DisplayAlternateNames, BankBranch.Bank.BankName, BankBranch.Bank.BankNameAlternate)),
                                              .TotalDays = If(MonthlyPayroll.TotalDays, 0),
                                              .ActualBasicSalary = If(MonthlyPayroll.ActualBasicSalary, 0),
@@ -62,17 +62,18 @@ Namespace Bayan.Business.Reports
         ''' DisplayAlternateNames.
         ''' </summary>
         Private Function GetPaidVacation(context As EntityFramework.BayanEntities) As IEnumerable(Of Payslip.PaidVacation)
-            ' Vacation rows are matched to payroll on employee number and pay month only, without
-            ' cluster or property codes. Only adjustment flags "N" and "L" are taken, and only for
+            ' Vacation rows are matched to payroll on cluster code, property code, employee number
+            ' and pay month. Only adjustment flags "N" and "L" are taken, and only for
             ' payroll months starting within BeginDate..EndDate.
             Dim EmployeeVacations = From EmployeeVacation In context.Set(Of EmployeeVacationView)().AsEnumerable()
-                                    Join MonthlyPayroll In context.Set(Of Entities.MonthlyPayroll)() On EmployeeVacation.EmployeeNumber Equals MonthlyPayroll.EmployeeNumber And EmployeeVacation.PayMonth Equals MonthlyPayroll.PayMonth
+                                    Join MonthlyPayroll In context.Set(Of Entities.MonthlyPayroll)() On EmployeeVacation.ClusterCode Equals MonthlyPayroll.ClusterCode And EmployeeVacation.PropertyCode Equals MonthlyPayroll.PropertyCode And EmployeeVacation.EmployeeNumber Equals MonthlyPayroll.EmployeeNumber And EmployeeVacation.PayMonth Equals MonthlyPayroll.PayMonth
                                     Where MonthlyPayroll.PayrollMonth.FirstDate >= Me.BeginDate And MonthlyPayroll.PayrollMonth.FirstDate <= Me.EndDate And (EmployeeVacation.AdjustmentFlag = "N" Or EmployeeVacation.AdjustmentFlag = "L")
                                     Select New EmployeeVacationView With {.ClusterCode = EmployeeVacation.ClusterCode,
                                                                                .PropertyCode = EmployeeVacation.PropertyCode,
                                                                                .PayMonth = MonthlyPayroll.PayMonth,
                                                                                .EmployeeNumber = MonthlyPayroll.EmployeeNumber,
                                                                                .VacationTypeCode = EmployeeVacation.VacationTypeCode,
+                                                                               .VacationDays = EmployeeVacation.VacationDays,
                                                                                .VacationTypeName = If(Not Me.DisplayAlternateNames, EmployeeVacation.VacationTypeName, EmployeeVacation.VacationTypeNameAlternate),
                                                                                .PayMonthFirstDate = MonthlyPayroll.PayrollMonth.FirstDate,
                                                                                .PayMonthLastDate = MonthlyPayroll.PayrollMonth.LastDate,
