@@ -357,10 +357,10 @@ Namespace Bayan.Business.Reports
 
 
             ' The date is built by hand as two-digit day, two-digit month and year, so the output
-            ' does not depend on the current culture. Both period variables use FirstDate, so the
-            ' last date shown is the first day of the to-month.
+            ' does not depend on the current culture. The first date is the first day of the
+            ' from-month and the last date is the last day of the to-month.
             ReportVariables.Add("PeriodFirstDate", "" & FromFirst.Day.ToString.PadLeft(2, "0"c) & "/" & FromFirst.Month.ToString.PadLeft(2, "0"c) & "/" & FromFirst.Year.ToString)
-            ReportVariables.Add("PeriodLastDate", "" & ToFirst.Day.ToString.PadLeft(2, "0"c) & "/" & ToFirst.Month.ToString.PadLeft(2, "0"c) & "/" & ToFirst.Year.ToString)
+            ReportVariables.Add("PeriodLastDate", "" & ToLast.Day.ToString.PadLeft(2, "0"c) & "/" & ToLast.Month.ToString.PadLeft(2, "0"c) & "/" & ToLast.Year.ToString)
 
             ReportVariables.Add("LocalCurrencyFormat", LocalCurrency.CurrencyFormat)
 
