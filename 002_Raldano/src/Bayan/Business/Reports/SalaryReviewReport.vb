@@ -147,7 +147,7 @@ Public Class SalaryReviewReport
                                .RecStatus = If(CIN Is Nothing OrElse CIN.IncreaseDate = DateTime.MinValue, If(E.StartDate.Year <> CInt(Year), "V", "I"), If(CIN.IncreaseDate.Year <> CInt(Year), "V", "I")),
                                .DueIncreaseDate = If(CIN Is Nothing OrElse CIN.IncreaseDate = DateTime.MinValue, DateAdd(DateInterval.Year, 1, E.StartDate), DateAdd(DateInterval.Year, 1, CIN.IncreaseDate)),
                                .CurrentBasicSalary = If(Not E.CanViewSalaries, Nothing, E.CurrentBasicSalary),
-                               .LastSalaryIncreasePercent = If((If(CIN Is Nothing OrElse CIN.NewBasicSalary = Decimal.Zero, Decimal.Zero, CIN.NewBasicSalary)) <> Decimal.Zero, If(CIN Is Nothing, 0, CIN.IncreaseAmount / CIN.NewBasicSalary), 0),
+                               .LastSalaryIncreasePercent = If((If(CIN Is Nothing OrElse CIN.OldBasicSalary = Decimal.Zero, Decimal.Zero, CIN.OldBasicSalary)) <> Decimal.Zero, If(CIN Is Nothing, 0, CIN.IncreaseAmount / CIN.OldBasicSalary), 0),
                                .ProposedSalary = If(.RecStatus = "I" Or (Not E.CanViewSalaries), CType(0, Decimal?),
                                CType(CType((IncreasePercent / 100) * .CurrentBasicSalary, Decimal?) + .CurrentBasicSalary, Decimal?))
                                 }).ToList
