@@ -462,7 +462,7 @@ Namespace Daltedex.Business.Reports.Custom.ProcessingMethod.Base
 
                     Condition += "GroupBy = """ + Components(Level - 1).FieldType.ToString + """ ,iif(DisplayAlternateNames," + FieldNameAlternate + "," + FieldNameDefault + ")"
                 Else
-                    FieldName = Components(index - MaxGroupIndex + Level).FieldName.ToString
+                    FieldName = MainDataSourceName + "." + Components(index - MaxGroupIndex + Level).FieldName.ToString
                     Condition += "GroupBy = """ + Components(Level - 1).FieldType.ToString + """ ," + FieldName
                 End If
             Else
