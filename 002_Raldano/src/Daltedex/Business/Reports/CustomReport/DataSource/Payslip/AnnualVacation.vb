@@ -100,7 +100,7 @@ Namespace Daltedex.Business.Reports.CustomReport.DataSource.Payslip
                                                          .PayMonth = MV.PayMonth,
                                                          .VacationTypeCode = MV.VacationTypeCode,
                                                          .VacationTypeName = If(MV.VacationTypeCode IsNot Nothing, MV.VacationType.VacationTypeName, Nothing),
-                                                         .VacationTypeNameAlternate = If(MV.VacationTypeCode IsNot Nothing, MV.VacationType.VacationTypeName, Nothing),
+                                                         .VacationTypeNameAlternate = If(MV.VacationTypeCode IsNot Nothing, MV.VacationType.VacationTypeNameAlternate, Nothing),
                                                          .CloseBalance = If(MV.CloseBalance.HasValue, MV.CloseBalance, 0),
                                                          .OpenBalance = If(MV.OpenBalance.HasValue, MV.OpenBalance, 0),
                                                          .Taken = If(MV.Taken.HasValue, MV.Taken, 0),
