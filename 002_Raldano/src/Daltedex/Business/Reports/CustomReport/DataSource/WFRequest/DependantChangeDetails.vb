@@ -35,7 +35,7 @@ Public Class DependantChangeDetails
                 TicketChangeDetails.DependantNumber = TicketDetail.DependantNumber
                 TicketChangeDetails.DependantName = TicketDetail.DependantName
                 TicketChangeDetails.MonthsPerTicketEntitlementsOld = TicketDetail.MonthPerTicketOld
-                TicketChangeDetails.MonthsPerTicketEntitlementsOld = TicketDetail.MonthPerTicketNew
+                TicketChangeDetails.MonthsPerTicketEntitlementsNew = TicketDetail.MonthPerTicketNew
 
 
                 StatusChangeList.Add(TicketChangeDetails)
