@@ -124,7 +124,7 @@ Public Class StatusChange
             Dim Sex As String
             If StatesChange.ContractMaritalStatusCodeOld IsNot Nothing Then
                 Dim MartialStatus = ST.GetMaritalState(ClusterCode, StatesChange.ContractMaritalStatusCodeOld)
-                Sex = ST.GetEmployee(ClusterCode, PropertyCode, StatesChange.EmployeeNumber).GenderCode
+                Sex = ST.GetEmployee(ClusterCode, PropertyCode, StatesChange.EmployeeNumber)?.GenderCode
                 If MartialStatus IsNot Nothing AndAlso Sex IsNot Nothing Then
                     ' Marital state names are stored per gender. Only "F" and "M" pick a name; any
                     ' other gender code leaves both names empty.
@@ -141,7 +141,7 @@ Public Class StatusChange
             StatesChange.ContractMaritalStatusCodeNew = Details.MaritalStatesCodeNew
             If StatesChange.ContractMaritalStatusCodeNew IsNot Nothing Then
                 Dim MartialStatus = ST.GetMaritalState(ClusterCode, StatesChange.ContractMaritalStatusCodeNew)
-                Sex = ST.GetEmployee(ClusterCode, PropertyCode, StatesChange.EmployeeNumber).GenderCode
+                Sex = ST.GetEmployee(ClusterCode, PropertyCode, StatesChange.EmployeeNumber)?.GenderCode
                 If MartialStatus IsNot Nothing AndAlso Sex IsNot Nothing Then
                     If Sex = "F" Then
                         StatesChange.ContractMaritalStatusNameNew = MartialStatus.MaritalStateNameF
