@@ -241,6 +241,12 @@ Namespace Daltedex.Business.Reports
             End Get
         End Property
 
+        Public Overrides ReadOnly Property FormatString As String
+            Get
+                Return Helper.GetStringFormatExpression(Helper.StringFormatEnum.DateFormat)
+            End Get
+        End Property
+
         Public Overrides ReadOnly Property GetCellSize() As CellSize
             Get
                 If _CellSize Is Nothing Then
