@@ -64,9 +64,9 @@ Namespace Daltedex.Business.Reports
             Dim EmployeesStatus = HR.GetEmployees(ClusterCode, PropertyCode, True)
 
             ' Age is whole years from days since birth divided by 365, so leap days are ignored
-            ' and 32.5 years or more rounds up to 33. The band is floor(age / RankStep) + 1, and
+            ' and any part year is dropped. The band is floor(age / RankStep) + 1, and
             ' its limits are the multiples of RankStep either side. For example, 12,000 days gives
-            ' 32.88, so age 33; with RankStep 10 that is rank 4, lower limit 30 and upper limit
+            ' 32.88, so age 32; with RankStep 10 that is rank 4, lower limit 30 and upper limit
             ' 40. An age equal to a multiple, such as 40, starts the next band (40 to 50). The
             ' join with the filter view keeps only employees whose type and unit match their own
             ' filter row (one row per employee). Amount is 1 per employee so that summing it counts heads.
@@ -76,10 +76,10 @@ Namespace Daltedex.Business.Reports
                                   Where E.ClusterCode = ClusterCode And E.PropertyCode = PropertyCode
                                   Select New EmployeesByAgeView() With {.ClusterCode = ClusterCode, .PropertyCode = E.PropertyCode, _
                                                                         .EmployeeNumber = E.EmployeeNumber, .Amount = 1, _
-                                                                        .Age = Convert.ToInt32(Math.Round(DateDiff(DateInterval.Day, E.BirthDate, Now.Date) / 365D, 0)),
-                                                                        .Rank = Convert.ToInt32(Math.Floor(Math.Round(DateDiff(DateInterval.Day, E.BirthDate, Now.Date) / 365D, 0) / RankStep) + 1), _
-                                                                        .LowerLimit = Math.Floor(Math.Round(DateDiff(DateInterval.Day, E.BirthDate, Now.Date) / 365D, 0) / RankStep) * RankStep, _
-                                                                        .UpperLimit = Math.Floor(Math.Round(DateDiff(DateInterval.Day, E.BirthDate, Now.Date) / 365D, 0) / RankStep) * RankStep + RankStep}).ToList()
+                                                                        .Age = Convert.ToInt32(Math.Floor(DateDiff(DateInterval.Day, E.BirthDate, Now.Date) / 365D)),
+                                                                        .Rank = Convert.ToInt32(Math.Floor(Math.Floor(DateDiff(DateInterval.Day, E.BirthDate, Now.Date) / 365D) / RankStep) + 1), _
+                                                                        .LowerLimit = Math.Floor(Math.Floor(DateDiff(DateInterval.Day, E.BirthDate, Now.Date) / 365D) / RankStep) * RankStep, _
+                                                                        .UpperLimit = Math.Floor(Math.Floor(DateDiff(DateInterval.Day, E.BirthDate, Now.Date) / 365D) / RankStep) * RankStep + RankStep}).ToList()
 
             ' This is an inner join, so an employee missing from the three-level unit list is left
             ' out of the report. An employee matched by several rows appears, and is counted, once
