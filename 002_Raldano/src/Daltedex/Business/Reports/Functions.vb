@@ -190,7 +190,7 @@ Public Class Functions
                             If Not t1.Border.Side = Stimulsoft.Base.Drawing.StiBorderSides.None Then
                                 t1.Border = New Stimulsoft.Base.Drawing.StiBorder(Stimulsoft.Base.Drawing.StiBorderSides.None, Color.Transparent, 0, Stimulsoft.Base.Drawing.StiPenStyle.None, False, 4, New Stimulsoft.Base.Drawing.StiSolidBrush(Color.Black))
                             End If
-                        ElseIf t1.Parent.GetType.Name = "StiContainer" And CType(t1.Parent, Stimulsoft.Report.Components.StiComponent).Parent.GetType.Name = "StiDataBand" Then
+                        ElseIf t1.Parent.GetType.Name = "StiContainer" AndAlso CType(t1.Parent, Stimulsoft.Report.Components.StiComponent).Parent.GetType.Name = "StiDataBand" Then
                             If Not t1.Border.Side = Stimulsoft.Base.Drawing.StiBorderSides.None Then
                                 t1.Border = New Stimulsoft.Base.Drawing.StiBorder(Stimulsoft.Base.Drawing.StiBorderSides.None, Color.Transparent, 0, Stimulsoft.Base.Drawing.StiPenStyle.None, False, 4, New Stimulsoft.Base.Drawing.StiSolidBrush(Color.Black))
                             End If
@@ -208,7 +208,7 @@ Public Class Functions
                                 If Not t1.Border.Side = Stimulsoft.Base.Drawing.StiBorderSides.None Then
                                     t1.Border = New Stimulsoft.Base.Drawing.StiBorder(Stimulsoft.Base.Drawing.StiBorderSides.None, Color.Transparent, 0, Stimulsoft.Base.Drawing.StiPenStyle.None, False, 4, New Stimulsoft.Base.Drawing.StiSolidBrush(Color.Black))
                                 End If
-                            ElseIf t1.Parent.GetType.Name = "StiContainer" And CType(t1.Parent, Stimulsoft.Report.Components.StiComponent).Parent.GetType.Name = "StiGroupFooterBand" Then
+                            ElseIf t1.Parent.GetType.Name = "StiContainer" AndAlso CType(t1.Parent, Stimulsoft.Report.Components.StiComponent).Parent.GetType.Name = "StiGroupFooterBand" Then
                                 If Not t1.Border.Side = Stimulsoft.Base.Drawing.StiBorderSides.None Then
                                     t1.Border = New Stimulsoft.Base.Drawing.StiBorder(Stimulsoft.Base.Drawing.StiBorderSides.None, Color.Transparent, 0, Stimulsoft.Base.Drawing.StiPenStyle.None, False, 4, New Stimulsoft.Base.Drawing.StiSolidBrush(Color.Black))
                                 End If
