@@ -66,7 +66,7 @@ Namespace Daltedex.Business.Reports
                             Case "CloseBalance"
                                 Xe = "ISNULL ((SELECT isnull(CloseBalance,0) FROM MonthlyPayrollVacations WHERE (PropertyCode = Main.PropertyCode) AND (EmployeeNumber = Main.EmployeeNumber) AND (PayMonth = Main.PayMonth) AND (VacationTypeCode = " & QTS(FieldCode) & ")), 0)"
                             Case "CloseBalanceCost"
-                                Xe = "ISNULL((SELECT ISNULL(MP.BasicSalary, 0) * MP.ExchangeRate / isnull(MP.MonthPayrollDays,PM.MonthPayrollDays) * ISNULL(CloseBalance, 0) AS Expr1 FROM MonthlyPayrollVacations WHERE   (EmployeeNumber = e.EmployeeNumber) AND (PropertyCode = e.PropertyCode) AND (VacationTypeCode =  " & QTS(FieldCode) & ") AND (PayMonth =  " & QTS(PayMonth) & ")),0) "
+                                Xe = "ISNULL((SELECT ISNULL(Main.BasicSalary, 0) * Main.ExchangeRate / isnull(Main.MonthPayrollDays,PM.MonthPayrollDays) * ISNULL(CloseBalance, 0) AS Expr1 FROM MonthlyPayrollVacations WHERE   (EmployeeNumber = Main.EmployeeNumber) AND (PropertyCode = Main.PropertyCode) AND (VacationTypeCode =  " & QTS(FieldCode) & ") AND (PayMonth =  " & QTS(PayMonth) & ")),0) "
                             Case "VacationBalances"
                                 Xe = "ISNULL ((SELECT CurrentBalance FROM EmployeeVacationBalances WHERE (PropertyCode = Main.PropertyCode) AND (EmployeeNumber = Main.EmployeeNumber) AND (VacationTypeCode  = " & QTS(FieldCode) & ")), 0)"
                         End Select
@@ -120,6 +120,7 @@ Namespace Daltedex.Business.Reports
                 DBSchema = ST.GetDataBaseSchema(ClusterCode)
                 Connection = SQL.SqlConnection.GetConnection(DBSchema.ServerName, DBSchema.DBName, DBSchema.DBLoginName, DBSchema.DBLoginPassword)
                 Connection.Open()
+                Try
                 SqlCommand1 = New SqlClient.SqlCommand
                 SqlCommand1.CommandTimeout = 600
                 SqlCommand1.Connection = Connection
@@ -127,7 +128,9 @@ Namespace Daltedex.Business.Reports
                 Dt = New DataTable
                 SqlAdapter.SelectCommand.CommandTimeout = 600
                 SqlAdapter.Fill(Dt)
+                Finally
                 Connection.Close()
+                End Try
                 Output.Merge(Dt)
             Next
             Return Output
