@@ -243,7 +243,7 @@ Partial Public Class KeyHumanResourcesStatisticsReport
                     IsExternal = True
                 End If
             Else
-                Dim PreviousEmployee = EmployeeProfiles.FirstOrDefault(Function(f) f.EmployeeNumber = row.EmployeeNumber And GetDate(row.PayMonth) = WorkDate)
+                Dim PreviousEmployee = EmployeeProfiles.FirstOrDefault(Function(f) f.EmployeeNumber = row.EmployeeNumber And GetDate(f.PayMonth) = WorkDate)
                 ' No matching earlier record means the row counts as an arrival for its pay month.
                 If PreviousEmployee Is Nothing Then
                     IsExternal = True
@@ -324,7 +324,7 @@ Partial Public Class KeyHumanResourcesStatisticsReport
                             IsExternal = True
                         End If
                     Else
-                        Dim PreviousEmployee = EmployeeProfiles.FirstOrDefault(Function(f) f.EmployeeNumber = row.EmployeeNumber And GetDate(row.PayMonth) = WorkDate)
+                        Dim PreviousEmployee = EmployeeProfiles.FirstOrDefault(Function(f) f.EmployeeNumber = row.EmployeeNumber And GetDate(f.PayMonth) = WorkDate)
                         If PreviousEmployee Is Nothing Then
                             IsExternal = True
                         End If
