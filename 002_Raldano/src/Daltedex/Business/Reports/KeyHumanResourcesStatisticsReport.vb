@@ -132,7 +132,7 @@ Partial Public Class KeyHumanResourcesStatisticsReport
                     ThreeToFiveYearsOfServiceRecord.JanuaryValue = EmployeesHeadCount.Where(Function(d) d > 3 AndAlso d <= 5).Count()
                     FiveToTenYearsOfServiceRecord.JanuaryValue = EmployeesHeadCount.Where(Function(d) d > 5 AndAlso d <= 10).Count()
                     TenToFourteenYearsOfServiceRecord.JanuaryValue = EmployeesHeadCount.Where(Function(d) d > 10 AndAlso d <= 14).Count()
-                    FourteenToNineteenYearsOfServiceRecord.JanuaryValue = EmployeesHeadCount.Where(Function(d) d > 14 AndAlso d <= 19).Count()
+                    FourteenToNineteenYearsOfServiceRecord.JanuaryValue = EmployeesHeadCount.Where(Function(d) d > 14 AndAlso d <= 20).Count()
                     ' This band counts only service strictly greater than 20.
                     MorethanTwintyYearsOfServiceRecord.JanuaryValue = EmployeesHeadCount.Where(Function(d) d > 20).Count()
                     ' The denominator comes from TotalHeadCountRow, not from the band counts
@@ -166,7 +166,7 @@ Partial Public Class KeyHumanResourcesStatisticsReport
                     ThreeToFiveYearsOfServiceRecord.FebruaryValue = EmployeesHeadCount.Where(Function(d) d > 3 AndAlso d <= 5).Count()
                     FiveToTenYearsOfServiceRecord.FebruaryValue = EmployeesHeadCount.Where(Function(d) d > 5 AndAlso d <= 10).Count()
                     TenToFourteenYearsOfServiceRecord.FebruaryValue = EmployeesHeadCount.Where(Function(d) d > 10 AndAlso d <= 14).Count()
-                    FourteenToNineteenYearsOfServiceRecord.FebruaryValue = EmployeesHeadCount.Where(Function(d) d > 14 AndAlso d <= 19).Count()
+                    FourteenToNineteenYearsOfServiceRecord.FebruaryValue = EmployeesHeadCount.Where(Function(d) d > 14 AndAlso d <= 20).Count()
                     MorethanTwintyYearsOfServiceRecord.FebruaryValue = EmployeesHeadCount.Where(Function(d) d > 20).Count()
                     If TotalHeadCountRow.FebruaryValue <> 0 Then
                         LessthanOneYearOfServiceRecord.FebruaryPercent = String.Format("{0:P1}", Math.Round(LessthanOneYearOfServiceRecord.FebruaryValue / TotalHeadCountRow.FebruaryValue, 3, MidpointRounding.AwayFromZero))
@@ -186,7 +186,7 @@ Partial Public Class KeyHumanResourcesStatisticsReport
                     ThreeToFiveYearsOfServiceRecord.MarchValue = EmployeesHeadCount.Where(Function(d) d > 3 AndAlso d <= 5).Count()
                     FiveToTenYearsOfServiceRecord.MarchValue = EmployeesHeadCount.Where(Function(d) d > 5 AndAlso d <= 10).Count()
                     TenToFourteenYearsOfServiceRecord.MarchValue = EmployeesHeadCount.Where(Function(d) d > 10 AndAlso d <= 14).Count()
-                    FourteenToNineteenYearsOfServiceRecord.MarchValue = EmployeesHeadCount.Where(Function(d) d > 14 AndAlso d <= 19).Count()
+                    FourteenToNineteenYearsOfServiceRecord.MarchValue = EmployeesHeadCount.Where(Function(d) d > 14 AndAlso d <= 20).Count()
                     MorethanTwintyYearsOfServiceRecord.MarchValue = EmployeesHeadCount.Where(Function(d) d > 20).Count()
                     If TotalHeadCountRow.MarchValue <> 0 Then
                         LessthanOneYearOfServiceRecord.MarchPercent = String.Format("{0:P1}", Math.Round(LessthanOneYearOfServiceRecord.MarchValue / TotalHeadCountRow.MarchValue, 3, MidpointRounding.AwayFromZero))
@@ -206,7 +206,7 @@ Partial Public Class KeyHumanResourcesStatisticsReport
                     ThreeToFiveYearsOfServiceRecord.AprilValue = EmployeesHeadCount.Where(Function(d) d > 3 AndAlso d <= 5).Count()
                     FiveToTenYearsOfServiceRecord.AprilValue = EmployeesHeadCount.Where(Function(d) d > 5 AndAlso d <= 10).Count()
                     TenToFourteenYearsOfServiceRecord.AprilValue = EmployeesHeadCount.Where(Function(d) d > 10 AndAlso d <= 14).Count()
-                    FourteenToNineteenYearsOfServiceRecord.AprilValue = EmployeesHeadCount.Where(Function(d) d > 14 AndAlso d <= 19).Count()
+                    FourteenToNineteenYearsOfServiceRecord.AprilValue = EmployeesHeadCount.Where(Function(d) d > 14 AndAlso d <= 20).Count()
                     MorethanTwintyYearsOfServiceRecord.AprilValue = EmployeesHeadCount.Where(Function(d) d > 20).Count()
                     If TotalHeadCountRow.AprilValue <> 0 Then
                         LessthanOneYearOfServiceRecord.AprilPercent = String.Format("{0:P1}", Math.Round(LessthanOneYearOfServiceRecord.AprilValue / TotalHeadCountRow.AprilValue, 3, MidpointRounding.AwayFromZero))
@@ -226,7 +226,7 @@ Partial Public Class KeyHumanResourcesStatisticsReport
                     ThreeToFiveYearsOfServiceRecord.MayValue = EmployeesHeadCount.Where(Function(d) d > 3 AndAlso d <= 5).Count()
                     FiveToTenYearsOfServiceRecord.MayValue = EmployeesHeadCount.Where(Function(d) d > 5 AndAlso d <= 10).Count()
                     TenToFourteenYearsOfServiceRecord.MayValue = EmployeesHeadCount.Where(Function(d) d > 10 AndAlso d <= 14).Count()
-                    FourteenToNineteenYearsOfServiceRecord.MayValue = EmployeesHeadCount.Where(Function(d) d > 14 AndAlso d <= 19).Count()
+                    FourteenToNineteenYearsOfServiceRecord.MayValue = EmployeesHeadCount.Where(Function(d) d > 14 AndAlso d <= 20).Count()
                     MorethanTwintyYearsOfServiceRecord.MayValue = EmployeesHeadCount.Where(Function(d) d > 20).Count()
                     If TotalHeadCountRow.MayValue <> 0 Then
                         LessthanOneYearOfServiceRecord.MayPercent = String.Format("{0:P1}", Math.Round(LessthanOneYearOfServiceRecord.MayValue / TotalHeadCountRow.MayValue, 3, MidpointRounding.AwayFromZero))
@@ -246,7 +246,7 @@ Partial Public Class KeyHumanResourcesStatisticsReport
                     ThreeToFiveYearsOfServiceRecord.JuneValue = EmployeesHeadCount.Where(Function(d) d > 3 AndAlso d <= 5).Count()
                     FiveToTenYearsOfServiceRecord.JuneValue = EmployeesHeadCount.Where(Function(d) d > 5 AndAlso d <= 10).Count()
                     TenToFourteenYearsOfServiceRecord.JuneValue = EmployeesHeadCount.Where(Function(d) d > 10 AndAlso d <= 14).Count()
-                    FourteenToNineteenYearsOfServiceRecord.JuneValue = EmployeesHeadCount.Where(Function(d) d > 14 AndAlso d <= 19).Count()
+                    FourteenToNineteenYearsOfServiceRecord.JuneValue = EmployeesHeadCount.Where(Function(d) d > 14 AndAlso d <= 20).Count()
                     MorethanTwintyYearsOfServiceRecord.JuneValue = EmployeesHeadCount.Where(Function(d) d > 20).Count()
                     If TotalHeadCountRow.JuneValue <> 0 Then
                         LessthanOneYearOfServiceRecord.JunePercent = String.Format("{0:P1}", Math.Round(LessthanOneYearOfServiceRecord.JuneValue / TotalHeadCountRow.JuneValue, 3, MidpointRounding.AwayFromZero))
@@ -266,7 +266,7 @@ Partial Public Class KeyHumanResourcesStatisticsReport
                     ThreeToFiveYearsOfServiceRecord.JulyValue = EmployeesHeadCount.Where(Function(d) d > 3 AndAlso d <= 5).Count()
                     FiveToTenYearsOfServiceRecord.JulyValue = EmployeesHeadCount.Where(Function(d) d > 5 AndAlso d <= 10).Count()
                     TenToFourteenYearsOfServiceRecord.JulyValue = EmployeesHeadCount.Where(Function(d) d > 10 AndAlso d <= 14).Count()
-                    FourteenToNineteenYearsOfServiceRecord.JulyValue = EmployeesHeadCount.Where(Function(d) d > 14 AndAlso d <= 19).Count()
+                    FourteenToNineteenYearsOfServiceRecord.JulyValue = EmployeesHeadCount.Where(Function(d) d > 14 AndAlso d <= 20).Count()
                     MorethanTwintyYearsOfServiceRecord.JulyValue = EmployeesHeadCount.Where(Function(d) d > 20).Count()
                     If TotalHeadCountRow.JulyValue <> 0 Then
                         LessthanOneYearOfServiceRecord.JulyPercent = String.Format("{0:P1}", Math.Round(LessthanOneYearOfServiceRecord.JulyValue / TotalHeadCountRow.JulyValue, 3, MidpointRounding.AwayFromZero))
@@ -286,7 +286,7 @@ Partial Public Class KeyHumanResourcesStatisticsReport
                     ThreeToFiveYearsOfServiceRecord.AugustValue = EmployeesHeadCount.Where(Function(d) d > 3 AndAlso d <= 5).Count()
                     FiveToTenYearsOfServiceRecord.AugustValue = EmployeesHeadCount.Where(Function(d) d > 5 AndAlso d <= 10).Count()
                     TenToFourteenYearsOfServiceRecord.AugustValue = EmployeesHeadCount.Where(Function(d) d > 10 AndAlso d <= 14).Count()
-                    FourteenToNineteenYearsOfServiceRecord.AugustValue = EmployeesHeadCount.Where(Function(d) d > 14 AndAlso d <= 19).Count()
+                    FourteenToNineteenYearsOfServiceRecord.AugustValue = EmployeesHeadCount.Where(Function(d) d > 14 AndAlso d <= 20).Count()
                     MorethanTwintyYearsOfServiceRecord.AugustValue = EmployeesHeadCount.Where(Function(d) d > 20).Count()
                     If TotalHeadCountRow.AugustValue <> 0 Then
                         LessthanOneYearOfServiceRecord.AugustPercent = String.Format("{0:P1}", Math.Round(LessthanOneYearOfServiceRecord.AugustValue / TotalHeadCountRow.AugustValue, 3, MidpointRounding.AwayFromZero))
@@ -306,7 +306,7 @@ Partial Public Class KeyHumanResourcesStatisticsReport
                     ThreeToFiveYearsOfServiceRecord.SeptemberValue = EmployeesHeadCount.Where(Function(d) d > 3 AndAlso d <= 5).Count()
                     FiveToTenYearsOfServiceRecord.SeptemberValue = EmployeesHeadCount.Where(Function(d) d > 5 AndAlso d <= 10).Count()
                     TenToFourteenYearsOfServiceRecord.SeptemberValue = EmployeesHeadCount.Where(Function(d) d > 10 AndAlso d <= 14).Count()
-                    FourteenToNineteenYearsOfServiceRecord.SeptemberValue = EmployeesHeadCount.Where(Function(d) d > 14 AndAlso d <= 19).Count()
+                    FourteenToNineteenYearsOfServiceRecord.SeptemberValue = EmployeesHeadCount.Where(Function(d) d > 14 AndAlso d <= 20).Count()
                     MorethanTwintyYearsOfServiceRecord.SeptemberValue = EmployeesHeadCount.Where(Function(d) d > 20).Count()
                     If TotalHeadCountRow.SeptemberValue <> 0 Then
                         LessthanOneYearOfServiceRecord.SeptemberPercent = String.Format("{0:P1}", Math.Round(LessthanOneYearOfServiceRecord.SeptemberValue / TotalHeadCountRow.SeptemberValue, 3, MidpointRounding.AwayFromZero))
@@ -326,7 +326,7 @@ Partial Public Class KeyHumanResourcesStatisticsReport
                     ThreeToFiveYearsOfServiceRecord.OctoberValue = EmployeesHeadCount.Where(Function(d) d > 3 AndAlso d <= 5).Count()
                     FiveToTenYearsOfServiceRecord.OctoberValue = EmployeesHeadCount.Where(Function(d) d > 5 AndAlso d <= 10).Count()
                     TenToFourteenYearsOfServiceRecord.OctoberValue = EmployeesHeadCount.Where(Function(d) d > 10 AndAlso d <= 14).Count()
-                    FourteenToNineteenYearsOfServiceRecord.OctoberValue = EmployeesHeadCount.Where(Function(d) d > 14 AndAlso d <= 19).Count()
+                    FourteenToNineteenYearsOfServiceRecord.OctoberValue = EmployeesHeadCount.Where(Function(d) d > 14 AndAlso d <= 20).Count()
                     MorethanTwintyYearsOfServiceRecord.OctoberValue = EmployeesHeadCount.Where(Function(d) d > 20).Count()
                     If TotalHeadCountRow.OctoberValue <> 0 Then
                         LessthanOneYearOfServiceRecord.OctoberPercent = String.Format("{0:P1}", Math.Round(LessthanOneYearOfServiceRecord.OctoberValue / TotalHeadCountRow.OctoberValue, 3, MidpointRounding.AwayFromZero))
@@ -346,7 +346,7 @@ Partial Public Class KeyHumanResourcesStatisticsReport
                     ThreeToFiveYearsOfServiceRecord.NovemberValue = EmployeesHeadCount.Where(Function(d) d > 3 AndAlso d <= 5).Count()
                     FiveToTenYearsOfServiceRecord.NovemberValue = EmployeesHeadCount.Where(Function(d) d > 5 AndAlso d <= 10).Count()
                     TenToFourteenYearsOfServiceRecord.NovemberValue = EmployeesHeadCount.Where(Function(d) d > 10 AndAlso d <= 14).Count()
-                    FourteenToNineteenYearsOfServiceRecord.NovemberValue = EmployeesHeadCount.Where(Function(d) d > 14 AndAlso d <= 19).Count()
+                    FourteenToNineteenYearsOfServiceRecord.NovemberValue = EmployeesHeadCount.Where(Function(d) d > 14 AndAlso d <= 20).Count()
                     MorethanTwintyYearsOfServiceRecord.NovemberValue = EmployeesHeadCount.Where(Function(d) d > 20).Count()
                     If TotalHeadCountRow.NovemberValue <> 0 Then
                         LessthanOneYearOfServiceRecord.NovemberPercent = String.Format("{0:P1}", Math.Round(LessthanOneYearOfServiceRecord.NovemberValue / TotalHeadCountRow.NovemberValue, 3, MidpointRounding.AwayFromZero))
@@ -366,7 +366,7 @@ Partial Public Class KeyHumanResourcesStatisticsReport
                     ThreeToFiveYearsOfServiceRecord.DecemberValue = EmployeesHeadCount.Where(Function(d) d > 3 AndAlso d <= 5).Count()
                     FiveToTenYearsOfServiceRecord.DecemberValue = EmployeesHeadCount.Where(Function(d) d > 5 AndAlso d <= 10).Count()
                     TenToFourteenYearsOfServiceRecord.DecemberValue = EmployeesHeadCount.Where(Function(d) d > 10 AndAlso d <= 14).Count()
-                    FourteenToNineteenYearsOfServiceRecord.DecemberValue = EmployeesHeadCount.Where(Function(d) d > 14 AndAlso d <= 19).Count()
+                    FourteenToNineteenYearsOfServiceRecord.DecemberValue = EmployeesHeadCount.Where(Function(d) d > 14 AndAlso d <= 20).Count()
                     MorethanTwintyYearsOfServiceRecord.DecemberValue = EmployeesHeadCount.Where(Function(d) d > 20).Count()
                     If TotalHeadCountRow.DecemberValue <> 0 Then
                         LessthanOneYearOfServiceRecord.DecemberPercent = String.Format("{0:P1}", Math.Round(LessthanOneYearOfServiceRecord.DecemberValue / TotalHeadCountRow.DecemberValue, 3, MidpointRounding.AwayFromZero))
