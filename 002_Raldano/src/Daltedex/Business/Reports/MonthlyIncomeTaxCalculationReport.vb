@@ -92,7 +92,8 @@ Namespace Daltedex.Business.Reports
         Public Overrides Sub RegisterVariables()
             ' The key here is CurrencyFormat, not LocalCurrencyFormat as in
             ' MonthlyIncomeTaxReport.
-            ReportVariables.Add("CurrencyFormat", Helper.GetLocalCurrency(DataContext, ClusterCode, PropertyCode).CurrencyFormat)
+            Dim LocalCurrency = Helper.GetLocalCurrency(DataContext, ClusterCode, PropertyCode)
+            ReportVariables.Add("CurrencyFormat", If(LocalCurrency IsNot Nothing, LocalCurrency.CurrencyFormat, Nothing))
         End Sub
 
         Public Overrides ReadOnly Property ReportMainTitle As String
