@@ -171,7 +171,7 @@ Partial Public Class MonthlyPayrollReconciliationReport
                                         TC.DetailCode = BasicSalaryGroupCode).Sum(Function(x) x.Amount)
 
         Dim NewStartersView As New ReconciliationView With {.ClusterCode = ClusterCode, .PropertyCode = PropertyCode, .Format = MasterCurrency.CurrencyFormat}
-        NewStartersView.GroupCode = "2"
+        NewStartersView.GroupCode = CInt(GroupEnum.NewEmployeesInTheMonth)
         NewStartersView.GroupName = NewStartersName
         NewStartersView.HeadCount = NewStartersCount
         NewStartersView.BasicSalary = NewStartersSum
@@ -199,7 +199,7 @@ Partial Public Class MonthlyPayrollReconciliationReport
         CurrentMonthView.BasicSalary = CurrentMonthSum
         '*********************************************************
         Dim SalaryChangesView As New ReconciliationView With {.ClusterCode = ClusterCode, .PropertyCode = PropertyCode, .Format = MasterCurrency.CurrencyFormat}
-        SalaryChangesView.GroupCode = "3"
+        SalaryChangesView.GroupCode = CInt(GroupEnum.ChangesDuringThisMonth)
         SalaryChangesView.GroupName = SalaryChangesName
         SalaryChangesView.HeadCount = ChangesCount
         SalaryChangesView.BasicSalary = ChangesSum
