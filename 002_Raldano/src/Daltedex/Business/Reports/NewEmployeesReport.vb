@@ -237,7 +237,7 @@ Namespace Daltedex.Business.Reports
                                              EG.PropertyCode Equals F.PropertyCode And
                                              EG.EmployeeTypeCode Equals F.EmployeeTypeCode And
                                              EG.UnitID Equals F.UnitID
-                      Where EG.ClusterCode = ClusterCode And EG.PropertyCode = PropertyCode And EG.StartDate >= firstdate AndAlso EG.StartDate < lastDate
+                      Where EG.ClusterCode = ClusterCode And EG.PropertyCode = PropertyCode And EG.StartDate >= firstdate AndAlso EG.StartDate <= lastDate
                      Select New NewEmployeeReportView() With
                      {
                        .EmployeeNumber = EG.EmployeeNumber,
