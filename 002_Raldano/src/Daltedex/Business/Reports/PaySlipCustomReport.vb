@@ -164,7 +164,7 @@ Namespace Daltedex.Business.Reports
                                        .SSNumber = MP.Employee.SSNumber, _
                                        .StartDate = MP.Employee.StartDate, _
                                        .CurrencyCode = MP.CurrencyCode, _
-                                       .EmployeeTypeName = If(Not DisplayAlternateNames, MP.EmployeeType.EmployeeTypeName, MP.EmployeeType.EmployeeTypeNameAlternate), _
+                                       .EmployeeTypeName = If(MP.EmployeeType Is Nothing, Nothing, If(Not DisplayAlternateNames, MP.EmployeeType.EmployeeTypeName, MP.EmployeeType.EmployeeTypeNameAlternate)), _
                                        .MovementDate = If(CAT Is Nothing, Nothing, CAT.MovementDate), _
                                        .PayMonth = MP.PayMonth, _
                                        .BankAccountNumber = If(T Is Nothing, Nothing, T.BankAccountNumber), _
