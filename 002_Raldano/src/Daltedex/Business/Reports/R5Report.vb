@@ -171,7 +171,7 @@ Namespace Daltedex.Business.Reports
                                                                                                        -1 * If(x.TC2 IsNot Nothing AndAlso x.TC2.TaxableIncome.HasValue, x.TC2.TaxableIncome, 0),
                                                                                                        If(x.TC.ExemptionAmount.HasValue, x.TC.ExemptionAmount, 0)) /
                                                                                                     If(x.A Is Nothing OrElse Not x.A.Recurring, 1, Divisor))) +
-                                                            Group.Where(Function(x) x.TC.ExemptionTypeID.HasValue AndAlso x.TC.ExemptionTypeID = 1).Sum(Function(x) -1 * (If(x.TC.TaxableIncome.HasValue AndAlso x.TC.TaxableIncome = 0,
+                                                            Group.Where(Function(x) x.A.AllowanceCode <> "TRN" AndAlso x.TC.ExemptionTypeID.HasValue AndAlso x.TC.ExemptionTypeID = 1).Sum(Function(x) -1 * (If(x.TC.TaxableIncome.HasValue AndAlso x.TC.TaxableIncome = 0,
                                                                                                        -1 * If(x.TC2 IsNot Nothing AndAlso x.TC2.TaxableIncome.HasValue, x.TC2.TaxableIncome, 0),
                                                                                                        If(x.TC.ExemptionAmount.HasValue, x.TC.ExemptionAmount, 0)) /
                                                                                                     If(x.A Is Nothing OrElse Not x.A.Recurring, 1, Divisor)))
