@@ -29,7 +29,7 @@ Namespace Daltedex.Business.Reports
                                             .CanViewSalaries = False,
                                             .PayMonth = "",
                                             .EmployeeNumber = ByEmployee.RequestedByNumber,
-                                            .EmployeeTypeCode = ByEmployee.Employee.EmployeeTypeCode,
+                                            .EmployeeTypeCode = ByEmployee.RequestedBy.EmployeeTypeCode,
                                             .UnitID = ByEmployee.RequestedBy.UnitID,
                                             .OccupationCode = ByEmployee.RequestedBy.OccupationCode
                                            })
@@ -100,7 +100,7 @@ Namespace Daltedex.Business.Reports
                                                    .CanViewSalaries = False,
                                                    .PayMonth = "",
                                                    .EmployeeNumber = ByEmployee.RequestedByNumber,
-                                                   .EmployeeTypeCode = ByEmployee.Employee.EmployeeTypeCode,
+                                                   .EmployeeTypeCode = ByEmployee.RequestedBy.EmployeeTypeCode,
                                                    .UnitID = ByEmployee.RequestedBy.UnitID,
                                                    .OccupationCode = ByEmployee.RequestedBy.OccupationCode
                                                    })
