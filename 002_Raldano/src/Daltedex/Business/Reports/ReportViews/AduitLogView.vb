@@ -78,7 +78,25 @@ Namespace Daltedex.Business.Reports.ReportViews
         Public Property LoginEmployeeName As String
 
         Public Function Clone() As AduitLogView
-            Return CType(ObjectClone(), AduitLogView)
+            Return New AduitLogView With {
+                .LogID = LogID,
+                .LoginName = LoginName,
+                .LogTime = LogTime,
+                .TableName = TableName,
+                .FieldName = FieldName,
+                .FieldOldValue = FieldOldValue,
+                .FieldNewValue = FieldNewValue,
+                .ActionTypeCode = ActionTypeCode,
+                .Description = Description,
+                .ClusterCode = ClusterCode,
+                .PropertyCode = PropertyCode,
+                .ActionTypeName = ActionTypeName,
+                .EmployeeNumber = EmployeeNumber,
+                .EmployeeName = EmployeeName,
+                .ComputerName = ComputerName,
+                .LoginEmployeeNumber = LoginEmployeeNumber,
+                .LoginEmployeeName = LoginEmployeeName
+            }
         End Function
 
         ''' <summary>
