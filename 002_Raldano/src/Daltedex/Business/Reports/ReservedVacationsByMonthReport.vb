@@ -227,16 +227,16 @@ Namespace Daltedex.Business.Reports
                 .CurrentBasicSalary = EmployeeInfo.BasicSalary * ExchRate}
                 For Each VT In VacationTypes
                     Dim VacationEntitlement As EmployeeVacationEntitlementView = Nothing
-                    ' An Integer holds the entitlement, so a fractional EntitlementDays is rounded
-                    ' to the nearest whole day with ties to even (22.5 becomes 22). It stays 0
+                    ' A Decimal holds the entitlement, so a fractional EntitlementDays is kept
+                    ' as is. It stays 0
                     ' when the employee has no entitlement for this type.
-                    Dim TotalVacationDays As Integer = 0
+                    Dim TotalVacationDays As Decimal = 0
                     ' The key must be built in the same "{employee}_{vacation type}" form the
                     ' dictionary was filled with, or the lookup silently misses.
                     If VocationEntitlementDS.TryGetValue(String.Format("{0}_{1}", EmployeeInfo.EmployeeNumber, VT.VacationTypeCode), VacationEntitlement) Then
                         TotalVacationDays = VacationEntitlement.EntitlementDays
                     End If
-                    Dim VacationDayRate As Decimal = GetEmployeeVacationDayRate(VT.CostModeCode, MonthDaysMode, OffDayPerMonth, EmployeeInfo.MonthPayrollDays, TotalVacationDays, Decimals, EmployeeInfo.BasicSalary)
+                    Dim VacationDayRate As Decimal = GetEmployeeVacationDayRate(VT.CostModeCode, MonthDaysMode, OffDayPerMonth, EmployeeInfo.MonthPayrollDays, TotalVacationDays, Decimals, EmployeeInfo.BasicSalary * ExchRate)
                     With RC
                         .VacationTypeCode = VT.VacationTypeCode
                         .VacationTypeName = If(Not Me.DisplayAlternateNames, VT.VacationTypeName, VT.VacationTypeNameAlternate)
