@@ -64,16 +64,16 @@ Namespace Daltedex.Business.Reports
                 ' The typed detail fields (description, transfer entries) come from the request's
                 ' stored details, not from the entity columns.
                 newreq.FillDetails(req.RequestDetails)
-                ' The key and date fields set below identify the row. The relations join on these
-                ' fields to signatures and employees.
-                Dim request As New Views.BuiltIn.Workflow.SalaryTransferRequest()
-                request.ClusterCode = req.ClusterCode
-                request.PropertyCode = req.PropertyCode
-                request.EmployeeNumber = req.EmployeeNumber
-                request.RequestID = req.RequestID
-                request.RequestDate = req.RequestDate
-                request.Description = newreq.Description
                 For Each subreq In newreq.SalaryTransferDetails
+                    ' The key and date fields set below identify the row. The relations join on these
+                    ' fields to signatures and employees.
+                    Dim request As New Views.BuiltIn.Workflow.SalaryTransferRequest()
+                    request.ClusterCode = req.ClusterCode
+                    request.PropertyCode = req.PropertyCode
+                    request.EmployeeNumber = req.EmployeeNumber
+                    request.RequestID = req.RequestID
+                    request.RequestDate = req.RequestDate
+                    request.Description = newreq.Description
                     request.TransferTypeCode = subreq.State
                     request.PreviousAccountNumber = subreq.OriginalAccountNumber
                     request.PreviousBeneficiaryName = subreq.OriginalBeneficiary
