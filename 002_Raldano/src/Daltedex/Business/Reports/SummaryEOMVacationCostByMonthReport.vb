@@ -22,7 +22,7 @@ Namespace Daltedex.Business.Reports
 
         Public Overrides ReadOnly Property ConsideredEndDate() As Date?
             Get
-                Return New Date(CInt(Year) - 1, 12, 31)
+                Return New Date(CInt(Year), 12, 31)
             End Get
         End Property
 
