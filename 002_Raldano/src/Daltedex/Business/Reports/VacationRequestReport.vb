@@ -40,8 +40,8 @@ Partial Public Class VacationRequestReport : Inherits WFRequestReportBase
 
         Dim DS As New List(Of IEnumerable)
 
-        ' Must run before the lists are added below: the loop replaces RequestCustomFields with a
-        ' new list, so adding it first would hand the report the old, empty one.
+        ' Must run before the lists are added below: the loop fills Requests, RequestDetails and
+        ' RequestCustomFields.
         FillVacationRequestDetails()
 
         DS.Add(Requests)
@@ -91,9 +91,9 @@ Partial Public Class VacationRequestReport : Inherits WFRequestReportBase
             NewRequest.VacationEndDate = Vacation.VacationEndDate
             NewRequest.VacationDays = Vacation.VacationDays
             NewRequest.Description = Vacation.Description
-            ' Reassigned, not appended, on each pass, so once the loop ends this holds the custom
-            ' fields of the last request read.
-            RequestCustomFields = Vacation.CustomFields
+            ' Appended on each pass, so once the loop ends this holds the custom fields of every
+            ' request read.
+            RequestCustomFields.AddRange(Vacation.CustomFields)
 
             ' Ticket fields stay at their defaults unless ticket accruals are on for this
             ' property.
