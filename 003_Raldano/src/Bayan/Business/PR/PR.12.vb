@@ -90,11 +90,10 @@ Namespace Bayan.Business.PR
                 ' installments are processed.
                 Dim EmployeeLoans = Me.GetActiveUnpaidEmployeeLoans(Employee.ClusterCode, Employee.PropertyCode, Employee.EmployeeNumber).ToList
                 For Each Loan In EmployeeLoans
-                    ' Every installment whose month equals the payroll month is deducted, so one
-                    ' loan can yield several deductions.
+                    ' Every installment whose month and year equal the payroll month is deducted.
                     Dim LoanInstallmentsDue = (From LoanInstallment In Loan.LoanInstallments _
                                                Let InstallmentMonth = LoanInstallment.InstallmentDate.Month _
-                                               Where InstallmentMonth = PayrollMonth.Month _
+                                               Where InstallmentMonth = PayrollMonth.Month AndAlso LoanInstallment.InstallmentDate.Year = PayrollMonth.FirstDate.Year _
                                                Select LoanInstallment).ToList()
                     For Each LoanInstallmentToPay In LoanInstallmentsDue
                         ProcessLoanInstallmentDeductedFromSalary(Employee, EmployeeMonthlyPayroll, PayrollMonth, LoanInstallmentToPay, Commit)
