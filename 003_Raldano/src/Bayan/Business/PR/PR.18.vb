@@ -106,7 +106,7 @@ Namespace Bayan.Business.PR
                     ' 12.345 at 2 decimals becomes 12.35.
                     TotalEmployeeShare += Math.Round(CurrentEmployeeShare, CurrencyDecimals, MidpointRounding.AwayFromZero)
                     TotalEmployerShare += Math.Round(CurrentEmployerShare, CurrencyDecimals, MidpointRounding.AwayFromZero)
-                    MonthlySocialSecurityShareDetail = New MonthlyPayrollSSShareDetail With {.ClusterCode = Employee.ClusterCode, .PropertyCode = Employee.PropertyCode, .EmployeeNumber = Employee.EmployeeNumber, .EmployeeShareAmount = TotalEmployeeShare, .EmployerShareAmount = TotalEmployerShare, .ForMonth = ForMonth, .PayMonth = PayrollMonth.PayMonth, .ShareTypeCode = EmployeeShareRuleType}
+                    MonthlySocialSecurityShareDetail = New MonthlyPayrollSSShareDetail With {.ClusterCode = Employee.ClusterCode, .PropertyCode = Employee.PropertyCode, .EmployeeNumber = Employee.EmployeeNumber, .EmployeeShareAmount = Math.Round(CurrentEmployeeShare, CurrencyDecimals, MidpointRounding.AwayFromZero), .EmployerShareAmount = Math.Round(CurrentEmployerShare, CurrencyDecimals, MidpointRounding.AwayFromZero), .ForMonth = ForMonth, .PayMonth = PayrollMonth.PayMonth, .ShareTypeCode = EmployeeShareRuleType}
                     MonthlySocialSecurityShareDetails.Add(MonthlySocialSecurityShareDetail)
                 Next
             End If
