@@ -73,8 +73,8 @@ Namespace Bayan.Business.PR
                 (ContractEmployeeShare + TotalEmployeeShareForPreviousMonths) > ((NewCalculatedContractEmployeeShare + 1) * MaxLimit) Then
 
                 'Get Last New Contract Employee Share According to Max Limit
-                If (TotalEmployeeShareForPreviousMonths < MaxLimit) Then
-                    ContractEmployeeShare = MaxLimit - TotalEmployeeShareForPreviousMonths
+                If (TotalEmployeeShareForPreviousMonths < (NewCalculatedContractEmployeeShare + 1) * MaxLimit) Then
+                    ContractEmployeeShare = (NewCalculatedContractEmployeeShare + 1) * MaxLimit - TotalEmployeeShareForPreviousMonths
                 Else
                     ContractEmployeeShare = 0
                 End If
@@ -114,8 +114,8 @@ Namespace Bayan.Business.PR
                 (ContractEmployerShare + TotalEmployerShareForPreviousMonths) > ((NewCalculatedContractEmployerShare + 1) * MaxLimit) Then
 
                 'Get Last New Contract Employer Share According to Max Limit
-                If (TotalEmployerShareForPreviousMonths < MaxLimit) Then
-                    ContractEmployerShare = MaxLimit - TotalEmployerShareForPreviousMonths
+                If (TotalEmployerShareForPreviousMonths < (NewCalculatedContractEmployerShare + 1) * MaxLimit) Then
+                    ContractEmployerShare = (NewCalculatedContractEmployerShare + 1) * MaxLimit - TotalEmployerShareForPreviousMonths
                 Else
                     ContractEmployerShare = 0
                 End If
