@@ -111,6 +111,10 @@ Partial Public Class PR
 
         Dim Employee = GetHR().GetEmployee(EmployeeAllowance.ClusterCode, EmployeeAllowance.PropertyCode, EmployeeAllowance.EmployeeNumber)
 
+        If (Employee Is Nothing) Then
+            Throw New InvalidValueException(MainHelper.GetPropertyName(Of EmployeeAllowance, String)(Function(T) T.EmployeeNumber))
+        End If
+
         ' An unset Date equals Date.MinValue, so this catches a start date that was never given.
         If (EmployeeAllowance.StartDate = Nothing) Then
             Throw New RequiredFieldException(MainHelper.GetPropertyName(Of EmployeeAllowance, Date)(Function(T) T.StartDate))
