@@ -102,6 +102,9 @@ Partial Public Class PR
         ' The new exemption is set before validation, so ValidateEmployeeAllowance checks the
         ' value being saved. Nothing is passed through unchanged.
         Dim hEmployeeAllowance = GetEmployeeAllowance(ClusterCode, PropertyCode, EmployeeNumber, AllowanceCode)
+        If hEmployeeAllowance Is Nothing Then
+            Throw New Entities.Extensions.InvalidValueException(MainHelper.GetPropertyName(Of Entities.EmployeeAllowance, String)(Function(T) T.AllowanceCode))
+        End If
         hEmployeeAllowance.TaxExemptionAmount = TaxExemptionAmount
         ValidateEmployeeAllowance(hEmployeeAllowance)
         Dim hPersistenceEmployeeAllowance As New Raldano.Bayan.Persistence.DBContext.EmployeeAllowancePrst(DataContext)
