@@ -253,7 +253,8 @@ Namespace Bayan.Business.PR
                                                                   .SocialSecurityEnrollmentDate = Employee.SSEnrollmentDate, _
                                                                   .ReturnSocialSecurity = Employee.SSReturn, _
                                                                   .SocialSecuritySalary = Employee.SSSalary, _
-                                                                  .SocialSecurityEmployeeShare = (.SocialSecurityEmployerShare = Employee.SSEmployerShare)}
+                                                                  .SocialSecurityEmployeeShare = Employee.SSEmployeeShare, _
+                                                                  .SocialSecurityEmployerShare = Employee.SSEmployerShare}
 
         End Function
 
