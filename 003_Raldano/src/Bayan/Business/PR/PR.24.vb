@@ -66,9 +66,10 @@ Namespace Bayan.Business.PR
                 End If
             End If
 
-            ' Any unposted workflow request for this pay month blocks closure, whether or not its
-            ' type auto-closes.
-            If GetUnpostedWorkFlowRequests(PayrollMonth.ClusterCode, PayrollMonth.PropertyCode, PayrollMonth.PayMonth).Count > 0 Then _
+            ' Any unposted workflow request for this pay month blocks closure, unless its type
+            ' auto-closes.
+            If GetUnpostedWorkFlowRequests(PayrollMonth.ClusterCode, PayrollMonth.PropertyCode, PayrollMonth.PayMonth) _
+                    .Where(Function(Request) Not If(Request.WFRequestType.AutoClose, False)).Count > 0 Then _
                 Throw New PayrollMonthHaveUnpostedWorkFlowRequestsException
 
             If GetUnitHeadTerminatedEmployeesView(PayrollMonth.ClusterCode, PayrollMonth.PropertyCode).Count > 0 Then _
