@@ -121,10 +121,14 @@ Namespace Bayan.Business.PR
             Dim buffer As Byte() = System.IO.File.ReadAllBytes(FilePath)
 
             'Upload file
-            Dim ftpstream As System.IO.Stream = request.GetRequestStream()
-            ftpstream.Write(buffer, 0, buffer.Length)
-            ftpstream.Close()
-            ftpstream.Dispose()
+            Using ftpstream As System.IO.Stream = request.GetRequestStream()
+                Try
+                    ftpstream.Write(buffer, 0, buffer.Length)
+                Catch
+                    request.Abort()
+                    Throw
+                End Try
+            End Using
         End Sub
 
         ''' <summary>
@@ -155,6 +159,7 @@ Namespace Bayan.Business.PR
                 Else
                     FilePath = ExternalInterface.FilePath
                 End If
+                fileName = FilePath.Substring(FilePath.LastIndexOf("\") + 1)
                 ' FolderPath is joined by plain concatenation, with no separator added.
                 FilePath = FolderPath + FilePath
                 CurrencyCode = Currencies(i)("CurrencyCode")
@@ -163,7 +168,7 @@ Namespace Bayan.Business.PR
                 ' In VB a Nothing string compares equal to "", so a missing FTPSite also skips the
                 ' upload.
                 If ExternalInterface.FTPSite <> "" Then
-                    UploadFileFTP(ExternalInterface.FTPSite + "/" + fileName, ExternalInterface.UserName, ExternalInterface.UserPassword, ExternalInterface.FilePath)
+                    UploadFileFTP(ExternalInterface.FTPSite + "/" + fileName, ExternalInterface.UserName, ExternalInterface.UserPassword, FilePath)
                 End If
             Next
         End Sub
@@ -278,7 +283,7 @@ Namespace Bayan.Business.PR
                     Dim EmpObj As New Raldano.Bayan.Entities.Extensions.Views.HR.EmployeeProfile.BasicDetails With {.ClusterCode = ClusterCode,
                          .PropertyCode = PropertyCode, .EmployeeNumber = dt.DefaultView(i)("EmployeeNumber"), .EmployeeShortName = RawEmp.EmployeeShortName, .EmployeeShortNameAlternate = RawEmp.EmployeeShortNameAlternate,
                          .EmployeeStandardName = RawEmp.EmployeeStandardName, .EmployeeStandardNameAlternate = RawEmp.EmployeeStandardNameAlternate,
-                          .EmployeeFullName = RawEmp.EmployeeStandardNameAlternate, .EmployeeFullNameAlternate = RawEmp.EmployeeFullNameAlternate}
+                          .EmployeeFullName = RawEmp.EmployeeFullName, .EmployeeFullNameAlternate = RawEmp.EmployeeFullNameAlternate}
                     EmployeesList.Add(EmpObj)
                 End If
             Next
@@ -311,7 +316,7 @@ Namespace Bayan.Business.PR
             Dim CurrentPyrollMonth As PayrollMonth = GetCurrentPayrollMonth(ClusterCode, PropertyCode)
             Dim PayMonths As New List(Of PayrollMonth)
             PayMonths.Add(CurrentPyrollMonth)
-            Dim DateIncrement As Date = DateAdd(DateInterval.Month, 1, CurrentPyrollMonth.StartDate)
+            Dim DateIncrement As Date = CurrentPyrollMonth.StartDate
             While DateIncrement < FakePyrollMonth.StartDate
                 ' DateAdd clamps to a shorter month's last day, so Jan 31 plus one month is Feb 28
                 ' or 29. The next step then starts from that clamped day.
