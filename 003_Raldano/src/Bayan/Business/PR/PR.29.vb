@@ -60,6 +60,7 @@ Partial Public Class PR
         Else
 
             ' Only the amount and notes change here; the key fields keep the values loaded above.
+            If CityLedger Is Nothing Then Throw New Entities.Extensions.InvalidValueException(MainHelper.GetPropertyName(Function(T As Entities.MonthlyPayrollCityLedger) T.DocumentNumber))
             SetCityLedgerEntityData(CityLedger, NewAmount, NewNotes)
 
             ValidateUpdateCityLedger(CityLedger)
@@ -80,6 +81,7 @@ Partial Public Class PR
 
         ' Delete checks only that the payroll month allows changes. It does not run the field or
         ' amount rules.
+        If CityLedger Is Nothing Then Throw New Entities.Extensions.InvalidValueException(MainHelper.GetPropertyName(Function(T As Entities.MonthlyPayrollCityLedger) T.DocumentNumber))
         ValidateCityLedgerDelete(CityLedger)
 
         Dim CityLedgerPrst As New Persistence.DBContext.MonthlyPayrollCityLedgerPrst(DataContext)
