@@ -102,8 +102,8 @@ Namespace Bayan.Business.PR
                 EmployeeView.EmployeeStandardNameAlternate = EmployeeBasicView.EmployeeStandardNameAlternate
                 EmployeeView.EmployeeFullName = EmployeeBasicView.EmployeeFullName
                 EmployeeView.EmployeeFullNameAlternate = EmployeeBasicView.EmployeeFullNameAlternate
-                ' Unlike the salary lookup, a missing current salary is not turned into zero here.
-                EmployeeView.BasicSalary = CDec(Employee.CurrentBasicSalary)
+                ' As in the salary lookup, a missing current salary is turned into zero.
+                EmployeeView.BasicSalary = Employee.CurrentBasicSalary.GetValueOrDefault
 
             End If
 
