@@ -23,7 +23,7 @@ Namespace Bayan.Business.PR
             ' A missing type list is replaced by an empty one so the Count and Contains calls
             ' below have a list to work on. An empty list means every employee type is accepted.
             If EmployeeTypesList Is Nothing Then EmployeeTypesList = New List(Of String)
-            Dim EmployeeQry As IQueryable(Of Entities.Employee) = GetHR().GetEmployeesByUserID(ClusterCode, PropertyCode, UserID, False)
+            Dim EmployeeQry As IQueryable(Of Entities.Employee) = GetHR().GetEmployeesByUserID(ClusterCode, PropertyCode, UserID, IncludeArchived)
             ' Both date bounds are inclusive, so an employee who starts or leaves on OvertimeDate
             ' still qualifies. A null TerminationDate means no end date. A null or empty
             ' EmployeeStateCode accepts every state.
