@@ -175,7 +175,7 @@ Namespace Bayan.Business.PR
             .DocumentNumber = DocumentNumber, _
             .EmployeeNumber = EmployeeNumber}
 
-            SetOvertimeEntityData(OvertimeEntity, PayMonth, OTTypeCode, OTRate, OTHours, PayRate, CompensationMethodID, TimeKeepingPostingID, AddedByTK, False)
+            SetOvertimeEntityData(OvertimeEntity, PayMonth, OTTypeCode, OTRate, OTHours, PayRate, CompensationMethodID, TimeKeepingPostingID, AddedByTK, Fixed)
 
             Return (OvertimeEntity)
 
