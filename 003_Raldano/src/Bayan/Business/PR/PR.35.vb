@@ -264,9 +264,9 @@ Partial Public Class PR
                         With AffectedSalaryIncrease
                             .RecordState = RecordStates.Modified
                             .IncreaseAmount = SalaryIncrease.IncreaseAmount
-                            ' NewSalary uses OldSalary from the imported row, not from the current
-                            ' sheet, e.g. 1000 + 150 = 1150.
-                            .NewSalary = SalaryIncrease.IncreaseAmount + SalaryIncrease.OldSalary
+                            ' NewSalary uses OldSalary from the current sheet, not from the imported
+                            ' row, e.g. 1000 + 150 = 1150.
+                            .NewSalary = SalaryIncrease.IncreaseAmount + .OldSalary
 
                         End With
 
@@ -274,7 +274,7 @@ Partial Public Class PR
                         With AffectedSalaryIncrease
                             .RecordState = RecordStates.Added
                             .IncreaseAmount = SalaryIncrease.IncreaseAmount
-                            .NewSalary = SalaryIncrease.IncreaseAmount + SalaryIncrease.OldSalary
+                            .NewSalary = SalaryIncrease.IncreaseAmount + .OldSalary
 
                         End With
 
