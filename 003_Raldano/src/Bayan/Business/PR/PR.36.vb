@@ -361,14 +361,14 @@ Partial Public Class PR
         '*** Get Current Payroll Month.
         Dim CurrentPayrollMonth As PayrollMonth = Me.GetCurrentPayrollMonth(Loan.ClusterCode, Loan.PropertyCode)
 
-        ' Due installments are those with an unpaid balance whose InstallmentPayrollMonth is less
-        ' than or equal to the current PayMonth under string comparison.
+        ' Due installments are those with an unpaid balance whose InstallmentPayrollMonth is the
+        ' current PayMonth or an earlier month, compared by year and then month.
         Dim RemainingLoanInstallmentAmount As Decimal
         Dim LoanInstallmentPaidAmount As Decimal
 
         '*** Loop through unpaid installments for the Loan that are in the current payroll month or earlier.
         Dim LoanUnpaidInstallments As List(Of LoanInstallment) = (From Installment In Loan.LoanInstallments
-                                                                  Where Installment.InstallmentAmount > Installment.PaidAmount AndAlso Installment.InstallmentPayrollMonth <= CurrentPayrollMonth.PayMonth
+                                                                  Where Installment.InstallmentAmount > Installment.PaidAmount AndAlso PayrollMonthKey(Installment.InstallmentPayrollMonth) <= PayrollMonthKey(CurrentPayrollMonth.PayMonth)
                                                                   Order By Installment.InstallmentNumber
                                                                   Select Installment).ToList()
 
@@ -422,6 +422,18 @@ Partial Public Class PR
         Next
 
     End Sub
+
+    ''' <summary>
+    ''' Converts a "month/year" payroll month into a sortable number.
+    ''' </summary>
+    ''' <param name="PayMonth">Payroll month as "month/year".</param>
+    ''' <returns>Year times 12 plus month.</returns>
+    Private Function PayrollMonthKey(ByVal PayMonth As String) As Integer
+
+        Dim Parts As String() = PayMonth.Split("/"c)
+        Return Convert.ToInt32(Parts(1)) * 12 + Convert.ToInt32(Parts(0))
+
+    End Function
 
 
 #End Region
