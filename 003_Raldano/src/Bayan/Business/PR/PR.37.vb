@@ -75,8 +75,8 @@ Namespace Bayan.Business.PR
                 Throw New RequiredFieldException(GetPropertyName(Of LoanInstallment, String)(Function(x) x.ClusterCode))
             End If
 
-            If String.IsNullOrEmpty(LoanInstallment.ClusterCode) Then
-                Throw New RequiredFieldException(GetPropertyName(Of LoanInstallment, String)(Function(x) x.ClusterCode))
+            If String.IsNullOrEmpty(LoanInstallment.PropertyCode) Then
+                Throw New RequiredFieldException(GetPropertyName(Of LoanInstallment, String)(Function(x) x.PropertyCode))
             End If
 
             If LoanInstallment.InstallmentAmount <= 0 Then
@@ -338,7 +338,7 @@ Namespace Bayan.Business.PR
                 End If
             End If
 
-            If WFSetup.AdvanceMaximumDay IsNot Nothing Then
+            If WFSetup.AdvanceMinimumDay IsNot Nothing Then
                 If AdvanceDate.Day < WFSetup.AdvanceMinimumDay Then
                     Throw New InvalidSalaryAdvanceRequestDateException
                 End If
