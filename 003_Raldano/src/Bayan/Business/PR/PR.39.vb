@@ -209,12 +209,12 @@ Partial Public Class PR
     Private Sub CreateAccrualVacation(STManager As IST, Monthlypayrollvacations As List(Of MonthlyPayrollVacation), ByRef BOVoucher As BOVoucher, BOTCodeSources As List(Of BOTCodeSource), MonthDaysModeCode As String,
                                       EmployeesVacationEntitlements As List(Of EmployeeVacationEntitlement), ByRef RecordNumber As Integer, ByRef ErrorRecordNumber As Integer, EmployeesWithRules As List(Of BOVoucherEmployeeMappingRule))
         Dim MonthlyPayrollVacationCosts As List(Of MonthlyPayrollVacationCost) = GetMonthlyPayrollVacationAddedCost(Monthlypayrollvacations, EmployeesVacationEntitlements, MonthDaysModeCode)
-        ' Rules are kept only for employees whose Terminated flag matches that of the first cost
-        ' entry.
-        Dim EmployeesWithRulesList As List(Of BOVoucherEmployeeMappingRule) = EmployeesWithRules.Where(Function(X) X.MonthlyPayroll.Terminated = MonthlyPayrollVacationCosts(0).Terminated).ToList
+        ' Rules are kept only for employees with a cost entry of their own of the rule's
+        ' vacation type.
+        Dim EmployeesWithRulesList As List(Of BOVoucherEmployeeMappingRule) = EmployeesWithRules.Where(Function(X) MonthlyPayrollVacationCosts.Any(Function(C) C.EmployeeNumber = X.MonthlyPayroll.EmployeeNumber AndAlso C.VacationTypeCode = X.VacationTypeCode)).ToList
         For Each BOVoucherEmployeeMappingRule In EmployeesWithRulesList
-            ' Each rule is matched to the cost entry of its own vacation type.
-            Dim MonthlyPayrollVacationCost As MonthlyPayrollVacationCost = MonthlyPayrollVacationCosts.Where(Function(X) X.VacationTypeCode = BOVoucherEmployeeMappingRule.VacationTypeCode).FirstOrDefault
+            ' Each rule is matched to its employee's cost entry of its own vacation type.
+            Dim MonthlyPayrollVacationCost As MonthlyPayrollVacationCost = MonthlyPayrollVacationCosts.Where(Function(X) X.EmployeeNumber = BOVoucherEmployeeMappingRule.MonthlyPayroll.EmployeeNumber AndAlso X.VacationTypeCode = BOVoucherEmployeeMappingRule.VacationTypeCode).FirstOrDefault
             Dim Cost As Decimal = MonthlyPayrollVacationCost.Cost
 
             Dim DescriptionCore As String = "Vacation type: " & MonthlyPayrollVacationCost.VacationTypeName
