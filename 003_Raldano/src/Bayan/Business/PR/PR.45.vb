@@ -104,6 +104,10 @@ Partial Public Class PR
                                        VoucherTypeCode:="C",
                                        PayMonth:=PayMonth)
 
+        If BOVoucher Is Nothing Then
+            Return New List(Of Views.Payroll.Voucher.MainDetails)
+        End If
+
         ' The three lookups run once per detail line. An employee with several lines is summarized
         ' again for each of them.
         Dim BOVoucherDetailsView = _
