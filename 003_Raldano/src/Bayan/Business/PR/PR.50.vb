@@ -26,12 +26,12 @@ Namespace Bayan.Business.PR
 
 
         ''' <summary>
-        ''' Adds one receivable-wages line per payroll with a non-negative net salary, numbering
+        ''' Adds one receivable-wages line per payroll with a negative net salary, numbering
         ''' lines on from the shared RecordNumber.
         ''' </summary>
         Private Sub CreateWagesReceivablesDetails(ClusterCode As String, PropertyCode As String, PayMonth As String, MonthlyPayrolls As List(Of MonthlyPayroll), BOMappingSetup As BOSetup, ByRef BOVOucher As BOVoucher, ByRef RecordNumber As Integer, ByRef ErrorRecordNumber As Integer)
-            ' Zero net salaries pass this filter and still get a line; negative ones get none.
-            Dim EligibleMonthlyPayrolls = MonthlyPayrolls.Where(Function(M) M.NetSalary >= Decimal.Zero)
+            ' Only negative net salaries pass this filter; zero and positive ones get no line.
+            Dim EligibleMonthlyPayrolls = MonthlyPayrolls.Where(Function(M) M.NetSalary < Decimal.Zero)
             For Each EligibleEmployee In EligibleMonthlyPayrolls
                 RecordNumber += 1
                 Dim BOVoucherDetail As New BOVoucherDetail
