@@ -105,7 +105,7 @@ Namespace Bayan.Business.PR
                                     .TCodeValues = TCOdes,
                                     .AccountNumber = Voucher.AccountNumber,
                                     .AccountName = If(String.IsNullOrEmpty(Voucher.AccountNumber), Nothing, Voucher.BOAccount.AccountName),
-                                    .AccountNameAlternate = If(String.IsNullOrEmpty(Voucher.AccountNumber), Nothing, Voucher.BOAccount.AccountName)
+                                    .AccountNameAlternate = If(String.IsNullOrEmpty(Voucher.AccountNumber), Nothing, Voucher.BOAccount.AccountNameAlternate)
                                 }
                             Let VoucherMainDetails = New Voucher.MainDetails With
                                 {
@@ -220,7 +220,7 @@ Namespace Bayan.Business.PR
                                     .TCodeValues = TCOdes,
                                     .AccountNumber = Voucher.AccountNumber,
                                     .AccountName = If(String.IsNullOrEmpty(Voucher.AccountNumber), Nothing, Voucher.BOAccount.AccountName),
-                                    .AccountNameAlternate = If(String.IsNullOrEmpty(Voucher.AccountNumber), Nothing, Voucher.BOAccount.AccountName)
+                                    .AccountNameAlternate = If(String.IsNullOrEmpty(Voucher.AccountNumber), Nothing, Voucher.BOAccount.AccountNameAlternate)
                                 }
                             Let VoucherMainDetails = New Voucher.MainDetails With
                                 {
