@@ -148,9 +148,8 @@ Partial Public Class PR
   End Function
 
   ''' <summary>
-  ''' Age is days divided by 365, a fractional value that ignores leap days. Eighteen calendar years
-  ''' is about 6574 days, which gives 18.01, so with MaximumAge 18 a dependant drops out a few days
-  ''' before the 18th birthday. Matching either the type code or the relation code is enough. School
+  ''' Age is days divided by 365.25, a fractional value that allows for leap days, so with MaximumAge
+  ''' 18 a dependant drops out on or just after the 18th birthday. Matching either the type code or the relation code is enough. School
   ''' type and maximum age are checked only when set, but Student must equal IsStudent exactly.
   ''' </summary>
   Private Function filterCurrentEmployeeDependants(ByVal employeeDependants As IQueryable(Of EmployeeDependant) _
@@ -161,7 +160,7 @@ Partial Public Class PR
                        Dependant.EligibleForIncometaxExemption) _
             .Select(Function(Dependant) New With {
                                              Key .Dependant = Dependant,
-                                              Key .Age = DateDiff(DateInterval.Day, Dependant.BirthDate, payrollMonth.LastDate) / 365}) _
+                                              Key .Age = DateDiff(DateInterval.Day, Dependant.BirthDate, payrollMonth.LastDate) / 365.25}) _
             .Where(Function(Dependant) (Dependant.Dependant.DependantTypeCode = familyExemption.DependantTypeCode OrElse
                             Dependant.Dependant.DependantType.DependantRelationCode = familyExemption.DependantRelationCode) AndAlso
                             (familyExemption.SchoolTypeCode Is Nothing OrElse (Dependant.Dependant.SchoolTypeCode = familyExemption.SchoolTypeCode)) AndAlso
@@ -184,7 +183,7 @@ Partial Public Class PR
                            (Dependant.InformDate Is Nothing OrElse Dependant.InformDate <= payrollMonth.LastDate)) _
                 .Select(Function(Dependant) New With {
                                                  Key .Dependant = Dependant,
-                                                  Key .Age = DateDiff(DateInterval.Day, Dependant.BirthDate, payrollMonth.LastDate) / 365}) _
+                                                  Key .Age = DateDiff(DateInterval.Day, Dependant.BirthDate, payrollMonth.LastDate) / 365.25}) _
                 .Where(Function(Dependant) (Dependant.Dependant.DependantTypeCode = familyExemption.DependantTypeCode OrElse
                                 Dependant.Dependant.DependantType.DependantRelationCode = familyExemption.DependantRelationCode) AndAlso
                                 (familyExemption.SchoolTypeCode Is Nothing OrElse (Dependant.Dependant.SchoolTypeCode = familyExemption.SchoolTypeCode)) AndAlso
@@ -272,9 +271,9 @@ Partial Public Class PR
 
   Private Function getEmployeesDeductionToGenarate(ByVal details As IQueryable(Of EmployeeDeduction) _
                                                     , ByVal lastDate As DateTime) As IQueryable(Of EmployeeDeduction)
-    ' Start month and start year are each compared with lastDate on their own rather than as one
-    ' date. Only deductions with no EndDate are kept.
-    Return details.Where(Function(EA) EA.StartDate.Month <= lastDate.Month AndAlso EA.StartDate.Year <= lastDate.Year AndAlso EA.EndDate Is Nothing)
+    ' The start year and month are compared with those of lastDate, the year first. Only
+    ' deductions with no EndDate are kept.
+    Return details.Where(Function(EA) (EA.StartDate.Year < lastDate.Year OrElse (EA.StartDate.Year = lastDate.Year AndAlso EA.StartDate.Month <= lastDate.Month)) AndAlso EA.EndDate Is Nothing)
   End Function
 
   ''' <summary>
@@ -320,22 +319,19 @@ Partial Public Class PR
                                                                                                                     , E.Key.GetBasicSalaryAmount * getExchangeRate(monthlyPayroll.ExchangeRate) * If(E.Value.ActiveRecurring AndAlso Not calculateFirstTime, 12, (12 / monthlyPayroll.LastDate.Month)))).ToList
 
 
-    ' The deduction list is reused as the merge buffer, so after this loop it also holds the
-    ' allowance replacement entries, and the grouping below sums both sides for each replacement
-    ' number.
+    ' Each allowance replacement total is added to the allowance list, keyed by the replacement
+    ' number as text.
     For Each A In recurringSalaryReplacementAllowances
-      recurringSalaryReplacementDeductions.Add(A)
+      recurringAllowances.Add(New KeyValuePair(Of String, Decimal)(A.Key.ToString, A.Value))
     Next
-    ' For example, allowance replacements for number 3 totalling 1200 and deduction replacements
-    ' for number 3 totalling 300 give one entry, 3 = 1500.
+    ' For example, deduction replacements for number 3 totalling 300 give one entry, 3 = 300.
     Dim allRecurringSalaryReplacement = recurringSalaryReplacementDeductions.AsQueryable.GroupBy(Function(E) E.Key) _
                                              .ToDictionary(Function(G) G.Key, Function(G) G.Sum(Function(K) K.Value))
 
-    ' Each merged replacement total is added to both the allowance list and the deduction list.
-    ' Its key is only the number as text, with no name and no comma, so it appears twice in the
-    ' result.
+    ' Each deduction replacement total is added to the deduction list.
+    ' Its key is only the number as text, with no name and no comma, so a number can appear once
+    ' from each list in the result.
     For Each a In allRecurringSalaryReplacement
-      recurringAllowances.Add(New KeyValuePair(Of String, Decimal)(a.Key.ToString, a.Value))
       recurringDeductions.Add(New KeyValuePair(Of String, Decimal)(a.Key.ToString, a.Value))
     Next
     ' Allowances come first, then deductions. The result is not a dictionary, so the same key can
