@@ -29,7 +29,7 @@ Partial Public Class PR
                                                                                                              {.MonthlyPayrollAllowance = pa, _
                                                                                                               .Allowance = (From ea In EmployeeAllowances _
                                                                                                                              Where ea.AllowanceCode = pa.AllowanceCode).FirstOrDefault}) _
-                                           Where mp.MonthlyPayrollAllowance.FixedIncomeTax = False _
+                                           Where mp.Allowance.Taxable = True AndAlso mp.MonthlyPayrollAllowance.FixedIncomeTax = False _
                                             AndAlso If(Recurring, mp.Allowance.Recurring = True, mp.Allowance.Recurring = False)
                                            Select mp.MonthlyPayrollAllowance.MonthlyAmount).Sum.GetValueOrDefault
 
@@ -49,6 +49,7 @@ Partial Public Class PR
                                                                                              .Allowance = (From ea In EmployeeAllowances _
                                                                                                             Where ea.AllowanceCode = pa.AllowanceCode).FirstOrDefault}) _
                               Where mp.MonthlyPayrollAllowance.FixedIncomeTax = False AndAlso _
+                               mp.Allowance.Taxable = True AndAlso _
                                mp.Allowance.Recurring = False
                               Select mp.MonthlyPayrollAllowance.MonthlyAmount).Sum.GetValueOrDefault
 
