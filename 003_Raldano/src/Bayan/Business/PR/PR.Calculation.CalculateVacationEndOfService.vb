@@ -8,10 +8,10 @@ Namespace Bayan.Business.PR
         ' Methods
         Private Function CalculateVacationEndOfService(employee As Employee, vacationDaysAccrual As VacationDaysAccrual, vacationDaysBalance As VacationDaysBalance, grossSalaryEarnings As Decimal, vacationlevelGroupDetails As List(Of VacationLevelGroupDetail), salariesDecimals As Integer, roundingMethod As MidpointRounding) As Decimal
 
-            ' Math.Floor cuts whatever GetVacationEndOfService returns to a whole amount, toward
-            ' negative infinity: 1234.56 becomes 1234 and -10.5 becomes -11. Accrual and
+            ' GetVacationEndOfService already rounds to the configured salary decimals and
+            ' rounding method, so its result is returned as is. Accrual and
             ' used-to-date come from the passed accrual and balance records.
-            Return Math.Floor(GetVacationEndOfService(employee.EmployeeNumber,
+            Return GetVacationEndOfService(employee.EmployeeNumber,
                                          employee.ClusterCode,
                                          employee.PropertyCode,
                                          employee.TerminationDate,
@@ -22,7 +22,7 @@ Namespace Bayan.Business.PR
                                          vacationDaysAccrual.AccrualAmount,
                                          vacationDaysBalance.UsedToDate,
                                          salariesDecimals,
-                                         roundingMethod))
+                                         roundingMethod)
 
         End Function
 
