@@ -28,8 +28,8 @@ Namespace Bayan.Business.PR
 
         ''' <summary>
         ''' The prorated share is negative, as in the out-of-period method. For types not based on
-        ''' working days, off days from StartDate up to the period end are then subtracted from that
-        ''' share, e.g. -5 - 1 = -6.
+        ''' working days, off days from StartDate up to the period end are then added to that
+        ''' share, e.g. -5 + 1 = -4.
         ''' </summary>
         Private Shared Function GetEmployeeVacationDaysOutOfPeriod(hr As IHR, employee As Employee, employeeVacations As IEnumerable(Of EmployeeVacation), vacationPeriodStartDate As Date, vacationPeriodEndDate As Date) As List(Of Decimal?)
 
@@ -37,11 +37,11 @@ Namespace Bayan.Business.PR
                     Where EV.StartDate >= vacationPeriodStartDate _
                     And EV.StartDate <= vacationPeriodEndDate _
                     AndAlso EV.EndDate > vacationPeriodEndDate
-                    Let VacationDays = -EV.VacationDays * (EntityFunctions.DiffDays(EV.StartDate, vacationPeriodEndDate) + 1) /
-                                       (EntityFunctions.DiffDays(EV.StartDate, EV.EndDate.Value) + 1)
+                    Let VacationDays = CType(-EV.VacationDays * (DateDiff(DateInterval.Day, EV.StartDate, vacationPeriodEndDate) + 1) /
+                                       (DateDiff(DateInterval.Day, EV.StartDate, EV.EndDate.Value) + 1), Decimal?)
                     Select If(EV.VacationType.VacationDaysBasedonWorkingDays,
                               VacationDays,
-                              VacationDays - hr.GetEmployeeOffDaysOnPeriod(employee, EV.StartDate, vacationPeriodEndDate).Count)).ToList
+                              VacationDays + hr.GetEmployeeOffDaysOnPeriod(employee, EV.StartDate, vacationPeriodEndDate).Count)).ToList
 
         End Function
 
