@@ -226,6 +226,7 @@ Namespace Bayan.Business.PR
                 If ServiceChargeSetup.UpdateRateMonthly Then
                     ServiceChargeSetup.ApproximateRate = 0
                 End If
+                SaveChanges(Commit)
             Else
                 Dim EligibleAmount As Decimal?
                 ' EligibleAmount is nullable. If SCAmount is Nothing, every subtraction stays
