@@ -54,7 +54,7 @@ Namespace Bayan.Business.PR
                     TotalDeductionAmount = MonthlyPayrollAccrualPayment.PaidDays
                     ' The False flag defers saving, so all accrual payments for the month are
                     ' saved together below.
-                    UpdateEmployeeMonthlyPayrollAllowance(Employee, MonthlyPayroll, PayrollMonth.PayMonth, PayrollMonth.PayMonth, AllowanceCode, Nothing, CDec(TotalPaidAmount), Decimal.Zero, CDec(TotalDeductionAmount), False)
+                    UpdateEmployeeMonthlyPayrollAllowance(Employee, MonthlyPayroll, PayrollMonth.PayMonth, PayrollMonth.PayMonth, AllowanceCode, Nothing, TotalPaidAmount.GetValueOrDefault(), Decimal.Zero, TotalDeductionAmount.GetValueOrDefault(), False)
                 Next
 
                 SaveChanges(Commit)
