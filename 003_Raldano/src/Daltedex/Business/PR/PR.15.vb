@@ -61,6 +61,7 @@ Namespace Daltedex.Business.PR
           MasterCurrencyExchangeRate = GetST.GetExchangeRateByMonth(PayrollMonth.ClusterCode, RetroactivePayrollMonth.PropertyCode,
                                                                     RetroactivePayrollMonth.PayMonth, MasterCurrencyCode)
           ' Add Monthly value
+          RetroactiveAllowanceDays = 0
           GetEmployeeActualFixedServiceChargeAmount += GetEmployeeActualFixedServiceChargeAmountByPayrollMonth(Employee, RetroactivePayrollMonth, MonthDaysModeCode, AccruedVacationsOnOffDaysPaid,
                                                                                                                 PayrollCalculationMode, MasterCurrencyExchangeRate,
                                                                                                                 ServiceChargeSetup, ServiceChargeAllowance, RetroactiveAllowanceDays)
@@ -193,6 +194,7 @@ Namespace Daltedex.Business.PR
           MonthlyPayrollCurrencyExchangeRate = GetST.GetExchangeRateByMonth(PayrollMonth.ClusterCode, RetroactivePayrollMonth.PropertyCode,
                                                                             RetroactivePayrollMonth.PayMonth, Employee.CurrencyCode)
           ' Add Monthly value
+          RetroactiveAllowanceDays = 0
           ActualSCPoints += GetEmployeeActualServiceChargePointsByPayrollMonth(Employee,
                                                                                RetroactivePayrollMonth,
                                                                                MonthDaysModeCode,
