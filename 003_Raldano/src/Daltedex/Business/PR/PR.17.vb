@@ -182,10 +182,10 @@ Namespace Daltedex.Business.PR
             ' With no cap configured and no dependant exemption, the exemption is 0 and the whole
             ' allowance counts.
             If AllowancesExemptions.Count > 0 Then
-                ' The exemption is the smallest applicable cap. For example, with an amount cap of
-                ' 300 / rate 1.5 = 200, 10% of basic 1500 = 150 and dependants 180, the exemption
-                ' is 150.
-                SecuFinalExem = AllowancesExemptions.Min()
+                ' The exemption is the smallest applicable cap, and never more than the allowance
+                ' total. For example, with an amount cap of 300 / rate 1.5 = 200, 10% of basic
+                ' 1500 = 150 and dependants 180, the exemption is 150.
+                SecuFinalExem = Math.Min(AllowancesExemptions.Min(), AllowanceTotalAmount)
             End If
             Return SecuFinalExem
         End Function
