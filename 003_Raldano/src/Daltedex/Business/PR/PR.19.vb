@@ -166,7 +166,7 @@ Namespace Daltedex.Business.PR
                 Dim EmployeeTerminationZeroingVacation As EmployeeVacation
                 ' GroupBy reads the whole EmployeeVacations collection when this loop starts.
                 ' Entries inserted inside the loop are therefore not counted in any balance.
-                ' Example: entries 10 and -3 give CloseBalance 7. That yields an entry of 7 days,
+                ' Example: entries 10 and -3 give CloseBalance 7. That yields an entry of -7 days,
                 ' flag "H", Credit True; a balance of -4 gives Credit False.
                 For Each EmployeeGrouped In EmployeeVacationGroupedBalances
                     'First Create zeroing adj vacation
@@ -178,7 +178,7 @@ Namespace Daltedex.Business.PR
                         .AdjustmentFlag = "H",
                         .StartDate = PayrollMonth.EndDate,
                         .EndDate = Nothing,
-                        .VacationDays = EmployeeGrouped.CloseBalance,
+                        .VacationDays = -EmployeeGrouped.CloseBalance,
                         .Credit = If(EmployeeGrouped.CloseBalance >= 0, True, False),
                         .VacationTypeCode = EmployeeGrouped.VacationTypeCode,
                         .VacationDescription = New AnonymousTypes.SystemLexicon("ZeroingBalance").LexiconValue,
@@ -422,9 +422,9 @@ Namespace Daltedex.Business.PR
             ' When a type is given, only allowances of that type are returned, and their Inkind
             ' flag must match whether the type is InKind. InKind therefore returns only in-kind
             ' allowances, and any other type only non-in-kind ones.
-            Dim InkindLogic As Boolean = (AllowanceType = Constants.AllowanceTypes.InKind)
+            Dim InkindLogic As Boolean = AllowanceType.HasValue AndAlso AllowanceType.Value = Constants.AllowanceTypes.InKind
             ' Returns a query, so the filter runs only when the caller enumerates it.
-            Return GetRecurringAllowances(ClusterCode, PropertyCode).Where(Function(Allowance) (AllowanceType Is Nothing OrElse Allowance.AllowanceType = AllowanceType) And Allowance.Inkind = InkindLogic)
+            Return GetRecurringAllowances(ClusterCode, PropertyCode).Where(Function(Allowance) AllowanceType Is Nothing OrElse (Allowance.AllowanceType = AllowanceType AndAlso Allowance.Inkind = InkindLogic))
         End Function
 
 #End Region
