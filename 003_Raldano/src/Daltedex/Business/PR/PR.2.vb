@@ -83,7 +83,7 @@ Namespace Daltedex.Business.PR
             EmployeeVacationDaysAffectingAllowance = AllowanceVacation + AllowanceVacationExceedingEntitlement
 
             'vacations starts at the last day of the month
-            Dim AllowanceVacationAtLastDayOfMonth As Decimal = AllowanceEmployeeVacationsAllowanceClosingDate.Where(Function(EV) EV.StartDate = PayrollMonth.EndDate) _
+            Dim AllowanceVacationAtLastDayOfMonth As Decimal = EmployeeVacations.Where(Function(EV) EV.StartDate = PayrollMonth.EndDate) _
                                                                         .Sum(Function(EV) EV.Days) 'all vacations with fraction or not starts at the last day of the month
 
             ' Vacations starting on the month's last day are added by their full Days value,
