@@ -24,6 +24,9 @@ Namespace Daltedex.Business.PR
     Public Sub UpdateMonthlyPayrollAccuralPayment(ClusterCode As String, PropertyCode As String, PayMonth As String, VacationTypeCode As String, EmployeeNumber As String, PaidDays As Decimal, PayRate As Decimal, Amount As Decimal, Commit As Boolean) Implements IPR.UpdateMonthlyPayrollAccuralPayment
 
       Dim MonthlyPayrollAccrualPayment As MonthlyPayrollAccrualPayment = GetMonthlyPayrollAccuralPayment(ClusterCode, PropertyCode, PayMonth, EmployeeNumber, VacationTypeCode)
+      If MonthlyPayrollAccrualPayment Is Nothing Then
+        Throw New EntityNotExistException
+      End If
 
       MonthlyPayrollAccrualPayment.PayRate = PayRate
       MonthlyPayrollAccrualPayment.PaidDays = PaidDays
