@@ -168,9 +168,9 @@ Namespace Daltedex.Business.PR
             If Not ETR Is Nothing Then
                 ' Any existing "P" adjustment for this type and month is deleted before the new
                 ' one is inserted, so at most one remains.
-                Me.DeleteVacationFromAccrualPayment(ClusterCode, PropertyCode, EmployeeNumber, PayMonth, vacationTypeCode, False)
+                Me.DeleteVacationFromAccrualPayment(ClusterCode, PropertyCode, EmployeeNumber, PayMonth, vacationTypeCode, Commit)
             End If
-            Me.InsertVacationFromAccrualPayment(ClusterCode, PropertyCode, EmployeeNumber, PayMonth, VacationDays, vacationTypeCode, False)
+            Me.InsertVacationFromAccrualPayment(ClusterCode, PropertyCode, EmployeeNumber, PayMonth, VacationDays, vacationTypeCode, Commit)
 
         End Sub
 
