@@ -63,6 +63,9 @@ Partial Public Class PR
     ''' <param name="VoucherTypes">Empty for all</param>
     ''' <remarks></remarks>
     Public Sub ExportVoucherFile(ClusterCode As String, PropertyCode As String, PayMonth As String, VoucherTypes As String, AllCurrenciesOnOneFile As Boolean, ExportInLocalCurrency As Boolean, FilePath As String) Implements Interfaces.PR.IPR.ExportVoucherFile
+        If String.IsNullOrEmpty(VoucherTypes) Then
+            VoucherTypes = String.Join(",", GetST().GetBOVoucherTypeSetups(ClusterCode, PropertyCode).Select(Function(b) b.VoucherTypeCode))
+        End If
         Dim RawVouchers = VoucherTypes.Split(",")
 
         Dim VouchersList As String = ""
@@ -147,7 +150,7 @@ Partial Public Class PR
                 If CurrentBOVoucherTypeSetups.ExternalInterface.FTPSite <> "" Then
                     ' The remote file name is the part of the configured path after the last
                     ' backslash.
-                    UploadFileFTP(CurrentBOVoucherTypeSetups.ExternalInterface.FTPSite + "/" + CurrentBOVoucherTypeSetups.ExternalInterface.FilePath.Substring(CurrentBOVoucherTypeSetups.ExternalInterface.FilePath.LastIndexOf("\") + 1), CurrentBOVoucherTypeSetups.ExternalInterface.UserName, CurrentBOVoucherTypeSetups.ExternalInterface.UserPassword, CurrentBOVoucherTypeSetups.ExternalInterface.FilePath)
+                    UploadFileFTP(CurrentBOVoucherTypeSetups.ExternalInterface.FTPSite + "/" + CurrentBOVoucherTypeSetups.ExternalInterface.FilePath.Substring(CurrentBOVoucherTypeSetups.ExternalInterface.FilePath.LastIndexOf("\") + 1), CurrentBOVoucherTypeSetups.ExternalInterface.UserName, CurrentBOVoucherTypeSetups.ExternalInterface.UserPassword, ultimatelocalfilepath)
                 End If
                 Continue For
             End If
@@ -159,11 +162,11 @@ Partial Public Class PR
                     FileName = FilePayFolder + CurrentBOVoucherTypeSetups.ExternalInterface.FilePath.Substring(CurrentBOVoucherTypeSetups.ExternalInterface.FilePath.LastIndexOf("\") + 1)
                     ' Inserts the currency before the extension, e.g. "Out\pay.txt" with EUR gives
                     ' "Out\payEUR.txt"; a name without a dot gets ".txt".
-                    Dim S As String() = FileName.Split(".")
-                    If S.Length > 1 Then
-                        FileName = S(0) + CurrenciesListToBeExported(C) + "." + S(1)
+                    Dim DotIndex As Integer = FileName.LastIndexOf(".")
+                    If DotIndex > FileName.LastIndexOf("\") Then
+                        FileName = FileName.Substring(0, DotIndex) + CurrenciesListToBeExported(C) + FileName.Substring(DotIndex)
                     Else
-                        FileName = S(0) + CurrenciesListToBeExported(C) + ".txt"
+                        FileName = FileName + CurrenciesListToBeExported(C) + ".txt"
                     End If
                     LocalFilePath = FileName
                 Else
