@@ -168,8 +168,7 @@ Namespace Daltedex.Business.PR
                 ' When no new dependants were passed, DependantCount still holds the caller's
                 ' value and that value is added unchanged.
                 .DependantCount += DependantCount
-                .IncludedDependants = If(String.IsNullOrEmpty(.IncludedDependants), EmployeeIncludedDependants, _
-                                     If(String.IsNullOrEmpty(EmployeeIncludedDependants), .IncludedDependants, .IncludedDependants + "," + EmployeeIncludedDependants))
+                .IncludedDependants = If(String.IsNullOrEmpty(EmployeeIncludedDependants), .IncludedDependants, EmployeeIncludedDependants)
             End With
         End If
 
