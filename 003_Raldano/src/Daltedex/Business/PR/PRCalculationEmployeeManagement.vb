@@ -167,6 +167,7 @@ Namespace Daltedex.Business.PR
                 End If
             End If
 
+            SaveChanges(Commit)
         End Sub
 #End Region
 
