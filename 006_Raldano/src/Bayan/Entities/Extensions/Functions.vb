@@ -19,7 +19,7 @@ Public Class Functions
             If Decimal.Remainder(Number, Decimal.Truncate(Number)) = 0 Then Return True
         End If
 
-        NumberStr = Number.ToString.TrimEnd("0")
+        NumberStr = Number.ToString(System.Globalization.CultureInfo.InvariantCulture).TrimEnd("0"c).TrimEnd("."c)
 
         Dim m As Match = Regex.Match(NumberStr, FormatPattern)
         If m.Success Then Return True Else Return False
