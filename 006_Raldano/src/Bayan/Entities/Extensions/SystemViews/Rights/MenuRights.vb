@@ -183,9 +183,10 @@ Namespace Bayan.Entities.Extensions.SystemViews.Rights
                 End If
             End If
 
-            ' 9 wins over every remaining value.
+            ' 9 decodes to add only, so it merges as 1 and stays 9 when nothing more is granted.
             If Rights.Contains(9) Then
-                Return 9
+                Dim ResNine As Integer = ORLogicOperationForSingleRight(If(FirstRight = 9, 1, FirstRight), If(SecondRight = 9, 1, SecondRight))
+                Return If(ResNine = 1, 9, ResNine)
             End If
 
             ' Only 0 to 7 reach this point, and OR of two such values stays within 0 to 7, e.g. 1
