@@ -17,6 +17,7 @@ Namespace Bayan.Entities.Extensions.SystemViews
             Dim lst As New List(Of TimekeepingInterfaceDetail)
 
             Dim ifd As New TimekeepingInterfaceDetail
+            ifd.InterfaceCode = InterfaceCode
             ifd.FieldPosition = 1
             ifd.FieldValue = "TKNumber"
             ifd.FieldSize = 6
