@@ -52,11 +52,11 @@ Partial Public Class TK
 
         ' Every record shares the one cluster and property, so this yields at most one group. No
         ' matching records gives an empty list.
-        lstResbyHours = lstRes.GroupBy(Function(i) New With {i.ClusterCode, i.PropertyCode}) _
-                      .Select(Function(i) New LeaveDeductionViews() With {.ClusterCode = i.Key.ClusterCode, .PropertyCode = i.Key.PropertyCode}) _
+        lstResbyHours = lstRes.GroupBy(Function(i) New With {Key i.ClusterCode, Key i.PropertyCode}) _
+                      .Select(Function(i) New LeaveDeductionViews() With {.ClusterCode = i.Key.ClusterCode, .PropertyCode = i.Key.PropertyCode, .HoursCount = i.Sum(Function(r) r.HoursCount.Value.TimeOfDay.TotalHours)}) _
                       .ToList()
 
-        lstResbyHours = lstResbyHours.Where(Function(x) x.HoursCount = 0).ToList()
+        lstResbyHours = lstResbyHours.Where(Function(x) x.HoursCount <> 0).ToList()
 
         Return lstResbyHours
 
