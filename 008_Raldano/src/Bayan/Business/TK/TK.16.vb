@@ -103,8 +103,7 @@ Namespace Bayan.Business.TK
                     Log.WriteEntry("Get Active TKDevices for Location ID " & LocationID & ", Count: " & TKDeviceList.Count)
                     'Extract Attendance Device Interfaces
                     TKInterfaceList = (From TKDev In TKDeviceList Select TKDev.TKInterface).Distinct().ToList
-                    ' Distinct leaves at most one Nothing entry. Nulls are removed only when the
-                    ' first entry is an interface.
+                    ' Distinct leaves at most one Nothing entry; it is removed below in any case.
                     If TKInterfaceList.Count > 0 AndAlso Not TKInterfaceList.Item(0) Is Nothing Then
                         TKInterfaceList = TKInterfaceList.Where(Function(i) i IsNot Nothing).ToList
                     End If
@@ -125,7 +124,8 @@ Namespace Bayan.Business.TK
                 End If
 
                 'Extract Attendance Device Interfaces
-                If TKInterfaceList.Count > 0 AndAlso Not TKInterfaceList.Item(0) Is Nothing Then
+                TKInterfaceList = TKInterfaceList.Where(Function(i) i IsNot Nothing).ToList
+                If TKInterfaceList.Count > 0 Then
                     'Handle User Defined Interface and Database Interface and Excel sheet Interface
                     HandleUserDefinedInterfaces(ClusterCode, PropertyCode, TKInterfaceList, TKRecordsList, TKSummaryList)
 
