@@ -34,6 +34,7 @@ Partial Public Class TK
 
             Log.WriteEntry("Connect to : " & TheInterface.FilePath & " Successfully")
 
+            Try
             Dim Access_Command As New OleDbCommand
             ' CInt requires both codes to be numeric strings, and a non-numeric code throws here,
             ' before any row is read. The codes are quoted in this Access query but not in the SQL
@@ -59,7 +60,9 @@ Partial Public Class TK
                 End Try
 
             End While
+            Finally
             accessConnection.Close()
+            End Try
             Return True
 
         Else
@@ -73,6 +76,7 @@ Partial Public Class TK
 
             Log.WriteEntry("Connect to Sql Server : " & TheInterface.SQLServerName & " Successfully")
 
+            Try
             Dim sql_Command As New SqlCommand
             ' The codes are compared as numbers here, unlike the quoted comparison in the Access
             ' branch.
@@ -96,7 +100,9 @@ Partial Public Class TK
 
             End While
             Log.WriteEntry("End")
+            Finally
             sqlServerConnection.Close()
+            End Try
         End If
 
         Return True
@@ -122,6 +128,7 @@ Partial Public Class TK
 
         Log.WriteEntry("Connect to Sql Server : " & TheInterface.SQLServerName & " Successfully")
 
+        Try
         Dim sql_Command As New SqlCommand
         Dim West As String
 
@@ -164,7 +171,9 @@ Partial Public Class TK
 
         End While
         Log.WriteEntry("End")
+        Finally
         sqlServerConnection.Close()
+        End Try
 
         Return True
     End Function
@@ -185,6 +194,7 @@ Partial Public Class TK
 
         Log.WriteEntry("Connect to Sql Server : " & TheInterface.SQLServerName & " Successfully")
 
+        Try
         Dim sql_Command As New SqlCommand
         ' Trimming eventID in SQL lets padded codes match. The value is trimmed again before it is
         ' compared with TheIn/TheOut.
@@ -213,7 +223,9 @@ Partial Public Class TK
 
         End While
         Log.WriteEntry("End")
+        Finally
         sqlServerConnection.Close()
+        End Try
 
         Return True
 
@@ -235,6 +247,7 @@ Partial Public Class TK
 
         Log.WriteEntry("Connect to Sql Server : " & TheInterface.SQLServerName & " Successfully")
 
+        Try
         Dim sql_Command As New SqlCommand
         ' Id_InOut is not trimmed in this query, so a padded stored code does not match a
         ' configured code without padding.
@@ -262,7 +275,9 @@ Partial Public Class TK
 
         End While
         Log.WriteEntry("End")
+        Finally
         sqlServerConnection.Close()
+        End Try
 
         Return True
 
@@ -284,6 +299,7 @@ Partial Public Class TK
 
         Log.WriteEntry("Connect to Sql Server : " & TheInterface.SQLServerName & " Successfully")
 
+        Try
         Dim sql_Command As New SqlCommand
         sql_Command.CommandText = "SELECT EmpCode, trxdatetime, trxtype, machineid FROM Time_Logs WHERE RTRIM(LTRIM(trxtype)) IN (@InCode , @OutCode) "
         sql_Command.Parameters.AddWithValue("@InCode", If(TheIn, ""))
@@ -307,7 +323,9 @@ Partial Public Class TK
 
         End While
         Log.WriteEntry("End")
+        Finally
         sqlServerConnection.Close()
+        End Try
 
         Return True
 
@@ -329,6 +347,7 @@ Partial Public Class TK
 
         Log.WriteEntry("Connect to Sql Server : " & TheInterface.SQLServerName & " Successfully")
 
+        Try
         Dim sql_Command As New SqlCommand
         ' With the LEFT OUTER JOIN, a CHECKINOUT row that has no USERINFO match has a DBNull
         ' BADGENUMBER. That value turns into an empty string and then into employee id "000000".
@@ -355,7 +374,9 @@ Partial Public Class TK
 
         End While
         Log.WriteEntry("End")
+        Finally
         sqlServerConnection.Close()
+        End Try
 
         Return True
 
