@@ -27,14 +27,16 @@ Namespace Bayan.Business.TK
             End If
             Log.WriteEntry("Connect to Sql Server : " & TheInterface.SQLServerName & " Successfully", System.Diagnostics.SourceLevels.Critical)
 
+            Dim AuthlogReader As SqlDataReader = Nothing
+            Try
             Dim InOutDevices As List(Of TKDevice) = GetInOutDevices(ClusterCode)
 
             Dim DevicesIn As List(Of String) = GetInDevices(ClusterCode).Select(Function(x) CStr(x.DeviceNumber)).ToList
             Dim DevicesOut As List(Of String) = GetOutDevices(ClusterCode).Select(Function(x) CStr(x.DeviceNumber)).ToList
 
-            ' Without an in/out device list there are no terminals to filter on, so nothing is
-            ' read.
-            If InOutDevices Is Nothing Then
+            ' Without an in/out device list, or with an empty one, there are no terminals to
+            ' filter on, so nothing is read.
+            If InOutDevices Is Nothing OrElse InOutDevices.Count = 0 Then
                 Return False
             End If
             ' Device numbers pass through CInt, so only integers reach the IN list (for example
@@ -43,7 +45,7 @@ Namespace Bayan.Business.TK
             Dim Command As New SqlCommand
             Command.CommandText = "SELECT TransactionTime, UserID, TerminalID, AuthType, AuthResult, FunctionKey FROM NGAC_AUTHLOG WHERE TerminalID IN( " & DevicesList & ")"
             Command.Connection = TheConnection
-            Dim AuthlogReader As SqlDataReader = Command.ExecuteReader
+            AuthlogReader = Command.ExecuteReader
             Log.WriteEntry("Read From NGAC_AUTHLOG Table", System.Diagnostics.SourceLevels.Critical)
             While AuthlogReader.Read
                 ' Each row has its own Try, so a bad row is logged and reading goes on with the
@@ -62,7 +64,10 @@ Namespace Bayan.Business.TK
             End While
             Log.WriteEntry("End", System.Diagnostics.SourceLevels.Critical)
 
-            TheConnection.Close()
+            Finally
+                If AuthlogReader IsNot Nothing Then AuthlogReader.Close()
+                TheConnection.Close()
+            End Try
             Return True
         End Function
 
@@ -81,6 +86,8 @@ Namespace Bayan.Business.TK
             End If
             Log.WriteEntry("Connect to Sql Server : " & TheInterface.SQLServerName & " Successfully", System.Diagnostics.SourceLevels.Critical)
 
+            Dim AuthlogReader As SqlDataReader = Nothing
+            Try
             Dim Command As New SqlCommand
             Command.CommandText = "SELECT TransactionTime, UserID, TerminalID, AuthType, AuthResult, FunctionKey  " & _
                                   " FROM NGAC_AUTHLOG WHERE RTRIM(LTRIM(FunctionKey)) IN (@InRecordCode , @OutRecordCode) "
@@ -89,7 +96,7 @@ Namespace Bayan.Business.TK
             Command.Parameters.AddWithValue("@InRecordCode", If(InRecordCode, ""))
             Command.Parameters.AddWithValue("@OutRecordCode", If(OutRecordCode, ""))
             Command.Connection = TheConnection
-            Dim AuthlogReader As SqlDataReader = Command.ExecuteReader
+            AuthlogReader = Command.ExecuteReader
             Log.WriteEntry("Read From NGAC_AUTHLOG Table", System.Diagnostics.SourceLevels.Critical)
             While AuthlogReader.Read
                 Try
@@ -104,7 +111,10 @@ Namespace Bayan.Business.TK
             End While
             Log.WriteEntry("End", System.Diagnostics.SourceLevels.Critical)
 
-            TheConnection.Close()
+            Finally
+                If AuthlogReader IsNot Nothing Then AuthlogReader.Close()
+                TheConnection.Close()
+            End Try
             Return True
         End Function
 
@@ -165,10 +175,12 @@ Namespace Bayan.Business.TK
 
             ' A missing file is only logged; it adds no summary entry.
             If My.Computer.FileSystem.FileExists(FilePath) Then
+                Dim CallerPropertyCode As String = PropertyCode
                 fReader = New System.IO.StreamReader(FilePath)
                 Log.WriteEntry("Start reading File: " & FilePath, System.Diagnostics.SourceLevels.Critical)
                 While fReader.EndOfStream = False
                     ln = fReader.ReadLine
+                    PropertyCode = CallerPropertyCode
                     Try
                         Log.WriteEntry("Read Record : " & ln, System.Diagnostics.SourceLevels.Critical)
                         ' Blank lines are skipped without a summary entry.
@@ -214,8 +226,9 @@ Namespace Bayan.Business.TK
                                     Dim TheEmployee As Employee = GetEmployeeByTKNumber(ClusterCode, TKNumber)
                                     EmployeeNumber = TheEmployee.EmployeeNumber
                                     ' This overwrites the PropertyCode parameter for the rest of
-                                    ' this line and for every later line of the file. It also
-                                    ' changes the property that checks in later fields use.
+                                    ' this line; the next line starts again from the caller's
+                                    ' property. It also changes the property that checks in
+                                    ' later fields use.
                                     PropertyCode = TheEmployee.PropertyCode
                                 ' "Date" and "DateIn" both fill InDate, so a layout with both
                                 ' keeps whichever comes later in the details.
