@@ -55,9 +55,9 @@ Namespace Bayan.Business.TK
         End Function
 
         ''' <summary>
-        ''' Hours come from the raw value truncated, while minutes come from the value plus one
-        ''' second (1/3600 h), so a stored 0.0833333 (5 min less a rounding hair) shows "0:05", not
-        ''' "0:04". Minutes are the 0-59 component, padded to two digits: 2.25 gives "2:15", 0.05
+        ''' Hours and minutes both come from the value plus one second (1/3600 h), so a stored
+        ''' 0.0833333 (5 min less a rounding hair) shows "0:05", not "0:04", and 1.9999 shows "2:00".
+        ''' Minutes are the 0-59 component, padded to two digits: 2.25 gives "2:15", 0.05
         ''' gives "0:03".
         ''' </summary>
         Private Shared Function FormatMonthlyLatency(i As MonthlyLatencisView) As MonthlyLatencisView
@@ -66,19 +66,19 @@ Namespace Bayan.Business.TK
                 .PropertyCode = i.PropertyCode,
                 .EmployeeName = i.EmployeeName,
                 .EmployeeNumber = i.EmployeeNumber,
-                .DeductedHours = Math.Truncate(TimeSpan.FromHours(Convert.ToDouble(CDec(i.DeductedHoursInDecimal))).TotalHours).ToString() & ":" &
+                .DeductedHours = Math.Truncate(TimeSpan.FromHours(CDbl(i.DeductedHoursInDecimal + 0.0002777777777777778)).TotalHours).ToString() & ":" &
                     If(TimeSpan.FromHours(CDbl(i.DeductedHoursInDecimal + 0.0002777777777777778)).Minutes.ToString().Length = 1,
                        "0" & TimeSpan.FromHours(CDbl(i.DeductedHoursInDecimal + 0.0002777777777777778)).Minutes.ToString(),
                        TimeSpan.FromHours(CDbl(i.DeductedHoursInDecimal + 0.0002777777777777778)).Minutes.ToString()),
-                .SkipHours = Math.Truncate(TimeSpan.FromHours(Convert.ToDouble(CDec(i.SkipHoursInDecimal))).TotalHours).ToString() & ":" &
+                .SkipHours = Math.Truncate(TimeSpan.FromHours(CDbl(i.SkipHoursInDecimal + 0.0002777777777777778)).TotalHours).ToString() & ":" &
                     If(TimeSpan.FromHours(CDbl(i.SkipHoursInDecimal + 0.0002777777777777778)).Minutes.ToString().Length = 1,
                        "0" & TimeSpan.FromHours(CDbl(i.SkipHoursInDecimal + 0.0002777777777777778)).Minutes.ToString(),
                        TimeSpan.FromHours(CDbl(i.SkipHoursInDecimal + 0.0002777777777777778)).Minutes.ToString()),
-                .EarlyDepartureHours = Math.Truncate(TimeSpan.FromHours(Convert.ToDouble(CDec(i.EarlyDepartureHoursInDecimal))).TotalHours).ToString() & ":" &
+                .EarlyDepartureHours = Math.Truncate(TimeSpan.FromHours(CDbl(i.EarlyDepartureHoursInDecimal + 0.0002777777777777778)).TotalHours).ToString() & ":" &
                     If(TimeSpan.FromHours(CDbl(i.EarlyDepartureHoursInDecimal + 0.0002777777777777778)).Minutes.ToString().Length = 1,
                        "0" & TimeSpan.FromHours(CDbl(i.EarlyDepartureHoursInDecimal + 0.0002777777777777778)).Minutes.ToString(),
                        TimeSpan.FromHours(CDbl(i.EarlyDepartureHoursInDecimal + 0.0002777777777777778)).Minutes.ToString()),
-                .LateArrivalHours = Math.Truncate(TimeSpan.FromHours(Convert.ToDouble(CDec(i.LateArrivalHoursInDecimal))).TotalHours).ToString() & ":" &
+                .LateArrivalHours = Math.Truncate(TimeSpan.FromHours(CDbl(i.LateArrivalHoursInDecimal + 0.0002777777777777778)).TotalHours).ToString() & ":" &
                     If(TimeSpan.FromHours(CDbl(i.LateArrivalHoursInDecimal + 0.0002777777777777778)).Minutes.ToString().Length = 1,
                        "0" & TimeSpan.FromHours(CDbl(i.LateArrivalHoursInDecimal + 0.0002777777777777778)).Minutes.ToString(),
                        TimeSpan.FromHours(CDbl(i.LateArrivalHoursInDecimal + 0.0002777777777777778)).Minutes.ToString())
@@ -112,7 +112,7 @@ Namespace Bayan.Business.TK
                 .PropertyCode = i.PropertyCode,
                 .EmployeeName = i.EmployeeName,
                 .EmployeeNumber = i.EmployeeNumber,
-                .DeductedHours = Math.Truncate(TimeSpan.FromHours(Convert.ToDouble(CDec(i.DeductedHoursInDecimal))).TotalHours).ToString() & ":" &
+                .DeductedHours = Math.Truncate(TimeSpan.FromHours(CDbl(i.DeductedHoursInDecimal + 0.0002777777777777778)).TotalHours).ToString() & ":" &
                     If(TimeSpan.FromHours(CDbl(i.DeductedHoursInDecimal + 0.0002777777777777778)).Minutes.ToString().Length = 1,
                        "0" & TimeSpan.FromHours(CDbl(i.DeductedHoursInDecimal + 0.0002777777777777778)).Minutes.ToString(),
                        TimeSpan.FromHours(CDbl(i.DeductedHoursInDecimal + 0.0002777777777777778)).Minutes.ToString())
