@@ -30,7 +30,7 @@ Namespace Daltedex.Business.TK
             Dim NewNumbersWillAdd As List(Of String) = (From i In ExistingList Where (EmployeeNumbers Is Nothing OrElse Not EmployeeNumbers.Contains(i.EmployeeNumber))).Select(Function(i) i.EmployeeNumber).ToList()
 
             ' Except also drops duplicate picks, so a number given twice is inserted once.
-            Dim NewArraylist As List(Of Object) = EmployeeNumbers.Except(ExistingList.Select(Function(x) x.EmployeeNumber)).Select(Function(i) i).ToList()
+            Dim NewArraylist As List(Of Object) = If(EmployeeNumbers, New List(Of Object)()).Except(ExistingList.Select(Function(x) x.EmployeeNumber)).Select(Function(i) i).ToList()
 
             For Each n In NewNumbersWillAdd
                 RemoveEmployeeArray(ClusterCode, PropertyCode, SessionID, n)
