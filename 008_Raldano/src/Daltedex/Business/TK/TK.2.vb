@@ -113,9 +113,9 @@ Namespace Daltedex.Business.TK
             For Each EMP In employeeList
                 Dim VacationList = EMP.EmployeeVacations.Where(Function(V)
                                                                    ' Open-ended vacations with no end date are skipped.
-                                                                   ' A vacation is picked when its start or its end
+                                                                   ' A vacation is picked when any of its days
                                                                    ' falls inside FromDate..ToDate.
-                                                                   Return Not V.EndDate Is Nothing AndAlso ((V.StartDate >= FromDate AndAlso V.StartDate <= ToDate) OrElse (V.EndDate >= FromDate AndAlso V.EndDate <= ToDate))
+                                                                   Return Not V.EndDate Is Nothing AndAlso (V.StartDate <= ToDate AndAlso V.EndDate >= FromDate)
                                                                End Function).ToList
                 For Each Vac In VacationList
                     ' The loop count is inclusive: a vacation from the 1st to the 3rd gives s = 2,
@@ -125,7 +125,7 @@ Namespace Daltedex.Business.TK
                     For j = 0 To s
                         Dim CurrentVacationDay = GetEmployeeAttendanceSheetByDate(ClusterCode, PropertyCode, EMP.EmployeeNumber, DateAdd(DateInterval.Day, j, Vac.StartDate.Date))
                         ' '' Incase the Vacation already Approved and they need to start paying
-                        If (Not CurrentVacationDay Is Nothing AndAlso CurrentVacationDay.Approved Is Nothing) OrElse Not CurrentVacationDay.Approved Then
+                        If Not CurrentVacationDay Is Nothing AndAlso (CurrentVacationDay.Approved Is Nothing OrElse Not CurrentVacationDay.Approved) Then
                             ' Only days whose Approved flag is not set get the vacation type
                             ' written.
                             UpdateEmployeeAttendanceSheetVacationType(ClusterCode, PropertyCode, EMP.EmployeeNumber, DateAdd(DateInterval.Day, j, Vac.StartDate.Date), Vac.VacationTypeCode, 0, False)
