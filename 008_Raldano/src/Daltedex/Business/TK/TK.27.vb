@@ -38,7 +38,7 @@ Partial Public Class TK
             Dim _exceptiontKeyWords As New List(Of ExceptionKeyWord)
             Dim _employeeTerminationDate As Date = _employee.TerminationDate
             _exceptiontKeyWords.Add(New ExceptionKeyWord(_employeeTerminationDate.ToString("dd/MM/yyyy")))
-            If TKRecordEntity.StartDate > _terminationDate Then
+            If TKRecordEntity.StartDate > _terminationDate OrElse (TKRecordEntity.EndDate IsNot Nothing AndAlso TKRecordEntity.EndDate <> New Date AndAlso TKRecordEntity.EndDate > _terminationDate) Then
                 'throw error
                 Dim _exception As InvalidDatePeriodForTerminatedEmployee
                 If TKRecordEntity.EndDate IsNot Nothing AndAlso TKRecordEntity.EndDate <> New Date AndAlso TKRecordEntity.EndDate > _terminationDate Then
@@ -106,11 +106,11 @@ Partial Public Class TK
 
         ApprovedDailySheet = (From i As TKDailySheet In result Where i.Approved = True Or i.Posted = True).Any
         If Not (TKRecordEntity.EndDate IsNot Nothing AndAlso TKRecordEntity.EndDate IsNot Nothing AndAlso TKRecordEntity.EndDate <> New Date) Then
-            TKRecordExistingEntity = (From i As TKRecord In TKRecordCxt.GetAll Where i.EmployeeNumber = TKRecordEntity.EmployeeNumber And Not i.Closed).FirstOrDefault
+            TKRecordExistingEntity = (From i As TKRecord In TKRecordCxt.GetAll Where i.ClusterCode = TKRecordEntity.ClusterCode AndAlso i.PropertyCode = TKRecordEntity.PropertyCode AndAlso i.EmployeeNumber = TKRecordEntity.EmployeeNumber And Not i.Closed).FirstOrDefault
         End If
 
 
-        DuplicateTyping = (From i As TKRecord In TKRecordCxt.GetAll Where i.EmployeeNumber = TKRecordEntity.EmployeeNumber And i.StartDate = TKRecordEntity.StartDate And i.TransTypeCode = TKRecordEntity.TransTypeCode).Any
+        DuplicateTyping = (From i As TKRecord In TKRecordCxt.GetAll Where i.ClusterCode = TKRecordEntity.ClusterCode AndAlso i.PropertyCode = TKRecordEntity.PropertyCode AndAlso i.EmployeeNumber = TKRecordEntity.EmployeeNumber And i.StartDate = TKRecordEntity.StartDate And i.TransTypeCode = TKRecordEntity.TransTypeCode).Any
         ' This checks overlap only against closed records. With an end date, ranges that merely
         ' touch do not count as overlapping. Without one, the start must fall in [i.StartDate,
         ' i.EndDate).
