@@ -33,6 +33,8 @@ Partial Public Class TK
         Dim dbEmployee As EmployeePrst = New EmployeePrst(DataContext)
         Dim dbAdminUnitPrst As New AdminUnitPrst(DataContext)
         Dim query As IQueryable(Of AnonymousTypes.EmployeesView)
+        ' An omitted state arrives as Chr(0); it is tested here so that no Chr(0) literal reaches the SQL.
+        Dim NoStateGiven As Boolean = EmployeeStateCode = vbNullChar
 
 
         If UnitID = 0 Then
@@ -46,7 +48,7 @@ Partial Public Class TK
                     AndAlso i.PropertyCode = PropertyCode _
                     AndAlso AdminUnitsIDsList.Contains(CInt(i.UnitID)) _
                     AndAlso
-                    If(EmployeeStateCode = "",
+                    If(NoStateGiven,
                        i.EmployeeStateCode = "T" Or i.EmployeeStateCode = "C",
                     If(EmployeeStateCode = "C",
                        i.EmployeeStateCode = "C",
@@ -82,7 +84,7 @@ Partial Public Class TK
             ((i.ClusterCode = ClusterCode) AndAlso (i.UnitID = UnitID) AndAlso
             (i.PropertyCode = PropertyCode)) _
             AndAlso
-                If(EmployeeStateCode = "",
+                If(NoStateGiven,
                    i.EmployeeStateCode = "T" Or i.EmployeeStateCode = "C",
                 If(EmployeeStateCode = "C",
                    i.EmployeeStateCode = "C",
@@ -103,7 +105,7 @@ Partial Public Class TK
                 (i.PropertyCode = PropertyCode) AndAlso
                 (EmployeeUnitIDsList.Contains(CInt(i.UnitID)))) _
             AndAlso
-                If(EmployeeStateCode = "",
+                If(NoStateGiven,
                    i.EmployeeStateCode = "T" Or i.EmployeeStateCode = "C",
                 If(EmployeeStateCode = "C",
                    i.EmployeeStateCode = "C",
