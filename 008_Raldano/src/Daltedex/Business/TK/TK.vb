@@ -182,8 +182,8 @@ Namespace Daltedex.Business.TK
                     Record.VacationAddedByHR = True
                     Record.Approved = True
                     Record.ApprovedBy = UserID
-                    ' This stores the attendance date itself, not the moment of approval.
-                    Record.ApprovedOn = TargetDate
+                    ' This stores the moment of approval, not the attendance date.
+                    Record.ApprovedOn = Now
                     Record.Posted = True
                 End If
                 UpdateEmployeeAttendaceSheet(Record, Commit)
