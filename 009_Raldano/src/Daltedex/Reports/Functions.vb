@@ -72,7 +72,9 @@ Public Class Functions
         Dim objMemoryStream As New MemoryStream()
         ' The image must be fully saved into the stream before ToArray runs. Otherwise the
         ' returned bytes would be a partial JPEG.
-        My.Resources.PicChkBox.Save(objMemoryStream, ImageFormat.Jpeg)
+        Using objPic As System.Drawing.Image = My.Resources.PicChkBox
+            objPic.Save(objMemoryStream, ImageFormat.Jpeg)
+        End Using
         Dim arrImage(objMemoryStream.Length) As Byte
         ' ToArray returns exactly the bytes written, whatever the stream's internal capacity. The
         ' variable ends up holding that array.
@@ -85,7 +87,9 @@ Public Class Functions
     ''' </summary>
     Public Shared Function GetUnCheckBoxPic() As Byte()
         Dim objMemoryStream As New MemoryStream()
-        My.Resources.PicChkBoxNull.Save(objMemoryStream, ImageFormat.Jpeg)
+        Using objPic As System.Drawing.Image = My.Resources.PicChkBoxNull
+            objPic.Save(objMemoryStream, ImageFormat.Jpeg)
+        End Using
         Dim arrImage(objMemoryStream.Length) As Byte
         arrImage = CType(objMemoryStream.ToArray(), Byte())
         Return arrImage
