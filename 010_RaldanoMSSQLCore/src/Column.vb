@@ -61,6 +61,7 @@ Public Class Column
             Exit Sub
         End If
         Dim CommandText As String = ""
+        DefaultConstraint.DropDefaultConstraint(SQLConnection, TableName, ColumnName)
         CommandText = GetAlterColumnCommandText(TableName, ColumnName, ColumnType, Nullable)
         Command.ExecuteNonQueryCommand(SQLConnection, CommandText)
         ' AddDefaultConstraint skips a column that already has a default, so an existing default
@@ -124,6 +125,7 @@ Public Class Column
         CommandTexts.Add(CommandText)
 
         'Update Referenced Tables ID Columns
+        Dim ChildPKColumns As New Dictionary(Of String, List(Of String))(StringComparer.OrdinalIgnoreCase)
         For i As Integer = 0 To ForeignKeyConstraints.Count - 1
             Dim ReferencedTableName As String = ForeignKeyConstraints(i).ForeignKeyTableName
             Dim ReferencedTablePKColumns As New List(Of String)
@@ -133,7 +135,10 @@ Public Class Column
             Dim NewForeigKeyColumnName As String = ""
             Dim ReferencedTableCodeColumnName As String = ""
             'Get Referenced Table PK Columns Names
-            ReferencedTablePKColumns = Table.GetPrimaryKeyConstraintColumns(SQLConnection, ReferencedTableName)
+            If Not ChildPKColumns.ContainsKey(ReferencedTableName) Then
+                ChildPKColumns(ReferencedTableName) = Table.GetPrimaryKeyConstraintColumns(SQLConnection, ReferencedTableName)
+            End If
+            ReferencedTablePKColumns = ChildPKColumns(ReferencedTableName)
             ReferencedTableCodeColumnName = ForeignKeyConstraints(i).TargetColumnName
             'Change Only Child Table Code Column Name Ending To ID E.g From "ItemCode" To "ItemID"
             If Not ReferencedTableCodeColumnName.Contains(CodeColumnName) Then
@@ -170,6 +175,7 @@ Public Class Column
                     NewReferencedTablePKColumnsSQLString = NewReferencedTablePKColumnsSQLString.Substring(0, NewReferencedTablePKColumnsSQLString.Length - 1)
                 End If
                 NewReferencedTablePKColumnsSQLString = NewReferencedTablePKColumnsSQLString.Replace(ReferencedTableCodeColumnName, NewForeigKeyColumnName)
+                ReferencedTablePKColumns(ReferencedTablePKColumns.IndexOf(ReferencedTableCodeColumnName)) = NewForeigKeyColumnName
                 CommandText = Table.GetAddPrimaryKeyConstraintCommandText(ReferencedTableName, ReferencedTablePKName, NewReferencedTablePKColumnsSQLString)
                 CommandTexts.Add(CommandText)
             End If
