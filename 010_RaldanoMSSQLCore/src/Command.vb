@@ -31,9 +31,9 @@ Public Class Command
         SQLCommand.Connection = SQLConnection
         SQLCommand.CommandText = CommandText
         Dim DT As New DataTable
-        ' The adapter builds its own command from the text, so the timeout set above does not
-        ' apply to Fill. Fill opens and closes the connection itself if it is closed.
-        Dim DA As New SqlDataAdapter(SQLCommand.CommandText, SQLConnection)
+        ' The adapter uses the command above, so the timeout set above also
+        ' applies to Fill. Fill opens and closes the connection itself if it is closed.
+        Dim DA As New SqlDataAdapter(SQLCommand)
         DA.Fill(DT)
         ReturnValue = DT
         Return CType(ReturnValue, DataTable)
