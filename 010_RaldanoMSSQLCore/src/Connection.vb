@@ -12,14 +12,16 @@ Public Class Connection
         ConnectionPooling = False
         ' With pooling off, every connection is a new physical one. MARS lets several readers stay
         ' open on one connection.
-        ConnectionString = "User ID=" & SQLLoginName & _
-                            ";Password=" & SQLLoginPassword & _
-                            ";Data Source=" & ServerName & _
-                            ";Initial Catalog=" & DatabaseName & _
-                            ";Persist Security Info=True" & _
-                            ";MultipleActiveResultSets=True;" & _
-                            ";Pooling =" & IIf(ConnectionPooling, " true ", " False ") & ";" & _
-                            "Connect Timeout=15"
+        Dim Builder As New SqlConnectionStringBuilder()
+        Builder.UserID = SQLLoginName
+        Builder.Password = SQLLoginPassword
+        Builder.DataSource = ServerName
+        Builder.InitialCatalog = DatabaseName
+        Builder.PersistSecurityInfo = True
+        Builder.MultipleActiveResultSets = True
+        Builder.Pooling = ConnectionPooling
+        Builder.ConnectTimeout = 15
+        ConnectionString = Builder.ConnectionString
         SQLConnection.ConnectionString = ConnectionString
         Return SQLConnection
     End Function
