@@ -221,6 +221,7 @@ Public Class ServerLogin
                     Exit While
                 End While
             End If
+            SysLoginds.Close()
             'if end
         End If
         'if end
@@ -258,22 +259,32 @@ Public Class ServerLogin
                 'If it true then We Change Password Else We just do nothing
 
                 'Initial
-                If UCase(dr.Item("DefDBName")) = UCase(DBName) Then
+                If Not IsDBNull(dr.Item("DefDBName")) AndAlso UCase(dr.Item("DefDBName")) = UCase(DBName) Then
                     ' The reader must be closed before ChangeUserPassword sends ALTER LOGIN on
                     ' the same connection.
                     dr.Close()
                     Me.ChangeUserPassword(SQLConnection)
                     Exit While
                 Else
-                    If UCase(dr.Item("AUser")) = "Yes" Then
+                    If UCase(dr.Item("AUser")) = "YES" Then
                         dr.NextResult()
                         'Check Specific DB is exists in User Login
-                        If UCase(dr.Item("DBName")) = UCase(DBName) And _
-                           UCase(dr.Item("LoginName")) = _LoginName Then
+                        Dim HasDBUser As Boolean = False
+                        While dr.Read
+                            If UCase(dr.Item("DBName")) = UCase(DBName) And _
+                               UCase(dr.Item("LoginName")) = UCase(_LoginName) Then
+                                HasDBUser = True
+                            End If
+                        End While
+                        ' The reader must be closed before ChangeUserPassword sends ALTER LOGIN on
+                        ' the same connection.
+                        dr.Close()
+                        If HasDBUser Then
                             Me.ChangeUserPassword(SQLConnection)
                         Else
                             'Ignore
                         End If
+                        Exit While
                     Else
                         'Ignore
                     End If
