@@ -2,9 +2,9 @@ Public Class StoredProcedure
 
     Public Shared Function GetStoredProcedures(ByVal SQLConnection As System.Data.SqlClient.SqlConnection) As List(Of String)
         Dim SQLCommandText As String = "Select name as ProcedureName From sysobjects "
-        ' P and PC are T-SQL and CLR procedures. Any name starting with "sp" is left out, so a
-        ' user procedure such as "spGetOrders" is skipped too.
-        SQLCommandText &= " where type In ('P','PC') and Left(name,2) <> 'sp'"
+        ' P and PC are T-SQL and CLR procedures. Procedures shipped with SQL Server are left
+        ' out, so a user procedure such as "spGetOrders" is kept.
+        SQLCommandText &= " where type In ('P','PC') and IsNull(OBJECTPROPERTY(id, 'IsMSShipped'), 0) = 0"
         Dim Result As DataTable = Core.Command.ExecuteDataAdapterCommand(SQLConnection, SQLCommandText)
         Dim Outputs As New List(Of String)
         For i As Integer = 0 To Result.Rows.Count - 1
