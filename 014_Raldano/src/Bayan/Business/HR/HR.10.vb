@@ -386,10 +386,10 @@ Partial Public Class HR
         Dim Property_ As [Property] = GetST.GetProperty(MainDetailsView.ClusterCode, MainDetailsView.PropertyCode)
         Dim User = GetST.GetUser(MainDetailsView.ClusterCode, UserID)
         Dim UserEmployeeTypesList = GetST.GetUser(MainDetailsView.ClusterCode, UserID).UserEmployeetypes
-        ' The user must have exactly one row for this employee type across all properties. None
-        ' gives a null dereference, and more than one makes SingleOrDefault throw. Negative-salary
+        ' The user's row for this employee type in this property decides. A user with no such row
+        ' is treated as unable to add salaries. Negative-salary
         ' and budget checks run only for users who can add salaries.
-        If (From UE In UserEmployeeTypesList Where UE.EmployeeTypeCode = MainDetailsView.EmployeeTypeCode).SingleOrDefault.CanAddSalaries Then
+        If (From UE In UserEmployeeTypesList Where UE.EmployeeTypeCode = MainDetailsView.EmployeeTypeCode AndAlso UE.PropertyCode = MainDetailsView.PropertyCode Select UE.CanAddSalaries).FirstOrDefault Then
             ' Only negative values are rejected, so a zero start salary passes.
             If MainDetailsView.StartBasicSalary < 0 Then
                 Throw New InvalidValueException(Raldano.Core.MainHelper.GetPropertyName(Of Employee, Decimal)(Function(T) T.StartBasicSalary))
