@@ -26,6 +26,7 @@ Namespace Bayan.Business.HR
             ' The lookup uses the original type code, because the view may carry a changed one.
             Dim Document As EmployeeDependantOfficialDocument = GetEmployeeDependantOfficialDocument(ClusterCode, PropertyCode, EmployeeNumber, OriginalDocumentTypeCode, DependantNumber)
             EmployeeProfileCommonValidation(ClusterCode, PropertyCode, EmployeeNumber)
+            If Document Is Nothing Then Throw New EntityNotExistException()
 
             ' The same type code means the document is edited in place. A different code removes
             ' the stored document and inserts the view as a new one.
@@ -74,10 +75,9 @@ Namespace Bayan.Business.HR
                 ' caller's Commit flag.
                 Persistence.Update(Document, False)
             Else
-                ' CInt turns the type code into an Integer and the delete turns it back with CStr,
-                ' so the code must be a plain whole number: "07" becomes "7" and no longer
-                ' matches. A non-numeric code throws here.
-                DeleteEmployeeDependantOfficialDocument(ClusterCode, PropertyCode, EmployeeNumber, DependantNumber, CInt(OriginalDocumentTypeCode), False)
+                ' The stored document found by the original type code is deleted directly, so the
+                ' code is used as stored.
+                DeleteEmployeeDependantOfficialDocument(Document, False)
                 InsertEmployeeDependantOfficialDocument(ClusterCode, PropertyCode, EmployeeNumber, DependantNumber, OfficalDocumentView, False)
             End If
 
