@@ -145,10 +145,10 @@ Partial Public Class HR
         DescriptionAlternate = EventType.EventCategory.EventCategoryNameAlternate & " "
         Select Case EventType.EventCategoryID
             Case 2
-                Description = "Document expiry"
+                Description = "Document expiry "
                 If EventType.OfficialDocumentTypeCode.HasValue AndAlso Not String.IsNullOrWhiteSpace(EventType.OfficialDocumentTypeCode) Then
                     Description = Description & EventType.OfficialDocumentType.DocumentTypeName
-                    DescriptionAlternate = Description & EventType.OfficialDocumentType.DocumentTypeNameAlternate
+                    DescriptionAlternate = DescriptionAlternate & EventType.OfficialDocumentType.DocumentTypeNameAlternate
                 End If
             Case 3
 
