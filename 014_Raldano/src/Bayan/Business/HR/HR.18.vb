@@ -70,13 +70,14 @@ Partial Public Class HR
 
         Dim DistinctEmployeeNotifications As New List(Of EmployeeNotification)
         For Each EmployeeNot In AllEmployeesNotifications
-            ' Duplicates are keyed on cluster, property and employee number only, not StartDate or
-            ' EventID. The first notification met for an employee is kept and later ones are
-            ' dropped, so rule order and reminder order decide which one survives. Each check
+            ' Duplicates are keyed on cluster, property, employee number and StartDate, not
+            ' EventID. The first notification met for an employee and date is kept and later ones
+            ' are dropped, so rule order decides which one survives. Each check
             ' scans the whole kept list.
             If Not DistinctEmployeeNotifications.Any(Function(e) e.ClusterCode = EmployeeNot.ClusterCode AndAlso
                                                          e.PropertyCode = EmployeeNot.PropertyCode AndAlso
-                                                         e.EmployeeNumber = EmployeeNot.EmployeeNumber) Then
+                                                         e.EmployeeNumber = EmployeeNot.EmployeeNumber AndAlso
+                                                         e.StartDate = EmployeeNot.StartDate) Then
                 DistinctEmployeeNotifications.Add(EmployeeNot)
             End If
         Next
@@ -146,7 +147,7 @@ Partial Public Class HR
     ''' <param name="EventEntity">set the event</param>
     ''' <param name="RecordDescriptionAlternate">record description in secondary lanuage </param>
     ''' <returns>record description </returns>
-    Private Function GetGeneralNotificationRecordDescription(EventEntity As Entities.Event, RecordDescriptionAlternate As String)
+    Private Function GetGeneralNotificationRecordDescription(EventEntity As Entities.Event, ByRef RecordDescriptionAlternate As String)
         Dim xmlDoc As New Xml.XmlDocument()
         ' Clearing the resolver stops LoadXml from fetching any external DTD or entity that the
         ' event details refer to.
