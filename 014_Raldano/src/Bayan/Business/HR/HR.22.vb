@@ -102,8 +102,8 @@ Partial Public Class HR
     End Function
 
     ''' <summary>
-    ''' Builds one event per employee whose anniversary for this rule's service years falls today or
-    ''' later.
+    ''' Builds one event per employee whose anniversary for this rule's service years falls between today
+    ''' and the rule's event days ahead.
     ''' </summary>
     Private Function GetPossibleEmployeeServiceYearsEventsByRule(
                                                     STManager As IST,
@@ -127,9 +127,9 @@ Partial Public Class HR
                 ServicePeriods = Employee.StartDate.AddYears(EventRuleView.ServiceYears)
             End If
 
-            ' An anniversary falling today still raises an event. Only anniversaries already past
-            ' are skipped.
-            If ServicePeriods < Today Then
+            ' An anniversary falling today still raises an event. Anniversaries already past, or
+            ' beyond the rule's event days, are skipped.
+            If ServicePeriods < Today OrElse ServicePeriods > ExpiryDate Then
                 Continue For
             End If
             Dim EventView As New Entities.Extensions.Views.HR.Event.Event
