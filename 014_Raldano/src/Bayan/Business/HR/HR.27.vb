@@ -256,13 +256,15 @@ Namespace Bayan.Business.HR
                         }
 
                     ' Only the first existing vacation that starts inside the new period is
-                    ' absorbed: the new record takes its EndDate and the old one is removed.
+                    ' absorbed: the new record takes its EndDate when that is later, and the old one is removed.
                     RecordExist = (From STEV1 In Employee.EmployeeVacations
                                    Where STEV1.StartDate >= VacationPeriodStartDate AndAlso
                                          STEV1.StartDate <= CurrentSheetDate).FirstOrDefault
                     If RecordExist IsNot Nothing Then
                         'edit the change by changing start_date of an over-lapped record 
-                        CreditVacation.EndDate = RecordExist.EndDate
+                        If RecordExist.EndDate > CreditVacation.EndDate Then
+                            CreditVacation.EndDate = RecordExist.EndDate
+                        End If
                         ' Merging replaces VacationDays with the inclusive calendar span, e.g. the
                         ' 1st to the 4th gives 4, with no CreditFactor applied.
                         CreditVacation.VacationDays = DateDiff(DateInterval.Day, CreditVacation.StartDate, CreditVacation.EndDate.Value) + 1
@@ -303,11 +305,12 @@ Namespace Bayan.Business.HR
                     'here you got the very first Record that you will delete
                     CreditVacation = (From STEV10 In Employee.EmployeeVacations
                                       Where STEV10.StartDate = CreditSheet.Keys(i).Date).FirstOrDefault
-                    ' Without a vacation starting on the cleared day, the first one starting after
-                    ' it is taken instead.
+                    ' Without a vacation starting on the cleared day, the one that began earlier
+                    ' and still covers it is taken instead.
                     If CreditVacation Is Nothing Then
                         CreditVacation = (From STEV4 In Employee.EmployeeVacations
-                                          Where STEV4.StartDate > CreditSheet.Keys(i).Date).FirstOrDefault
+                                          Where STEV4.StartDate < CreditSheet.Keys(i).Date AndAlso
+                                                STEV4.EndDate >= CreditSheet.Keys(i).Date).FirstOrDefault
                     End If
 
                     If CreditVacation IsNot Nothing Then
@@ -355,12 +358,12 @@ Namespace Bayan.Business.HR
             End If
             count = result
             ' Substring needs PayMonth & "/" & count to reach 9 characters for a one-digit count
-            ' and 10 otherwise, so PayMonth must be at least 7 characters. Example: a
+            ' and 8 plus the number of digits otherwise, so PayMonth must be at least 7 characters. Example: a
             ' seven-character PayMonth with four postings gives PayMonth & "/5".
             If count.ToString.Length = 1 Then
                 Return (PayMonth & "/" & count).Substring(0, 9)
             Else
-                Return (PayMonth & "/" & count).Substring(0, 10)
+                Return (PayMonth & "/" & count).Substring(0, 8 + count.ToString.Length)
             End If
         End Function
 
