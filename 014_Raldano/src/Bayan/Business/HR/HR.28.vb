@@ -380,7 +380,7 @@ Partial Public Class HR : Inherits BusinessManagerBase : Implements IHR
 
                     If CreditVac IsNot Nothing Then
 
-                        CreditEmployeeVacation.EndDate = CreditVac.EndDate
+                        CreditEmployeeVacation.StartDate = CreditVac.StartDate
                         CreditEmployeeVacation.VacationDays = DateDiff(DateInterval.Day, CreditEmployeeVacation.StartDate, CreditEmployeeVacation.EndDate.Value) + 1
                         Employee.EmployeeVacations.Remove(CreditVac)
                     End If
@@ -390,14 +390,14 @@ Partial Public Class HR : Inherits BusinessManagerBase : Implements IHR
 
                     If DebitVac IsNot Nothing Then
 
-                        CreditEmployeeVacation.StartDate = DebitVac.StartDate
+                        CreditEmployeeVacation.EndDate = DebitVac.EndDate
                         CreditEmployeeVacation.VacationDays = DateDiff(DateInterval.Day, CreditEmployeeVacation.StartDate, CreditEmployeeVacation.EndDate.Value) + 1
 
                         Employee.EmployeeVacations.Remove(DebitVac)
                     End If
 
 
-                    If Not Employee.EmployeeVacations.Any(Function(A) A.VacationDays = CreditSheet.Values.ElementAtOrDefault(CreditIndex)) Then
+                    If Not Employee.EmployeeVacations.Any(Function(A) A.Credit = True AndAlso A.VacationTypeCode = VacationTypeCode AndAlso A.StartDate.Date = CreditEmployeeVacation.StartDate.Date) Then
 
                         ValidateInsertEmployeeVacation(Employee, CreditEmployeeVacation, UserID, False, "Timekeeping")
 
