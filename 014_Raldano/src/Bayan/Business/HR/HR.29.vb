@@ -34,6 +34,8 @@ Namespace Bayan.Business.HR
 
     Private Sub ValidateEmployeeHRTransactionByDate(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal EmployeeNumber As String, ByVal TransactionDate As Date, ByVal UserID As Integer)
       ValidateEmployeeHRTransaction(ClusterCode, PropertyCode, EmployeeNumber, UserID)
+      Dim Employee As Employee = GetEmployee(ClusterCode, PropertyCode, EmployeeNumber)
+      If Not TransactionwithinEmployeeWorkInterval(Employee, TransactionDate) Then Throw New TransactionOutsideEmployeeworkInterval
     End Sub
 #End Region
 
