@@ -308,6 +308,19 @@ Public Class FamilyTests
         Assert.Equal({33, 4, 30, 40}, {Row.Age, Row.Rank, CInt(Row.LowerLimit), CInt(Row.UpperLimit)})
     End Sub
 
+    ' An age not yet reached is not counted: 39 years and about eight months is 39, in the band 30 to 40.
+    <Fact>
+    Public Sub Employees_by_age_count_only_the_whole_years_lived()
+        Dim ConnStr = NewConnectionString()
+        Seed(ConnStr, "000001:S")
+        Change(ConnStr, "000001", Sub(E) E.BirthDate = Date.Today.AddDays(-(39 * 365 + 240)))
+        Dim Report = Prepare(New EmployeesByAgeReport(ConnStr, SourceEnum.HumanResources))
+
+        Dim Row = DirectCast(Assert.Single(EngineRows(Report, "EmployeesByAgeView")), EmployeesByAgeView)
+
+        Assert.Equal({39, 4, 30, 40}, {Row.Age, Row.Rank, CInt(Row.LowerLimit), CInt(Row.UpperLimit)})
+    End Sub
+
     ' Check lists: a row per employee and pre-employment check list item, marked X where the employee's
     ' item is checked.
     <Fact>
@@ -439,6 +452,26 @@ Public Class FamilyTests
         Dim Row = DirectCast(Assert.Single(EngineRows(Prepare(New IntellegenceReport(ConnStr, SourceEnum.HumanResources)), "IntellegenceView")), IntellegenceView)
 
         Assert.Equal({"000001", "Main", "Cook", "Jordanian"}, {Row.EmployeeNumber, Row.PropertyName, Row.OccupationName, Row.NationalityName})
+    End Sub
+
+    ' Status change requests: the custom layout's dependant ticket source gives each dependant of the
+    ' request with his months per ticket before and after the change.
+    <Fact>
+    Public Sub Status_change_request_gives_each_dependants_old_and_new_months_per_ticket()
+        Dim ConnStr = NewConnectionString()
+        Seed(ConnStr, "000001:S")
+        Dim Details = "<StatesChangeRequest><TicketDetails><Ticket><DependantNumber>1</DependantNumber><DependantName>Sara</DependantName>" &
+                      "<MonthPerTicketOld>24</MonthPerTicketOld><MonthPerTicketNew>12</MonthPerTicketNew></Ticket></TicketDetails></StatesChangeRequest>"
+        Add(ConnStr, New WFRequestType With {.ClusterCode = Cluster, .RequestTypeID = 2, .RequestTypeName = "Status change"},
+            New WFRequest With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .RequestID = 1, .RequestTypeID = 2, .EmployeeNumber = "000001",
+                                .RequestedByNumber = "000001", .RequestDate = #3/20/2024#, .RequestStateCode = "P", .RequestDetails = Details})
+        Dim Report = Prepare(New StatusChangeRequestReport(ConnStr, SourceEnum.WorkFlow))
+        Report.FilterCriteiraObj.CommonVeriables.RequestIDList = New List(Of Long) From {1}
+
+        Dim Source = Report.CustomDatasourceList.Single(Function(S) TypeOf S Is Raldano.Daltedex.Business.Reports.CustomReport.DataSource.WFRequest.DependantChangeDetails)
+        Dim Row = DirectCast(Assert.Single(DirectCast(Source.DataSource, IEnumerable).Cast(Of Object)()), Views.Custom.Workflow.StatusChange.TicketChangeDetails)
+
+        Assert.Equal({"Sara", "24", "12"}, {Row.DependantName, Row.MonthsPerTicketEntitlementsOld.ToString(), Row.MonthsPerTicketEntitlementsNew.ToString()})
     End Sub
 
     Private Function Balance(PayMonth As String, Open As Decimal, Added As Decimal, Taken As Decimal, Close As Decimal) As MonthlyPayrollVacation
