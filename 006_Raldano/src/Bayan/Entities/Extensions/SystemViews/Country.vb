@@ -78,9 +78,9 @@ Namespace Bayan.Entities.Extensions.SystemViews
             ' returned list are resolved against the same pair of cultures.
             x = New Country("ABW", DefaultLanguageCultureCode, AlternateLanguageCultureCode)
             ' Each entry sets its currency code explicitly after construction, and there is no
-            ' shared default. 12 of the 248 entries use a code other than USD. A change meant for
+            ' shared default. 10 of the 248 entries use a code other than USD. A change meant for
             ' all entries has to be made on each assignment.
-            x.LocalCurrencyCode = "GBP"
+            x.LocalCurrencyCode = "USD"
             ' The entry is added only after its currency is set, so the list never holds an entry
             ' from this method with LocalCurrencyCode still Nothing.
             c.Add(x)
@@ -149,7 +149,7 @@ Namespace Bayan.Entities.Extensions.SystemViews
             c.Add(x)
 
             x = New Country("AUT", DefaultLanguageCultureCode, AlternateLanguageCultureCode)
-            x.LocalCurrencyCode = "YER"
+            x.LocalCurrencyCode = "USD"
             c.Add(x)
 
             x = New Country("AZE", DefaultLanguageCultureCode, AlternateLanguageCultureCode)
@@ -941,7 +941,7 @@ Namespace Bayan.Entities.Extensions.SystemViews
             c.Add(x)
 
             x = New Country("SYR", DefaultLanguageCultureCode, AlternateLanguageCultureCode)
-            x.LocalCurrencyCode = "SYR"
+            x.LocalCurrencyCode = "SYP"
             c.Add(x)
 
             x = New Country("TCA", DefaultLanguageCultureCode, AlternateLanguageCultureCode)
