@@ -212,16 +212,15 @@ Public Class ChangePersonalInformationsRequest
             If Not subnode Is Nothing Then
                 D.DocumentTypeCode = subnode.InnerText
             End If
-            ' The date children are read without a Nothing check, so the wrapper must contain
-            ' them. An empty element sets the date to Nothing.
+            ' A missing or empty date element sets the date to Nothing.
             subnode = node.ChildNodes(0)(GetPropertyName(Of OfficialDocuments, Nullable(Of Date))(Function(X) X.ExpiryDate))
-            If subnode.InnerText <> String.Empty Then
+            If subnode IsNot Nothing AndAlso subnode.InnerText <> String.Empty Then
                 D.ExpiryDate = Date.FromOADate(subnode.InnerText)
             Else
                 D.ExpiryDate = Nothing
             End If
             subnode = node.ChildNodes(0)(GetPropertyName(Of OfficialDocuments, Nullable(Of Date))(Function(X) X.IssueDate))
-            If subnode.InnerText <> String.Empty Then
+            If subnode IsNot Nothing AndAlso subnode.InnerText <> String.Empty Then
                 D.IssueDate = Date.FromOADate(subnode.InnerText)
             Else
                 D.IssueDate = Nothing
@@ -253,13 +252,13 @@ Public Class ChangePersonalInformationsRequest
                 D.DocumentTypeCode = subnode.InnerText
             End If
             subnode = node.ChildNodes(0)(GetPropertyName(Of DependantOfficialDocuments, Nullable(Of Date))(Function(X) X.ExpiryDate))
-            If subnode.InnerText <> String.Empty Then
+            If subnode IsNot Nothing AndAlso subnode.InnerText <> String.Empty Then
                 D.ExpiryDate = Date.FromOADate(subnode.InnerText)
             Else
                 D.ExpiryDate = Nothing
             End If
             subnode = node.ChildNodes(0)(GetPropertyName(Of DependantOfficialDocuments, Nullable(Of Date))(Function(X) X.IssueDate))
-            If subnode.InnerText <> String.Empty Then
+            If subnode IsNot Nothing AndAlso subnode.InnerText <> String.Empty Then
                 D.IssueDate = Date.FromOADate(subnode.InnerText)
             Else
                 D.IssueDate = Nothing
@@ -292,6 +291,14 @@ Public Class ChangePersonalInformationsRequest
                 If Not subnode Is Nothing Then
                     D.DependantName = subnode.InnerText
                 End If
+                subnode = snode(GetPropertyName(Of EmployeeDependants, String)(Function(X) X.DependantNameAlternate))
+                If Not subnode Is Nothing Then
+                    D.DependantNameAlternate = subnode.InnerText
+                End If
+                subnode = snode(GetPropertyName(Of EmployeeDependants, String)(Function(X) X.BirthPlace))
+                If Not subnode Is Nothing Then
+                    D.BirthPlace = subnode.InnerText
+                End If
                 subnode = snode(GetPropertyName(Of EmployeeDependants, String)(Function(X) X.DependantTypeCode))
                 If Not subnode Is Nothing Then
                     D.DependantTypeCode = subnode.InnerText
@@ -304,7 +311,7 @@ Public Class ChangePersonalInformationsRequest
                 End If
                 subnode = snode(GetPropertyName(Of EmployeeDependants, String)(Function(X) X.NationalNumber))
                 If Not subnode Is Nothing AndAlso subnode.InnerText IsNot String.Empty Then
-                    D.NationalNumber = CDec(subnode.InnerText)
+                    D.NationalNumber = subnode.InnerText
                 End If
                 subnode = snode(GetPropertyName(Of EmployeeDependants, String)(Function(X) X.SchoolTypeCode))
                 If Not subnode Is Nothing Then
