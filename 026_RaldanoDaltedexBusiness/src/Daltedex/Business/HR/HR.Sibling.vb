@@ -1083,7 +1083,7 @@ Namespace Daltedex.Business.HR
                 ' Keeps the rightmost characters of the employee number, e.g. "001234" with size 4
                 ' gives "1234". A size larger than the number returns the whole number.
                 TKNumber = Right(pmEmployeeNumber, pmTKNumberSize)
-            ElseIf Integer.TryParse(CStr(pmTKNumberSize), Temp) Then
+            ElseIf Integer.TryParse(pmEmployeeNumber, Temp) Then
                 TKNumber = CStr(Temp)
 
             Else
