@@ -66,6 +66,10 @@ Namespace Daltedex.Business.HR
         'get EmployeeAllowance to be deleted
         Dim EmployeeAllowanceEntity As EmployeeAllowance = GetEmployeeAllowance(ClusterCode, PropertyCode, EmployeeNumber, AllowanceCode)
 
+        If EmployeeAllowanceEntity Is Nothing Then
+            Throw New InvalidValueException(MainHelper.GetPropertyName(Of EmployeeAllowance, String)(Function(T) T.AllowanceCode))
+        End If
+
         'validate employee allowance delete
         ValidateEmployeeAllowanceDelete(EmployeeAllowanceEntity, ApplyValidation, LoginEmployeePropertyCode, LoginEmployeeNumber)
 
@@ -210,6 +214,10 @@ Namespace Daltedex.Business.HR
             ' Date is a value type, so an unset start date arrives as Date.MinValue and is treated
             ' as missing.
             Throw New RequiredFieldException(MainHelper.GetPropertyName(Of EmployeeAllowance, Date)(Function(T) T.StartDate))
+        End If
+
+        If EmpDetails Is Nothing Then
+            Throw New InvalidValueException(MainHelper.GetPropertyName(Of EmployeeAllowance, String)(Function(T) T.EmployeeNumber))
         End If
 
         'start date must be greater than or equal employee start date
