@@ -246,4 +246,53 @@ Public Class HRTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' The user sees type E in a second property too; only this property's row decides.
+    ''' </summary>
+    <Fact>
+    Public Sub NewEmployeeIsAddedByAUserWhoSeesHisTypeInTwoProperties()
+        TestData.Add(ConnStr, New UserProperty With {.ClusterCode = TestData.Cluster, .UserID = 1, .PropertyCode = "P2"},
+                     New UserEmployeeType With {.ClusterCode = TestData.Cluster, .UserID = 1, .PropertyCode = "P2", .EmployeeTypeCode = "E"})
+        Call New HR(ConnStr).InsertEmployeeMainDetails(NewMainDetails("000001"), 1)
+
+        Assert.NotNull(New HR(ConnStr).GetEmployee(TestData.Cluster, TestData.Prop, "000001"))
+    End Sub
+
+    ''' <summary>
+    ''' With no TK number size the employee number itself, as a number, is the default TK number.
+    ''' </summary>
+    <Fact>
+    Public Sub EmployeeNumberIsTheDefaultTKNumberWithoutASize()
+        Using Cxt As New BayanEntities(ConnStr)
+            With Cxt.Set(Of AttendanceSetup)().Single()
+                .UseEmployeeNumberAsTKNumberByDefault = True
+                .TKNumberSize = 0
+            End With
+            Cxt.SaveChanges()
+        End Using
+        Call New HR(ConnStr).InsertEmployeeMainDetails(NewMainDetails("000012"), 1)
+
+        Assert.Equal("12", New HR(ConnStr).GetEmployee(TestData.Cluster, TestData.Prop, "000012").TKNumber)
+    End Sub
+
+    ''' <summary>
+    ''' The credit sheet, saved again with two more days after the credit of 10 January, credits
+    ''' all three days in one vacation.
+    ''' </summary>
+    <Fact>
+    Public Sub CreditSheetExtendedPastAStoredCreditCreditsEveryDay()
+        TestData.SeedEmployee(ConnStr, "000002")
+        TestData.Add(ConnStr, New VacationType With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .VacationTypeCode = "CR", .VacationTypeName = "Credit", .CreditFactor = 1D},
+                     New EmployeeVacation With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .EmployeeNumber = "000002", .VacationTypeCode = "CR", .AdjustmentFlag = "D",
+                                                .StartDate = #1/10/2024#, .EndDate = #1/10/2024#, .VacationDays = 1D, .Credit = True})
+        Dim Sheet As New Dictionary(Of Date, String) From {{#1/10/2024#, "CR"}, {#1/11/2024#, "CR"}, {#1/12/2024#, "CR"}}
+        Call New HR(ConnStr).SaveCreditVacationSheet(TestData.Cluster, TestData.Prop, TestData.Month, #1/1/2024#, #1/31/2024#, "000002", Sheet, 1, "Timekeeping", True)
+
+        Using Cxt As New BayanEntities(ConnStr)
+            Dim Credit = Cxt.EmployeeVacations.Single()
+            Assert.Equal(#1/12/2024#, Credit.EndDate.Value)
+            Assert.Equal(3D, Credit.VacationDays)
+        End Using
+    End Sub
+
 End Class

@@ -136,6 +136,26 @@ Public Class JoinedOperationsTests
     End Sub
 
     ''' <summary>
+    ''' With a reminder every day, the employee reaching the age in two days is notified today,
+    ''' tomorrow and on the day itself.
+    ''' </summary>
+    <Fact>
+    Public Sub EveryReminderOfAnEventIsKept()
+        SeedAgeRule()
+        Using Cxt As New BayanEntities(ConnStr)
+            Cxt.Set(Of EventType)().Single().ReminderInterval = 1
+            Cxt.SaveChanges()
+        End Using
+
+        HR().ProcessEvents(C, P)
+
+        Using Cxt As New BayanEntities(ConnStr)
+            Assert.Equal({Date.Today, Date.Today.AddDays(1), Date.Today.AddDays(2)},
+                         Cxt.Set(Of [Event])().Single().EmployeeNotifications.Select(Function(N) N.StartDate).OrderBy(Function(D) D))
+        End Using
+    End Sub
+
+    ''' <summary>
     ''' An age rule (60, within 10 days) that notifies the event's employee, a second employee, and
     ''' 000002 reaching the age in two days.
     ''' </summary>
