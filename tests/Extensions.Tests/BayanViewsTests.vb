@@ -1,4 +1,7 @@
+Imports System.Globalization
+Imports System.Threading
 Imports Xunit
+Imports Raldano.Bayan.Entities.Extensions
 Imports Raldano.Bayan.Entities.Extensions.SystemViews.Rights
 Imports Monitor = Raldano.Bayan.Entities.Extensions.Views.Attendance.Monitor
 
@@ -44,6 +47,18 @@ Public Class BayanViewsTests
         Assert.Equal("01001", bits)
         UserFlags.SetFlagValue(1, -1, bits)
         Assert.Equal("01001", bits)
+    End Sub
+
+    <Fact>
+    Public Sub DecimalFormatAcceptsAZeroWithDecimalsAndADecimalComma()
+        Assert.True(Functions.IsValidDecimalFormat(Decimal.Parse("0.00", CultureInfo.InvariantCulture), 2))
+        Dim Culture As CultureInfo = Thread.CurrentThread.CurrentCulture
+        Try
+            Thread.CurrentThread.CurrentCulture = New CultureInfo("de-DE")
+            Assert.True(Functions.IsValidDecimalFormat(1000.5D, 2))
+        Finally
+            Thread.CurrentThread.CurrentCulture = Culture
+        End Try
     End Sub
 
 End Class

@@ -46,4 +46,18 @@ Public Class DaltedexViewsTests
         Assert.Equal("/Forms/Workflow/CustomeRequestSummary.aspx", Request.GetRequestSummaryPath(Nothing))
     End Sub
 
+    <Fact>
+    Public Sub PersonalInformationsRequestReadsBackEachDependantFieldAndNoDocuments()
+        Dim Sent As New ChangePersonalInformationsRequest With {.ChangeType = "DEP", .OfficialDocument = Nothing, .DependantOfficialDocument = Nothing}
+        Sent.EmployeeDependants.Add(New EmployeeDependants With {.DependantTypeCode = "S", .DependantName = "Lina", .DependantNameAlternate = "Lina H.",
+                                                                 .BirthPlace = "Beirut", .NationalNumber = "00714"})
+        Dim Read As New ChangePersonalInformationsRequest
+        Read.FillDetails(Sent.GetXML())
+
+        Dim Dependant As EmployeeDependants = Read.EmployeeDependants.Single()
+        Assert.Equal({"Lina", "Lina H.", "Beirut", "00714"}, {Dependant.DependantName, Dependant.DependantNameAlternate, Dependant.BirthPlace, Dependant.NationalNumber})
+        Assert.Null(Read.OfficialDocument.ExpiryDate)
+        Assert.Null(Read.DependantOfficialDocument.IssueDate)
+    End Sub
+
 End Class
