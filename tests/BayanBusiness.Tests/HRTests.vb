@@ -295,4 +295,24 @@ Public Class HRTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' The timekeeping credit sheet of an employee who already took a sick day stores its credit.
+    ''' </summary>
+    <Fact>
+    Public Sub TimekeepingCreditSheetIsSavedBesideAnotherVacation()
+        TestData.SeedEmployee(ConnStr, "000002")
+        TestData.Add(ConnStr, New VacationType With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .VacationTypeCode = "CR", .VacationTypeName = "Credit", .CreditFactor = 1D},
+                     New VacationType With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .VacationTypeCode = "SK", .VacationTypeName = "Sick"},
+                     New EmployeeVacation With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .EmployeeNumber = "000002", .VacationTypeCode = "SK", .AdjustmentFlag = "N",
+                                                .StartDate = #1/3/2024#, .EndDate = #1/3/2024#, .VacationDays = -1D})
+        Dim Sheet As New Dictionary(Of Date, String) From {{#1/10/2024#, "CR"}, {#1/11/2024#, "CR"}}
+        Call New HR(ConnStr).SaveCreditVacationSheet(TestData.Cluster, TestData.Prop, TestData.Month, #1/1/2024#, #1/31/2024#, "000002", Sheet, 1, True)
+
+        Using Cxt As New BayanEntities(ConnStr)
+            Dim Credit = Cxt.EmployeeVacations.Single(Function(V) V.VacationTypeCode = "CR")
+            Assert.Equal({#1/10/2024#, #1/11/2024#}, {Credit.StartDate, Credit.EndDate.Value})
+            Assert.Equal(2D, Credit.VacationDays)
+        End Using
+    End Sub
+
 End Class
