@@ -32,11 +32,11 @@ Namespace Bayan.Business.PR
         End Sub
 
         ''' <summary>
-        ''' Adds one unclaimed-wages credit line per payroll with a non-negative net salary, the
+        ''' Adds one unclaimed-wages credit line per payroll with a negative net salary, the
         ''' counterpart of the receivable-wages debit lines.
         ''' </summary>
         Private Sub CreateUnClaimedWagesDetails(ClusterCode As String, PropertyCode As String, PayMonth As String, MonthlyPayrolls As List(Of MonthlyPayroll), BOMappingSetup As BOSetup, ByRef BOVOucher As BOVoucher, ByRef RecordNumber As Integer, ByRef ErrorRecordNumber As Integer)
-            For Each EligibleEmployee In MonthlyPayrolls.Where(Function(M) M.NetSalary >= Decimal.Zero)
+            For Each EligibleEmployee In MonthlyPayrolls.Where(Function(M) M.NetSalary < Decimal.Zero)
                 RecordNumber += 1
                 Dim BOVoucherDetail As New BOVoucherDetail
                 With BOVoucherDetail
