@@ -90,8 +90,8 @@ Namespace Bayan.Business.PR
             Next
         End Sub
         ''' <summary>
-        ''' Adds a "Net Salary" credit line to the voucher for each employee with a nonzero net
-        ''' salary, using the account and T-values from the mapping setup.
+        ''' Adds a "Net Salary" line (a credit, a debit when negative) to the voucher for each employee
+        ''' with a nonzero net salary, using the account and T-values from the mapping setup.
         ''' </summary>
         Private Sub CreateNetSalaryDetails(
             ByVal ClusterCode As String,
@@ -114,9 +114,13 @@ Namespace Bayan.Business.PR
                 BOVoucherDetail.VoucherTypeCode = BOVOucher.VoucherTypeCode
                 'so adding the code in voucher detail table as account and value of net salary 
                 BOVoucherDetail.AccountNumber = BOMappingSetup.NetSalaryAccountNumber
-                ' The sign is dropped, so a net salary of -1500 is posted as a credit of 1500, the
-                ' same as +1500.
-                BOVoucherDetail.CRAmount = Math.Abs(MonthlyPayroll.NetSalary.Value)
+                ' A positive net salary is posted as a credit; a negative one as a debit of its
+                ' absolute value.
+                If MonthlyPayroll.NetSalary.Value < Decimal.Zero Then
+                    BOVoucherDetail.DBAmount = Math.Abs(MonthlyPayroll.NetSalary.Value)
+                Else
+                    BOVoucherDetail.CRAmount = MonthlyPayroll.NetSalary.Value
+                End If
                 BOVoucherDetail.TValues = BOMappingSetup.NetSalaryTValues
                 BOVoucherDetail.RecordDescription = "Net Salary"
                 BOVoucherDetail.CurrencyCode = MonthlyPayroll.CurrencyCode
