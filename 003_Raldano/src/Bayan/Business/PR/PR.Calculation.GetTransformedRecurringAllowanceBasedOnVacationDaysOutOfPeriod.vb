@@ -17,8 +17,8 @@ Namespace Bayan.Business.PR
                     Where EV.StartDate >= vacationPeriodStartDate _
                     And EV.StartDate <= vacationPeriodEndDate _
                     AndAlso EV.EndDate > vacationPeriodEndDate
-                    Select -EV.VacationDays * (EntityFunctions.DiffDays(EV.StartDate, vacationPeriodEndDate) + 1) /
-                           (EntityFunctions.DiffDays(EV.StartDate, EV.EndDate.Value) + 1)).ToList
+                    Select CType(-EV.VacationDays * (DateDiff(DateInterval.Day, EV.StartDate, vacationPeriodEndDate) + 1) /
+                           (DateDiff(DateInterval.Day, EV.StartDate, EV.EndDate.Value) + 1), Decimal?)).ToList
 
         End Function
 
