@@ -17,8 +17,8 @@ Namespace Bayan.Business.PR
                     Where (EV.EndDate >= vacationPeriodStartDate _
                             AndAlso EV.EndDate <= vacationPeriodEndDate) _
                     AndAlso EV.StartDate < vacationPeriodStartDate
-                    Select -EV.VacationDays * (EntityFunctions.DiffDays(vacationPeriodStartDate, EV.EndDate) + 1) /
-                           (EntityFunctions.DiffDays(EV.StartDate, EV.EndDate.Value) + 1).Value).ToList
+                    Select CType(-EV.VacationDays * (DateDiff(DateInterval.Day, vacationPeriodStartDate, EV.EndDate.Value) + 1) /
+                           (DateDiff(DateInterval.Day, EV.StartDate, EV.EndDate.Value) + 1), Decimal?)).ToList
 
         End Function
 
@@ -30,8 +30,8 @@ Namespace Bayan.Business.PR
             Return (From EV In employeeVacations
                     Where EV.StartDate < vacationPeriodStartDate _
                     AndAlso EV.EndDate > vacationPeriodEndDate
-                    Select -EV.VacationDays * (EntityFunctions.DiffDays(vacationPeriodStartDate, vacationPeriodEndDate) + 1) /
-                           (EntityFunctions.DiffDays(EV.StartDate, EV.EndDate.Value).Value + 1)).ToList
+                    Select CType(-EV.VacationDays * (DateDiff(DateInterval.Day, vacationPeriodStartDate, vacationPeriodEndDate) + 1) /
+                           (DateDiff(DateInterval.Day, EV.StartDate, EV.EndDate.Value) + 1), Decimal?)).ToList
 
         End Function
 
