@@ -111,6 +111,23 @@ Public Class PRTests
     End Sub
 
     ''' <summary>
+    ''' A second share type of 2% and 3%: each share detail of the month holds its own type's
+    ''' shares, not the running total of the types before it.
+    ''' </summary>
+    <Fact>
+    Public Sub SocialSecurityShareDetailsHoldEachShareTypesOwnShares()
+        TestData.SeedSocialSecurity(ConnStr)
+        TestData.Add(ConnStr, New SSShareRule With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .RuleNumber = 2, .ShareTypeCode = 2, .EmployeeSharePercent = 2D, .EmployerSharePercent = 3D})
+
+        Calculate()
+
+        Using Cxt As New BayanEntities(ConnStr)
+            Dim Details = Cxt.Set(Of MonthlyPayrollSSShareDetail)().OrderBy(Function(D) D.ShareTypeCode).ToList()
+            Assert.Equal({84D, 168D, 24D, 36D}, {Details(0).EmployeeShareAmount.Value, Details(0).EmployerShareAmount.Value, Details(1).EmployeeShareAmount.Value, Details(1).EmployerShareAmount.Value})
+        End Using
+    End Sub
+
+    ''' <summary>
     ''' Two employees in one run, with income tax and social security in use: 000002 with his housing
     ''' allowance, club deduction and returned social security share, 000003 on his salary alone.
     ''' </summary>
