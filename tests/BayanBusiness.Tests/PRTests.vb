@@ -228,6 +228,38 @@ Public Class PRTests
     End Sub
 
     ''' <summary>
+    ''' A penalty of 1500 leaves a net salary of -350, which the employee owes: the voucher debits
+    ''' it to the wages receivable account, debits equal to credits.
+    ''' </summary>
+    <Fact>
+    Public Sub PayrollVoucherDebitsANegativeNetSalaryToWagesReceivable()
+        TestData.Add(ConnStr, New Deduction With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .DeductionCode = "PN", .DeductionName = "Penalty"})
+        Dim Service As Raldano.Bayan.Interfaces.PR.IPR = New PR(ConnStr)
+        Service.PrepareForPayrollCalculation(TestData.Cluster, TestData.Prop, TestData.Month)
+        Service.UpdateMonthlyDeductionSheet(New Raldano.Bayan.Entities.Extensions.Views.Payroll.Sheets.Deduction With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .EmployeeNumber = "000002",
+                                            .PayMonth = TestData.Month, .DeductionList = New Dictionary(Of String, Decimal?) From {{"PN", 1500D}}}, True)
+        CreateVoucher(Sub(Setup)
+                          Setup.NetSalaryAccountNumber = "4100"
+                          Setup.UnclaimedWagesAccountNumber = "4200"
+                          Setup.WagesReceivableAccountNumber = "4300"
+                      End Sub,
+                      New BOAllowanceMapping With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .RuleID = 1, .RuleNumber = 1, .AllowanceCode = "HA", .AllowanceCollectionID = 0, .DBAccountNumber = "6200",
+                                                    .UnitID = 1, .UnitCollectionID = 0, .EmployeeTypeCode = "E", .EmployeeTypeCollectionID = 0, .GradeCode = "G1", .GradeCollectionID = 0, .OccupationCode = "OC", .OccupationCollectionID = 0, .EmployeeNumber = "000002"},
+                      New BODueSalaryMapping With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .RuleID = 1, .RuleNumber = 1, .DBAccountNumber = "6100",
+                                                    .UnitID = 1, .UnitCollectionID = 0, .EmployeeTypeCode = "E", .EmployeeTypeCollectionID = 0, .GradeCode = "G1", .GradeCollectionID = 0, .OccupationCode = "OC", .OccupationCollectionID = 0, .EmployeeNumber = "000002"},
+                      New BODeductionMapping With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .RuleID = 1, .RuleNumber = 1, .DeductionCode = "CL", .DeductionCollectionID = 0, .CRAccountNumber = "2100",
+                                                    .UnitID = 1, .UnitCollectionID = 0, .EmployeeTypeCode = "E", .EmployeeTypeCollectionID = 0, .GradeCode = "G1", .GradeCollectionID = 0, .OccupationCode = "OC", .OccupationCollectionID = 0, .EmployeeNumber = "000002"},
+                      New BODeductionMapping With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .RuleID = 2, .RuleNumber = 2, .DeductionCode = "PN", .DeductionCollectionID = 0, .CRAccountNumber = "2200",
+                                                    .UnitID = 1, .UnitCollectionID = 0, .EmployeeTypeCode = "E", .EmployeeTypeCollectionID = 0, .GradeCode = "G1", .GradeCollectionID = 0, .OccupationCode = "OC", .OccupationCollectionID = 0, .EmployeeNumber = "000002"})
+
+        Using Cxt As New BayanEntities(ConnStr)
+            Dim Lines = Cxt.Set(Of BOVoucherDetail)().ToList()
+            Assert.Equal(350D, Lines.Single(Function(D) D.AccountNumber = "4300").DBAmount)
+            Assert.Equal(Lines.Sum(Function(D) D.DBAmount), Lines.Sum(Function(D) D.CRAmount))
+        End Using
+    End Sub
+
+    ''' <summary>
     ''' Only the due salary mapped: the voucher's debits (due salary 1000) and credits (net salary
     ''' 1150) differ by 150, which goes on the difference account in a line of no employee.
     ''' </summary>
