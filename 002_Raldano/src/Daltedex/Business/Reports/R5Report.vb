@@ -193,8 +193,8 @@ Namespace Daltedex.Business.Reports
         Private Function GetNonAllowanceAndFamilyExemption() As List(Of ExemptionView)
             Dim strTime As Date = Now
             Dim Divisor = GetDivisor
-            ' The second sum takes every row whose exemption type is null or anything but 1, so
-            ' type 5 rows feed both sums. Here both sums divide by Divisor whether or not the
+            ' The second sum takes every row whose exemption type is null or anything but 1 and 5,
+            ' so each row feeds one sum. Here both sums divide by Divisor whether or not the
             ' allowance recurs.
             Dim R5ExemptionList = (From TC In Me.GetIncomeTaxCalculations
                                    Join PM In Me.PayRollMonthsQry On TC.ClusterCode Equals PM.ClusterCode And
@@ -225,7 +225,7 @@ Namespace Daltedex.Business.Reports
                                              .TotalAmount = Group.Where(Function(x) x.TC.ExemptionTypeID.HasValue AndAlso x.TC.ExemptionTypeID = 5).Sum(Function(x) -1 * (If(x.TC.TaxableIncome.HasValue AndAlso x.TC.TaxableIncome = 0,
                                                                                                        -1 * If(x.TC2 IsNot Nothing AndAlso x.TC2.TaxableIncome.HasValue, x.TC2.TaxableIncome, 0),
                                                                                                        If(x.TC.ExemptionAmount.HasValue, x.TC.ExemptionAmount, 0)) / Divisor)) +
-                                                            Group.Where(Function(x) Not x.TC.ExemptionTypeID.HasValue OrElse (x.TC.ExemptionTypeID.HasValue AndAlso x.TC.ExemptionTypeID <> 1)).Sum(Function(x) -1 * (If(x.TC.TaxableIncome.HasValue AndAlso x.TC.TaxableIncome = 0,
+                                                            Group.Where(Function(x) Not x.TC.ExemptionTypeID.HasValue OrElse (x.TC.ExemptionTypeID.HasValue AndAlso x.TC.ExemptionTypeID <> 1 AndAlso x.TC.ExemptionTypeID <> 5)).Sum(Function(x) -1 * (If(x.TC.TaxableIncome.HasValue AndAlso x.TC.TaxableIncome = 0,
                                                                                                        -1 * If(x.TC2 IsNot Nothing AndAlso x.TC2.TaxableIncome.HasValue, x.TC2.TaxableIncome, 0),
                                                                                                        If(x.TC.ExemptionAmount.HasValue, x.TC.ExemptionAmount, 0)) / Divisor))
                                        }).ToList
