@@ -32,7 +32,9 @@ Public Module Functions
     ''' </summary>
     Public Function GetCheckBoxPic() As Byte()
         Dim objMemoryStream As New MemoryStream()
-        My.Resources.PicChkBox.Save(objMemoryStream, ImageFormat.Jpeg)
+        Using objPic As System.Drawing.Image = My.Resources.PicChkBox
+            objPic.Save(objMemoryStream, ImageFormat.Jpeg)
+        End Using
         Return objMemoryStream.ToArray()
     End Function
 
@@ -41,7 +43,9 @@ Public Module Functions
     ''' </summary>
     Public Function GetUnCheckBoxPic() As Byte()
         Dim objMemoryStream As New MemoryStream()
-        My.Resources.PicChkBoxNull.Save(objMemoryStream, ImageFormat.Jpeg)
+        Using objPic As System.Drawing.Image = My.Resources.PicChkBoxNull
+            objPic.Save(objMemoryStream, ImageFormat.Jpeg)
+        End Using
         Return objMemoryStream.ToArray()
     End Function
 
