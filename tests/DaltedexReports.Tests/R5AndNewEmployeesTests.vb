@@ -10,8 +10,8 @@ Imports Xunit
 Public Class R5AndNewEmployeesTests
 
     ' R5: per employee and pay month of the chosen year, the in-kind allowance exemption (the TRN
-    ' allowance's, recurring, so spread over the year's pay months) and the other exemptions; another
-    ' year's rows are left out.
+    ' allowance's, recurring, so spread over the year's two pay months) and the other exemptions, each
+    ' record counted once; another year's rows are left out.
     <Fact>
     Public Sub R5_lists_the_years_in_kind_and_other_exemptions_of_each_employee()
         Dim ConnStr = NewConnectionString()
@@ -32,8 +32,8 @@ Public Class R5AndNewEmployeesTests
         Assert.All(Rows, Sub(R) Assert.Equal("01/2024", R.PayMonth))
         Dim InKind = Assert.Single(Rows, Function(R) R.Inkind)
         Assert.Equal(R5Report.EmployeeType.Contract, InKind.EmployeeType)
-        Assert.Equal(600D, InKind.TotalAmount)
-        Assert.Equal(200D, Assert.Single(Rows, Function(R) Not R.Inkind).TotalAmount)
+        Assert.Equal(300D, InKind.TotalAmount)
+        Assert.Equal(100D, Assert.Single(Rows, Function(R) Not R.Inkind).TotalAmount)
     End Sub
 
 
