@@ -79,6 +79,23 @@ Public Class R5AndNewEmployeesTests
         Assert.Equal({New Decimal?(1000D), Nothing}, Rows.Select(Function(R) R.BasicSalary))
     End Sub
 
+    ' Date range: both of its dates are in it, so an employee who started on the last date is listed.
+    <Fact>
+    Public Sub New_employees_lists_one_starting_on_the_last_date_of_its_range()
+        Dim ConnStr = NewConnectionString()
+        Seed(ConnStr, "000001:S", "000002:S")
+        Add(ConnStr, Dollar())
+        Change(ConnStr, "000002", Sub(E) E.StartDate = #2/29/2024#)
+        Dim Report = Prepare(New NewEmployeesReport(ConnStr, SourceEnum.None))
+        Report.FilterCriteiraObj.DateSelectionList.Single(Function(D) D.Key = DateSelectionEnum.ShowOnlyInThisMonth).Value = False
+        SetDate(Report, DateSelectionEnum.FromDate, #2/1/2024#)
+        SetDate(Report, DateSelectionEnum.ToDate, #2/29/2024#)
+
+        Dim Row = DirectCast(Assert.Single(EngineRows(Report, "NewEmployeeReportView")), NewEmployeeReportView)
+
+        Assert.Equal("000002", Row.EmployeeNumber)
+    End Sub
+
     ' Filter rule, pay month mode: the employees with a termination (not reverted) in the pay month.
     <Fact>
     Public Sub New_employees_of_a_pay_month_are_those_with_a_termination_in_it()
