@@ -127,6 +127,26 @@ Public Class MoreReportTests
     End Sub
 
 
+    ' Key HR statistics: a service of more than nineteen and up to twenty years (19.2 here) falls in the
+    ' fourteen-to-nineteen band, the last before more than twenty.
+    <Fact>
+    Public Sub Key_statistics_count_a_service_between_nineteen_and_twenty_years_in_the_fourteen_to_nineteen_band()
+        Dim ConnStr = NewConnectionString()
+        Seed(ConnStr, "000001:S")
+        SetStart(ConnStr, "000001", #1/10/2005#, Nothing)
+        Add(ConnStr, Master())
+        Add(ConnStr, Month("03/2024"), Payroll("03/2024", "000001", 1000D, 900D))
+        Dim Report = Prepare(New KeyHumanResourcesStatisticsReport(ConnStr, SourceEnum.Payroll))
+        SetPayMonth(Report, "03/2024")
+
+        Dim Rows = EngineRows(Report, "KeyHumanResourcesStatisticsView").Cast(Of KeyHumanResourcesStatisticsView)().
+                   Where(Function(R) R.SubGroupCode = KeyHumanResourcesStatisticsReport.SubGroupName.ByService).ToList()
+        Dim Band = Rows.Single(Function(R) R.Key = KeyHumanResourcesStatisticsReport.KeyName.FourteenToNineteenYearsOfService)
+
+        Assert.Equal("1", Band.MarchValue)
+        Assert.Equal(String.Format("{0:P1}", 1), Band.MarchPercent)
+    End Sub
+
     Private Sub SetStart(ConnStr As String, Number As String, StartDate As Date, CorporateStartDate As Date?)
         Using Cxt As New Raldano.Daltedex.EntityFramework.DaltedexEntities(ConnStr)
             Dim Employee = Cxt.Set(Of Employee)().Single(Function(E) E.EmployeeNumber = Number)
