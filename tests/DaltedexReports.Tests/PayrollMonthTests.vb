@@ -4,7 +4,7 @@ Imports Raldano.Daltedex.Business.Reports.ReportViews
 Imports Xunit
 
 ''' <summary>
-''' The Daltedex pay month reports (reconciliation, income tax, employer shares, overtime, tickets) run from their own entries on data each test makes, their rows
+''' The Daltedex pay month reports (reconciliation, income tax, employer shares, overtime, tickets, vacation reservations) run from their own entries on data each test makes, their rows
 ''' read back from the report engine's stand-in.
 ''' </summary>
 Public Class PayrollMonthTests
@@ -109,6 +109,59 @@ Public Class PayrollMonthTests
         Assert.Equal("Adult", Row.AgeGroupName)
         Assert.Equal(New Decimal?(600D), Row.TicketAmount)
     End Sub
+
+    ' Vacation reservations of an employee paid in euros: the reserved cost is in the master currency, the
+    ' day's rate taken from the salary converted at the month's rate (3000 EUR x 2 / 30 days = 200 USD).
+    <Fact>
+    Public Sub Reserved_vacations_cost_a_salary_paid_in_another_currency_in_the_master_currency()
+        Dim ConnStr = NewConnectionString()
+        Seed(ConnStr, "000001:S")
+        Dim March = Payroll("03/2024", "000001", 3000D)
+        March.CurrencyCode = "EUR"
+        Add(ConnStr, VacationCostSetup("4"))
+        Add(ConnStr, New Currency With {.ClusterCode = Cluster, .CurrencyCode = "EUR", .CurrencyName = "Euro", .CurrencyDecimals = 2},
+            New PropertyCurrency With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .CurrencyCode = "EUR", .ExchangeRate = 2.0},
+            New MonthlyExchangeRate With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .PayMonth = "03/2024", .CurrencyCode = "EUR", .ExchangeRate = 2.0},
+            March, ClosingBalance(7D))
+
+        Assert.Equal(1400D, ReservedCost(ConnStr))
+    End Sub
+
+    ' Vacation reservations under cost mode 3 (daily wage): the day's rate is the salary over the
+    ' employee's entitlement days as stored, 22.5 here (4500 / 22.5 = 200 a day).
+    <Fact>
+    Public Sub Reserved_vacations_rate_a_day_on_the_fractional_entitlement_days()
+        Dim ConnStr = NewConnectionString()
+        Seed(ConnStr, "000001:S")
+        Add(ConnStr, VacationCostSetup("3"))
+        Add(ConnStr, New EmployeeVacationEntitlement With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .EmployeeNumber = "000001", .VacationTypeCode = "AL", .EntitlementDays = 22.5D},
+            Payroll("03/2024", "000001", 4500D), ClosingBalance(7D))
+
+        Assert.Equal(1400D, ReservedCost(ConnStr))
+    End Sub
+
+    ''' <summary>The dollar as master currency, the month days mode, the accrued type AL of the cost mode given and March 2024.</summary>
+    Private Function VacationCostSetup(CostMode As String) As Object()
+        Return {Dollar(), New PropertyCurrency With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .CurrencyCode = "USD", .ExchangeRate = 1.0},
+                New PayrollSetup With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .MasterCurrencyCode = "USD"},
+                New MonthDaysMode With {.ClusterCode = Cluster, .MonthDaysModeCode = "C", .MonthDaysModeName = "Calendar"},
+                New MainSetup With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .MonthDaysModeCode = "C", .MonthCutOffDay = 31},
+                New VacationType With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .VacationTypeCode = "AL", .VacationTypeName = "Annual leave", .Accrued = True, .CostModeCode = CostMode},
+                Month("03/2024")}
+    End Function
+
+    Private Function ClosingBalance(Close As Decimal) As MonthlyPayrollVacation
+        Return New MonthlyPayrollVacation With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .PayMonth = "03/2024", .EmployeeNumber = "000001", .VacationTypeCode = "AL",
+                                                .OpenBalance = Close, .Added = 0D, .Taken = 0D, .CloseBalance = Close}
+    End Function
+
+    ''' <summary>The reserved cost the reservations report gives for March 2024.</summary>
+    Private Function ReservedCost(ConnStr As String) As Decimal
+        Dim Report = Prepare(New ReservedVacationsByMonthReport(ConnStr, SourceEnum.Payroll))
+        SetPayMonth(Report, "03/2024")
+        Return EngineRows(Report, "ReservedVacationsByMonthView").Cast(Of ReservedVacationsByMonthView)().
+            Single(Function(R) R.RecordTypeLevel1Code = CStr(ReservedVacationsByMonthReport.MonthlyPayrollVacationReportLevel2Type.Reserved)).Amount
+    End Function
 
     Private Function Overtime(PayMonth As String, OTDate As Date, Hours As Decimal, Accrued As Boolean) As Overtime
         Return New Overtime With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .EmployeeNumber = "000001", .PayMonth = PayMonth, .OTDate = OTDate,
