@@ -55,4 +55,50 @@ Public Class PayrollAndWorkflowTests
         Assert.Equal(New Date?(#7/1/2024#), Row.ToDate)
     End Sub
 
+    ' Workflow: the salary transfer request report gives each transfer line of a request its own row, with
+    ' that line's account and amount.
+    <Fact>
+    Public Sub Salary_transfer_request_report_gives_each_transfer_line_its_own_row()
+        Dim ConnStr = NewConnectionString()
+        Seed(ConnStr, "000001:S")
+        Dim Details = "<SalaryTransferRequest><Description>Split salary</Description><SalaryTransferDetails>" &
+                      "<SubRequest><AccountNumber>A1</AccountNumber><TransferAmount>600</TransferAmount></SubRequest>" &
+                      "<SubRequest><AccountNumber>A2</AccountNumber><TransferAmount>400</TransferAmount></SubRequest>" &
+                      "</SalaryTransferDetails></SalaryTransferRequest>"
+        Add(ConnStr,
+            New WFRequestType With {.ClusterCode = Cluster, .RequestTypeID = 10, .RequestTypeName = "Salary transfer"},
+            New WFRequest With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .RequestID = 1, .RequestTypeID = 10, .EmployeeNumber = "000001",
+                                .RequestedByNumber = "000001", .RequestDate = #3/20/2024#, .RequestStateCode = "P", .RequestDetails = Details})
+
+        Dim Rows = EngineRows(Prepare(New SalaryTransferRequestReport(ConnStr, SourceEnum.WorkFlow)), "SalaryTransferRequest").Cast(Of Views.BuiltIn.Workflow.SalaryTransferRequest)().ToList()
+
+        Assert.Equal({"A1:600", "A2:400"}, Rows.Select(Function(R) R.NewAccountNumber & ":" & R.NewTransferAmount.ToString("0")).OrderBy(Function(S) S))
+        Assert.All(Rows, Sub(R) Assert.Equal("Split salary", R.Description))
+    End Sub
+
+    ' Workflow: the vacation request report hands the layout the custom fields of every request it
+    ' prints, not of the last one read only.
+    <Fact>
+    Public Sub Vacation_request_report_gives_the_custom_fields_of_every_request()
+        Dim ConnStr = NewConnectionString()
+        Seed(ConnStr, "000001:S", "000002:S")
+        Add(ConnStr,
+            New TicketSetup With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .UseTicketAccruals = False},
+            New PayrollSetup With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .MasterCurrencyCode = "USD"},
+            New WFRequestType With {.ClusterCode = Cluster, .RequestTypeID = 1, .RequestTypeName = "Vacation"},
+            VacationRequest(1, "000001", "Beach"), VacationRequest(2, "000002", "Mountains"))
+
+        Dim Fields = EngineRows(Prepare(New VacationRequestReport(ConnStr, SourceEnum.WorkFlow)), "CustomField").Cast(Of Raldano.Daltedex.Entities.Extensions.WFRequests.CustomField)().ToList()
+
+        Assert.Equal({"Beach", "Mountains"}, Fields.Select(Function(F) F.FieldValue).OrderBy(Function(V) V))
+    End Sub
+
+    Private Function VacationRequest(ID As Integer, Number As String, Destination As String) As WFRequest
+        Dim Details = "<VacationRequest><VacationStartDate>" & #4/1/2024#.ToOADate() & "</VacationStartDate><VacationEndDate>" & #4/5/2024#.ToOADate() & "</VacationEndDate>" &
+                      "<VacationDays>5</VacationDays><Description>Leave</Description>" &
+                      "<CustomFields><Trip Text=""Trip"" ColCount=""1""><TextBox ID=""Destination"" Text=""Destination"" RequiredField=""False"">" & Destination & "</TextBox></Trip></CustomFields></VacationRequest>"
+        Return New WFRequest With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .RequestID = ID, .RequestTypeID = 1, .EmployeeNumber = Number,
+                                   .RequestedByNumber = Number, .RequestDate = #3/20/2024#, .RequestStateCode = "P", .RequestDetails = Details}
+    End Function
+
 End Class
