@@ -174,7 +174,7 @@ Namespace Daltedex.Business.Reports
                                              .CanViewSalaries = False,
                                              .PayMonth = "",
                                              .EmployeeNumber = c.RequestedByNumber,
-                 .EmployeeTypeCode = c.Employee.EmployeeTypeCode,
+                 .EmployeeTypeCode = c.RequestedBy.EmployeeTypeCode,
                  .UnitID = CInt(c.RequestedBy.UnitID),
                  .OccupationCode = c.RequestedBy.OccupationCode
                  })).Distinct()
@@ -236,7 +236,7 @@ Namespace Daltedex.Business.Reports
                                              .CanViewSalaries = False,
                                              .PayMonth = "",
                                              .EmployeeNumber = c.RequestedByNumber,
-                 .EmployeeTypeCode = c.Employee.EmployeeTypeCode,
+                 .EmployeeTypeCode = c.RequestedBy.EmployeeTypeCode,
                  .UnitID = CInt(c.RequestedBy.UnitID),
                  .OccupationCode = c.RequestedBy.OccupationCode
                  })).Distinct()
