@@ -499,6 +499,29 @@ Public Class FamilyTests
         Assert.Equal("000001|1000|1200|200|V|1260", Row.EmployeeNumber & "|" & CDec(Row.PrevBasicSalary).ToString("0") & "|" & CDec(Row.NewBasicSalary).ToString("0") & "|" & CDec(Row.IncreaseAmount).ToString("0") & "|" & Row.RecStatus & "|" & CDec(Row.ProposedSalary).ToString("0"))
     End Sub
 
+    ' Salary review: the last increase's percent is the increase over the salary before it.
+    <Fact>
+    Public Sub Salary_review_gives_the_last_increase_as_a_share_of_the_old_salary()
+        Dim ConnStr = NewConnectionString()
+        Seed(ConnStr, "000001")
+        Using Cxt As New Raldano.Bayan.EntityFramework.BayanEntities(ConnStr)
+            Cxt.Set(Of Employee)().Single().CurrentBasicSalary = 1100D
+            Cxt.SaveChanges()
+        End Using
+        Add(ConnStr,
+            PayMonthRow("03/2024"),
+            New EmployeeMovement With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .MovementID = 1, .EmployeeNumber = "000001", .MovementDate = #6/1/2023#},
+            New EmployeeMovementDetail With {.ClusterCode = Cluster, .MovementID = 1, .MovementTypeID = Raldano.Bayan.Entities.Extensions.Constants.MovementTypeEnum.SalaryChange},
+            New EmployeeMovementIncreas With {.ClusterCode = Cluster, .MovementID = 1, .OldBasicSalary = 1000D, .IncreaseAmount = 100D, .NewBasicSalary = 1100D, .StartDate = #6/1/2023#})
+        Dim Report = Prepare(New SalaryReviewReport(ConnStr, SourceEnum.None))
+        ChooseSingle(Report, "Year", "2024")
+        ChooseSingle(Report, "IncreasePercent", "5")
+
+        Dim Row = Assert.Single(RenderedRows(Of SalaryReviewView)(Report, "SalaryReviewView"))
+
+        Assert.Equal(0.1D, Row.LastSalaryIncreasePercent)
+    End Sub
+
     ' Journal vouchers: the pay month's voucher lines of the chosen voucher type summed per currency,
     ' account and description, with the account's name.
     <Fact>

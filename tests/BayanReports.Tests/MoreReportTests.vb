@@ -38,6 +38,29 @@ Public Class MoreReportTests
                      Row.EmployeeSocialSecurityDeduction & "|" & Row.EmployeeAdvanceDeduction & "|" & Row.LocalCurrencyFormat)
     End Sub
 
+    ' Income tax statements: AR3's total deductions sum every deduction of the employee's year,
+    ' in the report's rows as in the AR3 source it offers custom reports.
+    <Fact>
+    Public Sub AR3_gives_the_years_total_deductions()
+        Dim ConnStr = NewConnectionString()
+        Seed(ConnStr, "000001")
+        Add(ConnStr,
+            PayMonthRow("03/2024"),
+            New Deduction With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .DeductionCode = "SSD", .DeductionName = "Social security"},
+            New Deduction With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .DeductionCode = "ADV", .DeductionName = "Advance"},
+            PayrollRow("000001", "01/2024", "USD", 1000D), PayrollRow("000001", "03/2024", "USD", 1000D),
+            DeductionRow("000001", "01/2024", "SSD", 30D), DeductionRow("000001", "01/2024", "ADV", 100D), DeductionRow("000001", "03/2024", "ADV", 50D))
+        Dim Report = Prepare(New AR3Report(ConnStr, SourceEnum.None))
+        SetDate(Report, DateSelectionEnum.PayMonthFrom, "01/2024")
+        SetDate(Report, DateSelectionEnum.PayMonthTo, "03/2024")
+
+        Dim Row = Assert.Single(RenderedRows(Of Raldano.Bayan.Business.Reports.Views.BuiltIn.Payroll.AR3)(Report, "AR3"))
+        Dim Source = Report.CustomDatasourceList.Single(Function(S) S.DataSourceName = "AR3")
+        Dim CustomRow = Assert.Single(DirectCast(Source.DataSource, IEnumerable).Cast(Of Raldano.Bayan.Business.Reports.Views.Custom.Payroll.AR3)())
+
+        Assert.Equal("180|180", Row.EmployeeTotalDeductions & "|" & CustomRow.EmployeeTotalDeductions)
+    End Sub
+
     ' Security: the menu rights by role give, for each menu of the catalogue (the Workflow menus
     ' left out), the rights the role's bit string holds at the menu's index; menus without a right
     ' are left out unless all menus are asked for.
@@ -120,6 +143,38 @@ Public Class MoreReportTests
 
         Assert.Equal({"0|20", "0|2", "0|3", "0|1", "0|0", "0|18", "0|20", "1|2000", "1|200", "1|450", "1|100", "1|0", "1|1800", "1|27.5"},
                      Rows.Select(Function(R) R.RecordTypeLevel3Code & "|" & R.Amount.ToString("0.##")).ToArray())
+    End Sub
+
+    ' Vacations: with the total vacation balances asked for, each employee gets one set of total
+    ' rows ("ALL") over his vacation types, whose share consumed is worked out from the totals.
+    <Fact>
+    Public Sub EOM_vacation_cost_totals_each_employees_vacation_types()
+        Dim ConnStr = NewConnectionString()
+        Seed(ConnStr, "000001", "000002")
+        Add(ConnStr,
+            New MonthDaysMode With {.ClusterCode = Cluster, .MonthDaysModeCode = "4", .MonthDaysModeName = "Thirty days"},
+            New PayrollCalculationMode With {.ClusterCode = Cluster, .CalculationModeID = 1, .CalculationModeName = "Normal"},
+            New CalendarType With {.ClusterCode = Cluster, .CalendarTypeID = 1, .CalendarTypeName = "Gregorian"},
+            New MainSetup With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .MonthCutOffDay = 31, .MonthDaysModeCode = "4", .PayrollCalculationModeID = 1, .SystemCalendarTypeID = 1},
+            New PayrollMonth With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .PayMonth = "03/2024", .FirstDate = #3/1/2024#, .LastDate = #3/31/2024#, .StartDate = #3/1/2024#, .EndDate = #3/31/2024#, .MonthPayrollDays = 30D},
+            New VacationType With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .VacationTypeCode = "AL", .VacationTypeName = "Annual leave", .Accrued = True, .CostModeCode = "4"},
+            New VacationType With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .VacationTypeCode = "SL", .VacationTypeName = "Sick leave", .Accrued = True, .CostModeCode = "4"},
+            PayrollRow("000001", "03/2024", "USD", 3000D), PayrollRow("000002", "03/2024", "USD", 3000D),
+            New MonthlyPayrollVacation With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .PayMonth = "03/2024", .EmployeeNumber = "000001", .VacationTypeCode = "AL",
+                                             .OpenBalance = 20D, .Added = 0D, .Taken = 3D, .Paid = 1D, .Adjustment = 0D, .CloseBalance = 16D},
+            New MonthlyPayrollVacation With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .PayMonth = "03/2024", .EmployeeNumber = "000001", .VacationTypeCode = "SL",
+                                             .OpenBalance = 10D, .Added = 0D, .Taken = 5D, .Paid = 0D, .Adjustment = 0D, .CloseBalance = 5D},
+            New MonthlyPayrollVacation With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .PayMonth = "03/2024", .EmployeeNumber = "000002", .VacationTypeCode = "AL",
+                                             .OpenBalance = 10D, .Added = 0D, .Taken = 1D, .Paid = 0D, .Adjustment = 0D, .CloseBalance = 9D})
+        Dim Report = Prepare(New EOMVacationCostReport(ConnStr, SourceEnum.None))
+        ChooseOther(Report, VacationViewOption.ByDays)
+        ChooseOptions(Report, OptionsEnum.ShowTotalVacationBalances)
+        SetDate(Report, DateSelectionEnum.PayMonth, "03/2024")
+
+        Dim Totals = RenderedRows(Of EOMVacationCostView)(Report, "EOMVacationCostView").Where(Function(R) R.RecordTypeLevel1Code = "ALL" AndAlso (R.RecordTypeLevel2Code = "0" OrElse R.RecordTypeLevel2Code = "9"))
+
+        Assert.Equal({"000001|0|30", "000001|9|30", "000002|0|10", "000002|9|10"},
+                     Totals.Select(Function(R) R.EmployeeNumber & "|" & R.RecordTypeLevel2Code & "|" & R.Amount.ToString("0.##")).OrderBy(Function(L) L).ToArray())
     End Sub
 
 End Class
