@@ -36,8 +36,9 @@ Namespace Bayan.Business.Reports
                 Throw New ReportException
             End If
             Dim LocalDatasource As New List(Of System.Collections.IEnumerable)
-            ' Fills Requests in place. Requests is not cleared here, so each call appends one row
-            ' per workflow request to whatever the property already holds.
+            ' Requests starts from an empty list on each call; the fill adds one row per workflow
+            ' request.
+            Requests = New List(Of Views.BuiltIn.Workflow.NewHire.Employee)
             FillNewHireRequestDetails()
             LocalDatasource.Add(Requests)
             LocalDatasource.Add(RequestCustomFields)
