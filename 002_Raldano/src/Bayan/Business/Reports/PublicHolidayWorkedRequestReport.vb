@@ -37,6 +37,7 @@ Namespace Bayan.Business.Reports
 
             Dim DataList As New List(Of IEnumerable)
 
+            Requests = New List(Of Views.BuiltIn.Workflow.PublicHolidayWorkedRequest)
             FillPublicHolidayWorkedRequestDetails()
 
             ' One entry per data source: request rows, custom fields, signatures, employee
