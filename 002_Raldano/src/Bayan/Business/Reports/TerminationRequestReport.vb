@@ -43,6 +43,7 @@ Public Class TerminationRequestReport : Inherits WFRequestReportBase
         ' sits at each index.
         Dim ds As New List(Of IEnumerable)
         ' 1
+        Requests = New List(Of BuiltIn.Workflow.TerminationRequest)
         FillTerminationRequestDetails()
         ds.Add(Requests)
 
@@ -71,8 +72,7 @@ Public Class TerminationRequestReport : Inherits WFRequestReportBase
     End Property
 
     ''' <summary>
-    ''' Appends one row per request to Requests and never clears it, so each call adds another full
-    ''' set of rows.
+    ''' Appends one row per request to Requests, which getDatasource empties before each fill.
     ''' </summary>
     Sub FillTerminationRequestDetails()
         For Each request In WFRequestEntitiesByType
