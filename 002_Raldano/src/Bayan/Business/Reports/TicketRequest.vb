@@ -54,6 +54,7 @@ Namespace Bayan.Business.Reports
             Dim Result = New List(Of IEnumerable)()
 
             ' This must run before Requests is returned, since it is what puts rows into the list.
+            Requests = New List(Of Views.BuiltIn.Workflow.Ticket.TicketRequest)
             FillTicketRequestDetails()
             Result.Add(Requests)
             Result.Add(RequestCustomFields)
