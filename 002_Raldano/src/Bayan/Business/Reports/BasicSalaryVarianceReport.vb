@@ -143,9 +143,8 @@ Namespace Bayan.Business.Reports
 
         Public Overrides Sub RegisterVariables()
 
-            ' This assumes a grouping option is always selected, because Value of an empty
-            ' nullable throws.
-            Dim GroupByOption As GroupByOptions = Helper.GetGroupByOption(FilterCriteiraObj).Value
+            ' With no grouping option selected, GroupBy is None (0).
+            Dim GroupByOption As GroupByOptions = Helper.GetGroupByOption(FilterCriteiraObj).GetValueOrDefault()
             ReportVariables.Add("GroupBy", CInt(GroupByOption))
             ' This key is for the report template. Any option other than the four single choices
             ' gives Nothing.
