@@ -270,4 +270,28 @@ Public Class ReportTests
         Assert.Equal("7|000001|Home leave|2|1|0", Row.RequestID & "|" & Row.EmployeeNumber & "|" & Row.Description & "|" & Row.AdultTicketCount.ToString("0") & "|" & Row.ChildTicketCount.ToString("0") & "|" & Row.InfantTicketCount.ToString("0"))
     End Sub
 
+    ' Workflow: the custom request report offers custom reports one details row per request chosen,
+    ' its custom fields beside the request's keys.
+    <Fact>
+    Public Sub Custom_request_details_give_each_requests_fields()
+        Dim ConnStr = NewConnectionString()
+        Seed(ConnStr, "000001", "000002")
+        Dim Requests As New List(Of Object)
+        For Each R In {Tuple.Create(7L, "000001", "Visa"), Tuple.Create(8L, "000002", "Move")}
+            Dim Details = New Raldano.Bayan.Entities.Extensions.WFRequests.CustomeRequest("100")
+            Details.CustomFields.Add(New Raldano.Bayan.Entities.Extensions.WFRequests.CustomField("F1", "TextBox", "Reason", R.Item3, False, "General", 1))
+            Requests.Add(New WFRequest With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .RequestID = R.Item1, .RequestTypeID = Raldano.Bayan.Entities.Extensions.Constants.RequestTypesEnum.CustomRequest,
+                                             .RequestDate = #3/2/2024#, .EmployeeNumber = R.Item2, .RequestedByNumber = R.Item2, .RequestStateCode = "A", .RequestDetails = Details.GetXML()})
+        Next
+        Add(ConnStr, Requests.ToArray())
+        Dim Report = Prepare(New CustomRequestReport(ConnStr, SourceEnum.None))
+        Report.FilterCriteiraObj.CommonVeriables.RequestIDList = New List(Of Long) From {7, 8}
+
+        Dim Source = Report.CustomDatasourceList.Single(Function(S) S.DataSourceName = "CustomRequestDetails")
+        Dim Rows = DirectCast(Source.DataSource, IEnumerable).Cast(Of Object)()
+
+        Assert.Equal("7|000001|Visa 8|000002|Move", String.Join(" ", Rows.Select(Function(R) R.GetType().GetProperty("RequestID").GetValue(R) & "|" &
+                     R.GetType().GetProperty("EmployeeNumber").GetValue(R) & "|" & R.GetType().GetProperty("Reason").GetValue(R)).OrderBy(Function(L) L)))
+    End Sub
+
 End Class
