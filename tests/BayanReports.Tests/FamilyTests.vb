@@ -328,6 +328,23 @@ Public Class FamilyTests
         Assert.Equal("Monday|A|08:00:00|8.5|0| Tuesday|L|09:00:00|2|2|Sick leave", String.Join(" ", Rows.Select(Function(R) R.WeekDay & "|" & R.TransTypeCode & "|" & R.TimeIn.ToString() & "|" & CDec(R.HourDiff).ToString("0.#") & "|" & If(R.VacationHoursDiff, 0D).ToString("0.#") & "|" & R.VacationTypeName)))
     End Sub
 
+    ' Custom reports: the attendance cards offer the custom report designer their cards and the
+    ' card holders' details, the two that its relation links.
+    <Fact>
+    Public Sub Attendance_cards_offer_the_cards_and_their_employees_to_custom_reports()
+        Dim ConnStr = NewConnectionString()
+        Seed(ConnStr, "000001")
+        Add(ConnStr,
+            New TKRecord With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .EmployeeNumber = "000001", .TransTypeCode = "A", .StartDate = #3/4/2024 8:00:00 AM#, .EndDate = #3/4/2024 4:30:00 PM#})
+        Dim Report = Prepare(New AttendanceCardsReport(ConnStr, SourceEnum.None))
+        ChooseOther(Report, EmployeeStatus.ActiveEmployees)
+        SetMonth(Report, "03/2024")
+
+        Dim Sources = Report.CustomDatasourceList
+
+        Assert.Equal({"AttendanceCard", "Employee"}, Sources.Select(Function(S) S.DataSourceName).ToArray())
+    End Sub
+
     ' Custom reports: a report offers its data sources to the custom report designer; the bank
     ' payroll list's source gives each transfer with its bank and, for a transfer type other than
     ' all, a cash line for a payroll paid without transfer.
