@@ -1892,7 +1892,6 @@ CREATE TABLE [LoanInstallments] (
   [InstallmentPayrollMonth] nvarchar,
   [InstallmentAmount] decimal NOT NULL,
   [PaidAmount] decimal NOT NULL,
-  [InstallmentDate] datetime NOT NULL,
   PRIMARY KEY ([ClusterCode], [PropertyCode], [LoanID], [InstallmentNumber])
 );
 CREATE TABLE [LoanPayments] (

@@ -13,7 +13,12 @@ Namespace Bayan.Entities
         Public Overridable Property Loan As Loan
         Public Overridable Property LoanPayments As ICollection(Of LoanPayment) = New HashSet(Of LoanPayment)
 #End Region
-        ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.12.vb; not a column of the first commit's store table.
-    Public Property InstallmentDate As Date
+        ' The first day of InstallmentPayrollMonth (month/year), which 003_Raldano/src/Bayan/Business/PR/PR.12.vb reads; not a column.
+        Public ReadOnly Property InstallmentDate As Date
+            Get
+                Dim Parts As String() = InstallmentPayrollMonth.Split("/"c)
+                Return New Date(CInt(Parts(1)), CInt(Parts(0)), 1)
+            End Get
+        End Property
 End Class
 End Namespace
