@@ -89,4 +89,16 @@ Public Class TKImportTests
         Assert.Equal({"000001 A 08/03 08:00-10:00 True", "000001 L 08/03 10:00-12:00 True", "000001 A 08/03 12:00-17:00 True"}, StoredRecords())
     End Sub
 
+    ''' <summary>
+    ''' A device of the location that no interface reads (a manual gate, listed first) does not stop
+    ''' the import of the file the other device's interface reads.
+    ''' </summary>
+    <Fact>
+    Public Sub DeviceWithoutAnInterfaceDoesNotStopTheImport()
+        TestData.Add(ConnStr, New TKDevice With {.ClusterCode = TestData.Cluster, .DeviceNumber = 0, .DeviceName = "Manual", .LocationID = 1, .Active = True, .ForTK = True})
+        Import("T1,2024-03-04 08:00,I,1", "T1,2024-03-04 17:00,O,1")
+
+        Assert.Equal({"000001 A 04/03 08:00-17:00 True"}, StoredRecords())
+    End Sub
+
 End Class
