@@ -99,4 +99,53 @@ Public Class TKTests
         Assert.Equal(0D, Service.GetTKDailySheet(C, P, E, #1/10/2024#).TKHours.GetValueOrDefault)
     End Sub
 
+    ''' <summary>Saved checklist items 1, 2 and 3 of a session, and the user's choice 2, 3 and 4.</summary>
+    <Fact>
+    Public Sub SaveEmploymentCheckListSelection_keeps_exactly_the_chosen_items()
+        TestData.Add(ConnStr, New EmploymentCheckListArray With {.ClusterCode = C, .PropertyCode = P, .SessionID = "S1", .CLCode = 1},
+                     New EmploymentCheckListArray With {.ClusterCode = C, .PropertyCode = P, .SessionID = "S1", .CLCode = 2},
+                     New EmploymentCheckListArray With {.ClusterCode = C, .PropertyCode = P, .SessionID = "S1", .CLCode = 3})
+        Call New TKService(ConnStr).SaveEmploymentCheckListSelection(C, P, "S1", New List(Of String) From {"2", "3", "4"})
+        Assert.Equal({2, 3, 4}, TestData.Stored(Of EmploymentCheckListArray)(ConnStr).Select(Function(X) X.CLCode).OrderBy(Function(X) X))
+    End Sub
+
+    ''' <summary>
+    ''' Without a state the combo lists the current and the terminated employees of the user's units:
+    ''' 000001 current, 000002 terminated, 000003 terminated and archived, all of a type user 9 may see.
+    ''' </summary>
+    <Fact>
+    Public Sub GetEmployeesForComboBox_without_a_state_lists_current_and_terminated_employees()
+        TestData.Add(ConnStr, New AdminUnit With {.ClusterCode = C, .PropertyCode = P, .UnitID = 1, .UnitName = "All"},
+                     New UserUnit With {.ClusterCode = C, .PropertyCode = P, .UserID = 9, .UnitID = 1},
+                     New User With {.ClusterCode = C, .UserID = 9, .UserName = "Clerk", .DefaultPropertyCode = P},
+                     New UserProperty With {.ClusterCode = C, .PropertyCode = P, .UserID = 9},
+                     New UserEmployeeType With {.ClusterCode = C, .PropertyCode = P, .UserID = 9, .EmployeeTypeCode = "FT"},
+                     New Employee With {.ClusterCode = C, .PropertyCode = P, .EmployeeNumber = "000002", .EmployeeStateCode = "T", .GenderCode = "M", .UnitID = 1, .EmployeeTypeCode = "FT"},
+                     New Employee With {.ClusterCode = C, .PropertyCode = P, .EmployeeNumber = "000003", .EmployeeStateCode = "T", .GenderCode = "M", .UnitID = 1, .EmployeeTypeCode = "FT", .Archived = True})
+        Using Cxt As New Raldano.Daltedex.EntityFramework.DaltedexEntities(ConnStr)
+            With Cxt.Set(Of Employee)().Single(Function(X) X.EmployeeNumber = E)
+                .UnitID = 1
+                .EmployeeTypeCode = "FT"
+            End With
+            Cxt.SaveChanges()
+        End Using
+        Dim Employees = New TKService(ConnStr).GetEmployeesForComboBox(C, P, 9).ToList()
+        Assert.Equal({E, "000002", "000003"}, Employees.Select(Function(X) X.EmployeeNumber).OrderBy(Function(X) X))
+    End Sub
+
+    ''' <summary>An employee terminated on 10/01/2024 and a night record from 20:00 on the 9th to 04:00 on the 10th.</summary>
+    <Fact>
+    Public Sub InsertTKAttendanceRecord_refuses_a_record_that_ends_after_the_termination_date()
+        Using Cxt As New Raldano.Daltedex.EntityFramework.DaltedexEntities(ConnStr)
+            With Cxt.Set(Of Employee)().Single()
+                .EmployeeStateCode = "T"
+                .TerminationDate = #1/10/2024#
+            End With
+            Cxt.SaveChanges()
+        End Using
+        Assert.Throws(Of TKService.InvalidDatePeriodForTerminatedEmployee)(
+            Sub() Call New TKService(ConnStr).InsertTKAttendanceRecord(Record(#1/9/2024 8:00:00 PM#, #1/10/2024 4:00:00 AM#)))
+        Assert.Empty(TestData.Stored(Of TKRecord)(ConnStr))
+    End Sub
+
 End Class
