@@ -310,6 +310,7 @@ Namespace Daltedex.Business.TK
 
         Log.WriteEntry("Connect to Sql Server : " & TheInterface.SQLServerName & " Successfully")
 
+        Try
         Dim sql_Command As New SqlCommand
         ' Trimming eventID in SQL lets padded codes match. The value is trimmed again before it is
         ' compared with TheIn/TheOut.
@@ -338,7 +339,9 @@ Namespace Daltedex.Business.TK
 
         End While
         Log.WriteEntry("End")
+        Finally
         sqlServerConnection.Close()
+        End Try
 
         Return True
 
@@ -361,6 +364,7 @@ Namespace Daltedex.Business.TK
 
         Log.WriteEntry("Connect to Sql Server : " & TheInterface.SQLServerName & " Successfully")
 
+        Try
         Dim sql_Command As New SqlCommand
         ' With the LEFT OUTER JOIN, a CHECKINOUT row that has no USERINFO match has a DBNull
         ' BADGENUMBER. That value turns into an empty string and then into employee id "000000".
@@ -387,7 +391,9 @@ Namespace Daltedex.Business.TK
 
         End While
         Log.WriteEntry("End")
+        Finally
         sqlServerConnection.Close()
+        End Try
 
         Return True
 
@@ -419,6 +425,7 @@ Namespace Daltedex.Business.TK
 
             Log.WriteEntry("Connect to : " & TheInterface.FilePath & " Successfully")
 
+            Try
             Dim Access_Command As New OleDbCommand
             ' CInt requires both codes to be numeric strings, and a non-numeric code throws here,
             ' before any row is read. The codes are quoted in this Access query but not in the SQL
@@ -444,7 +451,9 @@ Namespace Daltedex.Business.TK
                 End Try
 
             End While
+            Finally
             accessConnection.Close()
+            End Try
             Return True
 
         Else
@@ -458,6 +467,7 @@ Namespace Daltedex.Business.TK
 
             Log.WriteEntry("Connect to Sql Server : " & TheInterface.SQLServerName & " Successfully")
 
+            Try
             Dim sql_Command As New SqlCommand
             ' The codes are compared as numbers here, unlike the quoted comparison in the Access
             ' branch.
@@ -481,7 +491,9 @@ Namespace Daltedex.Business.TK
 
             End While
             Log.WriteEntry("End")
+            Finally
             sqlServerConnection.Close()
+            End Try
         End If
 
         Return True
@@ -605,6 +617,7 @@ Namespace Daltedex.Business.TK
 
         Log.WriteEntry("Connect to Sql Server : " & TheInterface.SQLServerName & " Successfully")
 
+        Try
         Dim sql_Command As New SqlCommand
         sql_Command.CommandText = "SELECT EmpCode, trxdatetime, trxtype, machineid FROM Time_Logs WHERE RTRIM(LTRIM(trxtype)) IN (@InCode , @OutCode) "
         sql_Command.Parameters.AddWithValue("@InCode", If(TheIn, ""))
@@ -628,7 +641,9 @@ Namespace Daltedex.Business.TK
 
         End While
         Log.WriteEntry("End")
+        Finally
         sqlServerConnection.Close()
+        End Try
 
         Return True
 
@@ -651,6 +666,7 @@ Namespace Daltedex.Business.TK
 
         Log.WriteEntry("Connect to Sql Server : " & TheInterface.SQLServerName & " Successfully")
 
+        Try
         Dim sql_Command As New SqlCommand
         ' Id_InOut is not trimmed in this query, so a padded stored code does not match a
         ' configured code without padding.
@@ -678,7 +694,9 @@ Namespace Daltedex.Business.TK
 
         End While
         Log.WriteEntry("End")
+        Finally
         sqlServerConnection.Close()
+        End Try
 
         Return True
 
