@@ -516,6 +516,8 @@ Namespace Daltedex.Business.TK
             End If
             Log.WriteEntry("Connect to Sql Server : " & TheInterface.SQLServerName & " Successfully", System.Diagnostics.SourceLevels.Critical)
 
+            Dim AuthlogReader As SqlDataReader = Nothing
+            Try
             Dim Command As New SqlCommand
             Command.CommandText = "SELECT TransactionTime, UserID, TerminalID, AuthType, AuthResult, FunctionKey  " & _
                                   " FROM NGAC_AUTHLOG WHERE RTRIM(LTRIM(FunctionKey)) IN (@InRecordCode , @OutRecordCode) "
@@ -524,7 +526,7 @@ Namespace Daltedex.Business.TK
             Command.Parameters.AddWithValue("@InRecordCode", If(InRecordCode, ""))
             Command.Parameters.AddWithValue("@OutRecordCode", If(OutRecordCode, ""))
             Command.Connection = TheConnection
-            Dim AuthlogReader As SqlDataReader = Command.ExecuteReader
+            AuthlogReader = Command.ExecuteReader
             Log.WriteEntry("Read From NGAC_AUTHLOG Table", System.Diagnostics.SourceLevels.Critical)
             While AuthlogReader.Read
                 Try
@@ -539,7 +541,10 @@ Namespace Daltedex.Business.TK
             End While
             Log.WriteEntry("End", System.Diagnostics.SourceLevels.Critical)
 
-            TheConnection.Close()
+            Finally
+                If AuthlogReader IsNot Nothing Then AuthlogReader.Close()
+                TheConnection.Close()
+            End Try
             Return True
         End Function
 
@@ -561,14 +566,16 @@ Namespace Daltedex.Business.TK
             End If
             Log.WriteEntry("Connect to Sql Server : " & TheInterface.SQLServerName & " Successfully", System.Diagnostics.SourceLevels.Critical)
 
+            Dim AuthlogReader As SqlDataReader = Nothing
+            Try
             Dim InOutDevices As List(Of TKDevice) = GetInOutDevices(ClusterCode)
 
             Dim DevicesIn As List(Of String) = GetInDevices(ClusterCode).Select(Function(x) CStr(x.DeviceNumber)).ToList
             Dim DevicesOut As List(Of String) = GetOutDevices(ClusterCode).Select(Function(x) CStr(x.DeviceNumber)).ToList
 
-            ' Without an in/out device list there are no terminals to filter on, so nothing is
-            ' read.
-            If InOutDevices Is Nothing Then
+            ' Without an in/out device list, or with an empty one, there are no terminals to
+            ' filter on, so nothing is read.
+            If InOutDevices Is Nothing OrElse InOutDevices.Count = 0 Then
                 Return False
             End If
             ' Device numbers pass through CInt, so only integers reach the IN list (for example
@@ -577,7 +584,7 @@ Namespace Daltedex.Business.TK
             Dim Command As New SqlCommand
             Command.CommandText = "SELECT TransactionTime, UserID, TerminalID, AuthType, AuthResult, FunctionKey FROM NGAC_AUTHLOG WHERE TerminalID IN( " & DevicesList & ")"
             Command.Connection = TheConnection
-            Dim AuthlogReader As SqlDataReader = Command.ExecuteReader
+            AuthlogReader = Command.ExecuteReader
             Log.WriteEntry("Read From NGAC_AUTHLOG Table", System.Diagnostics.SourceLevels.Critical)
             While AuthlogReader.Read
                 ' Each row has its own Try, so a bad row is logged and reading goes on with the
@@ -596,7 +603,10 @@ Namespace Daltedex.Business.TK
             End While
             Log.WriteEntry("End", System.Diagnostics.SourceLevels.Critical)
 
-            TheConnection.Close()
+            Finally
+                If AuthlogReader IsNot Nothing Then AuthlogReader.Close()
+                TheConnection.Close()
+            End Try
             Return True
         End Function
 
@@ -1549,10 +1559,12 @@ Namespace Daltedex.Business.TK
 
             ' A missing file is only logged; it adds no summary entry.
             If My.Computer.FileSystem.FileExists(FilePath) Then
+                Dim CallerPropertyCode As String = PropertyCode
                 fReader = New System.IO.StreamReader(FilePath)
                 Log.WriteEntry("Start reading File: " & FilePath, System.Diagnostics.SourceLevels.Critical)
                 While fReader.EndOfStream = False
                     ln = fReader.ReadLine
+                    PropertyCode = CallerPropertyCode
                     Try
                         Log.WriteEntry("Read Record : " & ln, System.Diagnostics.SourceLevels.Critical)
                         ' Blank lines are skipped without a summary entry.
@@ -1598,8 +1610,9 @@ Namespace Daltedex.Business.TK
                                     Dim TheEmployee As Employee = GetEmployeeByTKNumber(ClusterCode, TKNumber)
                                     EmployeeNumber = TheEmployee.EmployeeNumber
                                     ' This overwrites the PropertyCode parameter for the rest of
-                                    ' this line and for every later line of the file. It also
-                                    ' changes the property that checks in later fields use.
+                                    ' this line; the next line starts again from the caller's
+                                    ' property. It also changes the property that checks in
+                                    ' later fields use.
                                     PropertyCode = TheEmployee.PropertyCode
                                 ' "Date" and "DateIn" both fill InDate, so a layout with both
                                 ' keeps whichever comes later in the details.
@@ -1676,7 +1689,9 @@ Namespace Daltedex.Business.TK
                 Log.WriteEntry("Interface file path : " & FilePath & " does not exists", System.Diagnostics.SourceLevels.Critical)
                 Exit Sub
             End If
+            Dim CallerPropertyCode As String = PropertyCode
             For Each ln As String In System.IO.File.ReadAllLines(FilePath)
+                PropertyCode = CallerPropertyCode
                 Try
                     If String.IsNullOrEmpty(ln) Then Continue For
                     Dim EmployeeNumber As String = "", TKNumber As String = "", InDevice As String = "", OutDevice As String = "", RecordType As String = ""
