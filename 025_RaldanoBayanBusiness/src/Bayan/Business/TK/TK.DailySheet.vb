@@ -155,7 +155,9 @@ Namespace Bayan.Business.TK
                 Log.WriteEntry("Interface file path : " & FilePath & " does not exists", System.Diagnostics.SourceLevels.Critical)
                 Exit Sub
             End If
+            Dim CallerPropertyCode As String = PropertyCode
             For Each ln As String In System.IO.File.ReadAllLines(FilePath)
+                PropertyCode = CallerPropertyCode
                 Try
                     If String.IsNullOrEmpty(ln) Then Continue For
                     Dim EmployeeNumber As String = "", TKNumber As String = "", InDevice As String = "", OutDevice As String = "", RecordType As String = ""
