@@ -1091,9 +1091,17 @@ Namespace Daltedex.Business.TK
             Return False
         End If
 
-        ' CInt throws on a non-numeric DeviceNumber instead of returning False. A decimal string
+        ' A non-numeric DeviceNumber makes the record invalid. A decimal string
         ' is rounded to the nearest integer.
-        Dim Device As Entities.Extensions.Views.Setup.Scouter.Device = Me.GetST.GetTimeKeepingDeviceView(ClusterCode, CInt(DeviceNumber))
+        Dim DeviceNumberValue As Integer
+        Try
+            DeviceNumberValue = CInt(DeviceNumber)
+        Catch ex As Exception
+            Log.WriteEntry("Inavlid Record, Device Number " & DeviceNumber & " is not a valid number", EventLogEntryType.Information)
+            Me.AppendToSummaryLog(TKSummaryList, TKRecordString, "Invalid", "Device Number " & DeviceNumber & " is not a valid number", "", "")
+            Return False
+        End Try
+        Dim Device As Entities.Extensions.Views.Setup.Scouter.Device = Me.GetST.GetTimeKeepingDeviceView(ClusterCode, DeviceNumberValue)
         If Device Is Nothing Then
             Log.WriteEntry("Inavlid Record, Device with Number " & DeviceNumber & " does not exists", EventLogEntryType.Information)
             Me.AppendToSummaryLog(TKSummaryList, TKRecordString, "Invalid", "Device with Number " & DeviceNumber & " does not exists", "", "")
