@@ -975,7 +975,7 @@ Namespace Daltedex.Business.TK
                         ' still open or ends at or after it. Only the first match in list order is
                         ' used.
                         OldTKRecord = (From s In TKRecordsList Where s.ClusterCode = ClusterCode And s.PropertyCode = PropertyCode And s.EmployeeNumber = EmployeeNumber _
-                                       And s.StartDate <= NewTKRecord.StartDate And (s.EndDate = Nothing Or (s.EndDate Is Nothing Or s.EndDate >= NewTKRecord.StartDate))).FirstOrDefault
+                                       And s.StartDate <= NewTKRecord.StartDate And (s.EndDate = Date.MinValue Or (s.EndDate Is Nothing Or s.EndDate >= NewTKRecord.StartDate))).FirstOrDefault
 
                         ' A running record is closed by this punch. Otherwise the punch opens a
                         ' new attendance record.
@@ -996,7 +996,7 @@ Namespace Daltedex.Business.TK
                             Log.WriteEntry("The TKrecord is Valid ...")
                             ' Open record of this employee, or Nothing if none is open.
                             LastAttendanceTkRecord = (From s In TKRecordsList Where s.ClusterCode = ClusterCode And s.PropertyCode = PropertyCode And s.EmployeeNumber = EmployeeNumber _
-                                                           And s.EndDate Is Nothing).FirstOrDefault
+                                                           And (s.EndDate Is Nothing Or s.EndDate = Date.MinValue)).FirstOrDefault
                             'Close this leave which is not full record and it in with a leave full record
                             CloseRecord(ClusterCode, PropertyCode, NewTKRecord, LastAttendanceTkRecord, InRecordCode, OutRecordCode, TKRecordsList, True)
                             Log.WriteEntry("Auto Close last attendance record and add new leave record")
@@ -1011,7 +1011,7 @@ Namespace Daltedex.Business.TK
                             ' Only an open leave record with the same leave in or out code is
                             ' closed here.
                             OldLeaveTKRecord = (From s In TKRecordsList Where s.ClusterCode = ClusterCode And s.PropertyCode = PropertyCode And s.EmployeeNumber = EmployeeNumber _
-                                           And s.EndDate Is Nothing And (s.RecordType = InterfaceLeave.InRecordCode Or s.RecordType = InterfaceLeave.OutRecordCode)).FirstOrDefault
+                                           And (s.EndDate Is Nothing Or s.EndDate = Date.MinValue) And (s.RecordType = InterfaceLeave.InRecordCode Or s.RecordType = InterfaceLeave.OutRecordCode)).FirstOrDefault
                             Log.WriteEntry("Close last Leave record and open new attendance")
                             CloseRecord(ClusterCode, PropertyCode, NewTKRecord, OldLeaveTKRecord, InRecordCode, OutRecordCode, TKRecordsList, True)
                             ' Rebuilds the record with InRecordCode as record type, so the entry
