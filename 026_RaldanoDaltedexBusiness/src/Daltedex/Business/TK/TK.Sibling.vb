@@ -854,7 +854,7 @@ Namespace Daltedex.Business.TK
                     End If
                     ' An auto-close at maximum hours ends the record at the expected end and
                     ' clears the end device.
-                    UpdateTKRecord(TkRecord, StartTime, ExpectedEndDate, VacationTypeCode, StartDeviceNumber, Nothing, True, True, Nothing, False)
+                    UpdateTKRecord(TkRecord, StartTime, ExpectedEndDate, VacationTypeCode, StartDeviceNumber, Nothing, True, True, Nothing, Commit)
                 Else
 
                     ' EndTime is nullable, so when it is Nothing this comparison is not True and
@@ -862,7 +862,7 @@ Namespace Daltedex.Business.TK
                     If EndTime > ExpectedEndDate Then
                         EndTime = ExpectedEndDate
                     End If
-                    UpdateTKRecord(TkRecord, StartTime, EndTime, VacationTypeCode, StartDeviceNumber, EndDeviceNumber, True, False, Nothing, False)
+                    UpdateTKRecord(TkRecord, StartTime, EndTime, VacationTypeCode, StartDeviceNumber, EndDeviceNumber, True, False, Nothing, Commit)
                 End If
 
             Case Else
@@ -870,9 +870,9 @@ Namespace Daltedex.Business.TK
                 If MaximumHoursAutoClosed Then
                     ' Records of other types that are auto-closed at maximum hours get no end
                     ' time.
-                    UpdateTKRecord(TkRecord, StartTime, Nothing, VacationTypeCode, StartDeviceNumber, EndDeviceNumber, True, True, Nothing, False)
+                    UpdateTKRecord(TkRecord, StartTime, Nothing, VacationTypeCode, StartDeviceNumber, EndDeviceNumber, True, True, Nothing, Commit)
                 Else
-                    UpdateTKRecord(TkRecord, StartTime, EndTime, VacationTypeCode, StartDeviceNumber, EndDeviceNumber, True, AutoClosed, Nothing, False)
+                    UpdateTKRecord(TkRecord, StartTime, EndTime, VacationTypeCode, StartDeviceNumber, EndDeviceNumber, True, AutoClosed, Nothing, Commit)
                 End If
         End Select
 
