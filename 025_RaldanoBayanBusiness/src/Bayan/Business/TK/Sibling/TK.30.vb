@@ -18,7 +18,7 @@ Namespace Bayan.Business.TK
 
     ''' <summary>
     ''' Each built-in interface is processed inside its own Try. An exception in one device is
-    ''' swallowed without logging, and the loop moves on to the next interface.
+    ''' logged, and the loop moves on to the next interface.
     ''' </summary>
     Private Sub HandleBuildInInterfaces(ClusterCode As String, PropertyCode As String, TKInterfaces As List(Of TKInterface), _
                                         TKRecordsList As List(Of TKRecords), TKSummaryList As List(Of TKSummary))
@@ -87,6 +87,7 @@ Namespace Bayan.Business.TK
                 End If
 1:
             Catch ex As Exception
+                Log.WriteEntry("Error: " & ex.Message)
             End Try
 
         Next
@@ -228,7 +229,8 @@ Namespace Bayan.Business.TK
         If AccessDBConnect(cn, TheInterface.FilePath, TheInterface.FilePassword) Then
             Log.WriteEntry("Connect to : " & TheInterface.FilePath & " Successfully")
             Dim cmd As New OleDbCommand
-            Dim rd As OleDbDataReader
+            Dim rd As OleDbDataReader = Nothing
+            Try
             ' Add SQL Script to select data from the Table.
             cmd.CommandText = "SELECT  C_Date, C_Time, L_TID, L_UID, L_Mode FROM tEnter WHERE L_UID > 0 and ( L_Mode = " _
                               & CInt(InRecordCode) & " or L_Mode = " & CInt(OutRecordCode) & " )"
@@ -254,7 +256,10 @@ Namespace Bayan.Business.TK
                 End Try
             End While
             Log.WriteEntry("End")
-            cn.Close()
+            Finally
+                If rd IsNot Nothing Then rd.Close()
+                cn.Close()
+            End Try
             Return True
         Else
             Log.WriteEntry("Failed To connect to : " & TheInterface.FilePath)
