@@ -21,13 +21,13 @@ Namespace Bayan.Business.TK
       Dim isClosedMonth = False
       ' With no end date, the period's end year and month are checked against StartDate_ as well.
       If Not EndDate_.HasValue Then
-        isClosedMonth = da.Where(Function(i) (i.StartDate.Year >= StartDate_.Value.Year) AndAlso i.StartDate.Month >= StartDate_.Value.Month AndAlso
-                               (i.EndDate.Year <= StartDate_.Value.Year) AndAlso i.EndDate.Month <= StartDate_.Value.Month).Any
+        isClosedMonth = da.Where(Function(i) (i.StartDate.Year * 12 + i.StartDate.Month >= StartDate_.Value.Year * 12 + StartDate_.Value.Month) AndAlso
+                               (i.EndDate.Year * 12 + i.EndDate.Month <= StartDate_.Value.Year * 12 + StartDate_.Value.Month)).Any
 
 
       Else
-        isClosedMonth = da.Where(Function(i) (i.StartDate.Year >= StartDate_.Value.Year) AndAlso i.StartDate.Month >= StartDate_.Value.Month AndAlso
-                               (i.EndDate.Year <= EndDate_.Value.Year) AndAlso i.EndDate.Month <= EndDate_.Value.Month).Any
+        isClosedMonth = da.Where(Function(i) (i.StartDate.Year * 12 + i.StartDate.Month >= StartDate_.Value.Year * 12 + StartDate_.Value.Month) AndAlso
+                               (i.EndDate.Year * 12 + i.EndDate.Month <= EndDate_.Value.Year * 12 + EndDate_.Value.Month)).Any
       End If
       ' Any matching posted period blocks the update.
       If isClosedMonth Then
