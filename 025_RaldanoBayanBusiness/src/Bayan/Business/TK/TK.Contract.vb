@@ -114,7 +114,7 @@ Namespace Bayan.Business.TK
                 Record.VacationAddedByHR = True
                 Record.Approved = True
                 Record.ApprovedBy = UserID
-                Record.ApprovedOn = TargetDate
+                Record.ApprovedOn = Now
                 Record.Posted = True
             End If
             UpdateEmployeeAttendaceSheet(Record, Commit)
