@@ -20,9 +20,9 @@ Namespace Daltedex.Business.TK
 
         Private Function GetEmployeesWithDebitVacationForPopulateDailySheet(ClusterCode As String, PropertyCode As String, IncludeArchived As String, FromDate As Date, ToDate As Date) As IQueryable(Of Employee)
             Dim Employees = GetST.GetEmployees(ClusterCode, PropertyCode, IncludeArchived)
-            ' Only vacations that start inside the range, inclusive, count. A vacation that starts
-            ' earlier but overlaps the range is not matched.
-            Return Employees.Where(Function(employee) employee.EmployeeVacations.Where(Function(vacation) vacation.Credit = False AndAlso vacation.AdjustmentFlag = "N" AndAlso vacation.EndDate.HasValue AndAlso (vacation.StartDate >= FromDate AndAlso vacation.StartDate <= ToDate)).Count > 0)
+            ' A vacation counts when any of its days falls inside the range, inclusive, as in
+            ' UpdateVacationDaysInDailySheet.
+            Return Employees.Where(Function(employee) employee.EmployeeVacations.Where(Function(vacation) vacation.Credit = False AndAlso vacation.AdjustmentFlag = "N" AndAlso vacation.EndDate.HasValue AndAlso (vacation.StartDate <= ToDate AndAlso vacation.EndDate >= FromDate)).Count > 0)
         End Function
 
         Private Function GetPopulateDailySheetCommandText(ClusterCode As String, PropertyCode As String, DateList As List(Of String), IncludeArchived As Boolean, EmployeeNumber As String) As String
