@@ -148,4 +148,14 @@ Public Class TKTests
         Assert.Empty(TestData.Stored(Of TKRecord)(ConnStr))
     End Sub
 
+    ''' <summary>A posted December 2023 and a New Year's Eve night record from 22:00 on the 31st to 06:00 on 01/01/2024.</summary>
+    <Fact>
+    Public Sub InsertTKAttendanceRecord_refuses_a_record_of_a_posted_month_that_runs_into_the_next_year()
+        TestData.Add(ConnStr, New PayrollMonth With {.ClusterCode = C, .PropertyCode = P, .PayMonth = "12/2023", .Posted = True,
+                                                     .FirstDate = #12/1/2023#, .LastDate = #12/31/2023#, .StartDate = #12/1/2023#, .EndDate = #12/31/2023#,
+                                                     .MonthCalendarDays = 31, .MonthPayrollDays = 30, .MonthVacationDays = 31})
+        Assert.Throws(Of Exception)(Sub() Call New TKService(ConnStr).InsertTKAttendanceRecord(Record(#12/31/2023 10:00:00 PM#, #1/1/2024 6:00:00 AM#)))
+        Assert.Empty(TestData.Stored(Of TKRecord)(ConnStr))
+    End Sub
+
 End Class
