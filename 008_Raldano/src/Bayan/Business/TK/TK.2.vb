@@ -8,7 +8,7 @@ Namespace Bayan.Business.TK
     Partial Public Class TK
         Inherits BusinessManagerBase
         Implements ITK
-        Private UnitIDsList As List(Of Int32)
+        Private UnitIDsList As New List(Of Int32)
         ''' <summary>
         ''' Recursively adds only leaf units under UnitIDPrm; a unit with children is never added
         ''' itself. Example: 1 has children 2 (leaf) and 3, and 3 has child 4, so 2 and 4 are added.
