@@ -90,4 +90,19 @@ Public Class PRSheetsTests
         Assert.Single(TestData.Stored(Of MonthlyPayroll)(ConnStr))
     End Sub
 
+    <Fact>
+    Public Sub UpdateOvertime_of_accrued_hours_credits_the_new_days_once()
+        Using Cxt As New Raldano.Daltedex.EntityFramework.DaltedexEntities(ConnStr)
+            Cxt.Set(Of AttendanceSetup)().Single().OvertimeVacationTypeCode = "OT"
+            Cxt.Set(Of AttendanceSetup)().Single().AccruedMultipleVacationTypeCode = "OT"
+            Cxt.SaveChanges()
+        End Using
+        TestData.Add(ConnStr, New VacationType With {.ClusterCode = C, .PropertyCode = P, .VacationTypeCode = "OT", .VacationTypeName = "Overtime days"})
+        Dim Service As New PRService(ConnStr)
+        Service.InsertOvertime(C, P, "01/2024", #1/10/2024#, "D1", E, "N", 1.5D, 6.25D, 6D, True, True)
+        Assert.Equal(0.75D, TestData.Stored(Of EmployeeVacation)(ConnStr).Single(Function(V) V.AdjustmentFlag = "T").VacationDays)
+        Call New PRService(ConnStr).UpdateOvertime(C, P, "01/2024", #1/10/2024#, "D1", E, E, "N", 1.5D, 6.25D, 4D, True, True)
+        Assert.Equal(0.5D, TestData.Stored(Of EmployeeVacation)(ConnStr).Single(Function(V) V.AdjustmentFlag = "T").VacationDays)
+    End Sub
+
 End Class
