@@ -165,4 +165,20 @@ Public Class PRTests
         Assert.Equal(50D, Payroll.IncomeTax)
     End Sub
 
+    <Fact>
+    Public Sub StartEmployeeTerminationCalculation_exempts_a_property_allowance_that_pays_for_no_dependants()
+        SeedTaxAndSocialSecurity()
+        Using Cxt As New Raldano.Daltedex.EntityFramework.DaltedexEntities(ConnStr)
+            Cxt.Set(Of IncomeTaxSetup)().Single().Rule1409IncludedAllowanceRuleNumber = 5
+            Cxt.SaveChanges()
+        End Using
+        ' Transport 100 for every employee of the property, wholly exempt by rule 5 (no cap set).
+        TestData.Add(ConnStr, New Allowance With {.ClusterCode = C, .PropertyCode = P, .AllowanceCode = "TRN", .AllowanceName = "Transport", .TaxRuleNumber = 5},
+                     New PropertyAllowance With {.ClusterCode = C, .PropertyCode = P, .RuleNumber = 1, .AllowanceCode = "TRN", .AllowanceAmount = 100D, .StartDate = #1/1/2020#},
+                     New IncomeTaxExemptionType With {.ClusterCode = C, .ExemptionTypeID = 1, .ExemptionTypeName = "Allowances"})
+        Assert.True(Calculate().Calculated)
+        Assert.Equal(100D, TestData.Stored(Of MonthlyPayrollAllowance)(ConnStr).Single(Function(A) A.AllowanceCode = "TRN").TotalAmount)
+        Assert.Equal(-100D, TestData.Stored(Of MonthlyPayrollTaxCalculation)(ConnStr).Single(Function(T) T.RecordType = "E" AndAlso T.AllowanceCode = "TRN").ExemptionAmount)
+    End Sub
+
 End Class
