@@ -156,7 +156,7 @@ Namespace Daltedex.Business.PR
             If RecurringAllowance IsNot Nothing Then
                 ' IncludedDependants is a comma-separated list; every entry must convert with
                 ' CInt, which throws otherwise.
-                DependantNumbers = RecurringAllowance.IncludedDependants.Split(",").Select(Function(DpTNumber) CInt(DpTNumber)).ToList
+                DependantNumbers = If(RecurringAllowance.IncludedDependants, String.Empty).Split(New Char() {CChar(",")}, StringSplitOptions.RemoveEmptyEntries).Select(Function(DpTNumber) CInt(DpTNumber)).ToList
                 DependantsExemptionAmount = GetAllowanceDependantsSocialSecurityExemptionAmount(Employee, PayrollMonth, AllowanceCode, DependantNumbers, EmployeeExchangeRate)
             End If
 
