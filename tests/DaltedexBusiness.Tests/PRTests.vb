@@ -181,4 +181,16 @@ Public Class PRTests
         Assert.Equal(-100D, TestData.Stored(Of MonthlyPayrollTaxCalculation)(ConnStr).Single(Function(T) T.RecordType = "E" AndAlso T.AllowanceCode = "TRN").ExemptionAmount)
     End Sub
 
+    <Fact>
+    Public Sub StartEmployeeTerminationCalculation_zeroes_the_vacation_balance()
+        ' A credit of 10 days of annual leave, unpaid at termination.
+        TestData.Add(ConnStr, New VacationType With {.ClusterCode = C, .PropertyCode = P, .VacationTypeCode = "AN", .VacationTypeName = "Annual"},
+                     New EmployeeVacation With {.ClusterCode = C, .PropertyCode = P, .EmployeeNumber = E, .VacationTypeCode = "AN", .AdjustmentFlag = "C",
+                                                .StartDate = #1/1/2024#, .VacationDays = 10D, .Credit = True, .AddedBySystem = True})
+        Calculate()
+        Dim Vacations = TestData.Stored(Of EmployeeVacation)(ConnStr).Where(Function(V) V.VacationTypeCode = "AN").ToList
+        Assert.Equal(-10D, Vacations.Single(Function(V) V.AdjustmentFlag = "H").VacationDays)
+        Assert.Equal(0D, Vacations.Sum(Function(V) V.VacationDays))
+    End Sub
+
 End Class
