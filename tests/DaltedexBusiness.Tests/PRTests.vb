@@ -193,4 +193,17 @@ Public Class PRTests
         Assert.Equal(0D, Vacations.Sum(Function(V) V.VacationDays))
     End Sub
 
+    <Fact>
+    Public Sub StartEmployeeTerminationCalculation_of_an_employee_without_a_basic_salary_pays_his_allowances()
+        Using Cxt As New Raldano.Daltedex.EntityFramework.DaltedexEntities(ConnStr)
+            Cxt.Set(Of Employee)().Single().CurrentBasicSalary = Nothing
+            Cxt.SaveChanges()
+        End Using
+        ' Cost of living, 10% of the basic salary for every employee of the property.
+        TestData.Add(ConnStr, New Allowance With {.ClusterCode = C, .PropertyCode = P, .AllowanceCode = "COL", .AllowanceName = "Cost of living"},
+                     New PropertyAllowance With {.ClusterCode = C, .PropertyCode = P, .RuleNumber = 1, .AllowanceCode = "COL", .PercentOfBasic = True, .AllowanceAmount = 10D, .StartDate = #1/1/2020#})
+        Assert.True(Calculate().Calculated)
+        Assert.Equal(300D, TestData.Stored(Of MonthlyPayrollAllowance)(ConnStr).Single(Function(A) A.AllowanceCode = "HSG").TotalAmount)
+    End Sub
+
 End Class
