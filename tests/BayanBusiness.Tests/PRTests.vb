@@ -186,6 +186,30 @@ Public Class PRTests
     End Sub
 
     ''' <summary>
+    ''' A loan of 1300 at 100 a month from January 2024 has installments in January 2024 and January
+    ''' 2025: the month's payroll takes only this January's 100 under the loan type's deduction. The
+    ''' loan's remaining amount, which the posting leaves empty, is set to its amount.
+    ''' </summary>
+    <Fact>
+    Public Sub LoanInstallmentIsDeductedInItsOwnMonthAndYearOnly()
+        TestData.Add(ConnStr, New Deduction With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .DeductionCode = "LN", .DeductionName = "Loan"},
+                     New LoanType With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .LoanTypeID = 1, .LoanTypeName = "Personal", .DeductionCode = "LN"},
+                     New WFRequest With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .RequestID = 1, .RequestTypeID = 1, .EmployeeNumber = "000002", .RequestDate = #1/5/2024#, .RequestStateCode = "A"})
+        Dim Service As Raldano.Bayan.Interfaces.PR.IPR = New PR(ConnStr)
+        Service.PostLoanRequest(TestData.Cluster, TestData.Prop, "000002", 1, New Raldano.Bayan.Entities.Extensions.WFRequests.LoanRequest With {
+                                .InstallmentStartDate = #1/1/2024#, .LoanTypeID = 1, .LoanAmount = 1300D, .MonthlyPayment = 100D}, True)
+        Using Cxt As New BayanEntities(ConnStr)
+            Cxt.Set(Of Loan)().Single().RemainingAmount = 1300D
+            Cxt.SaveChanges()
+        End Using
+
+        Dim Payroll As MonthlyPayroll = Calculate()
+
+        Assert.Equal(100D, Payroll.MonthlyPayrollDeductions.Single(Function(D) D.DeductionCode = "LN").TotalAmount)
+        Assert.Equal(1050D, Payroll.NetSalary)
+    End Sub
+
+    ''' <summary>
     ''' The payroll voucher of the calculated month, with the payroll voucher type, the given account
     ''' mappings and the accounts SetAccounts gives the voucher setup.
     ''' </summary>
