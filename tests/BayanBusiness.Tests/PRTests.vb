@@ -187,8 +187,7 @@ Public Class PRTests
 
     ''' <summary>
     ''' A loan of 1300 at 100 a month from January 2024 has installments in January 2024 and January
-    ''' 2025: the month's payroll takes only this January's 100 under the loan type's deduction. The
-    ''' loan's remaining amount, which the posting leaves empty, is set to its amount.
+    ''' 2025: the month's payroll takes only this January's 100 under the loan type's deduction.
     ''' </summary>
     <Fact>
     Public Sub LoanInstallmentIsDeductedInItsOwnMonthAndYearOnly()
@@ -198,10 +197,6 @@ Public Class PRTests
         Dim Service As Raldano.Bayan.Interfaces.PR.IPR = New PR(ConnStr)
         Service.PostLoanRequest(TestData.Cluster, TestData.Prop, "000002", 1, New Raldano.Bayan.Entities.Extensions.WFRequests.LoanRequest With {
                                 .InstallmentStartDate = #1/1/2024#, .LoanTypeID = 1, .LoanAmount = 1300D, .MonthlyPayment = 100D}, True)
-        Using Cxt As New BayanEntities(ConnStr)
-            Cxt.Set(Of Loan)().Single().RemainingAmount = 1300D
-            Cxt.SaveChanges()
-        End Using
 
         Dim Payroll As MonthlyPayroll = Calculate()
 

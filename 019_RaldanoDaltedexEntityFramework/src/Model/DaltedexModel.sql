@@ -1803,7 +1803,7 @@ CREATE TABLE [Loans] (
   [LoanAmount] decimal NOT NULL,
   [MonthlyInstallmentAmount] decimal NOT NULL,
   [PaidAmount] decimal NOT NULL,
-  [RemainingAmount] decimal,
+  [RemainingAmount] decimal GENERATED ALWAYS AS ([LoanAmount] - [PaidAmount]),
   [Active] bit NOT NULL,
   [WFRequestID] integer,
   PRIMARY KEY ([ClusterCode], [PropertyCode], [LoanID])
