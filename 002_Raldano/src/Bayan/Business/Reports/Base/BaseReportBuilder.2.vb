@@ -29,7 +29,7 @@ Namespace Bayan.Business.Reports
             Dim myReport As New StiReport
             If TotalWidth < 21 Then
                 myReport.Load(Raldano.Bayan.Reports.Functions.GetReportTemplates(ReportOrientation.Portrait))
-            ElseIf TotalWidth > 21 AndAlso TotalWidth < 29.7 Then
+            ElseIf TotalWidth > 21 AndAlso TotalWidth <= 29.7 Then
                 myReport.Load(Raldano.Bayan.Reports.Functions.GetReportTemplates(ReportOrientation.Landscape))
             Else
                 'Cusome Page Size
