@@ -509,13 +509,15 @@ Namespace Bayan.Business.Reports
             Dim EmptyMainDataBand As Boolean = True
 
             ' Kept after the summarized/detailed switching, so any of those panels inside the main
-            ' data band are read with their final Enabled state. The flag ends as the Enabled
-            ' state of the last panel found, or stays True when the band holds no panels.
+            ' data band are read with their final Enabled state. The flag ends True when any
+            ' panel found is enabled, or stays True when the band holds no panels.
+            Dim PanelFound As Boolean = False
             For Each HideBandComponent As StiComponent In (From x As StiComponent In _
                                                 MainDataBand.GetComponentsList _
                                     Where TypeOf (x) Is StiPanel Select x)
 
-                EmptyMainDataBand = False
+                If Not PanelFound Then EmptyMainDataBand = False
+                PanelFound = True
                 EmptyMainDataBand = EmptyMainDataBand Or HideBandComponent.Enabled
 
             Next
