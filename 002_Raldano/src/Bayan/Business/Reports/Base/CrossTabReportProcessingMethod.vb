@@ -193,13 +193,13 @@ Namespace Bayan.Business.Reports
         End Function
 
         ''' <summary>
-        ''' Counts only the rows that get filled: visible detail tabs (none when summarized), group
+        ''' Counts only the rows that get filled: detail tabs (none when summarized), group
         ''' details, matching group tabs and used user groups. The gap to GetMaxIndex is the number
         ''' of rows blanked at the end of SetCorssTabComponents.
         ''' </summary>
         Friend Function GetActualMaxIndex() As Integer
             Dim maxIndex As Integer = 0
-            If Not Me.SummarizedReport Then maxIndex += DetailTabs.FindAll(Function(x) Not x.Hide).Count
+            If Not Me.SummarizedReport Then maxIndex += DetailTabs.Count
             If Me.SummarizedReport Then
                 maxIndex += GroupDetailTabs.FindAll(Function(x) (x.GroupBy And Me.GroupByOption) <> 0).Count
             Else
