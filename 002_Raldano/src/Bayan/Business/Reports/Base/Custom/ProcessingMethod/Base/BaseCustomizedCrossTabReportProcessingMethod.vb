@@ -463,7 +463,7 @@ Namespace Bayan.Business.Reports.Custom.ProcessingMethod.Base
 
                     Condition += "GroupBy = """ + Components(Level - 1).FieldType.ToString + """ ,iif(DisplayAlternateNames," + FieldNameAlternate + "," + FieldNameDefault + ")"
                 Else
-                    FieldName = Components(index - MaxGroupIndex + Level).FieldName.ToString
+                    FieldName = MainDataSourceName + "." + Components(index - MaxGroupIndex + Level).FieldName.ToString
                     Condition += "GroupBy = """ + Components(Level - 1).FieldType.ToString + """ ," + FieldName
                 End If
             Else
