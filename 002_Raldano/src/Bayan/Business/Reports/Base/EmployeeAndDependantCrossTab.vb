@@ -261,7 +261,6 @@ Namespace Bayan.Business.Reports
                     ' Row4's value and display expressions are not set here, so they keep what the
                     ' template defines. Its total is switched off.
                     CrossRow = CType(Me.Report.GetComponents("Cross_Tab1_Row4"), StiCrossRow)
-                    CrossText.Text.Value = Me.Lexicon.GetLexiconText("Total")
                     CrossRow.ShowTotal = False
 
                     Me.ApplyStyle(CrossRow, CellSize.CellTypeEnum.Data, 0)
