@@ -242,6 +242,12 @@ Namespace Bayan.Business.Reports
             End Get
         End Property
 
+        Public Overrides ReadOnly Property FormatString As String
+            Get
+                Return Helper.GetStringFormatExpression(Helper.StringFormatEnum.DateFormat)
+            End Get
+        End Property
+
         Public Overrides ReadOnly Property GetCellSize() As CellSize
             Get
                 If _CellSize Is Nothing Then
