@@ -46,12 +46,12 @@ Public Class EmployeeStartDateDetailTab : Inherits DetailTab
     End Property
 
     ''' <summary>
-    ''' The getter always builds the date format through Helper. A value assigned here goes to the
-    ''' base and does not change what this getter returns.
+    ''' Returns the date format given to the constructor. A value assigned here goes to the base
+    ''' and is not returned by this getter.
     ''' </summary>
     Public Overrides Property FormatString() As String
         Get
-            Return Helper.GetStringFormatExpression(Helper.StringFormatEnum.DateFormat, Nothing)
+            Return Me._DateFormat
         End Get
         Set(ByVal value As String)
             MyBase.FormatString = value
