@@ -179,10 +179,9 @@ Public Class StatusChangeRequestReport
             If ReaguestView.ContractMaritalStatusCodeOld IsNot Nothing Then
                 ' Marital states are looked up by cluster only, without the property code.
                 Dim ContractMaritalStatusOld = ST.GetMaritalState(ClusterCode, ReaguestView.ContractMaritalStatusCodeOld)
-                ' GetEmployee's result is used without a null check, so the employee must exist
-                ' whenever an old marital code is set. Only gender "F" or "M" picks a name; any
-                ' other code, or none, keeps the marital code but leaves both names empty.
-                Dim Gender = ST.GetEmployee(ClusterCode, PropertyCode, ReaguestView.EmployeeNumber).GenderCode
+                ' Only gender "F" or "M" picks a name; any other code, or none (also when the
+                ' employee is not found), keeps the marital code but leaves both names empty.
+                Dim Gender = ST.GetEmployee(ClusterCode, PropertyCode, ReaguestView.EmployeeNumber)?.GenderCode
                 If ContractMaritalStatusOld IsNot Nothing AndAlso Gender IsNot Nothing AndAlso Gender = "F" Then
                     ReaguestView.ContractMaritalStatusNameOld = ContractMaritalStatusOld.MaritalStateNameF
                     ReaguestView.ContractMaritalStatusNameAlternateOld = ContractMaritalStatusOld.MaritalStateNameAlternateF
@@ -195,7 +194,7 @@ Public Class StatusChangeRequestReport
             If ReaguestView.ContractMaritalStatusCodeNew IsNot Nothing Then
                 Dim ContractMaritalStatusNew = ST.GetMaritalState(ClusterCode, ReaguestView.ContractMaritalStatusCodeNew)
                 ' Same lookup and gender rule as for the old status, run again for the new code.
-                Dim Gender = ST.GetEmployee(ClusterCode, PropertyCode, ReaguestView.EmployeeNumber).GenderCode
+                Dim Gender = ST.GetEmployee(ClusterCode, PropertyCode, ReaguestView.EmployeeNumber)?.GenderCode
                 If ContractMaritalStatusNew IsNot Nothing AndAlso Gender IsNot Nothing AndAlso Gender = "F" Then
                     ReaguestView.ContractMaritalStatusNameNew = ContractMaritalStatusNew.MaritalStateNameF
                     ReaguestView.ContractMaritalStatusNameAlternateNew = ContractMaritalStatusNew.MaritalStateNameAlternateF
