@@ -36,8 +36,8 @@ Namespace Daltedex.Business.Reports
         Public Overrides Function getDatasource() As System.Collections.Generic.List(Of System.Collections.IEnumerable)
             If Not ValidFilters Then Throw New Entities.Extensions.ReportException()
             Dim result As List(Of System.Collections.IEnumerable) = New List(Of System.Collections.IEnumerable)
-            ' Requests is filled here and never cleared, so each call appends another set of rows
-            ' to the same list.
+            ' Requests starts from an empty list on each call, so rows are built afresh.
+            Requests = New List(Of Views.BuiltIn.Workflow.WarningRequest)
             FillWarningRequestDetails()
             result.Add(Requests)
             result.Add(RequestCustomFields)
