@@ -32,8 +32,8 @@ Namespace Daltedex.Business.Reports
 
             Dim DataSourceList As New List(Of System.Collections.IEnumerable)
 
-            ' Each call appends to Requests and never clears it, so a second call on the same
-            ' instance repeats every request row.
+            ' Requests starts from an empty list on each call, so rows are built afresh.
+            Requests = New List(Of Raldano.Daltedex.Business.Reports.Views.BuiltIn.Workflow.SalaryAdvanceRequest)
             FillSalaryAdvanceRequestDetails()
             ' The data sources are added in a fixed order: the request, custom fields, signatures,
             ' employee details, signer details, then the property.
