@@ -41,7 +41,10 @@ Partial Public Class VacationRequestReport : Inherits WFRequestReportBase
         Dim DS As New List(Of IEnumerable)
 
         ' Must run before the lists are added below: the loop fills Requests, RequestDetails and
-        ' RequestCustomFields.
+        ' RequestCustomFields, each started from an empty list on each call.
+        Requests = New List(Of VacationRequest)
+        RequestDetails = New List(Of VacationRequestDetails)
+        RequestCustomFields = New List(Of WFRequests.CustomField)
         FillVacationRequestDetails()
 
         DS.Add(Requests)
