@@ -22,7 +22,7 @@ Public Class StatusChangeRequestReport
 #Region "Public Properties"
 #Region "Overrides"
     ''' <summary>
-    ''' Starts empty and only grows as FillStatusChangeRequestDetails appends to it.
+    ''' Emptied by getDatasource before FillStatusChangeRequestDetails appends to it.
     ''' </summary>
     Private Property Requests As List(Of StatusChangeRequest) = New List(Of StatusChangeRequest)
     Private Property RequestCustomFields As List(Of CustomField) = New List(Of CustomField)
@@ -51,6 +51,7 @@ Public Class StatusChangeRequestReport
         If Not ValidFilters Then Throw New ReportException
         Dim datasources = New List(Of IEnumerable)
         'Define  Data Source
+        Requests = New List(Of StatusChangeRequest)
         FillStatusChangeRequestDetails()
         datasources.Add(Requests)
         datasources.Add(RequestCustomFields)
