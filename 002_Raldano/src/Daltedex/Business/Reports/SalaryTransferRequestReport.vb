@@ -39,6 +39,7 @@ Namespace Daltedex.Business.Reports
             Dim DataSources = New List(Of IEnumerable)
             ' This must run before the list is returned, because it fills Requests in place and
             ' the list holds that same reference.
+            Requests = New List(Of Views.BuiltIn.Workflow.SalaryTransferRequest)
             FillSalaryTransferRequestDetails()
             DataSources.Add(Requests)
             DataSources.Add(RequestCustomFields)
