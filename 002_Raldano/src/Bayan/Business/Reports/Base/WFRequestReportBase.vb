@@ -122,7 +122,7 @@ Namespace Bayan.Business.Reports
                                                  .LastComment = Signature.Comments
                                              }).ToList()
 
-                    ' One DataSet is shared by every signature in the loop, not one per signature.
+                    ' The DataSet is replaced for each signature, so comments are not merged.
                     Dim t = New Data.DataSet
                     For Each itm In _RequestSignatures
                         ' Comments holds an XML history of comments; here it is reduced to the
@@ -134,10 +134,11 @@ Namespace Bayan.Business.Reports
                             ' processed, and with no resolver no external resources are fetched. A
                             ' comment that is not well-formed XML also throws from ReadXml.
                             Dim XmlSettings As New System.Xml.XmlReaderSettings With {.DtdProcessing = System.Xml.DtdProcessing.Prohibit, .XmlResolver = Nothing}
+                            t = New Data.DataSet
                             t.ReadXml(System.Xml.XmlReader.Create(Xml, XmlSettings))
-                            ' ReadXml merges every comment into the same DataSet, so Tables(0)
-                            ' keeps rows from earlier signatures and its last row is the one read
-                            ' most recently. This line needs at least one row and a "Comment"
+                            ' Each comment is read into its own DataSet, so Tables(0) holds only
+                            ' this signature's rows and its last row is the latest comment.
+                            ' This line needs at least one row and a "Comment"
                             ' column in Tables(0). If a comment yields no table, LastComment keeps
                             ' the raw XML.
                             If t.Tables.Count > 0 Then itm.LastComment = t.Tables(0).Rows(t.Tables(0).Rows.Count - 1)("Comment")
