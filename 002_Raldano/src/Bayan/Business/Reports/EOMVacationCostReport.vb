@@ -293,12 +293,11 @@ Namespace Bayan.Business.Reports
                 For Each VacationTypeObj In VacationTypeList
 
                     Dim EmployeeVacationEntitlementView As EmployeeVacationEntitlementView = Nothing
-                    Dim EmployeeEntitlementDays As Integer = 0
+                    Dim EmployeeEntitlementDays As Decimal = 0
                     ' Entitlement is optional; without an entry the rate is computed with 0
-                    ' entitlement days. CInt rounds fractional entitlement to the nearest whole
-                    ' number with halves to even, so 22.5 becomes 22.
+                    ' entitlement days. A fractional entitlement is kept as is.
                     If EmployeeVacationEntitlementDictionary.TryGetValue(EmployeeObj.EmployeeNumber & "_" & VacationTypeObj.VacationTypeCode, EmployeeVacationEntitlementView) Then
-                        EmployeeEntitlementDays = CInt(EmployeeVacationEntitlementView.EntitlementDays)
+                        EmployeeEntitlementDays = EmployeeVacationEntitlementView.EntitlementDays
                     End If
                     VacationTypeRate = GetEmployeeVacationDayRate(VacationTypeObj.CostModeCode, MonthDaysModeCode, OffDayPerMonth, EmployeeObj.MonthPayrollDays, EmployeeEntitlementDays, AmountDecimalPoints, EmployeeBasicSalary)
 
@@ -778,8 +777,8 @@ Namespace Bayan.Business.Reports
         End Class
 
         ''' <summary>
-        ''' Looked up by EmployeeNumber &amp; "_" &amp; VacationTypeCode; EntitlementDays is rounded
-        ''' with CInt before use.
+        ''' Looked up by EmployeeNumber &amp; "_" &amp; VacationTypeCode; EntitlementDays is used
+        ''' as is.
         ''' </summary>
         Class EmployeeVacationEntitlementView
             Public Property Key As String
