@@ -33,8 +33,8 @@ Public Class SpecialCharactersRemover
         For Each c As Char In test.ToCharArray()
             InputString = InputString.Replace(CStr(c), "_")
         Next
-        ' Add throws if this text was already passed to Remove.
-        MappingDictionary.Add(OldInputString, InputString)
+        ' Maps the text passed in to its cleaned text; a repeated text overwrites its entry.
+        MappingDictionary(OldInputString) = InputString
         Return InputString
     End Function
 End Class
