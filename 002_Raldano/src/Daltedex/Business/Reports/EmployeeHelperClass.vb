@@ -137,7 +137,7 @@ Namespace Daltedex.Business.Reports
                     ' Column entries are "L" plus this list's index plus one separator character,
                     ' then the property name, so "L0_Salary" copies Salary from list 0 and
                     ' "L12_Salary" skips four characters for list 12.
-                    If Str.StartsWith("L" & i.ToString) Then
+                    If Str.StartsWith("L" & i.ToString) AndAlso Str.Length > i.ToString.Length + 1 AndAlso Not Char.IsDigit(Str(i.ToString.Length + 1)) Then
                         __HashCodes.Add(Str.Substring(i.ToString.Length + 2))
                     End If
                 Next
