@@ -136,11 +136,11 @@ Public Class MonthlyCityLedgerReport
         ReportVariables.Add("IsSummarized", Helper.GetReportView(FilterCriteiraObj) = ReportType.Summarized)
 
         ' The group-by flag value is passed to the report as a plain Integer.
-        ReportVariables.Add("GroupBy", CInt(Helper.GetGroupByOption(FilterCriteiraObj).Value))
+        ReportVariables.Add("GroupBy", CInt(Helper.GetGroupByOption(FilterCriteiraObj).GetValueOrDefault()))
 
         ' True only for the summarized view combined with grouping by Employee. Other groupings in
         ' the summarized view leave it False.
-        ReportVariables.Add("SummaryByEmployee", Helper.GetReportView(FilterCriteiraObj) = ReportType.Summarized And Helper.GetGroupByOption(FilterCriteiraObj).Value = GroupByOptions.Employee)
+        ReportVariables.Add("SummaryByEmployee", Helper.GetReportView(FilterCriteiraObj) = ReportType.Summarized And Helper.GetGroupByOption(FilterCriteiraObj).GetValueOrDefault() = GroupByOptions.Employee)
     End Sub
 
     Public Overrides ReadOnly Property ReportMainTitle() As String
