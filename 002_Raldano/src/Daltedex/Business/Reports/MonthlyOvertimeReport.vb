@@ -161,10 +161,10 @@ Partial Public Class MonthlyOvertimeReport
     Public Overrides Sub RegisterVariables()
         ' Only an employee-number sort sets this True, so sorting by name passes False.
         ReportVariables.Add("SortByCode", (Helper.GetSortByOption(FilterCriteiraObj).GetValueOrDefault() = ReportSortingOption.EmployeeNumber))
-        ReportVariables.Add("GroupByDocument", (Helper.GetGroupByOption(FilterCriteiraObj).Value = GroupByOptions.Document))
+        ReportVariables.Add("GroupByDocument", (Helper.GetGroupByOption(FilterCriteiraObj).GetValueOrDefault() = GroupByOptions.Document))
         ' And evaluates both sides, so the group-by option is read even for a detailed view. The
         ' flag is True only for a summarized view grouped by employee.
-        ReportVariables.Add("SummaryByEmployee", ((Helper.GetReportView(FilterCriteiraObj) = ReportType.Summarized) And (Helper.GetGroupByOption(FilterCriteiraObj).Value = GroupByOptions.Employee)))
+        ReportVariables.Add("SummaryByEmployee", ((Helper.GetReportView(FilterCriteiraObj) = ReportType.Summarized) And (Helper.GetGroupByOption(FilterCriteiraObj).GetValueOrDefault() = GroupByOptions.Employee)))
     End Sub
 
     Public Overrides ReadOnly Property ReportMainTitle() As String
