@@ -17,7 +17,7 @@ Partial Public Module Helper
         Select Case Format
             Case StringFormatEnum.Amount
                 Return "{0:N}"
-            Case StringFormatEnum.Date
+            Case StringFormatEnum.Date, StringFormatEnum.DateFormat
                 Return "{0:dd/MM/yyyy}"
             Case StringFormatEnum.Decimal
                 ' Arg1 is the number of decimal places as text. For example, "3" gives
@@ -35,7 +35,7 @@ Partial Public Module Helper
         Select Case Format
             Case StringFormatEnum.Amount
                 Return "N"
-            Case StringFormatEnum.Date
+            Case StringFormatEnum.Date, StringFormatEnum.DateFormat
                 Return "dd/MM/yyyy"
             Case StringFormatEnum.Decimal
                 ' For example, Arg1 "2" gives "#,##0.00". The same conversion and range rules
