@@ -177,4 +177,30 @@ Public Class MoreReportTests
                      Totals.Select(Function(R) R.EmployeeNumber & "|" & R.RecordTypeLevel2Code & "|" & R.Amount.ToString("0.##")).OrderBy(Function(L) L).ToArray())
     End Sub
 
+    ' Vacations under cost mode 3 (daily wage): the day's rate is the salary over the employee's
+    ' entitlement days as stored, 22.5 here (4500 / 22.5 = 200 a day), so 7 closing days cost 1400.
+    <Fact>
+    Public Sub EOM_vacation_cost_rates_a_day_on_the_fractional_entitlement_days()
+        Dim ConnStr = NewConnectionString()
+        Seed(ConnStr, "000001")
+        Add(ConnStr,
+            New MonthDaysMode With {.ClusterCode = Cluster, .MonthDaysModeCode = "4", .MonthDaysModeName = "Thirty days"},
+            New PayrollCalculationMode With {.ClusterCode = Cluster, .CalculationModeID = 1, .CalculationModeName = "Normal"},
+            New CalendarType With {.ClusterCode = Cluster, .CalendarTypeID = 1, .CalendarTypeName = "Gregorian"},
+            New MainSetup With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .MonthCutOffDay = 31, .MonthDaysModeCode = "4", .PayrollCalculationModeID = 1, .SystemCalendarTypeID = 1},
+            New PayrollMonth With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .PayMonth = "03/2024", .FirstDate = #3/1/2024#, .LastDate = #3/31/2024#, .StartDate = #3/1/2024#, .EndDate = #3/31/2024#, .MonthPayrollDays = 30D},
+            New VacationType With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .VacationTypeCode = "AL", .VacationTypeName = "Annual leave", .Accrued = True, .CostModeCode = "3"},
+            New EmployeeVacationEntitlement With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .EmployeeNumber = "000001", .VacationTypeCode = "AL", .EntitlementDays = 22.5D},
+            PayrollRow("000001", "03/2024", "USD", 4500D),
+            New MonthlyPayrollVacation With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .PayMonth = "03/2024", .EmployeeNumber = "000001", .VacationTypeCode = "AL",
+                                             .OpenBalance = 7D, .Added = 0D, .Taken = 0D, .Paid = 0D, .Adjustment = 0D, .CloseBalance = 7D})
+        Dim Report = Prepare(New EOMVacationCostReport(ConnStr, SourceEnum.None))
+        ChooseOther(Report, VacationViewOption.ByAmount)
+        SetDate(Report, DateSelectionEnum.PayMonth, "03/2024")
+
+        Dim Close = RenderedRows(Of EOMVacationCostView)(Report, "EOMVacationCostView").Single(Function(R) R.RecordTypeLevel1Code = "AL" AndAlso R.RecordTypeLevel2Code = "8")
+
+        Assert.Equal(1400D, Close.Amount)
+    End Sub
+
 End Class
