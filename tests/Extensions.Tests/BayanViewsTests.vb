@@ -28,7 +28,7 @@ Public Class BayanViewsTests
 
     <Fact>
     Public Sub MenuRightsOrViewOnlyGivesWayToTheOtherRightAndNineWins()
-        ' 8 (view only) with 0 stays 8 and with 3 becomes 3; 9 wins over anything.
+        ' 8 (view only) with 0 stays 8 and with 3 becomes 3; 9 (add only) with 0 stays 9.
         Assert.Equal("839", MenuRights.ORLogicOperation("809", "030"))
         Assert.Equal("3", MenuRights.ORLogicOperation("8", "3"))
     End Sub
