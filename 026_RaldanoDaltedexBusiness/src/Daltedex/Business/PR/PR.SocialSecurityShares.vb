@@ -51,8 +51,8 @@ Namespace Daltedex.Business.PR
                     TotalEmployeeShare += Math.Round(CurrentEmployeeShare, CurrencyDecimals, MidpointRounding.AwayFromZero)
                     TotalEmployerShare += Math.Round(CurrentEmployerShare, CurrencyDecimals, MidpointRounding.AwayFromZero)
                     MonthlySocialSecurityShareDetails.Add(New MonthlyPayrollSSShareDetail With {.ClusterCode = Employee.ClusterCode, .PropertyCode = Employee.PropertyCode,
-                                                                                               .EmployeeNumber = Employee.EmployeeNumber, .EmployeeShareAmount = TotalEmployeeShare,
-                                                                                               .EmployerShareAmount = TotalEmployerShare, .ForMonth = ForMonth,
+                                                                                               .EmployeeNumber = Employee.EmployeeNumber, .EmployeeShareAmount = Math.Round(CurrentEmployeeShare, CurrencyDecimals, MidpointRounding.AwayFromZero),
+                                                                                               .EmployerShareAmount = Math.Round(CurrentEmployerShare, CurrencyDecimals, MidpointRounding.AwayFromZero), .ForMonth = ForMonth,
                                                                                                .PayMonth = PayrollMonth.PayMonth, .ShareTypeCode = ShareTypeCode})
                 Next
             End If
@@ -101,8 +101,8 @@ Namespace Daltedex.Business.PR
 
         ''' <summary>
         ''' The incremental share: the side's percent of the salary, unless with the year's earlier
-        ''' shares it passes the limit times the months so far; then only what is left of the limit
-        ''' over the earlier shares (zero once they reach it).
+        ''' shares it passes the limit times the months so far; then only what is left of that
+        ''' accumulated limit over the earlier shares (zero once they reach it).
         ''' </summary>
         Private Function GetIncrementalShareAmount(ByVal SocialSecuritySalary As Decimal, ByVal EmployeeNumber As String, ByVal PayrollMonth As PayrollMonth, ByVal Rule As SSShareRule,
                                                    ByVal ExchangeRate As Decimal, ByVal EmployeeSide As Boolean) As Decimal
@@ -115,7 +115,7 @@ Namespace Daltedex.Business.PR
                 ToList.SelectMany(Function(MP) MP.MonthlyPayrollSSShareDetails).Where(Function(D) D.ShareTypeCode = ShareTypeCode).
                 Sum(Function(D) If(EmployeeSide, D.EmployeeShareAmount, D.EmployerShareAmount).GetValueOrDefault)
             If MaxLimit.HasValue AndAlso Amount + PreviousShares > (PreviousMonths + 1) * MaxLimit.Value Then
-                Amount = If(PreviousShares < MaxLimit.Value, MaxLimit.Value - PreviousShares, 0D)
+                Amount = If(PreviousShares < (PreviousMonths + 1) * MaxLimit.Value, (PreviousMonths + 1) * MaxLimit.Value - PreviousShares, 0D)
             End If
             Return Amount
         End Function
