@@ -230,7 +230,7 @@ Namespace Daltedex.Business.PR
                     TotalDeductionAmount = MonthlyPayrollAccrualPayment.PaidDays
                     ' The False flag defers saving, so all accrual payments for the month are
                     ' saved together below.
-                    UpdateEmployeeMonthlyPayrollAllowance(Employee, MonthlyPayroll, PayrollMonth.PayMonth, PayrollMonth.PayMonth, AllowanceCode, Nothing, CDec(TotalPaidAmount), Decimal.Zero, CDec(TotalDeductionAmount), False)
+                    UpdateEmployeeMonthlyPayrollAllowance(Employee, MonthlyPayroll, PayrollMonth.PayMonth, PayrollMonth.PayMonth, AllowanceCode, Nothing, TotalPaidAmount.GetValueOrDefault(), Decimal.Zero, TotalDeductionAmount.GetValueOrDefault(), False)
                 Next
 
                 SaveChanges(Commit)
@@ -956,7 +956,7 @@ Namespace Daltedex.Business.PR
                     Dim EmpObj As New Raldano.Daltedex.Entities.Extensions.Views.HR.EmployeeProfile.BasicDetails With {.ClusterCode = ClusterCode,
                          .PropertyCode = PropertyCode, .EmployeeNumber = dt.DefaultView(i)("EmployeeNumber"), .EmployeeShortName = RawEmp.EmployeeShortName, .EmployeeShortNameAlternate = RawEmp.EmployeeShortNameAlternate,
                          .EmployeeStandardName = RawEmp.EmployeeStandardName, .EmployeeStandardNameAlternate = RawEmp.EmployeeStandardNameAlternate,
-                          .EmployeeFullName = RawEmp.EmployeeStandardNameAlternate, .EmployeeFullNameAlternate = RawEmp.EmployeeFullNameAlternate}
+                          .EmployeeFullName = RawEmp.EmployeeFullName, .EmployeeFullNameAlternate = RawEmp.EmployeeFullNameAlternate}
                     EmployeesList.Add(EmpObj)
                 End If
             Next
@@ -1200,6 +1200,7 @@ Namespace Daltedex.Business.PR
                 Else
                     FilePath = ExternalInterface.FilePath
                 End If
+                fileName = FilePath.Substring(FilePath.LastIndexOf("\") + 1)
                 ' FolderPath is joined by plain concatenation, with no separator added.
                 FilePath = FolderPath + FilePath
                 CurrencyCode = Currencies(i)("CurrencyCode")
@@ -1208,7 +1209,7 @@ Namespace Daltedex.Business.PR
                 ' In VB a Nothing string compares equal to "", so a missing FTPSite also skips the
                 ' upload.
                 If ExternalInterface.FTPSite <> "" Then
-                    UploadFileFTP(ExternalInterface.FTPSite + "/" + fileName, ExternalInterface.UserName, ExternalInterface.UserPassword, ExternalInterface.FilePath)
+                    UploadFileFTP(ExternalInterface.FTPSite + "/" + fileName, ExternalInterface.UserName, ExternalInterface.UserPassword, FilePath)
                 End If
             Next
         End Sub
@@ -2154,7 +2155,7 @@ Namespace Daltedex.Business.PR
             .DocumentNumber = DocumentNumber, _
             .EmployeeNumber = EmployeeNumber}
 
-            SetOvertimeEntityData(OvertimeEntity, PayMonth, OTTypeCode, OTRate, OTHours, PayRate, CompensationMethodID, TimeKeepingPostingID, AddedByTK, False)
+            SetOvertimeEntityData(OvertimeEntity, PayMonth, OTTypeCode, OTRate, OTHours, PayRate, CompensationMethodID, TimeKeepingPostingID, AddedByTK, Fixed)
 
             Return (OvertimeEntity)
 
@@ -2411,10 +2412,14 @@ Namespace Daltedex.Business.PR
             Dim buffer As Byte() = System.IO.File.ReadAllBytes(FilePath)
 
             'Upload file
-            Dim ftpstream As System.IO.Stream = request.GetRequestStream()
-            ftpstream.Write(buffer, 0, buffer.Length)
-            ftpstream.Close()
-            ftpstream.Dispose()
+            Using ftpstream As System.IO.Stream = request.GetRequestStream()
+                Try
+                    ftpstream.Write(buffer, 0, buffer.Length)
+                Catch
+                    request.Abort()
+                    Throw
+                End Try
+            End Using
         End Sub
 
 
@@ -3496,6 +3501,7 @@ Namespace Daltedex.Business.PR
                                                                                              .Allowance = (From ea In EmployeeAllowances _
                                                                                                             Where ea.AllowanceCode = pa.AllowanceCode).FirstOrDefault}) _
                               Where mp.MonthlyPayrollAllowance.FixedIncomeTax = False AndAlso _
+                               mp.Allowance.Taxable = True AndAlso _
                                mp.Allowance.Recurring = False
                               Select mp.MonthlyPayrollAllowance.MonthlyAmount).Sum.GetValueOrDefault
 
@@ -4058,7 +4064,7 @@ Namespace Daltedex.Business.PR
                                                                                                              {.MonthlyPayrollAllowance = pa, _
                                                                                                               .Allowance = (From ea In EmployeeAllowances _
                                                                                                                              Where ea.AllowanceCode = pa.AllowanceCode).FirstOrDefault}) _
-                                           Where mp.MonthlyPayrollAllowance.FixedIncomeTax = False _
+                                           Where mp.Allowance.Taxable = True AndAlso mp.MonthlyPayrollAllowance.FixedIncomeTax = False _
                                             AndAlso If(Recurring, mp.Allowance.Recurring = True, mp.Allowance.Recurring = False)
                                            Select mp.MonthlyPayrollAllowance.MonthlyAmount).Sum.GetValueOrDefault
 
@@ -4668,7 +4674,7 @@ Namespace Daltedex.Business.PR
             ' A missing type list is replaced by an empty one so the Count and Contains calls
             ' below have a list to work on. An empty list means every employee type is accepted.
             If EmployeeTypesList Is Nothing Then EmployeeTypesList = New List(Of String)
-            Dim EmployeeQry As IQueryable(Of Entities.Employee) = GetHR().GetEmployeesByUserID(ClusterCode, PropertyCode, UserID, False)
+            Dim EmployeeQry As IQueryable(Of Entities.Employee) = GetHR().GetEmployeesByUserID(ClusterCode, PropertyCode, UserID, IncludeArchived)
             ' Both date bounds are inclusive, so an employee who starts or leaves on OvertimeDate
             ' still qualifies. A null TerminationDate means no end date. A null or empty
             ' EmployeeStateCode accepts every state.
