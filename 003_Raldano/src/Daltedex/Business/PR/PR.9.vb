@@ -240,7 +240,7 @@ Namespace Daltedex.Business.PR
                 ' modified during enumeration.
                 Dim ExemptedDependantsCount =
                     (From Dependant In EmployeeDependants
-                    Let BirthDateAge = DateDiff(DateInterval.Day, Dependant.BirthDate, PayrollMonth.LastDate) / 365
+                    Let BirthDateAge = DateDiff(DateInterval.Day, Dependant.BirthDate, PayrollMonth.LastDate) / 365.25
                     Where Exemption.SchoolTypeCode Is Nothing OrElse Dependant.SchoolTypeCode = Exemption.SchoolTypeCode
                     Where Not Exemption.IsStudent OrElse Dependant.Student
                     Where Not Exemption.MaximumAge IsNot Nothing OrElse BirthDateAge <= Exemption.MaximumAge
