@@ -44,6 +44,7 @@ Namespace Bayan.Business.PR
           MasterCurrencyExchangeRate = GetST.GetExchangeRateByMonth(PayrollMonth.ClusterCode, RetroactivePayrollMonth.PropertyCode,
                                                                     RetroactivePayrollMonth.PayMonth, MasterCurrencyCode)
           ' Add Monthly value
+          RetroactiveAllowanceDays = 0
           GetEmployeeActualFixedServiceChargeAmount += GetEmployeeActualFixedServiceChargeAmountByPayrollMonth(Employee, RetroactivePayrollMonth, MonthDaysModeCode, AccruedVacationsOnOffDaysPaid,
                                                                                                                 PayrollCalculationMode, MasterCurrencyExchangeRate,
                                                                                                                 ServiceChargeSetup, ServiceChargeAllowance, RetroactiveAllowanceDays)
@@ -98,6 +99,7 @@ Namespace Bayan.Business.PR
           MonthlyPayrollCurrencyExchangeRate = GetST.GetExchangeRateByMonth(PayrollMonth.ClusterCode, RetroactivePayrollMonth.PropertyCode,
                                                                             RetroactivePayrollMonth.PayMonth, Employee.CurrencyCode)
           ' Add Monthly value
+          RetroactiveAllowanceDays = 0
           ActualSCPoints += GetEmployeeActualServiceChargePointsByPayrollMonth(Employee,
                                                                                RetroactivePayrollMonth,
                                                                                MonthDaysModeCode,
