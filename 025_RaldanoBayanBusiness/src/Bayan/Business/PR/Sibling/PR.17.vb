@@ -134,7 +134,8 @@ Namespace Bayan.Business.PR
 
         ''' <summary>
         ''' The exemption is the smallest applicable cap: the allowance's amount cap (converted by
-        ''' the exchange rate), its percent of basic salary, and the dependants' exemptions.
+        ''' the exchange rate), its percent of basic salary, and the dependants' exemptions; never
+        ''' more than the allowance total.
         ''' </summary>
         Private Function GetEmployeeSocialSecurityAllowanceExemptionAmount(Employee As Employee, PayrollMonth As PayrollMonth, BasicSalary As Decimal, EmployeeExchangeRate As Decimal, AllowanceCode As String, AllowanceTotalAmount As Decimal) As Decimal
             If EmployeeExchangeRate = 0 Then EmployeeExchangeRate = 1D
@@ -150,7 +151,7 @@ Namespace Bayan.Business.PR
                 If Security.MaximumSocialSecurityExemptionAmount.HasValue Then Exemptions.Add(Security.MaximumSocialSecurityExemptionAmount.Value / EmployeeExchangeRate)
                 If Security.MaximumSocialSecurityExemptionPercent.HasValue Then Exemptions.Add(BasicSalary * Security.MaximumSocialSecurityExemptionPercent.Value * 0.01D)
             End If
-            Return If(Exemptions.Count > 0, Exemptions.Min(), 0D)
+            Return If(Exemptions.Count > 0, Math.Min(Exemptions.Min(), AllowanceTotalAmount), 0D)
         End Function
 
         Private Function GetAllowanceDependantsSocialSecurityExemptionAmount(Employee As Employee, AllowanceCode As String, DependantNumbers As List(Of Integer), EmployeeExchangeRate As Decimal) As Decimal
