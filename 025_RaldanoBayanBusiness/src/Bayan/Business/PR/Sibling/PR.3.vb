@@ -105,7 +105,7 @@ Namespace Bayan.Business.PR
 
     Private Function GetLastBonusMonth(ByVal BonusSaleryRules As IQueryable(Of BonusSalaryRule), ByVal PayrollMonth As PayrollMonth) As PayrollMonth
         Dim BonusLastMonth As String
-        Dim Month As BonusSalaryRule = (From X In (From Q In BonusSaleryRules Order By Q.BonusMonth) _
+        Dim Month As BonusSalaryRule = (From X In (From Q In BonusSaleryRules Order By Q.BonusMonth Descending) _
                         Where X.BonusMonth < PayrollMonth.FirstDate.Month).FirstOrDefault
 
         If Month IsNot Nothing Then
