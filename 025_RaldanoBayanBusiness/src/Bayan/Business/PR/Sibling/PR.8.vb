@@ -179,7 +179,7 @@ Namespace Bayan.Business.PR
             End If
 
             'IncludedDependants contains comma delimited list of degrees should be exempted 
-            Dim IncludedDependantsDegrees = DependentsAllowance.IncludedDependants.Split(CChar(",")).Select(Function(a) CInt(a)).ToList()
+            Dim IncludedDependantsDegrees = If(DependentsAllowance.IncludedDependants, String.Empty).Split(New Char() {CChar(",")}, StringSplitOptions.RemoveEmptyEntries).Select(Function(a) CInt(a)).ToList()
 
             Dim DependentsExemptionAmount = GetAllowanceDependantsExemptionAmount(Employee, PayrollMonth, IncomeTaxSetup, AllowanceCode, IncludedDependantsDegrees)
 
