@@ -85,7 +85,7 @@ Namespace Bayan.Business.PR
         NumberOfDepandants = If(PropertyAlowance.DependantTypeCode IsNot Nothing OrElse PropertyAlowance.DependantRelationCode IsNot Nothing, IncludedDependants.Count, 1)
         If PropertyAlowance.PercentOfBasic Then
             ' Unlike the payroll path, nothing is prorated by days here.
-            Dim CalculatedPercentOfBasicForDependants As Decimal = Employee.CurrentBasicSalary * (PropertyAlowance.AllowanceAmount / 100) * NumberOfDepandants
+            Dim CalculatedPercentOfBasicForDependants As Decimal = Employee.CurrentBasicSalary.GetValueOrDefault * (PropertyAlowance.AllowanceAmount / 100) * NumberOfDepandants
             PropertyAllowanceAmountnotRounded = CalculatedPercentOfBasicForDependants
         Else
             If PropertyAlowance.Allowance.Daily Then
@@ -119,7 +119,7 @@ Namespace Bayan.Business.PR
         If PropertyAlowance.PercentOfBasic Then
             ' Percent of basic is not converted, since the salary is already in payroll terms. For
             ' example, 1000 basic at 5% for 2 dependants gives 100 before proration.
-            Dim CalculatedPercentOfBasicForDependants As Decimal = EmployeeMonthlyPayroll.BasicSalary * (PropertyAlowance.AllowanceAmount / 100) * NumberOfDepandants
+            Dim CalculatedPercentOfBasicForDependants As Decimal = EmployeeMonthlyPayroll.BasicSalary.GetValueOrDefault * (PropertyAlowance.AllowanceAmount / 100) * NumberOfDepandants
             Dim CalculatedPercentOfBasicAmount = GetST.GetCalculatedAmount(MainSetup.PayrollCalculationModeID, AllowanceDays,
                                                        CalculatedPercentOfBasicForDependants, PayrollMonth.MonthCalendarDays, EmployeeMonthlyPayroll.MonthPayrollDays, True, Employee.Currency.CurrencyDecimals)
 
