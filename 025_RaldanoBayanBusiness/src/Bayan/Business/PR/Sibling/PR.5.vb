@@ -71,6 +71,7 @@ Namespace Bayan.Business.PR
             ' Only vacations lying wholly inside this employee's period are kept. Open-ended ones
             ' count if they start in it; ones that straddle a boundary are left out.
             If V.StartDate >= PvStart _
+            AndAlso V.StartDate <= PvEnd _
             AndAlso (V.EndDate Is Nothing OrElse V.EndDate <= PvEnd) Then
                 EmpVacationList.Add(V)
             End If
