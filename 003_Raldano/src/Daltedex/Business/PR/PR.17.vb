@@ -115,7 +115,7 @@ Namespace Daltedex.Business.PR
         Private Function GetEmployeeMonthlyAllowancesIncludedInSocialSecurity(Employee As Employee, PayrollMonth As PayrollMonth,
                                                                               EmployeeMonthlyPayroll As MonthlyPayroll) As Decimal
 
-            Dim SSAllowances As List(Of Allowance) = GetST().GetAllowances(EmployeeMonthlyPayroll.ClusterCode, EmployeeMonthlyPayroll.PropertyCode)
+            Dim SSAllowances As List(Of Allowance) = GetST().GetAllowances(EmployeeMonthlyPayroll.ClusterCode, EmployeeMonthlyPayroll.PropertyCode).ToList
 
             ' First throws if a payroll allowance has no matching setup allowance. Amounts are
             ' summed per allowance code, so each code's exemption applies once to its total rather
