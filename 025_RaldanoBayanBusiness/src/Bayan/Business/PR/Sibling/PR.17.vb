@@ -121,7 +121,7 @@ Namespace Bayan.Business.PR
         End Function
 
         Private Function GetEmployeeMonthlyAllowancesIncludedInSocialSecurity(Employee As Employee, PayrollMonth As PayrollMonth, EmployeeMonthlyPayroll As MonthlyPayroll) As Decimal
-            Dim SSAllowances As List(Of Allowance) = GetST().GetAllowances(EmployeeMonthlyPayroll.ClusterCode, EmployeeMonthlyPayroll.PropertyCode)
+            Dim SSAllowances As List(Of Allowance) = GetST().GetAllowances(EmployeeMonthlyPayroll.ClusterCode, EmployeeMonthlyPayroll.PropertyCode).ToList
             ' Amounts are summed per allowance code, so each code's exemption applies once to its total.
             Dim ByCode = (From MPA In EmployeeMonthlyPayroll.MonthlyPayrollAllowances
                           Let SSAllowance = SSAllowances.FirstOrDefault(Function(A) A.AllowanceCode = MPA.AllowanceCode)
