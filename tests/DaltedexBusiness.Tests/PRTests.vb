@@ -57,19 +57,19 @@ Public Class PRTests
         Next
     End Sub
 
-    Private Function Calculate(Optional Number As String = E) As MonthlyPayroll
+    Private Function Calculate(Optional Number As String = E, Optional CalculateSocialSecuritySalary As Boolean = False) As MonthlyPayroll
         Try
-            Return Calculate0(Number)
+            Return Calculate0(Number, CalculateSocialSecuritySalary)
         Catch Ex As Raldano.Daltedex.Entities.Extensions.PayrollCalculationException
             Throw New Exception(Ex.MethodName & ": " & Ex.ExceptionMessage)
         End Try
     End Function
 
-    Private Function Calculate0(Number As String) As MonthlyPayroll
+    Private Function Calculate0(Number As String, CalculateSocialSecuritySalary As Boolean) As MonthlyPayroll
         Dim Service As New PRService(ConnStr)
         Service.PrepareEmployeeTerminationCalculation(C, P, "01/2024", Number)
         Service = New PRService(ConnStr)
-        Service.StartEmployeeTerminationCalculation(C, P, "01/2024", Number, New List(Of Raldano.Daltedex.Entities.Extensions.Views.Payroll.Sheets.AccuralPayment), Nothing, False, True, False)
+        Service.StartEmployeeTerminationCalculation(C, P, "01/2024", Number, New List(Of Raldano.Daltedex.Entities.Extensions.Views.Payroll.Sheets.AccuralPayment), Nothing, False, True, CalculateSocialSecuritySalary)
         Return New PRService(ConnStr).GetEmployeeMonthlyPayroll(C, P, "01/2024", Number)
     End Function
 
@@ -163,6 +163,20 @@ Public Class PRTests
         Assert.Equal(120D, SocialSecurity.EmployerShareAmount)
         Assert.Equal(Payroll.IncomeTax, Deductions.Single(Function(D) D.DeductionCode = "TAX").TotalAmount)
         Assert.Equal(50D, Payroll.IncomeTax)
+    End Sub
+
+    <Fact>
+    Public Sub StartEmployeeTerminationCalculation_works_out_the_social_security_salary_from_the_months_payroll()
+        SeedTaxAndSocialSecurity()
+        Using Cxt As New Raldano.Daltedex.EntityFramework.DaltedexEntities(ConnStr)
+            Cxt.Set(Of SocialSecuritySetup)().Single().SalaryCalculationBasedOnMonthlyPayrollCalculation = True
+            Cxt.Set(Of Employee)().Single(Function(X) X.EmployeeNumber = E).SSSalary = 800D
+            Cxt.SaveChanges()
+        End Using
+        ' The stored 800 is replaced by the month's basic 1000 (no allowance is included in social security).
+        Assert.True(Calculate(CalculateSocialSecuritySalary:=True).Calculated)
+        Assert.Equal(1000D, TestData.Stored(Of Employee)(ConnStr).Single(Function(X) X.EmployeeNumber = E).SSSalary)
+        Assert.Equal(70D, TestData.Stored(Of MonthlyPayrollDeduction)(ConnStr).Single(Function(D) D.DeductionCode = "SSD").TotalAmount)
     End Sub
 
     <Fact>
