@@ -180,6 +180,17 @@ Public Class PRTests
     End Sub
 
     <Fact>
+    Public Sub StartEmployeeTerminationCalculation_gives_each_social_security_share_detail_its_own_shares()
+        SeedTaxAndSocialSecurity()
+        ' A second share type: 1% of the employee, 2% of the employer.
+        TestData.Add(ConnStr, New SSShareRule With {.ClusterCode = C, .PropertyCode = P, .RuleNumber = 2, .ShareTypeCode = 2, .EmployeeSharePercent = 1D, .EmployerSharePercent = 2D})
+        Calculate()
+        Dim Details = TestData.Stored(Of MonthlyPayrollSSShareDetail)(ConnStr).OrderBy(Function(D) D.ShareTypeCode).ToList
+        Assert.Equal({70D, 10D}, Details.Select(Function(D) D.EmployeeShareAmount.Value))
+        Assert.Equal({120D, 20D}, Details.Select(Function(D) D.EmployerShareAmount.Value))
+    End Sub
+
+    <Fact>
     Public Sub StartEmployeeTerminationCalculation_exempts_a_property_allowance_that_pays_for_no_dependants()
         SeedTaxAndSocialSecurity()
         Using Cxt As New Raldano.Daltedex.EntityFramework.DaltedexEntities(ConnStr)
