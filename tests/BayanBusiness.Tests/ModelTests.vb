@@ -15,6 +15,7 @@ Public Class ModelTests
         Public Property type As String
         Public Property notnull As Long
         Public Property pk As Long
+        Public Property hidden As Long
     End Class
 
     <Fact>
@@ -25,10 +26,11 @@ Public Class ModelTests
         Using Cxt As New BayanEntities(ConnStr)
             Dim Workspace As MetadataWorkspace = DirectCast(Cxt, IObjectContextAdapter).ObjectContext.MetadataWorkspace
             For Each StoreSet In Workspace.GetItems(Of EntityContainer)(DataSpace.SSpace).Single().BaseEntitySets.OfType(Of EntitySet)()
-                Dim Columns = Cxt.Database.SqlQuery(Of Column)("PRAGMA table_info([" & StoreSet.Table & "])").ToDictionary(Function(C) C.name)
+                Dim Columns = Cxt.Database.SqlQuery(Of Column)("PRAGMA table_xinfo([" & StoreSet.Table & "])").ToDictionary(Function(C) C.name)
                 For Each Member In StoreSet.ElementType.Properties
                     Dim Stored As Column = Columns(Member.Name)
                     If Not Member.Nullable AndAlso Stored.notnull = 0 AndAlso Stored.pk = 0 Then Faults.Add(StoreSet.Table & "." & Member.Name & " nullable")
+                    If Member.IsStoreGeneratedComputed AndAlso Stored.hidden < 2 Then Faults.Add(StoreSet.Table & "." & Member.Name & " not computed")
                     If Member.IsStoreGeneratedIdentity AndAlso Not (Stored.pk = 1 AndAlso Stored.type = "INTEGER") Then Faults.Add(StoreSet.Table & "." & Member.Name & " not generated")
                 Next
             Next
