@@ -111,6 +111,23 @@ Public Class PRTests
     End Sub
 
     ''' <summary>
+    ''' A second share type of 2% and 3%: each share detail of the month holds its own type's
+    ''' shares, not the running total of the types before it.
+    ''' </summary>
+    <Fact>
+    Public Sub SocialSecurityShareDetailsHoldEachShareTypesOwnShares()
+        TestData.SeedSocialSecurity(ConnStr)
+        TestData.Add(ConnStr, New SSShareRule With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .RuleNumber = 2, .ShareTypeCode = 2, .EmployeeSharePercent = 2D, .EmployerSharePercent = 3D})
+
+        Calculate()
+
+        Using Cxt As New BayanEntities(ConnStr)
+            Dim Details = Cxt.Set(Of MonthlyPayrollSSShareDetail)().OrderBy(Function(D) D.ShareTypeCode).ToList()
+            Assert.Equal({84D, 168D, 24D, 36D}, {Details(0).EmployeeShareAmount.Value, Details(0).EmployerShareAmount.Value, Details(1).EmployeeShareAmount.Value, Details(1).EmployerShareAmount.Value})
+        End Using
+    End Sub
+
+    ''' <summary>
     ''' Two employees in one run, with income tax and social security in use: 000002 with his housing
     ''' allowance, club deduction and returned social security share, 000003 on his salary alone.
     ''' </summary>
@@ -169,6 +186,25 @@ Public Class PRTests
     End Sub
 
     ''' <summary>
+    ''' A loan of 1300 at 100 a month from January 2024 has installments in January 2024 and January
+    ''' 2025: the month's payroll takes only this January's 100 under the loan type's deduction.
+    ''' </summary>
+    <Fact>
+    Public Sub LoanInstallmentIsDeductedInItsOwnMonthAndYearOnly()
+        TestData.Add(ConnStr, New Deduction With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .DeductionCode = "LN", .DeductionName = "Loan"},
+                     New LoanType With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .LoanTypeID = 1, .LoanTypeName = "Personal", .DeductionCode = "LN"},
+                     New WFRequest With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .RequestID = 1, .RequestTypeID = 1, .EmployeeNumber = "000002", .RequestDate = #1/5/2024#, .RequestStateCode = "A"})
+        Dim Service As Raldano.Bayan.Interfaces.PR.IPR = New PR(ConnStr)
+        Service.PostLoanRequest(TestData.Cluster, TestData.Prop, "000002", 1, New Raldano.Bayan.Entities.Extensions.WFRequests.LoanRequest With {
+                                .InstallmentStartDate = #1/1/2024#, .LoanTypeID = 1, .LoanAmount = 1300D, .MonthlyPayment = 100D}, True)
+
+        Dim Payroll As MonthlyPayroll = Calculate()
+
+        Assert.Equal(100D, Payroll.MonthlyPayrollDeductions.Single(Function(D) D.DeductionCode = "LN").TotalAmount)
+        Assert.Equal(1050D, Payroll.NetSalary)
+    End Sub
+
+    ''' <summary>
     ''' The payroll voucher of the calculated month, with the payroll voucher type, the given account
     ''' mappings and the accounts SetAccounts gives the voucher setup.
     ''' </summary>
@@ -206,6 +242,38 @@ Public Class PRTests
             Dim Lines = Cxt.Set(Of BOVoucherDetail)().ToList()
             Assert.Equal({1000D, 200D, 50D, 1150D}, {Lines.Single(Function(D) D.AccountNumber = "6100").DBAmount, Lines.Single(Function(D) D.AccountNumber = "6200").DBAmount,
                                                   Lines.Single(Function(D) D.AccountNumber = "2100").CRAmount, Lines.Single(Function(D) D.AccountNumber = "4100").CRAmount})
+            Assert.Equal(Lines.Sum(Function(D) D.DBAmount), Lines.Sum(Function(D) D.CRAmount))
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' A penalty of 1500 leaves a net salary of -350, which the employee owes: the voucher debits
+    ''' it to the wages receivable account, debits equal to credits.
+    ''' </summary>
+    <Fact>
+    Public Sub PayrollVoucherDebitsANegativeNetSalaryToWagesReceivable()
+        TestData.Add(ConnStr, New Deduction With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .DeductionCode = "PN", .DeductionName = "Penalty"})
+        Dim Service As Raldano.Bayan.Interfaces.PR.IPR = New PR(ConnStr)
+        Service.PrepareForPayrollCalculation(TestData.Cluster, TestData.Prop, TestData.Month)
+        Service.UpdateMonthlyDeductionSheet(New Raldano.Bayan.Entities.Extensions.Views.Payroll.Sheets.Deduction With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .EmployeeNumber = "000002",
+                                            .PayMonth = TestData.Month, .DeductionList = New Dictionary(Of String, Decimal?) From {{"PN", 1500D}}}, True)
+        CreateVoucher(Sub(Setup)
+                          Setup.NetSalaryAccountNumber = "4100"
+                          Setup.UnclaimedWagesAccountNumber = "4200"
+                          Setup.WagesReceivableAccountNumber = "4300"
+                      End Sub,
+                      New BOAllowanceMapping With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .RuleID = 1, .RuleNumber = 1, .AllowanceCode = "HA", .AllowanceCollectionID = 0, .DBAccountNumber = "6200",
+                                                    .UnitID = 1, .UnitCollectionID = 0, .EmployeeTypeCode = "E", .EmployeeTypeCollectionID = 0, .GradeCode = "G1", .GradeCollectionID = 0, .OccupationCode = "OC", .OccupationCollectionID = 0, .EmployeeNumber = "000002"},
+                      New BODueSalaryMapping With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .RuleID = 1, .RuleNumber = 1, .DBAccountNumber = "6100",
+                                                    .UnitID = 1, .UnitCollectionID = 0, .EmployeeTypeCode = "E", .EmployeeTypeCollectionID = 0, .GradeCode = "G1", .GradeCollectionID = 0, .OccupationCode = "OC", .OccupationCollectionID = 0, .EmployeeNumber = "000002"},
+                      New BODeductionMapping With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .RuleID = 1, .RuleNumber = 1, .DeductionCode = "CL", .DeductionCollectionID = 0, .CRAccountNumber = "2100",
+                                                    .UnitID = 1, .UnitCollectionID = 0, .EmployeeTypeCode = "E", .EmployeeTypeCollectionID = 0, .GradeCode = "G1", .GradeCollectionID = 0, .OccupationCode = "OC", .OccupationCollectionID = 0, .EmployeeNumber = "000002"},
+                      New BODeductionMapping With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .RuleID = 2, .RuleNumber = 2, .DeductionCode = "PN", .DeductionCollectionID = 0, .CRAccountNumber = "2200",
+                                                    .UnitID = 1, .UnitCollectionID = 0, .EmployeeTypeCode = "E", .EmployeeTypeCollectionID = 0, .GradeCode = "G1", .GradeCollectionID = 0, .OccupationCode = "OC", .OccupationCollectionID = 0, .EmployeeNumber = "000002"})
+
+        Using Cxt As New BayanEntities(ConnStr)
+            Dim Lines = Cxt.Set(Of BOVoucherDetail)().ToList()
+            Assert.Equal(350D, Lines.Single(Function(D) D.AccountNumber = "4300").DBAmount)
             Assert.Equal(Lines.Sum(Function(D) D.DBAmount), Lines.Sum(Function(D) D.CRAmount))
         End Using
     End Sub

@@ -328,6 +328,23 @@ Public Class FamilyTests
         Assert.Equal("Monday|A|08:00:00|8.5|0| Tuesday|L|09:00:00|2|2|Sick leave", String.Join(" ", Rows.Select(Function(R) R.WeekDay & "|" & R.TransTypeCode & "|" & R.TimeIn.ToString() & "|" & CDec(R.HourDiff).ToString("0.#") & "|" & If(R.VacationHoursDiff, 0D).ToString("0.#") & "|" & R.VacationTypeName)))
     End Sub
 
+    ' Custom reports: the attendance cards offer the custom report designer their cards and the
+    ' card holders' details, the two that its relation links.
+    <Fact>
+    Public Sub Attendance_cards_offer_the_cards_and_their_employees_to_custom_reports()
+        Dim ConnStr = NewConnectionString()
+        Seed(ConnStr, "000001")
+        Add(ConnStr,
+            New TKRecord With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .EmployeeNumber = "000001", .TransTypeCode = "A", .StartDate = #3/4/2024 8:00:00 AM#, .EndDate = #3/4/2024 4:30:00 PM#})
+        Dim Report = Prepare(New AttendanceCardsReport(ConnStr, SourceEnum.None))
+        ChooseOther(Report, EmployeeStatus.ActiveEmployees)
+        SetMonth(Report, "03/2024")
+
+        Dim Sources = Report.CustomDatasourceList
+
+        Assert.Equal({"AttendanceCard", "Employee"}, Sources.Select(Function(S) S.DataSourceName).ToArray())
+    End Sub
+
     ' Custom reports: a report offers its data sources to the custom report designer; the bank
     ' payroll list's source gives each transfer with its bank and, for a transfer type other than
     ' all, a cash line for a payroll paid without transfer.
@@ -497,6 +514,29 @@ Public Class FamilyTests
         Dim Row = Assert.Single(RenderedRows(Of SalaryReviewView)(Report, "SalaryReviewView"))
 
         Assert.Equal("000001|1000|1200|200|V|1260", Row.EmployeeNumber & "|" & CDec(Row.PrevBasicSalary).ToString("0") & "|" & CDec(Row.NewBasicSalary).ToString("0") & "|" & CDec(Row.IncreaseAmount).ToString("0") & "|" & Row.RecStatus & "|" & CDec(Row.ProposedSalary).ToString("0"))
+    End Sub
+
+    ' Salary review: the last increase's percent is the increase over the salary before it.
+    <Fact>
+    Public Sub Salary_review_gives_the_last_increase_as_a_share_of_the_old_salary()
+        Dim ConnStr = NewConnectionString()
+        Seed(ConnStr, "000001")
+        Using Cxt As New Raldano.Bayan.EntityFramework.BayanEntities(ConnStr)
+            Cxt.Set(Of Employee)().Single().CurrentBasicSalary = 1100D
+            Cxt.SaveChanges()
+        End Using
+        Add(ConnStr,
+            PayMonthRow("03/2024"),
+            New EmployeeMovement With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .MovementID = 1, .EmployeeNumber = "000001", .MovementDate = #6/1/2023#},
+            New EmployeeMovementDetail With {.ClusterCode = Cluster, .MovementID = 1, .MovementTypeID = Raldano.Bayan.Entities.Extensions.Constants.MovementTypeEnum.SalaryChange},
+            New EmployeeMovementIncreas With {.ClusterCode = Cluster, .MovementID = 1, .OldBasicSalary = 1000D, .IncreaseAmount = 100D, .NewBasicSalary = 1100D, .StartDate = #6/1/2023#})
+        Dim Report = Prepare(New SalaryReviewReport(ConnStr, SourceEnum.None))
+        ChooseSingle(Report, "Year", "2024")
+        ChooseSingle(Report, "IncreasePercent", "5")
+
+        Dim Row = Assert.Single(RenderedRows(Of SalaryReviewView)(Report, "SalaryReviewView"))
+
+        Assert.Equal(0.1D, Row.LastSalaryIncreasePercent)
     End Sub
 
     ' Journal vouchers: the pay month's voucher lines of the chosen voucher type summed per currency,

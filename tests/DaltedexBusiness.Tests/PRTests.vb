@@ -57,19 +57,19 @@ Public Class PRTests
         Next
     End Sub
 
-    Private Function Calculate(Optional Number As String = E) As MonthlyPayroll
+    Private Function Calculate(Optional Number As String = E, Optional CalculateSocialSecuritySalary As Boolean = False) As MonthlyPayroll
         Try
-            Return Calculate0(Number)
+            Return Calculate0(Number, CalculateSocialSecuritySalary)
         Catch Ex As Raldano.Daltedex.Entities.Extensions.PayrollCalculationException
             Throw New Exception(Ex.MethodName & ": " & Ex.ExceptionMessage)
         End Try
     End Function
 
-    Private Function Calculate0(Number As String) As MonthlyPayroll
+    Private Function Calculate0(Number As String, CalculateSocialSecuritySalary As Boolean) As MonthlyPayroll
         Dim Service As New PRService(ConnStr)
         Service.PrepareEmployeeTerminationCalculation(C, P, "01/2024", Number)
         Service = New PRService(ConnStr)
-        Service.StartEmployeeTerminationCalculation(C, P, "01/2024", Number, New List(Of Raldano.Daltedex.Entities.Extensions.Views.Payroll.Sheets.AccuralPayment), Nothing, False, True, False)
+        Service.StartEmployeeTerminationCalculation(C, P, "01/2024", Number, New List(Of Raldano.Daltedex.Entities.Extensions.Views.Payroll.Sheets.AccuralPayment), Nothing, False, True, CalculateSocialSecuritySalary)
         Return New PRService(ConnStr).GetEmployeeMonthlyPayroll(C, P, "01/2024", Number)
     End Function
 
@@ -163,6 +163,72 @@ Public Class PRTests
         Assert.Equal(120D, SocialSecurity.EmployerShareAmount)
         Assert.Equal(Payroll.IncomeTax, Deductions.Single(Function(D) D.DeductionCode = "TAX").TotalAmount)
         Assert.Equal(50D, Payroll.IncomeTax)
+    End Sub
+
+    <Fact>
+    Public Sub StartEmployeeTerminationCalculation_works_out_the_social_security_salary_from_the_months_payroll()
+        SeedTaxAndSocialSecurity()
+        Using Cxt As New Raldano.Daltedex.EntityFramework.DaltedexEntities(ConnStr)
+            Cxt.Set(Of SocialSecuritySetup)().Single().SalaryCalculationBasedOnMonthlyPayrollCalculation = True
+            Cxt.Set(Of Employee)().Single(Function(X) X.EmployeeNumber = E).SSSalary = 800D
+            Cxt.SaveChanges()
+        End Using
+        ' The stored 800 is replaced by the month's basic 1000 (no allowance is included in social security).
+        Assert.True(Calculate(CalculateSocialSecuritySalary:=True).Calculated)
+        Assert.Equal(1000D, TestData.Stored(Of Employee)(ConnStr).Single(Function(X) X.EmployeeNumber = E).SSSalary)
+        Assert.Equal(70D, TestData.Stored(Of MonthlyPayrollDeduction)(ConnStr).Single(Function(D) D.DeductionCode = "SSD").TotalAmount)
+    End Sub
+
+    <Fact>
+    Public Sub StartEmployeeTerminationCalculation_gives_each_social_security_share_detail_its_own_shares()
+        SeedTaxAndSocialSecurity()
+        ' A second share type: 1% of the employee, 2% of the employer.
+        TestData.Add(ConnStr, New SSShareRule With {.ClusterCode = C, .PropertyCode = P, .RuleNumber = 2, .ShareTypeCode = 2, .EmployeeSharePercent = 1D, .EmployerSharePercent = 2D})
+        Calculate()
+        Dim Details = TestData.Stored(Of MonthlyPayrollSSShareDetail)(ConnStr).OrderBy(Function(D) D.ShareTypeCode).ToList
+        Assert.Equal({70D, 10D}, Details.Select(Function(D) D.EmployeeShareAmount.Value))
+        Assert.Equal({120D, 20D}, Details.Select(Function(D) D.EmployerShareAmount.Value))
+    End Sub
+
+    <Fact>
+    Public Sub StartEmployeeTerminationCalculation_exempts_a_property_allowance_that_pays_for_no_dependants()
+        SeedTaxAndSocialSecurity()
+        Using Cxt As New Raldano.Daltedex.EntityFramework.DaltedexEntities(ConnStr)
+            Cxt.Set(Of IncomeTaxSetup)().Single().Rule1409IncludedAllowanceRuleNumber = 5
+            Cxt.SaveChanges()
+        End Using
+        ' Transport 100 for every employee of the property, wholly exempt by rule 5 (no cap set).
+        TestData.Add(ConnStr, New Allowance With {.ClusterCode = C, .PropertyCode = P, .AllowanceCode = "TRN", .AllowanceName = "Transport", .TaxRuleNumber = 5},
+                     New PropertyAllowance With {.ClusterCode = C, .PropertyCode = P, .RuleNumber = 1, .AllowanceCode = "TRN", .AllowanceAmount = 100D, .StartDate = #1/1/2020#},
+                     New IncomeTaxExemptionType With {.ClusterCode = C, .ExemptionTypeID = 1, .ExemptionTypeName = "Allowances"})
+        Assert.True(Calculate().Calculated)
+        Assert.Equal(100D, TestData.Stored(Of MonthlyPayrollAllowance)(ConnStr).Single(Function(A) A.AllowanceCode = "TRN").TotalAmount)
+        Assert.Equal(-100D, TestData.Stored(Of MonthlyPayrollTaxCalculation)(ConnStr).Single(Function(T) T.RecordType = "E" AndAlso T.AllowanceCode = "TRN").ExemptionAmount)
+    End Sub
+
+    <Fact>
+    Public Sub StartEmployeeTerminationCalculation_zeroes_the_vacation_balance()
+        ' A credit of 10 days of annual leave, unpaid at termination.
+        TestData.Add(ConnStr, New VacationType With {.ClusterCode = C, .PropertyCode = P, .VacationTypeCode = "AN", .VacationTypeName = "Annual"},
+                     New EmployeeVacation With {.ClusterCode = C, .PropertyCode = P, .EmployeeNumber = E, .VacationTypeCode = "AN", .AdjustmentFlag = "C",
+                                                .StartDate = #1/1/2024#, .VacationDays = 10D, .Credit = True, .AddedBySystem = True})
+        Calculate()
+        Dim Vacations = TestData.Stored(Of EmployeeVacation)(ConnStr).Where(Function(V) V.VacationTypeCode = "AN").ToList
+        Assert.Equal(-10D, Vacations.Single(Function(V) V.AdjustmentFlag = "H").VacationDays)
+        Assert.Equal(0D, Vacations.Sum(Function(V) V.VacationDays))
+    End Sub
+
+    <Fact>
+    Public Sub StartEmployeeTerminationCalculation_of_an_employee_without_a_basic_salary_pays_his_allowances()
+        Using Cxt As New Raldano.Daltedex.EntityFramework.DaltedexEntities(ConnStr)
+            Cxt.Set(Of Employee)().Single().CurrentBasicSalary = Nothing
+            Cxt.SaveChanges()
+        End Using
+        ' Cost of living, 10% of the basic salary for every employee of the property.
+        TestData.Add(ConnStr, New Allowance With {.ClusterCode = C, .PropertyCode = P, .AllowanceCode = "COL", .AllowanceName = "Cost of living"},
+                     New PropertyAllowance With {.ClusterCode = C, .PropertyCode = P, .RuleNumber = 1, .AllowanceCode = "COL", .PercentOfBasic = True, .AllowanceAmount = 10D, .StartDate = #1/1/2020#})
+        Assert.True(Calculate().Calculated)
+        Assert.Equal(300D, TestData.Stored(Of MonthlyPayrollAllowance)(ConnStr).Single(Function(A) A.AllowanceCode = "HSG").TotalAmount)
     End Sub
 
 End Class

@@ -10,8 +10,8 @@ Imports Xunit
 Public Class R5AndNewEmployeesTests
 
     ' R5: per employee and pay month of the chosen year, the in-kind allowance exemption (the TRN
-    ' allowance's, recurring, so spread over the year's pay months) and the other exemptions; another
-    ' year's rows are left out.
+    ' allowance's, recurring, so spread over the year's two pay months) and the other exemptions, each
+    ' record counted once; another year's rows are left out.
     <Fact>
     Public Sub R5_lists_the_years_in_kind_and_other_exemptions_of_each_employee()
         Dim ConnStr = NewConnectionString()
@@ -32,8 +32,8 @@ Public Class R5AndNewEmployeesTests
         Assert.All(Rows, Sub(R) Assert.Equal("01/2024", R.PayMonth))
         Dim InKind = Assert.Single(Rows, Function(R) R.Inkind)
         Assert.Equal(R5Report.EmployeeType.Contract, InKind.EmployeeType)
-        Assert.Equal(600D, InKind.TotalAmount)
-        Assert.Equal(200D, Assert.Single(Rows, Function(R) Not R.Inkind).TotalAmount)
+        Assert.Equal(300D, InKind.TotalAmount)
+        Assert.Equal(100D, Assert.Single(Rows, Function(R) Not R.Inkind).TotalAmount)
     End Sub
 
 
@@ -77,6 +77,23 @@ Public Class R5AndNewEmployeesTests
         Dim Rows = EngineRows(ForDates(ConnStr), "NewEmployeeReportView").Cast(Of NewEmployeeReportView)().OrderBy(Function(R) R.EmployeeNumber).ToList()
 
         Assert.Equal({New Decimal?(1000D), Nothing}, Rows.Select(Function(R) R.BasicSalary))
+    End Sub
+
+    ' Date range: both of its dates are in it, so an employee who started on the last date is listed.
+    <Fact>
+    Public Sub New_employees_lists_one_starting_on_the_last_date_of_its_range()
+        Dim ConnStr = NewConnectionString()
+        Seed(ConnStr, "000001:S", "000002:S")
+        Add(ConnStr, Dollar())
+        Change(ConnStr, "000002", Sub(E) E.StartDate = #2/29/2024#)
+        Dim Report = Prepare(New NewEmployeesReport(ConnStr, SourceEnum.None))
+        Report.FilterCriteiraObj.DateSelectionList.Single(Function(D) D.Key = DateSelectionEnum.ShowOnlyInThisMonth).Value = False
+        SetDate(Report, DateSelectionEnum.FromDate, #2/1/2024#)
+        SetDate(Report, DateSelectionEnum.ToDate, #2/29/2024#)
+
+        Dim Row = DirectCast(Assert.Single(EngineRows(Report, "NewEmployeeReportView")), NewEmployeeReportView)
+
+        Assert.Equal("000002", Row.EmployeeNumber)
     End Sub
 
     ' Filter rule, pay month mode: the employees with a termination (not reverted) in the pay month.

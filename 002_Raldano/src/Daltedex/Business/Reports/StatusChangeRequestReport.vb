@@ -22,7 +22,7 @@ Public Class StatusChangeRequestReport
 #Region "Public Properties"
 #Region "Overrides"
     ''' <summary>
-    ''' Starts empty and only grows as FillStatusChangeRequestDetails appends to it.
+    ''' Emptied by getDatasource before FillStatusChangeRequestDetails appends to it.
     ''' </summary>
     Private Property Requests As List(Of StatusChangeRequest) = New List(Of StatusChangeRequest)
     Private Property RequestCustomFields As List(Of CustomField) = New List(Of CustomField)
@@ -51,6 +51,7 @@ Public Class StatusChangeRequestReport
         If Not ValidFilters Then Throw New ReportException
         Dim datasources = New List(Of IEnumerable)
         'Define  Data Source
+        Requests = New List(Of StatusChangeRequest)
         FillStatusChangeRequestDetails()
         datasources.Add(Requests)
         datasources.Add(RequestCustomFields)
@@ -179,10 +180,9 @@ Public Class StatusChangeRequestReport
             If ReaguestView.ContractMaritalStatusCodeOld IsNot Nothing Then
                 ' Marital states are looked up by cluster only, without the property code.
                 Dim ContractMaritalStatusOld = ST.GetMaritalState(ClusterCode, ReaguestView.ContractMaritalStatusCodeOld)
-                ' GetEmployee's result is used without a null check, so the employee must exist
-                ' whenever an old marital code is set. Only gender "F" or "M" picks a name; any
-                ' other code, or none, keeps the marital code but leaves both names empty.
-                Dim Gender = ST.GetEmployee(ClusterCode, PropertyCode, ReaguestView.EmployeeNumber).GenderCode
+                ' Only gender "F" or "M" picks a name; any other code, or none (also when the
+                ' employee is not found), keeps the marital code but leaves both names empty.
+                Dim Gender = ST.GetEmployee(ClusterCode, PropertyCode, ReaguestView.EmployeeNumber)?.GenderCode
                 If ContractMaritalStatusOld IsNot Nothing AndAlso Gender IsNot Nothing AndAlso Gender = "F" Then
                     ReaguestView.ContractMaritalStatusNameOld = ContractMaritalStatusOld.MaritalStateNameF
                     ReaguestView.ContractMaritalStatusNameAlternateOld = ContractMaritalStatusOld.MaritalStateNameAlternateF
@@ -195,7 +195,7 @@ Public Class StatusChangeRequestReport
             If ReaguestView.ContractMaritalStatusCodeNew IsNot Nothing Then
                 Dim ContractMaritalStatusNew = ST.GetMaritalState(ClusterCode, ReaguestView.ContractMaritalStatusCodeNew)
                 ' Same lookup and gender rule as for the old status, run again for the new code.
-                Dim Gender = ST.GetEmployee(ClusterCode, PropertyCode, ReaguestView.EmployeeNumber).GenderCode
+                Dim Gender = ST.GetEmployee(ClusterCode, PropertyCode, ReaguestView.EmployeeNumber)?.GenderCode
                 If ContractMaritalStatusNew IsNot Nothing AndAlso Gender IsNot Nothing AndAlso Gender = "F" Then
                     ReaguestView.ContractMaritalStatusNameNew = ContractMaritalStatusNew.MaritalStateNameF
                     ReaguestView.ContractMaritalStatusNameAlternateNew = ContractMaritalStatusNew.MaritalStateNameAlternateF
@@ -378,7 +378,7 @@ Public Class StatusChangeRequestReport
             ' signatures and detail sources through the workflow request key columns.
             List.Add(New CustomReport.DataSource.Base.Relation With {.ParentName = "Employee", .ParentColumns = CustomReport.DataSource.Base.Relation.GetEmployeeKeyColumns, .ChildName = "StatusChangeRequest", .ChildColumns = CustomReport.DataSource.Base.Relation.GetEmployeeKeyColumns})
             List.Add(New CustomReport.DataSource.Base.Relation With {.ParentName = "EmployeeSignature", .ParentColumns = CustomReport.DataSource.Base.Relation.GetEmployeeKeyColumns, .ChildName = "StatusChangeRequest", .ChildColumns = CustomReport.DataSource.Base.Relation.GetEmployeeKeyColumns})
-            List.Add(New CustomReport.DataSource.Base.Relation With {.ParentName = "StatusChangeRequest", .ParentColumns = CustomReport.DataSource.Base.Relation.GetWFRequestKeyColumns, .ChildName = "RequestSignatures", .ChildColumns = CustomReport.DataSource.Base.Relation.GetWFRequestKeyColumns})
+            List.Add(New CustomReport.DataSource.Base.Relation With {.ParentName = "StatusChangeRequest", .ParentColumns = CustomReport.DataSource.Base.Relation.GetWFRequestKeyColumns, .ChildName = "PropertyAllowance", .ChildColumns = CustomReport.DataSource.Base.Relation.GetWFRequestKeyColumns})
             List.Add(New CustomReport.DataSource.Base.Relation With {.ParentName = "PropertyView", .ParentColumns = CustomReport.DataSource.Base.Relation.GetPropertyKeyColumns, .ChildName = "StatusChangeRequest", .ChildColumns = CustomReport.DataSource.Base.Relation.GetPropertyKeyColumns})
             List.Add(New CustomReport.DataSource.Base.Relation With {.ParentName = "StatusChangeRequest", .ParentColumns = CustomReport.DataSource.Base.Relation.GetWFRequestKeyColumns, .ChildName = "AllowanceChangeDetails", .ChildColumns = CustomReport.DataSource.Base.Relation.GetWFRequestKeyColumns})
             List.Add(New CustomReport.DataSource.Base.Relation With {.ParentName = "StatusChangeRequest", .ParentColumns = CustomReport.DataSource.Base.Relation.GetWFRequestKeyColumns, .ChildName = "DependantChangeDetails", .ChildColumns = CustomReport.DataSource.Base.Relation.GetWFRequestKeyColumns})

@@ -115,7 +115,7 @@ Namespace Daltedex.Business.PR
         Private Function GetEmployeeMonthlyAllowancesIncludedInSocialSecurity(Employee As Employee, PayrollMonth As PayrollMonth,
                                                                               EmployeeMonthlyPayroll As MonthlyPayroll) As Decimal
 
-            Dim SSAllowances As List(Of Allowance) = GetST().GetAllowances(EmployeeMonthlyPayroll.ClusterCode, EmployeeMonthlyPayroll.PropertyCode)
+            Dim SSAllowances As List(Of Allowance) = GetST().GetAllowances(EmployeeMonthlyPayroll.ClusterCode, EmployeeMonthlyPayroll.PropertyCode).ToList
 
             ' First throws if a payroll allowance has no matching setup allowance. Amounts are
             ' summed per allowance code, so each code's exemption applies once to its total rather
@@ -156,7 +156,7 @@ Namespace Daltedex.Business.PR
             If RecurringAllowance IsNot Nothing Then
                 ' IncludedDependants is a comma-separated list; every entry must convert with
                 ' CInt, which throws otherwise.
-                DependantNumbers = RecurringAllowance.IncludedDependants.Split(",").Select(Function(DpTNumber) CInt(DpTNumber)).ToList
+                DependantNumbers = If(RecurringAllowance.IncludedDependants, String.Empty).Split(New Char() {CChar(",")}, StringSplitOptions.RemoveEmptyEntries).Select(Function(DpTNumber) CInt(DpTNumber)).ToList
                 DependantsExemptionAmount = GetAllowanceDependantsSocialSecurityExemptionAmount(Employee, PayrollMonth, AllowanceCode, DependantNumbers, EmployeeExchangeRate)
             End If
 
@@ -182,10 +182,10 @@ Namespace Daltedex.Business.PR
             ' With no cap configured and no dependant exemption, the exemption is 0 and the whole
             ' allowance counts.
             If AllowancesExemptions.Count > 0 Then
-                ' The exemption is the smallest applicable cap. For example, with an amount cap of
-                ' 300 / rate 1.5 = 200, 10% of basic 1500 = 150 and dependants 180, the exemption
-                ' is 150.
-                SecuFinalExem = AllowancesExemptions.Min()
+                ' The exemption is the smallest applicable cap, and never more than the allowance
+                ' total. For example, with an amount cap of 300 / rate 1.5 = 200, 10% of basic
+                ' 1500 = 150 and dependants 180, the exemption is 150.
+                SecuFinalExem = Math.Min(AllowancesExemptions.Min(), AllowanceTotalAmount)
             End If
             Return SecuFinalExem
         End Function

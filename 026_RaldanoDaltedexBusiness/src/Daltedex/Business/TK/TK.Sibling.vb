@@ -310,6 +310,7 @@ Namespace Daltedex.Business.TK
 
         Log.WriteEntry("Connect to Sql Server : " & TheInterface.SQLServerName & " Successfully")
 
+        Try
         Dim sql_Command As New SqlCommand
         ' Trimming eventID in SQL lets padded codes match. The value is trimmed again before it is
         ' compared with TheIn/TheOut.
@@ -338,7 +339,9 @@ Namespace Daltedex.Business.TK
 
         End While
         Log.WriteEntry("End")
+        Finally
         sqlServerConnection.Close()
+        End Try
 
         Return True
 
@@ -361,6 +364,7 @@ Namespace Daltedex.Business.TK
 
         Log.WriteEntry("Connect to Sql Server : " & TheInterface.SQLServerName & " Successfully")
 
+        Try
         Dim sql_Command As New SqlCommand
         ' With the LEFT OUTER JOIN, a CHECKINOUT row that has no USERINFO match has a DBNull
         ' BADGENUMBER. That value turns into an empty string and then into employee id "000000".
@@ -387,7 +391,9 @@ Namespace Daltedex.Business.TK
 
         End While
         Log.WriteEntry("End")
+        Finally
         sqlServerConnection.Close()
+        End Try
 
         Return True
 
@@ -419,6 +425,7 @@ Namespace Daltedex.Business.TK
 
             Log.WriteEntry("Connect to : " & TheInterface.FilePath & " Successfully")
 
+            Try
             Dim Access_Command As New OleDbCommand
             ' CInt requires both codes to be numeric strings, and a non-numeric code throws here,
             ' before any row is read. The codes are quoted in this Access query but not in the SQL
@@ -444,7 +451,9 @@ Namespace Daltedex.Business.TK
                 End Try
 
             End While
+            Finally
             accessConnection.Close()
+            End Try
             Return True
 
         Else
@@ -458,6 +467,7 @@ Namespace Daltedex.Business.TK
 
             Log.WriteEntry("Connect to Sql Server : " & TheInterface.SQLServerName & " Successfully")
 
+            Try
             Dim sql_Command As New SqlCommand
             ' The codes are compared as numbers here, unlike the quoted comparison in the Access
             ' branch.
@@ -481,7 +491,9 @@ Namespace Daltedex.Business.TK
 
             End While
             Log.WriteEntry("End")
+            Finally
             sqlServerConnection.Close()
+            End Try
         End If
 
         Return True
@@ -504,6 +516,8 @@ Namespace Daltedex.Business.TK
             End If
             Log.WriteEntry("Connect to Sql Server : " & TheInterface.SQLServerName & " Successfully", System.Diagnostics.SourceLevels.Critical)
 
+            Dim AuthlogReader As SqlDataReader = Nothing
+            Try
             Dim Command As New SqlCommand
             Command.CommandText = "SELECT TransactionTime, UserID, TerminalID, AuthType, AuthResult, FunctionKey  " & _
                                   " FROM NGAC_AUTHLOG WHERE RTRIM(LTRIM(FunctionKey)) IN (@InRecordCode , @OutRecordCode) "
@@ -512,7 +526,7 @@ Namespace Daltedex.Business.TK
             Command.Parameters.AddWithValue("@InRecordCode", If(InRecordCode, ""))
             Command.Parameters.AddWithValue("@OutRecordCode", If(OutRecordCode, ""))
             Command.Connection = TheConnection
-            Dim AuthlogReader As SqlDataReader = Command.ExecuteReader
+            AuthlogReader = Command.ExecuteReader
             Log.WriteEntry("Read From NGAC_AUTHLOG Table", System.Diagnostics.SourceLevels.Critical)
             While AuthlogReader.Read
                 Try
@@ -527,7 +541,10 @@ Namespace Daltedex.Business.TK
             End While
             Log.WriteEntry("End", System.Diagnostics.SourceLevels.Critical)
 
-            TheConnection.Close()
+            Finally
+                If AuthlogReader IsNot Nothing Then AuthlogReader.Close()
+                TheConnection.Close()
+            End Try
             Return True
         End Function
 
@@ -549,14 +566,16 @@ Namespace Daltedex.Business.TK
             End If
             Log.WriteEntry("Connect to Sql Server : " & TheInterface.SQLServerName & " Successfully", System.Diagnostics.SourceLevels.Critical)
 
+            Dim AuthlogReader As SqlDataReader = Nothing
+            Try
             Dim InOutDevices As List(Of TKDevice) = GetInOutDevices(ClusterCode)
 
             Dim DevicesIn As List(Of String) = GetInDevices(ClusterCode).Select(Function(x) CStr(x.DeviceNumber)).ToList
             Dim DevicesOut As List(Of String) = GetOutDevices(ClusterCode).Select(Function(x) CStr(x.DeviceNumber)).ToList
 
-            ' Without an in/out device list there are no terminals to filter on, so nothing is
-            ' read.
-            If InOutDevices Is Nothing Then
+            ' Without an in/out device list, or with an empty one, there are no terminals to
+            ' filter on, so nothing is read.
+            If InOutDevices Is Nothing OrElse InOutDevices.Count = 0 Then
                 Return False
             End If
             ' Device numbers pass through CInt, so only integers reach the IN list (for example
@@ -565,7 +584,7 @@ Namespace Daltedex.Business.TK
             Dim Command As New SqlCommand
             Command.CommandText = "SELECT TransactionTime, UserID, TerminalID, AuthType, AuthResult, FunctionKey FROM NGAC_AUTHLOG WHERE TerminalID IN( " & DevicesList & ")"
             Command.Connection = TheConnection
-            Dim AuthlogReader As SqlDataReader = Command.ExecuteReader
+            AuthlogReader = Command.ExecuteReader
             Log.WriteEntry("Read From NGAC_AUTHLOG Table", System.Diagnostics.SourceLevels.Critical)
             While AuthlogReader.Read
                 ' Each row has its own Try, so a bad row is logged and reading goes on with the
@@ -584,7 +603,10 @@ Namespace Daltedex.Business.TK
             End While
             Log.WriteEntry("End", System.Diagnostics.SourceLevels.Critical)
 
-            TheConnection.Close()
+            Finally
+                If AuthlogReader IsNot Nothing Then AuthlogReader.Close()
+                TheConnection.Close()
+            End Try
             Return True
         End Function
 
@@ -605,6 +627,7 @@ Namespace Daltedex.Business.TK
 
         Log.WriteEntry("Connect to Sql Server : " & TheInterface.SQLServerName & " Successfully")
 
+        Try
         Dim sql_Command As New SqlCommand
         sql_Command.CommandText = "SELECT EmpCode, trxdatetime, trxtype, machineid FROM Time_Logs WHERE RTRIM(LTRIM(trxtype)) IN (@InCode , @OutCode) "
         sql_Command.Parameters.AddWithValue("@InCode", If(TheIn, ""))
@@ -628,7 +651,9 @@ Namespace Daltedex.Business.TK
 
         End While
         Log.WriteEntry("End")
+        Finally
         sqlServerConnection.Close()
+        End Try
 
         Return True
 
@@ -651,6 +676,7 @@ Namespace Daltedex.Business.TK
 
         Log.WriteEntry("Connect to Sql Server : " & TheInterface.SQLServerName & " Successfully")
 
+        Try
         Dim sql_Command As New SqlCommand
         ' Id_InOut is not trimmed in this query, so a padded stored code does not match a
         ' configured code without padding.
@@ -678,7 +704,9 @@ Namespace Daltedex.Business.TK
 
         End While
         Log.WriteEntry("End")
+        Finally
         sqlServerConnection.Close()
+        End Try
 
         Return True
 
@@ -826,7 +854,7 @@ Namespace Daltedex.Business.TK
                     End If
                     ' An auto-close at maximum hours ends the record at the expected end and
                     ' clears the end device.
-                    UpdateTKRecord(TkRecord, StartTime, ExpectedEndDate, VacationTypeCode, StartDeviceNumber, Nothing, True, True, Nothing, False)
+                    UpdateTKRecord(TkRecord, StartTime, ExpectedEndDate, VacationTypeCode, StartDeviceNumber, Nothing, True, True, Nothing, Commit)
                 Else
 
                     ' EndTime is nullable, so when it is Nothing this comparison is not True and
@@ -834,7 +862,7 @@ Namespace Daltedex.Business.TK
                     If EndTime > ExpectedEndDate Then
                         EndTime = ExpectedEndDate
                     End If
-                    UpdateTKRecord(TkRecord, StartTime, EndTime, VacationTypeCode, StartDeviceNumber, EndDeviceNumber, True, False, Nothing, False)
+                    UpdateTKRecord(TkRecord, StartTime, EndTime, VacationTypeCode, StartDeviceNumber, EndDeviceNumber, True, False, Nothing, Commit)
                 End If
 
             Case Else
@@ -842,9 +870,9 @@ Namespace Daltedex.Business.TK
                 If MaximumHoursAutoClosed Then
                     ' Records of other types that are auto-closed at maximum hours get no end
                     ' time.
-                    UpdateTKRecord(TkRecord, StartTime, Nothing, VacationTypeCode, StartDeviceNumber, EndDeviceNumber, True, True, Nothing, False)
+                    UpdateTKRecord(TkRecord, StartTime, Nothing, VacationTypeCode, StartDeviceNumber, EndDeviceNumber, True, True, Nothing, Commit)
                 Else
-                    UpdateTKRecord(TkRecord, StartTime, EndTime, VacationTypeCode, StartDeviceNumber, EndDeviceNumber, True, AutoClosed, Nothing, False)
+                    UpdateTKRecord(TkRecord, StartTime, EndTime, VacationTypeCode, StartDeviceNumber, EndDeviceNumber, True, AutoClosed, Nothing, Commit)
                 End If
         End Select
 
@@ -947,7 +975,7 @@ Namespace Daltedex.Business.TK
                         ' still open or ends at or after it. Only the first match in list order is
                         ' used.
                         OldTKRecord = (From s In TKRecordsList Where s.ClusterCode = ClusterCode And s.PropertyCode = PropertyCode And s.EmployeeNumber = EmployeeNumber _
-                                       And s.StartDate <= NewTKRecord.StartDate And (s.EndDate = Nothing Or (s.EndDate Is Nothing Or s.EndDate >= NewTKRecord.StartDate))).FirstOrDefault
+                                       And s.StartDate <= NewTKRecord.StartDate And (s.EndDate = Date.MinValue Or (s.EndDate Is Nothing Or s.EndDate >= NewTKRecord.StartDate))).FirstOrDefault
 
                         ' A running record is closed by this punch. Otherwise the punch opens a
                         ' new attendance record.
@@ -968,7 +996,7 @@ Namespace Daltedex.Business.TK
                             Log.WriteEntry("The TKrecord is Valid ...")
                             ' Open record of this employee, or Nothing if none is open.
                             LastAttendanceTkRecord = (From s In TKRecordsList Where s.ClusterCode = ClusterCode And s.PropertyCode = PropertyCode And s.EmployeeNumber = EmployeeNumber _
-                                                           And s.EndDate Is Nothing).FirstOrDefault
+                                                           And (s.EndDate Is Nothing Or s.EndDate = Date.MinValue)).FirstOrDefault
                             'Close this leave which is not full record and it in with a leave full record
                             CloseRecord(ClusterCode, PropertyCode, NewTKRecord, LastAttendanceTkRecord, InRecordCode, OutRecordCode, TKRecordsList, True)
                             Log.WriteEntry("Auto Close last attendance record and add new leave record")
@@ -983,7 +1011,7 @@ Namespace Daltedex.Business.TK
                             ' Only an open leave record with the same leave in or out code is
                             ' closed here.
                             OldLeaveTKRecord = (From s In TKRecordsList Where s.ClusterCode = ClusterCode And s.PropertyCode = PropertyCode And s.EmployeeNumber = EmployeeNumber _
-                                           And s.EndDate Is Nothing And (s.RecordType = InterfaceLeave.InRecordCode Or s.RecordType = InterfaceLeave.OutRecordCode)).FirstOrDefault
+                                           And (s.EndDate Is Nothing Or s.EndDate = Date.MinValue) And (s.RecordType = InterfaceLeave.InRecordCode Or s.RecordType = InterfaceLeave.OutRecordCode)).FirstOrDefault
                             Log.WriteEntry("Close last Leave record and open new attendance")
                             CloseRecord(ClusterCode, PropertyCode, NewTKRecord, OldLeaveTKRecord, InRecordCode, OutRecordCode, TKRecordsList, True)
                             ' Rebuilds the record with InRecordCode as record type, so the entry
@@ -1063,9 +1091,17 @@ Namespace Daltedex.Business.TK
             Return False
         End If
 
-        ' CInt throws on a non-numeric DeviceNumber instead of returning False. A decimal string
+        ' A non-numeric DeviceNumber makes the record invalid. A decimal string
         ' is rounded to the nearest integer.
-        Dim Device As Entities.Extensions.Views.Setup.Scouter.Device = Me.GetST.GetTimeKeepingDeviceView(ClusterCode, CInt(DeviceNumber))
+        Dim DeviceNumberValue As Integer
+        Try
+            DeviceNumberValue = CInt(DeviceNumber)
+        Catch ex As Exception
+            Log.WriteEntry("Inavlid Record, Device Number " & DeviceNumber & " is not a valid number", EventLogEntryType.Information)
+            Me.AppendToSummaryLog(TKSummaryList, TKRecordString, "Invalid", "Device Number " & DeviceNumber & " is not a valid number", "", "")
+            Return False
+        End Try
+        Dim Device As Entities.Extensions.Views.Setup.Scouter.Device = Me.GetST.GetTimeKeepingDeviceView(ClusterCode, DeviceNumberValue)
         If Device Is Nothing Then
             Log.WriteEntry("Inavlid Record, Device with Number " & DeviceNumber & " does not exists", EventLogEntryType.Information)
             Me.AppendToSummaryLog(TKSummaryList, TKRecordString, "Invalid", "Device with Number " & DeviceNumber & " does not exists", "", "")
@@ -1531,10 +1567,12 @@ Namespace Daltedex.Business.TK
 
             ' A missing file is only logged; it adds no summary entry.
             If My.Computer.FileSystem.FileExists(FilePath) Then
+                Dim CallerPropertyCode As String = PropertyCode
                 fReader = New System.IO.StreamReader(FilePath)
                 Log.WriteEntry("Start reading File: " & FilePath, System.Diagnostics.SourceLevels.Critical)
                 While fReader.EndOfStream = False
                     ln = fReader.ReadLine
+                    PropertyCode = CallerPropertyCode
                     Try
                         Log.WriteEntry("Read Record : " & ln, System.Diagnostics.SourceLevels.Critical)
                         ' Blank lines are skipped without a summary entry.
@@ -1580,8 +1618,9 @@ Namespace Daltedex.Business.TK
                                     Dim TheEmployee As Employee = GetEmployeeByTKNumber(ClusterCode, TKNumber)
                                     EmployeeNumber = TheEmployee.EmployeeNumber
                                     ' This overwrites the PropertyCode parameter for the rest of
-                                    ' this line and for every later line of the file. It also
-                                    ' changes the property that checks in later fields use.
+                                    ' this line; the next line starts again from the caller's
+                                    ' property. It also changes the property that checks in
+                                    ' later fields use.
                                     PropertyCode = TheEmployee.PropertyCode
                                 ' "Date" and "DateIn" both fill InDate, so a layout with both
                                 ' keeps whichever comes later in the details.
@@ -1658,7 +1697,9 @@ Namespace Daltedex.Business.TK
                 Log.WriteEntry("Interface file path : " & FilePath & " does not exists", System.Diagnostics.SourceLevels.Critical)
                 Exit Sub
             End If
+            Dim CallerPropertyCode As String = PropertyCode
             For Each ln As String In System.IO.File.ReadAllLines(FilePath)
+                PropertyCode = CallerPropertyCode
                 Try
                     If String.IsNullOrEmpty(ln) Then Continue For
                     Dim EmployeeNumber As String = "", TKNumber As String = "", InDevice As String = "", OutDevice As String = "", RecordType As String = ""
