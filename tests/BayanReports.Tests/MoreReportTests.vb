@@ -151,12 +151,8 @@ Public Class MoreReportTests
     Public Sub EOM_vacation_cost_totals_each_employees_vacation_types()
         Dim ConnStr = NewConnectionString()
         Seed(ConnStr, "000001", "000002")
+        Add(ConnStr, EOMVacationCostSetup())
         Add(ConnStr,
-            New MonthDaysMode With {.ClusterCode = Cluster, .MonthDaysModeCode = "4", .MonthDaysModeName = "Thirty days"},
-            New PayrollCalculationMode With {.ClusterCode = Cluster, .CalculationModeID = 1, .CalculationModeName = "Normal"},
-            New CalendarType With {.ClusterCode = Cluster, .CalendarTypeID = 1, .CalendarTypeName = "Gregorian"},
-            New MainSetup With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .MonthCutOffDay = 31, .MonthDaysModeCode = "4", .PayrollCalculationModeID = 1, .SystemCalendarTypeID = 1},
-            New PayrollMonth With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .PayMonth = "03/2024", .FirstDate = #3/1/2024#, .LastDate = #3/31/2024#, .StartDate = #3/1/2024#, .EndDate = #3/31/2024#, .MonthPayrollDays = 30D},
             New VacationType With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .VacationTypeCode = "AL", .VacationTypeName = "Annual leave", .Accrued = True, .CostModeCode = "4"},
             New VacationType With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .VacationTypeCode = "SL", .VacationTypeName = "Sick leave", .Accrued = True, .CostModeCode = "4"},
             PayrollRow("000001", "03/2024", "USD", 3000D), PayrollRow("000002", "03/2024", "USD", 3000D),
@@ -183,12 +179,8 @@ Public Class MoreReportTests
     Public Sub EOM_vacation_cost_rates_a_day_on_the_fractional_entitlement_days()
         Dim ConnStr = NewConnectionString()
         Seed(ConnStr, "000001")
+        Add(ConnStr, EOMVacationCostSetup())
         Add(ConnStr,
-            New MonthDaysMode With {.ClusterCode = Cluster, .MonthDaysModeCode = "4", .MonthDaysModeName = "Thirty days"},
-            New PayrollCalculationMode With {.ClusterCode = Cluster, .CalculationModeID = 1, .CalculationModeName = "Normal"},
-            New CalendarType With {.ClusterCode = Cluster, .CalendarTypeID = 1, .CalendarTypeName = "Gregorian"},
-            New MainSetup With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .MonthCutOffDay = 31, .MonthDaysModeCode = "4", .PayrollCalculationModeID = 1, .SystemCalendarTypeID = 1},
-            New PayrollMonth With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .PayMonth = "03/2024", .FirstDate = #3/1/2024#, .LastDate = #3/31/2024#, .StartDate = #3/1/2024#, .EndDate = #3/31/2024#, .MonthPayrollDays = 30D},
             New VacationType With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .VacationTypeCode = "AL", .VacationTypeName = "Annual leave", .Accrued = True, .CostModeCode = "3"},
             New EmployeeVacationEntitlement With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .EmployeeNumber = "000001", .VacationTypeCode = "AL", .EntitlementDays = 22.5D},
             PayrollRow("000001", "03/2024", "USD", 4500D),
@@ -202,5 +194,14 @@ Public Class MoreReportTests
 
         Assert.Equal(1400D, Close.Amount)
     End Sub
+
+    ''' <summary>The thirty-day month mode, the main setup and March 2024 that the EOM vacation cost report reads.</summary>
+    Private Function EOMVacationCostSetup() As Object()
+        Return {New MonthDaysMode With {.ClusterCode = Cluster, .MonthDaysModeCode = "4", .MonthDaysModeName = "Thirty days"},
+                New PayrollCalculationMode With {.ClusterCode = Cluster, .CalculationModeID = 1, .CalculationModeName = "Normal"},
+                New CalendarType With {.ClusterCode = Cluster, .CalendarTypeID = 1, .CalendarTypeName = "Gregorian"},
+                New MainSetup With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .MonthCutOffDay = 31, .MonthDaysModeCode = "4", .PayrollCalculationModeID = 1, .SystemCalendarTypeID = 1},
+                New PayrollMonth With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .PayMonth = "03/2024", .FirstDate = #3/1/2024#, .LastDate = #3/31/2024#, .StartDate = #3/1/2024#, .EndDate = #3/31/2024#, .MonthPayrollDays = 30D}}
+    End Function
 
 End Class
