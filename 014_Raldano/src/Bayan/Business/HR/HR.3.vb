@@ -66,6 +66,7 @@ Partial Public Class HR
         ' changed year cannot be edited in place. It is handled as a delete of the old year
         ' followed by an insert under the new one.
         If OriginalDegreeYear = DegreeYear Then
+            If EmployeeDegree Is Nothing Then Throw New EntityNotExistException
             EmployeeDegree.DegreeCode = DegreeCode
             EmployeeDegree.CountryCode = CountryCode
             EmployeeDegree.Specialty = Specialty
