@@ -210,12 +210,20 @@ Namespace Bayan.Business.HR
                         ValidateInsertEmployeeMovementContractMaritalState(Employee, EmployeeMovement.EmployeeMovementContractMaritalState, CurrentPayrollMonth)
 
                     Case MovementTypes.TicketEntitlement
-                        EmployeeMovement.EmployeeMovementTicketEntitlement.StartDate = EmployeeMovement.MovementDate
+                        If EmployeeMovement.EmployeeMovementTicketEntitlement IsNot Nothing Then
+                            EmployeeMovement.EmployeeMovementTicketEntitlement.StartDate = EmployeeMovement.MovementDate
+                        End If
                         For Each EmployeeMovementDependantTicketEntitlement As EmployeeMovementDependantTicketEntitlement In EmployeeMovement.EmployeeMovementDependantTicketEntitlements
                             ' Dependant entitlements share the movement date as their start date.
                             EmployeeMovementDependantTicketEntitlement.StartDate = EmployeeMovement.MovementDate
                         Next
-                        ValidateInsertEmployeeMovementTicketEntitlement(Employee, EmployeeMovement.EmployeeMovementTicketEntitlement, EmployeeMovement.EmployeeMovementDependantTicketEntitlements, CurrentPayrollMonth)
+                        If EmployeeMovement.EmployeeMovementTicketEntitlement IsNot Nothing Then
+                            ValidateInsertEmployeeMovementTicketEntitlement(Employee, EmployeeMovement.EmployeeMovementTicketEntitlement, EmployeeMovement.EmployeeMovementDependantTicketEntitlements, CurrentPayrollMonth)
+                        Else
+                            ' Dependant entitlements alone: the movement date gets the same date checks.
+                            ValidateEmployeeMovementStartDate(Employee, EmployeeMovement.MovementDate, CurrentPayrollMonth, Nothing)
+                            ValidateEmployeeMovementDependantTicketEntitlement(Employee, EmployeeMovement.EmployeeMovementDependantTicketEntitlements, CurrentPayrollMonth, False)
+                        End If
 
                     Case MovementTypes.BonusEligibility
                         EmployeeMovement.EmployeeMovementBonusEligibility.StartDate = EmployeeMovement.MovementDate
