@@ -162,7 +162,7 @@ Partial Public Class HR
         Return (From Movement In GetEmployeeMovements(Employee.ClusterCode, _
                                                       Employee.PropertyCode, _
                                                       Employee.EmployeeNumber) _
-                Where Movement.EmployeeMovementServiceCharge IsNot Nothing AndAlso Movement.EmployeeMovementBonusEligibility IsNot Nothing AndAlso Movement.EmployeeMovementServiceCharge.MovementID <> EmployeeMovementServiceCharge.MovementID _
+                Where Movement.EmployeeMovementServiceCharge IsNot Nothing AndAlso Movement.EmployeeMovementServiceCharge.MovementID <> EmployeeMovementServiceCharge.MovementID _
                 Order By Movement.EmployeeMovementServiceCharge.StartDate Descending
                 Select MovementServiceCharge = Movement.EmployeeMovementServiceCharge).FirstOrDefault
     End Function
