@@ -65,7 +65,7 @@ Namespace Bayan.Business.HR
     End Function
 
     ''' <summary>
-    ''' Adds one system credit vacation for the month's unconverted overtime plus the caller's
+    ''' Adds one system credit vacation for the month's unconverted accrued overtime plus the caller's
     ''' difference. For example, stored rows giving 6 plus a difference of 2 produce a credit of 8.
     ''' </summary>
     Private Sub InsertOvertimeEmployeeVacation(ClusterCode As String, PropertyCode As String, EmployeeNumber As String, OvertimeVacationTypeCode As String, StartDate As Date, PayMonth As String, DiffernecOvertimeDays As Decimal, UserID As Integer, Commit As Boolean)
@@ -143,7 +143,7 @@ Namespace Bayan.Business.HR
                                          Commit As Boolean) As Overtime
       Dim Overtime As New Overtime With {.ClusterCode = ClusterCode, .PropertyCode = PropertyCode, .OTDate = OTDate, .DocumentNumber = DocumentNumber, .EmployeeNumber = EmployeeNumber}
 
-      SetOvertimeEntityData(Overtime, PayMonth, OTTypeCode, OTRate, OTHours, CompensationMethodID, TimeKeepingPostingID, AddedByTK, False)
+      SetOvertimeEntityData(Overtime, PayMonth, OTTypeCode, OTRate, OTHours, CompensationMethodID, TimeKeepingPostingID, AddedByTK, Fixed)
 
       Return Overtime
 
@@ -182,7 +182,7 @@ Namespace Bayan.Business.HR
     Private Sub ValidateInsertOvertime(Overtime As Overtime, UserID As Integer, SystemModule As SystemModules)
       Dim ExistOvertime As Overtime
 
-      ValidateOvertime(Overtime, UserID, SystemModules.HR)
+      ValidateOvertime(Overtime, UserID, SystemModule)
 
       ExistOvertime = GetOvertime(Overtime.ClusterCode, Overtime.PropertyCode, Overtime.OTDate, Overtime.DocumentNumber, Overtime.EmployeeNumber)
       If Not ExistOvertime Is Nothing Then
@@ -309,14 +309,14 @@ Namespace Bayan.Business.HR
     End Sub
 
     ''' <summary>
-    ''' Weighted total of hours times rate over rows not yet converted to vacation. For example, 4
+    ''' Weighted total of hours times rate over accrued rows not yet converted to vacation. For example, 4
     ''' hours at 1.5 plus 2 hours at 1 gives 8.
     ''' </summary>
     Private Function GetTotalAccruedOvertimeDays(ClusterCode As String, PropertyCode As String, PayMonth As String, EmployeeNumber As String) As Decimal
       Dim OvertimeList As List(Of Overtime)
 
       OvertimeList = GetOvertimeSheetByPayrollMonth(ClusterCode, PropertyCode, PayMonth).Where(Function(Overtime) Overtime.EmployeeNumber = EmployeeNumber).ToList
-      OvertimeList = OvertimeList.Where(Function(Overtime) Not Overtime.AccruedConvertedToVacation).ToList
+      OvertimeList = OvertimeList.Where(Function(Overtime) Overtime.Accrued AndAlso Not Overtime.AccruedConvertedToVacation).ToList
 
       Return OvertimeList.Sum(Function(T) T.OTHours * T.OTRate)
     End Function
@@ -330,6 +330,9 @@ Namespace Bayan.Business.HR
 
       ValidatePayrollMonthTransaction(ClusterCode, PropertyCode, PayMonth, EmployeeNumber)
       PayrollMonth = GetST.GetPayrollMonth(ClusterCode, PropertyCode, PayMonth)
+      If PayrollMonth Is Nothing Then
+        Throw New InvalidValueException(MainHelper.GetPropertyName(Of Overtime, String)(Function(T) T.PayMonth))
+      End If
       If TransactionDate < PayrollMonth.StartDate OrElse TransactionDate > PayrollMonth.EndDate Then
         Throw New ArgumentOutOfRangeException(MainHelper.GetPropertyName(Of Overtime, Date)(Function(T) T.OTDate))
       End If
