@@ -38,12 +38,12 @@ Namespace Bayan.Business.HR
         End Sub
 
         Public Sub UpdateEmployeeSuspension(ClusterCode As String, PropertyCode As String, EmployeeNumber As String, SuspensionID As Integer, StartDate As Date, EndDate As Date?, UserID As Integer) Implements Interfaces.HR.IHR.UpdateEmployeeSuspension
-            Dim DBSuspension = GetEmployeeSuspension(ClusterCode, PropertyCode, SuspensionID)
+            Dim DBSuspension = GetEmployeeSuspensionByEmployeeNumber(ClusterCode, PropertyCode, EmployeeNumber, SuspensionID)
             If DBSuspension Is Nothing Then
                 Throw New EntityNotExistException
             End If
-            ' The lookup ignores the employee number, so this assignment can move the suspension
-            ' to another employee.
+            ' The lookup matches the employee number, so this assignment keeps the suspension
+            ' with the same employee.
             DBSuspension.EmployeeNumber = EmployeeNumber
             DBSuspension.StartDate = StartDate
             DBSuspension.EndDate = EndDate
@@ -131,19 +131,19 @@ Namespace Bayan.Business.HR
         ''' </summary>
         Private Sub ValidateUpdateEmployeeSuspension(EmployeeSuspension As EmployeeSuspension, UserID As Integer)
             Dim CurrentPayrollMonth As PayrollMonth = GetCurrentPayrollMonth(EmployeeSuspension.ClusterCode, EmployeeSuspension.PropertyCode)
-            ' Only suspensions starting before the current payroll month, which is already closed,
-            ' get the date-change checks.
-            If EmployeeSuspension.StartDate < CurrentPayrollMonth.FirstDate Then
-                Dim Instant = GetInstant()
-                ' The tracked entity already holds the edited dates, so the saved start date is
-                ' read through the instance from GetInstant for comparison.
-                Dim DBEmployeeSuspension = Instant.GetEmployeeSuspension(EmployeeSuspension.ClusterCode, EmployeeSuspension.PropertyCode, EmployeeSuspension.SuspensionID)
+            Dim Instant = GetInstant()
+            ' The tracked entity already holds the edited dates, so the saved start date is
+            ' read through the instance from GetInstant for comparison.
+            Dim DBEmployeeSuspension = Instant.GetEmployeeSuspension(EmployeeSuspension.ClusterCode, EmployeeSuspension.PropertyCode, EmployeeSuspension.SuspensionID)
+            ' Only suspensions whose saved or edited start lies before the current payroll month,
+            ' which is already closed, get the date-change checks.
+            If EmployeeSuspension.StartDate < CurrentPayrollMonth.FirstDate OrElse DBEmployeeSuspension.StartDate < CurrentPayrollMonth.FirstDate Then
 
                 If EmployeeSuspension.StartDate <> DBEmployeeSuspension.StartDate Then
                     Throw New EmployeeSuspensionStartDateInClosedMonthCantBeModifiedException
                 End If
 
-                If EmployeeSuspension.EndDate IsNot Nothing AndAlso EmployeeSuspension.EndDate <> Nothing Then
+                If EmployeeSuspension.EndDate IsNot Nothing AndAlso EmployeeSuspension.EndDate.Value <> Nothing Then
                     'Check on beginning of current month
                     If EmployeeSuspension.EndDate < CurrentPayrollMonth.FirstDate Then
                         Throw New EmployeeSuspensionEndDateInClosedMonthException
