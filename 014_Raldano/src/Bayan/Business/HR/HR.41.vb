@@ -187,6 +187,10 @@ Partial Public Class HR
 
 		End While
 
+		If Not SplittedVacations.Any Then _
+		AddSplitVacation(SplittedVacations, ClusterCode, PropertyCode, EmployeeNumber, VacationTypeCode,
+		PeriodStartDate, PeriodEndDate, Adjustment, Credit, Description)
+
 		Return SplittedVacations
 
 	End Function
