@@ -21,7 +21,7 @@ Partial Public Class HR
             .PropertyCode = PropertyCode,
             .EmployeeNumber = EmployeeNumber,
             .VacationTypeCode = VacationTypeCode,
-            .StartDate = EndDate,
+            .StartDate = StartDate,
             .EndDate = EndDate,
             .VacationDays = VacationDays,
             .VacationDescription = VacationDescription,
