@@ -55,6 +55,7 @@ Partial Public Class HR
                 _EmployeeVacationEntitlement.EmployeeNumber = EmployeeNumber
                 _EmployeeVacationEntitlement.EntitlementDays = _ExpectedValue
                 _EmployeeVacationEntitlement.Fixed = False
+                _EmployeeVacationEntitlement.VacationTypeCode = _VacationType.VacationTypeCode
                 _EmployeeVacationEntitlement.VacationTypeName = _VacationType.VacationTypeName
                 _EmployeeVacationEntitlement.VacationTypeNameAlternate = _VacationType.VacationTypeNameAlternate
                 _Out.Add(_EmployeeVacationEntitlement)
@@ -108,9 +109,9 @@ Partial Public Class HR
 
     End Sub
     Public Sub UpdateEmployeeVacationEntitlement(EmployeeVacationEntitlement As EmployeeVacationEntitlement, LoginEmployeePropertyCode As String, LoginEmployeeNumber As String, Commit As Boolean) Implements Interfaces.HR.IHR.UpdateEmployeeVacationEntitlement
-        ' With the Update transaction type, only the common profile checks and the non-negative
-        ' days rule apply. The duplicate-type check runs only on Insert.
-        ValidateEmployeeVacationEntitlement(TransTypeEnum.Update, EmployeeVacationEntitlement)
+        ' On update, the common profile checks, the payroll-impact checks for the logged-in
+        ' employee and the non-negative days rule apply. The duplicate-type check runs only on Insert.
+        ValidateEmployeeVacationEntitlement(EmployeeVacationEntitlement, LoginEmployeePropertyCode, LoginEmployeeNumber)
         Dim _EmployeeVacationEntitlementPrst As New EmployeeVacationEntitlementPrst(DataContext)
         _EmployeeVacationEntitlementPrst.Update(EmployeeVacationEntitlement, Commit)
     End Sub
