@@ -15,7 +15,7 @@ Partial Public Class HR
             ' The match uses reference equality ("Is"), so it needs the same PayrollMonth
             ' instance. At most one record per auto-credit type is removed.
             Dim EmployeeVacation As EmployeeVacation =
-                Employee.EmployeeVacations.Where(Function(ev) ev.PayrollMonth Is PayrollMonth AndAlso ev.VacationTypeCode = VacationType.VacationTypeCode).FirstOrDefault
+                Employee.EmployeeVacations.Where(Function(ev) ev.PayrollMonth Is PayrollMonth AndAlso ev.VacationTypeCode = VacationType.VacationTypeCode AndAlso ev.Credit = True).FirstOrDefault
 
             If EmployeeVacation IsNot Nothing Then
                 Employee.EmployeeVacations.Remove(EmployeeVacation)
@@ -40,7 +40,7 @@ Partial Public Class HR
         Dim LeaveConversionVacations As IQueryable(Of EmployeeVacation) = GetEmployeeLeaveConversionVacationsWithinPeriod(Employee.ClusterCode, Employee.PropertyCode, Employee.EmployeeNumber, PayrollMonth.EndDate, PayrollMonth.EndDate).
             Where(Function(Vacation) Vacation.VacationType.AffectsBenefits = True)
 
-        Dim RegularVacations As IQueryable(Of EmployeeVacation) = GetEmployeeRegularVacationsWithinPeriod(Employee.ClusterCode, Employee.PropertyCode, Employee.EmployeeNumber, PayrollMonth.EndDate, PayrollMonth.EndDate).
+        Dim RegularVacations As IQueryable(Of EmployeeVacation) = GetEmployeeRegularVacationsWithinPeriod(Employee.ClusterCode, Employee.PropertyCode, Employee.EmployeeNumber, VacationStartDate, VacationEndDate).
             Where(Function(Vacation) Vacation.VacationType.AffectsBenefits = True)
 
         For Each VacationType As VacationType In VacationTypes
