@@ -53,15 +53,15 @@ Namespace Bayan.Business.HR
             Dim hasFutureTermination As Boolean = False
             ' A termination scheduled beyond this pay month adds credit on top of the regular
             ' amount.
-            hasFutureTermination = EmployeeHasFutureTerminationCalculation(emp, PayMonth)
+            hasFutureTermination = AllowFutureTerminationCalculation AndAlso EmployeeHasFutureTerminationCalculation(emp, PayMonth)
             If hasFutureTermination Then
                 Dim movementDate As Date = emp.LastCareerTermination.MovementDate
                 Dim extraCredit As Decimal = 0
                 If Not vacType.PartialCredit Then
-                    ' Extra months are the difference between calendar month numbers only, e.g.
-                    ' termination calculation date in June and pay month in March gives 3 more
-                    ' monthly credits; the same month gives 0.
-                    Dim remainingMonths As Integer = emp.LastCareerTermination.TerminationCalculationDate.Value.Month - PayMonth.FirstDate.Month
+                    ' Extra months are the calendar months from the pay month to the termination
+                    ' calculation date, across years, e.g. termination calculation date in June and
+                    ' pay month in March gives 3 more monthly credits; the same month gives 0.
+                    Dim remainingMonths As Integer = CInt(DateDiff(DateInterval.Month, PayMonth.FirstDate, emp.LastCareerTermination.TerminationCalculationDate.Value))
                     extraCredit = GetEmployeeCalculatedMonthlyAutoCreditByPayrollMonth(emp, vacType, PayMonth, MonthDaysModeCode, CType(mainSetup.PayrollCalculationModeID, PayrollCalculationModes), AccruedVacationOnOffDaysPaid, JanuaryPayMonth) * remainingMonths
                 Else
                     Dim payrollDays As Integer = CInt(PayMonth.MonthPayrollDays)
@@ -73,7 +73,7 @@ Namespace Bayan.Business.HR
                     Dim extraDays As Decimal = CDec(GetFutureTerminationEmployeeExtraDays(emp, PayMonth, MonthDaysModeCode))
                     ' This path always prorates by payroll days, whatever calculation mode the
                     ' main setup holds.
-                    extraCredit = GetST().GetCalculatedAmount(PayrollCalculationModes.ByPayrollDays, extraDays, CDec(entitlement / 12), PayMonth.MonthCalendarDays, PayMonth.MonthPayrollDays, True, 2)
+                    extraCredit = GetST().GetCalculatedAmount(PayrollCalculationModes.ByPayrollDays, extraDays, CDec(entitlement / 12), PayMonth.MonthCalendarDays, CDec(payrollDays), True, 2)
                 End If
                 credit += extraCredit
             End If
