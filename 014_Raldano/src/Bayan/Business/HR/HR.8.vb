@@ -39,6 +39,7 @@ Namespace Bayan.Business.HR
       Dim EmployeeUnitOccupation As UnitOccupation
 
       Dim Employee As Employee = Me.GetEmployee(ClusterCode, PropertyCode, EmployeeNumber)
+      If Employee Is Nothing Then Return (New List(Of Employee)).AsQueryable
 
       EmployeeUnitOccupation = Me.GetST().GetUnitOccupation(Employee.ClusterCode, Employee.PropertyCode, Employee.UnitID, Employee.OccupationCode)
 
