@@ -207,9 +207,9 @@ Namespace Bayan.Business.HR
             Dim ServiceYears As Decimal
 
             If ServiceYearsByCorporateStartDate Then
-                ServiceYearsCalculationDate = EmployeeStartDate
-            Else
                 ServiceYearsCalculationDate = EmployeeCorporateStartDate
+            Else
+                ServiceYearsCalculationDate = EmployeeStartDate
             End If
 
             ' ServiceYearsStartDate is the start of the span and the chosen employee date is its
