@@ -91,15 +91,14 @@ Namespace Bayan.Business.HR
             Dim Rate As Decimal
             ' The salary is scaled to one hour. Daily: 100 * 1.5 / 8 = 18.75. Hourly: the salary
             ' is already per hour. Otherwise, for example, 3000 * 1.5 / (30 * 8) = 18.75. A zero
-            ' OvertimeRateHours or PayrollDays makes the decimal division throw
-            ' DivideByZeroException.
+            ' OvertimeRateHours or PayrollDays gives a zero rate instead of a division error.
             Select Case Employee.EmployeeType.PaymentDurationCode
                 Case "D"
-                    Rate = SalaryAmount * OvertimeRate / OvertimeRateHours
+                    Rate = If(OvertimeRateHours = 0D, 0D, SalaryAmount * OvertimeRate / OvertimeRateHours)
                 Case "H"
                     Rate = SalaryAmount * OvertimeRate
                 Case Else
-                    Rate = SalaryAmount * OvertimeRate / (PayrollDays * OvertimeRateHours)
+                    Rate = If(PayrollDays = 0D OrElse OvertimeRateHours = 0D, 0D, SalaryAmount * OvertimeRate / (PayrollDays * OvertimeRateHours))
             End Select
 
             ' Rounds to the currency's decimals with midpoints away from zero. With 2 decimals,
