@@ -72,6 +72,9 @@ Namespace Bayan.Business.HR
             ' how the record is found, so the old one is deleted and a new one inserted.
             If OriginalStartDate = StartDate Then
                 Dim pmEmployeePreviousJob = GetEmployeePreviousJob(ClusterCode, PropertyCode, EmployeeNumber, StartDate)
+                If pmEmployeePreviousJob Is Nothing Then
+                    Throw New EntityNotExistException()
+                End If
                 pmEmployeePreviousJob.EndDate = EndDate
                 pmEmployeePreviousJob.Employer = Employer
                 pmEmployeePreviousJob.Occupation = Occupation
