@@ -165,6 +165,10 @@ Namespace Bayan.Business.HR
 
             Dim Vacation As EmployeeVacation = GetEmployeeVacation(ClusterCode, PropertyCode, EmployeeNumber, VacationTypeCode, "N", StartDate)
 
+            If Vacation Is Nothing Then
+                Throw New EntityNotExistException
+            End If
+
             Vacation.EndDate = EndDate
             Vacation.VacationDays = VacationDays
             Vacation.VacationDescription = Description
