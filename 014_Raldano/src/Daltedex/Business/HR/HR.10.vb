@@ -115,7 +115,7 @@ Partial Public Class HR
 
         Dim UsedEntitiesNames As New List(Of String)
 
-        Dim ReferencedEntities As String = New EntityType(GetType(WarningReason).Name).EntityName
+        Dim ReferencedEntities As String = New EntityType(GetType(EmployeeSuspension).Name).EntityName
 
         UsedEntitiesNames = (From x In EmployeeSuspension.EmployeePrepayments
                              Select New EntityType(GetType(EmployeePrepayment).Name).EntityName).ToList()
