@@ -62,6 +62,10 @@ Partial Public Class HR
             s.ApprovedHours = Nothing
         Next
 
+        For Each s In TKDailySheets
+            DataContext.Entry(s).State = EntityState.Deleted
+        Next
+
         ' When pmCommit is False, every change stays pending in DataContext until the caller
         ' saves.
         If pmCommit Then DataContext.SaveChanges()
