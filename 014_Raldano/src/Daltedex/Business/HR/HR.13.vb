@@ -47,6 +47,8 @@ Partial Public Class HR
         ' The flag and the date are part of how a ticket is found. If either changes, the row is
         ' deleted and inserted again rather than edited in place.
         If OriginalAdjustmentFlag = AdjustmentFlag AndAlso OriginalTicketDate = TicketDate Then
+            ' A system-added, posted or closed-month ticket cannot be edited in place either.
+            ValidateDeleteEmployeeTicket(Ticket, UserID)
             Ticket.Credit = Credit
             Ticket.TicketCount = TicketCount
             Ticket.TicketCost = TicketCost
@@ -230,7 +232,10 @@ Partial Public Class HR
 
                     'Validate the Employee has enough Balance for Debit Adjustments and Leaves
                     If Not EmployeeTicket.Credit Then
-                        If Not EmployeeHasEnoughBalance(EmployeeTicket.ClusterCode, EmployeeTicket.PropertyCode, EmployeeTicket.EmployeeNumber, EmployeeTicket.AgeGroupCode, EmployeeTicket.TicketCount) Then
+                        ' A stored ticket with the same key is the one being edited, so its count is taken
+                        ' out of the balance before comparing.
+                        Dim StoredCount = GetEmployeeTicketsByAgeGroupCode(EmployeeTicket.ClusterCode, EmployeeTicket.PropertyCode, EmployeeTicket.EmployeeNumber, EmployeeTicket.AgeGroupCode).Where(Function(x) x.AdjustmentFlag = EmployeeTicket.AdjustmentFlag AndAlso x.TicketDate = EmployeeTicket.TicketDate).ToList().Sum(Function(x) x.TicketCount)
+                        If Math.Abs(EmployeeTicket.TicketCount) > GetEmployeeTicketBalance(EmployeeTicket.ClusterCode, EmployeeTicket.PropertyCode, EmployeeTicket.EmployeeNumber, EmployeeTicket.AgeGroupCode) - StoredCount Then
                             Throw New TicketCurrentBalanceExceededException()
                         End If
                     End If
