@@ -39,8 +39,8 @@ Partial Public Class HR
                                                          Where p.Posted = False
                                                          Order By p.FirstDate Descending).FirstOrDefault
         ' The future-month check runs only while at least one payroll month is still unposted.
-        If LastPayrollMonth IsNot Nothing Then
-            Dim EndDate As Date = GetST().GetFakePayrollMonth(EmployeeVacation.ClusterCode, EmployeeVacation.PropertyCode, EmployeeVacation.StartDate).EndDate
+        If LastPayrollMonth IsNot Nothing AndAlso FakePayrollMonth IsNot Nothing Then
+            Dim EndDate As Date = FakePayrollMonth.EndDate
             If IsFutureTransaction(EmployeeVacation.ClusterCode, EmployeeVacation.PropertyCode, EmployeeVacation.StartDate, EndDate) Then
                 Throw New PreventWorkingInNextAttendanceMonthException()
             End If
