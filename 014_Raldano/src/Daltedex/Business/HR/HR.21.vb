@@ -378,7 +378,7 @@ Partial Public Class HR
                 ' inserted.
                 .DependantNumber = GetNewEmployeeDependantNumber(ClusterCode, PropertyCode, EmployeeNumber)
 
-                InsertEmployeeDependant(NewDependant, UserID, False)
+                InsertEmployeeDependant(NewDependant, UserID, Commit)
 
             End With
 
@@ -405,7 +405,7 @@ Partial Public Class HR
 
             End With
 
-            InsertEmployeeDegree(NewDegree, False)
+            InsertEmployeeDegree(NewDegree, Commit)
 
         Next
     End Sub
