@@ -66,6 +66,9 @@ Namespace Daltedex.Business.HR
             ' Only the fields below are overwritten. Cluster, property and employee number keep
             ' their stored values, so the termination check uses the stored employee.
             Dim mEmployeeWarning = GetEmployeeWarning(ClusterCode, WarningID)
+            If mEmployeeWarning Is Nothing Then
+                Throw New Entities.Extensions.EntityNotExistException
+            End If
             mEmployeeWarning.WarningDate = WarningDate
             mEmployeeWarning.WarningTypeCode = WarningTypeCode
             mEmployeeWarning.WarningReasonCode = WarningReasonCode
