@@ -15,8 +15,8 @@ Namespace Daltedex.Business.HR
 
         Private Function GetEmployeeActiveRoles(ClusterCode As String, PropertyCode As String) As IQueryable(Of EmployeeRole)
             Dim CurrentDate = Now.Date
-            ' Strict comparisons mean a role starting or ending today is not counted as active.
-            Return (From Role In New EmployeeRolePrst(DataContext).GetAll Where Role.ClusterCode = ClusterCode AndAlso Role.RolePropertyCode = PropertyCode AndAlso Role.StartDate < CurrentDate AndAlso (Not Role.EndDate.HasValue OrElse Role.EndDate > CurrentDate))
+            ' Inclusive comparisons mean a role starting or ending today is counted as active.
+            Return (From Role In New EmployeeRolePrst(DataContext).GetAll Where Role.ClusterCode = ClusterCode AndAlso Role.RolePropertyCode = PropertyCode AndAlso Role.StartDate <= CurrentDate AndAlso (Not Role.EndDate.HasValue OrElse Role.EndDate >= CurrentDate))
         End Function
 
         Private Function GetBudgets(ClusterCode As String, PropertyCode As String) As IQueryable(Of Budget)
@@ -47,9 +47,9 @@ Namespace Daltedex.Business.HR
                                   CurrentBasicSalary As Decimal, EmployeeCurrencyCode As String, ByVal MasterCurrencyCode As String,
                                   CurrentPayrollMonth As PayrollMonth, ValidateCount As Boolean, ValidateSalary As Boolean) Implements Interfaces.HR.IHR.ValidateBudget
             Dim Budget = GetBudget(ClusterCode, PropertyCode, BudgetYear, UnitID, OccupationCode)
-            ' A missing budget and a budget without MaxCount both throw here, even when neither
-            ' check is requested, so the MaxCount test below always passes.
-            If If(Budget?.MaxCount Is Nothing, True, False) Then Throw New NoDefinedBudgetException
+            ' A missing budget throws here, even when neither check is requested; a budget
+            ' without MaxCount skips the count check below.
+            If Budget Is Nothing Then Throw New NoDefinedBudgetException
             If ValidateCount Then
                 ' The employee being validated is left out of the count, so re-checking an
                 ' existing holder does not count them against themselves. Example: MaxCount 5 with
