@@ -23,7 +23,7 @@ Namespace Daltedex.Business.HR
             ValidateChangeEmployeeNumber(ClusterCode, PropertyCode, OriginalEmployeeNumber, NewEmployeeNumber)
             Dim _ST As IST = GetST()
             Dim _DBSchema As DBSchema = _ST.GetDataBaseSchema(ClusterCode)
-            Dim _sqlConnection As SqlConnection = Connection.GetOpenConnection(_DBSchema.ServerName, _DBSchema.DBName, _DBSchema.DBLoginName, _DBSchema.DBLoginPassword)
+            Using _sqlConnection As SqlConnection = Connection.GetOpenConnection(_DBSchema.ServerName, _DBSchema.DBName, _DBSchema.DBLoginName, _DBSchema.DBLoginPassword)
             Dim _tabelCommandList As New List(Of String)
             Dim _DeletedTabelCommandList As New List(Of String)
             ' The command text is built from the schema before the transaction starts. Only the
@@ -60,6 +60,7 @@ Namespace Daltedex.Business.HR
                 _TransactionScope.Complete()
             End Using
             _sqlConnection.Close()
+            End Using
 
         End Sub
 
@@ -137,7 +138,7 @@ Namespace Daltedex.Business.HR
             For ColumnIndex As Integer = 0 To _Columns.Count - 1
                 If _Columns(ColumnIndex) = PropertyCodeFieldName Then Continue For
                 If _Columns(ColumnIndex) = EmployeeNumberFieldName Then Continue For
-                _ColumnNames = _ColumnNames & _Columns(ColumnIndex) & IIf(ColumnIndex < _Columns.Count - 1, ",", "")
+                _ColumnNames = _ColumnNames & IIf(_ColumnNames = "", "", ",") & _Columns(ColumnIndex)
             Next
             _Command = _Command & _ColumnNames & ")"
             'Insert into TableName (PropertyCodeFieldName, EmployeeNumberFieldName,Column1,Column2,...)
@@ -147,7 +148,7 @@ Namespace Daltedex.Business.HR
                 If _Columns(ColumnIndex) = PropertyCodeFieldName Then Continue For
                 If _Columns(ColumnIndex) = EmployeeNumberFieldName Then Continue For
 
-                _ColumnNames = _ColumnNames & _Columns(ColumnIndex) & IIf(ColumnIndex < _Columns.Count - 1, ",", "")
+                _ColumnNames = _ColumnNames & IIf(_ColumnNames = "", "", ",") & _Columns(ColumnIndex)
             Next
             _Command = _Command & _ColumnNames
             _Command = _Command & " From " & TableName
@@ -188,7 +189,7 @@ Namespace Daltedex.Business.HR
         Public Sub DeleteEmployee(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal EmployeeNumber As String)
             Dim _ST As IST = GetST()
             Dim _DBSchema As DBSchema = _ST.GetDataBaseSchema(ClusterCode)
-            Dim _sqlConnection As SqlConnection = Connection.GetOpenConnection(_DBSchema.ServerName, _DBSchema.DBName, _DBSchema.DBLoginName, _DBSchema.DBLoginPassword)
+            Using _sqlConnection As SqlConnection = Connection.GetOpenConnection(_DBSchema.ServerName, _DBSchema.DBName, _DBSchema.DBLoginName, _DBSchema.DBLoginPassword)
             Dim _DeleteCommandList As New List(Of String)
             Dim _ForeignKeyList As New List(Of ForeignKeyConstraint)
             Dim _Command As String
@@ -219,6 +220,7 @@ Namespace Daltedex.Business.HR
                 End If
             Next
             _sqlConnection.Close()
+            End Using
 
         End Sub
 
