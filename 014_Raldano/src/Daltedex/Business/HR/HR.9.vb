@@ -48,6 +48,9 @@ Partial Public Class HR
     ''' </summary>
     Public Sub UpdateEmployeeRecognition(ByVal ClusterCode As String, ByVal RecognitionID As Integer, ByVal RecognitionDate As Date, ByVal RecognitionReasonCode As String, ByVal RecognitionDocument As Byte(), ByVal RecognitionDocumentType As String, ByVal RecognitionDescription As String, ByVal RequestedByPropertyCode As String, ByVal RequestedByNumber As String) Implements IHR.UpdateEmployeeRecognition
         Dim pmEmployeeRecognition As EmployeeRecognition = GetEmployeeRecognition(ClusterCode, RecognitionID)
+        If pmEmployeeRecognition Is Nothing Then
+            Throw New EntityNotExistException
+        End If
         pmEmployeeRecognition.RecognitionDate = RecognitionDate
         pmEmployeeRecognition.RecognitionReasonCode = RecognitionReasonCode
         pmEmployeeRecognition.RecognitionDocument = RecognitionDocument
