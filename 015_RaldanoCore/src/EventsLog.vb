@@ -58,6 +58,12 @@ Public MustInherit Class EventsLog
             LogFile.WriteLine(Now & vbTab & Msg)
             LogFile.Close()
         Catch ex As Exception
+        Finally
+            Try
+                If LogFile IsNot Nothing Then LogFile.Close()
+            Catch
+            End Try
+            LogFile = Nothing
         End Try
 
     End Sub
