@@ -35,7 +35,7 @@ Public NotInheritable Class LinqHelper
     ''' <returns>Column Attribute</returns>
     ''' <remarks></remarks>
     Public Shared Function GetColumnAttributes(ByVal obj As Object) As ColumnAttribute()
-        Return DirectCast(obj.GetType().GetCustomAttributes(GetType(ColumnAttribute), False), ColumnAttribute())
+        Return obj.GetType().GetProperties().SelectMany(Function(p) p.GetCustomAttributes(GetType(ColumnAttribute), False).Cast(Of ColumnAttribute)()).ToArray()
     End Function
 
     ''' <summary>
