@@ -69,7 +69,7 @@ Public NotInheritable Class MainHelper
                 If Trim(CStr(Argu)) = "" Then
                     Return 0
                 ElseIf IsNumeric(Argu) Then
-                    Return Val(Argu)
+                    Return CDbl(Argu)
                 Else
                     Return CDbl(Argu)
                 End If
@@ -186,7 +186,7 @@ Public NotInheritable Class MainHelper
             Dim bformat As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
             Dim ret As Object = Nothing
             If Obj IsNot Nothing Then
-                Dim bytes = Obj.ToArray
+                Dim bytes = If(TypeOf Obj Is Byte(), Obj, Obj.ToArray)
                 If bytes IsNot Nothing Then
                     ms.Write(bytes, 0, bytes.Length)
                     ms.Position = 0
@@ -227,6 +227,7 @@ Public NotInheritable Class MainHelper
     ''' <remarks></remarks>
     Public Shared Function GetTop3ListItems(ByVal List As List(Of String)) As String()
         If List.Count > 3 Then
+            List = New List(Of String)(List)
             List.RemoveRange(3, List.Count - 3)
             List.Add("...")
         End If
@@ -348,7 +349,7 @@ Public NotInheritable Class MainHelper
         Dim pmTime() As String
         Dim ConvHours, ConvMinutes, ConvSeconds As Decimal
         Dim ConvYN As Boolean
-        If Not pmValue.Contains(":") Then pmValue &= " 00:00"
+        If Not pmValue.Contains(":") AndAlso Not IsNumeric(pmValue) Then pmValue &= " 00:00"
         If pmValue.Contains(" ") Then
             pmTime = pmValue.Split(" "c)(1).Split(":"c)
         Else
