@@ -76,12 +76,19 @@ Namespace Bayan.Business.HR
                         ValidateUpdateEmployeeMovementContractMaritalState(Employee, EmployeeMovement.EmployeeMovementContractMaritalState, CurrentPayrollMonth)
 
                     Case SE.DBEnums.EmployeeMovementType.TicketEntitlement
-                        EmployeeMovement.EmployeeMovementTicketEntitlement.StartDate = EmployeeMovement.MovementDate
+                        If EmployeeMovement.EmployeeMovementTicketEntitlement IsNot Nothing Then
+                            EmployeeMovement.EmployeeMovementTicketEntitlement.StartDate = EmployeeMovement.MovementDate
+                        End If
                         For Each EmployeeMovementDependantTickets In EmployeeMovement.EmployeeMovementDependantTicketEntitlements
                             EmployeeMovementDependantTickets.StartDate = EmployeeMovement.MovementDate
                             EmployeeMovementDependantTickets.MovementID = EmployeeMovement.MovementID
                         Next
-                        ValidateUpdateEmployeeMovementTicketEntitlement(Employee, EmployeeMovement.EmployeeMovementTicketEntitlement, EmployeeMovement.EmployeeMovementDependantTicketEntitlements, CurrentPayrollMonth)
+                        If EmployeeMovement.EmployeeMovementTicketEntitlement IsNot Nothing Then
+                            ValidateUpdateEmployeeMovementTicketEntitlement(Employee, EmployeeMovement.EmployeeMovementTicketEntitlement, EmployeeMovement.EmployeeMovementDependantTicketEntitlements, CurrentPayrollMonth)
+                        Else
+                            ValidateEmployeeMovementStartDate(Employee, EmployeeMovement.MovementDate, CurrentPayrollMonth, Nothing)
+                            ValidateEmployeeMovementDependantTicketEntitlement(Employee, EmployeeMovement.EmployeeMovementDependantTicketEntitlements, CurrentPayrollMonth, False)
+                        End If
 
                     Case SE.DBEnums.EmployeeMovementType.BonusEligiblity
                         EmployeeMovement.EmployeeMovementBonusEligibility.StartDate = EmployeeMovement.MovementDate
