@@ -209,6 +209,7 @@ Namespace Daltedex.Business.PR
 
             ' The month and blocked checks have already passed at this point.
             Dim PayrollMonth As PayrollMonth = Me.GetPayrollMonth(ClusterCode, PropertyCode, PayMonth)
+            If PayrollMonth Is Nothing Then Throw New InvalidValueException(Raldano.Core.MainHelper.GetPropertyName(Of PayrollMonth, String)(Function(T) T.PayMonth))
 
             ' Both month bounds are inclusive, so dates equal to StartDate or EndDate are
             ' accepted. The work-interval check only runs for dates inside the month. It receives
