@@ -315,4 +315,76 @@ Public Class HRTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' A ticket entitlement movement that changes only a dependant's months per ticket.
+    ''' </summary>
+    <Fact>
+    Public Sub DependantTicketEntitlementMovementAloneIsSaved()
+        TestData.SeedEmployee(ConnStr, "000002")
+        TestData.Add(ConnStr, New EmployeeDependant With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .EmployeeNumber = "000002", .DependantNumber = 1,
+                                                          .DependantTypeCode = "S", .DependantName = "Lina", .BirthDate = #2/2/2015#, .MonthsPerTicketEntitlement = 24})
+        Dim Movement As New EmployeeMovement With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .EmployeeNumber = "000002", .MovementID = 1, .MovementDate = #1/15/2024#}
+        Movement.EmployeeMovementDependantTicketEntitlements.Add(New EmployeeMovementDependantTicketEntitlement With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .EmployeeNumber = "000002",
+                                                                 .MovementID = 1, .DependantNumber = 1, .OldMonthsPerTicketEntitlement = 24, .NewMonthsPerTicketEntitlement = 12})
+        Movement.EmployeeMovementDetails.Add(New EmployeeMovementDetail With {.ClusterCode = TestData.Cluster, .MovementID = 1, .MovementTypeID = 8})
+        Call New HR(ConnStr).InsertEmployeeMovement(Movement, 1)
+
+        Assert.Equal(12, New HR(ConnStr).GetEmployeeDependant(TestData.Cluster, TestData.Prop, "000002", 1).MonthsPerTicketEntitlement)
+    End Sub
+
+    <Fact>
+    Public Sub SuspensionOfAnotherEmployeeIsNotUpdated()
+        TestData.SeedEmployee(ConnStr, "000002")
+        TestData.SeedEmployee(ConnStr, "000003")
+        TestData.Add(ConnStr, New EmployeeSuspension With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .EmployeeNumber = "000003", .SuspensionID = 1, .StartDate = #1/10/2024#, .EndDate = #1/12/2024#})
+
+        Assert.Throws(Of EntityNotExistException)(Sub() Call New HR(ConnStr).UpdateEmployeeSuspension(TestData.Cluster, TestData.Prop, "000002", 1, #1/20/2024#, #1/22/2024#, 1))
+        Using Cxt As New BayanEntities(ConnStr)
+            Dim Stored = Cxt.EmployeeSuspensions.Single()
+            Assert.Equal("000003", Stored.EmployeeNumber)
+            Assert.Equal(#1/10/2024#, Stored.StartDate)
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' December 2023 is posted; a suspension that starts in it keeps its start date.
+    ''' </summary>
+    <Fact>
+    Public Sub SuspensionStartInAClosedMonthIsNotMovedOut()
+        TestData.SeedEmployee(ConnStr, "000002")
+        TestData.Add(ConnStr, New PayrollMonth With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .PayMonth = "12/2023", .Posted = True,
+                                                     .FirstDate = #12/1/2023#, .LastDate = #12/31/2023#, .StartDate = #12/1/2023#, .EndDate = #12/31/2023#, .MonthCalendarDays = 31, .MonthPayrollDays = 30},
+                     New EmployeeSuspension With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .EmployeeNumber = "000002", .SuspensionID = 1, .StartDate = #12/10/2023#})
+        Using Cxt As New BayanEntities(ConnStr)
+            Cxt.Set(Of Employee)().Single().StartDate = #11/1/2023#
+            Cxt.SaveChanges()
+        End Using
+
+        Assert.Throws(Of EmployeeSuspensionStartDateInClosedMonthCantBeModifiedException)(Sub() Call New HR(ConnStr).UpdateEmployeeSuspension(TestData.Cluster, TestData.Prop, "000002", 1, #1/10/2024#, Nothing, 1))
+    End Sub
+
+    ''' <summary>
+    ''' Overtime paid in money (2 hours) beside accrued overtime (4 hours at 8 rate hours a day):
+    ''' only the accrued half day is credited as vacation.
+    ''' </summary>
+    <Fact>
+    Public Sub PaidOvertimeIsNotCreditedAsVacation()
+        TestData.SeedEmployee(ConnStr, "000002")
+        TestData.SeedPayrollSetup(ConnStr)
+        TestData.Add(ConnStr, New OvertimeType With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .OTTypeCode = "N", .OTTypeName = "Normal", .OTRate = 1.5D},
+                     New OvertimeSetup With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop},
+                     New VacationType With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .VacationTypeCode = "OV", .VacationTypeName = "Overtime"})
+        Using Cxt As New BayanEntities(ConnStr)
+            Cxt.Set(Of AttendanceSetup)().Single().OvertimeVacationTypeCode = "OV"
+            Cxt.Set(Of TKShift)().Single().OTRateHours = 8D
+            Cxt.SaveChanges()
+        End Using
+        Call New HR(ConnStr).InsertOvertime(TestData.Cluster, TestData.Prop, TestData.Month, #1/16/2024#, "D1", "000002", "N", 1.5D, 2D, False, 1, True)
+        Call New HR(ConnStr).InsertOvertime(TestData.Cluster, TestData.Prop, TestData.Month, #1/17/2024#, "D2", "000002", "N", 1.5D, 4D, True, 1, True)
+
+        Using Cxt As New BayanEntities(ConnStr)
+            Assert.Equal(0.5D, Cxt.EmployeeVacations.Single().VacationDays)
+        End Using
+    End Sub
+
 End Class
