@@ -204,6 +204,10 @@ Namespace Daltedex.Business.HR
 
         End While
 
+        If Not SplittedVacations.Any Then _
+        AddSplitVacation(SplittedVacations, ClusterCode, PropertyCode, EmployeeNumber, VacationTypeCode,
+        PeriodStartDate, PeriodEndDate, Adjustment, Credit, Description)
+
         Return SplittedVacations
 
     End Function
@@ -1160,6 +1164,7 @@ Namespace Daltedex.Business.HR
                 _EmployeeVacationEntitlement.EmployeeNumber = EmployeeNumber
                 _EmployeeVacationEntitlement.EntitlementDays = _ExpectedValue
                 _EmployeeVacationEntitlement.Fixed = False
+                _EmployeeVacationEntitlement.VacationTypeCode = _VacationType.VacationTypeCode
                 _EmployeeVacationEntitlement.VacationTypeName = _VacationType.VacationTypeName
                 _EmployeeVacationEntitlement.VacationTypeNameAlternate = _VacationType.VacationTypeNameAlternate
                 _Out.Add(_EmployeeVacationEntitlement)
@@ -1446,15 +1451,15 @@ Namespace Daltedex.Business.HR
             Dim hasFutureTermination As Boolean = False
             ' A termination scheduled beyond this pay month adds credit on top of the regular
             ' amount.
-            hasFutureTermination = EmployeeHasFutureTerminationCalculation(emp, PayMonth)
+            hasFutureTermination = AllowFutureTerminationCalculation AndAlso EmployeeHasFutureTerminationCalculation(emp, PayMonth)
             If hasFutureTermination Then
                 Dim movementDate As Date = emp.LastCareerTermination.MovementDate
                 Dim extraCredit As Decimal = 0
                 If Not vacType.PartialCredit Then
-                    ' Extra months are the difference between calendar month numbers only, e.g.
-                    ' termination calculation date in June and pay month in March gives 3 more
-                    ' monthly credits; the same month gives 0.
-                    Dim remainingMonths As Integer = emp.LastCareerTermination.TerminationCalculationDate.Value.Month - PayMonth.FirstDate.Month
+                    ' Extra months are the calendar months from the pay month to the termination
+                    ' calculation date, across years, e.g. termination calculation date in June and
+                    ' pay month in March gives 3 more monthly credits; the same month gives 0.
+                    Dim remainingMonths As Integer = CInt(DateDiff(DateInterval.Month, PayMonth.FirstDate, emp.LastCareerTermination.TerminationCalculationDate.Value))
                     extraCredit = GetEmployeeCalculatedMonthlyAutoCreditByPayrollMonth(emp, vacType, PayMonth, MonthDaysModeCode, CType(mainSetup.PayrollCalculationModeID, PayrollCalculationModes), AccruedVacationOnOffDaysPaid, JanuaryPayMonth) * remainingMonths
                 Else
                     Dim payrollDays As Integer = CInt(PayMonth.MonthPayrollDays)
@@ -1466,7 +1471,7 @@ Namespace Daltedex.Business.HR
                     Dim extraDays As Decimal = CDec(GetFutureTerminationEmployeeExtraDays(emp, PayMonth, MonthDaysModeCode))
                     ' This path always prorates by payroll days, whatever calculation mode the
                     ' main setup holds.
-                    extraCredit = GetST().GetCalculatedAmount(PayrollCalculationModes.WorkingDays, extraDays, CDec(entitlement / 12), PayMonth.MonthCalendarDays, PayMonth.MonthPayrollDays, True, 2)
+                    extraCredit = GetST().GetCalculatedAmount(PayrollCalculationModes.WorkingDays, extraDays, CDec(entitlement / 12), PayMonth.MonthCalendarDays, CDec(payrollDays), True, 2)
                 End If
                 credit += extraCredit
             End If
@@ -1848,9 +1853,9 @@ Namespace Daltedex.Business.HR
             Dim ServiceYears As Decimal
 
             If ServiceYearsByCorporateStartDate Then
-                ServiceYearsCalculationDate = EmployeeStartDate
-            Else
                 ServiceYearsCalculationDate = EmployeeCorporateStartDate
+            Else
+                ServiceYearsCalculationDate = EmployeeStartDate
             End If
 
             ' ServiceYearsStartDate is the start of the span and the chosen employee date is its
@@ -2159,7 +2164,7 @@ Namespace Daltedex.Business.HR
             .PropertyCode = PropertyCode,
             .EmployeeNumber = EmployeeNumber,
             .VacationTypeCode = VacationTypeCode,
-            .StartDate = EndDate,
+            .StartDate = StartDate,
             .EndDate = EndDate,
             .VacationDays = VacationDays,
             .VacationDescription = VacationDescription,
