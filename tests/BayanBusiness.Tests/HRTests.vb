@@ -387,4 +387,44 @@ Public Class HRTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' A prepayment vacation of one day is split into the one piece of that day.
+    ''' </summary>
+    <Fact>
+    Public Sub OneDayPrepaymentVacationIsSplitIntoItsDay()
+        TestData.SeedEmployee(ConnStr, "000002")
+        TestData.Add(ConnStr, New VacationType With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .VacationTypeCode = "AN", .VacationTypeName = "Annual", .Accrued = True})
+
+        Dim Pieces = New HR(ConnStr).GetSplittedEmployeePrepaymentVacationsView(TestData.Cluster, TestData.Prop, "000002", "AN", #1/10/2024#, #1/10/2024#, False, False, "Prepaid")
+        Dim Piece = Assert.Single(Pieces)
+        Assert.Equal({#1/10/2024#, #1/10/2024#}, {Piece.StartDate, Piece.EndDate.Value})
+    End Sub
+
+    ''' <summary>
+    ''' An employee terminated in November 2024 whose termination is calculated in February 2025
+    ''' earns November's auto credit (24 days a year: 2) and one more for each of the three months
+    ''' to February.
+    ''' </summary>
+    <Fact>
+    Public Sub TerminationCalculatedInTheNextYearAddsTheRemainingMonthsCredit()
+        TestData.SeedEmployee(ConnStr, "000002")
+        Dim November As New PayrollMonth With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .PayMonth = "11/2024",
+                                               .FirstDate = #11/1/2024#, .LastDate = #11/30/2024#, .StartDate = #11/1/2024#, .EndDate = #11/30/2024#,
+                                               .MonthCalendarDays = 30, .MonthPayrollDays = 30}
+        TestData.Add(ConnStr, November,
+                     New VacationType With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .VacationTypeCode = "AN", .VacationTypeName = "Annual", .MonthlyAutoCredit = True},
+                     New Raldano.Bayan.Entities.VacationEntitlement With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .VacationTypeCode = "AN", .RuleNumber = 1, .ServiceYears = 0, .ToYear = 99, .EntitlementDays = 24D},
+                     New CareerTermination With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .EmployeeNumber = "000002", .MovementDate = #11/15/2024#, .TerminationCalculationDate = #2/15/2025#})
+        Using Cxt As New BayanEntities(ConnStr)
+            Cxt.Set(Of PayrollSetup)().Single().AllowFutureTerminationCalculation = True
+            With Cxt.Set(Of Employee)().Single(Function(E) E.EmployeeNumber = "000002")
+                .EmployeeStateCode = "T"
+                .TerminationDate = #11/15/2024#
+            End With
+            Cxt.SaveChanges()
+        End Using
+
+        Assert.Equal(8D, New HR(ConnStr).GetEmployeeCalculatedMonthlyAutoCreditByPayrollMonth(TestData.Cluster, TestData.Prop, "000002", "AN", November))
+    End Sub
+
 End Class
