@@ -32,11 +32,11 @@ Namespace Daltedex.Business.HR
             ' are, monthly ones by the payroll days times the rate hours.
             Select Case Employee.EmployeeType.PaymentDurationCode
                 Case "D"
-                    Rate = SalaryAmount * OvertimeRate / OvertimeRateHours
+                    Rate = If(OvertimeRateHours = 0D, 0D, SalaryAmount * OvertimeRate / OvertimeRateHours)
                 Case "H"
                     Rate = SalaryAmount * OvertimeRate
                 Case Else
-                    Rate = SalaryAmount * OvertimeRate / (PayrollDays * OvertimeRateHours)
+                    Rate = If(PayrollDays = 0D OrElse OvertimeRateHours = 0D, 0D, SalaryAmount * OvertimeRate / (PayrollDays * OvertimeRateHours))
             End Select
             Return Math.Round(Rate, S, MidpointRounding.AwayFromZero)
         End Function
