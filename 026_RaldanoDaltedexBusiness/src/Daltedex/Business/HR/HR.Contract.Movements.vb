@@ -695,7 +695,7 @@ Namespace Daltedex.Business.HR
 
         Public Sub UpdateEmployeeAllowance(ClusterCode As String, PropertyCode As String, EmployeeNumber As String, AllowanceCode As String, StartDate As Date, EndDate As Date?, AllowanceAmount As Decimal, OriginalAllowanceCode As String, Commit As Boolean, LoginEmployeePropertyCode As String, LoginEmployeeNumber As String) Implements IHR.UpdateEmployeeAllowance
             ' This overload always applies validation.
-            UpdateEmployeeAllowance(ClusterCode, PropertyCode, EmployeeNumber, AllowanceCode, StartDate, EndDate, AllowanceAmount, OriginalAllowanceCode, True, Commit)
+            UpdateEmployeeAllowance(ClusterCode, PropertyCode, EmployeeNumber, AllowanceCode, StartDate, EndDate, AllowanceAmount, OriginalAllowanceCode, True, Commit, LoginEmployeePropertyCode, LoginEmployeeNumber)
         End Sub
 
         Public Sub UpdateEmployeeAllowance(ClusterCode As String, PropertyCode As String, EmployeeNumber As String, AllowanceCode As String, StartDate As Date, EndDate As Date?, AllowanceAmount As Decimal, OriginalAllowanceCode As String, ApplyValidation As Boolean, Commit As Boolean, Optional LoginEmployeePropertyCode As String = Nothing, Optional LoginEmployeeNumber As String = Nothing) Implements IHR.UpdateEmployeeAllowance
