@@ -1955,7 +1955,7 @@ Namespace Daltedex.Business.HR
             ' ValidateEmployeeVacation.
             If Not EmployeeVacation.AddedBySystem Then
 
-                If EmployeeVacation.EndDate = Nothing Then
+                If Not EmployeeVacation.EndDate.HasValue Then
 
                     Throw New RequiredFieldException(MainHelper.GetPropertyName(Of EmployeeVacation, DateTime?)(Function(T) T.EndDate))
 
