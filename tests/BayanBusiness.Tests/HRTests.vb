@@ -427,4 +427,43 @@ Public Class HRTests
         Assert.Equal(8D, New HR(ConnStr).GetEmployeeCalculatedMonthlyAutoCreditByPayrollMonth(TestData.Cluster, TestData.Prop, "000002", "AN", November))
     End Sub
 
+    ''' <summary>
+    ''' Overtime entered for an employee whose shift gives no overtime rate hours is saved, at the
+    ''' zero pay rate that goes with its zero days.
+    ''' </summary>
+    <Fact>
+    Public Sub OvertimeOnAShiftWithoutOvertimeRateHoursIsSaved()
+        TestData.SeedEmployee(ConnStr, "000002")
+        TestData.SeedPayrollSetup(ConnStr)
+        TestData.Add(ConnStr, New OvertimeType With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .OTTypeCode = "N", .OTTypeName = "Normal", .OTRate = 1.5D},
+                     New OvertimeSetup With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop})
+        Call New HR(ConnStr).InsertOvertime(TestData.Cluster, TestData.Prop, TestData.Month, #1/16/2024#, "OT1", "000002", "N", 1.5D, 2D, False, 1, True)
+
+        Using Cxt As New BayanEntities(ConnStr)
+            Dim Overtime = Cxt.Set(Of Overtime)().Single()
+            Assert.Equal({2D, 0D}, {Overtime.OTHours, Overtime.PayRate})
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' While human resources is blocked, a login employee whose flags allow blocking it (flag 12)
+    ''' changes an allowance's amount.
+    ''' </summary>
+    <Fact>
+    Public Sub AllowanceIsUpdatedWhileHumanResourcesIsBlockedByALoginEmployeeAllowedToBlockIt()
+        TestData.SeedEmployee(ConnStr, "000002")
+        TestData.Add(ConnStr, New Allowance With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .AllowanceCode = "HA", .AllowanceName = "Housing"},
+                     New EmployeeAllowance With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .EmployeeNumber = "000002", .AllowanceCode = "HA", .AllowanceAmount = 100D, .StartDate = #1/1/2024#},
+                     New EmployeeProperty With {.ClusterCode = TestData.Cluster, .EmployeePropertyCode = TestData.Prop, .EmployeeNumber = "000001", .PropertyCode = TestData.Prop, .EmployeeFlags = "0000000000001"})
+        Using Cxt As New BayanEntities(ConnStr)
+            Cxt.Set(Of [Property])().Single().HRBlocked = True
+            Cxt.SaveChanges()
+        End Using
+        Call New HR(ConnStr).UpdateEmployeeAllowance(TestData.Cluster, TestData.Prop, "000002", "HA", #1/1/2024#, Nothing, 150D, "HA", True, TestData.Prop, "000001")
+
+        Using Cxt As New BayanEntities(ConnStr)
+            Assert.Equal(150D, Cxt.Set(Of EmployeeAllowance)().Single().AllowanceAmount)
+        End Using
+    End Sub
+
 End Class
