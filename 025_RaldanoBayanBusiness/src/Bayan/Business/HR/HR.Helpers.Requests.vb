@@ -260,7 +260,7 @@ Namespace Bayan.Business.HR
                 ' inserted.
                 .DependantNumber = GetNewEmployeeDependantNumber(ClusterCode, PropertyCode, EmployeeNumber)
 
-                InsertEmployeeDependant(NewDependant, UserID, False)
+                InsertEmployeeDependant(NewDependant, UserID, Commit)
 
             End With
 
@@ -287,7 +287,7 @@ Namespace Bayan.Business.HR
 
             End With
 
-            InsertEmployeeDegree(NewDegree, False)
+            InsertEmployeeDegree(NewDegree, Commit)
 
         Next
     End Sub
