@@ -69,6 +69,7 @@ Namespace Bayan.Business.HR
                     ' EndDate is Nothing; an EndDate before StartDate gives a negative count and
                     ' adds no days.
                     Dim intTotalDays As Integer = DateDiff(DateInterval.Day, qResult.ToList(RecNumber).StartDate, qResult.ToList(RecNumber).EndDate.Value)
+                    ListofAllRetractDays.Clear()
                     For Index = 0 To intTotalDays
                         ListofAllRetractDays.Add(DateAdd(DateInterval.Day, Index, qResult.ToList(RecNumber).StartDate))
                     Next
@@ -142,11 +143,10 @@ Namespace Bayan.Business.HR
                                     CurrentVacationDays = -1
                                 End If
 
-                                ' In this branch a new row is started only for the first entry of
-                                ' the day list. When a later entry is not consecutive, nothing is
-                                ' added, and the days after it extend the last row that was
-                                ' started.
-                                If DateIndex = 0 Then
+                                ' In this branch a new row is started for the first entry of the
+                                ' day list and for every entry that does not follow the one
+                                ' before it.
+                                If DateIndex = 0 OrElse VacationDays <> 1 Then
                                     RetractVacation = New EmployeeVacation
                                     RetractVacation.ClusterCode = ClusterCode
                                     RetractVacation.PropertyCode = PropertyCode
@@ -204,6 +204,7 @@ Namespace Bayan.Business.HR
                     CurrentVacation = qResult.ToList(RecNumber)
 
                     Dim intTotalDays As Integer = DateDiff(DateInterval.Day, qResult.ToList(RecNumber).StartDate, qResult.ToList(RecNumber).EndDate.Value)
+                    ListofAllRetractDays.Clear()
                     For Index = 0 To intTotalDays
                         ListofAllRetractDays.Add(DateAdd(DateInterval.Day, Index, qResult.ToList(RecNumber).StartDate))
                     Next
@@ -246,7 +247,8 @@ Namespace Bayan.Business.HR
                                 CurrentVacationDays = -1
 
                                 ' The new-row check covers only stored rows for this employee and
-                                ' flag starting on this day; the vacation type is not compared.
+                                ' flag starting on this day, other than the row just removed; the
+                                ' vacation type is not compared.
                                 ' The query runs against the database, so rows added through
                                 ' DataContext and not yet saved are not counted.
                                 Dim querVacation = From x In DataContext.EmployeeVacations
@@ -259,7 +261,7 @@ Namespace Bayan.Business.HR
 
                                 'Sometime the system will try to delete a record which is already deleted 
                                 'to avoide that we need to check if the records already delete or not 
-                                If querVacation.ToList.Count = 0 Then
+                                If querVacation.ToList.Where(Function(v) v IsNot RemovedVacation).Count = 0 Then
                                     RetractVacation = New EmployeeVacation
                                     RetractVacation.ClusterCode = ClusterCode
                                     RetractVacation.PropertyCode = PropertyCode
@@ -297,9 +299,13 @@ Namespace Bayan.Business.HR
                     End If
                 Next
 
-                ' qResult is narrowed again here rather than rebuilt, so a record reaches this
-                ' pass only if it also meets the filter applied at the start of the TR branch.
-                qResult = From EV In qResult Where EV.AdjustmentFlag = "N" And EV.AddedByTK = False
+                ' qResult is rebuilt here from the full list, so this pass does not depend on
+                ' the filter applied at the start of the TR branch.
+                qResult = From EV In EmployeeVacations_Result
+                          Where
+                          pmDate >= EV.StartDate And pmDate <= EV.EndDate And
+                          EV.AddedBySystem = False And EV.Posted = False And
+                          EV.AdjustmentFlag = "N" And EV.AddedByTK = False
                 Credit = False
                 AdjustmentFlag = "N"
 
@@ -315,6 +321,7 @@ Namespace Bayan.Business.HR
                 For RecNumber = 0 To qResult.Count - 1
                     Dim CurrentVacation As EmployeeVacation
                     Dim intTotalDays As Integer = DateDiff(DateInterval.Day, qResult.ToList(RecNumber).StartDate, qResult.ToList(RecNumber).EndDate.Value)
+                    ListofAllRetractDays.Clear()
                     For Index = 0 To intTotalDays
                         ListofAllRetractDays.Add(DateAdd(DateInterval.Day, Index, qResult.ToList(RecNumber).StartDate))
                     Next
@@ -361,7 +368,7 @@ Namespace Bayan.Business.HR
 
                                 'Sometime the system will try to delete a record which is already deleted 
                                 'to avoide that we need to check if the records already delete or not 
-                                If querVacation.ToList.Count = 0 Then
+                                If querVacation.ToList.Where(Function(v) v IsNot RemovedVacation).Count = 0 Then
                                     RetractVacation = New EmployeeVacation
                                     RetractVacation.ClusterCode = ClusterCode
                                     RetractVacation.PropertyCode = PropertyCode
@@ -391,8 +398,12 @@ Namespace Bayan.Business.HR
                     End If
                 Next
 
-                ' Narrows qResult once more, so every earlier filter in this branch still applies.
-                qResult = From EV In qResult Where EV.AdjustmentFlag = "D" And EV.AddedByTK = False
+                ' Rebuilds qResult from the full list, so no earlier filter in this branch applies.
+                qResult = From EV In EmployeeVacations_Result
+                          Where
+                          pmDate >= EV.StartDate And pmDate <= EV.EndDate And
+                          EV.AddedBySystem = False And EV.Posted = False And
+                          EV.AdjustmentFlag = "D" And EV.AddedByTK = False
                 Credit = False
                 AdjustmentFlag = "D"
 
@@ -406,6 +417,7 @@ Namespace Bayan.Business.HR
                 For RecNumber = 0 To qResult.Count - 1
                     Dim CurrentVacation As EmployeeVacation
                     Dim intTotalDays As Integer = DateDiff(DateInterval.Day, qResult.ToList(RecNumber).StartDate, qResult.ToList(RecNumber).EndDate.Value)
+                    ListofAllRetractDays.Clear()
                     For Index = 0 To intTotalDays
                         ListofAllRetractDays.Add(DateAdd(DateInterval.Day, Index, qResult.ToList(RecNumber).StartDate))
                     Next
@@ -454,7 +466,7 @@ Namespace Bayan.Business.HR
 
                                 'Sometime the system will try to delete a record which is already deleted 
                                 'to avoide that we need to check if the records already delete or not 
-                                If querVacation.ToList.Count = 0 Then
+                                If querVacation.ToList.Where(Function(v) v IsNot RemovedVacation).Count = 0 Then
                                     RetractVacation = New EmployeeVacation
                                     RetractVacation.ClusterCode = ClusterCode
                                     RetractVacation.PropertyCode = PropertyCode
@@ -484,8 +496,12 @@ Namespace Bayan.Business.HR
                     End If
                 Next
 
-                ' Narrows qResult once more, so every earlier filter in this branch still applies.
-                qResult = From EV In qResult Where EV.AdjustmentFlag = "A" And EV.AddedByTK = False
+                ' Rebuilds qResult from the full list, so no earlier filter in this branch applies.
+                qResult = From EV In EmployeeVacations_Result
+                          Where
+                          pmDate >= EV.StartDate And pmDate <= EV.EndDate And
+                          EV.AddedBySystem = False And EV.Posted = False And
+                          EV.AdjustmentFlag = "A" And EV.AddedByTK = False
                 AdjustmentFlag = "A"
 
                 ListofAllRetractDays = New List(Of Date)
@@ -504,6 +520,7 @@ Namespace Bayan.Business.HR
                     CurrentVacation = qResult.ToList(RecNumber)
 
                     Dim intTotalDays As Integer = DateDiff(DateInterval.Day, qResult.ToList(RecNumber).StartDate, qResult.ToList(RecNumber).EndDate.Value)
+                    ListofAllRetractDays.Clear()
                     For Index = 0 To intTotalDays
                         ListofAllRetractDays.Add(DateAdd(DateInterval.Day, Index, qResult.ToList(RecNumber).StartDate))
                     Next
@@ -556,7 +573,7 @@ Namespace Bayan.Business.HR
 
                                 'Sometime the system will try to delete a record which is already deleted 
                                 'to avoide that we need to check if the records already delete or not 
-                                If querVacation.ToList.Count = 0 Then
+                                If querVacation.ToList.Where(Function(v) v IsNot RemovedVacation).Count = 0 Then
                                     RetractVacation = New EmployeeVacation
                                     RetractVacation.ClusterCode = ClusterCode
                                     RetractVacation.PropertyCode = PropertyCode
