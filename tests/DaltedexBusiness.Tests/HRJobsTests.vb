@@ -83,6 +83,25 @@ Public Class HRJobsTests
     End Sub
 
     <Fact>
+    Public Sub UpdateEmployeeTicket_checks_a_debit_edited_in_place_against_the_balance_without_it()
+        SeedTicketSetup()
+        Dim Service As New HRService(ConnStr)
+        Service.InsertEmployeeTicket(C, P, E, "AD", #1/5/2024#, True, True, 2D, 500D, "Credit", 1, True)
+        Service.InsertEmployeeTicket(C, P, E, "AD", #1/20/2024#, False, False, -1.5D, -300D, "Trip", 1, True)
+        Call New HRService(ConnStr).UpdateEmployeeTicket(C, P, E, "AD", #1/20/2024#, False, False, -2D, -400D, "Trip", #1/20/2024#, "N", 1, True)
+        Assert.Equal(0D, New HRService(ConnStr).GetEmployeeTicketBalance(C, P, E, "AD"))
+    End Sub
+
+    <Fact>
+    Public Sub UpdateEmployeeTicket_refuses_to_edit_a_posted_ticket_in_place()
+        SeedTicketSetup()
+        TestData.Add(ConnStr, New EmployeeTicket With {.ClusterCode = C, .PropertyCode = P, .EmployeeNumber = E, .AgeGroupCode = "AD", .TicketDate = #1/5/2024#,
+                                                       .AdjustmentFlag = "A", .Credit = True, .TicketCount = 2D, .TicketCost = 500D, .Posted = True})
+        Assert.Throws(Of DeleteTicketPostedException)(Sub() Call New HRService(ConnStr).UpdateEmployeeTicket(C, P, E, "AD", #1/5/2024#, True, True, 3D, 750D, "Credit", #1/5/2024#, "A", 1, True))
+        Assert.Equal(2D, TestData.Stored(Of EmployeeTicket)(ConnStr).Single().TicketCount)
+    End Sub
+
+    <Fact>
     Public Sub CalculateEmployeeVacationCurrentBalance_stores_credits_less_taken_days()
         TestData.Add(ConnStr, New VacationType With {.ClusterCode = C, .PropertyCode = P, .VacationTypeCode = "AL"},
                      New EmployeeVacation With {.ClusterCode = C, .PropertyCode = P, .EmployeeNumber = E, .VacationTypeCode = "AL", .AdjustmentFlag = "A", .StartDate = #1/2/2024#, .VacationDays = 10D, .Credit = True},
