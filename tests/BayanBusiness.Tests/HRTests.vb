@@ -466,4 +466,24 @@ Public Class HRTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' A day cleared in the middle of a stored five-day credit leaves the days before it and the
+    ''' days after it as two credits.
+    ''' </summary>
+    <Fact>
+    Public Sub CreditSheetDayClearedInsideACreditSplitsIt()
+        TestData.SeedEmployee(ConnStr, "000002")
+        TestData.Add(ConnStr, New VacationType With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .VacationTypeCode = "CR", .VacationTypeName = "Credit", .CreditFactor = 1D},
+                     New EmployeeVacation With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .EmployeeNumber = "000002", .VacationTypeCode = "CR", .AdjustmentFlag = "D",
+                                                .StartDate = #1/10/2024#, .EndDate = #1/14/2024#, .VacationDays = 5D, .Credit = True})
+        Dim Sheet As New Dictionary(Of Date, String) From {{#1/12/2024#, Nothing}}
+        Call New HR(ConnStr).SaveCreditVacationSheet(TestData.Cluster, TestData.Prop, TestData.Month, #1/1/2024#, #1/31/2024#, "000002", Sheet, 1, "Timekeeping", True)
+
+        Using Cxt As New BayanEntities(ConnStr)
+            Dim Credits = Cxt.EmployeeVacations.OrderBy(Function(V) V.StartDate).ToList()
+            Assert.Equal({#1/10/2024#, #1/11/2024#, #1/13/2024#, #1/14/2024#}, Credits.SelectMany(Function(V) {V.StartDate, V.EndDate.Value}).ToArray())
+            Assert.Equal({2D, 2D}, Credits.Select(Function(V) V.VacationDays).ToArray())
+        End Using
+    End Sub
+
 End Class
