@@ -42,8 +42,8 @@ Namespace Bayan.Business.HR
         ''' </summary>
         Public Sub ValidateBudget(ClusterCode As String, PropertyCode As String, BudgetYear As Integer, UnitID As Integer, OccupationCode As String, EmployeeNumber As String, CurrentBasicSalary As Decimal, EmployeeCurrencyCode As String, pmMasterCurrencyCode As String, CurrentPayMonth As PayrollMonth, ValidateCount As Boolean, ValidateSalary As Boolean) Implements IHR.ValidateBudget
             Dim Budget = GetBudget(ClusterCode, PropertyCode, BudgetYear, UnitID, OccupationCode)
-            If Budget Is Nothing OrElse Budget.MaxCount Is Nothing Then Throw New NoDefinedBudgetException
-            If ValidateCount AndAlso Budget.MaxCount.Value <= GetBudgetEmployees(Budget).Where(Function(E) E.EmployeeNumber <> EmployeeNumber).Count Then
+            If Budget Is Nothing Then Throw New NoDefinedBudgetException
+            If ValidateCount AndAlso Budget.MaxCount IsNot Nothing AndAlso Budget.MaxCount.Value <= GetBudgetEmployees(Budget).Where(Function(E) E.EmployeeNumber <> EmployeeNumber).Count Then
                 Throw New FullbudgetException
             End If
             If ValidateSalary AndAlso Budget.MinPay IsNot Nothing AndAlso Budget.MaxPay IsNot Nothing Then
