@@ -48,6 +48,24 @@ Public Class HRJobsTests
     End Sub
 
     <Fact>
+    Public Sub GetEmployeeWarningsByEmployeeNumber_gives_each_warning_its_stored_number()
+        TestData.Add(ConnStr, New WarningType With {.ClusterCode = C, .PropertyCode = P, .WarningTypeCode = "W1"},
+                     New WarningReason With {.ClusterCode = C, .PropertyCode = P, .WarningReasonCode = "R1"})
+        Call New HRService(ConnStr).InsertEmployeeWarning(C, P, E, #1/10/2024#, "W1", "R1", Nothing, Nothing, "First", P, E)
+        Call New HRService(ConnStr).InsertEmployeeWarning(C, P, E, #1/20/2024#, "W1", "R1", Nothing, Nothing, "Second", P, E)
+        Dim Numbers = New HRService(ConnStr).GetEmployeeWarningsByEmployeeNumber(C, P, E).ToList().Select(Function(W) CInt(CallByName(W, "WarningNumber", CallType.Get))).ToList()
+        Assert.Equal(TestData.Stored(Of EmployeeWarning)(ConnStr).Select(Function(W) W.WarningID).OrderBy(Function(N) N).ToArray(), Numbers.OrderBy(Function(N) N).ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub ValidateBudget_checks_only_the_salary_of_a_budget_without_a_maximum_count()
+        TestData.Add(ConnStr, New Budget With {.ClusterCode = C, .PropertyCode = P, .BudgetYear = 2024, .UnitID = 1, .OccupationCode = "CK", .MinPay = 900D, .MaxPay = 1200D},
+                     New MonthlyExchangeRate With {.ClusterCode = C, .PropertyCode = P, .PayMonth = "01/2024", .CurrencyCode = "USD", .ExchangeRate = 1})
+        Dim Service As New HRService(ConnStr)
+        Service.ValidateBudget(C, P, 2024, 1, "CK", E, 1000D, "USD", "USD", Service.GetCurrentPayrollMonth(C, P), False, True)
+    End Sub
+
+    <Fact>
     Public Sub GetEmployeeTotalDaysByPayrollMonth_leaves_out_the_suspended_days()
         TestData.Add(ConnStr, New MainSetup With {.ClusterCode = C, .PropertyCode = P, .MonthDaysModeCode = "1"},
                      New EmployeeSuspension With {.ClusterCode = C, .PropertyCode = P, .SuspensionID = 1, .EmployeeNumber = E, .StartDate = #1/10/2024#, .EndDate = #1/14/2024#})
