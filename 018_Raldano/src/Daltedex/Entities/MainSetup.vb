@@ -8,7 +8,7 @@ Public Class MainSetup
     ''' </summary>
     Public Sub New()
         MonthCutOffDay = 0
-        MonthDaysModeCode = "'1'"
+        MonthDaysModeCode = "1"
         AccruedVacationOnOffDaysPaid = False
         AdjustForSalaryOverpayment = False
         AutoAdjustVacationDaysAccordingtoCalendarDays = False
