@@ -43,6 +43,17 @@ Public Class MainHelperTests
         Assert.Equal("Pay", MainHelper.TruncateText("Pay", 10))
         Assert.Equal("", MainHelper.TruncateText(Nothing, 3))
     End Sub
+
+    <Fact>
+    Public Sub DeserializeObjectReadsSerializedBytes()
+        Dim Bytes As Object = MainHelper.SerializeObject("03/2024")
+        Assert.Equal("03/2024", MainHelper.DeserializeObject(Bytes))
+    End Sub
+
+    <Fact>
+    Public Sub PlainHoursBecomeDecimal()
+        Assert.Equal(8D, MainHelper.ConvertTimeToDecimal("8"))
+    End Sub
 End Class
 
 Public Class EventsLogTests
@@ -65,6 +76,33 @@ Public Class EventsLogTests
             End Get
         End Property
     End Class
+
+    Private Class FailingOnceLog
+        Inherits FolderLog
+        Private Failed As Boolean
+        Public Sub New(ByVal Root As String)
+            MyBase.New(Root)
+        End Sub
+        Protected Overrides ReadOnly Property GetUserInfo As String
+            Get
+                If Failed Then Return Nothing
+                Failed = True
+                Throw New InvalidOperationException("no user")
+            End Get
+        End Property
+    End Class
+
+    <Fact>
+    Public Sub KeepsWritingAfterAFailedWrite()
+        Dim Root As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N")) & Path.DirectorySeparatorChar
+        Directory.CreateDirectory(Root)
+        Dim Log As New FailingOnceLog(Root)
+        Log.WriteLine("first")
+        Log.WriteLine("second")
+        Dim Lines As String() = File.ReadAllLines(Path.Combine(Root, "Payroll_" & Today.ToString("yyyyMMdd") & ".Log"))
+        Assert.Equal(2, Lines.Length)
+        Assert.EndsWith(vbTab & "second", Lines(1))
+    End Sub
 
     <Fact>
     Public Sub WritesTheDaysLogFileOnlyWhenEnabled()
