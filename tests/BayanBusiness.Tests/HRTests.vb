@@ -315,4 +315,175 @@ Public Class HRTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' A ticket entitlement movement that changes only a dependant's months per ticket.
+    ''' </summary>
+    <Fact>
+    Public Sub DependantTicketEntitlementMovementAloneIsSaved()
+        TestData.SeedEmployee(ConnStr, "000002")
+        TestData.Add(ConnStr, New EmployeeDependant With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .EmployeeNumber = "000002", .DependantNumber = 1,
+                                                          .DependantTypeCode = "S", .DependantName = "Lina", .BirthDate = #2/2/2015#, .MonthsPerTicketEntitlement = 24})
+        Dim Movement As New EmployeeMovement With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .EmployeeNumber = "000002", .MovementID = 1, .MovementDate = #1/15/2024#}
+        Movement.EmployeeMovementDependantTicketEntitlements.Add(New EmployeeMovementDependantTicketEntitlement With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .EmployeeNumber = "000002",
+                                                                 .MovementID = 1, .DependantNumber = 1, .OldMonthsPerTicketEntitlement = 24, .NewMonthsPerTicketEntitlement = 12})
+        Movement.EmployeeMovementDetails.Add(New EmployeeMovementDetail With {.ClusterCode = TestData.Cluster, .MovementID = 1, .MovementTypeID = 8})
+        Call New HR(ConnStr).InsertEmployeeMovement(Movement, 1)
+
+        Assert.Equal(12, New HR(ConnStr).GetEmployeeDependant(TestData.Cluster, TestData.Prop, "000002", 1).MonthsPerTicketEntitlement)
+    End Sub
+
+    <Fact>
+    Public Sub SuspensionOfAnotherEmployeeIsNotUpdated()
+        TestData.SeedEmployee(ConnStr, "000002")
+        TestData.SeedEmployee(ConnStr, "000003")
+        TestData.Add(ConnStr, New EmployeeSuspension With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .EmployeeNumber = "000003", .SuspensionID = 1, .StartDate = #1/10/2024#, .EndDate = #1/12/2024#})
+
+        Assert.Throws(Of EntityNotExistException)(Sub() Call New HR(ConnStr).UpdateEmployeeSuspension(TestData.Cluster, TestData.Prop, "000002", 1, #1/20/2024#, #1/22/2024#, 1))
+        Using Cxt As New BayanEntities(ConnStr)
+            Dim Stored = Cxt.EmployeeSuspensions.Single()
+            Assert.Equal("000003", Stored.EmployeeNumber)
+            Assert.Equal(#1/10/2024#, Stored.StartDate)
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' December 2023 is posted; a suspension that starts in it keeps its start date.
+    ''' </summary>
+    <Fact>
+    Public Sub SuspensionStartInAClosedMonthIsNotMovedOut()
+        TestData.SeedEmployee(ConnStr, "000002")
+        TestData.Add(ConnStr, New PayrollMonth With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .PayMonth = "12/2023", .Posted = True,
+                                                     .FirstDate = #12/1/2023#, .LastDate = #12/31/2023#, .StartDate = #12/1/2023#, .EndDate = #12/31/2023#, .MonthCalendarDays = 31, .MonthPayrollDays = 30},
+                     New EmployeeSuspension With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .EmployeeNumber = "000002", .SuspensionID = 1, .StartDate = #12/10/2023#})
+        Using Cxt As New BayanEntities(ConnStr)
+            Cxt.Set(Of Employee)().Single().StartDate = #11/1/2023#
+            Cxt.SaveChanges()
+        End Using
+
+        Assert.Throws(Of EmployeeSuspensionStartDateInClosedMonthCantBeModifiedException)(Sub() Call New HR(ConnStr).UpdateEmployeeSuspension(TestData.Cluster, TestData.Prop, "000002", 1, #1/10/2024#, Nothing, 1))
+    End Sub
+
+    ''' <summary>
+    ''' Overtime paid in money (2 hours) beside accrued overtime (4 hours at 8 rate hours a day):
+    ''' only the accrued half day is credited as vacation.
+    ''' </summary>
+    <Fact>
+    Public Sub PaidOvertimeIsNotCreditedAsVacation()
+        TestData.SeedEmployee(ConnStr, "000002")
+        TestData.SeedPayrollSetup(ConnStr)
+        TestData.Add(ConnStr, New OvertimeType With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .OTTypeCode = "N", .OTTypeName = "Normal", .OTRate = 1.5D},
+                     New OvertimeSetup With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop},
+                     New VacationType With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .VacationTypeCode = "OV", .VacationTypeName = "Overtime"})
+        Using Cxt As New BayanEntities(ConnStr)
+            Cxt.Set(Of AttendanceSetup)().Single().OvertimeVacationTypeCode = "OV"
+            Cxt.Set(Of TKShift)().Single().OTRateHours = 8D
+            Cxt.SaveChanges()
+        End Using
+        Call New HR(ConnStr).InsertOvertime(TestData.Cluster, TestData.Prop, TestData.Month, #1/16/2024#, "D1", "000002", "N", 1.5D, 2D, False, 1, True)
+        Call New HR(ConnStr).InsertOvertime(TestData.Cluster, TestData.Prop, TestData.Month, #1/17/2024#, "D2", "000002", "N", 1.5D, 4D, True, 1, True)
+
+        Using Cxt As New BayanEntities(ConnStr)
+            Assert.Equal(0.5D, Cxt.EmployeeVacations.Single().VacationDays)
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' A prepayment vacation of one day is split into the one piece of that day.
+    ''' </summary>
+    <Fact>
+    Public Sub OneDayPrepaymentVacationIsSplitIntoItsDay()
+        TestData.SeedEmployee(ConnStr, "000002")
+        TestData.Add(ConnStr, New VacationType With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .VacationTypeCode = "AN", .VacationTypeName = "Annual", .Accrued = True})
+
+        Dim Pieces = New HR(ConnStr).GetSplittedEmployeePrepaymentVacationsView(TestData.Cluster, TestData.Prop, "000002", "AN", #1/10/2024#, #1/10/2024#, False, False, "Prepaid")
+        Dim Piece = Assert.Single(Pieces)
+        Assert.Equal({#1/10/2024#, #1/10/2024#}, {Piece.StartDate, Piece.EndDate.Value})
+    End Sub
+
+    ''' <summary>
+    ''' An employee terminated in November 2024 whose termination is calculated in February 2025
+    ''' earns November's auto credit (24 days a year: 2) and one more for each of the three months
+    ''' to February.
+    ''' </summary>
+    <Fact>
+    Public Sub TerminationCalculatedInTheNextYearAddsTheRemainingMonthsCredit()
+        TestData.SeedEmployee(ConnStr, "000002")
+        Dim November As New PayrollMonth With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .PayMonth = "11/2024",
+                                               .FirstDate = #11/1/2024#, .LastDate = #11/30/2024#, .StartDate = #11/1/2024#, .EndDate = #11/30/2024#,
+                                               .MonthCalendarDays = 30, .MonthPayrollDays = 30}
+        TestData.Add(ConnStr, November,
+                     New VacationType With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .VacationTypeCode = "AN", .VacationTypeName = "Annual", .MonthlyAutoCredit = True},
+                     New Raldano.Bayan.Entities.VacationEntitlement With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .VacationTypeCode = "AN", .RuleNumber = 1, .ServiceYears = 0, .ToYear = 99, .EntitlementDays = 24D},
+                     New CareerTermination With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .EmployeeNumber = "000002", .MovementDate = #11/15/2024#, .TerminationCalculationDate = #2/15/2025#})
+        Using Cxt As New BayanEntities(ConnStr)
+            Cxt.Set(Of PayrollSetup)().Single().AllowFutureTerminationCalculation = True
+            With Cxt.Set(Of Employee)().Single(Function(E) E.EmployeeNumber = "000002")
+                .EmployeeStateCode = "T"
+                .TerminationDate = #11/15/2024#
+            End With
+            Cxt.SaveChanges()
+        End Using
+
+        Assert.Equal(8D, New HR(ConnStr).GetEmployeeCalculatedMonthlyAutoCreditByPayrollMonth(TestData.Cluster, TestData.Prop, "000002", "AN", November))
+    End Sub
+
+    ''' <summary>
+    ''' Overtime entered for an employee whose shift gives no overtime rate hours is saved, at the
+    ''' zero pay rate that goes with its zero days.
+    ''' </summary>
+    <Fact>
+    Public Sub OvertimeOnAShiftWithoutOvertimeRateHoursIsSaved()
+        TestData.SeedEmployee(ConnStr, "000002")
+        TestData.SeedPayrollSetup(ConnStr)
+        TestData.Add(ConnStr, New OvertimeType With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .OTTypeCode = "N", .OTTypeName = "Normal", .OTRate = 1.5D},
+                     New OvertimeSetup With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop})
+        Call New HR(ConnStr).InsertOvertime(TestData.Cluster, TestData.Prop, TestData.Month, #1/16/2024#, "OT1", "000002", "N", 1.5D, 2D, False, 1, True)
+
+        Using Cxt As New BayanEntities(ConnStr)
+            Dim Overtime = Cxt.Set(Of Overtime)().Single()
+            Assert.Equal({2D, 0D}, {Overtime.OTHours, Overtime.PayRate})
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' While human resources is blocked, a login employee whose flags allow blocking it (flag 12)
+    ''' changes an allowance's amount.
+    ''' </summary>
+    <Fact>
+    Public Sub AllowanceIsUpdatedWhileHumanResourcesIsBlockedByALoginEmployeeAllowedToBlockIt()
+        TestData.SeedEmployee(ConnStr, "000002")
+        TestData.Add(ConnStr, New Allowance With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .AllowanceCode = "HA", .AllowanceName = "Housing"},
+                     New EmployeeAllowance With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .EmployeeNumber = "000002", .AllowanceCode = "HA", .AllowanceAmount = 100D, .StartDate = #1/1/2024#},
+                     New EmployeeProperty With {.ClusterCode = TestData.Cluster, .EmployeePropertyCode = TestData.Prop, .EmployeeNumber = "000001", .PropertyCode = TestData.Prop, .EmployeeFlags = "0000000000001"})
+        Using Cxt As New BayanEntities(ConnStr)
+            Cxt.Set(Of [Property])().Single().HRBlocked = True
+            Cxt.SaveChanges()
+        End Using
+        Call New HR(ConnStr).UpdateEmployeeAllowance(TestData.Cluster, TestData.Prop, "000002", "HA", #1/1/2024#, Nothing, 150D, "HA", True, TestData.Prop, "000001")
+
+        Using Cxt As New BayanEntities(ConnStr)
+            Assert.Equal(150D, Cxt.Set(Of EmployeeAllowance)().Single().AllowanceAmount)
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' A day cleared in the middle of a stored five-day credit leaves the days before it and the
+    ''' days after it as two credits.
+    ''' </summary>
+    <Fact>
+    Public Sub CreditSheetDayClearedInsideACreditSplitsIt()
+        TestData.SeedEmployee(ConnStr, "000002")
+        TestData.Add(ConnStr, New VacationType With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .VacationTypeCode = "CR", .VacationTypeName = "Credit", .CreditFactor = 1D},
+                     New EmployeeVacation With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .EmployeeNumber = "000002", .VacationTypeCode = "CR", .AdjustmentFlag = "D",
+                                                .StartDate = #1/10/2024#, .EndDate = #1/14/2024#, .VacationDays = 5D, .Credit = True})
+        Dim Sheet As New Dictionary(Of Date, String) From {{#1/12/2024#, Nothing}}
+        Call New HR(ConnStr).SaveCreditVacationSheet(TestData.Cluster, TestData.Prop, TestData.Month, #1/1/2024#, #1/31/2024#, "000002", Sheet, 1, "Timekeeping", True)
+
+        Using Cxt As New BayanEntities(ConnStr)
+            Dim Credits = Cxt.EmployeeVacations.OrderBy(Function(V) V.StartDate).ToList()
+            Assert.Equal({#1/10/2024#, #1/11/2024#, #1/13/2024#, #1/14/2024#}, Credits.SelectMany(Function(V) {V.StartDate, V.EndDate.Value}).ToArray())
+            Assert.Equal({2D, 2D}, Credits.Select(Function(V) V.VacationDays).ToArray())
+        End Using
+    End Sub
+
 End Class
