@@ -56,7 +56,6 @@ Public MustInherit Class EventsLog
             ' Each call writes two timestamped lines: a context line, then the message.
             LogFile.WriteLine(Now & vbTab & clsName & vbTab & osName & vbTab & EvntSource)
             LogFile.WriteLine(Now & vbTab & Msg)
-            LogFile.Close()
         Catch ex As Exception
         Finally
             Try
