@@ -262,9 +262,8 @@ Namespace Bayan.Business.HR
             InsertTKPosting(ClusterCode, PropertyCode, PayMonth, TKPostingID, UserID, False)
 
 
-            'task #2601-start
+            ' The overtime hours total starts at zero.
             TotalOTHours = 0
-            'task #2601-end
             For empIndx = 0 To EmployeeList.Count - 1
 
                 Employee = GetEmployee(ClusterCode, PropertyCode, EmployeeList(empIndx))
@@ -272,9 +271,8 @@ Namespace Bayan.Business.HR
                 CurrencyCode = Employee.CurrencyCode
                 CurrencyDecimalSign = Employee.Currency.CurrencyDecimals
 
-                'task #2601-start
+                ' Each employee's overtime hours are totalled from zero.
                 TotalOTHours = 0
-                'task #2601-end
                 Dim dailySheetForEmp As List(Of TKDailySheet) = dailySheetTable.Where(Function(tkr) tkr.EmployeeNumber = Employee.EmployeeNumber).ToList
 
                 'Get employee Payroll record of this month

@@ -77,7 +77,7 @@ Partial Public Class HR
             Dim EmployeeDegreeDB As EmployeeDegreePrst = New EmployeeDegreePrst(DataContext)
             EmployeeDegreeDB.Update(EmployeeDegree, Commit)
         Else
-            '23/02/2014 - Issue 6402
+            '23/02/2014
             DeleteEmployeeDegree(ClusterCode, PropertyCode, EmployeeNumber, OriginalDegreeYear, False)
             ' The insert runs the full insert validation, including the duplicate check for the
             ' new year.
