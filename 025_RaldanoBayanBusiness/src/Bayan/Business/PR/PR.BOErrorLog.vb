@@ -1,5 +1,5 @@
-' The Bayan PR's own helpers that the first commit's Bayan files call and do not hold, following the
-' Daltedex line's PR (PR.36.vb) in Bayan's types.
+' Bayan PR helpers for the BO voucher error log, which the other Bayan PR files call; they follow the
+' Daltedex line's PR in Bayan's types.
 Imports Raldano.Bayan.Entities.Extensions.Constants
 Imports System.Data.SqlClient
 Imports Raldano.Bayan.Base

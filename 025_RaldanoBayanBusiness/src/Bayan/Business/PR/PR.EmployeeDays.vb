@@ -1,5 +1,5 @@
-' The Bayan PR's own helpers that the first commit's Bayan files call and do not hold, following the
-' Daltedex line's PR (PR.6.vb) in Bayan's types.
+' Bayan PR helpers for the city ledger deduction and the employee's paid, unpaid and total days of the month,
+' which the other Bayan PR files call; they follow the Daltedex line's PR in Bayan's types.
 Imports Raldano.Bayan.Base
 Imports Raldano.Bayan.Entities.Extensions.Views.Payroll
 Imports Raldano.Core

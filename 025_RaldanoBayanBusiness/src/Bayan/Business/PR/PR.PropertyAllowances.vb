@@ -1,5 +1,5 @@
-' The Bayan PR's own helpers that the first commit's Bayan files call and do not hold, following the
-' Daltedex line's PR (PR.vb) in Bayan's types.
+' Bayan PR helpers for the employee's property allowances, their views and their calculated and original
+' amounts, which the other Bayan PR files call; they follow the Daltedex line's PR in Bayan's types.
 Imports Raldano.Bayan.Persistence
 Imports Raldano.Bayan.Entities
 Imports Raldano.Bayan.Base
