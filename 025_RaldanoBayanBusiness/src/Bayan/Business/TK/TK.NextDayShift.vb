@@ -1,5 +1,5 @@
-' The Bayan TK's own helpers that the first commit's Bayan files call and do not hold, following the
-' Daltedex line's TK (TK.31.vb) in Bayan's types.
+' The Bayan TK's own helpers that its other Bayan files call, following the Daltedex TK's
+' helpers of the same names in Bayan's types.
 Imports Raldano.Bayan.Entities.Extensions.Constants
 Imports System.Data.Entity
 Imports Raldano.Bayan.Base
