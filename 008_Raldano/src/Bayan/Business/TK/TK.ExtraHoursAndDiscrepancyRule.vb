@@ -51,9 +51,9 @@ Namespace Bayan.Business.TK
         ''' <summary>
         '''  this function responsible to get Factor Extra Hours Rule object 
         ''' </summary>
-        ''' <param name="ClusterCode">Parameter1</param>
-        ''' <param name="PropertyCode">Parameter2</param>
-        ''' <param name="DiscrepancyTypeID">Parameter3</param>
+        ''' <param name="ClusterCode">Cluster Code</param>
+        ''' <param name="PropertyCode">Property Code</param>
+        ''' <param name="DiscrepancyTypeID">Discrepancy Type ID</param>
         ''' <returns>Return value: Object of Factor Extra Hours Rule </returns>
         Function GetExtraHoursRule(ClusterCode As String, PropertyCode As String, DiscrepancyTypeID As Integer) As ExtraHoursRule Implements ITK.GetExtraHoursRule
             Dim dbContext As New ExtraHoursRulePrst(DataContext)
