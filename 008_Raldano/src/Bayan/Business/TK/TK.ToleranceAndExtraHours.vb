@@ -66,35 +66,35 @@ Namespace Bayan.Business.TK
                         ' The whole duration in minutes is used, and the result always
                         ' rounds down to a whole rounding step. Example: 0.45 h is 27 min; with a
                         ' step of 10, Floor(2.7) = 2, giving 20 min, or about 0.3333 h.
-                        AppliedTolerance = Math.Floor(CDbl(TimeSpan.FromHours(Convert.ToDouble(TKDailySheetEmployee.LateArrivalHours)).TotalMinutes) / TkDiscrepancyRounding)
+                        AppliedTolerance = Math.Floor(TimeSpan.FromHours(Convert.ToDouble(TKDailySheetEmployee.LateArrivalHours)).TotalMinutes / TkDiscrepancyRounding)
                         TKDailySheetEmployee.LateArrivalHours = CDec(AppliedTolerance * TkDiscrepancyRounding / 60)
                     End If
                     If (TKDailySheetEmployee.EarlyArrivalHours > 0) Then
-                        AppliedTolerance = Math.Floor(CDbl(TimeSpan.FromHours(Convert.ToDouble(TKDailySheetEmployee.EarlyArrivalHours)).TotalMinutes) / TkDiscrepancyRounding)
+                        AppliedTolerance = Math.Floor(TimeSpan.FromHours(Convert.ToDouble(TKDailySheetEmployee.EarlyArrivalHours)).TotalMinutes / TkDiscrepancyRounding)
                         TKDailySheetEmployee.EarlyArrivalHours = CDec(AppliedTolerance * TkDiscrepancyRounding / 60)
                     End If
                     If (TKDailySheetEmployee.EarlyDepartureHours > 0) Then
-                        AppliedTolerance = Math.Floor(CDbl(TimeSpan.FromHours(Convert.ToDouble(TKDailySheetEmployee.EarlyDepartureHours)).TotalMinutes) / TkDiscrepancyRounding)
+                        AppliedTolerance = Math.Floor(TimeSpan.FromHours(Convert.ToDouble(TKDailySheetEmployee.EarlyDepartureHours)).TotalMinutes / TkDiscrepancyRounding)
                         TKDailySheetEmployee.EarlyDepartureHours = CDec(AppliedTolerance * TkDiscrepancyRounding / 60)
                     End If
                     If (TKDailySheetEmployee.LateDepartureHours > 0) Then
-                        AppliedTolerance = Math.Floor(CDbl(TimeSpan.FromHours(Convert.ToDouble(TKDailySheetEmployee.LateDepartureHours)).TotalMinutes) / TkDiscrepancyRounding)
+                        AppliedTolerance = Math.Floor(TimeSpan.FromHours(Convert.ToDouble(TKDailySheetEmployee.LateDepartureHours)).TotalMinutes / TkDiscrepancyRounding)
                         TKDailySheetEmployee.LateDepartureHours = CDec(AppliedTolerance * TkDiscrepancyRounding / 60)
                     End If
                     If (TKDailySheetEmployee.SkipHours > 0) Then
-                        AppliedTolerance = Math.Floor(CDbl(TimeSpan.FromHours(Convert.ToDouble(TKDailySheetEmployee.SkipHours)).TotalMinutes) / TkDiscrepancyRounding)
+                        AppliedTolerance = Math.Floor(TimeSpan.FromHours(Convert.ToDouble(TKDailySheetEmployee.SkipHours)).TotalMinutes / TkDiscrepancyRounding)
                         TKDailySheetEmployee.SkipHours = CDec(AppliedTolerance * TkDiscrepancyRounding / 60)
                     End If
                     If (TKDailySheetEmployee.ExtendedHours > 0) Then
-                        AppliedTolerance = Math.Floor(CDbl(TimeSpan.FromHours(Convert.ToDouble(TKDailySheetEmployee.ExtendedHours)).TotalMinutes) / TkDiscrepancyRounding)
+                        AppliedTolerance = Math.Floor(TimeSpan.FromHours(Convert.ToDouble(TKDailySheetEmployee.ExtendedHours)).TotalMinutes / TkDiscrepancyRounding)
                         TKDailySheetEmployee.ExtendedHours = CDec(AppliedTolerance * TkDiscrepancyRounding / 60)
                     End If
                     If (TKDailySheetEmployee.PreshiftHours > 0) Then
-                        AppliedTolerance = Math.Floor(CDbl(TimeSpan.FromHours(Convert.ToDouble(TKDailySheetEmployee.PreshiftHours)).TotalMinutes) / TkDiscrepancyRounding)
+                        AppliedTolerance = Math.Floor(TimeSpan.FromHours(Convert.ToDouble(TKDailySheetEmployee.PreshiftHours)).TotalMinutes / TkDiscrepancyRounding)
                         TKDailySheetEmployee.PreshiftHours = CDec(AppliedTolerance * TkDiscrepancyRounding / 60)
                     End If
                     If (TKDailySheetEmployee.PostshiftHours > 0) Then
-                        AppliedTolerance = Math.Floor(CDbl(TimeSpan.FromHours(Convert.ToDouble(TKDailySheetEmployee.PostshiftHours)).TotalMinutes) / TkDiscrepancyRounding)
+                        AppliedTolerance = Math.Floor(TimeSpan.FromHours(Convert.ToDouble(TKDailySheetEmployee.PostshiftHours)).TotalMinutes / TkDiscrepancyRounding)
                         TKDailySheetEmployee.PostshiftHours = CDec(AppliedTolerance * TkDiscrepancyRounding / 60)
                     End If
                 End If
@@ -106,11 +106,11 @@ Namespace Bayan.Business.TK
                 If (TkDiscrepancyRounding > 0) Then
                     Dim AppliedTolerance As Double
                     If (TKDailySheetEmployee.ExtraHours > 0) Then
-                        AppliedTolerance = Math.Floor(CDbl(TimeSpan.FromHours(Convert.ToDouble(TKDailySheetEmployee.ExtraHours)).TotalMinutes) / TkDiscrepancyRounding)
+                        AppliedTolerance = Math.Floor(TimeSpan.FromHours(Convert.ToDouble(TKDailySheetEmployee.ExtraHours)).TotalMinutes / TkDiscrepancyRounding)
                         TKDailySheetEmployee.ExtraHours = CDec(AppliedTolerance * TkDiscrepancyRounding / 60)
                     End If
                     If (TKDailySheetEmployee.DeductedHours > 0) Then
-                        AppliedTolerance = Math.Floor(CDbl(TimeSpan.FromHours(Convert.ToDouble(TKDailySheetEmployee.DeductedHours)).TotalMinutes) / TkDiscrepancyRounding)
+                        AppliedTolerance = Math.Floor(TimeSpan.FromHours(Convert.ToDouble(TKDailySheetEmployee.DeductedHours)).TotalMinutes / TkDiscrepancyRounding)
                         TKDailySheetEmployee.DeductedHours = CDec(AppliedTolerance * TkDiscrepancyRounding / 60)
                     End If
                 End If
