@@ -1,4 +1,4 @@
-' Bayan copy of the Daltedex report file Daltedex/Business/Reports/BaseReportBuilder.2.vb (the sibling line's report base), in the Bayan types.
+' Bayan copy of the Daltedex report file Daltedex/Business/Reports/BaseReportBuilder.Bands.vb (the sibling line's report base), in the Bayan types.
 Imports System.Linq.Expressions
 Imports System.Reflection
 Imports System.Drawing

@@ -1,4 +1,4 @@
-' Bayan copy of the Daltedex report file Daltedex/Business/Reports/Helper.2.vb (the sibling line's report helpers), in the Bayan types.
+' Bayan copy of the Daltedex report file Daltedex/Business/Reports/Helper.EmployeeTypeNames.vb (the sibling line's report helpers), in the Bayan types.
 Imports System.Data.OleDb
 Imports System.Data.SqlClient
 Imports System.Runtime.CompilerServices

@@ -1,4 +1,4 @@
-' Bayan copy of the Daltedex report file Daltedex/Business/Reports/Helper.7.vb (the sibling line's report helpers), in the Bayan types.
+' Bayan copy of the Daltedex report file Daltedex/Business/Reports/Helper.MasterPageAndOtherOptions.vb (the sibling line's report helpers), in the Bayan types.
 Imports System.Reflection
 Imports Raldano.Bayan.Business.HR
 Imports Raldano.Bayan.Business.PR

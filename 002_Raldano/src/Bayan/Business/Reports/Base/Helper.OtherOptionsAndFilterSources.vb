@@ -1,4 +1,4 @@
-' Bayan copy of the Daltedex report file Daltedex/Business/Reports/Helper.8.vb (the sibling line's report helpers), in the Bayan types.
+' Bayan copy of the Daltedex report file Daltedex/Business/Reports/Helper.OtherOptionsAndFilterSources.vb (the sibling line's report helpers), in the Bayan types.
 Imports System.Data.Entity
 Imports System.Reflection
 Imports System.Reflection.Emit

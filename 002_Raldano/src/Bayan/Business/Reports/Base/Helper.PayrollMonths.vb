@@ -1,4 +1,4 @@
-' Bayan copy of the Daltedex report file Daltedex/Business/Reports/Helper.6.vb (the sibling line's report helpers), in the Bayan types: the payroll month lists.
+' Bayan copy of the Daltedex report file Daltedex/Business/Reports/Helper.PayrollMonthsAndAdminUnits.vb (the sibling line's report helpers), in the Bayan types: the payroll month lists.
 Imports System.Data.Entity
 Imports Raldano.Bayan.Business.PR
 Imports Raldano.Bayan.Business.TK

@@ -1,5 +1,5 @@
-' Data methods of the Daltedex monthly payroll, tax and overtime reports that the first commit calls and
-' does not hold: each reads the report's rows from the payroll records of the considered pay months (or
+' Data methods of the Daltedex monthly payroll, tax and overtime reports, held here as partial pieces of
+' the report classes: each reads the report's rows from the payroll records of the considered pay months (or
 ' the overtime records of the report's dates) of the employees in the report's filter.
 Imports Raldano.Daltedex.Business.Reports.ReportViews
 Imports Raldano.Daltedex.Entities

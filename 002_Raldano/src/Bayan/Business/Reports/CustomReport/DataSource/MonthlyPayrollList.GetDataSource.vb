@@ -4,7 +4,7 @@ Namespace Bayan.Business.Reports.CustomReport.DataSource
 
     ' The data set of the custom monthly payroll list: its payroll, allowance, deduction and employer share
     ' lines per employee and month, grouped by GetPayroll, GetAllowances, GetDeductions and GetEmployer
-    ' (Payroll.MonthlyPayrollList.vb), with the custom report's computed records (MonthlyPayrollList.2.vb).
+    ' (Payroll.MonthlyPayrollList.vb), with the custom report's computed records (MonthlyPayrollList.ComputedRecords.vb).
     Partial Public Class MonthlyPayrollList
         Inherits Base.MonthlyPayroll
 
