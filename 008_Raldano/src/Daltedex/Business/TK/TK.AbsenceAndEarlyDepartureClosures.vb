@@ -9,105 +9,105 @@ Namespace Daltedex.Business.TK
         Inherits BusinessManagerBase
         Implements ITK
 
-        Partial Friend Class cn
-            Public ws As DateTime
-            Public wt As String
-            Public wu As Boolean
-            Public wv As IQueryable(Of EmployeeVacation)
-            Public ww As IST
-            Public wz As TK
+        Partial Friend Class AbsentEmployeeFilter
+            Public CurrentDate As DateTime
+            Public OffDayVacationTypeCode As String
+            Public IsPublicHoliday As Boolean
+            Public VacationsOnDate As IQueryable(Of EmployeeVacation)
+            Public TheST As IST
+            Public TheTK As TK
 
-            Public Function xc(b As cm(Of Employee, TKDailySheet, TKShift, TKRecord)) As Boolean
-                Dim closure As New cq()
-                closure.xf = b
-                ' Absent means: records attendance, started by ws, not terminated as of ws, no
-                ' clocking record, no vacation, wu not set, not off that day, and the shift is in
+            Public Function IsEmployeeAbsent(Row As EmployeeDayRow(Of Employee, TKDailySheet, TKShift, TKRecord)) As Boolean
+                Dim closure As New AbsenceRowScope()
+                closure.Row = Row
+                ' Absent means: records attendance, started by CurrentDate, not terminated as of CurrentDate, no
+                ' clocking record, no vacation, IsPublicHoliday not set, not off that day, and the shift is in
                 ' Attendance mode. With no daily sheet, the default off-day rule decides;
-                ' otherwise the sheet's scheduled code is compared with wt.
-                Dim isAbsent As Boolean? = closure.xf.Employee.AttendanceRecord AndAlso closure.xf.Employee.StartDate <= ws.Date AndAlso (closure.xf.Employee.TerminationDate Is Nothing OrElse closure.xf.Employee.TerminationDate > ws) AndAlso closure.xf.TKRecord Is Nothing AndAlso Not (wv.Any(Function(x) x.EmployeeNumber = closure.xf.Employee.EmployeeNumber) OrElse wu OrElse If(closure.xf.TKDAilyRecord Is Nothing, wz.EmployeeHasDefaultOffDay(closure.xf.Employee, closure.xf.Shift, ws), closure.xf.TKDAilyRecord.ScheduledVacationTypeCode = wt)) AndAlso wz.GetAttendanceMode(ww, closure.xf.Shift, ws) = TK.AttendanceMode.Attendance
+                ' otherwise the sheet's scheduled code is compared with OffDayVacationTypeCode.
+                Dim isAbsent As Boolean? = closure.Row.Employee.AttendanceRecord AndAlso closure.Row.Employee.StartDate <= CurrentDate.Date AndAlso (closure.Row.Employee.TerminationDate Is Nothing OrElse closure.Row.Employee.TerminationDate > CurrentDate) AndAlso closure.Row.TKRecord Is Nothing AndAlso Not (VacationsOnDate.Any(Function(x) x.EmployeeNumber = closure.Row.Employee.EmployeeNumber) OrElse IsPublicHoliday OrElse If(closure.Row.TKDAilyRecord Is Nothing, TheTK.EmployeeHasDefaultOffDay(closure.Row.Employee, closure.Row.Shift, CurrentDate), closure.Row.TKDAilyRecord.ScheduledVacationTypeCode = OffDayVacationTypeCode)) AndAlso TheTK.GetAttendanceMode(TheST, closure.Row.Shift, CurrentDate) = TK.AttendanceMode.Attendance
                 ' The nullable result is turned into a Boolean here, and an unknown result counts
                 ' as not absent.
                 Return isAbsent.GetValueOrDefault()
             End Function
 
-            Friend Class co
-                Public xd As Employee
+            Friend Class EmployeeScope
+                Public Employee As Employee
             End Class
 
-            Friend Class cp
-                Public xe As bk(Of bi(Of Employee, TKDailySheet), TKShift)
+            Friend Class SheetShiftScope
+                Public Row As ShiftPair(Of EmployeeSheetPair(Of Employee, TKDailySheet), TKShift)
             End Class
 
-            Friend Class cq
-                Public xf As cm(Of Employee, TKDailySheet, TKShift, TKRecord)
+            Friend Class AbsenceRowScope
+                Public Row As EmployeeDayRow(Of Employee, TKDailySheet, TKShift, TKRecord)
             End Class
 
         End Class
 
-        Friend Class cr
-            Public xg As DateTime
+        Friend Class DateScope
+            Public TheDate As DateTime
         End Class
 
-        Friend Class cs
-            Public xh As String
-            Public xi As String
+        Friend Class StringPairScope
+            Public FirstValue As String
+            Public SecondValue As String
         End Class
 
-        Partial Friend Class cx
-            Public xz As String
-            Public ya As DateTime
-            Public yb As DateTime
-            Public yc As String
-            Public yd As String
-            Public ye As Boolean
-            Public yf As IQueryable(Of EmployeeVacation)
-            Public yg As String
-            Public yh As IQueryable(Of TKShift)
-            Public yi As DateTime
-            Public yj As IST
+        Partial Friend Class EarlyDepartureFilter
+            Public ClusterCode As String
+            Public CurrentDate As DateTime
+            Public AdjustedEndTime As DateTime
+            Public OffDayVacationTypeCode As String
+            Public PropertyCode As String
+            Public IsPublicHoliday As Boolean
+            Public VacationsOnDate As IQueryable(Of EmployeeVacation)
+            Public ShiftTypeCode As String
+            Public Shifts As IQueryable(Of TKShift)
+            Public EarliestDepartureStart As DateTime
+            Public TheST As IST
 
-            Public yk As IQueryable(Of TKDailySheet)
-            Public yl As IOrderedQueryable(Of TKRecord)
+            Public DailySheets As IQueryable(Of TKDailySheet)
+            Public OrderedTKRecords As IOrderedQueryable(Of TKRecord)
 
 
-            Public ym As TK
+            Public TheTK As TK
 
-            Public Function yn(employee As Employee) As bi(Of Employee, TKDailySheet)
-                Dim closure As New cy()
-                closure.yv = employee
-                ' The sheet is Nothing when the employee has no daily sheet; xc then uses the
+            Public Function PairWithDailySheet(employee As Employee) As EmployeeSheetPair(Of Employee, TKDailySheet)
+                Dim closure As New EmployeeSheetScope()
+                closure.Employee = employee
+                ' The sheet is Nothing when the employee has no daily sheet; IsEmployeeAbsent then uses the
                 ' default off-day rule.
-                Return New bi(Of Employee, TKDailySheet)(closure.yv, yk.Where(Function(x) x.EmployeeNumber = closure.yv.EmployeeNumber).FirstOrDefault())
+                Return New EmployeeSheetPair(Of Employee, TKDailySheet)(closure.Employee, DailySheets.Where(Function(x) x.EmployeeNumber = closure.Employee.EmployeeNumber).FirstOrDefault())
             End Function
 
-            Public Function yo(b As ct(Of bi(Of Employee, TKDailySheet), String)) As bk(Of ct(Of bi(Of Employee, TKDailySheet), String), TKShift)
-                Dim closure As New cz()
-                closure.yw = b
+            Public Function PairWithShift(Row As ShiftCodePair(Of EmployeeSheetPair(Of Employee, TKDailySheet), String)) As ShiftPair(Of ShiftCodePair(Of EmployeeSheetPair(Of Employee, TKDailySheet), String), TKShift)
+                Dim closure As New ShiftCodeScope()
+                closure.Row = Row
                 ' FirstOrDefault leaves the shift as Nothing when no shift code matches.
-                Return New bk(Of ct(Of bi(Of Employee, TKDailySheet), String), TKShift)(closure.yw, yh.Where(Function(x) x.ShiftCode = closure.yw.ShiftCode).FirstOrDefault())
+                Return New ShiftPair(Of ShiftCodePair(Of EmployeeSheetPair(Of Employee, TKDailySheet), String), TKShift)(closure.Row, Shifts.Where(Function(x) x.ShiftCode = closure.Row.ShiftCode).FirstOrDefault())
             End Function
 
-            Public Function yp(b As bk(Of ct(Of bi(Of Employee, TKDailySheet), String), TKShift)) As cu(Of bk(Of ct(Of bi(Of Employee, TKDailySheet), String), TKShift), DateTime)
-                ' Only the shift's hour and minute are kept, on ya's date; an end of 17:45:30
-                ' becomes 17:45:00 that day. b.Shift must not be Nothing here.
-                Return New cu(Of bk(Of ct(Of bi(Of Employee, TKDailySheet), String), TKShift), DateTime)(b, New DateTime(ya.Year, ya.Month, ya.Day, b.Shift.EndTime.Hour, b.Shift.EndTime.Minute, 0))
+            Public Function PairWithShiftEnd(Row As ShiftPair(Of ShiftCodePair(Of EmployeeSheetPair(Of Employee, TKDailySheet), String), TKShift)) As ShiftEndPair(Of ShiftPair(Of ShiftCodePair(Of EmployeeSheetPair(Of Employee, TKDailySheet), String), TKShift), DateTime)
+                ' Only the shift's hour and minute are kept, on CurrentDate's date; an end of 17:45:30
+                ' becomes 17:45:00 that day. Row.Shift must not be Nothing here.
+                Return New ShiftEndPair(Of ShiftPair(Of ShiftCodePair(Of EmployeeSheetPair(Of Employee, TKDailySheet), String), TKShift), DateTime)(Row, New DateTime(CurrentDate.Year, CurrentDate.Month, CurrentDate.Day, Row.Shift.EndTime.Hour, Row.Shift.EndTime.Minute, 0))
             End Function
 
-            Public Function ys(b As cw(Of Employee, TKDailySheet, String, TKShift, DateTime, TKRecord, TKRecord)) As Boolean
-                Dim closure As New dc()
-                closure.yz = b
+            Public Function HasEarlyDeparture(Row As DepartureRow(Of Employee, TKDailySheet, String, TKShift, DateTime, TKRecord, TKRecord)) As Boolean
+                Dim closure As New DepartureRowScope()
+                closure.Row = Row
                 ' Only a finished departure counts: it needs an EndDate and must start at or after
-                ' yi. Vacation, wu and off days rule the employee out first.
-                Dim hasDeparture As Boolean = Not yf.Any(Function(x) x.EmployeeNumber = closure.yz.employee.EmployeeNumber) AndAlso Not ye AndAlso Not If(closure.yz.TKDailyRecord Is Nothing, ym.EmployeeHasDefaultOffDay(closure.yz.employee, closure.yz.Shift, ya), closure.yz.TKDailyRecord.ScheduledVacationTypeCode = yc) AndAlso closure.yz.LastDepature IsNot Nothing AndAlso closure.yz.LastDepature.StartDate >= yi AndAlso closure.yz.LastDepature.EndDate.HasValue
+                ' EarliestDepartureStart. Vacation, IsPublicHoliday and off days rule the employee out first.
+                Dim hasDeparture As Boolean = Not VacationsOnDate.Any(Function(x) x.EmployeeNumber = closure.Row.employee.EmployeeNumber) AndAlso Not IsPublicHoliday AndAlso Not If(closure.Row.TKDailyRecord Is Nothing, TheTK.EmployeeHasDefaultOffDay(closure.Row.employee, closure.Row.Shift, CurrentDate), closure.Row.TKDailyRecord.ScheduledVacationTypeCode = OffDayVacationTypeCode) AndAlso closure.Row.LastDepature IsNot Nothing AndAlso closure.Row.LastDepature.StartDate >= EarliestDepartureStart AndAlso closure.Row.LastDepature.EndDate.HasValue
                 If hasDeparture Then
                     Dim isEarly As Object
-                    ' yg is parsed as a number, so text that is not numeric throws here; only the
+                    ' ShiftTypeCode is parsed as a number, so text that is not numeric throws here; only the
                     ' value 2 takes the floating-shift check.
-                    If CDbl(yg) <> 2 Then
+                    If CDbl(ShiftTypeCode) <> 2 Then
                         ' A missing arrival is passed as DateTime.MinValue, never Nothing.
-                        isEarly = ym.IsEmployeeEarlyDepature(yj, closure.yz.Shift, closure.yz.LastDepature.EndDate.Value, If(closure.yz.LastArrival Is Nothing, DateTime.MinValue, closure.yz.LastArrival.StartDate), yb)
+                        isEarly = TheTK.IsEmployeeEarlyDepature(TheST, closure.Row.Shift, closure.Row.LastDepature.EndDate.Value, If(closure.Row.LastArrival Is Nothing, DateTime.MinValue, closure.Row.LastArrival.StartDate), AdjustedEndTime)
                     Else
-                        isEarly = CObj(ym.IsEmployeeEarlyDepatureFloatingShift(closure.yz.Shift, closure.yz.employee.EmployeeNumber, closure.yz.LastDepature.StartDate, closure.yz.LastDepature.EndDate.Value, If(closure.yz.LastArrival Is Nothing, DateTime.MinValue, closure.yz.LastArrival.StartDate), yb))
+                        isEarly = CObj(TheTK.IsEmployeeEarlyDepatureFloatingShift(closure.Row.Shift, closure.Row.employee.EmployeeNumber, closure.Row.LastDepature.StartDate, closure.Row.LastDepature.EndDate.Value, If(closure.Row.LastArrival Is Nothing, DateTime.MinValue, closure.Row.LastArrival.StartDate), AdjustedEndTime))
                     End If
                     ' Both branches store their result as Object, so CBool converts it back before
                     ' the test.
@@ -118,19 +118,19 @@ Namespace Daltedex.Business.TK
                 Return False
             End Function
 
-            Public Function yt(b As cw(Of Employee, TKDailySheet, String, TKShift, DateTime, TKRecord, TKRecord)) As bs(Of cw(Of Employee, TKDailySheet, String, TKShift, DateTime, TKRecord, TKRecord), BasicDetails)
+            Public Function PairWithBasicDetails(Row As DepartureRow(Of Employee, TKDailySheet, String, TKShift, DateTime, TKRecord, TKRecord)) As DetailsPair(Of DepartureRow(Of Employee, TKDailySheet, String, TKShift, DateTime, TKRecord, TKRecord), BasicDetails)
                 Dim details As New BasicDetails With {
-                    .ClusterCode = xz,
-                    .PropertyCode = yd,
-                    .EmployeeNumber = b.employee.EmployeeNumber,
-                    .EmployeeShortName = b.employee.EmployeeShortName,
-                    .EmployeeShortNameAlternate = b.employee.EmployeeShortNameAlternate,
-                    .EmployeeStandardName = b.employee.EmployeeStandardName,
-                    .EmployeeStandardNameAlternate = b.employee.EmployeeStandardNameAlternate,
-                    .EmployeeFullName = b.employee.EmployeeFullName,
-                    .EmployeeFullNameAlternate = b.employee.EmployeeFullNameAlternate
+                    .ClusterCode = ClusterCode,
+                    .PropertyCode = PropertyCode,
+                    .EmployeeNumber = Row.employee.EmployeeNumber,
+                    .EmployeeShortName = Row.employee.EmployeeShortName,
+                    .EmployeeShortNameAlternate = Row.employee.EmployeeShortNameAlternate,
+                    .EmployeeStandardName = Row.employee.EmployeeStandardName,
+                    .EmployeeStandardNameAlternate = Row.employee.EmployeeStandardNameAlternate,
+                    .EmployeeFullName = Row.employee.EmployeeFullName,
+                    .EmployeeFullNameAlternate = Row.employee.EmployeeFullNameAlternate
                 }
-                Return New bs(Of cw(Of Employee, TKDailySheet, String, TKShift, DateTime, TKRecord, TKRecord), BasicDetails)(b, details)
+                Return New DetailsPair(Of DepartureRow(Of Employee, TKDailySheet, String, TKShift, DateTime, TKRecord, TKRecord), BasicDetails)(Row, details)
             End Function
 
         End Class
