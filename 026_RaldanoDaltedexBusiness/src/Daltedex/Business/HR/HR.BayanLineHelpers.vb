@@ -1,8 +1,8 @@
-' The Daltedex HR's helpers that the first commit's Daltedex files call and do not hold, following
-' the Bayan line's members of the same names in Daltedex's types: the first commit's Bayan files, or
-' the Bayan business project's own files (025), as named above each member. Where the Bayan member
+' The Daltedex HR's helpers that the other Daltedex HR files call and do not hold, following
+' the Bayan line's members of the same names in Daltedex's types: the Bayan files of part 014
+' or the Bayan business project's own files (025), as named above each member. Where the Bayan member
 ' reads columns or setup members the Daltedex schema does not have, it is written in Daltedex's
-' terms; this file is edited by hand and is no longer regenerated.
+' terms; this file is edited by hand.
 Imports Raldano.Daltedex.Entities
 Imports Raldano.Daltedex.Entities.Extensions
 Imports Raldano.Daltedex.Interfaces.HR
