@@ -20,12 +20,12 @@ Partial Public Class TK
                                                TransTypeCode As String, _
                                                StartDate As Date) As TKRecord _
                                                Implements Interfaces.TK.ITK.GetTKAttendanceRecord
-        Dim pm As New Persistence.DBContext.TKRecordPrst(DataContext)
+        Dim TKRecordPersistence As New Persistence.DBContext.TKRecordPrst(DataContext)
 
         ' SingleOrDefault returns Nothing when no record matches and throws when more than one
         ' does, so these five fields must identify at most one record. StartDate is compared
         ' exactly, including any time part.
-        Dim TKRecord = (From i In pm.GetAll() Where i.ClusterCode = ClusterCode AndAlso i.PropertyCode = PropertyCode AndAlso i.EmployeeNumber = EmployeeNumber AndAlso i.TransTypeCode = TransTypeCode AndAlso i.StartDate = StartDate).SingleOrDefault
+        Dim TKRecord = (From i In TKRecordPersistence.GetAll() Where i.ClusterCode = ClusterCode AndAlso i.PropertyCode = PropertyCode AndAlso i.EmployeeNumber = EmployeeNumber AndAlso i.TransTypeCode = TransTypeCode AndAlso i.StartDate = StartDate).SingleOrDefault
 
         Return TKRecord
     End Function

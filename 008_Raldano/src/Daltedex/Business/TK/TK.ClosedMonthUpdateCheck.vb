@@ -15,17 +15,17 @@ Namespace Daltedex.Business.TK
 
 
       ' Only posted payroll periods of this cluster and property count.
-      Dim da = (From i In New PayrollMonthPrst(Me.DataContext).GetAll Where i.ClusterCode = ClusterCode AndAlso i.PropertyCode = Propertycode Where i.Posted Select New With {i.StartDate, i.EndDate}).ToList
+      Dim PostedPeriods = (From i In New PayrollMonthPrst(Me.DataContext).GetAll Where i.ClusterCode = ClusterCode AndAlso i.PropertyCode = Propertycode Where i.Posted Select New With {i.StartDate, i.EndDate}).ToList
 
       Dim isClosedMonth = False
       ' With no end date, the period's end year and month are checked against StartDate_ as well.
       If Not EndDate_.HasValue Then
-        isClosedMonth = da.Where(Function(i) (i.StartDate.Year * 12 + i.StartDate.Month >= StartDate_.Value.Year * 12 + StartDate_.Value.Month) AndAlso
+        isClosedMonth = PostedPeriods.Where(Function(i) (i.StartDate.Year * 12 + i.StartDate.Month >= StartDate_.Value.Year * 12 + StartDate_.Value.Month) AndAlso
                                (i.EndDate.Year * 12 + i.EndDate.Month <= StartDate_.Value.Year * 12 + StartDate_.Value.Month)).Any
 
 
       Else
-        isClosedMonth = da.Where(Function(i) (i.StartDate.Year * 12 + i.StartDate.Month >= StartDate_.Value.Year * 12 + StartDate_.Value.Month) AndAlso
+        isClosedMonth = PostedPeriods.Where(Function(i) (i.StartDate.Year * 12 + i.StartDate.Month >= StartDate_.Value.Year * 12 + StartDate_.Value.Month) AndAlso
                                (i.EndDate.Year * 12 + i.EndDate.Month <= EndDate_.Value.Year * 12 + EndDate_.Value.Month)).Any
       End If
       ' Any matching posted period blocks the update.

@@ -66,7 +66,7 @@ Partial Public Class HR
         ' someone born in March, when today is in May, the code adds (current year - birth year +
         ' 1) years. Both ends of the window are exclusive: a birthday today or exactly EventDays
         ' ahead is left out.
-        Dim dd = (From E In EmployeeCollection
+        Dim UpcomingBirthdayEvents = (From E In EmployeeCollection
         Join ER In RuleCollection
         On E.ClusterCode Equals ER.ClusterCode And E.PropertyCode Equals ER.PropertyCode
         Select E, ER, EventDate = DbFunctions.AddDays(Today, ER.EventDays)).Select(Function(x) New With {x.E, _
@@ -82,7 +82,7 @@ Partial Public Class HR
         Dim ReturnValue As New List(Of Entities.Extensions.Views.HR.Event.Event)
         ' Several rules or event types can produce the same employee and date, so only the first
         ' row for each pair is kept.
-        For Each FilteredEvent In dd
+        For Each FilteredEvent In UpcomingBirthdayEvents
             If Not ReturnValue.Any(Function(x) x.EmployeeNumber = FilteredEvent.EmployeeNumber And x.ExpiryDate = FilteredEvent.ExpiryDate) Then
                 ReturnValue.Add(FilteredEvent)
             End If

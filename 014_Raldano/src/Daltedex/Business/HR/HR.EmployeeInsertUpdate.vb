@@ -92,9 +92,9 @@ Namespace Daltedex.Business.HR
 
             ' Only characters that Char.IsNumber accepts are kept, in their original order. A
             ' string with none becomes "".
-            Dim p1 = From c In TargetString.ToList Where Char.IsNumber(c) Select c
+            Dim Digits = From c In TargetString.ToList Where Char.IsNumber(c) Select c
             TargetString = ""
-            For Each c In p1.ToList
+            For Each c In Digits.ToList
                 TargetString += c
             Next
 
