@@ -1,8 +1,8 @@
-' The Daltedex PR's helpers that the first commit's Daltedex files call and do not hold, following
-' the Bayan line's members of the same names in Daltedex's types: the first commit's Bayan files, or
+' The Daltedex PR's helpers that the Daltedex files of 003_Raldano call and do not hold, following
+' the Bayan line's members of the same names in Daltedex's types: the Bayan files of 003_Raldano, or
 ' the Bayan business project's own files (025), as named above each member. Where the Bayan member
 ' reads columns or setup members the Daltedex schema does not have, it is written in Daltedex's
-' terms; this file is edited by hand and is no longer regenerated.
+' terms; this file is edited by hand, not generated.
 Imports Raldano.Daltedex.Entities
 Imports Raldano.Daltedex.Base
 Imports Raldano.Daltedex.Interfaces.PR
@@ -1216,7 +1216,8 @@ Namespace Daltedex.Business.PR
 
 
         ' CreateLaborSheetView, CreateOvertimeSheetView, CreateSalaryAdvanceSheet: the sheet views of
-        ' PR.31 and PR.26, written for Daltedex's sheet rows (the Bayan line's read other columns).
+        ' the labor, overtime and salary advance sheets, written for Daltedex's sheet rows (the Bayan
+        ' line's read other columns).
         ''' <summary>
         ''' The labor sheet rows of the given lines: the employee's names and the stored hours and
         ''' rates (XHRate is the extra-hour rate); RegularPay and TotalPay are the view's own sums.
