@@ -2684,8 +2684,8 @@ Namespace Daltedex.Business.PR
             End If
 
             Dim TaxExemptionValues As New Dictionary(Of String, Decimal)
-            Dim TaxExemptionValues1 As Dictionary(Of String, Decimal)
-            Dim TaxExemptionValues2 As Dictionary(Of String, Decimal)
+            Dim StudentExemptionValues As Dictionary(Of String, Decimal)
+            Dim FamilyExemptionValues As Dictionary(Of String, Decimal)
 
             For Each ExemptionType In EmployeeExemptionTypes
 
@@ -2703,11 +2703,11 @@ Namespace Daltedex.Business.PR
                         TaxExemptionValues = GetEmployeePersonalExemptions(Employee, PayrollMonth, EmployeeMonthlyPayroll, IncomeTaxSetup, MainSetup, DeductionDays)
 
                     Case 5
-                        TaxExemptionValues1 = GetEmployeeStudentExemptions(Employee, PayrollMonth, EmployeeMonthlyPayroll, IncomeTaxSetup, MainSetup, DeductionDays)
-                        TaxExemptionValues2 = GetEmployeeFamilyExemptions(Employee, PayrollMonth, EmployeeMonthlyPayroll, IncomeTaxSetup, MainSetup, DeductionDays)
+                        StudentExemptionValues = GetEmployeeStudentExemptions(Employee, PayrollMonth, EmployeeMonthlyPayroll, IncomeTaxSetup, MainSetup, DeductionDays)
+                        FamilyExemptionValues = GetEmployeeFamilyExemptions(Employee, PayrollMonth, EmployeeMonthlyPayroll, IncomeTaxSetup, MainSetup, DeductionDays)
                         ' ToDictionary throws if the student and family results share a key, so
                         ' their keys must be distinct.
-                        TaxExemptionValues = TaxExemptionValues1.Concat(TaxExemptionValues2).ToDictionary(Function(item) item.Key, Function(item) item.Value)
+                        TaxExemptionValues = StudentExemptionValues.Concat(FamilyExemptionValues).ToDictionary(Function(item) item.Key, Function(item) item.Value)
 
                     Case 6
                         TaxExemptionValues = GetEmployeeSpecialExemptions(Employee, PayrollMonth, EmployeeMonthlyPayroll, IncomeTaxSetup, MainSetup, DeductionDays)
