@@ -79,12 +79,12 @@ Namespace Daltedex.Business.PR
 		Public Function GetMonthlyAccuralPaymentsSheetViewByEmployeeNumber(ClusterCode As String, PropertyCode As String, PayMonth As String, VacationTypeCode As String, EmployeeNumber As String) As AccuralPayment Implements Interfaces.PR.IPR.GetMonthlyAccuralPaymentsSheetViewByEmployeeNumber
 
 			' get the sheet details
-			Dim q1 = From c In Me.GetMonthlyPayrollAccuralPayments(ClusterCode, PropertyCode, PayMonth, VacationTypeCode) Where c.EmployeeNumber = EmployeeNumber
+			Dim EmployeeAccrualPayments = From c In Me.GetMonthlyPayrollAccuralPayments(ClusterCode, PropertyCode, PayMonth, VacationTypeCode) Where c.EmployeeNumber = EmployeeNumber
 
 			'1) Look into the employee monthly payroll
-			If q1.SingleOrDefault IsNot Nothing Then
+			If EmployeeAccrualPayments.SingleOrDefault IsNot Nothing Then
 				' SingleOrDefault throws if more than one row exists for this employee and month.
-				Dim ret = CreateMonthlyPayrollAccuralPaymentView(ClusterCode, PropertyCode, PayMonth, q1)
+				Dim ret = CreateMonthlyPayrollAccuralPaymentView(ClusterCode, PropertyCode, PayMonth, EmployeeAccrualPayments)
 				Return ret.SingleOrDefault
 
 			Else
