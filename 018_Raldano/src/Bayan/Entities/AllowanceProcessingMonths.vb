@@ -1,7 +1,7 @@
 Namespace Bayan.Entities
 ''' <summary>
 ''' The months in which a separately paid allowance is processed (Allowance.SeparateProcessingMonths,
-''' read by PR.11): no store table of the first commit holds them, so the list is kept in memory.
+''' read by PR.11): no store table holds them, so the list is kept in memory.
 ''' </summary>
 Public Class SeparateProcessingMonth
     Public Property ProcessingMonth As String

@@ -10,9 +10,9 @@ Public Class EmployeeDeduction
     Public Property DeductionAmount As Decimal
     Public Overridable Property Deduction As Deduction
     Public Overridable Property Employee As Employee
-    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.57.vb; not a column of the first commit's store table.
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.57.vb.
     Public Property StartDate As Date
-    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.57.vb; not a column of the first commit's store table.
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.57.vb.
     Public Property EndDate As Nullable(Of Date)
 End Class
 End Namespace

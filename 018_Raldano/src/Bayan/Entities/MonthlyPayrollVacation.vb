@@ -31,15 +31,15 @@ Public Class MonthlyPayrollVacation
             Return EmployeeNumber
         End Get
     End Property
-    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.41.vb; not a column of the first commit's store table.
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.41.vb.
     Public Property MonthlyPayrollVacationAdvanceHeaderDifference As Nullable(Of Decimal)
-    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.41.vb; not a column of the first commit's store table.
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.41.vb.
     Public Property MonthlyPayrollVacationAdvanceDetailDifference As Nullable(Of Decimal)
-    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.41.vb; not a column of the first commit's store table.
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.41.vb.
     Public Property TotalAddedAmount As Nullable(Of Decimal)
-    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.41.vb; not a column of the first commit's store table.
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.41.vb.
     Public Property TotalAdjustmentAmount As Nullable(Of Decimal)
-    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.41.vb; not a column of the first commit's store table.
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.41.vb.
     Public Property MonthlyPayrollVacationCodes As String
     ''' <summary>
     ''' Added and adjusted days of the month under the names the vacation cost reads them by.
@@ -54,15 +54,15 @@ Public Class MonthlyPayrollVacation
             Return Adjustment
         End Get
     End Property
-    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.47.vb; not a column of the first commit's store table.
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.47.vb.
     Public Property Amount As Nullable(Of Decimal)
-    ' Read or written by 025_RaldanoBayanBusiness/src/Bayan/Business/PR/Sibling/PR.35.vb; not a column of the first commit's store table.
+    ' Read or written by 025_RaldanoBayanBusiness/src/Bayan/Business/PR/Sibling/PR.35.vb.
     Public Property MonthlyPayrollVacationID As Nullable(Of Integer)
-    ' Read or written by 025_RaldanoBayanBusiness/src/Bayan/Business/PR/Sibling/PR.35.vb; not a column of the first commit's store table.
+    ' Read or written by 025_RaldanoBayanBusiness/src/Bayan/Business/PR/Sibling/PR.35.vb.
     Public Property PayrollStartDate As Nullable(Of Date)
-    ' Read or written by 025_RaldanoBayanBusiness/src/Bayan/Business/PR/Sibling/PR.35.vb; not a column of the first commit's store table.
+    ' Read or written by 025_RaldanoBayanBusiness/src/Bayan/Business/PR/Sibling/PR.35.vb.
     Public Property PayrollEndDate As Nullable(Of Date)
-    ' Read or written by 025_RaldanoBayanBusiness/src/Bayan/Business/PR/Sibling/PR.35.vb; not a column of the first commit's store table.
+    ' Read or written by 025_RaldanoBayanBusiness/src/Bayan/Business/PR/Sibling/PR.35.vb.
     Public Property TakenMonthlyPayrollVacationCost As Nullable(Of Decimal)
 End Class
 End Namespace

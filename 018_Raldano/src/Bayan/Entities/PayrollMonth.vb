@@ -96,9 +96,9 @@ Public Class PayrollMonth
             Return [Property].MainSetup
         End Get
     End Property
-    ' Read or written by 008_Raldano/src/Bayan/Business/TK/Raldano.Bayan.Business.TK.vb; not a column of the first commit's store table.
+    ' Read or written by 008_Raldano/src/Bayan/Business/TK/Raldano.Bayan.Business.TK.vb.
     Public Property ID As Nullable(Of Integer)
-    ' Read or written by 025_RaldanoBayanBusiness/src/Bayan/Business/PR/Sibling/PR.19.vb; not a column of the first commit's store table.
+    ' Read or written by 025_RaldanoBayanBusiness/src/Bayan/Business/PR/Sibling/PR.19.vb.
     Public Property ContractEndDate As Date
     ''' <summary>
     ''' The month's payroll days under the name the recurring allowance calculation reads.

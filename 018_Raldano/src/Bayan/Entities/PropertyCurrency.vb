@@ -15,7 +15,7 @@ Public Class PropertyCurrency
     Public Overridable Property [Property] As [Property]
     Public Overridable Property Currency As Currency
 
-    ' Read or written by 014_Raldano/src/Bayan/Business/HR/HRTKEmployees.vb; not a column of the first commit's store table.
+    ' Read or written by 014_Raldano/src/Bayan/Business/HR/HRTKEmployees.vb.
     Public Property DefaultExchangeRate As Boolean
 End Class
 

@@ -1,7 +1,7 @@
 Namespace Daltedex.Entities
 ''' <summary>
 ''' The months in which a separately paid allowance is processed (Allowance.SeparateProcessingMonths):
-''' no store table of the first commit holds them, so the list is kept in memory.
+''' no store table holds them, so the list is kept in memory.
 ''' </summary>
 Public Class SeparateProcessingMonth
     Public Property ProcessingMonth As String

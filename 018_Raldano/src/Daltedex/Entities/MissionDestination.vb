@@ -1,8 +1,7 @@
 Namespace Daltedex.Entities
 ''' <summary>
 ''' A destination that a mission on the attendance sheet goes to. Read by
-''' 008_Raldano/src/Daltedex/Business/TK/TK.Queries.vb; no store table of the first commit holds it
-''' (mapped as the table MissionDestinations).
+''' 008_Raldano/src/Daltedex/Business/TK/TK.Queries.vb; mapped as the table MissionDestinations.
 ''' </summary>
 Public Class MissionDestination
     Public Property MissionDestinationCode As String

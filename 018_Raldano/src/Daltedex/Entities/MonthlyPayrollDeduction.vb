@@ -49,25 +49,25 @@ Public Class MonthlyPayrollDeduction
         End Get
     End Property
 
-    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.29.vb; not a column of the first commit's store table.
+    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.29.vb.
     Public Property FullName As String
-    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.29.vb; not a column of the first commit's store table.
+    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.29.vb.
     Public Property EmployeeGroup As String
-    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.29.vb; not a column of the first commit's store table.
+    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.29.vb.
     Public Property EmployeeOccupationDesc As String
-    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.29.vb; not a column of the first commit's store table.
+    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.29.vb.
     Public Property EmployeeNationality As String
-    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.29.vb; not a column of the first commit's store table.
+    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.29.vb.
     Public Property EmployeeHireDate As Nullable(Of Date)
-    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.29.vb; not a column of the first commit's store table.
+    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.29.vb.
     Public Property EmployeeUnpaidLeave As Nullable(Of Decimal)
-    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.29.vb; not a column of the first commit's store table.
+    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.29.vb.
     Public Property DeductionTitle As String
-    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.29.vb; not a column of the first commit's store table.
+    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.29.vb.
     Public Property DeductionDesc As String
-    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.29.vb; not a column of the first commit's store table.
+    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.29.vb.
     Public Property AddToPayroll As Nullable(Of Boolean)
-    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.29.vb; not a column of the first commit's store table.
+    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.29.vb.
     Public Property StopSalary As Nullable(Of Boolean)
     ''' <summary>
     ''' This line as the payroll deduction PR.17 reads: its Amount and whether its deduction is

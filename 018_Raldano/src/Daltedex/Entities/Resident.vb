@@ -1,7 +1,7 @@
 Namespace Daltedex.Entities
 ''' <summary>
 ''' The residency identifiers of an employee (Employee.Resident), read by PR.28's casual sheet: the
-''' national (Nafees), iqama and border numbers. No store table of the first commit holds them, so
+''' national (Nafees), iqama and border numbers. No store table holds them, so
 ''' they are kept in memory; an employee without them has no Resident.
 ''' </summary>
 Public Class Resident

@@ -55,7 +55,7 @@ Public Class TKDailySheet
     Public Overridable Property TKPosting() As TKPosting
     Public Overridable Property TKPosting1() As TKPosting
     Public Overridable Property TKShift() As TKShift
-    ' Read or written by 014_Raldano/src/Daltedex/Business/HR/HR.12.vb; not a column of the first commit's store table.
+    ' Read or written by 014_Raldano/src/Daltedex/Business/HR/HR.12.vb.
     Public Property MovementTKID As Nullable(Of Integer)
     ''' <summary>
     ''' The payroll month of the employee's property whose vacation period (StartDate to EndDate) holds TKDate;
@@ -83,9 +83,9 @@ Public Class TKDailySheet
             Return Not String.IsNullOrEmpty(VacationTypeCode) AndAlso Not Posted.GetValueOrDefault
         End Get
     End Property
-    ' Read or written by 008_Raldano/src/Daltedex/Business/TK/TK.Queries.vb; not a column of the first commit's store table.
+    ' Read or written by 008_Raldano/src/Daltedex/Business/TK/TK.Queries.vb.
     Public Property FirstArrivalNumber As Nullable(Of Integer)
-    ' Read or written by 008_Raldano/src/Daltedex/Business/TK/TK.Queries.vb (the sheet's TKTransactionsArchive); not a column of the first commit's store table.
+    ' Read or written by 008_Raldano/src/Daltedex/Business/TK/TK.Queries.vb (the sheet's TKTransactionsArchive).
     Public Property TransactionID As Nullable(Of Integer)
     ''' <summary>
     ''' The archived device transaction the sheet was opened from (through TransactionID); TK.Queries

@@ -56,7 +56,7 @@ Public Class TKRecord
             Return CDec((EndDate.Value - StartDate).TotalHours)
         End Get
     End Property
-    ' Read or written by 014_Raldano/src/Daltedex/Business/HR/HR.12.vb; not a column of the first commit's store table.
+    ' Read or written by 014_Raldano/src/Daltedex/Business/HR/HR.12.vb.
     Public Property RecordTypeCode As String
     ''' <summary>
     ''' The key values of this record in key order (ClusterCode, PropertyCode, EmployeeNumber,
@@ -67,9 +67,9 @@ Public Class TKRecord
             Return New Object() {ClusterCode, PropertyCode, EmployeeNumber, TransTypeCode, StartDate}
         End Get
     End Property
-    ' Read or written by 008_Raldano/src/Daltedex/Business/TK/TK.Queries.vb (the daily sheet's FirstArrivalNumber names it); not a column of the first commit's store table.
+    ' Read or written by 008_Raldano/src/Daltedex/Business/TK/TK.Queries.vb (the daily sheet's FirstArrivalNumber names it).
     Public Property RecordNumber As Nullable(Of Integer)
-    ' Read or written by 008_Raldano/src/Daltedex/Business/TK/TK.Queries.vb; not a column of the first commit's store table.
+    ' Read or written by 008_Raldano/src/Daltedex/Business/TK/TK.Queries.vb.
     Public Property MissionDestinationCode As String
     ''' <summary>
     ''' StartDate and EndDate under the names TK.Queries reads for a sheet's first arrival (its actual

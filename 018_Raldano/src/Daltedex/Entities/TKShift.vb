@@ -27,7 +27,7 @@ Public Class TKShift
     Public Overridable Property TKShiftBreaks As ICollection(Of TKShiftBreak) = New HashSet(Of TKShiftBreak)
     Public Overridable Property Employees As ICollection(Of Employee) = New HashSet(Of Employee)
 
-    ' Read or written by 008_Raldano/src/Daltedex/Business/TK/TK.Queries.vb; not a column of the first commit's store table.
+    ' Read or written by 008_Raldano/src/Daltedex/Business/TK/TK.Queries.vb.
     Public Property WorkTimePeriodCode As String
     ''' <summary>
     ''' WorkingHours under the name TK.Queries reads.

@@ -1,8 +1,8 @@
 Namespace Daltedex.Entities
 ''' <summary>
 ''' An archived transaction of the attendance devices: the card that made it, its post type and its
-''' date and time. Read by 008_Raldano/src/Daltedex/Business/TK/TK.Queries.vb; no store table of the
-''' first commit holds it (mapped as the table TKTransactionsArchives).
+''' date and time. Read by 008_Raldano/src/Daltedex/Business/TK/TK.Queries.vb; mapped as the table
+''' TKTransactionsArchives.
 ''' </summary>
 Public Class TKTransactionsArchive
     Public Property TransactionID As Integer
