@@ -128,7 +128,7 @@ Partial Public Class TKEmployeeFreeSelectionReport : Inherits BaseReportBuilder
 
         result.Add(New Design.EmployeeAttendanceRecordRunTimeDataCell)
         result.Add(New Design.EmployeeTKNumberRunTimeDataCell)
-        'fix issue #1141 add employee TK number 2 to Full employees report
+        'add employee TK number 2 to Full employees report
         result.Add(New Design.EmployeeTKNumber2RunTimeDataCell)
         result.Add(New Design.EmployeeTKShortCodeRunTimeDataCell)
         result.Add(New Design.EmployeeShiftRunTimeDataCell)

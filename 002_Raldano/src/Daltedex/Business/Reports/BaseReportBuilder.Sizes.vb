@@ -1,4 +1,4 @@
-' The report builder's sizes that the Daltedex reports call and that the first commit does not hold: the
+' The report builder's sizes that the Daltedex reports call: the
 ' page width the data cells take, and the heights of the header, group, data and footer rows (the
 ' tallest cell of each kind; the default cell size where the report has no cells).
 Namespace Daltedex.Business.Reports

@@ -1,4 +1,4 @@
-' The members of the report base that the Daltedex reports call and that the first commit does not hold
+' The members of the report base that the Daltedex reports call
 ' (titles, option registration, the report's periods, names and master currency). Bayan's report base
 ' (Bayan/Business/Reports/Base/BayanReportBase.Members.vb) holds the same members in the Bayan types.
 Imports Raldano.Daltedex.Entities

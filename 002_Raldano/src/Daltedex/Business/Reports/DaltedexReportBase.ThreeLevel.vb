@@ -1,6 +1,6 @@
 ' The employees and monthly payrolls of the report's filter with their three admin unit levels, which
 ' the Daltedex reports read from their base (EmployeesInThreeLevelAdminUnits,
-' MonthlyPayRollInThreeLevelAdminUnits) and the first commit does not hold.
+' MonthlyPayRollInThreeLevelAdminUnits).
 Imports Raldano.Daltedex.Business.Reports.ReportViews
 
 Namespace Daltedex.Business.Reports

@@ -1,5 +1,5 @@
-' The report variables the Daltedex reports register through these helpers (RegisterVariables), which
-' the first commit does not hold, and the payroll setup's multi-currency flag they and the reports read.
+' The report variables the Daltedex reports register through these helpers (RegisterVariables),
+' and the payroll setup's multi-currency flag they and the reports read.
 ' Each helper adds one entry to ReportVariables, named as the reports' own entries name it.
 Namespace Daltedex.Business.Reports
 

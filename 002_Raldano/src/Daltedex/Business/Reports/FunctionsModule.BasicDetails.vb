@@ -1,5 +1,5 @@
-' The employees' basic details the Daltedex reports read (GetEmployeeBasicDetails, GetTrainingEmployeeBasicDetails),
-' which the first commit does not hold: each employee the filter keeps, with its occupation and grade
+' The employees' basic details the Daltedex reports read (GetEmployeeBasicDetails, GetTrainingEmployeeBasicDetails):
+' each employee the filter keeps, with its occupation and grade
 ' (left empty where the employee has none). The unit levels are filled afterwards by
 ' ApplyThreeLevelAdminUnitView, as the callers do.
 Imports System.Runtime.CompilerServices

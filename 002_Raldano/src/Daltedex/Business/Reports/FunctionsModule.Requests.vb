@@ -1,6 +1,5 @@
 ' The workflow requests of a property, which the report bases and the custom-report data sources read
-' (FunctionsModule.GetRequestsByPropertyCode(DataContext, ...) and DataContext.GetRequestsByPropertyCode(...)),
-' and the first commit does not hold.
+' (FunctionsModule.GetRequestsByPropertyCode(DataContext, ...) and DataContext.GetRequestsByPropertyCode(...)).
 Imports System.Runtime.CompilerServices
 Imports Raldano.Daltedex.Entities
 Imports Raldano.Daltedex.EntityFramework

@@ -1,4 +1,4 @@
-' Helper members the Daltedex reports call and the first commit does not hold; Bayan's Helper.vb holds
+' Helper members the Daltedex reports call; Bayan's Helper.vb holds
 ' GetEmployeeStatus in the Bayan statuses.
 Imports System.Runtime.CompilerServices
 Imports Raldano.Daltedex.EntityFramework

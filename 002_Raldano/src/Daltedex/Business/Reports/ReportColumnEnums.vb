@@ -1,4 +1,4 @@
-' The cross-tab column entries' enums that the reports name and the first commit does not hold. A cross-tab
+' The cross-tab column entries' enums that the reports name. A cross-tab
 ' entry is {field, summary, format type, format} (CrossTabReportProcessingMethod reads them by number).
 Namespace Daltedex.Business.Reports
     ''' <summary>How an entry's values are summed (entry 1, read as the engine's summary type).</summary>

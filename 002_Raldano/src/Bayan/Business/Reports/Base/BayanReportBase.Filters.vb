@@ -1,4 +1,4 @@
-﻿' The report base's filter builders that the Bayan reports call and that the first commit does not hold:
+﻿' The report base's filter builders that the Bayan reports call:
 ' the employees, employee types and admin units the report's filter screen selected for the session
 ' (the multi-selection arrays), and the filter view joining them (TrainingBase.GetFilterView shows the join).
 Imports Raldano.Bayan.Entities

@@ -1,4 +1,4 @@
-' The members of the report base that the Bayan reports call and that the first commit does not hold
+' The members of the report base that the Bayan reports call
 ' (titles, option registration, the report's periods, names and master currency, the lexicon and the business
 ' managers). Daltedex's report base (Daltedex/Business/Reports/DaltedexReportBase*.vb) holds the same members.
 Imports Raldano.Bayan.Entities

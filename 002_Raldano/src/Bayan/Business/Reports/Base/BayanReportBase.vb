@@ -1,4 +1,4 @@
-' The base of Bayan's business reports (missing from the first commit): what the reports override and
+' The base of Bayan's business reports: what the reports override and
 ' read from it, on top of ReportBaseNew (registered options, data sources, variables).
 Imports Raldano.Bayan.EntityFramework
 

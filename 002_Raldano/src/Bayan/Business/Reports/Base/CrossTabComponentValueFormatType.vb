@@ -1,5 +1,5 @@
 ' How a cross-tab summary entry (field, summary, format type, format) is formatted, which the cross-tab
-' processing reads and the first commit does not hold. The reports pass 1 with a literal format
+' processing reads. The reports pass 1 with a literal format
 ' (decimals, number format) and 3 where the template's own summary is kept (entries with no format).
 Namespace Bayan.Business.Reports
     Public Enum CrossTabComponentValueFormatType

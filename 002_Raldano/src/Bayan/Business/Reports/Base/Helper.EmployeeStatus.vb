@@ -1,4 +1,4 @@
-' Helper members the Bayan reports call and the first commit does not hold (Daltedex's Helper.EmployeeStatus.vb
+' Helper members the Bayan reports call (Daltedex's Helper.EmployeeStatus.vb
 ' and Helper.9.vb hold the same in the Daltedex types).
 Imports System.Runtime.CompilerServices
 Imports Raldano.Bayan.EntityFramework

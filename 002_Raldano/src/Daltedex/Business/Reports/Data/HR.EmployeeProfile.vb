@@ -1,5 +1,5 @@
-' The employee profile report's eight data sets (EmployeeProfileReport.vb), which the first commit does not
-' hold: the profile of each employee the filter keeps and its sections. Educations, previous jobs and
+' The employee profile report's eight data sets (EmployeeProfileReport.vb):
+' the profile of each employee the filter keeps and its sections. Educations, previous jobs and
 ' recognitions come from the custom data sources beside them (their rows are the report's row types);
 ' the other sections read their records for the employees in FilterView.
 Imports Raldano.Daltedex.Business.Reports.ReportViews

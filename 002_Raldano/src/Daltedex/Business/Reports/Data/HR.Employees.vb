@@ -1,4 +1,4 @@
-' Data methods of the Daltedex HR employee reports that the first commit calls and does not hold: each
+' Data methods of the Daltedex HR employee reports: each
 ' reads the report's rows from the employees in the report's filter view and their records.
 Imports Raldano.Daltedex.Business.Reports.ReportViews
 Imports Raldano.Daltedex.Entities

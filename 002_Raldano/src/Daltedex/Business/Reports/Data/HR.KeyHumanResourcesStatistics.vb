@@ -1,5 +1,5 @@
 ' The key HR statistics report's data preparation (KeyHumanResourcesStatisticsReport.vb and .2.vb hold its row
-' builders), which the first commit does not hold: the report's entry, its filters, the year's months, the employee
+' builders): the report's entry, its filters, the year's months, the employee
 ' profiles, last year's employees, the grades, the total head count row and the row-name enums. It follows the
 ' sibling line's KeyHumanResourcesStatisticsReport (002 Bayan) in the Daltedex types.
 Imports Raldano.Daltedex.Business.Reports.ReportViews

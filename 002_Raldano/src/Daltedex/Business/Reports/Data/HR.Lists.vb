@@ -1,4 +1,4 @@
-' Data methods of the Daltedex HR list reports that the first commit calls and does not hold: each reads
+' Data methods of the Daltedex HR list reports: each reads
 ' the report's rows from the entities for the employees in the report's filter view.
 Imports Raldano.Daltedex.Business.Reports.ReportViews
 

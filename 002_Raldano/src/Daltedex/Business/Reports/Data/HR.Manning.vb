@@ -1,4 +1,4 @@
-' Data method of the Daltedex manning breakdown report that the first commit calls and does not hold:
+' Data method of the Daltedex manning breakdown report:
 ' the employees of the report's filter counted per grade, for the current staff, the pay month's joiners
 ' and the pay month's leavers, broken down by head count, gender, promotion, age group, service years
 ' and hire source.

@@ -1,4 +1,4 @@
-' Data members of the Daltedex new employees report that the first commit calls and does not hold: the
+' Data members of the Daltedex new employees report: the
 ' query over any entity set of the report's context (GenericRepository), the HR controllers it reads
 ' employees' currencies and the month's terminations through, the report's employees with names,
 ' occupation and unit levels (GetEmployeesView), and the admin unit and employee type pairs the

@@ -1,5 +1,5 @@
-' The reserved vacations report's data methods (ReservedVacationsByMonthReport.vb), which the first commit does
-' not hold: the year's month names, the payroll vacation and entitlement lookups, the payroll list the vacation
+' The reserved vacations report's data methods (ReservedVacationsByMonthReport.vb):
+' the year's month names, the payroll vacation and entitlement lookups, the payroll list the vacation
 ' profile applies to, the vacation day-rate rules and the cost row type. They follow the sibling line's
 ' EOMVacationCostReport helpers.
 Imports Raldano.Daltedex.Business.Reports.ReportViews

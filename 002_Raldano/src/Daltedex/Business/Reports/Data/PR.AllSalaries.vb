@@ -1,4 +1,4 @@
-' Data method of the Daltedex monthly payroll sheets that the first commit calls and does not hold (the
+' Data method of the Daltedex monthly payroll sheets (the
 ' CPA monthly allowances by section reads it), written after the Bayan line's
 ' GetMonthlyPayRollAllSalariesDataSource: the salary lines of each employee month of the considered pay
 ' months, one row a record type.

@@ -1,5 +1,5 @@
-' Data methods of the Daltedex allowance and deduction reports that the first commit calls and does not
-' hold: each reads the allowance and deduction lines of the considered pay months' payrolls of the
+' Data methods of the Daltedex allowance and deduction reports:
+' each reads the allowance and deduction lines of the considered pay months' payrolls of the
 ' employees in the report's filter.
 Imports Raldano.Daltedex.Business.Reports.ReportViews
 Imports Raldano.Daltedex.Entities

@@ -1,5 +1,5 @@
-' Data methods of the Daltedex discrepancy by month report that the first commit calls and does not
-' hold: the net salaries and head counts of the considered pay months (FromPayMonth..ToPayMonth) of the
+' Data methods of the Daltedex discrepancy by month report:
+' the net salaries and head counts of the considered pay months (FromPayMonth..ToPayMonth) of the
 ' employees in the report's filter, each month against the month before, and the last month's salary
 ' distribution over banks and cash. Amounts are in the master currency (net salary times the payroll's
 ' exchange rate).

@@ -1,4 +1,4 @@
-' Data methods of the Daltedex monthly payroll reports that the first commit calls and does not hold:
+' Data methods of the Daltedex monthly payroll reports:
 ' each reads the report's rows from the month's payroll records of the employees in the report's filter.
 Imports Raldano.Daltedex.Business.Reports.ReportViews
 Imports Raldano.Daltedex.Entities

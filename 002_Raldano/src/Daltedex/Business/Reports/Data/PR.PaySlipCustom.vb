@@ -1,4 +1,4 @@
-' The custom payslip's data methods (PaySlipCustomReport.vb), which the first commit does not hold: the pay
+' The custom payslip's data methods (PaySlipCustomReport.vb): the pay
 ' period's begin and end dates, the payroll rows, vacations, deductions, allowances and vacation balances of
 ' the filtered employees, and each employee's latest career termination. They follow the Daltedex PayslipReport
 ' and the sibling line's payslip lists.

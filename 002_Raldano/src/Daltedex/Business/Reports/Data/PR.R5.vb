@@ -1,5 +1,5 @@
-' Data methods of the Daltedex R5 report (the yearly income tax exemptions statement) that the first commit
-' calls and does not hold: the year's pay months and dates, the divisor of recurring allowances, the
+' Data methods of the Daltedex R5 report (the yearly income tax exemptions statement):
+' the year's pay months and dates, the divisor of recurring allowances, the
 ' exemption type names and the report's rows (its in-kind allowance and non-allowance exemption rows).
 Imports Raldano.Daltedex.Entities
 

@@ -1,5 +1,5 @@
-' Data methods of the Daltedex monthly payroll reconciliation report that the first commit calls and does
-' not hold: the pay month's payroll against the month before (head count, basic salary and allowances of
+' Data methods of the Daltedex monthly payroll reconciliation report:
+' the pay month's payroll against the month before (head count, basic salary and allowances of
 ' the employees in the report's filter, in the master currency), and the pay month's net salaries payable
 ' by bank branch and in cash.
 Imports Raldano.Daltedex.Business.Reports.ReportViews

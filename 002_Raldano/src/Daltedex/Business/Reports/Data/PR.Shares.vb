@@ -1,5 +1,5 @@
-' Data methods of the Daltedex cash list and employer share reports that the first commit calls and does
-' not hold: each reads the pay month's payroll rows (MonthlyPayRollInThreeLevelAdminUnits) of the
+' Data methods of the Daltedex cash list and employer share reports:
+' each reads the pay month's payroll rows (MonthlyPayRollInThreeLevelAdminUnits) of the
 ' employees in the filter and their deduction and social security share lines.
 Imports Raldano.Daltedex.Business.Reports.ReportViews
 Imports Raldano.Daltedex.Entities

@@ -1,5 +1,5 @@
-' Data methods of the Daltedex social security and vacation cost reports that the first commit calls and
-' does not hold: each reads the report's rows from the payroll records of the employees in the filter.
+' Data methods of the Daltedex social security and vacation cost reports:
+' each reads the report's rows from the payroll records of the employees in the filter.
 Imports Raldano.Daltedex.Business.Reports.ReportViews
 Imports Raldano.Daltedex.Entities
 

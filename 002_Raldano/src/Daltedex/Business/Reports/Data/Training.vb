@@ -1,4 +1,4 @@
-' Data methods of the Daltedex training reports that the first commit calls and does not hold: the
+' Data methods of the Daltedex training reports: the
 ' property's course calendar, and the units' training targets against the courses their employees took.
 Imports Raldano.Daltedex.Entities
 

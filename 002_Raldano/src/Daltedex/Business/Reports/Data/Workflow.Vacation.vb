@@ -1,4 +1,4 @@
-' The vacation request report's pieces that the first commit calls and does not hold: the employees'
+' The vacation request report's pieces: the employees'
 ' current vacation balances, and the custom-report data sources of vacation requests and their details.
 ' The sources read the request details kept as XML on the request (FillDetails) by the same rules as the
 ' report's own FillVacationRequestDetails.

@@ -1,4 +1,4 @@
-' The workflow reports' request rows that the first commit calls and does not hold: the loan request
+' The workflow reports' request rows: the loan request
 ' report's rows, and the custom-report data sources of loan and warning requests. Each reads the request
 ' details kept as XML on the request (FillDetails) and adds the names of the codes they hold.
 Imports Raldano.Daltedex.EntityFramework

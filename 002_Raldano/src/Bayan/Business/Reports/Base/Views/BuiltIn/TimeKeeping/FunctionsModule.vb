@@ -1,5 +1,5 @@
 ' The timekeeping reports' basic details of the employees (GetEmployeeBasicDetailsForTimeKeeping), which
-' the first commit calls in this namespace and does not hold.
+' the reports call in this namespace.
 Namespace Bayan.Business.Reports.Views.BuiltIn.TimeKeeping
 
 Public Module FunctionsModule
