@@ -1280,7 +1280,7 @@ Public Interface IHR
 
 #End Region
 
-#Region "Implemented by the business class, missing in the first commit"
+#Region "Implemented by the business class"
 
     <OperationContract()>
     Function GetEmployeeDependantOfficialDocuments(pmClusterCode As String, pmPropertyCode As String, pmEmployeeNumber As String, pmDependantNumber As Integer) As IQueryable(Of Entities.EmployeeDependantOfficialDocument)
