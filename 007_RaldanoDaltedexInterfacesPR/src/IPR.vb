@@ -948,7 +948,7 @@ Public Interface IPR
     Function PayrollMonthIsClosed(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal PayMonth As String) As Boolean
     '------------------------------------------------
 
-#Region "Implemented by the business class, missing in the first commit"
+#Region "Implemented by the business class"
 
     <OperationContract()>
     Function GetPaidEmployeeVacations(EmployeeVacations As List(Of Entities.EmployeeVacation)) As Decimal
