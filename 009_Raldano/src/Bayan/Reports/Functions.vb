@@ -1,4 +1,4 @@
-' Bayan's report template look-ups (missing from the first commit), as the sibling line's
+' Bayan's report template look-ups, as the sibling line's
 ' Daltedex/Reports/Functions.vb has them, in Bayan's ReportEnum and ReportOrientation. Each report is
 ' mapped to the template resource of its name (or its spelling in the resource file).
 Imports System.IO
