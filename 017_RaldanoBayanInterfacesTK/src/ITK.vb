@@ -438,7 +438,7 @@ Public Interface ITK
 
     Function GetExtraHoursRule(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal DiscrepancyTypeID As Integer) As ExtraHoursRule
 
-#Region "Implemented by the business class, missing in the first commit"
+#Region "Implemented by the business class"
 
     <OperationContract()>
     Sub PopulateDailySheetByEmployee(Employee As Entities.Employee, OffDays As List(Of Date), StartDate As Date, EndDate As Date, MonthlyAutoCredit As Boolean, OffdayVacationTypeCode As String, EmployeeVacations As System.Linq.IQueryable(Of Entities.EmployeeVacation), Commmit As Boolean)
