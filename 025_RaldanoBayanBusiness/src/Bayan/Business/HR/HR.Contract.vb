@@ -6,7 +6,7 @@ Imports Raldano.Bayan.Persistence.DBContext
 Namespace Bayan.Business.HR
 
     ''' <summary>
-    ''' IHR members that PR and HR itself call and that the first commit's HR files do not hold.
+    ''' IHR members that PR and HR itself call.
     ''' </summary>
     Partial Public Class HR
 

@@ -6,7 +6,7 @@ Imports Raldano.Bayan.Persistence.DBContext
 Namespace Bayan.Business.HR
 
     ''' <summary>
-    ''' Private helpers of HR that the first commit's HR files call and that neither line holds:
+    ''' Private helpers of HR that 014's HR files call and that neither line holds elsewhere:
     ''' vacation balances, the month-days adjustment of working-days mode "4", the vacation days
     ''' that affect the regular salary, and the postings of tickets, prepayment vacations, bank
     ''' transfers and terminations.

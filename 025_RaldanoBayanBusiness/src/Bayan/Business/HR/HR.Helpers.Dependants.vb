@@ -5,7 +5,7 @@ Imports Raldano.Bayan.Persistence.DBContext
 Namespace Bayan.Business.HR
 
     ''' <summary>
-    ''' Private helpers of HR that the first commit's HR files call for dependants and their official documents; taken from the
+    ''' Private helpers of HR that 014's HR files call for dependants and their official documents; taken from the
     ''' Daltedex line's HR, which holds the same operations, in this line's types.
     ''' </summary>
     Partial Public Class HR

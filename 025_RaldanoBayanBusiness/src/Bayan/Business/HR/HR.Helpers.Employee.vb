@@ -6,7 +6,7 @@ Imports Raldano.Bayan.Persistence.DBContext
 Namespace Bayan.Business.HR
 
     ''' <summary>
-    ''' Private helpers of HR that the first commit's HR files call for employees: numbering,
+    ''' Private helpers of HR that 014's HR files call for employees: numbering,
     ''' new-hire defaults, TK numbers, rehire state and the checks on profile changes that affect
     ''' payroll.
     ''' </summary>

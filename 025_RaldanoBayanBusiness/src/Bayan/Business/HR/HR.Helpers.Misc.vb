@@ -4,7 +4,7 @@ Imports Raldano.Bayan.Entities.Extensions
 Namespace Bayan.Business.HR
 
     ''' <summary>
-    ''' Private helpers of HR that the first commit's HR files call for overtime, attendance
+    ''' Private helpers of HR that 014's HR files call for overtime, attendance
     ''' posting, dependants' documents and ticket entitlements, suspensions and notifications.
     ''' </summary>
     Partial Public Class HR

@@ -7,7 +7,7 @@ Imports Raldano.Bayan.Persistence.DBContext
 Namespace Bayan.Business.HR
 
     ''' <summary>
-    ''' The forms of HR operations that the first commit's HR files call and that only exist there
+    ''' The forms of HR operations that 014's HR files call and that only exist there
     ''' in another form: official documents with a Commit flag, a dependant's document from its
     ''' profile view, a personal information request's document, a suspension by entity, movement
     ''' allowances as a set, and the actual vacation days from the month-days settings.

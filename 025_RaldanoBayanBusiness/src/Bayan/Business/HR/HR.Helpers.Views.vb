@@ -5,7 +5,7 @@ Imports Raldano.Bayan.Entities.Extensions.Views.HR
 Namespace Bayan.Business.HR
 
     ''' <summary>
-    ''' Private helpers of HR that the first commit's HR files call to turn employees and movements
+    ''' Private helpers of HR that 014's HR files call to turn employees and movements
     ''' into their views.
     ''' </summary>
     Partial Public Class HR

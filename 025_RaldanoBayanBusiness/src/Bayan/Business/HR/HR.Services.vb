@@ -1,7 +1,7 @@
 Namespace Bayan.Business.HR
 
     ''' <summary>
-    ''' The parts of the HR service that the first commit calls and does not hold: its constructors,
+    ''' The parts of the HR service: its constructors,
     ''' the ST and TK services it reaches through GetST() and GetTK(), and GetInstant().
     ''' </summary>
     Partial Public Class HR

@@ -4,7 +4,7 @@ Imports Raldano.Bayan.Interfaces.PR
 Namespace Bayan.Business.PR
 
     ''' <summary>
-    ''' IPR members that PR calls through GetPR() and that the first commit's PR files do not hold.
+    ''' IPR members that PR calls through GetPR().
     ''' </summary>
     Partial Public Class PR
 

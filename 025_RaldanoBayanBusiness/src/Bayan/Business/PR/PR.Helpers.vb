@@ -5,7 +5,7 @@ Imports Raldano.Bayan.Persistence.DBContext
 Namespace Bayan.Business.PR
 
     ''' <summary>
-    ''' PR's own helpers that the first commit's PR files call and do not hold, written from their callers.
+    ''' PR's own helpers that 003's PR files call, written from their callers.
     ''' </summary>
     Partial Public Class PR
 

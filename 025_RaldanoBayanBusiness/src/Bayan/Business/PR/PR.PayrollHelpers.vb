@@ -5,7 +5,7 @@ Imports Raldano.Bayan.Persistence.DBContext
 Namespace Bayan.Business.PR
 
     ''' <summary>
-    ''' Private helpers of the PR that the first commit's PR files call and do not hold: social
+    ''' Private helpers of the PR that 003's PR files call: social
     ''' security shares of earlier months, the employee's stored shares, loan paid amounts at month
     ''' closure and the salary advance limit.
     ''' </summary>

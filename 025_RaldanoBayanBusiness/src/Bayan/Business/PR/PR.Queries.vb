@@ -1,4 +1,4 @@
-' Query overloads of PR that the first commit's files call in a form no file holds.
+' Query overloads of PR in the forms their callers use and no other file holds.
 Imports Raldano.Bayan.Entities
 
 Namespace Bayan.Business.PR

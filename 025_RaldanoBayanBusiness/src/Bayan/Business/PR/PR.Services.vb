@@ -1,7 +1,7 @@
 Namespace Bayan.Business.PR
 
     ''' <summary>
-    ''' The parts of the PR service that the first commit calls and does not hold: its constructors
+    ''' The parts of the PR service: its constructors
     ''' and the ST, HR, TK and PR services it reaches through GetST(), GetHR(), GetTK(), GetPR() and
     ''' GetInstant().
     ''' </summary>

@@ -5,7 +5,7 @@ Namespace Bayan.Business.PR
 
     ''' <summary>
     ''' The small predicates and selectors that the PR files pass with AddressOf (vacation balances,
-    ''' days off, overtime totals), and the PR's other small private helpers the first commit calls.
+    ''' days off, overtime totals), and the PR's other small private helpers.
     ''' Vacation adjustment flags, as HR sets them: "N" a taken vacation, "D" a credit (days added),
     ''' "A" an adjustment, "L" a leave on the month's last day.
     ''' </summary>

@@ -5,7 +5,7 @@ Imports Raldano.Bayan.Interfaces.ST
 Namespace Bayan.Business.ST
 
     ''' <summary>
-    ''' Settings operations whose body the first commit holds in the HR, PR or TK class under the
+    ''' Settings operations whose body the HR, PR or TK class holds under the
     ''' same parameters; each is served by that body, on this service's context.
     ''' </summary>
     Partial Public Class ST

@@ -9,7 +9,7 @@ Imports Raldano.Bayan.Persistence.DBContext
 Namespace Bayan.Business.TK
 
     ''' <summary>
-    ''' The parts of the TK service that the first commit calls and does not hold: its constructors,
+    ''' The parts of the TK service: its constructors,
     ''' the ST helper it reaches through GetST(), and the ITK members that HR, PR and TK itself call.
     ''' </summary>
     Partial Public Class TK

@@ -6,8 +6,8 @@ Imports Raldano.Bayan.Persistence.DBContext
 Namespace Bayan.Business.TK
 
     ''' <summary>
-    ''' The attendance monitor's private helpers that the first commit's TK files call and do not
-    ''' hold: the day's daily sheets and shift windows, late arrivals, early departures, error logs,
+    ''' The attendance monitor's private helpers that 008's TK files call:
+    ''' the day's daily sheets and shift windows, late arrivals, early departures, error logs,
     ''' employees out on leave, and the gaps between an employee's attendance records.
     ''' </summary>
     Partial Public Class TK

@@ -13,7 +13,7 @@ Namespace Bayan.Business.TK
 #Region "Attendance records"
 
         ''' <summary>
-        ''' The record delete of the first commit (DeleteTkAttendenceRecord), under the contract's name.
+        ''' The record delete (DeleteTkAttendenceRecord), under the contract's name.
         ''' </summary>
         Public Sub DeleteTKAttendanceRecord(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal EmployeeNumber As String, ByVal TransTypeCode As String, ByVal StartDate As DateTime, Optional ByVal Commit As Boolean = True) Implements ITK.DeleteTKAttendanceRecord
             DeleteTkAttendenceRecord(ClusterCode, PropertyCode, EmployeeNumber, TransTypeCode, StartDate, Commit)
@@ -30,7 +30,7 @@ Namespace Bayan.Business.TK
 
 #Region "Not implemented in the first commit"
 
-        ' ITK members that no code of the project calls and that no file of the first commit implements.
+        ' ITK members that no code of the project calls and that no other file implements.
 
         Public Function GetAdminUnitsArray(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal SessionID As String) As IQueryable(Of AdminUnitsArray) Implements ITK.GetAdminUnitsArray
             Throw New NotImplementedException()
