@@ -5,8 +5,8 @@ Imports Raldano.Daltedex.Entities.Extensions.Views
 Imports Raldano.Daltedex.Entities.Extensions.WFRequests
 Imports Raldano.Daltedex.Interfaces.HR
 
-' IHR members that the first commit's HR holds under the same name and signature without an Implements clause: the contract reaches them here.
-' Below them, IHR members that the first commit's HR (or PR) holds under another name or form: each calls that body, with
+' IHR members that 014's HR holds under the same name and signature without an Implements clause: the contract reaches them here.
+' Below them, IHR members that 014's HR (or 003's PR) holds under another name or form: each calls that body, with
 ' the entity its keys give where the body takes the entity.
 Namespace Daltedex.Business.HR
     Partial Public Class HR

@@ -5,7 +5,7 @@ Imports Raldano.Daltedex.Entities.Extensions.Views
 Imports Raldano.Daltedex.Entities.Extensions.WFRequests
 Imports Raldano.Daltedex.Interfaces.HR
 
-' Members of IHR that no code of the project calls and that no file of the first commit implements.
+' Members of IHR that no code of the project calls and that no other file implements.
 Namespace Daltedex.Business.HR
     Partial Public Class HR
 

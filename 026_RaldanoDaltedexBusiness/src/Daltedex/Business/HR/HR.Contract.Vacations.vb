@@ -819,7 +819,7 @@ Namespace Daltedex.Business.HR
         PaidVacationDaysCount = (From Vacation In PaidVacations
                                  Select GetVacationItemAffectingPayrollRegularSalaryCount(Employee, Vacation, EmployeeVacationType.Paid, MonthDaysModeCode, AccruedVacationOnOffDaysPaid)).Sum
 
-        '   BUG#6170 we should check if vacation as leave conversion->it is paid-> leave count >0 [employee]
+        '   we should check if vacation as leave conversion->it is paid-> leave count >0 [employee]
 
         LeaveConversionVacations = GetEmployeeLeaveConversionVacationsWithinPeriod(Employee.ClusterCode, Employee.PropertyCode, Employee.EmployeeNumber, PayrollMonthEndDate, PayrollMonthEndDate).Where(Function(Vacation) Vacation.VacationType.Paid = True).ToList
 
@@ -925,7 +925,7 @@ Namespace Daltedex.Business.HR
         Dim PaidVacations As IEnumerable(Of EmployeeVacation)
         Dim VacationItemsAffectingPayrollRegularSalary As IEnumerable(Of EmployeeVacation)
 
-        '   BF#6083 This case was not applied before, now all vacations affecting the regular salary
+        '   This case was not applied before, now all vacations affecting the regular salary
         '   no matter its type (paid/unpaid/due) but are marked as accured, 
         '   meaning that their days count included on off days, and should be costed to the regular salary.
 

@@ -3,7 +3,7 @@ Imports Raldano.Daltedex.Entities
 Imports Raldano.Daltedex.Entities.Extensions
 Imports Raldano.Daltedex.Interfaces.PR
 
-' IPR members that the first commit's PR holds under the same name and signature without an Implements clause: the contract reaches them here.
+' IPR members that 003's PR holds under the same name and signature without an Implements clause: the contract reaches them here.
 Namespace Daltedex.Business.PR
     Partial Public Class PR
 

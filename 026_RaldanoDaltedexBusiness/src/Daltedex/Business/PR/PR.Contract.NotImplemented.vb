@@ -3,7 +3,7 @@ Imports Raldano.Daltedex.Entities
 Imports Raldano.Daltedex.Entities.Extensions
 Imports Raldano.Daltedex.Interfaces.PR
 
-' Members of IPR that no code of the project calls and that no file of the first commit implements.
+' Members of IPR that no code of the project calls and that no other file implements.
 Namespace Daltedex.Business.PR
     Partial Public Class PR
 

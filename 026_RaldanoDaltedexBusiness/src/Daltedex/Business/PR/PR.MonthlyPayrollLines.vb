@@ -5,8 +5,8 @@ Imports Raldano.Daltedex.Entities
 Namespace Daltedex.Business.PR
 
     ''' <summary>
-    ''' The calculation steps' writer of an employee's monthly allowance and deduction lines, which the
-    ''' first commit calls and does not hold. A line is keyed by its code and the month it is for; the
+    ''' The calculation steps' writer of an employee's monthly allowance and deduction lines.
+    ''' A line is keyed by its code and the month it is for; the
     ''' calculated amount and days add to what earlier steps of the same run have posted (the run clears
     ''' them first, see ClearEmployeePreviousCalculationData), while the amount entered by hand
     ''' (AllowanceAmount, DeductionAmount) is kept. TotalAmount is the entered plus the calculated amount,

@@ -4,7 +4,7 @@ Imports Raldano.Daltedex.Persistence.DBContext
 Namespace Daltedex.Business.PR
 
     ''' <summary>
-    ''' The shorter forms of three PR queries that the first commit's Daltedex PR files call beside
+    ''' The shorter forms of three PR queries that 003's Daltedex PR files call beside
     ''' the longer forms they hold (PR.5, PR.6): a property's tax calculation rows and payroll logs
     ''' of every month, and one employee's tax calculation rows of a month.
     ''' </summary>

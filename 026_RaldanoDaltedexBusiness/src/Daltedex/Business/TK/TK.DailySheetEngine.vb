@@ -4,9 +4,9 @@ Imports Raldano.Daltedex.Persistence.DBContext
 Namespace Daltedex.Business.TK
 
     ''' <summary>
-    ''' The two steps of the daily-sheet recalculation that SetAttendenceSheetProperities drives and
-    ''' the first commit does not hold: loading what the period's sheets read (SetCommonVeriables),
-    ''' and recalculating one sheet (UpdateEmployeeDailySheet) with the first commit's rule steps of
+    ''' The two steps of the daily-sheet recalculation that SetAttendenceSheetProperities drives:
+    ''' loading what the period's sheets read (SetCommonVeriables),
+    ''' and recalculating one sheet (UpdateEmployeeDailySheet) with the rule steps of
     ''' TK.24 (rule objects, tolerances, departure, pre- and post-shift hours, deducted hours).
     ''' </summary>
     Partial Public Class TK

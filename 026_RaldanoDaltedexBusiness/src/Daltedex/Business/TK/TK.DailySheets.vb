@@ -3,8 +3,8 @@ Imports Raldano.Daltedex.Entities
 Namespace Daltedex.Business.TK
 
     ''' <summary>
-    ''' Two lookups of one employee's day that the first commit's Daltedex TK and HR files call and
-    ''' do not hold, as the Bayan line's TK has them: the employee's daily sheet of a date, and the
+    ''' Two lookups of one employee's day that the Daltedex TK and HR files of 008 and 014 call,
+    ''' as the Bayan line's TK has them: the employee's daily sheet of a date, and the
     ''' shift scheduled for the employee on a date.
     ''' </summary>
     Partial Public Class TK

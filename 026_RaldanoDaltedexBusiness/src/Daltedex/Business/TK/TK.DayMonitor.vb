@@ -6,8 +6,8 @@ Imports Raldano.Daltedex.Persistence.DBContext
 Namespace Daltedex.Business.TK
 
     ''' <summary>
-    ''' The day's daily sheets and early departures that the first commit's TK.9 (absentees) calls
-    ''' and does not hold, as in the Bayan line (025_RaldanoBayanBusiness/src/Bayan/Business/TK/TK.Monitor.vb),
+    ''' The day's daily sheets and early departures that TK.9 (absentees) calls,
+    ''' as in the Bayan line (025_RaldanoBayanBusiness/src/Bayan/Business/TK/TK.Monitor.vb),
     ''' in Daltedex's types.
     ''' </summary>
     Partial Public Class TK

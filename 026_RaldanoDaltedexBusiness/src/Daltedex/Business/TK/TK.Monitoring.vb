@@ -1,8 +1,8 @@
 Namespace Daltedex.Business.TK
 
     ''' <summary>
-    ''' What the attendance monitor operations of the first commit's TK.Queries.vb read on the service
-    ''' and do not hold: the data helper over the service's context, the calendar the times are
+    ''' What the attendance monitor operations of TK.Queries.vb read on the service:
+    ''' the data helper over the service's context, the calendar the times are
     ''' expected in, and the time conversions.
     ''' </summary>
     Partial Public Class TK
