@@ -157,9 +157,9 @@ Public Class AdminUnit
             Return UnitID
         End Get
     End Property
-    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.38.vb.
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.AccrualVoucherViews.vb.
     Public Property UNITTYPE As String
-    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.38.vb.
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.AccrualVoucherViews.vb.
     Public Property UNITPATH As String
     ''' <summary>
     ''' The unit's code, its parent's code and the back office account of its statistic mapping,

@@ -73,21 +73,21 @@ Public Class Allowance
 
     Public Overridable Property BOVoucherDetails As ICollection(Of BOVoucherDetail) = New HashSet(Of BOVoucherDetail)
 
-    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.57.vb.
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.FutureAllowancesAndDeductions.vb.
     Public Property FamilyAllowance As Boolean
-    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.57.vb.
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.FutureAllowancesAndDeductions.vb.
     Public Property BasicSalaryReplacement As Boolean
-    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.57.vb.
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.FutureAllowancesAndDeductions.vb.
     Public Property BasicSalaryReplacementAllowance As Nullable(Of Integer)
-    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.11.vb.
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.MonthlyPayrollTaxCalculation.vb.
     Public Property SeparatelyPaid As Boolean
-    ' Read or written by 025_RaldanoBayanBusiness/src/Bayan/Business/PR/Sibling/PR.8.vb.
+    ' Read or written by 025_RaldanoBayanBusiness/src/Bayan/Business/PR/PR.IncomeTaxExemptions.vb.
     Public Property TaxRuleNumber As Nullable(Of Integer)
-    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.57.vb.
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.FutureAllowancesAndDeductions.vb.
     Public Property ActiveRecurring As Boolean
-    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.11.vb; no store table holds it (kept in memory, not mapped).
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.MonthlyPayrollTaxCalculation.vb; no store table holds it (kept in memory, not mapped).
     Public Property SeparateProcessingMonths As AllowanceMonthList(Of SeparateProcessingMonth)
-    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.11.vb; no store table holds it (kept in memory, not mapped).
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.MonthlyPayrollTaxCalculation.vb; no store table holds it (kept in memory, not mapped).
     Public Property FixedProratedValues As AllowanceMonthList(Of FixedProratedValue)
 End Class
 End Namespace

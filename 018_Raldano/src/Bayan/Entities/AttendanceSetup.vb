@@ -36,7 +36,7 @@ Public Class AttendanceSetup
     Public Overridable Property OffDayVacationType As VacationType
     Public Overridable Property OvertimeVacationType As VacationType
     Public Overridable Property TKShiftMode As TKShiftMode
-    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.34.vb.
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.Overtime.vb.
     Public Property AccruedMultipleVacationTypeCode As String
 End Class
 End Namespace

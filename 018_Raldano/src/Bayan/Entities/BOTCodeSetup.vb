@@ -11,9 +11,9 @@ Public Class BOTCodeSetup
     Public Overridable Property AdminUnitLevel As AdminUnitLevel
     Public Overridable Property BOTCodeSource As BOTCodeSource
     Public Overridable Property [Property] As [Property]
-    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.47.vb.
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.PayrollVoucherViews.vb.
     Public Property DefaultFund As String
-    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.47.vb.
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.PayrollVoucherViews.vb.
     Public Property DefaultProject As String
     ''' <summary>
     ''' The T-code under the name the payroll voucher view (PR.47) joins the postings by.

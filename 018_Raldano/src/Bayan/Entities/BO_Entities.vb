@@ -116,9 +116,9 @@ Namespace Bayan.Entities
         Public Property DeductBonusSalaryIncomeTaxonMonthlyBasis As Boolean = False
         '--- Reference
         Public Overridable Property [Property] As [Property]
-            ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.11.vb.
+            ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.MonthlyPayrollTaxCalculation.vb.
         Public Property ProcessingMonth As String
-        ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.11.vb.
+        ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.MonthlyPayrollTaxCalculation.vb.
         Public Property ExcludeFixedProratedIncomeTaxAllowances As Boolean
     End Class
 End Namespace

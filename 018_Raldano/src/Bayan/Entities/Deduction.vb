@@ -52,13 +52,13 @@ Public Class Deduction
     Public Overridable Property BOVoucherDetails As ICollection(Of BOVoucherDetail) = New HashSet(Of BOVoucherDetail)
 
 #End Region
-    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.57.vb.
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.FutureAllowancesAndDeductions.vb.
     Public Property BasicSalaryReplacement As Boolean
-    ' Read or written by 025_RaldanoBayanBusiness/src/Bayan/Business/PR/Sibling/PR.8.vb.
+    ' Read or written by 025_RaldanoBayanBusiness/src/Bayan/Business/PR/PR.IncomeTaxExemptions.vb.
     Public Property TaxRuleNumber As Nullable(Of Integer)
-    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.57.vb.
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.FutureAllowancesAndDeductions.vb.
     Public Property ActiveRecurring As Boolean
-    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.57.vb.
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.FutureAllowancesAndDeductions.vb.
     Public Property BasicSalaryReplacementAllowance As Nullable(Of Integer)
 End Class
 End Namespace

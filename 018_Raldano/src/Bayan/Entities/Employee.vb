@@ -534,9 +534,9 @@ Public Class Employee
             Return EmployeeFullNameAlternate
         End Get
     End Property
-    ' Read or written by 014_Raldano/src/Bayan/Business/HR/HR.17.vb.
+    ' Read or written by 014_Raldano/src/Bayan/Business/HR/HR.Notifications.vb.
     Public Property PictureUrl As String
-    ' Read or written by 014_Raldano/src/Bayan/Business/HR/HR.9.vb.
+    ' Read or written by 014_Raldano/src/Bayan/Business/HR/HR.EmployeeHelpers.vb.
     Public Property EmployeeImageMimeType As String
     ''' <summary>
     ''' The employee's latest payroll line (by pay month), read where one payroll row per
@@ -570,7 +570,7 @@ Public Class Employee
             Return If(UnitOccupation Is Nothing OrElse UnitOccupation.AdminUnit Is Nothing, Nothing, UnitOccupation.AdminUnit.UnitCode)
         End Get
     End Property
-    ' Read or written by 008_Raldano/src/Bayan/Business/TK/TK.8.vb.
+    ' Read or written by 008_Raldano/src/Bayan/Business/TK/TK.ApprovedDailySheetSummationByShiftMode.vb.
     Public Property BranchName As String
     ''' <summary>
     ''' The current basic salary, read by the income tax calculation.

@@ -10,9 +10,9 @@ Public Class EmployeeDeduction
     Public Property DeductionAmount As Decimal
     Public Overridable Property Deduction As Deduction
     Public Overridable Property Employee As Employee
-    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.57.vb.
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.FutureAllowancesAndDeductions.vb.
     Public Property StartDate As Date
-    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.57.vb.
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.FutureAllowancesAndDeductions.vb.
     Public Property EndDate As Nullable(Of Date)
 End Class
 End Namespace

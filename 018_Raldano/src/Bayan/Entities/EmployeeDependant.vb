@@ -67,9 +67,9 @@ Public Class EmployeeDependant
             Return DependantRelationCode
         End Get
     End Property
-    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.2.vb.
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.EmployeeEntitlements.vb.
     Public Property UnderCustody As Nullable(Of Boolean)
-    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.2.vb.
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.EmployeeEntitlements.vb.
     Public Property ChildrenGiven As Nullable(Of Integer)
 End Class
 End Namespace

@@ -63,11 +63,11 @@ Namespace Bayan.Entities
                 Return MovementDate
             End Get
         End Property
-        ' Read or written by 014_Raldano/src/Bayan/Business/HR/HR.35.vb.
+        ' Read or written by 014_Raldano/src/Bayan/Business/HR/HR.OvertimeSheetViews.vb.
     Public Property IsPassed As Boolean
-    ' Read or written by 014_Raldano/src/Bayan/Business/HR/HR.35.vb.
+    ' Read or written by 014_Raldano/src/Bayan/Business/HR/HR.OvertimeSheetViews.vb.
     Public Property ToEmployeeMovementServiceCharge As String
-    ' Read or written by 014_Raldano/src/Bayan/Business/HR/HR.35.vb.
+    ' Read or written by 014_Raldano/src/Bayan/Business/HR/HR.OvertimeSheetViews.vb.
     Public Property EmployeeMovementOperation As Integer
     ' Read or written by 025_RaldanoBayanBusiness/src/Bayan/Business/PR/Sibling/PR.35.vb.
     Public Property EmployeeID As Nullable(Of Integer)

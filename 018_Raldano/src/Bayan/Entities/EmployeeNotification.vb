@@ -23,7 +23,7 @@ Public Class EmployeeNotification
     Public Overridable Property NotificationMethod As NotificationMethod
     Public Overridable Property NotificationState As NotificationState
 
-    ' Read or written by 014_Raldano/src/Bayan/Business/HR/HR.17.vb.
+    ' Read or written by 014_Raldano/src/Bayan/Business/HR/HR.Notifications.vb.
     Public Property NotificationTypeID As Nullable(Of Integer)
     ''' <summary>
     ''' The recipient's property (ClusterCode, PropertyCode).

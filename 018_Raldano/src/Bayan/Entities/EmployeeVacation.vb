@@ -30,7 +30,7 @@ Public Class EmployeeVacation
     Public Property WFRequestID As Nullable(Of Long)
     Public Property PrepaymentID As Nullable(Of Integer)
     Public Property VacationAmount As Nullable(Of Decimal)
-    ' Read or written by 002_Raldano/src/Bayan/Business/Reports/PayslipReport.2.vb.
+    ' Read or written by 002_Raldano/src/Bayan/Business/Reports/PayslipReport.DataSourcesAndOptions.vb.
     Public Property Status As Byte
 
     ''' <summary>
@@ -76,35 +76,35 @@ Public Class EmployeeVacation
             Return VacationType.AllowanceVacationTypes
         End Get
     End Property
-    ' Read or written by 014_Raldano/src/Bayan/Business/HR/HR.36.vb.
+    ' Read or written by 014_Raldano/src/Bayan/Business/HR/HR.OvertimeHelpers.vb.
     Public Property Accrued As Boolean
-    ' Read or written by 014_Raldano/src/Bayan/Business/HR/HR.51.vb.
+    ' Read or written by 014_Raldano/src/Bayan/Business/HR/HR.VacationBenefitDays.vb.
     Public Property CreditDays As Nullable(Of Decimal)
-    ' Read or written by 014_Raldano/src/Bayan/Business/HR/HR.51.vb.
+    ' Read or written by 014_Raldano/src/Bayan/Business/HR/HR.VacationBenefitDays.vb.
     Public Property AddByReimbursement As Nullable(Of Decimal)
-    ' Read or written by 014_Raldano/src/Bayan/Business/HR/HR.46.vb.
+    ' Read or written by 014_Raldano/src/Bayan/Business/HR/HR.VacationDeletion.vb.
     Public Property RefVacationCreditDebit As Nullable(Of Integer)
-    ' Read or written by 014_Raldano/src/Bayan/Business/HR/HR.46.vb.
+    ' Read or written by 014_Raldano/src/Bayan/Business/HR/HR.VacationDeletion.vb.
     Public Property EmployeeAbsenceTypeCode As String
-    ' Read or written by 014_Raldano/src/Bayan/Business/HR/HR.46.vb.
+    ' Read or written by 014_Raldano/src/Bayan/Business/HR/HR.VacationDeletion.vb.
     Public Property VacationTaken As Nullable(Of Decimal)
-    ' Read or written by 014_Raldano/src/Bayan/Business/HR/HR.46.vb.
+    ' Read or written by 014_Raldano/src/Bayan/Business/HR/HR.VacationDeletion.vb.
     Public Property VacationAccrued As Nullable(Of Decimal)
-    ' Read or written by 014_Raldano/src/Bayan/Business/HR/HR.46.vb.
+    ' Read or written by 014_Raldano/src/Bayan/Business/HR/HR.VacationDeletion.vb.
     Public Property Remark As String
-    ' Read or written by 014_Raldano/src/Bayan/Business/HR/HR.46.vb.
+    ' Read or written by 014_Raldano/src/Bayan/Business/HR/HR.VacationDeletion.vb.
     Public Property UserID As Nullable(Of Integer)
-    ' Read or written by 014_Raldano/src/Bayan/Business/HR/HR.46.vb.
+    ' Read or written by 014_Raldano/src/Bayan/Business/HR/HR.VacationDeletion.vb.
     Public Property LastUpdate As Nullable(Of DateTime)
-    ' Read or written by 014_Raldano/src/Bayan/Business/HR/HR.46.vb.
+    ' Read or written by 014_Raldano/src/Bayan/Business/HR/HR.VacationDeletion.vb.
     Public Property RecID As Nullable(Of Integer)
-    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.3.vb.
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.VacationDaysAffectingAllowance.vb.
     Public Property DaysOffCount As Nullable(Of Decimal)
-    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.3.vb.
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.VacationDaysAffectingAllowance.vb.
     Public Property StartHalfDayOffCount As Nullable(Of Decimal)
-    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.3.vb.
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.VacationDaysAffectingAllowance.vb.
     Public Property EndHalfDayOffCount As Nullable(Of Decimal)
-    ' Read or written by 025_RaldanoBayanBusiness/src/Bayan/Business/PR/Sibling/PR.2.vb.
+    ' Read or written by 025_RaldanoBayanBusiness/src/Bayan/Business/PR/PR.BonusSalaryAllowanceAndVacationDays.vb.
     Public Property ExceedingEntitlementOnly As Boolean
 End Class
 End Namespace

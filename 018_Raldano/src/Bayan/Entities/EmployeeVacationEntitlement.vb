@@ -19,7 +19,7 @@ Public Class EmployeeVacationEntitlement
             Return EmployeeNumber
         End Get
     End Property
-    ' Read or written by 014_Raldano/src/Bayan/Business/HR/HR.12.vb.
+    ' Read or written by 014_Raldano/src/Bayan/Business/HR/HR.EmployeeTKDetailsValidation.vb.
     Public Property EntitlementPeriodID As Nullable(Of Integer)
     ' Read or written by 025_RaldanoBayanBusiness/src/Bayan/Business/PR/Sibling/PR.35.vb.
     Public Property EmployeeID As Nullable(Of Integer)

@@ -60,12 +60,12 @@ Public Class EventRule
             Return OfficialDocumentTypeCode
         End Get
     End Property
-    ' Read or written by 014_Raldano/src/Bayan/Business/HR/HR.19.vb.
+    ' Read or written by 014_Raldano/src/Bayan/Business/HR/HR.PossibleEvents.vb.
     Public Property EventTypeIdentifier As Nullable(Of Integer)
-    ' Read or written by 014_Raldano/src/Bayan/Business/HR/HR.19.vb.
+    ' Read or written by 014_Raldano/src/Bayan/Business/HR/HR.PossibleEvents.vb.
     ' A new rule is enabled and active until it is switched off.
     Public Property Enabled As Boolean = True
-    ' Read or written by 014_Raldano/src/Bayan/Business/HR/HR.19.vb.
+    ' Read or written by 014_Raldano/src/Bayan/Business/HR/HR.PossibleEvents.vb.
     Public Property Active As Boolean = True
 End Class
 End Namespace

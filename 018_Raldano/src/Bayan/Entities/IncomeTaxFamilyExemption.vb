@@ -46,9 +46,9 @@ Public Class IncomeTaxFamilyExemption
 
     Public Overridable Property MaritalState As MaritalState
 
-    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.10.vb.
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.IncomeTax.vb.
     Public Property MinimumAge As Nullable(Of Integer)
-    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.10.vb.
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.IncomeTax.vb.
     Public Property DependantAgeBasis As String
 End Class
 End Namespace

@@ -41,9 +41,9 @@ Public Class IncomeTaxSetup
             Return [Property] IsNot Nothing AndAlso [Property].BonusSalarySetup IsNot Nothing AndAlso [Property].BonusSalarySetup.DeductBonusSalaryIncomeTaxonMonthlyBasis
         End Get
     End Property
-    ' Read or written by 025_RaldanoBayanBusiness/src/Bayan/Business/PR/Sibling/PR.8.vb.
+    ' Read or written by 025_RaldanoBayanBusiness/src/Bayan/Business/PR/PR.IncomeTaxExemptions.vb.
     Public Property Rule1409IncludedAllowanceRuleNumber As Nullable(Of Integer)
-    ' Read or written by 025_RaldanoBayanBusiness/src/Bayan/Business/PR/Sibling/PR.8.vb.
+    ' Read or written by 025_RaldanoBayanBusiness/src/Bayan/Business/PR/PR.IncomeTaxExemptions.vb.
     Public Property Rule1409IncludedDeductionRuleNumber As Nullable(Of Integer)
 End Class
 End Namespace

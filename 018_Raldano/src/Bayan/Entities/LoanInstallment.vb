@@ -13,7 +13,7 @@ Namespace Bayan.Entities
         Public Overridable Property Loan As Loan
         Public Overridable Property LoanPayments As ICollection(Of LoanPayment) = New HashSet(Of LoanPayment)
 #End Region
-        ' The first day of InstallmentPayrollMonth (month/year), which 003_Raldano/src/Bayan/Business/PR/PR.12.vb reads; not a column.
+        ' The first day of InstallmentPayrollMonth (month/year), which 003_Raldano/src/Bayan/Business/PR/PR.ExemptionTypesAndLoanDeduction.vb reads; not a column.
         Public ReadOnly Property InstallmentDate As Date
             Get
                 Dim Parts As String() = InstallmentPayrollMonth.Split("/"c)

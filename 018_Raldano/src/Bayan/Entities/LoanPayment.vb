@@ -15,7 +15,7 @@ Public Class LoanPayment
     ''' </summary>
     Public Overridable Property LoanInstallment As LoanInstallment
     Public Overridable Property PayrollMonth1 As PayrollMonth
-    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.36.vb.
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.Loans.vb.
     Public Property InstallmentPaymentID As Integer
 End Class
 End Namespace

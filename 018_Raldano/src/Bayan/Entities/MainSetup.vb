@@ -36,7 +36,7 @@ Public Class MainSetup
     Public Overridable Property CalendarType As CalendarType
 #End Region
 
-    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.14.vb.
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.MonthlyPayrollPreparation.vb.
     Public Property ClosedMonthName As String
 End Class
 End Namespace

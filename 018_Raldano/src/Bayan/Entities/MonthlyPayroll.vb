@@ -174,11 +174,11 @@ Public Class MonthlyPayroll
             Return PayrollMonth IsNot Nothing AndAlso PayrollMonth.Posted
         End Get
     End Property
-    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.23.vb.
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.ProfileSocialSecurityAndMonthClosure.vb.
     Public Property LastCalculationDate As Nullable(Of DateTime)
-    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.23.vb.
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.ProfileSocialSecurityAndMonthClosure.vb.
     Public Property MonthlyNetPay As Nullable(Of Decimal)
-    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.57.vb.
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.FutureAllowancesAndDeductions.vb.
     Public Property BonuseAllowanceCode As String
     ''' <summary>
     ''' The payroll line's period and month under the names the voucher reports read them by.

@@ -34,15 +34,15 @@ Public Class MonthlyPayrollAllowance
             Return AllowanceAmount
         End Get
     End Property
-    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.28.vb.
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.MonthlyPayrollAllowances.vb.
     Public Property CostCenterCode As String
-    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.28.vb.
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.MonthlyPayrollAllowances.vb.
     Public Property ShiftCode As String
-    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.28.vb.
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.MonthlyPayrollAllowances.vb.
     Public Property CalculationCostCenterType As String
-    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.28.vb.
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.MonthlyPayrollAllowances.vb.
     Public Property CalculationResponsibilityCenterType As String
-    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.28.vb.
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.MonthlyPayrollAllowances.vb.
     Public Property CalculationDepartmentType As String
     ''' <summary>
     ''' The allowance's fixed-income-tax flag, under the name the current month's part of PR.9 reads
@@ -72,7 +72,7 @@ Public Class MonthlyPayrollAllowance
             Return TotalAmount.GetValueOrDefault * Allowance.FixedIncomeTaxPercent.GetValueOrDefault / 100D
         End Get
     End Property
-    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.11.vb.
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.MonthlyPayrollTaxCalculation.vb.
     Public Property FixedTaxableValue As Decimal
     ''' <summary>
     ''' The employee type of the payroll line (PR.28 reads it per allowance line).

@@ -125,11 +125,11 @@ Public Class MonthlyPayrollDeduction
             Return MonthlyPayroll.SuspendSalary
         End Get
     End Property
-    ' Read or written by 025_RaldanoBayanBusiness/src/Bayan/Business/PR/Sibling/PR.29.vb.
+    ' Read or written by 025_RaldanoBayanBusiness/src/Bayan/Business/PR/PR.MonthlyPayrollDeductions.vb.
     Public Property EmployeeGroup As String
-    ' Read or written by 025_RaldanoBayanBusiness/src/Bayan/Business/PR/Sibling/PR.29.vb.
+    ' Read or written by 025_RaldanoBayanBusiness/src/Bayan/Business/PR/PR.MonthlyPayrollDeductions.vb.
     Public Property DeductionDesc As String
-    ' Read or written by 025_RaldanoBayanBusiness/src/Bayan/Business/PR/Sibling/PR.29.vb.
+    ' Read or written by 025_RaldanoBayanBusiness/src/Bayan/Business/PR/PR.MonthlyPayrollDeductions.vb.
     Public Property AddToPayroll As Nullable(Of Boolean)
 End Class
 End Namespace

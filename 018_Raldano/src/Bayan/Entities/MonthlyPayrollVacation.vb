@@ -31,15 +31,15 @@ Public Class MonthlyPayrollVacation
             Return EmployeeNumber
         End Get
     End Property
-    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.41.vb.
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.AccrualVacationVoucherHelpers.vb.
     Public Property MonthlyPayrollVacationAdvanceHeaderDifference As Nullable(Of Decimal)
-    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.41.vb.
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.AccrualVacationVoucherHelpers.vb.
     Public Property MonthlyPayrollVacationAdvanceDetailDifference As Nullable(Of Decimal)
-    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.41.vb.
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.AccrualVacationVoucherHelpers.vb.
     Public Property TotalAddedAmount As Nullable(Of Decimal)
-    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.41.vb.
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.AccrualVacationVoucherHelpers.vb.
     Public Property TotalAdjustmentAmount As Nullable(Of Decimal)
-    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.41.vb.
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.AccrualVacationVoucherHelpers.vb.
     Public Property MonthlyPayrollVacationCodes As String
     ''' <summary>
     ''' Added and adjusted days of the month under the names the vacation cost reads them by.
@@ -54,7 +54,7 @@ Public Class MonthlyPayrollVacation
             Return Adjustment
         End Get
     End Property
-    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.47.vb.
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.PayrollVoucherViews.vb.
     Public Property Amount As Nullable(Of Decimal)
     ' Read or written by 025_RaldanoBayanBusiness/src/Bayan/Business/PR/Sibling/PR.35.vb.
     Public Property MonthlyPayrollVacationID As Nullable(Of Integer)

@@ -50,17 +50,17 @@ Public Class Overtime
             Return TKPostingID
         End Get
     End Property
-    ' Read or written by 014_Raldano/src/Bayan/Business/HR/HR.36.vb.
+    ' Read or written by 014_Raldano/src/Bayan/Business/HR/HR.OvertimeHelpers.vb.
     Public Property AccruedConvertedToVacation As Boolean
-    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.52.vb.
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.MonthlyPayrollSheetLists.vb.
     Public Property OTMode As String
-    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.52.vb.
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.MonthlyPayrollSheetLists.vb.
     Public Property FromTime As Nullable(Of DateTime)
-    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.52.vb.
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.MonthlyPayrollSheetLists.vb.
     Public Property ToTime As Nullable(Of DateTime)
-    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.52.vb.
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.MonthlyPayrollSheetLists.vb.
     Public Property XHoursRate As Nullable(Of Decimal)
-    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.52.vb.
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.MonthlyPayrollSheetLists.vb.
     Public Property XHoursAmount As Nullable(Of Decimal)
     Public Overridable Property MonthlyPayroll As MonthlyPayroll
 End Class

@@ -18,7 +18,7 @@ Public Class OvertimeType
     Public Overridable Property [Property] As [Property]
     Public Overridable Property Overtimes As ICollection(Of Overtime) = New HashSet(Of Overtime)
 
-    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.34.vb.
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.Overtime.vb.
     Public Property DivideRateBy As Nullable(Of Decimal)
 End Class
 

@@ -98,7 +98,7 @@ Public Class PayrollMonth
     End Property
     ' Read or written by 008_Raldano/src/Bayan/Business/TK/Raldano.Bayan.Business.TK.vb.
     Public Property ID As Nullable(Of Integer)
-    ' Read or written by 025_RaldanoBayanBusiness/src/Bayan/Business/PR/Sibling/PR.19.vb.
+    ' Read or written by 025_RaldanoBayanBusiness/src/Bayan/Business/PR/PR.TicketAccrualAndEntitlements.vb.
     Public Property ContractEndDate As Date
     ''' <summary>
     ''' The month's payroll days under the name the recurring allowance calculation reads.

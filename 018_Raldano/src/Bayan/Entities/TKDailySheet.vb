@@ -55,31 +55,31 @@ Public Class TKDailySheet
     Public Overridable Property TKPosting() As TKPosting
     Public Overridable Property TKPosting1() As TKPosting
     Public Overridable Property TKShift() As TKShift
-    ' Read or written by 014_Raldano/src/Bayan/Business/HR/HR.26.vb.
+    ' Read or written by 014_Raldano/src/Bayan/Business/HR/HR.AttendanceSheetPosting.vb.
     Public Property TKDStatusCode As String
-    ' Read or written by 014_Raldano/src/Bayan/Business/HR/HR.26.vb.
+    ' Read or written by 014_Raldano/src/Bayan/Business/HR/HR.AttendanceSheetPosting.vb.
     Public Property OTTypeCode As String
-    ' Read or written by 014_Raldano/src/Bayan/Business/HR/HR.26.vb.
+    ' Read or written by 014_Raldano/src/Bayan/Business/HR/HR.AttendanceSheetPosting.vb.
     Public Property IsFridayOverTime As Boolean
-    ' Read or written by 014_Raldano/src/Bayan/Business/HR/HR.28.vb.
+    ' Read or written by 014_Raldano/src/Bayan/Business/HR/HR.TimekeepingAttendancePosting.vb.
     Public Property PresentType As String
-    ' Read or written by 008_Raldano/src/Bayan/Business/TK/TK.8.vb.
+    ' Read or written by 008_Raldano/src/Bayan/Business/TK/TK.ApprovedDailySheetSummationByShiftMode.vb.
     Public Property LateCome As Nullable(Of Decimal)
-    ' Read or written by 008_Raldano/src/Bayan/Business/TK/TK.8.vb.
+    ' Read or written by 008_Raldano/src/Bayan/Business/TK/TK.ApprovedDailySheetSummationByShiftMode.vb.
     Public Property EarlyLeave As Nullable(Of Decimal)
-    ' Read or written by 008_Raldano/src/Bayan/Business/TK/TK.8.vb.
+    ' Read or written by 008_Raldano/src/Bayan/Business/TK/TK.ApprovedDailySheetSummationByShiftMode.vb.
     Public Property Outing As Nullable(Of Decimal)
-    ' Read or written by 008_Raldano/src/Bayan/Business/TK/TK.8.vb.
+    ' Read or written by 008_Raldano/src/Bayan/Business/TK/TK.ApprovedDailySheetSummationByShiftMode.vb.
     Public Property LateComePenaltyHours As Nullable(Of Decimal)
-    ' Read or written by 008_Raldano/src/Bayan/Business/TK/TK.8.vb.
+    ' Read or written by 008_Raldano/src/Bayan/Business/TK/TK.ApprovedDailySheetSummationByShiftMode.vb.
     Public Property EarlyLeavePenaltyHours As Nullable(Of Decimal)
-    ' Read or written by 008_Raldano/src/Bayan/Business/TK/TK.8.vb.
+    ' Read or written by 008_Raldano/src/Bayan/Business/TK/TK.ApprovedDailySheetSummationByShiftMode.vb.
     Public Property OffDayWork As Nullable(Of Decimal)
-    ' Read or written by 025_RaldanoBayanBusiness/src/Bayan/Business/TK/Sibling/TK.8.vb.
+    ' Read or written by 025_RaldanoBayanBusiness/src/Bayan/Business/TK/TK.MonitorEmployeeViews.vb.
     Public Property PayCode As String
-    ' Read or written by 025_RaldanoBayanBusiness/src/Bayan/Business/TK/Sibling/TK.8.vb.
+    ' Read or written by 025_RaldanoBayanBusiness/src/Bayan/Business/TK/TK.MonitorEmployeeViews.vb.
     Public Property Status As Nullable(Of Integer)
-    ' Read or written by 025_RaldanoBayanBusiness/src/Bayan/Business/TK/Sibling/TK.8.vb.
+    ' Read or written by 025_RaldanoBayanBusiness/src/Bayan/Business/TK/TK.MonitorEmployeeViews.vb.
     Public Property TransactionStatusCode As String
 End Class
 End Namespace

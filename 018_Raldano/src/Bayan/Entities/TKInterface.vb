@@ -59,9 +59,9 @@ Public Class TKInterface
 
     Public Overridable Property TKInterfaceLeaves As ICollection(Of TKInterfaceLeaf) = New HashSet(Of TKInterfaceLeaf)
 
-    ' Read or written by 008_Raldano/src/Bayan/Business/TK/TK.19.vb.
+    ' Read or written by 008_Raldano/src/Bayan/Business/TK/TK.NGAAndUserDefinedInterfaces.vb.
     Public Property IsBuildIn As Boolean
-    ' Read or written by 025_RaldanoBayanBusiness/src/Bayan/Business/TK/Sibling/TK.30.vb.
+    ' Read or written by 025_RaldanoBayanBusiness/src/Bayan/Business/TK/TK.BuiltInInterfacesAndFullRecordValidation.vb.
     Public Property UserBuidIn As Boolean
 End Class
 
@@ -110,9 +110,9 @@ Public Class TKInterfaceLeaf
 
     Public Overridable Property VacationType As VacationType
 
-    ' Read or written by 025_RaldanoBayanBusiness/src/Bayan/Business/TK/Sibling/TK.30.vb.
+    ' Read or written by 025_RaldanoBayanBusiness/src/Bayan/Business/TK/TK.BuiltInInterfacesAndFullRecordValidation.vb.
     Public Property OTInRecord As String
-    ' Read or written by 025_RaldanoBayanBusiness/src/Bayan/Business/TK/Sibling/TK.30.vb.
+    ' Read or written by 025_RaldanoBayanBusiness/src/Bayan/Business/TK/TK.BuiltInInterfacesAndFullRecordValidation.vb.
     Public Property OTOutRecord As String
 End Class
 

@@ -16,7 +16,7 @@ Public Class UserEmployeeType
 
     Public Overridable Property EmployeeType As EmployeeType
     Public Overridable Property UserProperty As UserProperty
-    ' Read or written by 014_Raldano/src/Bayan/Business/HR/HR.5.vb.
+    ' Read or written by 014_Raldano/src/Bayan/Business/HR/HR.Employees.vb.
     Public Property HasViewRight As Boolean = True
 End Class
 End Namespace

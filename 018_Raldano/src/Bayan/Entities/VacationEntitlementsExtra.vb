@@ -52,7 +52,7 @@ Public Class VacationEntitlementsExtra
             Return ServiceYears
         End Get
     End Property
-    ' Read or written by 014_Raldano/src/Bayan/Business/HR/HR.49.vb.
+    ' Read or written by 014_Raldano/src/Bayan/Business/HR/HR.VacationEntitlementCalculation.vb.
     Public Property ToYear As Nullable(Of Integer)
 End Class
 End Namespace

@@ -107,7 +107,7 @@ Public Class VacationType
             Return VacationTypeName
         End Get
     End Property
-    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.2.vb.
+    ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.EmployeeEntitlements.vb.
     Public Property AffectedByExceedingEntitlement As Boolean
 End Class
 End Namespace

@@ -78,7 +78,7 @@ Public Class WFRequest
 
     Public Overridable Property Loans As ICollection(Of Loan) = New HashSet(Of Loan)
 
-    ' Read or written by 025_RaldanoBayanBusiness/src/Bayan/Business/PR/Sibling/PR.21.vb.
+    ' Read or written by 025_RaldanoBayanBusiness/src/Bayan/Business/PR/PR.NewPayrollMonthAndWorkFlowRequests.vb.
     Public Property LastOperProcessingDate As Nullable(Of Date)
 End Class
 End Namespace

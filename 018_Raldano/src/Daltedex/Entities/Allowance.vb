@@ -72,11 +72,11 @@ Public Class Allowance
     Public Property AllowanceID As Integer
     Public Property AllowanceType As Nullable(Of Integer)
     Public Property TaxRuleNumber As Nullable(Of Integer)
-    ' Read or written by 026_RaldanoDaltedexBusiness/src/Daltedex/Business/PR/PR.Sibling.vb.
+    ' Read or written by 026_RaldanoDaltedexBusiness/src/Daltedex/Business/PR/PR.Helpers.vb.
     Public Property SeparatelyPaid As Boolean
-    ' Read or written by 026_RaldanoDaltedexBusiness/src/Daltedex/Business/PR/PR.Sibling.vb; no store table holds it (kept in memory, not mapped).
+    ' Read or written by 026_RaldanoDaltedexBusiness/src/Daltedex/Business/PR/PR.Helpers.vb; no store table holds it (kept in memory, not mapped).
     Public Property SeparateProcessingMonths As AllowanceMonthList(Of SeparateProcessingMonth)
-    ' Read or written by 026_RaldanoDaltedexBusiness/src/Daltedex/Business/PR/PR.Sibling.vb; no store table holds it (kept in memory, not mapped).
+    ' Read or written by 026_RaldanoDaltedexBusiness/src/Daltedex/Business/PR/PR.Helpers.vb; no store table holds it (kept in memory, not mapped).
     Public Property FixedProratedValues As AllowanceMonthList(Of FixedProratedValue)
 End Class
 End Namespace

@@ -36,7 +36,7 @@ Public Class AttendanceSetup
     Public Overridable Property OffDayVacationType As VacationType
     Public Overridable Property OvertimeVacationType As VacationType
     Public Overridable Property TKShiftMode As TKShiftMode
-    ' Read or written by 026_RaldanoDaltedexBusiness/src/Daltedex/Business/PR/PR.Sibling.vb.
+    ' Read or written by 026_RaldanoDaltedexBusiness/src/Daltedex/Business/PR/PR.Helpers.vb.
     Public Property AccruedMultipleVacationTypeCode As String
 End Class
 End Namespace

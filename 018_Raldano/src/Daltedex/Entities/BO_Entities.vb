@@ -116,9 +116,9 @@ Namespace Daltedex.Entities
         Public Property DeductBonusSalaryIncomeTaxonMonthlyBasis As Boolean = False
         '--- Reference
         Public Overridable Property [Property] As [Property]
-        ' Read or written by 026_RaldanoDaltedexBusiness/src/Daltedex/Business/PR/PR.Sibling.vb.
+        ' Read or written by 026_RaldanoDaltedexBusiness/src/Daltedex/Business/PR/PR.Helpers.vb.
     Public Property ProcessingMonth As String
-    ' Read or written by 026_RaldanoDaltedexBusiness/src/Daltedex/Business/PR/PR.Sibling.vb.
+    ' Read or written by 026_RaldanoDaltedexBusiness/src/Daltedex/Business/PR/PR.Helpers.vb.
     Public Property ExcludeFixedProratedIncomeTaxAllowances As Boolean
 End Class
 End Namespace

@@ -57,7 +57,7 @@ Public Class Deduction
     ''' Read and written by income tax code; not a column of the store table.
     ''' </summary>
     Public Property TaxRuleNumber As Nullable(Of Integer)
-    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.17.vb.
+    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.SocialSecuritySalary.vb.
     Public Property IncludeInSocialSecurityGrossSalary As Boolean
 End Class
 End Namespace

@@ -584,7 +584,7 @@ Public Class Employee
             Return If(Termination Is Nothing, Nothing, Termination.TerminationReason)
         End Get
     End Property
-    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.28.vb; no store table holds it (kept in memory, not mapped).
+    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.CasualSheetsAndCityLedger.vb; no store table holds it (kept in memory, not mapped).
     Public Property Resident As Resident
 End Class
 End Namespace

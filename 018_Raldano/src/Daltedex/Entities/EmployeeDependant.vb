@@ -62,11 +62,11 @@ Public Class EmployeeDependant
         End Get
     End Property
 
-    ' Read or written by 026_RaldanoDaltedexBusiness/src/Daltedex/Business/PR/PR.Sibling.vb.
+    ' Read or written by 026_RaldanoDaltedexBusiness/src/Daltedex/Business/PR/PR.Helpers.vb.
     Public Property UnderCustody As Nullable(Of Boolean)
-    ' Read or written by 026_RaldanoDaltedexBusiness/src/Daltedex/Business/PR/PR.Sibling.vb.
+    ' Read or written by 026_RaldanoDaltedexBusiness/src/Daltedex/Business/PR/PR.Helpers.vb.
     Public Property ChildrenGiven As Nullable(Of Integer)
-    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.9.vb; no store table holds it (kept in memory, not mapped).
+    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.IncomeTaxPersonalExemptions.vb; no store table holds it (kept in memory, not mapped).
     Public Property EmployeeDependantSalaryAllowances As ICollection(Of EmployeeDependantSalaryAllowance) = New HashSet(Of EmployeeDependantSalaryAllowance)
 End Class
 End Namespace

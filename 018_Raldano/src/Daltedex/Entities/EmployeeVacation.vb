@@ -66,13 +66,13 @@ Public Class EmployeeVacation
             Return VacationType.AllowanceVacationTypes
         End Get
     End Property
-    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.2.vb.
+    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.RecurringAllowancesByPayrollMonth.vb.
     Public Property ExceedingEntitlementOnly As Boolean
-    ' Read or written by 026_RaldanoDaltedexBusiness/src/Daltedex/Business/PR/PR.Sibling.vb.
+    ' Read or written by 026_RaldanoDaltedexBusiness/src/Daltedex/Business/PR/PR.Helpers.vb.
     Public Property DaysOffCount As Nullable(Of Decimal)
-    ' Read or written by 026_RaldanoDaltedexBusiness/src/Daltedex/Business/PR/PR.Sibling.vb.
+    ' Read or written by 026_RaldanoDaltedexBusiness/src/Daltedex/Business/PR/PR.Helpers.vb.
     Public Property StartHalfDayOffCount As Nullable(Of Decimal)
-    ' Read or written by 026_RaldanoDaltedexBusiness/src/Daltedex/Business/PR/PR.Sibling.vb.
+    ' Read or written by 026_RaldanoDaltedexBusiness/src/Daltedex/Business/PR/PR.Helpers.vb.
     Public Property EndHalfDayOffCount As Nullable(Of Decimal)
     ''' <summary>
     ''' The key values of this vacation in key order (ClusterCode, PropertyCode, EmployeeNumber,

@@ -11,7 +11,7 @@ Public Class EmployeeVacationEntitlement
     Public Property Fixed As Boolean = False
     Public Overridable Property Employee As Employee
     Public Overridable Property VacationType As VacationType
-    ' Read or written by 026_RaldanoDaltedexBusiness/src/Daltedex/Business/HR/HR.Sibling.vb.
+    ' Read or written by 026_RaldanoDaltedexBusiness/src/Daltedex/Business/HR/HR.BayanLineHelpers.vb.
     Public Property EntitlementPeriodID As Nullable(Of Integer)
 End Class
 End Namespace

@@ -46,9 +46,9 @@ Public Class IncomeTaxFamilyExemption
 
     Public Overridable Property MaritalState As MaritalState
 
-    ' Read or written by 026_RaldanoDaltedexBusiness/src/Daltedex/Business/PR/PR.Sibling.vb.
+    ' Read or written by 026_RaldanoDaltedexBusiness/src/Daltedex/Business/PR/PR.Helpers.vb.
     Public Property DependantAgeBasis As String
-    ' Read or written by 026_RaldanoDaltedexBusiness/src/Daltedex/Business/PR/PR.Sibling.vb.
+    ' Read or written by 026_RaldanoDaltedexBusiness/src/Daltedex/Business/PR/PR.Helpers.vb.
     Public Property MinimumAge As Nullable(Of Integer)
 End Class
 End Namespace

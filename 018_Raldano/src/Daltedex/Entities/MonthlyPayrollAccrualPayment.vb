@@ -16,13 +16,13 @@ Public Class MonthlyPayrollAccrualPayment
 
     Public Overridable Property MonthlyPayroll As MonthlyPayroll
     Public Overridable Property VacationType As VacationType
-    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.24.vb.
+    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.MonthlyAccrualPayments.vb.
     Public Property BankAccountNumber As String
-    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.24.vb.
+    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.MonthlyAccrualPayments.vb.
     Public Property WorkingDays As Nullable(Of Decimal)
-    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.24.vb; no store table holds it (kept in memory, not mapped).
+    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.MonthlyAccrualPayments.vb; no store table holds it (kept in memory, not mapped).
     Public Property AccrualType As New AccrualType
-    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.24.vb; no store table holds it (kept in memory, not mapped).
+    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.MonthlyAccrualPayments.vb; no store table holds it (kept in memory, not mapped).
     Public Property PaymentType As New PaymentType
 End Class
 

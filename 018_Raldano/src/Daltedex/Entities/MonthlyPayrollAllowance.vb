@@ -39,13 +39,13 @@ Public Class MonthlyPayrollAllowance
     ''' Read and written by payroll code; not a column of the store table.
     ''' </summary>
     Public Property AllowanceID As Integer
-    ' Read or written by 026_RaldanoDaltedexBusiness/src/Daltedex/Business/PR/PR.Sibling.vb.
+    ' Read or written by 026_RaldanoDaltedexBusiness/src/Daltedex/Business/PR/PR.Helpers.vb.
     Public Property FixedIncomeTax As Boolean
-    ' Read or written by 026_RaldanoDaltedexBusiness/src/Daltedex/Business/PR/PR.Sibling.vb.
+    ' Read or written by 026_RaldanoDaltedexBusiness/src/Daltedex/Business/PR/PR.Helpers.vb.
     Public Property MonthlyAmount As Nullable(Of Decimal)
-    ' Read by 026_RaldanoDaltedexBusiness/src/Daltedex/Business/PR/PR.Sibling.vb. 0 until set, as in the Bayan line.
+    ' Read by 026_RaldanoDaltedexBusiness/src/Daltedex/Business/PR/PR.Helpers.vb. 0 until set, as in the Bayan line.
     Public Property FixedValue As Decimal
-    ' Read by 026_RaldanoDaltedexBusiness/src/Daltedex/Business/PR/PR.Sibling.vb. 0 until set, as in the Bayan line.
+    ' Read by 026_RaldanoDaltedexBusiness/src/Daltedex/Business/PR/PR.Helpers.vb. 0 until set, as in the Bayan line.
     Public Property FixedTaxableValue As Decimal
 End Class
 

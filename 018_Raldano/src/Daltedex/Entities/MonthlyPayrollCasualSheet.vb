@@ -31,53 +31,53 @@ Public Class MonthlyPayrollCasualSheet
             Return OffDays
         End Get
     End Property
-    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.28.vb.
+    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.CasualSheetsAndCityLedger.vb.
     Public Property RegularPaidLeavesCounterCredit As Nullable(Of Decimal)
-    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.28.vb.
+    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.CasualSheetsAndCityLedger.vb.
     Public Property RegularPaidLeavesDays As Nullable(Of Decimal)
-    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.28.vb.
+    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.CasualSheetsAndCityLedger.vb.
     Public Property RegularPaidLeavesAmount As Nullable(Of Decimal)
-    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.28.vb.
+    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.CasualSheetsAndCityLedger.vb.
     Public Property SpecialPaidLeavesCounterCredit As Nullable(Of Decimal)
-    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.28.vb.
+    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.CasualSheetsAndCityLedger.vb.
     Public Property SpecialPaidLeavesDays As Nullable(Of Decimal)
-    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.28.vb.
+    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.CasualSheetsAndCityLedger.vb.
     Public Property SpecialPaidLeavesAmount As Nullable(Of Decimal)
-    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.28.vb.
+    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.CasualSheetsAndCityLedger.vb.
     Public Property UnpaidLeavesCounterCredit As Nullable(Of Decimal)
-    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.28.vb.
+    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.CasualSheetsAndCityLedger.vb.
     Public Property UnpaidLeavesDays As Nullable(Of Decimal)
-    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.28.vb.
+    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.CasualSheetsAndCityLedger.vb.
     Public Property PaidHajjLeavesCounterCredit As Nullable(Of Decimal)
-    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.28.vb.
+    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.CasualSheetsAndCityLedger.vb.
     Public Property PaidHajjLeavesDays As Nullable(Of Decimal)
-    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.28.vb.
+    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.CasualSheetsAndCityLedger.vb.
     Public Property PaidHajjLeavesAmount As Nullable(Of Decimal)
-    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.28.vb.
+    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.CasualSheetsAndCityLedger.vb.
     Public Property PaidMartyrLeavesCounterCredit As Nullable(Of Decimal)
-    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.28.vb.
+    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.CasualSheetsAndCityLedger.vb.
     Public Property PaidMartyrLeavesDays As Nullable(Of Decimal)
-    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.28.vb.
+    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.CasualSheetsAndCityLedger.vb.
     Public Property PaidMartyrLeavesAmount As Nullable(Of Decimal)
-    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.28.vb.
+    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.CasualSheetsAndCityLedger.vb.
     Public Property WorkingHours As Nullable(Of Decimal)
-    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.28.vb.
+    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.CasualSheetsAndCityLedger.vb.
     Public Property Notes As String
-    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.28.vb.
+    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.CasualSheetsAndCityLedger.vb.
     Public Property TotalDaysMonthCount As Nullable(Of Decimal)
-    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.28.vb.
+    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.CasualSheetsAndCityLedger.vb.
     Public Property EntitledDaysLeftAllocated As Nullable(Of Decimal)
-    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.28.vb.
+    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.CasualSheetsAndCityLedger.vb.
     Public Property AddToAllocatedByDaysLeftAllocated As Nullable(Of Decimal)
-    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.28.vb.
+    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.CasualSheetsAndCityLedger.vb.
     Public Property AddToAllocatedForTotalDaysMonthCount As Nullable(Of Decimal)
-    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.28.vb.
+    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.CasualSheetsAndCityLedger.vb.
     Public Property GrosAmountTransfered_GeneralRules As Nullable(Of Decimal)
-    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.28.vb.
+    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.CasualSheetsAndCityLedger.vb.
     Public Property GrossAmountTransfered_SpecialRules As Nullable(Of Decimal)
-    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.28.vb.
+    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.CasualSheetsAndCityLedger.vb.
     Public Property NetAmountTransfered_SpecialRules As Nullable(Of Decimal)
-    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.28.vb.
+    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.CasualSheetsAndCityLedger.vb.
     Public Property NetAmountTransfered_GeneralRules As Nullable(Of Decimal)
 End Class
 

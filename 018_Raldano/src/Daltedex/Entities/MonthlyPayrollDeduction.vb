@@ -49,25 +49,25 @@ Public Class MonthlyPayrollDeduction
         End Get
     End Property
 
-    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.29.vb.
+    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.DeductionSheet.vb.
     Public Property FullName As String
-    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.29.vb.
+    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.DeductionSheet.vb.
     Public Property EmployeeGroup As String
-    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.29.vb.
+    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.DeductionSheet.vb.
     Public Property EmployeeOccupationDesc As String
-    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.29.vb.
+    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.DeductionSheet.vb.
     Public Property EmployeeNationality As String
-    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.29.vb.
+    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.DeductionSheet.vb.
     Public Property EmployeeHireDate As Nullable(Of Date)
-    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.29.vb.
+    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.DeductionSheet.vb.
     Public Property EmployeeUnpaidLeave As Nullable(Of Decimal)
-    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.29.vb.
+    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.DeductionSheet.vb.
     Public Property DeductionTitle As String
-    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.29.vb.
+    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.DeductionSheet.vb.
     Public Property DeductionDesc As String
-    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.29.vb.
+    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.DeductionSheet.vb.
     Public Property AddToPayroll As Nullable(Of Boolean)
-    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.29.vb.
+    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.DeductionSheet.vb.
     Public Property StopSalary As Nullable(Of Boolean)
     ''' <summary>
     ''' This line as the payroll deduction PR.17 reads: its Amount and whether its deduction is

@@ -34,7 +34,7 @@ Public Class Overtime
     Public Overridable Property PayrollMonth As PayrollMonth
     Public Overridable Property TKPosting As TKPosting
 
-    ' Read or written by 014_Raldano/src/Daltedex/Business/HR/HR.12.vb.
+    ' Read or written by 014_Raldano/src/Daltedex/Business/HR/HR.TerminationAndTicketQueries.vb.
     Public Property OvertimeTKID As Nullable(Of Integer)
     ''' <summary>
     ''' The overtime type of this record (OTTypeCode).

@@ -15,7 +15,7 @@ Public Class PropertyCurrency
     Public Overridable Property [Property] As [Property]
     Public Overridable Property Currency As Currency
 
-    ' Read or written by 026_RaldanoDaltedexBusiness/src/Daltedex/Business/HR/HR.Sibling.vb.
+    ' Read or written by 026_RaldanoDaltedexBusiness/src/Daltedex/Business/HR/HR.BayanLineHelpers.vb.
     Public Property DefaultExchangeRate As Boolean
 End Class
 

@@ -55,7 +55,7 @@ Public Class TKDailySheet
     Public Overridable Property TKPosting() As TKPosting
     Public Overridable Property TKPosting1() As TKPosting
     Public Overridable Property TKShift() As TKShift
-    ' Read or written by 014_Raldano/src/Daltedex/Business/HR/HR.12.vb.
+    ' Read or written by 014_Raldano/src/Daltedex/Business/HR/HR.TerminationAndTicketQueries.vb.
     Public Property MovementTKID As Nullable(Of Integer)
     ''' <summary>
     ''' The payroll month of the employee's property whose vacation period (StartDate to EndDate) holds TKDate;

@@ -56,7 +56,7 @@ Public Class TKRecord
             Return CDec((EndDate.Value - StartDate).TotalHours)
         End Get
     End Property
-    ' Read or written by 014_Raldano/src/Daltedex/Business/HR/HR.12.vb.
+    ' Read or written by 014_Raldano/src/Daltedex/Business/HR/HR.TerminationAndTicketQueries.vb.
     Public Property RecordTypeCode As String
     ''' <summary>
     ''' The key values of this record in key order (ClusterCode, PropertyCode, EmployeeNumber,

@@ -116,7 +116,7 @@ Public Class VacationType
         End Get
     End Property
 
-    ' Read or written by 026_RaldanoDaltedexBusiness/src/Daltedex/Business/PR/PR.Sibling.vb.
+    ' Read or written by 026_RaldanoDaltedexBusiness/src/Daltedex/Business/PR/PR.Helpers.vb.
     Public Property AffectedByExceedingEntitlement As Boolean
     ''' <summary>
     ''' The vacation type's name under the name PR.24 reads, from VacationTypeName.

@@ -23,7 +23,7 @@ Namespace Daltedex.Business.HR
 
     Partial Public Class HR
 
-        ' GetEmployeeDependantMainDetailsViewByPropertyCode: as in the Bayan line (014_Raldano/src/Bayan/Business/HR/HR.20.vb).
+        ' GetEmployeeDependantMainDetailsViewByPropertyCode: as in the Bayan line (014_Raldano/src/Bayan/Business/HR/HR.BirthdayAndDocumentExpiryEvents.vb).
         Private Function GetEmployeeDependantMainDetailsViewByPropertyCode(ClusterCode As String, PropertyCode As String) As List(Of DependantMainDetails)
 
 
@@ -36,7 +36,7 @@ Namespace Daltedex.Business.HR
         End Function
 
 
-        ' GetEmployeeDependantOfficialDocument: as in the Bayan line (014_Raldano/src/Bayan/Business/HR/HR.14.vb).
+        ' GetEmployeeDependantOfficialDocument: as in the Bayan line (014_Raldano/src/Bayan/Business/HR/HR.DependantOfficialDocuments.vb).
         ''' <summary>
         ''' Returns Nothing when no document matches, and throws if more than one does.
         ''' </summary>
@@ -47,7 +47,7 @@ Namespace Daltedex.Business.HR
         End Function
 
 
-        ' GetEmployeeOfficialDocument: as in the Bayan line (014_Raldano/src/Bayan/Business/HR/HR.14.vb).
+        ' GetEmployeeOfficialDocument: as in the Bayan line (014_Raldano/src/Bayan/Business/HR/HR.DependantOfficialDocuments.vb).
         Private Function GetEmployeeOfficialDocument(ClusterCode As String, PropertyCode As String, EmployeeNumber As String, DocumentTypeCode As String) As EmployeeOfficialDocument
             Dim Documents As IQueryable(Of EmployeeOfficialDocument) = GetEmployeeOfficialDocuments(ClusterCode, PropertyCode, EmployeeNumber)
             Dim Result As IQueryable(Of EmployeeOfficialDocument) = Documents.Where(Function(D) D.DocumentTypeCode = DocumentTypeCode)
@@ -55,7 +55,7 @@ Namespace Daltedex.Business.HR
         End Function
 
 
-        ' GetEmployeePreviousGradeMovementwithinCurrentWorkInterval: as in the Bayan line (014_Raldano/src/Bayan/Business/HR/HR.33.vb).
+        ' GetEmployeePreviousGradeMovementwithinCurrentWorkInterval: as in the Bayan line (014_Raldano/src/Bayan/Business/HR/HR.MovementAllowancesBonusAndMaritalState.vb).
     ''' <summary>
     ''' Returns the other grade movement with the latest StartDate in the employee's current work
     ''' interval, or Nothing if there is none. The given movement's own StartDate is not compared,
@@ -140,7 +140,7 @@ Namespace Daltedex.Business.HR
         End Function
 
 
-        ' GetEmployeesByEmployeeTypeCode: as in the Bayan line (014_Raldano/src/Bayan/Business/HR/HR.9.vb).
+        ' GetEmployeesByEmployeeTypeCode: as in the Bayan line (014_Raldano/src/Bayan/Business/HR/HR.EmployeeHelpers.vb).
         ''' <summary>
         ''' Gets employees by employee type
         ''' </summary>
@@ -165,7 +165,7 @@ Namespace Daltedex.Business.HR
         End Function
 
 
-        ' GetEventDetails: as in the Bayan line (014_Raldano/src/Bayan/Business/HR/HR.20.vb).
+        ' GetEventDetails: as in the Bayan line (014_Raldano/src/Bayan/Business/HR/HR.BirthdayAndDocumentExpiryEvents.vb).
         ''' <summary>
         ''' TagNameArray and ValueArray are paired by index, so ValueArray must be at least as long.
         ''' Empty arrays give "&lt;EventDetails&gt;&lt;/EventDetails&gt;".
@@ -255,7 +255,7 @@ Namespace Daltedex.Business.HR
         End Sub
 
 
-        ' IsFutureTransaction: as in the Bayan line (014_Raldano/src/Bayan/Business/HR/HR.43.vb).
+        ' IsFutureTransaction: as in the Bayan line (014_Raldano/src/Bayan/Business/HR/HR.VacationPeriods.vb).
     Private Function IsFutureTransaction(ClusterCode As String, PropertyCode As String, TransactionDate As Date, CurrentDate As Date) As Boolean
         'Check if the future transaction is allowed in this property or not
         Dim _PreventWorkingOnNextMonthAttendance As Boolean = GetST().GetProperty(ClusterCode, PropertyCode).AttendanceSetup.PreventWorkingOnNextMonthAttendance
@@ -273,7 +273,7 @@ Namespace Daltedex.Business.HR
     End Function
 
 
-        ' SplitVacations: as in the Bayan line (014_Raldano/src/Bayan/Business/HR/HR.48.vb).
+        ' SplitVacations: as in the Bayan line (014_Raldano/src/Bayan/Business/HR/HR.SplitVacations.vb).
     Private Function SplitVacations(pmClusterCode As String, pmPropertyCode As String, pmEmployeeNumber As String,
     pmVacationTypeCode As String, pmVacationStartDate As Date, pmVacationEndDate As Date,
     AdjustmentFlag As String, pmCredit As Boolean) As List(Of EmployeeVacation)
@@ -502,7 +502,7 @@ Namespace Daltedex.Business.HR
     End Function
 
 
-        ' VacationExceedMonthDays: as in the Bayan line (014_Raldano/src/Bayan/Business/HR/HR.42.vb).
+        ' VacationExceedMonthDays: as in the Bayan line (014_Raldano/src/Bayan/Business/HR/HR.VacationValidation.vb).
     ''' <summary>
     ''' Returns True when the new days plus the days already taken in the payroll month containing
     ''' the start date go over that month's limit. Mode 4 has no limit.
@@ -556,7 +556,7 @@ Namespace Daltedex.Business.HR
     End Function
 
 
-        ' ValidateAttendaceDetails: as in the Bayan line (014_Raldano/src/Bayan/Business/HR/HR.12.vb).
+        ' ValidateAttendaceDetails: as in the Bayan line (014_Raldano/src/Bayan/Business/HR/HR.EmployeeTKDetailsValidation.vb).
         Private Sub ValidateAttendaceDetails(pmTransType As TransTypeEnum, pmEmployee As Entities.Employee)
             With pmEmployee
                 If .AttendanceRecord = True Then
@@ -571,7 +571,7 @@ Namespace Daltedex.Business.HR
         End Sub
 
 
-        ' ValidateEmployeeContract: as in the Bayan line (014_Raldano/src/Bayan/Business/HR/HR.12.vb).
+        ' ValidateEmployeeContract: as in the Bayan line (014_Raldano/src/Bayan/Business/HR/HR.EmployeeTKDetailsValidation.vb).
         ''' <summary>
         ''' Contract dates are checked only when ContractStartDate is set. An end date without a
         ''' start date is not checked.
@@ -595,7 +595,7 @@ Namespace Daltedex.Business.HR
         End Sub
 
 
-        ' ValidateEmployeeHRTransaction: as in the Bayan line (014_Raldano/src/Bayan/Business/HR/HR.29.vb).
+        ' ValidateEmployeeHRTransaction: as in the Bayan line (014_Raldano/src/Bayan/Business/HR/HR.EmployeeMovementQueries.vb).
     ''' <summary>
     ''' This overload resolves flags from the logged-in employee's property and number instead of a
     ''' user ID. The blocking rules are the same as in the user-ID overload.
@@ -621,7 +621,7 @@ Namespace Daltedex.Business.HR
     End Sub
 
 
-        ' ValidateEmployeeMovementStartDate: as in the Bayan line (014_Raldano/src/Bayan/Business/HR/HR.35.vb).
+        ' ValidateEmployeeMovementStartDate: as in the Bayan line (014_Raldano/src/Bayan/Business/HR/HR.OvertimeSheetViews.vb).
         ''' <summary>
         ''' The checks run in this order, and the first one that fails throws, so a caller only ever
         ''' sees one error.
@@ -650,7 +650,7 @@ Namespace Daltedex.Business.HR
         End Sub
 
 
-        ' ValidateEmployeeVacationEntitlements: as in the Bayan line (014_Raldano/src/Bayan/Business/HR/HR.12.vb).
+        ' ValidateEmployeeVacationEntitlements: as in the Bayan line (014_Raldano/src/Bayan/Business/HR/HR.EmployeeTKDetailsValidation.vb).
         Private Sub ValidateEmployeeVacationEntitlements(pmClusterCode As String, pmPropertyCode As String, pmEmployeeNumber As String, pmEmployeeVacationEntitlements As ICollection(Of EmployeeVacationEntitlement))
             Dim lvEmployee As Employee = GetInstant().GetEmployee(pmClusterCode, pmPropertyCode, pmEmployeeNumber)
 
@@ -913,7 +913,7 @@ Namespace Daltedex.Business.HR
     End Sub
 
 
-        ' ValidateIndemnityPreviousUnpaidDays: as in the Bayan line (014_Raldano/src/Bayan/Business/HR/HR.13.vb).
+        ' ValidateIndemnityPreviousUnpaidDays: as in the Bayan line (014_Raldano/src/Bayan/Business/HR/HR.EmployeeMedicalInsurance.vb).
         ''' <summary>
         ''' An empty value raises RequiredFieldException and a negative value raises
         ''' InvalidValueException. Zero is accepted.
@@ -934,7 +934,7 @@ Namespace Daltedex.Business.HR
         End Sub
 
 
-        ' ValidateTKMainDetails: as in the Bayan line (014_Raldano/src/Bayan/Business/HR/HR.12.vb).
+        ' ValidateTKMainDetails: as in the Bayan line (014_Raldano/src/Bayan/Business/HR/HR.EmployeeTKDetailsValidation.vb).
         Private Sub ValidateTKMainDetails(pmTransType As TransTypeEnum, pmEmployee As Entities.Employee, pmValidateSalary As Boolean)
             With pmEmployee
 
@@ -1074,7 +1074,7 @@ Namespace Daltedex.Business.HR
         End Sub
 
 
-        ' GetDefaultTKNumber: as in the Bayan line (014_Raldano/src/Bayan/Business/HR/HR.11.vb).
+        ' GetDefaultTKNumber: as in the Bayan line (014_Raldano/src/Bayan/Business/HR/HR.EmployeeMainDetailsValidation.vb).
         Private Function GetDefaultTKNumber(ByVal pmEmployeeNumber As String, ByVal pmTKNumberSize As Integer) As String
             Dim TKNumber As String = ""
             Dim Temp As Integer
@@ -1093,7 +1093,7 @@ Namespace Daltedex.Business.HR
         End Function
 
 
-        ' GetEmployeeOfficialDocuments: as in the Bayan line (014_Raldano/src/Bayan/Business/HR/HR.15.vb).
+        ' GetEmployeeOfficialDocuments: as in the Bayan line (014_Raldano/src/Bayan/Business/HR/HR.OfficialDocumentsAndPersonalInformation.vb).
         Public Function GetEmployeeOfficialDocuments(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal EmployeeNumber As String) As IQueryable(Of EmployeeOfficialDocument)
             ' The result is a deferred query that is not run until enumerated. Callers can add
             ' filters that still run in the database.
@@ -1104,7 +1104,7 @@ Namespace Daltedex.Business.HR
         End Function
 
 
-        ' ValidateEmployeeVacationEntitlement: as in the Bayan line (014_Raldano/src/Bayan/Business/HR/HR.49.vb).
+        ' ValidateEmployeeVacationEntitlement: as in the Bayan line (014_Raldano/src/Bayan/Business/HR/HR.VacationEntitlementCalculation.vb).
     ''' <summary>
     ''' This overload also runs the payroll-impact checks for the logged-in employee before
     ''' rejecting negative days.
@@ -1137,7 +1137,7 @@ Namespace Daltedex.Business.HR
     End Sub
 
 
-        ' ValidateOffDays: as in the Bayan line (014_Raldano/src/Bayan/Business/HR/HR.12.vb).
+        ' ValidateOffDays: as in the Bayan line (014_Raldano/src/Bayan/Business/HR/HR.EmployeeTKDetailsValidation.vb).
         ''' <summary>
         ''' Off days must be set as a pair or left empty as a pair. When neither value is 7, the two
         ''' must differ. When OffDay1 is 7, OffDay2 must be 7 as well. OffDay2 may be 7 while

@@ -65,7 +65,7 @@ Namespace Daltedex.Business.PR
         End Sub
 
 
-        ' CalculateAutoCreditVacationDeduction: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.4.vb).
+        ' CalculateAutoCreditVacationDeduction: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.AutoCreditDeductionAndIndemnity.vb).
         ''' <summary>
         ''' For each paid vacation type that is auto-credited yearly (not monthly) and has a
         ''' deduction code, this charges the days taken this month against the type's rule tiers.
@@ -242,7 +242,7 @@ Namespace Daltedex.Business.PR
         End Sub
 
 
-        ' CalculateEmployeeActualBasicSalary: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.17.vb).
+        ' CalculateEmployeeActualBasicSalary: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.DueSalaryAndBankTransfers.vb).
         Private Sub CalculateEmployeeActualBasicSalary(
                                         ByVal Employee As Employee,
                                         ByVal PayrollMonth As PayrollMonth,
@@ -309,7 +309,7 @@ Namespace Daltedex.Business.PR
         End Sub
 
 
-        ' CalculateEmployeeDueSalary: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.17.vb).
+        ' CalculateEmployeeDueSalary: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.DueSalaryAndBankTransfers.vb).
         ''' <summary>
         ''' For "D" and "H" types the due salary is copied from ActualBasicSalary, so
         ''' CalculateEmployeeActualBasicSalary must run first for the same payroll row. If it has
@@ -362,7 +362,7 @@ Namespace Daltedex.Business.PR
         End Sub
 
 
-        ' CalculateEmployeeIncomeTaxDeduction: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.8.vb).
+        ' CalculateEmployeeIncomeTaxDeduction: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.DeductionsAndTaxableIncome.vb).
     ''' <summary>
     ''' Description : Calculate employee income tax deduction
     ''' </summary>
@@ -422,7 +422,7 @@ Namespace Daltedex.Business.PR
     End Sub
 
 
-        ' CalculateEmployeeMonthlyPayrollVacations: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.13.vb).
+        ' CalculateEmployeeMonthlyPayrollVacations: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.MonthlyPayrollVacations.vb).
         ''' <summary>
         ''' Builds or refreshes one vacation row per vacation type for the employee and payroll
         ''' month.
@@ -526,7 +526,7 @@ Namespace Daltedex.Business.PR
         End Sub
 
 
-        ' CalculateEmployeeRecurringDeductions: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.8.vb).
+        ' CalculateEmployeeRecurringDeductions: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.DeductionsAndTaxableIncome.vb).
     ''' <summary>
     ''' Description : Calculate Recurring Deductions
     ''' </summary>
@@ -596,7 +596,7 @@ Namespace Daltedex.Business.PR
     End Sub
 
 
-        ' CalculateFundsDeduction: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.8.vb).
+        ' CalculateFundsDeduction: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.DeductionsAndTaxableIncome.vb).
     ''' <summary>
     ''' Description:  Calculate employee funds deduction
     ''' </summary>
@@ -670,7 +670,7 @@ Namespace Daltedex.Business.PR
     End Sub
 
 
-        ' CalculateIndemnity: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.4.vb).
+        ' CalculateIndemnity: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.AutoCreditDeductionAndIndemnity.vb).
         Public Sub CalculateIndemnity(ByVal Employee As Employee, ByVal MonthlyPayroll As MonthlyPayroll, ByVal PayrollMonth As PayrollMonth, ByVal IndemnityRules As IQueryable(Of Entities.IndemnityRule), ByVal IndemnitySetup As Entities.IndemnitySetup, ByVal IndemnityAllowance As Entities.Allowance, ByVal IgnoreIndemnityMinimumServiceYears As Boolean, ByRef TheIndemnityDays As Decimal, ByRef TheIndemnityPeriodInDays As Decimal, ByRef DaysAffectIndemnity As Decimal, ByVal Commit As Boolean)
             Try
 
@@ -722,7 +722,7 @@ Namespace Daltedex.Business.PR
         End Sub
 
 
-        ' CalculateSocialSecurityDeduction: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.17.vb).
+        ' CalculateSocialSecurityDeduction: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.DueSalaryAndBankTransfers.vb).
         ''' <summary>
         ''' Records the employee and employer social security shares for one month, and the employee
         ''' refund when SSReturn is set. Suspended staff and terminated staff excluded by the setup
@@ -860,7 +860,7 @@ Namespace Daltedex.Business.PR
         End Sub
 
 
-        ' CalculateTerminatedEmployeeSalaryTransfers: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.17.vb).
+        ' CalculateTerminatedEmployeeSalaryTransfers: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.DueSalaryAndBankTransfers.vb).
         ''' <summary>
         ''' Same as for current employees, except that a given termination branch receives the whole
         ''' net salary as one row.
@@ -912,7 +912,7 @@ Namespace Daltedex.Business.PR
         End Sub
 
 
-        ' CheckAccountNumbers: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.25.vb).
+        ' CheckAccountNumbers: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.BankTransferFiles.vb).
         ''' <summary>
         ''' Throws EmployeeWithoutAccountNumberException when any transfer row has a null, empty or
         ''' whitespace-only account number at a bank that has an interface code, either on the bank
@@ -967,7 +967,7 @@ Namespace Daltedex.Business.PR
         End Sub
 
 
-        ' ClearEmployeePreviousCalculationData: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.15.vb).
+        ' ClearEmployeePreviousCalculationData: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.MonthlyPayrollPersistence.vb).
         Public Sub ClearEmployeePreviousCalculationData(ByVal Employee As Entities.Employee, _
                                                         ByVal PayrollMonth As Entities.PayrollMonth, _
                                                         ByVal Commit As Boolean)
@@ -1099,7 +1099,7 @@ Namespace Daltedex.Business.PR
         End Sub
 
 
-        ' CreateEmployeePorpertyAllowancesView: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.2.vb).
+        ' CreateEmployeePorpertyAllowancesView: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.EmployeeEntitlements.vb).
         ''' <summary>
         ''' Adds one recurring allowance line per cluster, property, employee and allowance code. A
         ''' repeated call for the same key merges into the existing line.
@@ -1171,7 +1171,7 @@ Namespace Daltedex.Business.PR
         End Sub
 
 
-        ' CreateExternalInterfaceFiles: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.25.vb).
+        ' CreateExternalInterfaceFiles: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.BankTransferFiles.vb).
         ''' <summary>
         ''' Creates one transfer file per currency row, and uploads it each time when an FTP site is
         ''' set.
@@ -1277,7 +1277,7 @@ Namespace Daltedex.Business.PR
                         .AllowedAmount = BasicSalary * MaximumPercent / 100D,
                         .RemainingSalary = BasicSalary - A.AdvanceAmount.GetValueOrDefault}).ToList
         End Function
-        ' DeleteNonRecurringAllowance: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.28.vb).
+        ' DeleteNonRecurringAllowance: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.MonthlyPayrollAllowances.vb).
         Private Sub DeleteNonRecurringAllowance(ClusterCode As String, PropertyCode As String, PayMonth As String, ForMonth As String, EmployeeNumber As String, AllowanceCode As String, Commit As Boolean)
             Dim MonthlyAllowanceEntity As MonthlyPayrollAllowance = GetMonthlyPayrollAllowance(ClusterCode, PropertyCode, PayMonth, ForMonth, AllowanceCode, EmployeeNumber)
 
@@ -1290,7 +1290,7 @@ Namespace Daltedex.Business.PR
         End Sub
 
 
-        ' DeleteOvertimeEmployeeVacations: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.34.vb).
+        ' DeleteOvertimeEmployeeVacations: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.Overtime.vb).
         Private Sub DeleteOvertimeEmployeeVacations(ByVal Employee As Employee, ByVal Commit As Boolean)
 
             Dim AttendanceSetupEntity = GetST().GetAttendanceSetup(Employee.ClusterCode, Employee.PropertyCode)
@@ -1305,7 +1305,7 @@ Namespace Daltedex.Business.PR
         End Sub
 
 
-        ' GetActualExemptionAmount: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.10.vb).
+        ' GetActualExemptionAmount: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.IncomeTax.vb).
         Private Function GetActualExemptionAmount(ByVal ExemptionAmount As Decimal, ByVal IncomeTaxSetup As Daltedex.Entities.IncomeTaxSetup)
 
             Dim ActualExemptionAmount As Decimal
@@ -1321,7 +1321,7 @@ Namespace Daltedex.Business.PR
         End Function
 
 
-        ' GetActualExemptionAmountByPaidDays: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.10.vb).
+        ' GetActualExemptionAmountByPaidDays: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.IncomeTax.vb).
         Private Function GetActualExemptionAmountByPaidDays(ByVal PayrollMonth As Daltedex.Entities.PayrollMonth, _
                                                             ByVal EmployeeMonthlyPayroll As Daltedex.Entities.MonthlyPayroll, _
                                                             ByVal MainSetup As Daltedex.Entities.MainSetup, _
@@ -1344,7 +1344,7 @@ Namespace Daltedex.Business.PR
         End Function
 
 
-        ' GetAllInterfacesForBankExporting: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.25.vb).
+        ' GetAllInterfacesForBankExporting: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.BankTransferFiles.vb).
         ''' <summary>
         ''' Only interfaces linked to at least one bank or bank branch take part in exporting.
         ''' </summary>
@@ -1354,7 +1354,7 @@ Namespace Daltedex.Business.PR
         End Function
 
 
-        ' GetAverageAllowanceAmount: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.18.vb).
+        ' GetAverageAllowanceAmount: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.SocialSecurityShares.vb).
         Private Function GetAverageAllowanceAmount(ByVal Employee As Employee, ByVal AllowanceCode As String, ByVal Year As Integer) As Decimal
 
             Dim AverageAllowanceAmount As Decimal
@@ -1381,7 +1381,7 @@ Namespace Daltedex.Business.PR
         End Function
 
 
-        ' GetBOEmployeesRule: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.44.vb).
+        ' GetBOEmployeesRule: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.BOEmployeesRule.vb).
     ''' <summary>
     ''' Builds the accounting mapping entries for each monthly payroll line. In Allowance mode, each
     ''' payroll gets exactly one entry. The other modes add one entry per allowance, deduction or
@@ -1577,7 +1577,7 @@ Namespace Daltedex.Business.PR
     End Function
 
 
-        ' GetBankExportCurrencies: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.25.vb).
+        ' GetBankExportCurrencies: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.BankTransferFiles.vb).
         Private Function GetBankExportCurrencies(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal PayMonth As String, ByVal BankCode As String, ByVal BankBranchCode As String, ByVal InterfaceCode As String, ByVal SQLConnection As SqlClient.SqlConnection) As DataRowCollection
             Dim thesqlcommand As SqlCommand = New SqlCommand
             ' A branch code takes precedence over a bank code. With neither, every currency paid
@@ -1633,7 +1633,7 @@ Namespace Daltedex.Business.PR
         End Function
 
 
-        ' GetCalculatedEmployeeMonthPayrollDays: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.14.vb).
+        ' GetCalculatedEmployeeMonthPayrollDays: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.MonthlyPayrollPreparation.vb).
       Private Function GetCalculatedEmployeeMonthPayrollDays(ByVal Employee As Employee, ByVal PayrollMonth As PayrollMonth) As Decimal
          Dim payrollDays = PayrollMonth.MonthPayrollDays
          Dim setup = GetST().GetMainSetup(Employee.ClusterCode, Employee.PropertyCode)
@@ -1654,7 +1654,7 @@ Namespace Daltedex.Business.PR
       End Function
 
 
-        ' GetEmployeeAllowanceDaysByPayrollMonth: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.2.vb).
+        ' GetEmployeeAllowanceDaysByPayrollMonth: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.EmployeeEntitlements.vb).
         ''' <summary>
         ''' Allowance days for the month are the employee's total days in the allowance period minus
         ''' the vacation days that affect this allowance.
@@ -1702,7 +1702,7 @@ Namespace Daltedex.Business.PR
         End Function
 
 
-        ' GetEmployeeDependantsIncludedInTaxExemption: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.10.vb),
+        ' GetEmployeeDependantsIncludedInTaxExemption: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.IncomeTax.vb),
         ' with Daltedex's exemption rule: no minimum age or age basis (the age is taken at the month's
         ' last date), and the rule's student flag and school type narrow the dependants.
         Private Function GetEmployeeDependantsIncludedInTaxExemption(ByVal Employee As Daltedex.Entities.Employee, _
@@ -1722,7 +1722,7 @@ Namespace Daltedex.Business.PR
         End Function
 
 
-        ' GetEmployeeMonthlyPayrollCityLegers: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.29.vb).
+        ' GetEmployeeMonthlyPayrollCityLegers: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.CityLedger.vb).
     Private Function GetEmployeeMonthlyPayrollCityLegers(ClusterCode As String, PropertyCode As String, PayMonth As String, EmployeeNumber As String) As IQueryable(Of Entities.MonthlyPayrollCityLedger)
 
         Return GetMonthlyPayrollCityLegers(ClusterCode, PropertyCode, PayMonth).
@@ -1731,7 +1731,7 @@ Namespace Daltedex.Business.PR
     End Function
 
 
-        ' GetEmployeeMonthlyPayrollTaxCalculation: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.11.vb).
+        ' GetEmployeeMonthlyPayrollTaxCalculation: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.MonthlyPayrollTaxCalculation.vb).
         Private Function GetEmployeeMonthlyPayrollTaxCalculation(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal PayMonth As String,
                                 ByVal ForMonth As String, ByVal EmployeeNumber As String, ByVal RecordNumber As Integer) As MonthlyPayrollTaxCalculation
             ' Returns Nothing when no row matches and throws when more than one matches the key.
@@ -1743,7 +1743,7 @@ Namespace Daltedex.Business.PR
         End Function
 
 
-        ' GetEmployeeMonthlyPayrollVacation: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.13.vb).
+        ' GetEmployeeMonthlyPayrollVacation: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.MonthlyPayrollVacations.vb).
         Private Function GetEmployeeMonthlyPayrollVacation(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal PayMonth As String, ByVal EmployeeNumber As String, ByVal VacationTypeCode As String) As MonthlyPayrollVacation
 
             'Return The EmployeeMonthlyPayrollVacation object With The Specified ClusterCode, PropertyCode,PayMonth, EmployeeNumber, VacationTypeCode
@@ -1752,7 +1752,7 @@ Namespace Daltedex.Business.PR
         End Function
 
 
-        ' GetEmployeeMonthsCountByYear: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.18.vb).
+        ' GetEmployeeMonthsCountByYear: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.SocialSecurityShares.vb).
         Private Function GetEmployeeMonthsCountByYear(ByVal Employee As Employee, ByVal Year As Integer) As Integer
 
             ' Every payroll row for the employee in the year counts once, so the count is of rows
@@ -1781,7 +1781,7 @@ Namespace Daltedex.Business.PR
         End Function
 
 
-        ' GetEmployeeVacationsOpenBalance: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.13.vb).
+        ' GetEmployeeVacationsOpenBalance: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.MonthlyPayrollVacations.vb).
         Public Function GetEmployeeVacationsOpenBalance(ByVal Employee As Employee, ByVal PayrollMonth As PayrollMonth, ByVal VacationType As String) As Decimal
 
             Dim OpenBalance As Decimal
@@ -1829,7 +1829,7 @@ Namespace Daltedex.Business.PR
         End Function
 
 
-        ' GetExemptionAmountPerDependant: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.10.vb).
+        ' GetExemptionAmountPerDependant: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.IncomeTax.vb).
         Private Function GetExemptionAmountPerDependant(ByVal Employee As Daltedex.Entities.Employee, _
                                                         ByVal PayrollMonth As Daltedex.Entities.PayrollMonth, _
                                                         ByVal EmployeeMonthlyPayroll As Daltedex.Entities.MonthlyPayroll, _
@@ -1866,7 +1866,7 @@ Namespace Daltedex.Business.PR
         End Function
 
 
-        ' GetExternalEnterfaceDataTableByCurrencyCode: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.25.vb).
+        ' GetExternalEnterfaceDataTableByCurrencyCode: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.BankTransferFiles.vb).
         Private Function GetExternalEnterfaceDataTableByCurrencyCode(ByVal Clustercode As String, ByVal PropertyCode As String, ByVal PayMonth As String, ByVal CurrencyCode As String, ByVal TheBanks As String, ByVal BankBranchCode As String, ByVal InterfaceCode As String, ByVal SQLConnection As SqlClient.SqlConnection) As DataTable
             Dim theCmd As String = ""
             ' The adapter is created before the SQL text because AddInListParameters adds its
@@ -1897,7 +1897,7 @@ Namespace Daltedex.Business.PR
         End Function
 
 
-        ' GetIncomeTaxPersonalExemptions: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.12.vb).
+        ' GetIncomeTaxPersonalExemptions: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.ExemptionTypesAndLoanDeduction.vb).
         Private Function GetIncomeTaxPersonalExemptions(ByVal ClusterCode As String, ByVal PropertyCode As String) As Linq.IQueryable(Of IncomeTaxPersonalExemption)
 
             Return (From PersonalExemption In New IncomeTaxPersonalExemptionPrst(DataContext).GetAll _
@@ -1905,7 +1905,7 @@ Namespace Daltedex.Business.PR
         End Function
 
 
-        ' GetIncomeTaxSalaryExemptions: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.12.vb).
+        ' GetIncomeTaxSalaryExemptions: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.ExemptionTypesAndLoanDeduction.vb).
         Private Function GetIncomeTaxSalaryExemptions(ByVal ClusterCode As String, ByVal PropertyCode As String) As Linq.IQueryable(Of IncomeTaxSalaryExemption)
 
             Return (From SalaryExemption In New IncomeTaxSalaryExemptionPrst(DataContext).GetAll _
@@ -1913,7 +1913,7 @@ Namespace Daltedex.Business.PR
         End Function
 
 
-        ' GetIncomeTaxSlices: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.11.vb).
+        ' GetIncomeTaxSlices: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.MonthlyPayrollTaxCalculation.vb).
         Private Function GetIncomeTaxSlices(ByVal ClusterCode As String, ByVal PropertyCode As String) As IQueryable(Of IncomeTaxSlice)
 
             ' Keeps only slices whose cluster and property codes equal the given ones. The query
@@ -1926,7 +1926,7 @@ Namespace Daltedex.Business.PR
         End Function
 
 
-        ' GetMonthlyPayrollAllowance: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.28.vb).
+        ' GetMonthlyPayrollAllowance: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.MonthlyPayrollAllowances.vb).
         Public Function GetMonthlyPayrollAllowance(ClusterCode As String, PropertyCode As String, PayMonth As String, ForMonth As String, AllowanceCode As String, EmployeeNumber As String) As MonthlyPayrollAllowance
             ' SingleOrDefault returns Nothing when no row matches and throws when more than one
             ' row shares this key.
@@ -1936,7 +1936,7 @@ Namespace Daltedex.Business.PR
         End Function
 
 
-        ' GetMonthlyPayrollAllowances: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.28.vb).
+        ' GetMonthlyPayrollAllowances: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.MonthlyPayrollAllowances.vb).
         ''' <summary>
         ''' Returns a deferred query that callers narrow further. Filters added later are applied by
         ''' Entity Framework when the query runs, not in memory.
@@ -1955,7 +1955,7 @@ Namespace Daltedex.Business.PR
         End Function
 
 
-        ' GetMonthlyPayrollAllowancesByEmployee: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.28.vb).
+        ' GetMonthlyPayrollAllowancesByEmployee: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.MonthlyPayrollAllowances.vb).
         Private Function GetMonthlyPayrollAllowancesByEmployee(ClusterCode As String, PropertyCode As String, PayMonth As String, EmployeeNumber As String) As IQueryable(Of MonthlyPayrollAllowance)
             Dim Query = GetMonthlyPayrollAllowances(ClusterCode, PropertyCode, PayMonth)
             Query = Query.Where(Function(Allowance) Allowance.EmployeeNumber = EmployeeNumber)
@@ -1963,7 +1963,7 @@ Namespace Daltedex.Business.PR
         End Function
 
 
-        ' GetMonthlyPayrolls: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.11.vb).
+        ' GetMonthlyPayrolls: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.MonthlyPayrollTaxCalculation.vb).
         ''' <summary>
         ''' Deferred query with the same cluster and property filter as the other lookups.
         ''' </summary>
@@ -1975,7 +1975,7 @@ Namespace Daltedex.Business.PR
         End Function
 
 
-        ' GetOrderedIncomeTaxDependantsExemptions: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.10.vb).
+        ' GetOrderedIncomeTaxDependantsExemptions: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.IncomeTax.vb).
         Private Function GetOrderedIncomeTaxDependantsExemptions(ByVal Employee As Daltedex.Entities.Employee, _
                                                                 ByVal AllowanceCode As String) As IQueryable(Of Daltedex.Entities.IncomeTaxFamilyExemption)
             ' An exemption with no allowance code or no marital state applies to every allowance
@@ -1993,7 +1993,7 @@ Namespace Daltedex.Business.PR
         End Function
 
 
-        ' GetOvertime: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.34.vb).
+        ' GetOvertime: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.Overtime.vb).
         Private Function GetOvertime(ByVal ClusterCode As String, ByVal Propertycode As String, ByVal OvertimeDate As Date, ByVal DocumentNumber As String, ByVal EmployeeNumber As String) As Overtime
 
             Dim OvertimePrst As Raldano.Daltedex.Persistence.DBContext.OvertimePrst = New Raldano.Daltedex.Persistence.DBContext.OvertimePrst(DataContext)
@@ -2026,7 +2026,7 @@ Namespace Daltedex.Business.PR
         End Function
 
 
-        ' GetOvertimewithAssignedRateByPayrollMonth: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.35.vb).
+        ' GetOvertimewithAssignedRateByPayrollMonth: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.AssignedRateOvertimeAndSalaryIncreases.vb).
     Private Function GetOvertimewithAssignedRateByPayrollMonth(ClusterCode As String, _
                                             PropertyCode As String, _
                                             PayMonth As String) As IQueryable(Of Overtime)
@@ -2036,7 +2036,7 @@ Namespace Daltedex.Business.PR
     End Function
 
 
-        ' GetOvertimewithCalculatedRateByPayrollMonth: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.34.vb).
+        ' GetOvertimewithCalculatedRateByPayrollMonth: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.Overtime.vb).
         Private Function GetOvertimewithCalculatedRateByPayrollMonth(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal PayMonth As String) As IQueryable(Of Overtime)
 
             Dim OvertimeQry = GetOvertimeByPayrollMonth(ClusterCode, PropertyCode, PayMonth)
@@ -2050,7 +2050,7 @@ Namespace Daltedex.Business.PR
         End Function
 
 
-        ' GetVoucherRecordDescription: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.41.vb).
+        ' GetVoucherRecordDescription: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.AccrualVacationVoucherHelpers.vb).
     Private Function GetVoucherRecordDescription(Description As String) As String
 
         ' Descriptions longer than 100 characters are cut to their first 99; one of exactly 100 is
@@ -2063,7 +2063,7 @@ Namespace Daltedex.Business.PR
     End Function
 
 
-        ' InsertMonthlyPayrollTaxCalculationForTaxSlice: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.11.vb).
+        ' InsertMonthlyPayrollTaxCalculationForTaxSlice: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.MonthlyPayrollTaxCalculation.vb).
         Private Sub InsertMonthlyPayrollTaxCalculationForTaxSlice(ByVal EmployeeMonthlyPayroll As MonthlyPayroll,
                                       ByVal IncomeTax As Decimal, ByVal SliceTaxPercent As Decimal, ByVal ExemptionAmount As Decimal, ByVal Commit As Boolean)
 
@@ -2077,7 +2077,7 @@ Namespace Daltedex.Business.PR
         End Sub
 
 
-        ' InsertNonRecurringAllowance: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.28.vb).
+        ' InsertNonRecurringAllowance: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.MonthlyPayrollAllowances.vb).
         Private Sub InsertNonRecurringAllowance(ClusterCode As String, PropertyCode As String, PayMonth As String, ForMonth As String, EmployeeNumber As String, AllowanceCode As String, AllowanceAmount As Decimal, RoundingDecimals As Integer, Commit As Boolean)
 
             ' The amount is rounded before validation, so the negative check sees the rounded
@@ -2100,7 +2100,7 @@ Namespace Daltedex.Business.PR
         End Sub
 
 
-        ' InsertOvertimeEmployeeVacation: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.34.vb).
+        ' InsertOvertimeEmployeeVacation: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.Overtime.vb).
         Private Sub InsertOvertimeEmployeeVacation(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal EmployeeNumber As String, ByVal OvertimeVacationTypeCode As String, ByVal StartDate As Date, ByVal PayMonth As String, ByVal DiffernecOvertimeDays As Decimal, ByVal Commit As Boolean)
 
             ' The stored monthly total is adjusted by DiffernecOvertimeDays before a credit is
@@ -2131,7 +2131,7 @@ Namespace Daltedex.Business.PR
         End Sub
 
 
-        ' InstantiateOvertime: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.34.vb).
+        ' InstantiateOvertime: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.Overtime.vb).
         Private Function InstantiateOvertime(
             ByVal ClusterCode As String,
             ByVal PropertyCode As String,
@@ -2163,7 +2163,7 @@ Namespace Daltedex.Business.PR
         End Function
 
 
-        ' PrepareEmployeeMonthlyPayrollForCalculation: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.14.vb).
+        ' PrepareEmployeeMonthlyPayrollForCalculation: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.MonthlyPayrollPreparation.vb).
       Private Sub PrepareEmployeeMonthlyPayrollForCalculation(ByVal Employee As Employee, ByVal PayrollMonth As PayrollMonth, ByVal Commit As Boolean)
          Try
             Dim employeePayroll = GetEmployeeMonthlyPayroll(Employee.ClusterCode, Employee.PropertyCode, PayrollMonth.PayMonth, Employee.EmployeeNumber)
@@ -2180,7 +2180,7 @@ Namespace Daltedex.Business.PR
       End Sub
 
 
-        ' PrepareEmployeeMonthlyPayrollForSheets: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.14.vb).
+        ' PrepareEmployeeMonthlyPayrollForSheets: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.MonthlyPayrollPreparation.vb).
       Private Sub PrepareEmployeeMonthlyPayrollForSheets(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal PayMonth As String, ByVal EmployeeNumber As String, ByVal Commit As Boolean)
          Dim employeePayroll = GetEmployeeMonthlyPayroll(ClusterCode, PropertyCode, PayMonth, EmployeeNumber)
 
@@ -2190,7 +2190,7 @@ Namespace Daltedex.Business.PR
       End Sub
 
 
-        ' PreparePayrollMonth: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.15.vb).
+        ' PreparePayrollMonth: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.MonthlyPayrollPersistence.vb).
         Private Sub PreparePayrollMonth(ByVal PayrollMonth As Entities.PayrollMonth, ByVal Commit As Boolean)
             Try
 
@@ -2206,7 +2206,7 @@ Namespace Daltedex.Business.PR
         End Sub
 
 
-        ' RecalculateEmployeeCurrentBasicSalary: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.14.vb).
+        ' RecalculateEmployeeCurrentBasicSalary: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.MonthlyPayrollPreparation.vb).
       Public Sub RecalculateEmployeeCurrentBasicSalary(ByVal Employee As Employee, ByVal PayrollMonth As PayrollMonth, ByVal ApplyMidMonthIncreaseToBasicSalary As Boolean, ByVal Commit As Boolean)
          Try
             ' The salary is rebuilt from the starting salary every time, so running this again for
@@ -2224,7 +2224,7 @@ Namespace Daltedex.Business.PR
       End Sub
 
 
-        ' RecalculateEmployeeSocialSecurityShares: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.18.vb).
+        ' RecalculateEmployeeSocialSecurityShares: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.SocialSecurityShares.vb).
         Private Sub RecalculateEmployeeSocialSecurityShares(ByVal Employee As Employee, ByVal PayrollMonth As PayrollMonth, ByVal MonthlyPayroll As MonthlyPayroll, ByVal SocialSecutitySetup As SocialSecuritySetup, ByVal Commit As Boolean)
 
             Dim EmployeeShare As Decimal
@@ -2251,7 +2251,7 @@ Namespace Daltedex.Business.PR
         End Sub
 
 
-        ' SetOvertimeEntityData: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.34.vb).
+        ' SetOvertimeEntityData: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.Overtime.vb).
         Private Sub SetOvertimeEntityData(ByVal OvertimeEntity As Overtime, ByVal PayMonth As String, ByVal OTTypeCode As String, ByVal OTRate As Decimal, ByVal OTHours As Decimal, ByVal PayRate As Decimal, ByVal CompensationMethodID As Integer, ByVal TimeKeepingPostingID As Integer?, ByVal AddedByTK As Boolean, ByVal Fixed As Boolean)
 
             OvertimeEntity.PayMonth = PayMonth
@@ -2269,7 +2269,7 @@ Namespace Daltedex.Business.PR
         End Sub
 
 
-        ' SetOvertimeWithAssignedRateEntityData: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.35.vb).
+        ' SetOvertimeWithAssignedRateEntityData: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.AssignedRateOvertimeAndSalaryIncreases.vb).
     ''' <summary>
     ''' The caller supplies OTAmount and it is not recomputed here. It must equal PayRate × OTHours,
     ''' or ValidateOvertimeWithAssignedRate rejects it.
@@ -2301,7 +2301,7 @@ Namespace Daltedex.Business.PR
     End Sub
 
 
-        ' UpdateMonthlyPayroll: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.15.vb).
+        ' UpdateMonthlyPayroll: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.MonthlyPayrollPersistence.vb).
         Private Sub UpdateMonthlyPayroll(ByVal MonthlyPayroll As Entities.MonthlyPayroll, ByVal Commit As Boolean)
 
             ValidateUpdateMonthlyPayroll(MonthlyPayroll)
@@ -2312,7 +2312,7 @@ Namespace Daltedex.Business.PR
         End Sub
 
 
-        ' UpdateNonRecurringAllowance: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.28.vb).
+        ' UpdateNonRecurringAllowance: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.MonthlyPayrollAllowances.vb).
         Private Sub UpdateNonRecurringAllowance(ClusterCode As String, PropertyCode As String, PayMonth As String, ForMonth As String, EmployeeNumber As String, AllowanceCode As String, AllowanceAmount As Decimal, RoundingDecimals As Integer, Commit As Boolean)
             ' The existing row is found by the same six-part key the insert's duplicate check
             ' uses.
@@ -2327,7 +2327,7 @@ Namespace Daltedex.Business.PR
         End Sub
 
 
-        ' UpdateVoucherDetails: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.45.vb).
+        ' UpdateVoucherDetails: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.UpdateVoucherDetails.vb).
     Private Sub UpdateVoucherDetails(ByVal StManager As IST,
                                      ByVal EmployeeRule As BOVoucherEmployeeMappingRule,
                                      ByVal IsCreditAmount As Boolean,
@@ -2398,7 +2398,7 @@ Namespace Daltedex.Business.PR
     End Sub
 
 
-        ' UploadFileFTP: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.25.vb).
+        ' UploadFileFTP: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.BankTransferFiles.vb).
         ''' <summary>
         ''' FTPServer must be an ftp URI naming the target file. Any other scheme makes
         ''' WebRequest.Create return a type that cannot convert to FtpWebRequest. The whole file is
@@ -2424,7 +2424,7 @@ Namespace Daltedex.Business.PR
         End Sub
 
 
-        ' ValidateInsertOvertimeSheetwithAssignedRate: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.35.vb).
+        ' ValidateInsertOvertimeSheetwithAssignedRate: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.AssignedRateOvertimeAndSalaryIncreases.vb).
     ''' <summary>
     ''' Field checks run before the database lookup, so an invalid row fails on its values even when
     ''' it is also a duplicate.
@@ -2449,7 +2449,7 @@ Namespace Daltedex.Business.PR
     End Sub
 
 
-        ' ValidateOvertime: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.34.vb).
+        ' ValidateOvertime: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.Overtime.vb).
         Private Sub ValidateOvertime(ByVal Overtime As Overtime)
 
             If String.IsNullOrEmpty(Overtime.ClusterCode) Then
@@ -2508,7 +2508,7 @@ Namespace Daltedex.Business.PR
         End Sub
 
 
-        ' ValidateOvertimeInsert: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.34.vb).
+        ' ValidateOvertimeInsert: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.Overtime.vb).
         Private Sub ValidateOvertimeInsert(ByVal Overtime As Overtime)
 
             ' Required fields are checked first, so the duplicate lookup never runs with empty key
@@ -2524,7 +2524,7 @@ Namespace Daltedex.Business.PR
         End Sub
 
 
-        ' ValidateOvertimeWithAssignedRate: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.35.vb).
+        ' ValidateOvertimeWithAssignedRate: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.AssignedRateOvertimeAndSalaryIncreases.vb).
     Private Sub ValidateOvertimeWithAssignedRate(Overtime As Overtime)
 
         ' A fixed-amount overtime must carry a zero OTRate. OTRate is nullable, so a Nothing value
@@ -2558,7 +2558,7 @@ Namespace Daltedex.Business.PR
     End Sub
 
 
-        ' ValidatePayrollCalculation: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.7.vb).
+        ' ValidatePayrollCalculation: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.PayrollCalculationValidation.vb).
         ''' <summary>
         ''' Validate Payroll Calculation
         ''' </summary>
@@ -2582,7 +2582,7 @@ Namespace Daltedex.Business.PR
         End Sub
 
 
-        ' ValidforDelete: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.28.vb).
+        ' ValidforDelete: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.MonthlyPayrollAllowances.vb).
         ''' <summary>
         ''' A row can be deleted only when neither CalculatedAmount nor OriginalAmount is positive.
         ''' Null counts as 0, so a row with both null can be deleted.
@@ -2592,7 +2592,7 @@ Namespace Daltedex.Business.PR
         End Function
 
 
-        ' AddInListParameters: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.25.vb).
+        ' AddInListParameters: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.BankTransferFiles.vb).
         Private Shared Function AddInListParameters(ByVal Command As SqlClient.SqlCommand, ByVal Prefix As String, ByVal ListText As String) As String
             Dim values As New List(Of String)
             Dim current As New System.Text.StringBuilder()
@@ -2644,7 +2644,7 @@ Namespace Daltedex.Business.PR
         End Function
 
 
-        ' CalculateIncomeTaxExemptions: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.9.vb).
+        ' CalculateIncomeTaxExemptions: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.TaxableIncomeAndExemptions.vb).
     Private Sub CalculateIncomeTaxExemptions(ByVal Employee As Entities.Employee, ByVal PayrollMonth As Entities.PayrollMonth, ByVal EmployeeMonthlyPayroll As Entities.MonthlyPayroll, ByVal MainSetup As Entities.MainSetup, ByVal IncomeTaxSetup As Entities.IncomeTaxSetup, ByVal Commit As Boolean)
 
         If SuspnededEmployee Then
@@ -2732,7 +2732,7 @@ Namespace Daltedex.Business.PR
     End Sub
 
 
-        ' CalculateReturnIncomeTaxAlowance: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.8.vb).
+        ' CalculateReturnIncomeTaxAlowance: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.DeductionsAndTaxableIncome.vb).
     Private Sub CalculateReturnIncomeTaxAlowance(Employee As Entities.Employee, EmployeeMonthlyPayroll As MonthlyPayroll, ReturnIncomeTaxAllowance As Allowance, Commit As Boolean)
 
         ' Also checks ReturnIncomeTax, so callers need not test it first.
@@ -2747,7 +2747,7 @@ Namespace Daltedex.Business.PR
     End Sub
 
 
-        ' CalculateTaxableIncome: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.8.vb).
+        ' CalculateTaxableIncome: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.DeductionsAndTaxableIncome.vb).
     Private Sub CalculateTaxableIncome(Employee As Entities.Employee, PayrollMonth As Entities.PayrollMonth, EmployeeMonthlyPayroll As Entities.MonthlyPayroll, IncomeTaxSetup As IncomeTaxSetup, BonusSalarysetup As BonusSalarySetup, BonusSalaryAllowance As Allowance, Commit As Boolean)
         ' Leaves TaxableIncome as it was for suspended employees.
         If SuspnededEmployee Then Exit Sub
@@ -2780,7 +2780,7 @@ Namespace Daltedex.Business.PR
     End Sub
 
 
-        ' GetEmployeeDeductionDays: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.8.vb).
+        ' GetEmployeeDeductionDays: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.DeductionsAndTaxableIncome.vb).
     Private Function GetEmployeeDeductionDays(MonthlyPayroll As Entities.MonthlyPayroll, FutureTerminationEmployeeExtraDays As Integer) As Decimal
         Dim DeductionDays As Decimal = FutureTerminationEmployeeExtraDays
         ' Total days less APVOF days less the extra days. Example: 30 - 4 - 2 = 24. No lower bound
@@ -2790,7 +2790,7 @@ Namespace Daltedex.Business.PR
     End Function
 
 
-        ' GetEmployeeMonthlyPayrollVacations: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.13.vb).
+        ' GetEmployeeMonthlyPayrollVacations: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.MonthlyPayrollVacations.vb).
         Private Function GetEmployeeMonthlyPayrollVacations(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal PayMonth As String, ByVal EmployeeNumber As String) As IQueryable(Of MonthlyPayrollVacation)
 
             'Return The EmployeeMonthlyPayrollVacations With The Specified ClusterCode, PropertyCode,PayMonth, EmployeeNumber
@@ -2838,7 +2838,7 @@ Namespace Daltedex.Business.PR
         End Function
 
 
-        ' GetEmployeeVacationDaysAffectingAllowance: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.2.vb).
+        ' GetEmployeeVacationDaysAffectingAllowance: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.EmployeeEntitlements.vb).
         ''' <summary>
         ''' Sum of the affecting vacation days within entitlement for all types, plus the days
         ''' beyond entitlement for the flagged types.
@@ -2883,7 +2883,7 @@ Namespace Daltedex.Business.PR
         End Function
 
 
-        ' GetEmployeeVacationsByPayrollMonth: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.15.vb).
+        ' GetEmployeeVacationsByPayrollMonth: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.MonthlyPayrollPersistence.vb).
         Private Function GetEmployeeVacationsByPayrollMonth(ByVal ClusterCode As String, _
                                                             ByVal PropertyCode As String, _
                                                             ByVal EmployeeNumber As String, _
@@ -2903,7 +2903,7 @@ Namespace Daltedex.Business.PR
         End Function
 
 
-        ' GetEmployeeYearlyTakenVacation: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.4.vb).
+        ' GetEmployeeYearlyTakenVacation: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.AutoCreditDeductionAndIndemnity.vb).
         Private Function GetEmployeeYearlyTakenVacation(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal EmployeeNumber As String, ByVal PayrollMonth As String, ByVal VacationTypeCode As String) As Decimal
             ' Expects the "MM/yyyy" form. For January FromMonth is 0, the loop does not run, and
             ' the result is 0.
@@ -2922,7 +2922,7 @@ Namespace Daltedex.Business.PR
         End Function
 
 
-        ' GetExternalInterfaces: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.25.vb).
+        ' GetExternalInterfaces: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.BankTransferFiles.vb).
         Private Function GetExternalInterfaces(ByVal ClusterCode As String, ByVal PropertyCode As String) As IQueryable(Of ExternalInterface)
             Dim ExternalInterfacePrst As New ExternalInterfacePrst(DataContext)
             Return (From EI In ExternalInterfacePrst.GetAll Where EI.ClusterCode = ClusterCode AndAlso EI.PropertyCode = PropertyCode)
@@ -2936,7 +2936,7 @@ Namespace Daltedex.Business.PR
         End Function
 
 
-        ' GetMonthlyPayrollCityLegers: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.29.vb).
+        ' GetMonthlyPayrollCityLegers: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.CityLedger.vb).
     ''' <summary>
     ''' This is the base filter by cluster, property and month; the other ledger queries narrow it
     ''' further.
@@ -2951,7 +2951,7 @@ Namespace Daltedex.Business.PR
     End Function
 
 
-        ' GetOvertimeByPayrollMonth: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.34.vb).
+        ' GetOvertimeByPayrollMonth: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.Overtime.vb).
         Private Function GetOvertimeByPayrollMonth(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal PayMonth As String) As IQueryable(Of Overtime)
 
             Dim OvertimePrst As New OvertimePrst(DataContext)
@@ -2968,7 +2968,7 @@ Namespace Daltedex.Business.PR
         End Function
 
 
-        ' GetTotalAccruedOvertimeDays: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.34.vb),
+        ' GetTotalAccruedOvertimeDays: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.Overtime.vb),
         ' where the days are worked out from the overtime type; a Daltedex overtime row stores its
         ' days (OTDays).
         Private Function GetTotalAccruedOvertimeDays(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal PayMonth As String, ByVal EmployeeNumber As String) As Decimal
@@ -2979,7 +2979,7 @@ Namespace Daltedex.Business.PR
         End Function
 
 
-        ' GetTotalEmployeeIncreasesUpToPayrollMonth: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.14.vb).
+        ' GetTotalEmployeeIncreasesUpToPayrollMonth: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.MonthlyPayrollPreparation.vb).
       Private Function GetTotalEmployeeIncreasesUpToPayrollMonth(ByVal Employee As Employee, ByVal PayrollMonth As PayrollMonth, ByVal ApplyMidMonthIncreaseToBasicSalary As Boolean) As Decimal
          Dim employeeIncreases = GetEmployeeMovementIncreasesUpToPayrollMonth(Employee, PayrollMonth, ApplyMidMonthIncreaseToBasicSalary).ToList()
 
@@ -2989,7 +2989,7 @@ Namespace Daltedex.Business.PR
       End Function
 
 
-        ' GetUnMappedSignificantAllowancesKeys: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.7.vb).
+        ' GetUnMappedSignificantAllowancesKeys: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.PayrollCalculationValidation.vb).
         ''' <summary>
         ''' Get UnMapped Significant Allowance Keys
         ''' </summary>
@@ -3057,7 +3057,7 @@ Namespace Daltedex.Business.PR
         End Function
 
 
-        ' GetUnMappedSignificantAllowancesNames: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.7.vb).
+        ' GetUnMappedSignificantAllowancesNames: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.PayrollCalculationValidation.vb).
         ''' <summary>
         ''' Get UnMapped Significant Allowances Names
         ''' </summary>
@@ -3081,7 +3081,7 @@ Namespace Daltedex.Business.PR
         End Function
 
 
-        ' GetUnMappedSignificantDeductionNames: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.7.vb).
+        ' GetUnMappedSignificantDeductionNames: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.PayrollCalculationValidation.vb).
         ''' <summary>
         ''' Get UnMapped Deduction Names.
         ''' </summary>
@@ -3104,7 +3104,7 @@ Namespace Daltedex.Business.PR
         End Function
 
 
-        ' GetUnMappeedSignificantDeductionsKeys: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.7.vb).
+        ' GetUnMappeedSignificantDeductionsKeys: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.PayrollCalculationValidation.vb).
         ''' <summary>
         ''' Get UnMapped Significant Deductions Keys
         ''' </summary>
@@ -3147,7 +3147,7 @@ Namespace Daltedex.Business.PR
         End Function
 
 
-        ' InsertMonthlyPayrollForCalculation: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.15.vb).
+        ' InsertMonthlyPayrollForCalculation: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.MonthlyPayrollPersistence.vb).
         Private Sub InsertMonthlyPayrollForCalculation(ByVal Employee As Entities.Employee, _
                                                        ByVal PayrollMonth As Entities.PayrollMonth, _
                                                        ByVal Commit As Boolean)
@@ -3164,7 +3164,7 @@ Namespace Daltedex.Business.PR
         End Sub
 
 
-        ' InsertMonthlyPayrollForSheets: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.15.vb).
+        ' InsertMonthlyPayrollForSheets: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.MonthlyPayrollPersistence.vb).
         Private Sub InsertMonthlyPayrollForSheets(ByVal ClusterCode As String, _
                                                   ByVal PropertyCode As String, _
                                                   ByVal PayMonth As String, _
@@ -3182,7 +3182,7 @@ Namespace Daltedex.Business.PR
         End Sub
 
 
-        ' InsertMonthlyPayrollTaxCalculation: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.11.vb).
+        ' InsertMonthlyPayrollTaxCalculation: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.MonthlyPayrollTaxCalculation.vb).
         Private Sub InsertMonthlyPayrollTaxCalculation(ByVal EmployeeMonthlyPayroll As MonthlyPayroll,
                                                       ByVal RecordDescription As String, ByVal ExemptionAmount As Decimal?,
                                                       ByVal TaxableIncome As Decimal?, ByVal RecordType As String,
@@ -3215,7 +3215,7 @@ Namespace Daltedex.Business.PR
         End Sub
 
 
-        ' InsertMonthlyPayrollVacation: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.13.vb).
+        ' InsertMonthlyPayrollVacation: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.MonthlyPayrollVacations.vb).
         Private Sub InsertMonthlyPayrollVacation(ByVal Employee As Employee, ByVal MonthlyPayroll As MonthlyPayroll, ByVal PayrollMonth As PayrollMonth, ByVal VacationTypeCode As String)
 
             Dim MonthlyPayrollVacation As New MonthlyPayrollVacation With {.ClusterCode = Employee.ClusterCode, .PropertyCode = Employee.PropertyCode, .PayMonth = PayrollMonth.PayMonth, .EmployeeNumber = Employee.EmployeeNumber, .VacationTypeCode = VacationTypeCode}
@@ -3258,7 +3258,7 @@ Namespace Daltedex.Business.PR
         End Sub
 
 
-        ' InsertSalaryTransferForTerminatedEmployees: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.17.vb).
+        ' InsertSalaryTransferForTerminatedEmployees: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.DueSalaryAndBankTransfers.vb).
         ''' <summary>
         ''' Writes at most one transfer row, for the whole remaining salary, to the termination
         ''' branch. A zero amount writes nothing. A negative amount writes no transfer and instead
@@ -3299,7 +3299,7 @@ Namespace Daltedex.Business.PR
         End Sub
 
 
-        ' UpdateMonthlyPayrollForCalculation: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.15.vb).
+        ' UpdateMonthlyPayrollForCalculation: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.MonthlyPayrollPersistence.vb).
         Private Sub UpdateMonthlyPayrollForCalculation(ByVal MonthlyPayrollEntity As Entities.MonthlyPayroll, _
                                                        ByVal Commit As Boolean)
 
@@ -3312,7 +3312,7 @@ Namespace Daltedex.Business.PR
         End Sub
 
 
-        ' UpdateMonthlyPayrollVacation: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.13.vb).
+        ' UpdateMonthlyPayrollVacation: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.MonthlyPayrollVacations.vb).
         Private Sub UpdateMonthlyPayrollVacation(ByVal Employee As Employee, ByVal MonthlyPayrollVacation As MonthlyPayrollVacation, ByVal PayrollMonth As PayrollMonth)
 
             SetMonthlyPayrollVactionData(Employee, MonthlyPayrollVacation, PayrollMonth)
@@ -3322,7 +3322,7 @@ Namespace Daltedex.Business.PR
         End Sub
 
 
-        ' UpdatePayrollMonthPeriodDetails: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.15.vb).
+        ' UpdatePayrollMonthPeriodDetails: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.MonthlyPayrollPersistence.vb).
         Private Sub UpdatePayrollMonthPeriodDetails(ByVal PayrollMonth As Entities.PayrollMonth, ByVal Commit As Boolean)
             Dim MainSetup As MainSetup = GetST().GetMainSetup(PayrollMonth.ClusterCode, _
                                                               PayrollMonth.PropertyCode)
@@ -3358,7 +3358,7 @@ Namespace Daltedex.Business.PR
         End Sub
 
 
-        ' ValidateDeleteMonthlyPayrollAllowance: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.28.vb).
+        ' ValidateDeleteMonthlyPayrollAllowance: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.MonthlyPayrollAllowances.vb).
         Private Sub ValidateDeleteMonthlyPayrollAllowance(MonthlyAllowance As MonthlyPayrollAllowance)
             ' The payroll-month check runs before the amount rule, so its failure is reported
             ' first.
@@ -3370,7 +3370,7 @@ Namespace Daltedex.Business.PR
         End Sub
 
 
-        ' ValidateInsertMonthlyPayrollAllowance: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.28.vb).
+        ' ValidateInsertMonthlyPayrollAllowance: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.MonthlyPayrollAllowances.vb).
         Private Sub ValidateInsertMonthlyPayrollAllowance(MonthlyAllowanceEntity As MonthlyPayrollAllowance)
             ValidateMonthlyPayrollAllowance(MonthlyAllowanceEntity)
 
@@ -3390,7 +3390,7 @@ Namespace Daltedex.Business.PR
         End Sub
 
 
-        ' ValidateMonthlyPayrollAllowance: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.28.vb).
+        ' ValidateMonthlyPayrollAllowance: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.MonthlyPayrollAllowances.vb).
         ''' <summary>
         ''' Field checks that insert and update share. Required keys are checked first, so the
         ''' payroll-month check below only runs with non-empty values.
@@ -3424,7 +3424,7 @@ Namespace Daltedex.Business.PR
         End Sub
 
 
-        ' ValidateUpdateMonthlyPayroll: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.15.vb).
+        ' ValidateUpdateMonthlyPayroll: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.MonthlyPayrollPersistence.vb).
         Private Sub ValidateUpdateMonthlyPayroll(ByVal MonthlyPayroll As Entities.MonthlyPayroll)
 
             ValidateMonthlyPayroll(MonthlyPayroll)
@@ -3432,7 +3432,7 @@ Namespace Daltedex.Business.PR
         End Sub
 
 
-        ' ApplyEmployeeIncomeTaxExemptions: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.9.vb).
+        ' ApplyEmployeeIncomeTaxExemptions: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.TaxableIncomeAndExemptions.vb).
     Private Sub ApplyEmployeeIncomeTaxExemptions(ByVal EmployeeMonthlyPayroll As Entities.MonthlyPayroll, ByVal Exemptions As Dictionary(Of String, Decimal), ByVal ExemptionTypeID As Integer, ByRef TaxableIncome As Decimal, ByVal Commit As Boolean)
 
         Dim CurrencyDecimals = GetST.GetProperty(EmployeeMonthlyPayroll.ClusterCode, EmployeeMonthlyPayroll.PropertyCode).Country.Currency.CurrencyDecimals
@@ -3489,7 +3489,7 @@ Namespace Daltedex.Business.PR
         End Function
 
 
-        ' GetCalculatedMonthlyTaxableIncome: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.9.vb).
+        ' GetCalculatedMonthlyTaxableIncome: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.TaxableIncomeAndExemptions.vb).
     Private Function GetCalculatedMonthlyTaxableIncome(ByVal Employee As Entities.Employee, ByVal PayrollMonth As Entities.PayrollMonth, ByVal EmployeeMonthlyPayroll As Entities.MonthlyPayroll, ByVal BonusSalarySetup As Entities.BonusSalarySetup, ByVal BonusSalaryAllowance As Entities.Allowance, ByVal TaxRoundingDecimasl As Integer) As Decimal
 
 
@@ -3529,7 +3529,7 @@ Namespace Daltedex.Business.PR
     End Function
 
 
-        ' GetCalculatedYearlyTaxableIncome: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.8.vb).
+        ' GetCalculatedYearlyTaxableIncome: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.DeductionsAndTaxableIncome.vb).
     Private Function GetCalculatedYearlyTaxableIncome(Employee As Employee, _
                                                       PayrollMonth As PayrollMonth, _
                                                       EmployeeMonthlyPayroll As MonthlyPayroll, _
@@ -3557,7 +3557,7 @@ Namespace Daltedex.Business.PR
     End Function
 
 
-        ' GetEmployeeIncomeTaxExemptionTypes: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.12.vb).
+        ' GetEmployeeIncomeTaxExemptionTypes: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.ExemptionTypesAndLoanDeduction.vb).
         ''' <summary>
         ''' Only exemption types of the employee's cluster that list the employee's type are
         ''' returned.
@@ -3568,7 +3568,7 @@ Namespace Daltedex.Business.PR
         End Function
 
 
-        ' GetEmployeeMovementIncreasesUpToPayrollMonth: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.14.vb).
+        ' GetEmployeeMovementIncreasesUpToPayrollMonth: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.MonthlyPayrollPreparation.vb).
       Private Function GetEmployeeMovementIncreasesUpToPayrollMonth(ByVal Employe As Employee, ByVal PayrollMonth As PayrollMonth, ByVal ApplyMidMonthIncreaseToBasicSalary As Boolean) As IQueryable(Of EmployeeMovementIncreas)
          ' With the mid-month flag, increases starting on any day up to the month's last date
          ' count, otherwise only those starting on or before its first date. For example, an
@@ -3601,7 +3601,7 @@ Namespace Daltedex.Business.PR
         End Function
 
 
-        ' GetEmployeeVacationDaysAffectingAllowanceExceedingEntitlement: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.2.vb).
+        ' GetEmployeeVacationDaysAffectingAllowanceExceedingEntitlement: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.EmployeeEntitlements.vb).
         ''' <summary>
         ''' For each vacation type flagged as affected beyond entitlement, adds only the
         ''' within-entitlement days not already covered by the open-balance days.
@@ -3647,7 +3647,7 @@ Namespace Daltedex.Business.PR
         End Function
 
 
-        ' GetEmployeeVacationDaysAffectingAllowanceNotExceedingEntitlement: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.2.vb).
+        ' GetEmployeeVacationDaysAffectingAllowanceNotExceedingEntitlement: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.EmployeeEntitlements.vb).
         Private Function GetEmployeeVacationDaysAffectingAllowanceNotExceedingEntitlement( _
             ByVal Employee As Employee, ByVal PayrollMonth As PayrollMonth, _
             ByVal VacationPeriodStartDate As Date, ByVal VacationPeriodEndDate As Date, _
@@ -3664,7 +3664,7 @@ Namespace Daltedex.Business.PR
         End Function
 
 
-        ' GetEmployeeVacationDaysAffectingAllowanceWithoutExcludingOffDays: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.3.vb).
+        ' GetEmployeeVacationDaysAffectingAllowanceWithoutExcludingOffDays: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.VacationDaysAffectingAllowance.vb).
         Private Function GetEmployeeVacationDaysAffectingAllowanceWithoutExcludingOffDays(ByVal Employee As Employee,
                                                                                           ByVal PayrollMonth As PayrollMonth,
                                                                                           ByVal VacationPeriodStartDate As Date,
@@ -3709,7 +3709,7 @@ Namespace Daltedex.Business.PR
         End Function
 
 
-        ' GetIncomeTaxExemptionTypes: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.12.vb).
+        ' GetIncomeTaxExemptionTypes: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.ExemptionTypesAndLoanDeduction.vb).
         Private Function GetIncomeTaxExemptionTypes(ByVal ClusterCode As String) As Linq.IQueryable(Of IncomeTaxExemptionType)
 
             Return (From ExemptionType In New IncomeTaxExemptionTypePrst(DataContext).GetAll() _
@@ -3717,7 +3717,7 @@ Namespace Daltedex.Business.PR
         End Function
 
 
-        ' GetMonthlyPayrollVacations: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.13.vb).
+        ' GetMonthlyPayrollVacations: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.MonthlyPayrollVacations.vb).
         Private Function GetMonthlyPayrollVacations(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal PayMonth As String) As IQueryable(Of MonthlyPayrollVacation)
 
             'Return MonthlyPayrollVacations For The Specified ClusterCode ,PropertyCode,and PayMonth
@@ -3747,7 +3747,7 @@ Namespace Daltedex.Business.PR
         End Sub
 
 
-        ' InsertMonthlyPayroll: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.15.vb).
+        ' InsertMonthlyPayroll: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.MonthlyPayrollPersistence.vb).
         Private Sub InsertMonthlyPayroll(ByVal MonthlyPayroll As Entities.MonthlyPayroll, _
                                          ByVal Commit As Boolean)
 
@@ -3759,7 +3759,7 @@ Namespace Daltedex.Business.PR
         End Sub
 
 
-        ' InsertMonthlyPayrollBankTransfer: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.17.vb).
+        ' InsertMonthlyPayrollBankTransfer: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.DueSalaryAndBankTransfers.vb).
         Private Sub InsertMonthlyPayrollBankTransfer(
                               ByVal MonthlyPayrollBankTransfer As MonthlyPayrollBankTransfer,
                               ByVal Commit As Boolean)
@@ -3772,7 +3772,7 @@ Namespace Daltedex.Business.PR
         End Sub
 
 
-        ' IsCityLedgerDeductionUsed: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.7.vb).
+        ' IsCityLedgerDeductionUsed: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.PayrollCalculationValidation.vb).
         ''' <summary>
         ''' To check is Is City Ledger Deduction Used.
         ''' </summary>
@@ -3789,7 +3789,7 @@ Namespace Daltedex.Business.PR
         End Function
 
 
-        ' IsIncomeTaxDeductionMapped: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.7.vb).
+        ' IsIncomeTaxDeductionMapped: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.PayrollCalculationValidation.vb).
         ''' <summary>
         ''' To check is Income Tax Deduction is Mapped if used
         ''' </summary>
@@ -3812,7 +3812,7 @@ Namespace Daltedex.Business.PR
         End Function
 
 
-        ' IsReturnIncomeTaxAllowanceUsed: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.7.vb).
+        ' IsReturnIncomeTaxAllowanceUsed: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.PayrollCalculationValidation.vb).
         ''' <summary>
         ''' Check Is Return Income Tax Allowance Used
         ''' </summary>
@@ -3827,7 +3827,7 @@ Namespace Daltedex.Business.PR
         End Function
 
 
-        ' IsReturnSocialSecurityAllowanceUsed: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.7.vb).
+        ' IsReturnSocialSecurityAllowanceUsed: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.PayrollCalculationValidation.vb).
         ''' <summary>
         ''' Check Is Return Social Security Allowance Used
         ''' </summary>
@@ -3842,7 +3842,7 @@ Namespace Daltedex.Business.PR
         End Function
 
 
-        ' IsSalaryAdvancesDeductionUsed: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.7.vb).
+        ' IsSalaryAdvancesDeductionUsed: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.PayrollCalculationValidation.vb).
         ''' <summary>
         ''' To check is Salary Advances Deduction is used.
         ''' </summary>
@@ -3859,7 +3859,7 @@ Namespace Daltedex.Business.PR
         End Function
 
 
-        ' IsSocialSecurityDeductionMapped: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.7.vb).
+        ' IsSocialSecurityDeductionMapped: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.PayrollCalculationValidation.vb).
         ''' <summary>
         ''' To check is Social Security Deduction is Mapped if used
         ''' </summary>
@@ -3883,7 +3883,7 @@ Namespace Daltedex.Business.PR
         End Function
 
 
-        ' SetMonthlyPayrollBasicData: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.15.vb).
+        ' SetMonthlyPayrollBasicData: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.MonthlyPayrollPersistence.vb).
         Private Sub SetMonthlyPayrollBasicData(ByVal Employee As Entities.Employee, _
                                                ByVal PayrollMonth As Entities.PayrollMonth, _
                                                ByVal MonthlyPayroll As Entities.MonthlyPayroll)
@@ -3909,7 +3909,7 @@ Namespace Daltedex.Business.PR
         End Sub
 
 
-        ' SetMonthlyPayrollCalculationData: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.15.vb).
+        ' SetMonthlyPayrollCalculationData: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.MonthlyPayrollPersistence.vb).
         Private Sub SetMonthlyPayrollCalculationData(ByVal Employee As Entities.Employee, _
                                                      ByVal PayrollMonth As Entities.PayrollMonth, _
                                                      ByVal MonthlyPayroll As Entities.MonthlyPayroll)
@@ -3948,7 +3948,7 @@ Namespace Daltedex.Business.PR
         End Sub
 
 
-        ' SetMonthlyPayrollVactionData: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.13.vb).
+        ' SetMonthlyPayrollVactionData: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.MonthlyPayrollVacations.vb).
         ''' <summary>
         ''' Fills every figure of the row for the payroll period, ending early only when a
         ''' termination date extends it as described below.
@@ -3987,14 +3987,14 @@ Namespace Daltedex.Business.PR
         End Sub
 
 
-        ' ValidateInsertMonthlyPayrollTaxCalculation: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.11.vb).
+        ' ValidateInsertMonthlyPayrollTaxCalculation: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.MonthlyPayrollTaxCalculation.vb).
         Private Sub ValidateInsertMonthlyPayrollTaxCalculation(ByVal Entity As MonthlyPayrollTaxCalculation)
             ValidateRequiredFields(Entity)
             ValidateMonthlyPayrollTaxCalculation(Entity)
         End Sub
 
 
-        ' ValidateInsertMonthlyPayrollVacation: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.13.vb).
+        ' ValidateInsertMonthlyPayrollVacation: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.MonthlyPayrollVacations.vb).
         Private Sub ValidateInsertMonthlyPayrollVacation(ByVal MonthlyPayrollVacation As MonthlyPayrollVacation)
 
             ValidateMonthlyPayrollVacation(MonthlyPayrollVacation)
@@ -4009,7 +4009,7 @@ Namespace Daltedex.Business.PR
         End Sub
 
 
-        ' ValidateMonthlyPayroll: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.15.vb).
+        ' ValidateMonthlyPayroll: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.MonthlyPayrollPersistence.vb).
         Private Sub ValidateMonthlyPayroll(ByVal MonthlyPayroll As MonthlyPayroll)
             ' An empty string is rejected in the same way as Nothing.
             If String.IsNullOrEmpty(MonthlyPayroll.ClusterCode) Then Throw New RequiredFieldException(GetPropertyName(Of MonthlyPayroll, String)(Function(T) T.ClusterCode))
@@ -4020,7 +4020,7 @@ Namespace Daltedex.Business.PR
         End Sub
 
 
-        ' ValidateUpdateMonthlyPayrollVacation: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.13.vb).
+        ' ValidateUpdateMonthlyPayrollVacation: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.MonthlyPayrollVacations.vb).
         Private Sub ValidateUpdateMonthlyPayrollVacation(ByVal MonthlyPayrollVacation As MonthlyPayrollVacation)
 
             ValidateMonthlyPayrollVacation(MonthlyPayrollVacation)
@@ -4028,7 +4028,7 @@ Namespace Daltedex.Business.PR
         End Sub
 
 
-        ' GetAccumulatedActualBasicSalary: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.8.vb).
+        ' GetAccumulatedActualBasicSalary: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.DeductionsAndTaxableIncome.vb).
     Private Function GetAccumulatedActualBasicSalary(Employee As Entities.Employee, PayrollMonth As Entities.PayrollMonth, EmployeeMonthlyPayroll As Entities.MonthlyPayroll) As Decimal
         Dim MonthlyPayrollQuery As IQueryable(Of Entities.MonthlyPayroll) = GetMonthlyPayrolls(PayrollMonth.ClusterCode, PayrollMonth.PropertyCode)
         ' Only earlier months of the same calendar year are summed. The current month is added
@@ -4044,7 +4044,7 @@ Namespace Daltedex.Business.PR
     End Function
 
 
-        ' GetAccumulatedAllowances: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.9.vb).
+        ' GetAccumulatedAllowances: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.TaxableIncomeAndExemptions.vb).
     Private Function GetAccumulatedAllowances(ByVal Employee As Entities.Employee, ByVal PayrollMonth As Entities.PayrollMonth, ByVal EmployeeMonthlyPayroll As Entities.MonthlyPayroll, ByVal Recurring As Boolean) As Decimal
 
         Dim EmployeeAllowances = GetST.GetAllowances(Employee.ClusterCode, Employee.PropertyCode)
@@ -4074,7 +4074,7 @@ Namespace Daltedex.Business.PR
     End Function
 
 
-        ' GetAddedEmployeeVacations: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.13.vb).
+        ' GetAddedEmployeeVacations: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.MonthlyPayrollVacations.vb).
         Public Function GetAddedEmployeeVacations(ByVal EmployeeVacations As List(Of EmployeeVacation)) As Decimal
 
             Dim Added As Decimal
@@ -4092,7 +4092,7 @@ Namespace Daltedex.Business.PR
         End Function
 
 
-        ' GetBonusSalaryTaxShare: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.9.vb).
+        ' GetBonusSalaryTaxShare: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.TaxableIncomeAndExemptions.vb).
     Private Function GetBonusSalaryTaxShare(ByVal Employee As Entities.Employee, ByVal PayrollMonth As Entities.PayrollMonth, ByVal EmployeeMonthlyPayroll As Entities.MonthlyPayroll, ByVal MinimumBonusMonth As Integer?, ByVal BonusSalaryAllowance As Entities.Allowance) As Decimal
 
         Dim NotEligible As Integer
@@ -4146,14 +4146,14 @@ Namespace Daltedex.Business.PR
     End Function
 
 
-        ' GetEmployeeIndemnitySalary: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.15.vb).
+        ' GetEmployeeIndemnitySalary: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.MonthlyPayrollPersistence.vb).
         Public Function GetEmployeeIndemnitySalary(ByVal Employee As Entities.Employee, _
                                                    ByVal PayMonth As String) As Decimal
             Return GetEmployeeSalary(Employee, PayMonth, "IND")
         End Function
 
 
-        ' GetEmployeePreviousMonthsCount: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.19.vb).
+        ' GetEmployeePreviousMonthsCount: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.SocialSecurityShareAmounts.vb).
         ''' <summary>
         ''' This counts payroll records of the same calendar year with an earlier month, so a
         ''' January payroll gives 0. Several records in one month each add to the count.
@@ -4175,7 +4175,7 @@ Namespace Daltedex.Business.PR
         End Function
 
 
-        ' GetTakenEmployeeVacations: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.13.vb).
+        ' GetTakenEmployeeVacations: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.MonthlyPayrollVacations.vb).
         Public Function GetTakenEmployeeVacations(ByVal EmployeeVacations As List(Of EmployeeVacation)) As Decimal
 
             Dim FirstTakenVacations As List(Of EmployeeVacation) = EmployeeVacations.Where(AddressOf TakenVacationFilter1).ToList()
@@ -4203,7 +4203,7 @@ Namespace Daltedex.Business.PR
         End Sub
 
 
-        ' ValidateInsertMonthlyPayroll: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.15.vb).
+        ' ValidateInsertMonthlyPayroll: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.MonthlyPayrollPersistence.vb).
         Private Sub ValidateInsertMonthlyPayroll(ByVal MonthlyPayroll As Entities.MonthlyPayroll)
 
             Dim CheckMonthlyPayroll As Entities.MonthlyPayroll = GetEmployeeMonthlyPayroll(MonthlyPayroll.ClusterCode, _
@@ -4219,19 +4219,19 @@ Namespace Daltedex.Business.PR
         End Sub
 
 
-        ' ValidateInsertMonthlyPayrollBankTransfer: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.17.vb).
+        ' ValidateInsertMonthlyPayrollBankTransfer: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.DueSalaryAndBankTransfers.vb).
         Private Sub ValidateInsertMonthlyPayrollBankTransfer(ByVal MonthlyPayrollBankTransfer As MonthlyPayrollBankTransfer)
             ValidateMonthlyPayrollBankTransfer(MonthlyPayrollBankTransfer)
         End Sub
 
 
-        ' ValidateMonthlyPayrollTaxCalculation: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.11.vb).
+        ' ValidateMonthlyPayrollTaxCalculation: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.MonthlyPayrollTaxCalculation.vb).
         Private Sub ValidateMonthlyPayrollTaxCalculation(ByVal Entity As MonthlyPayrollTaxCalculation)
 
         End Sub
 
 
-        ' ValidateMonthlyPayrollVacation: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.13.vb).
+        ' ValidateMonthlyPayrollVacation: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.MonthlyPayrollVacations.vb).
         Private Sub ValidateMonthlyPayrollVacation(ByVal MonthlyPayrollVacation As MonthlyPayrollVacation)
 
             ' All five key fields must be non-empty. The checks stop at the first missing one.
@@ -4258,7 +4258,7 @@ Namespace Daltedex.Business.PR
         End Sub
 
 
-        ' ValidateRequiredFields: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.11.vb).
+        ' ValidateRequiredFields: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.MonthlyPayrollTaxCalculation.vb).
         Private Sub ValidateRequiredFields(ByVal Entity As MonthlyPayrollTaxCalculation)
             ' Checks run in order and stop at the first empty field. The exception carries that
             ' property's name.
@@ -4270,7 +4270,7 @@ Namespace Daltedex.Business.PR
         End Sub
 
 
-        ' GetBonusSalaryRules: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.4.vb).
+        ' GetBonusSalaryRules: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.AutoCreditDeductionAndIndemnity.vb).
         Private Function GetBonusSalaryRules(ByVal ClusterCode As String, ByVal PropertyCode As String) As IQueryable(Of BonusSalaryRule)
             Dim BonusSalaryRulePrst = New Persistence.DBContext.BonusSalaryRulePrst(DataContext)
             Return (From X In BonusSalaryRulePrst.GetAll Where X.ClusterCode = ClusterCode AndAlso X.PropertyCode = PropertyCode)
@@ -4299,7 +4299,7 @@ Namespace Daltedex.Business.PR
         End Sub
 
 
-        ' ValidateMonthlyPayrollBankTransfer: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.17.vb).
+        ' ValidateMonthlyPayrollBankTransfer: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.DueSalaryAndBankTransfers.vb).
         ''' <summary>
         ''' Checks run in this order, and the first empty field is the one reported. Only these key
         ''' strings are checked here.
@@ -4546,7 +4546,7 @@ Namespace Daltedex.Business.PR
         End Sub
 
 
-        ' CreateEmployeesBasicDetailsView: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.32.vb).
+        ' CreateEmployeesBasicDetailsView: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.EmployeesBasicDetails.vb).
         Private Function CreateEmployeesBasicDetailsView(EmployeesQry As IQueryable(Of Employee)) As List(Of Raldano.Daltedex.Entities.Extensions.Views.HR.EmployeeProfile.BasicDetails)
 
             ' The projection is part of the query, so nothing is read until ToList runs it.
@@ -4664,7 +4664,7 @@ Namespace Daltedex.Business.PR
         End Function
 
 
-        ' GetEmployeesForOvertimesheet: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.33.vb).
+        ' GetEmployeesForOvertimesheet: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.LaborSheets.vb).
         ''' <summary>
         ''' Returns a query, not a list, so later filters still run in the database. An employee
         ''' qualifies only if OvertimeDate falls inside the employment window and the currency
@@ -4686,7 +4686,7 @@ Namespace Daltedex.Business.PR
         End Function
 
 
-        ' GetEmployeesForSheets: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.32.vb).
+        ' GetEmployeesForSheets: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.EmployeesBasicDetails.vb).
         Private Function GetEmployeesForSheets(ClusterCode As String, PropertyCode As String, UserID As String,
                                       CurrencyCode As String, EmployeeTypesList As List(Of String), EmployeeStateCode As String) As IQueryable(Of Employee)
 
@@ -4841,7 +4841,7 @@ Namespace Daltedex.Business.PR
         End Function
 
 
-        ' TransactionwithinEmployeeWorkInterval: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.32.vb).
+        ' TransactionwithinEmployeeWorkInterval: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.EmployeesBasicDetails.vb).
         Private Function TransactionwithinEmployeeWorkInterval(ClusterCode As String, PropertyCode As String, TransactionDate As String, EmployeeNumber As String) As Boolean
 
             '  check that the transaction date is between employee work interval 
@@ -4882,7 +4882,7 @@ Namespace Daltedex.Business.PR
         End Sub
 
 
-        ' GetActiveEmployeeBanks: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.17.vb).
+        ' GetActiveEmployeeBanks: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.DueSalaryAndBankTransfers.vb).
         ''' <summary>
         ''' Inactive bank records are left out. An employee without active banks gets an empty list,
         ''' not Nothing.
@@ -4897,7 +4897,7 @@ Namespace Daltedex.Business.PR
         End Function
 
 
-        ' GetCalculatedFixedIncomeTaxAllowances: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.11.vb).
+        ' GetCalculatedFixedIncomeTaxAllowances: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.MonthlyPayrollTaxCalculation.vb).
         Private Function GetCalculatedFixedIncomeTaxAllowances(ByVal EmployeeMonthlyPayroll As MonthlyPayroll, ByVal BonusSalarySetup As BonusSalarySetup,
                                                                ByVal BonusSalaryAllowance As Allowance) As Decimal
             ' Sums FixedValue plus FixedTaxableValue of each selected allowance. For example, 1000
@@ -4924,7 +4924,7 @@ Namespace Daltedex.Business.PR
         End Function
 
 
-        ' GetEmployees: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.32.vb).
+        ' GetEmployees: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.EmployeesBasicDetails.vb).
         Private Function GetEmployees(ClusterCode As String, PropertyCode As String, UserID As String,
                                       CurrencyCode As String, EmployeeTypesList As List(Of String), EmployeeStateCode As String, IncludeArchived As Boolean) As IQueryable(Of Employee)
 
@@ -4950,7 +4950,7 @@ Namespace Daltedex.Business.PR
         End Function
 
 
-        ' GetIncomeTaxAmount: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.10.vb).
+        ' GetIncomeTaxAmount: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.IncomeTax.vb).
         Private Function GetIncomeTaxAmount(ByVal Employee As Daltedex.Entities.Employee, _
                                             ByVal PayrollMonth As Daltedex.Entities.PayrollMonth, _
                                             ByVal EmployeeMonthlyPayroll As Daltedex.Entities.MonthlyPayroll, _
@@ -5052,7 +5052,7 @@ Namespace Daltedex.Business.PR
         End Function
 
 
-        ' GetIndemnityRulesByOccupation: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.5.vb).
+        ' GetIndemnityRulesByOccupation: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.IndemnityRulesAndCalculationViews.vb).
         Private Function GetIndemnityRulesByOccupation(IndemnityRules As IQueryable(Of Entities.IndemnityRule), OccupationCode As String, AccrualIndemnity As Boolean) As DataTable
 
             Dim dt As New DataTable
@@ -5108,7 +5108,7 @@ Namespace Daltedex.Business.PR
         End Function
 
 
-        ' GetIndemnityVacationDays: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.5.vb).
+        ' GetIndemnityVacationDays: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.IndemnityRulesAndCalculationViews.vb).
         ''' <summary>
         ''' Returns the vacation days in the range beyond the indemnity-related entitlement; the
         ''' result can be negative when fewer days were taken than accrued.
@@ -5176,7 +5176,7 @@ Namespace Daltedex.Business.PR
         End Function
 
 
-        ' InsertMonthlyPayrollTaxCalculationForIncomeTax: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.11.vb).
+        ' InsertMonthlyPayrollTaxCalculationForIncomeTax: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.MonthlyPayrollTaxCalculation.vb).
         Private Sub InsertMonthlyPayrollTaxCalculationForIncomeTax(ByVal EmployeeMonthlyPayroll As MonthlyPayroll,
                                    ByVal RecordDescription As String, ByVal IncomeTax As Decimal, ByVal RecordType As String, ByVal Commit As Boolean)
 
@@ -5187,7 +5187,7 @@ Namespace Daltedex.Business.PR
 
         End Sub
 
-        ' GetEmployeeBasicSalaryByPayrollMonth: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.32.vb).
+        ' GetEmployeeBasicSalaryByPayrollMonth: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.EmployeesBasicDetails.vb).
         Private Function GetEmployeeBasicSalaryByPayrollMonth(ClusterCode As String, PropertyCode As String, PayMonth As String, EmployeeNumber As String) As Decimal
 
             Dim EmployeeDetails = Me.GetHR.GetEmployee(ClusterCode, PropertyCode, EmployeeNumber)

@@ -73,7 +73,7 @@ Namespace Daltedex.Business.TK
         End Sub
 
 
-        ' DeleteTkAttendenceRecord: as in the Bayan line (008_Raldano/src/Bayan/Business/TK/TK.14.vb).
+        ' DeleteTkAttendenceRecord: as in the Bayan line (008_Raldano/src/Bayan/Business/TK/TK.DeleteAttendanceRecord.vb).
         Private Sub DeleteTkAttendenceRecord(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal EmployeeNumber As String, ByVal TransTypeCode As String, ByVal StartDate As Date, ByVal Commit As Boolean)
 
             Dim TKDailySheet As TKDailySheet
@@ -175,7 +175,7 @@ Namespace Daltedex.Business.TK
         End Function
 
 
-        ' GetAdjustedEndDate: as in the Bayan line (008_Raldano/src/Bayan/Business/TK/TK.5.vb).
+        ' GetAdjustedEndDate: as in the Bayan line (008_Raldano/src/Bayan/Business/TK/TK.EmployeeTKRecordHelpers.vb).
     ''' <summary>
     ''' End = earliest record start in the day + shift working hours + GetTotalGaps minutes. For
     ''' example, a 07:00 start with hours shown as "8:30" and 15 gap minutes gives 15:45. With no
@@ -217,7 +217,7 @@ Namespace Daltedex.Business.TK
     End Function
 
 
-        ' GetDegreesArray: as in the Bayan line (008_Raldano/src/Bayan/Business/TK/TK.7.VB).
+        ' GetDegreesArray: as in the Bayan line (008_Raldano/src/Bayan/Business/TK/TK.AllowanceDeductionAndDegreeArrays.vb).
     Public Function GetDegreesArray(ClusterCode As String, SessionID As String) As System.Linq.IQueryable(Of DegreesArray)
         Dim pst As New DegreesArrayPrst(DataContext)
         Dim nQuery = From i In pst.GetAll
@@ -242,7 +242,7 @@ Namespace Daltedex.Business.TK
         End Function
 
 
-        ' GetEmployeeOpenedAttendanceTKRecord: as in the Bayan line (008_Raldano/src/Bayan/Business/TK/TK.5.vb).
+        ' GetEmployeeOpenedAttendanceTKRecord: as in the Bayan line (008_Raldano/src/Bayan/Business/TK/TK.EmployeeTKRecordHelpers.vb).
     Private Function GetEmployeeOpenedAttendanceTKRecord(ClusterCode As String, PropertyCode As String, EmployeeNumber As String) As TKRecord
         Dim Result As IQueryable(Of TKRecord) = (From Record As TKRecord In New TKRecordPrst(DataContext).GetAll() Where Record.ClusterCode = ClusterCode AndAlso Record.PropertyCode = PropertyCode AndAlso Record.EmployeeNumber = EmployeeNumber AndAlso Record.Closed = False AndAlso (Record.TransTypeCode = "A" Or Record.TransTypeCode = "L"))
 
@@ -256,7 +256,7 @@ Namespace Daltedex.Business.TK
     End Function
 
 
-        ' GetEmployeeTKRecord: as in the Bayan line (008_Raldano/src/Bayan/Business/TK/TK.5.vb).
+        ' GetEmployeeTKRecord: as in the Bayan line (008_Raldano/src/Bayan/Business/TK/TK.EmployeeTKRecordHelpers.vb).
     Private Function GetEmployeeTKRecord(ClusterCode As String, PropertyCode As String, EmployeeNumber As String, TransTypeCode As String, StartDate As DateTime) As TKRecord
         ' SingleOrDefault returns Nothing when no record matches and throws when more than one
         ' does.
@@ -265,7 +265,7 @@ Namespace Daltedex.Business.TK
     End Function
 
 
-        ' GetEndDateOfLastRecord: as in the Bayan line (008_Raldano/src/Bayan/Business/TK/TK.20.vb).
+        ' GetEndDateOfLastRecord: as in the Bayan line (008_Raldano/src/Bayan/Business/TK/TK.OpenedAndNewRecords.vb).
         ''' <summary>
         ''' Returns the end date of the first stored record for this employee and transaction type
         ''' that starts on or after StartDate and ends after it. Open records are excluded.
@@ -294,7 +294,7 @@ Namespace Daltedex.Business.TK
         End Function
 
 
-        ' HandleActatekInterfaceRecords: as in the Bayan line (008_Raldano/src/Bayan/Business/TK/TK.18.vb).
+        ' HandleActatekInterfaceRecords: as in the Bayan line (008_Raldano/src/Bayan/Business/TK/TK.BuiltInInterfaceReaders.vb).
     Private Function HandleActatekInterfaceRecords(ClusterCode As String, PropertyCode As String, TheInterface As Entities.TKInterface, TKSummaryList As List(Of TKSummary), TKRecordsList As List(Of TKRecords)) As Boolean
         Log.WriteEntry("Start")
         Dim TheIn As String = TheInterface.InRecordCode
@@ -348,7 +348,7 @@ Namespace Daltedex.Business.TK
     End Function
 
 
-        ' HandleFRGInterfaceRecords: as in the Bayan line (008_Raldano/src/Bayan/Business/TK/TK.18.vb).
+        ' HandleFRGInterfaceRecords: as in the Bayan line (008_Raldano/src/Bayan/Business/TK/TK.BuiltInInterfaceReaders.vb).
     Private Function HandleFRGInterfaceRecords(ClusterCode As String, PropertyCode As String, TheInterface As Entities.TKInterface, TKSummaryList As List(Of TKSummary), TKRecordsList As List(Of TKRecords)) As Boolean
         Log.WriteEntry("Start")
         Dim TheIn As String = TheInterface.InRecordCode
@@ -400,7 +400,7 @@ Namespace Daltedex.Business.TK
     End Function
 
 
-        ' HandleMFGInterfaceRecords: as in the Bayan line (008_Raldano/src/Bayan/Business/TK/TK.18.vb).
+        ' HandleMFGInterfaceRecords: as in the Bayan line (008_Raldano/src/Bayan/Business/TK/TK.BuiltInInterfaceReaders.vb).
     ''' <summary>
     ''' Reads in/out punches from the tEnter table, from an Access file or from SQL Server depending
     ''' on SQLInterface. Returns False only when the connection fails; rows that fail are logged and
@@ -500,7 +500,7 @@ Namespace Daltedex.Business.TK
     End Function
 
 
-        ' HandleNGAInterfaceRecords: as in the Bayan line (008_Raldano/src/Bayan/Business/TK/TK.19.vb).
+        ' HandleNGAInterfaceRecords: as in the Bayan line (008_Raldano/src/Bayan/Business/TK/TK.NGAAndUserDefinedInterfaces.vb).
         ''' <summary>
         ''' Picks punches by their function key matching the interface's in or out code, whatever
         ''' the terminal. No device is passed on.
@@ -549,7 +549,7 @@ Namespace Daltedex.Business.TK
         End Function
 
 
-        ' HandleNGAInterfaceRecordsUsingDeviceDirection: as in the Bayan line (008_Raldano/src/Bayan/Business/TK/TK.19.vb).
+        ' HandleNGAInterfaceRecordsUsingDeviceDirection: as in the Bayan line (008_Raldano/src/Bayan/Business/TK/TK.NGAAndUserDefinedInterfaces.vb).
         ''' <summary>
         ''' Reads access-control punches for the cluster's in/out terminals and takes each punch's
         ''' direction from its terminal, not from its function key. Returns False only when the
@@ -611,7 +611,7 @@ Namespace Daltedex.Business.TK
         End Function
 
 
-        ' HandleTRDInterfaceRecords: as in the Bayan line (008_Raldano/src/Bayan/Business/TK/TK.18.vb).
+        ' HandleTRDInterfaceRecords: as in the Bayan line (008_Raldano/src/Bayan/Business/TK/TK.BuiltInInterfaceReaders.vb).
     Private Function HandleTRDInterfaceRecords(ClusterCode As String, PropertyCode As String, TheInterface As Entities.TKInterface, TKSummaryList As List(Of TKSummary), TKRecordsList As List(Of TKRecords)) As Boolean
         Log.WriteEntry("Start")
         Dim TheIn As String = TheInterface.InRecordCode
@@ -660,7 +660,7 @@ Namespace Daltedex.Business.TK
     End Function
 
 
-        ' HandleTapsCommInterfaceRecords: as in the Bayan line (008_Raldano/src/Bayan/Business/TK/TK.18.vb).
+        ' HandleTapsCommInterfaceRecords: as in the Bayan line (008_Raldano/src/Bayan/Business/TK/TK.BuiltInInterfaceReaders.vb).
     Private Function HandleTapsCommInterfaceRecords(ClusterCode As String, PropertyCode As String, TheInterface As Entities.TKInterface, TKSummaryList As List(Of TKSummary), TKRecordsList As List(Of TKRecords)) As Boolean
         Log.WriteEntry("Start")
         Dim TheIn As String = TheInterface.InRecordCode
@@ -713,7 +713,7 @@ Namespace Daltedex.Business.TK
     End Function
 
 
-        ' ISEmployeeAllowToSwipeIn: as in the Bayan line (008_Raldano/src/Bayan/Business/TK/TK.5.vb).
+        ' ISEmployeeAllowToSwipeIn: as in the Bayan line (008_Raldano/src/Bayan/Business/TK/TK.EmployeeTKRecordHelpers.vb).
     Private Function ISEmployeeAllowToSwipeIn(Employee As Employee, TKDate As DateTime, Device As TKDevice) As Boolean
 
         ' The device's location must list the employee's cluster and property.
@@ -735,7 +735,7 @@ Namespace Daltedex.Business.TK
     End Function
 
 
-        ' ProcessBuildInRecord: as in the Bayan line (008_Raldano/src/Bayan/Business/TK/TK.21.vb).
+        ' ProcessBuildInRecord: as in the Bayan line (008_Raldano/src/Bayan/Business/TK/TK.DevicesAndRecordProcessing.vb).
         ''' <summary>
         ''' Returns False when the date, employee or device check fails. The failure is then only
         ''' recorded in TKSummaryList under TKRecordString. Returns True once the punch has been
@@ -785,7 +785,7 @@ Namespace Daltedex.Business.TK
         End Function
 
 
-        ' SetRulesUnitIDsList: as in the Bayan line (008_Raldano/src/Bayan/Business/TK/TK.2.vb).
+        ' SetRulesUnitIDsList: as in the Bayan line (008_Raldano/src/Bayan/Business/TK/TK.AdminUnitsAndLookups.vb).
         Private Function SetRulesUnitIDsList(ByVal UnitIDPrm As Integer, ByVal ClusterCode As String, PropertyCode As String, UserID As Integer) As List(Of Int32)
             SetUnitIDsList(UnitIDPrm)
             Dim tmp = New Business.ST.ST(DataContext).GetAdminUnitsByUserID(ClusterCode, PropertyCode, UserID).Select(Function(i) i.UnitID).ToList
@@ -795,7 +795,7 @@ Namespace Daltedex.Business.TK
         End Function
 
 
-        ' SetUnitIDsList: as in the Bayan line (008_Raldano/src/Bayan/Business/TK/TK.2.vb).
+        ' SetUnitIDsList: as in the Bayan line (008_Raldano/src/Bayan/Business/TK/TK.AdminUnitsAndLookups.vb).
         ''' <summary>
         ''' Recursively adds only leaf units under UnitIDPrm; a unit with children is never added
         ''' itself. Example: 1 has children 2 (leaf) and 3, and 3 has child 4, so 2 and 4 are added.
@@ -814,7 +814,7 @@ Namespace Daltedex.Business.TK
         End Sub
 
 
-        ' UpdateTKRecord: as in the Bayan line (008_Raldano/src/Bayan/Business/TK/TK.5.vb).
+        ' UpdateTKRecord: as in the Bayan line (008_Raldano/src/Bayan/Business/TK/TK.EmployeeTKRecordHelpers.vb).
     Private Sub UpdateTKRecord(TkRecord As TKRecord, TransTypeCode As String, StartTime As DateTime, EndTime As Nullable(Of DateTime), StartDeviceNumber As Nullable(Of Integer), EndDeviceNumber As Nullable(Of Integer), VacationTypeCode As String, MaximumHoursAutoClosed As Boolean, AutoClosed As Boolean, Commit As Boolean)
 
         Select Case TransTypeCode
@@ -913,7 +913,7 @@ Namespace Daltedex.Business.TK
         End Function
 
 
-        ' GetEmployeeStartDateFromTKRecord: as in the Bayan line (008_Raldano/src/Bayan/Business/TK/TK.5.vb).
+        ' GetEmployeeStartDateFromTKRecord: as in the Bayan line (008_Raldano/src/Bayan/Business/TK/TK.EmployeeTKRecordHelpers.vb).
     Private Function GetEmployeeStartDateFromTKRecord(clusterCode As String, propertyCode As String, employeeNumber As String, fromDate As DateTime, toDate As DateTime) As Nullable(Of DateTime)
         Dim tkRecord As TKRecord
         Dim q = GetEmployeeTKRecordsbyInterval(clusterCode, propertyCode, employeeNumber, fromDate, toDate)
@@ -927,14 +927,14 @@ Namespace Daltedex.Business.TK
     End Function
 
 
-        ' GetInDevices: as in the Bayan line (008_Raldano/src/Bayan/Business/TK/TK.21.vb).
+        ' GetInDevices: as in the Bayan line (008_Raldano/src/Bayan/Business/TK/TK.DevicesAndRecordProcessing.vb).
         Private Function GetInDevices(ClusterCode As String) As List(Of TKDevice)
             Dim InOutDeviceNumbers As List(Of TKDevice) = (From s In GetTKDevices(ClusterCode) Where s.DirectionCode = "E").ToList
             Return InOutDeviceNumbers
         End Function
 
 
-        ' GetInOutDevices: as in the Bayan line (008_Raldano/src/Bayan/Business/TK/TK.21.vb).
+        ' GetInOutDevices: as in the Bayan line (008_Raldano/src/Bayan/Business/TK/TK.DevicesAndRecordProcessing.vb).
         Private Function GetInOutDevices(ClusterCode As String) As List(Of TKDevice)
             ' Devices with direction "E" or "X"; GetInDevices and GetOutDevices below each keep
             ' one of the two codes.
@@ -943,14 +943,14 @@ Namespace Daltedex.Business.TK
         End Function
 
 
-        ' GetOutDevices: as in the Bayan line (008_Raldano/src/Bayan/Business/TK/TK.21.vb).
+        ' GetOutDevices: as in the Bayan line (008_Raldano/src/Bayan/Business/TK/TK.DevicesAndRecordProcessing.vb).
         Private Function GetOutDevices(ClusterCode As String) As List(Of TKDevice)
             Dim InOutDeviceNumbers As List(Of TKDevice) = (From s In GetTKDevices(ClusterCode) Where s.DirectionCode = "X").ToList
             Return InOutDeviceNumbers
         End Function
 
 
-        ' ProcessTKRecord: as in the Bayan line (008_Raldano/src/Bayan/Business/TK/TK.21.vb).
+        ' ProcessTKRecord: as in the Bayan line (008_Raldano/src/Bayan/Business/TK/TK.DevicesAndRecordProcessing.vb).
         Private Sub ProcessTKRecord(ByRef TKRecordsList As List(Of TKRecords), PropertyCode As String, TKNumber As String, EmployeeNumber As String, StartDate As Date, EndDate As Date, StartDeviceNumber As String, EndDeviceNumber As String, ClusterCode As String, RecordType As String, IsFullRecord As Boolean, InRecordCode As String, OutRecordCode As String, TKInterfacesLeaves As List(Of TKInterfaceLeaf), DefaultDateOutToDateIn As Boolean, TKSummaryList As List(Of TKSummary), TKRecordString As String)
             'define the new Tk Record
             Dim NewTKRecord As New TKRecords
@@ -1034,7 +1034,7 @@ Namespace Daltedex.Business.TK
         End Sub
 
 
-        ' ValidateDate: as in the Bayan line (008_Raldano/src/Bayan/Business/TK/TK.17.vb).
+        ' ValidateDate: as in the Bayan line (008_Raldano/src/Bayan/Business/TK/TK.InterfaceValidation.vb).
     ''' <summary>
     ''' Checks only that the date string parses exactly in the given format. Both must be non-empty.
     ''' </summary>
@@ -1076,7 +1076,7 @@ Namespace Daltedex.Business.TK
     End Function
 
 
-        ' ValidateDeviceByDeviceNumber: as in the Bayan line (008_Raldano/src/Bayan/Business/TK/TK.17.vb).
+        ' ValidateDeviceByDeviceNumber: as in the Bayan line (008_Raldano/src/Bayan/Business/TK/TK.InterfaceValidation.vb).
     Private Function ValidateDeviceByDeviceNumber(ByVal ClusterCode As String, _
         ByVal PropertyCode As String, _
         ByVal DeviceNumber As String, _
@@ -1113,7 +1113,7 @@ Namespace Daltedex.Business.TK
     End Function
 
 
-        ' ValidateEmployeeByTKNumber: as in the Bayan line (008_Raldano/src/Bayan/Business/TK/TK.17.vb).
+        ' ValidateEmployeeByTKNumber: as in the Bayan line (008_Raldano/src/Bayan/Business/TK/TK.InterfaceValidation.vb).
     Private Function ValidateEmployeeByTKNumber(ByVal ClusterCode As String, _
         ByVal PropertyCode As String, _
         ByVal TKNumber As String, _
@@ -1201,7 +1201,7 @@ Namespace Daltedex.Business.TK
         End Sub
 
 
-        ' GetTkNewRecord: as in the Bayan line (008_Raldano/src/Bayan/Business/TK/TK.20.vb).
+        ' GetTkNewRecord: as in the Bayan line (008_Raldano/src/Bayan/Business/TK/TK.OpenedAndNewRecords.vb).
         Private Function GetTkNewRecord(ClusterCode As String, PropertyCode As String, TKNumber As String, EmployeeNumber As String, StartDate As Date, EndDate As Date,
                                         StartDeviceNumber As String, EndDeviceNumber As String, RecordType As String, InRecordCode As String, OutRecordCode As String,
                                         TKInterfacesLeaves As List(Of TKInterfaceLeaf), IsFullRecord As Boolean, DefaultDateOutToDateIn As Boolean, ByRef Leave As Boolean) As TKRecords
@@ -1280,7 +1280,7 @@ Namespace Daltedex.Business.TK
         End Function
 
 
-        ' ValidateAttendaceNotFullRecords: as in the Bayan line (008_Raldano/src/Bayan/Business/TK/TK.17.vb).
+        ' ValidateAttendaceNotFullRecords: as in the Bayan line (008_Raldano/src/Bayan/Business/TK/TK.InterfaceValidation.vb).
     ''' <summary>
     ''' Check the last in-record of the employee 
     ''' </summary>
@@ -1405,7 +1405,7 @@ Namespace Daltedex.Business.TK
     End Function
 
 
-        ' ValidateLeaveNotFullRecords: as in the Bayan line (008_Raldano/src/Bayan/Business/TK/TK.17.vb).
+        ' ValidateLeaveNotFullRecords: as in the Bayan line (008_Raldano/src/Bayan/Business/TK/TK.InterfaceValidation.vb).
     ''' <summary>
     ''' Like the attendance check, but the open record can be narrowed by transaction type, and a
     ''' record with no open record is always rejected.
@@ -1541,7 +1541,7 @@ Namespace Daltedex.Business.TK
         End Function
 
 
-        ' HandleDelimiteredInterface: as in the Bayan line (008_Raldano/src/Bayan/Business/TK/TK.19.vb).
+        ' HandleDelimiteredInterface: as in the Bayan line (008_Raldano/src/Bayan/Business/TK/TK.NGAAndUserDefinedInterfaces.vb).
         ''' <summary>
         ''' The fields below are declared outside the loop, so a value not set on a line keeps its
         ''' earlier value. OutDate stays New Date unless the layout has a DateOut field. Fields are
@@ -1758,7 +1758,7 @@ Namespace Daltedex.Business.TK
         End Sub
 
 
-        ' ValidateEmployeeByEmployeeNumber: as in the Bayan line (008_Raldano/src/Bayan/Business/TK/TK.17.vb).
+        ' ValidateEmployeeByEmployeeNumber: as in the Bayan line (008_Raldano/src/Bayan/Business/TK/TK.InterfaceValidation.vb).
     ''' <summary>
     ''' Returns False after writing an "Invalid" summary entry when the number is empty or has no
     ''' usable profile.

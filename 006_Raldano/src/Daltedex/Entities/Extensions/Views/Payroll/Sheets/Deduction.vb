@@ -5,7 +5,7 @@ Namespace Daltedex.Entities.Extensions.Views.Payroll.Sheets
         ''' Never created in this class; may be Nothing, as may each value.
         ''' </summary>
         Public Property DeductionList As Dictionary(Of String, Decimal?)
-        ' Filled by 003_Raldano/src/Daltedex/Business/PR/PR.29.vb (CreateDeductionSheet).
+        ' Filled by 003_Raldano/src/Daltedex/Business/PR/PR.DeductionSheet.vb (CreateDeductionSheet).
         Public Property ForMonth As String
         Public Property FullName As String
         Public Property DeductionCode As String
