@@ -14,7 +14,7 @@ Imports Xunit
 Imports SalaryIncrease = Raldano.Bayan.Entities.Extensions.Views.Payroll.Sheets.SalaryIncrease
 
 ''' <summary>
-''' The first commit's operations that the Bayan contracts now declare, or whose stubs now reach
+''' The operations that the Bayan contracts declare, or whose contract members call
 ''' their body, called through the contract on the service class as the host creates it.
 ''' </summary>
 Public Class JoinedOperationsTests

@@ -11,9 +11,9 @@ Imports PRService = Raldano.Daltedex.Business.PR.PR
 Imports TKService = Raldano.Daltedex.Business.TK.TK
 
 ''' <summary>
-''' The first commit's bodies that the contracts now reach, each called through its contract on the
+''' The business bodies that the contracts reach, each called through its contract on the
 ''' service as the host creates it: the device swipe and the other TK operations of ITK, and the IHR
-''' and IPR operations whose stub now calls the body the line holds.
+''' and IPR operations whose contract member calls the body the line holds.
 ''' </summary>
 Public Class JoinedOperationsTests
 

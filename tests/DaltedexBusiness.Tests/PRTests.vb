@@ -4,8 +4,8 @@ Imports PRService = Raldano.Daltedex.Business.PR.PR
 
 ''' <summary>
 ''' The payroll jobs through the Daltedex PR service. The operations that start a whole month's
-''' calculation (StartPayrollCalculation, RequestPayrollCalculation) have no first-commit body and
-''' no caller; an employee's payroll is calculated by the first commit's
+''' calculation (StartPayrollCalculation, RequestPayrollCalculation) have no body and no caller;
+''' an employee's payroll is calculated by
 ''' PrepareEmployeeTerminationCalculation and StartEmployeeTerminationCalculation.
 ''' </summary>
 Public Class PRTests
