@@ -2,7 +2,7 @@ Imports System.Runtime.CompilerServices
 Imports Raldano.Bayan.Business.Reports.ReportViews
 Imports BuiltInPayslip = Raldano.Bayan.Business.Reports.Views.BuiltIn.Payroll.Payslip
 
-' The payslip report's own lists, keys and conversions (PayslipReport.vb, PayslipReport.2.vb, PayslipReport.5.vb),
+' The payslip report's own lists, keys and conversions (PayslipReport.vb, PayslipReport.DataSourcesAndOptions.vb, PayslipReport.Queries.vb),
 ' following the sibling line's payslip report where it holds the same.
 Namespace Bayan.Business.Reports
 
@@ -317,7 +317,7 @@ End Namespace
 Namespace Bayan.Business.Reports.ReportViews
     Partial Public Class MonthlyPayRollVacationView
         ''' <summary>
-        ''' The payroll vacation line this view holds (PayslipReport.2.vb): the view itself.
+        ''' The payroll vacation line this view holds (PayslipReport.DataSourcesAndOptions.vb): the view itself.
         ''' </summary>
         Public ReadOnly Property Vacation As MonthlyPayRollVacationView
             Get
@@ -329,7 +329,7 @@ End Namespace
 
 Namespace Bayan.Business.Reports.Views.BuiltIn.Payroll.Payslip
     Partial Public Class Deduction
-        ' Read or written by PayslipReport.2.vb.
+        ' Read or written by PayslipReport.DataSourcesAndOptions.vb.
         Public Property Count As Decimal
         Public Property DeductionValue As Decimal
     End Class

@@ -1,4 +1,4 @@
-' The vacation row the payslip report reads (PayslipReport.vb, PayslipReport.5.vb), as in the sibling line's PayslipReport.vb.
+' The vacation row the payslip report reads (PayslipReport.vb, PayslipReport.Queries.vb), as in the sibling line's PayslipReport.vb.
 Namespace Bayan.Business.Reports
 ''' <summary>
 ''' Holds vacation figures for one employee, identified by cluster code, property code and employee
@@ -30,7 +30,7 @@ Public Class EmployeeVacationView
     Public Property StartDate As Date
     Public Property Terminated As Boolean
     ''' <summary>
-    ''' The employee vacation and the payroll row of this view (PayslipReport.2.vb).
+    ''' The employee vacation and the payroll row of this view (PayslipReport.DataSourcesAndOptions.vb).
     ''' </summary>
     Public Property Vacation As Raldano.Bayan.Entities.EmployeeVacation
     Public Property Payslip As Raldano.Bayan.Entities.MonthlyPayroll

@@ -27,7 +27,7 @@ Namespace Bayan.Entities.Extensions
         DeductionCodes = 7
         VoucherTCodeSource = 8
         ''' <summary>
-        ''' The master collections of the statistic voucher rules (PR.46).
+        ''' The master collections of the statistic voucher rules (PR.HeadCountAndIndemnityVouchers).
         ''' </summary>
         UnitMasterCollection = 9
         EmployeeMasterCollection = 10
@@ -45,7 +45,7 @@ Namespace Bayan.Entities.Extensions
 
     ''' <summary>
     ''' The discrepancy types (DiscrepancyTypeID, the numbers of Constants.DiscrepancyTypes) that the
-    ''' extra-hours rules are picked by (TK.12): a two-shift site keeps only its arrival and departure
+    ''' extra-hours rules are picked by (TK.ExtraHoursAndDiscrepancyRule): a two-shift site keeps only its arrival and departure
     ''' rules; any other site keeps all but the early-arrival rule.
     ''' </summary>
     Public Enum DiscrepancyTypeEnum As Integer

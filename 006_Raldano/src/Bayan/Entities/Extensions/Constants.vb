@@ -122,7 +122,7 @@ Public Class Constants
         PayrollDetailsByEmployeeMapping = 8
         OneToOneEmployeeMapping = 9
         ''' <summary>
-        ''' The added-cost voucher (PR.39), mapped one rule per employee.
+        ''' The added-cost voucher (PR.AccrualVacationVoucher), mapped one rule per employee.
         ''' </summary>
         AddedCost = 10
     End Enum

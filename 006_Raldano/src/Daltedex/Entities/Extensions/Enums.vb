@@ -2,7 +2,7 @@ Namespace Daltedex.Entities.Extensions.Enums
 
     ''' <summary>
     ''' The vacation cost modes of the pay modes' VacationCostModeCode: 1 job gross, 2 salary,
-    ''' 3 daily wage, 4 custom (PR.23, GetEmployeeVacationDayRate).
+    ''' 3 daily wage, 4 custom (PR.AccrualPaymentsSheet, GetEmployeeVacationDayRate).
     ''' </summary>
     Public Enum VacationCostMode As Integer
         JobGross = 1
@@ -26,7 +26,7 @@ Namespace Daltedex.Entities.Extensions.Enums
     End Enum
 
     ''' <summary>
-    ''' The second part of a dependants exemption's key (PR.9 writes "rule,1" for a student
+    ''' The second part of a dependants exemption's key (PR.IncomeTaxPersonalExemptions writes "rule,1" for a student
     ''' exemption and "rule,2" for a family exemption).
     ''' </summary>
     Public Enum IncomeTaxDependantsExemptionType As Integer
@@ -42,7 +42,7 @@ Namespace Daltedex.Entities.Extensions.Enums
     End Enum
 
     ''' <summary>
-    ''' The vacation type codes the payroll's vacation totals pick by name (PR.13 compares a
+    ''' The vacation type codes the payroll's vacation totals pick by name (PR.VacationsAndMovements compares a
     ''' vacation's VacationTypeCode with the member's name).
     ''' </summary>
     Public Enum VacationType As Integer

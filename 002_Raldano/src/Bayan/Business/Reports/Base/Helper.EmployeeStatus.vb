@@ -1,5 +1,5 @@
 ' Helper members the Bayan reports call (Daltedex's Helper.EmployeeStatus.vb
-' and Helper.9.vb hold the same in the Daltedex types).
+' and Helper.ComputedRecords.vb hold the same in the Daltedex types).
 Imports System.Runtime.CompilerServices
 Imports Raldano.Bayan.EntityFramework
 

@@ -1,4 +1,4 @@
-' Bayan copy of the Daltedex report file Daltedex/Business/Reports/KeyHumanResourcesStatisticsReport.3.vb (the views of the report's data access layer), in the Bayan types.
+' Bayan copy of the Daltedex report file Daltedex/Business/Reports/KeyHumanResourcesStatisticsReport.Views.vb (the views of the report's data access layer), in the Bayan types.
 Imports Raldano.Bayan.Entities
 Imports Raldano.Bayan.Reports
 

@@ -1,4 +1,4 @@
-' The key HR statistics report's data preparation (KeyHumanResourcesStatisticsReport.vb and .2.vb hold its row
+' The key HR statistics report's data preparation (KeyHumanResourcesStatisticsReport.vb and KeyHumanResourcesStatisticsReport.GrowthTransfersAndNewHires.vb hold its row
 ' builders): the report's entry, its filters, the year's months, the employee
 ' profiles, last year's employees, the grades, the total head count row and the row-name enums. It follows the
 ' sibling line's KeyHumanResourcesStatisticsReport (002 Bayan) in the Daltedex types.

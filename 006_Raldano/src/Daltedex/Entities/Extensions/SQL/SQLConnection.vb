@@ -1,4 +1,4 @@
-' The Daltedex line's SqlConnection helper, as the Bayan line's (006 Bayan/Entities/Extensions/SQL/SQLConnection.vb), which the Daltedex bank export and voucher files (PR.22, PR.36) call.
+' The Daltedex line's SqlConnection helper, as the Bayan line's (006 Bayan/Entities/Extensions/SQL/SQLConnection.vb), which the Daltedex bank export and voucher files (PR.BankExport, PR.VoucherExport) call.
 Imports System.Data.SqlClient
 
 Namespace Daltedex.Entities.Extensions.SQL

@@ -1,6 +1,6 @@
 Imports Raldano.Bayan.EntityFramework
 
-' The payslip's annual vacation data source (PayslipReport.4.vb), built like its VacationBalance sibling.
+' The payslip's annual vacation data source (PayslipReport.CustomDataSource.vb), built like its VacationBalance sibling.
 Namespace Bayan.Business.Reports.CustomReport.DataSource.Payslip
     ''' <summary>
     ''' Report data source exposing the monthly vacation balances (open, added, taken, close) per employee,

@@ -72,7 +72,7 @@ Public Class SummarizedMainDetails
     Public Property IqamaNationalityDesc As String
     Public Property IqamaProfessionDesc As String
     ''' <summary>
-    ''' Set by the headcount voucher view (PR.45): whether the employee joined in the voucher's month,
+    ''' Set by the headcount voucher view (PR.UpdateVoucherDetails): whether the employee joined in the voucher's month,
     ''' and the month's net cost of the employee to the company, whose sign picks the line's side.
     ''' </summary>
     Public Property IsNewJoiner As Boolean

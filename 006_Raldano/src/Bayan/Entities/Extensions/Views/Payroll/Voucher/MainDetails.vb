@@ -29,7 +29,7 @@ Namespace Bayan.Entities.Extensions.Views.Payroll.Voucher
         Public Property SalaryAccounts As Account
         Public Property SalaryTCodes As List(Of TCode)
         ''' <summary>
-        ''' The side of the line (headcount voucher, PR.45).
+        ''' The side of the line (headcount voucher, PR.UpdateVoucherDetails).
         ''' </summary>
         Public Property CreditDebit As Enums.CreditDebit
 
@@ -37,7 +37,7 @@ Namespace Bayan.Entities.Extensions.Views.Payroll.Voucher
         End Sub
 
         ''' <summary>
-        ''' A line of the detailed voucher view (PR.43): the employee's details with the line's admin
+        ''' A line of the detailed voucher view (PR.BOVoucher): the employee's details with the line's admin
         ''' unit and its parent as the unit and level 1 unit, and the unit's account with the line's
         ''' T-codes.
         ''' </summary>
@@ -64,7 +64,7 @@ Namespace Bayan.Entities.Extensions.Views.Payroll.Voucher
         End Sub
 
         ''' <summary>
-        ''' A line of the headcount voucher view (PR.45): the voucher line's amounts, hours, text and
+        ''' A line of the headcount voucher view (PR.UpdateVoucherDetails): the voucher line's amounts, hours, text and
         ''' currency with the employee's details, the side, and the account with its T-codes.
         ''' </summary>
         Public Sub New(ByVal EmployeeProfileView As SummarizedMainDetails, ByVal BOVoucherDetail As Entities.BOVoucherDetail,

@@ -174,7 +174,7 @@ Namespace Daltedex.Entities.Extensions.Views.HR.Transactions
 
         ''' <summary>
         ''' The view of one stored vacation, with the given number of days (the vacations list of a
-        ''' year, HR.15, passes the vacation's own days); the balances are left for the caller.
+        ''' year, HR.VacationQueries, passes the vacation's own days); the balances are left for the caller.
         ''' </summary>
         Public Sub New(ByVal EmployeeVacation As Raldano.Daltedex.Entities.EmployeeVacation, ByVal VacationDays As Decimal)
             ClusterCode = EmployeeVacation.ClusterCode

@@ -13,7 +13,7 @@ Namespace Daltedex.Entities.Extensions.Views.Payroll.Sheets
         Property Amount As Decimal
         Property AccruedDays As Decimal
         Property RecordID As Integer
-        ' Filled by 003_Raldano/src/Daltedex/Business/PR/PR.MonthlyAccrualPayments.vb and PR.18.vb.
+        ' Filled by 003_Raldano/src/Daltedex/Business/PR/PR.MonthlyAccrualPayments.vb and PR.TerminationCalculation.vb.
         Property PayrollMonthIsClosed As Boolean
         Property CurrentPayrollMonth As String
         Property EmployeeName As String

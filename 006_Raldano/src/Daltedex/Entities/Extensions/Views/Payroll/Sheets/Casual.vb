@@ -8,7 +8,7 @@ Namespace Daltedex.Entities.Extensions.Views.Payroll.Sheets
         Property ServiceChargeDailyRate As Decimal
         Property ServiceChargeAmount As Decimal
         Property ID As Integer?
-        ' The employee and sheet fields that PR.28 fills.
+        ' The employee and sheet fields that PR.CasualSheetsAndCityLedger fills.
         Property EmployeeTypeCode As String
         Property CurrencyCode As String
         Property SeparationDate As Date?

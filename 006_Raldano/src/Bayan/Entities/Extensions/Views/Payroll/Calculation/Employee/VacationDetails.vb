@@ -9,7 +9,7 @@ Public Class VacationDetails
   ''' </summary>
   Public Property VacationDays As Decimal
   Public Property VacationAmount As Decimal
-    ' Filled by 025's PR.5.vb (GetEmployeePayrollCalculationDetails): the dates formatted dd/MM/yyyy.
+    ' Filled by 025's PR.SalaryTaxVacationDetailsViews.vb (GetEmployeePayrollCalculationDetails): the dates formatted dd/MM/yyyy.
     Public Property VacationName As String
     Public Property StartDate As String
     Public Property EndDate As String

@@ -9,7 +9,7 @@ Namespace Daltedex.Entities.Extensions.Views.Setup.BackOffice.Mapping
         Public Property TCodeSourceName As String
         Public Property TCodeSourceNameALternate As String
         ''' <summary>
-        ''' The admin unit level of the T-code's setup (BOTCodeSetup.AdminUnitLevelNumber), as PR.39 matches it.
+        ''' The admin unit level of the T-code's setup (BOTCodeSetup.AdminUnitLevelNumber), as PR.WorkingHoursVouchers matches it.
         ''' </summary>
         Public Property SetupLevelNumber As Integer?
     End Class
