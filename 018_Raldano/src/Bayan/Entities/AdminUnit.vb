@@ -163,7 +163,7 @@ Public Class AdminUnit
     Public Property UNITPATH As String
     ''' <summary>
     ''' The unit's code, its parent's code and the back office account of its statistic mapping,
-    ''' under the names the voucher views (PR.43) read them by.
+    ''' under the names the voucher views (PR.BOVoucher) read them by.
     ''' </summary>
     Public ReadOnly Property Code As String
         Get
@@ -181,7 +181,7 @@ Public Class AdminUnit
         End Get
     End Property
     ''' <summary>
-    ''' The unit's code and name under the names the payroll voucher view (PR.47) reads them by.
+    ''' The unit's code and name under the names the payroll voucher view (PR.PayrollVoucherViews) reads them by.
     ''' </summary>
     Public ReadOnly Property AdminUnitCode As String
         Get

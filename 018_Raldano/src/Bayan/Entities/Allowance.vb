@@ -18,7 +18,7 @@ Public Class Allowance
     ''' </summary>
     Public Property Inkind As Boolean = False
     ''' <summary>
-    ''' The payslip's in-kind test (PayslipReport.2.vb), read from Inkind.
+    ''' The payslip's in-kind test (PayslipReport.DataSourcesAndOptions.vb), read from Inkind.
     ''' </summary>
     Public ReadOnly Property IsInkind As Boolean
         Get

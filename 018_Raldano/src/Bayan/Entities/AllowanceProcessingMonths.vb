@@ -1,21 +1,21 @@
 Namespace Bayan.Entities
 ''' <summary>
 ''' The months in which a separately paid allowance is processed (Allowance.SeparateProcessingMonths,
-''' read by PR.11): no store table holds them, so the list is kept in memory.
+''' read by PR.MonthlyPayrollTaxCalculation): no store table holds them, so the list is kept in memory.
 ''' </summary>
 Public Class SeparateProcessingMonth
     Public Property ProcessingMonth As String
 End Class
 
 ''' <summary>
-''' The months of an allowance's fixed prorated values (Allowance.FixedProratedValues, read by PR.11).
+''' The months of an allowance's fixed prorated values (Allowance.FixedProratedValues, read by PR.MonthlyPayrollTaxCalculation).
 ''' </summary>
 Public Class FixedProratedValue
     Public Property Month As String
 End Class
 
 ''' <summary>
-''' A list that tells whether it holds any item, as PR.11 asks it.
+''' A list that tells whether it holds any item, as PR.MonthlyPayrollTaxCalculation asks it.
 ''' </summary>
 Public Class AllowanceMonthList(Of T)
     Inherits List(Of T)

@@ -16,7 +16,7 @@ Public Class BOTCodeSetup
     ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.PayrollVoucherViews.vb.
     Public Property DefaultProject As String
     ''' <summary>
-    ''' The T-code under the name the payroll voucher view (PR.47) joins the postings by.
+    ''' The T-code under the name the payroll voucher view (PR.PayrollVoucherViews) joins the postings by.
     ''' </summary>
     Public ReadOnly Property TCodeID As String
         Get

@@ -146,7 +146,7 @@ Public Class BOVoucherDetail
     ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.MonthlyPayrollReports.vb.
     Public Property MonthlyPayrollID As String
     ''' <summary>
-    ''' The code of the payroll line's admin unit (PR.43 reads it by this name).
+    ''' The code of the payroll line's admin unit (PR.BOVoucher reads it by this name).
     ''' </summary>
     Public ReadOnly Property AdminUnitCode As String
         Get

@@ -11,7 +11,7 @@ Public Class Company
 
     Public Property MasterClusterCode As String
 
-    ' Read or written by 025_RaldanoBayanBusiness/src/Bayan/Business/PR/PR.Contract.vb (the company grouping of 003 PR.53.vb).
+    ' Read or written by 025_RaldanoBayanBusiness/src/Bayan/Business/PR/PR.Contract.vb (the company grouping of 003 PR.OvertimeRatesAndLoanPayments.vb).
     Public Property CompanyGrouping As Nullable(Of Guid)
 
     ''' <summary>

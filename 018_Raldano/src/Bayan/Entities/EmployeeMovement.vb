@@ -69,7 +69,7 @@ Namespace Bayan.Entities
     Public Property ToEmployeeMovementServiceCharge As String
     ' Read or written by 014_Raldano/src/Bayan/Business/HR/HR.OvertimeSheetViews.vb.
     Public Property EmployeeMovementOperation As Integer
-    ' Read or written by 025_RaldanoBayanBusiness/src/Bayan/Business/PR/Sibling/PR.35.vb.
+    ' Read or written by no Bayan file (the Daltedex line's 003_Raldano/src/Daltedex/Business/PR/PR.VacationReconciliationCosts.vb reads its own member of this name).
     Public Property EmployeeID As Nullable(Of Integer)
 End Class
 

@@ -21,7 +21,7 @@ Public Class EmployeeVacationEntitlement
     End Property
     ' Read or written by 014_Raldano/src/Bayan/Business/HR/HR.EmployeeTKDetailsValidation.vb.
     Public Property EntitlementPeriodID As Nullable(Of Integer)
-    ' Read or written by 025_RaldanoBayanBusiness/src/Bayan/Business/PR/Sibling/PR.35.vb.
+    ' Read or written by no Bayan file (the Daltedex line's 003_Raldano/src/Daltedex/Business/PR/PR.VacationReconciliationCosts.vb reads its own member of this name).
     Public Property EmployeeID As Nullable(Of Integer)
 End Class
 End Namespace

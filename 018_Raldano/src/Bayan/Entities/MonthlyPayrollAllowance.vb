@@ -45,7 +45,7 @@ Public Class MonthlyPayrollAllowance
     ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.MonthlyPayrollAllowances.vb.
     Public Property CalculationDepartmentType As String
     ''' <summary>
-    ''' The allowance's fixed-income-tax flag, under the name the current month's part of PR.9 reads
+    ''' The allowance's fixed-income-tax flag, under the name the current month's part of PR.TaxableIncomeAndExemptions reads
     ''' it (its stored months read Allowance.FixedIncomeTax); False while the allowance is not loaded.
     ''' </summary>
     Public ReadOnly Property FixedIncomeTax As Boolean
@@ -54,7 +54,7 @@ Public Class MonthlyPayrollAllowance
         End Get
     End Property
     ''' <summary>
-    ''' The line's amount for the month, read from TotalAmount (PR.9 sums TotalAmount for the stored
+    ''' The line's amount for the month, read from TotalAmount (PR.TaxableIncomeAndExemptions sums TotalAmount for the stored
     ''' months and this for the month being calculated).
     ''' </summary>
     Public ReadOnly Property MonthlyAmount As Nullable(Of Decimal)
@@ -63,7 +63,7 @@ Public Class MonthlyPayrollAllowance
         End Get
     End Property
     ''' <summary>
-    ''' The line's fixed income tax (PR.11 adds it to the month's tax): TotalAmount at the allowance's
+    ''' The line's fixed income tax (PR.MonthlyPayrollTaxCalculation adds it to the month's tax): TotalAmount at the allowance's
     ''' FixedIncomeTaxPercent when the allowance is taxable with fixed income tax, else 0.
     ''' </summary>
     Public ReadOnly Property FixedValue As Decimal
@@ -75,7 +75,7 @@ Public Class MonthlyPayrollAllowance
     ' Read or written by 003_Raldano/src/Bayan/Business/PR/PR.MonthlyPayrollTaxCalculation.vb.
     Public Property FixedTaxableValue As Decimal
     ''' <summary>
-    ''' The employee type of the payroll line (PR.28 reads it per allowance line).
+    ''' The employee type of the payroll line (PR.MonthlyPayrollAllowances reads it per allowance line).
     ''' </summary>
     Public ReadOnly Property EmployeeType As EmployeeType
         Get

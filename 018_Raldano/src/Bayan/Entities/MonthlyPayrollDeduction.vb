@@ -50,7 +50,7 @@ Public Class MonthlyPayrollDeduction
         End Get
     End Property
     ''' <summary>
-    ''' The payslip's deduction value and count (PayslipReport.2.vb), read from TotalAmount and DeductionDays.
+    ''' The payslip's deduction value and count (PayslipReport.DataSourcesAndOptions.vb), read from TotalAmount and DeductionDays.
     ''' </summary>
     Public ReadOnly Property DeductionValue As Nullable(Of Decimal)
         Get

@@ -13,7 +13,7 @@ Public Class PayrollMonth
     Public Property StartDate As DateTime
     Public Property EndDate As DateTime
     ''' <summary>
-    ''' The pay month's start (PayslipReport.2.vb orders pay months by it), read from StartDate.
+    ''' The pay month's start (PayslipReport.DataSourcesAndOptions.vb orders pay months by it), read from StartDate.
     ''' </summary>
     Public ReadOnly Property PayStart As DateTime
         Get

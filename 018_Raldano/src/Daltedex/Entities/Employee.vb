@@ -542,7 +542,7 @@ Public Class Employee
         End Get
     End Property
     ''' <summary>
-    ''' The accrual payment of a terminated employee for one vacation type (PR.18): an accrued
+    ''' The accrual payment of a terminated employee for one vacation type (PR.TerminationCalculation): an accrued
     ''' vacation type whose current balance is above zero is paid out.
     ''' </summary>
     Public Function HasTerminatedVacationAccrualPayment(ByVal VacationType As VacationType, ByVal PayrollMonth As PayrollMonth) As Boolean
@@ -575,7 +575,7 @@ Public Class Employee
     End Function
 
     ''' <summary>
-    ''' The reason of the employee's separation (PR.28's casual sheet): the termination reason of the
+    ''' The reason of the employee's separation (the casual sheet of PR.CasualSheetsAndCityLedger): the termination reason of the
     ''' last career termination that is not reverted; Nothing without one.
     ''' </summary>
     Public ReadOnly Property SeparationReason As TerminationReason

@@ -1,7 +1,7 @@
 Namespace Daltedex.Entities
 ''' <summary>
 ''' An allowance that a dependant entitles the employee to (EmployeeDependant.EmployeeDependantSalaryAllowances,
-''' read by PR.9): no store table holds it, so the list is kept in memory.
+''' read by PR.IncomeTaxPersonalExemptions): no store table holds it, so the list is kept in memory.
 ''' </summary>
 Public Class EmployeeDependantSalaryAllowance
     Public Property AllowanceCode As String

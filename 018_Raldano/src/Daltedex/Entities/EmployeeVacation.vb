@@ -84,7 +84,7 @@ Public Class EmployeeVacation
         End Get
     End Property
     ''' <summary>
-    ''' The payroll day counts of this vacation (PR.2). The vacation runs over the calendar days
+    ''' The payroll day counts of this vacation (PR.RecurringAllowancesByPayrollMonth). The vacation runs over the calendar days
     ''' StartDate to EndDate, of which VacationDays are working days; the rest are off days. A part
     ''' of the vacation counts its share of the working days (calendar days of the part times
     ''' VacationDays over the vacation's calendar days). A vacation without an EndDate has no known

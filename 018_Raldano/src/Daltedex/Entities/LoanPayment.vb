@@ -16,7 +16,7 @@ Public Class LoanPayment
     Public Overridable Property LoanInstallment As LoanInstallment
     Public Overridable Property PayrollMonth1 As PayrollMonth
     ''' <summary>
-    ''' The payroll transaction of this payment as PR.12 reads it: CashPayrollPayment is the payroll
+    ''' The payroll transaction of this payment as PR.MedicalInsurance reads it: CashPayrollPayment is the payroll
     ''' month of a payment made in cash, and Nothing for one deducted through the payroll.
     ''' </summary>
     Public ReadOnly Property EmployeePayrollTransaction As LoanPayment

@@ -19,7 +19,7 @@ Public Class MonthlyPayrollCasualSheet
 
     Public Overridable Property MonthlyPayroll As MonthlyPayroll
     ''' <summary>
-    ''' The worked and rest days of the sheet (PR.28) are the regular and off days stored above.
+    ''' The worked and rest days of the sheet (PR.CasualSheetsAndCityLedger) are the regular and off days stored above.
     ''' </summary>
     Public ReadOnly Property WorkDays As Nullable(Of Decimal)
         Get

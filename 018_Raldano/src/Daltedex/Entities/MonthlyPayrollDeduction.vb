@@ -70,7 +70,7 @@ Public Class MonthlyPayrollDeduction
     ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.DeductionSheet.vb.
     Public Property StopSalary As Nullable(Of Boolean)
     ''' <summary>
-    ''' This line as the payroll deduction PR.17 reads: its Amount and whether its deduction is
+    ''' This line as the payroll deduction PR.SocialSecuritySalary reads: its Amount and whether its deduction is
     ''' included in the social security gross salary.
     ''' </summary>
     Public ReadOnly Property PayrollDeduction As MonthlyPayrollDeduction

@@ -2,7 +2,7 @@ Imports System.Runtime.CompilerServices
 
 Namespace Daltedex.Entities
 ''' <summary>
-''' The small value helpers the payroll code calls on its amounts (PR.18).
+''' The small value helpers the payroll code calls on its amounts (PR.TerminationCalculation).
 ''' </summary>
 Public Module PayrollValueExtensions
     ''' <summary>

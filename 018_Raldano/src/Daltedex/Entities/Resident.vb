@@ -1,6 +1,6 @@
 Namespace Daltedex.Entities
 ''' <summary>
-''' The residency identifiers of an employee (Employee.Resident), read by PR.28's casual sheet: the
+''' The residency identifiers of an employee (Employee.Resident), read by the casual sheet of PR.CasualSheetsAndCityLedger: the
 ''' national (Nafees), iqama and border numbers. No store table holds them, so
 ''' they are kept in memory; an employee without them has no Resident.
 ''' </summary>

@@ -68,7 +68,7 @@ Public Class TKDailySheet
         End Get
     End Property
     ''' <summary>
-    ''' Leave was added to the day (TK.9's absentees), as the VacationAddedByHR flag holds it.
+    ''' Leave was added to the day (TK.AbsentEmployees), as the VacationAddedByHR flag holds it.
     ''' </summary>
     Public ReadOnly Property VacationLeaveAddition As Boolean
         Get

@@ -48,7 +48,7 @@ Public Class TKRecord
 
     ''' <summary>
     ''' The record's length in hours, EndDate less StartDate, under the name the daily sheet's
-    ''' pre- and post-shift hours (TK.24) read; 0 while the record has no end.
+    ''' pre- and post-shift hours (TK.DeductionRules) read; 0 while the record has no end.
     ''' </summary>
     Public ReadOnly Property TKDuration As Decimal
         Get

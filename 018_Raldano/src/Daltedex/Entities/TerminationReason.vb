@@ -19,7 +19,7 @@ Namespace Daltedex.Entities
         Public Property InterfaceCode As String
 
         ''' <summary>
-        ''' The reason's name, as PR.28's casual sheet reads it.
+        ''' The reason's name, as the casual sheet of PR.CasualSheetsAndCityLedger reads it.
         ''' </summary>
         Public ReadOnly Property Reason As String
             Get

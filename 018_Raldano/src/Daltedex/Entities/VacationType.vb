@@ -119,7 +119,7 @@ Public Class VacationType
     ' Read or written by 026_RaldanoDaltedexBusiness/src/Daltedex/Business/PR/PR.Helpers.vb.
     Public Property AffectedByExceedingEntitlement As Boolean
     ''' <summary>
-    ''' The vacation type's name under the name PR.24 reads, from VacationTypeName.
+    ''' The vacation type's name under the name PR.MonthlyAccrualPayments reads, from VacationTypeName.
     ''' </summary>
     Public ReadOnly Property Name As String
         Get
