@@ -26,7 +26,7 @@ Namespace Daltedex.Business.TK
 
         ''' <summary>
         ''' Two records are the same punch when they are of the same employee and card, start at the
-        ''' same time and have the same record and transaction type (CheckIfDuplicateRecord, TK.30).
+        ''' same time and have the same record and transaction type (CheckIfDuplicateRecord, TK.BuildInInterfaces).
         ''' </summary>
         Public Shared Operator =(ByVal Left As TKRecords, ByVal Right As TKRecords) As Boolean
             If Left Is Nothing OrElse Right Is Nothing Then Return Left Is Right

@@ -1,5 +1,5 @@
 ' HR operations that PR calls on the HR service (PR's GetHR() returns the HR class) and that the
-' Bayan HR class does not hold, written after the Daltedex line's HR (HR.12/HR.13 tickets,
+' Bayan HR class does not hold, written after the Daltedex line's HR (HR.TerminationAndTicketQueries/HR.EmployeeTickets tickets,
 ' GetEmployeeCalculatedMedicalInsuranceShares) in Bayan's types.
 Imports Raldano.Bayan.Entities
 Imports Raldano.Bayan.Entities.Extensions

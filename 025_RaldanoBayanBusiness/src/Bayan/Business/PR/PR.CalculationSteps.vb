@@ -1,4 +1,4 @@
-' Two steps of the month's payroll calculation that PR.6 (CalculateEmployeePayroll) calls and no file
+' Two steps of the month's payroll calculation that PR.StartPayrollCalculation (CalculateEmployeePayroll) calls and no file
 ' holds: the year-end annual auto credit (December) and the subtractive-hours deduction. The second
 ' follows the Daltedex line's rule handling (PRCalculationEmployeeManagement.vb) in Bayan's types.
 Imports Raldano.Bayan.Entities

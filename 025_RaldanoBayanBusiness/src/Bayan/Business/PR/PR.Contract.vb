@@ -28,7 +28,7 @@ Namespace Bayan.Business.PR
         End Function
 
         ''' <summary>
-        ''' The voucher lines, loaded: the voucher report (PR.54) reads each line's payroll month and
+        ''' The voucher lines, loaded: the voucher report (PR.MonthlyPayrollReports) reads each line's payroll month and
         ''' admin unit parents through members and calls that the store cannot run.
         ''' </summary>
         Public Function GetBOVoucherDetails() As IQueryable(Of BOVoucherDetail) Implements IPR.GetBOVoucherDetails

@@ -1,5 +1,5 @@
-' The indemnity days of one employee that PR.4 (CalculateIndemnity) calls and no file holds. It uses
-' the two helpers of PR.5 that were written for it and that nothing else calls:
+' The indemnity days of one employee that PR.AutoCreditDeductionAndIndemnity (CalculateIndemnity) calls and no file holds. It uses
+' the two helpers of PR.IndemnityRulesAndCalculationViews that were written for it and that nothing else calls:
 ' GetIndemnityRulesByOccupation (the slices) and GetIndemnityVacationDays (days that do not count).
 Imports Raldano.Bayan.Entities
 

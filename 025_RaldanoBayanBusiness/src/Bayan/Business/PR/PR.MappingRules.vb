@@ -7,7 +7,7 @@ Namespace Bayan.Business.PR
 
         ''' <summary>
         ''' The property's vacation type mapping rules as mapping rules for GetBOEmployeesRule, in
-        ''' RuleNumber order (as the deduction rules of the employer share voucher, PR.50).
+        ''' RuleNumber order (as the deduction rules of the employer share voucher, PR.ReceivablesAndEmployerShareDetails).
         ''' </summary>
         Private Function GetBOVacationTypeMappingRulesView(ByVal STManager As Interfaces.ST.IST, ByVal ClusterCode As String, ByVal PropertyCode As String) As IQueryable(Of BOMappingRule)
             Return STManager.GetBOVacationTypeMappings(ClusterCode, PropertyCode).OrderBy(Function(x) x.RuleNumber).Select(Function(R) New BOMappingRule With {

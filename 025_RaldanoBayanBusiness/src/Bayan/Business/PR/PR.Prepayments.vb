@@ -1,4 +1,4 @@
-' The prepayment view line that PR.26 (GetEmployeePrepaymentsView) builds for each prepayment and no
+' The prepayment view line that PR.EmployeePrepaymentCalculation (GetEmployeePrepaymentsView) builds for each prepayment and no
 ' file holds.
 Imports Raldano.Bayan.Entities
 Imports PrepaymentViews = Raldano.Bayan.Entities.Extensions.Views.Payroll.Precalculation.Prepayment

@@ -1,5 +1,5 @@
 ' The property allowance and deduction rules that apply to one employee, which the PR calculation
-' (Sibling/PR.vb, Sibling/PR.7.vb) calls and no file holds. A rule's criteria that are not set
+' (PR.PropertyAllowances.vb, PR.RecurringDeductionsView.vb) calls and no file holds. A rule's criteria that are not set
 ' (Nothing) match every employee.
 Imports Raldano.Bayan.Entities
 Imports Raldano.Bayan.Entities.Extensions.Views.Payroll.Calculation

@@ -1,4 +1,4 @@
-' The salary transfer of a current employee that PR.17 (CalculateCurrentEmployeeSalaryTransfers)
+' The salary transfer of a current employee that PR.DueSalaryAndBankTransfers (CalculateCurrentEmployeeSalaryTransfers)
 ' calls and no file holds, written beside its terminated-employee counterpart.
 Imports Raldano.Bayan.Entities
 Imports Raldano.Bayan.Entities.Extensions

@@ -1,4 +1,4 @@
-' The employee lookups of the payroll sheets that PR.33 calls by user ID and no file holds.
+' The employee lookups of the payroll sheets that PR.LaborSheets calls by user ID and no file holds.
 Imports Raldano.Bayan.Entities
 Imports Raldano.Bayan.Entities.Extensions
 

@@ -4,7 +4,7 @@ Imports Raldano.Bayan.Entities.Extensions.SystemViews
 Namespace Bayan.Business.PR
 
     ''' <summary>
-    ''' The accrued-vacation costs that the accrual voucher (PR.39, PR.40, PR.Vouchers) posts, in
+    ''' The accrued-vacation costs that the accrual voucher (PR.AccrualVacationVoucher, PR.AccrualVacationReconciliationDetails, PR.Vouchers) posts, in
     ''' Bayan's terms: a month's vacation row (MonthlyPayrollVacation) holds days (open balance,
     ''' added, taken, paid, adjustment), and a day costs the month's basic salary over the month's
     ''' days (MonthDaysModeCode). Only rows whose employee and vacation type have an entitlement in
@@ -147,7 +147,7 @@ Namespace Bayan.Business.PR
 #Region "Vacation reconciliation details (partial movements)"
 
         ''' <summary>
-        ''' Posts a partial reconciliation as PR.40 does: for each rule, the cost entry of the
+        ''' Posts a partial reconciliation as PR.AccrualVacationReconciliationDetails does: for each rule, the cost entry of the
         ''' rule's employee (and vacation type, where the rule names one); a positive cost posts the
         ''' AP line and the expense line with the flags given, a negative one with the first flags
         ''' swapped and its absolute amount; a zero cost posts nothing. A side without account goes
@@ -186,7 +186,7 @@ Namespace Bayan.Business.PR
             Next
         End Sub
 
-        ''' <summary>The vacation rules of PR.40: debit side mapped, credit nature Vacation.</summary>
+        ''' <summary>The vacation rules of PR.AccrualVacationReconciliationDetails: debit side mapped, credit nature Vacation.</summary>
         Private Function GetVacationReconciliationRules(ByVal EmployeesWithRules As List(Of BOVoucherEmployeeMappingRule)) As List(Of BOVoucherEmployeeMappingRule)
             Return EmployeesWithRules.Where(Function(EmployeeWithRule) EmployeeWithRule.DebitAccount <> Entities.Extensions.Constants.TransactionTypeCredit_Value And
                                                 EmployeeWithRule.CreditAccountNatureCode = BACreditAccountNature.Vacation).ToList

@@ -1,4 +1,4 @@
-' The payroll voucher's detail builders that PR.48 (CreatePayrollVoucher) calls and no file holds:
+' The payroll voucher's detail builders that CreatePayrollVoucher calls and no file holds:
 ' vacations (VD), unclaimed wages (UWD) and in-kind allowances (IAD), written like their neighbours
 ' (CreateCashAllowanceDetails, CreateWagesReceivablesDetails, CreateDeductionEmployerShareDetails).
 Imports Raldano.Bayan.Entities

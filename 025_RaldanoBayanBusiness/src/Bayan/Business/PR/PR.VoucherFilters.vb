@@ -4,7 +4,7 @@ Imports Raldano.Bayan.Entities.Extensions.Views.Payroll
 Namespace Bayan.Business.PR
 
     ''' <summary>
-    ''' The record filter of the payroll voucher report (PR.54 MonthlyPayrollReportTemp, filterRecord).
+    ''' The record filter of the payroll voucher report (PR.MonthlyPayrollReports MonthlyPayrollReportTemp, filterRecord).
     ''' </summary>
     Public Module VoucherReportFilters
 

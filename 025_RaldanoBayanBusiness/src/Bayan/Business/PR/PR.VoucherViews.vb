@@ -8,14 +8,14 @@ Namespace Bayan.Business.PR
 
     ''' <summary>
     ''' The unit types of the admin units (AdminUnit.UNITTYPE) that the accrual vacation voucher view
-    ''' (PR.38) tells apart: a unit of the group type is the root of its branch.
+    ''' (PR.AccrualVoucherViews) tells apart: a unit of the group type is the root of its branch.
     ''' </summary>
     Friend NotInheritable Class SharedGeneralSetupServices
         Public Const ENTITIES_ADMINUNITTYPE_UNITTYPE_GROUP As String = "GROUP"
     End Class
 
     ''' <summary>
-    ''' The employee of a voucher line as the payroll voucher view (PR.47) reads it.
+    ''' The employee of a voucher line as the payroll voucher view (PR.PayrollVoucherViews) reads it.
     ''' </summary>
     Public Class VoucherEmployeeProfile
         Public Property EmployeeName As String
@@ -26,7 +26,7 @@ Namespace Bayan.Business.PR
     End Class
 
     ''' <summary>
-    ''' One posting of a voucher line (PR.47): the line's account and signed amount under one of its
+    ''' One posting of a voucher line (PR.PayrollVoucherViews): the line's account and signed amount under one of its
     ''' T-codes.
     ''' </summary>
     Public Class VoucherPosting
@@ -36,7 +36,7 @@ Namespace Bayan.Business.PR
     End Class
 
     ''' <summary>
-    ''' An employee's payroll profile (PR.47): names of the profession and nationality, and the pay
+    ''' An employee's payroll profile (PR.PayrollVoucherViews): names of the profession and nationality, and the pay
     ''' split into salary, transportation (the property's transportation allowance), housing (no
     ''' allowance of the Bayan setup is marked as housing, so it is 0), the other allowances and the
     ''' total.
@@ -53,7 +53,7 @@ Namespace Bayan.Business.PR
     End Class
 
     ''' <summary>
-    ''' The employee details of a voucher line as the accrual vacation voucher view (PR.38) reads them:
+    ''' The employee details of a voucher line as the accrual vacation voucher view (PR.AccrualVoucherViews) reads them:
     ''' the employee's admin unit, his job title, and the same at the property's level.
     ''' </summary>
     Public Class VoucherEmployeeBasicDetails
@@ -68,7 +68,7 @@ Namespace Bayan.Business.PR
 
     ''' <summary>
     ''' The views of a back-office voucher line and of a month's payroll that the voucher views
-    ''' (PR.38, PR.43, PR.45, PR.47) read as members of the line or the payroll.
+    ''' (PR.AccrualVoucherViews, PR.BOVoucher, PR.UpdateVoucherDetails, PR.PayrollVoucherViews) read as members of the line or the payroll.
     ''' </summary>
     Public Module VoucherDetailViews
 

@@ -64,7 +64,7 @@ Namespace Bayan.Business.ST
 #Region "Voucher views"
 
         ''' <summary>
-        ''' The admin units of all properties, loaded, so that the detailed voucher view (PR.43) can
+        ''' The admin units of all properties, loaded, so that the detailed voucher view (PR.BOVoucher) can
         ''' pick them by code and parent code.
         ''' </summary>
         Public ReadOnly Property AdminUnits As IQueryable(Of AdminUnit)

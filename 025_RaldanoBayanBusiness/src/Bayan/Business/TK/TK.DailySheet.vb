@@ -5,8 +5,8 @@ Imports Raldano.Bayan.Persistence.DBContext
 Namespace Bayan.Business.TK
 
     ''' <summary>
-    ''' The daily-sheet engine that SetAttendenceSheetProperities (TK.9) drives, and the attendance
-    ''' import steps that ImportAttendanceData (TK.16) and the interface handlers (TK.19, TK.30)
+    ''' The daily-sheet engine that SetAttendenceSheetProperities (TK.SetAttendanceSheetProperties) drives, and the attendance
+    ''' import steps that ImportAttendanceData (TK.EmployeeRecordsShiftsAndImport) and the interface handlers (TK.NGAAndUserDefinedInterfaces, TK.BuiltInInterfacesAndFullRecordValidation)
     ''' call: writing the imported records, the fixed-size file interface and the Shaza interface.
     ''' </summary>
     Partial Public Class TK

@@ -24,7 +24,7 @@ Namespace Bayan.Business.TK
         ''' out code that matched); the leave look-ups read it under these names.
         ''' </summary>
         ''' <summary>
-        ''' TransTypeCode under the name the attendance posting (TK.17) reads it by.
+        ''' TransTypeCode under the name the attendance posting (TK.InterfaceValidation) reads it by.
         ''' </summary>
         Public ReadOnly Property TransactionType As String
             Get

@@ -18,7 +18,7 @@ Namespace Daltedex.Business.HR
 
         ''' <summary>
         ''' The balance of one vacation type as of the current payroll month: every entry up to the
-        ''' month's end, from the last closed month's closing balance on (HR.18's year-end credit).
+        ''' month's end, from the last closed month's closing balance on (the year-end credit of HR.VacationInsertAndBalances).
         ''' </summary>
         Private Function GetCalculatedVacationCurrentBalance(ByVal Employee As Employee, ByVal VacationTypeCode As String, ByVal CurrentPayrollMonth As PayrollMonth) As Decimal
             Return GetEmployeeVacationBalanceBefore(Employee.ClusterCode, Employee.PropertyCode, Employee.EmployeeNumber, VacationTypeCode, CurrentPayrollMonth.EndDate.Date.AddDays(1))

@@ -76,7 +76,7 @@ Namespace Daltedex.Business.HR
         End Function
 
         ''' <summary>
-        ''' The tickets of each age group, then the vacation (HR.20), in the order the Bayan HR posts a vacation request; the
+        ''' The tickets of each age group, then the vacation (HR.RequestPosting), in the order the Bayan HR posts a vacation request; the
         ''' Daltedex line holds no prepayment vacation posting, so the vacation is posted by PostEmployeeVacationRequest.
         ''' </summary>
         Public Sub PostVacationRequest(ClusterCode As String, PropertyCode As String, RequestID As Integer, EmployeeNumber As String, VacationRequest As VacationRequest, TicketDate As DateTime?, UserID As Integer, Commit As Boolean) Implements IHR.PostVacationRequest
@@ -88,7 +88,7 @@ Namespace Daltedex.Business.HR
             SaveChanges(Commit)
         End Sub
 
-        ''' <summary>The months and the setup flag that TerminateEmployee (HR.11) checks a termination date against.</summary>
+        ''' <summary>The months and the setup flag that TerminateEmployee (HR.TerminationValidation) checks a termination date against.</summary>
         Public Sub ValidateEmployeeTerminationDate(ClusterCode As String, PropertyCode As String, EmployeeNumber As String, TerminationDate As Date) Implements IHR.ValidateEmployeeTerminationDate
             Dim CurrentPayrollMonth = GetCurrentPayrollMonth(ClusterCode, PropertyCode)
             ValidateEmployeeTerminationDate(ClusterCode, PropertyCode, EmployeeNumber, TerminationDate, GetST.GetPreviousPayrollMonthByFirstDate(ClusterCode, PropertyCode, CurrentPayrollMonth.FirstDate), CurrentPayrollMonth, GetST.GetProperty(ClusterCode, PropertyCode).HRSetup.AllowTerminationOnClosedMonth)
@@ -134,7 +134,7 @@ Namespace Daltedex.Business.HR
             InsertEmployeeDependantOfficialDocument(Document, Commit)
         End Sub
 
-        ''' <summary>The overtime sheet of the employee's pay month as PR (PR.31) gives it.</summary>
+        ''' <summary>The overtime sheet of the employee's pay month as PR (PR.LaborAndOvertimeSheets) gives it.</summary>
         Public Function GetOvertimeSheetViewByEmployee(ClusterCode As String, PropertyCode As String, PayMonth As String, EmployeeNumber As String) As List(Of Raldano.Daltedex.Entities.Extensions.Views.Payroll.Sheets.Overtime) Implements IHR.GetOvertimeSheetViewByEmployee
             Return New PR.PR(DataContext).GetOvertimeSheetViewByEmployee(ClusterCode, PropertyCode, PayMonth, EmployeeNumber)
         End Function

@@ -4,8 +4,8 @@ Imports Raldano.Daltedex.Entities
 Namespace Daltedex.Business.HR
 
     ''' <summary>
-    ''' Inserting one degree record, which UpdateEmployeeDegrees (HR.21) calls, as the Bayan line's
-    ''' HR holds it (014 Bayan/Business/HR/HR.4.vb).
+    ''' Inserting one degree record, which UpdateEmployeeDegrees (HR.PersonalInfoUpdates) calls, as the Bayan line's
+    ''' HR holds it (014 Bayan/Business/HR/HR.EmployeeDegreeAndCheckList.vb).
     ''' </summary>
     Partial Public Class HR
 

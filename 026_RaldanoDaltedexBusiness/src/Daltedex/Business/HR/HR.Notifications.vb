@@ -4,7 +4,7 @@ Imports Raldano.Daltedex.Entities.Extensions
 Namespace Daltedex.Business.HR
 
     ''' <summary>
-    ''' The two mappers behind MapNonEmployeeNotification (HR.24): a stored notification to its
+    ''' The two mappers behind MapNonEmployeeNotification (HR.NotificationAndEventRuleMapping): a stored notification to its
     ''' general view, and an event to its date, details and the basic details of its employee.
     ''' </summary>
     Partial Public Class HR

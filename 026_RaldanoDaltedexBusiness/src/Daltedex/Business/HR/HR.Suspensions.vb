@@ -6,7 +6,7 @@ Namespace Daltedex.Business.HR
 
         ''' <summary>
         ''' True when a vacation the employee takes (a debit, not a balance credit) overlaps the
-        ''' suspension period, by the same rule as EmployeeSuspensionOvelapExists (HR.10): each
+        ''' suspension period, by the same rule as EmployeeSuspensionOvelapExists (HR.EmployeeSuspensions): each
         ''' starts on or before the other ends, and a missing end date is open-ended.
         ''' </summary>
         Private Function EmployeeSuspensionOvelapExistsWithVacation(ClusterCode As String, PropertyCode As String, EmployeeNumber As String, StartDate As Date, EndDate As Date?) As Boolean

@@ -3,7 +3,7 @@ Imports Raldano.Daltedex.Entities
 Namespace Daltedex.Business.HR
 
     ''' <summary>
-    ''' The members that the termination clean-up of HR.12 (DeleteTransactionsAfterTerminationDate,
+    ''' The members that the termination clean-up of HR.TerminationAndTicketQueries (DeleteTransactionsAfterTerminationDate,
     ''' CheckTransactionsAfterTerminationDate, UpdateMonthlyPayroll) calls and no file holds, written
     ''' from those calls: deletes of one row by its key values (the entities' *Key members, in the
     ''' order DbSet.Find takes them) through the existing deletes where HR has one, the payroll

@@ -7,11 +7,11 @@ Namespace Daltedex.Business.HR
     Partial Public Class HR
 
         ''' <summary>
-        ''' The ticket rows as the ticket views (HR.12) list them: of the year when TicketYear is
+        ''' The ticket rows as the ticket views (HR.TerminationAndTicketQueries) list them: of the year when TicketYear is
         ''' given, ordered by date, each with the employee's ticket balance before and after it (the
         ''' counts are signed: credits add, debits subtract) and the balance after the last row as
         ''' the current balance. An "A" adjustment flag marks an adjustment, as InsertEmployeeTicket
-        ''' (HR.13) writes it.
+        ''' (HR.EmployeeTickets) writes it.
         ''' </summary>
         Private Function GetEmployeeTicketsView(ByVal EmployeeTickets As IQueryable(Of EmployeeTicket), ByVal TicketYear As Integer?) As List(Of Transactions.Ticket)
             Dim Tickets = EmployeeTickets.OrderBy(Function(T) T.TicketDate).ToList
@@ -37,7 +37,7 @@ Namespace Daltedex.Business.HR
 
         ''' <summary>
         ''' A ticket-entitled employee needs a ticket class, a ticket sector and a number of months
-        ''' per ticket (as the Bayan line's ValidateEmployeeTicket of the profile, HR.13).
+        ''' per ticket (as the Bayan line's ValidateEmployeeTicket of the profile, HR.EmployeeMedicalInsurance).
         ''' </summary>
         Private Sub ValidateEmployeeTicket(ByRef pmEmployee As Employee)
 

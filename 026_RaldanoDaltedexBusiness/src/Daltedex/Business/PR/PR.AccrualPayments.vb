@@ -4,14 +4,14 @@ Imports Raldano.Daltedex.Entities.Extensions.Views.Payroll.Sheets
 Namespace Daltedex.Business.PR
 
     ''' <summary>
-    ''' Two accrual payment helpers that PR.23 and PR.25 call and no file holds, written from those
-    ''' calls and the accrual payment members beside them (PR.24).
+    ''' Two accrual payment helpers that PR.AccrualPaymentsSheet and PR.AccrualPaymentVacations call and no file holds, written from those
+    ''' calls and the accrual payment members beside them (PR.MonthlyAccrualPayments).
     ''' </summary>
     Partial Public Class PR
 
         ''' <summary>
         ''' The accrual payment sheet's default rows of the given employees for the vacation type
-        ''' (PR.23 lists the employees whose AccruedDays is positive): one row per employee with the
+        ''' (PR.AccrualPaymentsSheet lists the employees whose AccruedDays is positive): one row per employee with the
         ''' vacation type and its names, the days accrued up to the month (GetAccruedDays) and
         ''' nothing paid yet.
         ''' </summary>
@@ -34,7 +34,7 @@ Namespace Daltedex.Business.PR
         End Function
 
         ''' <summary>
-        ''' The salary an accrual payment's day rate is worked out from (PR.25 checks the entered
+        ''' The salary an accrual payment's day rate is worked out from (PR.AccrualPaymentVacations checks the entered
         ''' rate against it): the employee's current basic salary plus the allowances that affect
         ''' vacation payment and run in the pay month (GetEmployeeSalary, mode "VAC").
         ''' </summary>

@@ -3,7 +3,7 @@ Namespace Daltedex.Business.PR
     Partial Public Class PR
 
         ''' <summary>
-        ''' The movement types as ApplyEmployeeMovements (PR.13) reads them from a movement detail's
+        ''' The movement types as ApplyEmployeeMovements (PR.VacationsAndMovements) reads them from a movement detail's
         ''' MovementTypeID. The numbers are the Bayan line's movement type numbers for the same kinds
         ''' (Constants.MovementTypeEnum: AdminUnitChange 2 ... OvertimeEligibilityChange 11).
         ''' </summary>

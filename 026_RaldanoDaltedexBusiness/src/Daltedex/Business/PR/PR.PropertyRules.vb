@@ -1,7 +1,7 @@
 ' The property allowance rules that apply to one employee, which the PR calculation (PR.vb) calls and
 ' no file holds, following the Bayan business project's PR.PropertyRules.vb in Daltedex's types. A
 ' rule's criteria that are not set (Nothing) match every employee. The property deduction rules that
-' PR.6 and PR.7 append to the profile deductions have no table in the Daltedex schema.
+' PR.EmployeeDays and PR.RecurringDeductionsView append to the profile deductions have no table in the Daltedex schema.
 Imports Raldano.Daltedex.Entities
 Imports Raldano.Daltedex.Entities.Extensions.Views.Payroll.Calculation
 

@@ -5,7 +5,7 @@ Namespace Daltedex.Business.PR
 
     ''' <summary>
     ''' The shorter forms of three PR queries that 003's Daltedex PR files call beside
-    ''' the longer forms they hold (PR.5, PR.6): a property's tax calculation rows and payroll logs
+    ''' the longer forms they hold (PR.MonthlyPayrollDetailsViews, PR.EmployeeDays): a property's tax calculation rows and payroll logs
     ''' of every month, and one employee's tax calculation rows of a month.
     ''' </summary>
     Partial Public Class PR
@@ -24,7 +24,7 @@ Namespace Daltedex.Business.PR
         End Function
 
         ''' <summary>
-        ''' All the property's recurring allowances, of either type (GetRecurringAllowances, PR.19,
+        ''' All the property's recurring allowances, of either type (GetRecurringAllowances, PR.PayrollVacations,
         ''' narrows them by type).
         ''' </summary>
         Private Function GetRecurringAllowances(ByVal ClusterCode As String, ByVal PropertyCode As String) As IQueryable(Of Allowance)
@@ -32,7 +32,7 @@ Namespace Daltedex.Business.PR
         End Function
 
         ''' <summary>
-        ''' The employees a payroll calculation of the month covers (PR.15), for the month named by
+        ''' The employees a payroll calculation of the month covers (PR.ServiceChargeAmounts), for the month named by
         ''' its key.
         ''' </summary>
         Private Function GetPayrollCalculationEmployees(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal PayMonth As String) As IQueryable(Of Employee)

@@ -7,7 +7,7 @@ Namespace Daltedex.Business.PR
         ''' <summary>
         ''' The allowance sheet of the given monthly allowance lines: one row per employee, with the
         ''' employee's payroll details of the month and the entered amount of each allowance under its
-        ''' code (AllowancesList), as UpdateMonthlyAllowanceSheet (PR.27) reads the rows back.
+        ''' code (AllowancesList), as UpdateMonthlyAllowanceSheet (PR.MonthlyAllowancesSheet) reads the rows back.
         ''' </summary>
         Private Function CreateAllowanceSheet(ByVal MonthlyAllowances As IQueryable(Of MonthlyPayrollAllowance)) As List(Of Entities.Extensions.Views.Payroll.Sheets.Allowance)
             Return (From Line In MonthlyAllowances.AsEnumerable
@@ -25,7 +25,7 @@ Namespace Daltedex.Business.PR
         End Function
 
         ''' <summary>
-        ''' The allowance sheet's counterpart of UpdateEmployeeMonthlyPayrollTotalDeductions (PR.30):
+        ''' The allowance sheet's counterpart of UpdateEmployeeMonthlyPayrollTotalDeductions (PR.SheetEmployeesAndMonthValidation):
         ''' the payroll row's TotalAllowances is rebuilt from the stored TotalAmount of the codes not on
         ''' the sheet, plus the sheet's entered values and the stored CalculatedAmount of its codes.
         ''' </summary>

@@ -6,7 +6,7 @@ Namespace Daltedex.Business.PR
 
         ''' <summary>
         ''' The social security salary from the employee's profile rather than the month's
-        ''' calculation (PR.17 calls it when the setup does not base it on the monthly payroll), as
+        ''' calculation (PR.SocialSecuritySalary calls it when the setup does not base it on the monthly payroll), as
         ''' the Bayan business project's member of the same name: the current basic salary, plus the
         ''' profile allowances included in social security that run in the payroll month (summed per
         ''' code, each code less its exemption as GetEmployeeSocialSecurityAllowanceExemptionAmount

@@ -6,7 +6,7 @@ Namespace Daltedex.Business.PR
     ''' <summary>
     ''' The employee's and employer's social security shares, which the payroll's social security
     ''' recalculation (RecalculateEmployeeSocialSecurityShares) calls, following the Bayan line's
-    ''' members of the same names (003 Bayan PR.18, PR.19, PR.22 and the Bayan business project's
+    ''' members of the same names (003 Bayan PR.SocialSecurityShares, PR.SocialSecurityShareAmounts, PR.EmployeeProfileDetails and the Bayan business project's
     ''' PR.PayrollHelpers.vb) in Daltedex's types; the share rules are read from the property's
     ''' SSShareRule rows.
     ''' </summary>

@@ -7,12 +7,12 @@ Namespace Daltedex.Business.TK
     ''' The two steps of the daily-sheet recalculation that SetAttendenceSheetProperities drives:
     ''' loading what the period's sheets read (SetCommonVeriables),
     ''' and recalculating one sheet (UpdateEmployeeDailySheet) with the rule steps of
-    ''' TK.24 (rule objects, tolerances, departure, pre- and post-shift hours, deducted hours).
+    ''' TK.DeductionRules (rule objects, tolerances, departure, pre- and post-shift hours, deducted hours).
     ''' </summary>
     Partial Public Class TK
 
         ''' <summary>
-        ''' The rule codes TK.24 looks the discrepancy and extra-hours rules up by, by discrepancy
+        ''' The rule codes TK.DeductionRules looks the discrepancy and extra-hours rules up by, by discrepancy
         ''' type (the numbers of the Bayan line's Constants.DiscrepancyTypes).
         ''' </summary>
         Private Shared ReadOnly DiscrepancyRuleCodes As New Dictionary(Of Integer, String) From {
@@ -54,7 +54,7 @@ Namespace Daltedex.Business.TK
         ''' rule's tolerance in minutes, late arrival, early departure and skips (day shift) or the
         ''' hours added beyond the schedule (night shift, no shift); extra hours sum the early-arrival,
         ''' late-departure and added hours whose rules add them to the extras. Deducted hours are then
-        ''' set by SetDeductedHoursProperty (TK.24).
+        ''' set by SetDeductedHoursProperty (TK.DeductionRules).
         ''' </summary>
         Private Sub UpdateEmployeeDailySheet(ByVal Sheet As TKDailySheet)
             Dim Day As Date = Sheet.TKDate.Date

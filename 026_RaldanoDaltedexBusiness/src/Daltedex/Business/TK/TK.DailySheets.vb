@@ -11,14 +11,14 @@ Namespace Daltedex.Business.TK
 
         ''' <summary>
         ''' The employee's daily sheet of the date, or Nothing. HR calls it through the contract
-        ''' (HR.14).
+        ''' (HR.AttendanceRetract).
         ''' </summary>
         Public Function GetTKDailySheet(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal EmployeeNumber As String, ByVal TargetDate As Date) As TKDailySheet Implements Interfaces.TK.ITK.GetTKDailySheet
             Return GetEmployeeAttendanceSheetByDate(ClusterCode, PropertyCode, EmployeeNumber, TargetDate)
         End Function
 
         ''' <summary>
-        ''' The employee's daily sheet of the date, or Nothing, as the swipe-in check (TK.12) reads it.
+        ''' The employee's daily sheet of the date, or Nothing, as the swipe-in check (TK.ProcessDeviceRecord) reads it.
         ''' </summary>
         Private Function GetTKDailyRecordByEmployeeNumber(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal EmployeeNumber As String, ByVal TargetDate As Date) As TKDailySheet
             Return GetEmployeeAttendanceSheetByDate(ClusterCode, PropertyCode, EmployeeNumber, TargetDate)

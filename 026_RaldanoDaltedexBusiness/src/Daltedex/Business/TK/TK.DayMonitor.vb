@@ -6,7 +6,7 @@ Imports Raldano.Daltedex.Persistence.DBContext
 Namespace Daltedex.Business.TK
 
     ''' <summary>
-    ''' The day's daily sheets and early departures that TK.9 (absentees) calls,
+    ''' The day's daily sheets and early departures that TK.AbsentEmployees calls,
     ''' as in the Bayan line (025_RaldanoBayanBusiness/src/Bayan/Business/TK/TK.Monitor.vb),
     ''' in Daltedex's types.
     ''' </summary>

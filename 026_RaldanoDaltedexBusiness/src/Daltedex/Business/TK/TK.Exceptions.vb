@@ -1,5 +1,5 @@
 ' The timekeeping exceptions that the Daltedex TK files throw, as the Bayan line's TK holds them
-' (008 Bayan/Business/TK/TK.23.vb), with the same error numbers.
+' (008 Bayan/Business/TK/TK.Exceptions.vb), with the same error numbers.
 Namespace Daltedex.Business.TK
 Partial Public Class TK
 
