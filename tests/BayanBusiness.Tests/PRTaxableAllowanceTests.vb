@@ -5,7 +5,7 @@ Imports Xunit
 
 ''' <summary>
 ''' Monthly income tax on a bonus entered for the month: a non-recurring allowance is part of the
-''' month's taxable income (PR.9 reads the line's amount as MonthlyAmount), unless its allowance is
+''' month's taxable income (PR.TaxableIncomeAndExemptions reads the line's amount as MonthlyAmount), unless its allowance is
 ''' taxed at a fixed percent (read as the line's FixedIncomeTax): that line's tax (its FixedValue) is
 ''' added to the tax on the slices.
 ''' </summary>

@@ -4,7 +4,7 @@ Imports Raldano.Bayan.EntityFramework
 Imports Xunit
 
 ''' <summary>
-''' The company-wide overtime sheet (PR.53) and the payroll voucher report of re-shared costs (PR.54)
+''' The company-wide overtime sheet (PR.OvertimeRatesAndLoanPayments) and the payroll voucher report of re-shared costs (PR.MonthlyPayrollReports)
 ''' through the PR service on the SQLite stand-in; cluster C1 belongs to the company CO of one grouping.
 ''' </summary>
 Public Class PRVoucherTests

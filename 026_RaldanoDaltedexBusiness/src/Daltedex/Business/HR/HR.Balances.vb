@@ -8,7 +8,7 @@ Namespace Daltedex.Business.HR
         ''' <summary>
         ''' The employee's payroll vacation record of one vacation type and pay month (its
         ''' CloseBalance is the balance the month closed with), or Nothing, as the Bayan line's
-        ''' HR has it (HRManager.2.vb); more than one match throws.
+        ''' HR has it (HRManager.InsertAndValidateVacation.vb); more than one match throws.
         ''' </summary>
         Private Function GetMonthlyPayrollVacation(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal VacationTypeCode As String, ByVal EmployeeNumber As String, ByVal PayMonth As String) As MonthlyPayrollVacation
             Return New MonthlyPayrollVacationPrst(DataContext).GetAll.Where(

@@ -184,7 +184,7 @@ Namespace Daltedex.Business.HR
         End Function
 
 
-        ' GetPayMonthForBeforebalance: as in the Bayan line (014_Raldano/src/Bayan/Business/HR/HRManager.2.vb).
+        ' GetPayMonthForBeforebalance: as in the Bayan line (014_Raldano/src/Bayan/Business/HR/HRManager.InsertAndValidateVacation.vb).
         Private Function GetPayMonthForBeforebalance(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal StartDate As Date) As PayrollMonth
             ' This gives the latest pay month that ends before StartDate, or Nothing if there is
             ' none.
@@ -208,7 +208,7 @@ Namespace Daltedex.Business.HR
     End Sub
 
 
-        ' InsertVacation: as in the Bayan line (014_Raldano/src/Bayan/Business/HR/HRManager.2.vb).
+        ' InsertVacation: as in the Bayan line (014_Raldano/src/Bayan/Business/HR/HRManager.InsertAndValidateVacation.vb).
         Private Sub InsertVacation(ByVal EmployeeVacation As EmployeeVacation, ByVal UserID As Integer?, ByVal Commit As Boolean)
 
             Dim empVacationPrst = New EmployeeVacationPrst(DataContext)
