@@ -50,7 +50,7 @@ Public Class MonthlyPayrollDeduction
         End Get
     End Property
     ''' <summary>
-    ''' The payslip's deduction value and count (PayslipReport.2.vb), read from TotalAmount and DeductionDays.
+    ''' The payslip's deduction value and count (PayslipReport.DataSourcesAndOptions.vb), read from TotalAmount and DeductionDays.
     ''' </summary>
     Public ReadOnly Property DeductionValue As Nullable(Of Decimal)
         Get
@@ -125,11 +125,11 @@ Public Class MonthlyPayrollDeduction
             Return MonthlyPayroll.SuspendSalary
         End Get
     End Property
-    ' Read or written by 025_RaldanoBayanBusiness/src/Bayan/Business/PR/Sibling/PR.29.vb; not a column of the first commit's store table.
+    ' Read or written by 025_RaldanoBayanBusiness/src/Bayan/Business/PR/PR.MonthlyPayrollDeductions.vb.
     Public Property EmployeeGroup As String
-    ' Read or written by 025_RaldanoBayanBusiness/src/Bayan/Business/PR/Sibling/PR.29.vb; not a column of the first commit's store table.
+    ' Read or written by 025_RaldanoBayanBusiness/src/Bayan/Business/PR/PR.MonthlyPayrollDeductions.vb.
     Public Property DeductionDesc As String
-    ' Read or written by 025_RaldanoBayanBusiness/src/Bayan/Business/PR/Sibling/PR.29.vb; not a column of the first commit's store table.
+    ' Read or written by 025_RaldanoBayanBusiness/src/Bayan/Business/PR/PR.MonthlyPayrollDeductions.vb.
     Public Property AddToPayroll As Nullable(Of Boolean)
 End Class
 End Namespace

@@ -13,7 +13,7 @@ Public Class PayrollMonth
     Public Property StartDate As DateTime
     Public Property EndDate As DateTime
     ''' <summary>
-    ''' The pay month's start (PayslipReport.2.vb orders pay months by it), read from StartDate.
+    ''' The pay month's start (PayslipReport.DataSourcesAndOptions.vb orders pay months by it), read from StartDate.
     ''' </summary>
     Public ReadOnly Property PayStart As DateTime
         Get
@@ -96,9 +96,9 @@ Public Class PayrollMonth
             Return [Property].MainSetup
         End Get
     End Property
-    ' Read or written by 008_Raldano/src/Bayan/Business/TK/Raldano.Bayan.Business.TK.vb; not a column of the first commit's store table.
+    ' Read or written by 008_Raldano/src/Bayan/Business/TK/Raldano.Bayan.Business.TK.vb.
     Public Property ID As Nullable(Of Integer)
-    ' Read or written by 025_RaldanoBayanBusiness/src/Bayan/Business/PR/Sibling/PR.19.vb; not a column of the first commit's store table.
+    ' Read or written by 025_RaldanoBayanBusiness/src/Bayan/Business/PR/PR.TicketAccrualAndEntitlements.vb.
     Public Property ContractEndDate As Date
     ''' <summary>
     ''' The month's payroll days under the name the recurring allowance calculation reads.

@@ -66,13 +66,13 @@ Public Class EmployeeVacation
             Return VacationType.AllowanceVacationTypes
         End Get
     End Property
-    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.2.vb; not a column of the first commit's store table.
+    ' Read or written by 003_Raldano/src/Daltedex/Business/PR/PR.RecurringAllowancesByPayrollMonth.vb.
     Public Property ExceedingEntitlementOnly As Boolean
-    ' Read or written by 026_RaldanoDaltedexBusiness/src/Daltedex/Business/PR/PR.Sibling.vb; not a column of the first commit's store table.
+    ' Read or written by 026_RaldanoDaltedexBusiness/src/Daltedex/Business/PR/PR.Helpers.vb.
     Public Property DaysOffCount As Nullable(Of Decimal)
-    ' Read or written by 026_RaldanoDaltedexBusiness/src/Daltedex/Business/PR/PR.Sibling.vb; not a column of the first commit's store table.
+    ' Read or written by 026_RaldanoDaltedexBusiness/src/Daltedex/Business/PR/PR.Helpers.vb.
     Public Property StartHalfDayOffCount As Nullable(Of Decimal)
-    ' Read or written by 026_RaldanoDaltedexBusiness/src/Daltedex/Business/PR/PR.Sibling.vb; not a column of the first commit's store table.
+    ' Read or written by 026_RaldanoDaltedexBusiness/src/Daltedex/Business/PR/PR.Helpers.vb.
     Public Property EndHalfDayOffCount As Nullable(Of Decimal)
     ''' <summary>
     ''' The key values of this vacation in key order (ClusterCode, PropertyCode, EmployeeNumber,
@@ -84,7 +84,7 @@ Public Class EmployeeVacation
         End Get
     End Property
     ''' <summary>
-    ''' The payroll day counts of this vacation (PR.2). The vacation runs over the calendar days
+    ''' The payroll day counts of this vacation (PR.RecurringAllowancesByPayrollMonth). The vacation runs over the calendar days
     ''' StartDate to EndDate, of which VacationDays are working days; the rest are off days. A part
     ''' of the vacation counts its share of the working days (calendar days of the part times
     ''' VacationDays over the vacation's calendar days). A vacation without an EndDate has no known

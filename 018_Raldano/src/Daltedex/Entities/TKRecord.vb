@@ -48,7 +48,7 @@ Public Class TKRecord
 
     ''' <summary>
     ''' The record's length in hours, EndDate less StartDate, under the name the daily sheet's
-    ''' pre- and post-shift hours (TK.24) read; 0 while the record has no end.
+    ''' pre- and post-shift hours (TK.DeductionRules) read; 0 while the record has no end.
     ''' </summary>
     Public ReadOnly Property TKDuration As Decimal
         Get
@@ -56,7 +56,7 @@ Public Class TKRecord
             Return CDec((EndDate.Value - StartDate).TotalHours)
         End Get
     End Property
-    ' Read or written by 014_Raldano/src/Daltedex/Business/HR/HR.12.vb; not a column of the first commit's store table.
+    ' Read or written by 014_Raldano/src/Daltedex/Business/HR/HR.TerminationAndTicketQueries.vb.
     Public Property RecordTypeCode As String
     ''' <summary>
     ''' The key values of this record in key order (ClusterCode, PropertyCode, EmployeeNumber,
@@ -67,9 +67,9 @@ Public Class TKRecord
             Return New Object() {ClusterCode, PropertyCode, EmployeeNumber, TransTypeCode, StartDate}
         End Get
     End Property
-    ' Read or written by 008_Raldano/src/Daltedex/Business/TK/TK.Queries.vb (the daily sheet's FirstArrivalNumber names it); not a column of the first commit's store table.
+    ' Read or written by 008_Raldano/src/Daltedex/Business/TK/TK.Queries.vb (the daily sheet's FirstArrivalNumber names it).
     Public Property RecordNumber As Nullable(Of Integer)
-    ' Read or written by 008_Raldano/src/Daltedex/Business/TK/TK.Queries.vb; not a column of the first commit's store table.
+    ' Read or written by 008_Raldano/src/Daltedex/Business/TK/TK.Queries.vb.
     Public Property MissionDestinationCode As String
     ''' <summary>
     ''' StartDate and EndDate under the names TK.Queries reads for a sheet's first arrival (its actual
