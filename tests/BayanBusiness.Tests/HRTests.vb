@@ -486,4 +486,30 @@ Public Class HRTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' A language and a nationality dropped from the personal information view are no longer
+    ''' linked to the employee once it is saved; the ones kept stay.
+    ''' </summary>
+    <Fact>
+    Public Sub LanguageAndNationalityDroppedFromThePersonalInformationAreRemoved()
+        TestData.SeedEmployee(ConnStr, "000002")
+        TestData.Add(ConnStr, New Language With {.ClusterCode = TestData.Cluster, .LanguageCode = "EN", .LanguageName = "English"},
+                     New Language With {.ClusterCode = TestData.Cluster, .LanguageCode = "FR", .LanguageName = "French"},
+                     New Country With {.ClusterCode = TestData.Cluster, .CountryCode = "LB", .CountryName = "Lebanon"},
+                     New Country With {.ClusterCode = TestData.Cluster, .CountryCode = "FR", .CountryName = "France"},
+                     New EmployeeLanguage With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .EmployeeNumber = "000002", .LanguageCode = "EN"},
+                     New EmployeeLanguage With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .EmployeeNumber = "000002", .LanguageCode = "FR"},
+                     New EmployeeNationality With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .EmployeeNumber = "000002", .NationalityCode = "LB"},
+                     New EmployeeNationality With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .EmployeeNumber = "000002", .NationalityCode = "FR"})
+        Dim View = New HR(ConnStr).GetEmployeePersonalInformationView(TestData.Cluster, TestData.Prop, "000002")
+        View.Languages.RemoveAll(Function(L) L.LanguageCode = "FR")
+        View.OtherNationalities.RemoveAll(Function(C) C.CountryCode = "FR")
+        Call New HR(ConnStr).UpdateEmployeePersonalInformation(View)
+
+        Using Cxt As New BayanEntities(ConnStr)
+            Assert.Equal("EN", Cxt.Set(Of EmployeeLanguage)().Single().LanguageCode)
+            Assert.Equal("LB", Cxt.Set(Of EmployeeNationality)().Single().NationalityCode)
+        End Using
+    End Sub
+
 End Class

@@ -218,7 +218,9 @@ Namespace Bayan.Business.HR
             ' Removals are decided against a separate copy of the employee loaded through another
             ' instance, so the collections being changed on EmployeeDB are not the ones being
             ' enumerated. Removing from a collection while looping over it would throw. Entries
-            ' added just above are absent from this copy, so they are never removal candidates.
+            ' added just above are absent from this copy, so they are never removal candidates. Each
+            ' candidate is removed as EmployeeDB's own link with the same code, since the copy's
+            ' entities belong to the other instance.
             Dim o = GetInstant()
             Dim EmployeeBeforEditInMemory = o.GetEmployee(PersonalInformationView.ClusterCode, PersonalInformationView.PropertyCode, PersonalInformationView.EmployeeNumber)
 
@@ -226,12 +228,12 @@ Namespace Bayan.Business.HR
             ' view list drops all of them.
             For Each L In EmployeeBeforEditInMemory.EmployeeLanguages
                 If Not PersonalInformationView.Languages.Any(Function(x) x.LanguageCode = L.LanguageCode) Then
-                    EmployeeDB.EmployeeLanguages.Remove(L)
+                    EmployeeDB.EmployeeLanguages.Remove(EmployeeDB.EmployeeLanguages.First(Function(x) x.LanguageCode = L.LanguageCode))
                 End If
             Next
             For Each N In EmployeeBeforEditInMemory.EmployeeNationalities
                 If Not PersonalInformationView.OtherNationalities.Any(Function(y) y.CountryCode = N.NationalityCode) Then
-                    EmployeeDB.EmployeeNationalities.Remove(N)
+                    EmployeeDB.EmployeeNationalities.Remove(EmployeeDB.EmployeeNationalities.First(Function(x) x.NationalityCode = N.NationalityCode))
                 End If
             Next
 
