@@ -183,6 +183,17 @@ Public Class HRJobsTests
         Assert.Equal(7D, New HRService(ConnStr).GetEmployeeVacationCurrentBalance(C, P, E, "AL"))
     End Sub
 
+    ''' <summary>A credit from 30 December to 2 January is stored as its two calendar-month pieces, one in each year.</summary>
+    <Fact>
+    Public Sub InsertEmployeeVacation_splits_a_credit_across_the_new_year_into_one_piece_a_month()
+        TestData.Add(ConnStr, New MainSetup With {.ClusterCode = C, .PropertyCode = P, .MonthDaysModeCode = "1"}, New AttendanceSetup With {.ClusterCode = C, .PropertyCode = P},
+                     New VacationType With {.ClusterCode = C, .PropertyCode = P, .VacationTypeCode = "AL"})
+        Call New HRService(ConnStr).InsertEmployeeVacation(New EmployeeVacation With {.ClusterCode = C, .PropertyCode = P, .EmployeeNumber = E, .VacationTypeCode = "AL", .AdjustmentFlag = "A",
+                                                                                     .StartDate = #12/30/2024#, .EndDate = #1/2/2025#, .VacationDays = 4D, .Credit = True}, True)
+        Dim Pieces = TestData.Stored(Of EmployeeVacation)(ConnStr).OrderBy(Function(V) V.StartDate).ToList()
+        Assert.Equal({#12/30/2024#, #12/31/2024#, #1/1/2025#, #1/2/2025#}, Pieces.SelectMany(Function(V) {V.StartDate, V.EndDate.Value}).ToArray())
+    End Sub
+
     <Fact>
     Public Sub InsertEmployee_gives_a_new_hire_his_entitlement_and_annual_credit()
         SeedAutoCreditSetup()

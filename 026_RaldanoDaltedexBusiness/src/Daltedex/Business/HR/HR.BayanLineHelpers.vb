@@ -363,6 +363,8 @@ Namespace Daltedex.Business.HR
         ' per payroll month.
         dt.DefaultView.RowFilter = "Stage = '1'"
         For Quarter As Integer = 0 To dt.DefaultView.Count - 1
+            dtVacationStartDate = dt.DefaultView(Quarter)("StartDate")
+            dtVacationEndDate = dt.DefaultView(Quarter)("EndDate")
             ' DateDiff by month counts month boundaries, so a period inside one month gives 0 and
             ' produces a single row.
             Dim VacationMonths As Integer = DateDiff(DateInterval.Month, dtVacationStartDate, dtVacationEndDate)
