@@ -512,4 +512,21 @@ Public Class HRTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' With December 2023 posted, the employee paid in it is current and the one who was not is
+    ''' newly hired.
+    ''' </summary>
+    <Fact>
+    Public Sub EmployeePaidInThePreviousMonthIsCurrentAndOneNotPaidIsNewlyHired()
+        TestData.SeedEmployee(ConnStr, "000002")
+        TestData.SeedEmployee(ConnStr, "000003")
+        TestData.Add(ConnStr, New PayrollMonth With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .PayMonth = "12/2023", .Posted = True,
+                                                     .FirstDate = #12/1/2023#, .LastDate = #12/31/2023#, .StartDate = #12/1/2023#, .EndDate = #12/31/2023#},
+                     New MonthlyPayroll With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .PayMonth = "12/2023", .EmployeeNumber = "000002",
+                                              .UnitID = 1, .PayrollUnitID = 1, .EmployeeTypeCode = "E", .CurrencyCode = "USD"})
+        Dim Service As New HR(ConnStr)
+        Assert.Equal(Constants.EmployeeStateEnum.Current, Service.GetEmployeeState(TestData.Cluster, TestData.Prop, "000002"))
+        Assert.Equal(Constants.EmployeeStateEnum.NewlyHired, Service.GetEmployeeState(TestData.Cluster, TestData.Prop, "000003"))
+    End Sub
+
 End Class

@@ -64,9 +64,9 @@ Namespace Bayan.Business.HR
                 ' without a check.
                 Dim CurrentPayrollMonth As PayrollMonth = GetCurrentPayrollMonth(Employee.ClusterCode, Employee.PropertyCode)
                 Dim PreviousPayrollMonth As PayrollMonth = GetST.GetPreviousPayrollMonthByFirstDate(Employee.ClusterCode, Employee.PropertyCode, CurrentPayrollMonth.FirstDate)
-                ' NewlyHired needs both a payroll month before the current one and a monthly
-                ' payroll for the employee in it. With no earlier month the employee is Current.
-                If PreviousPayrollMonth IsNot Nothing AndAlso EmployeeHasMonthlyPayroll(Employee.ClusterCode, Employee.PropertyCode, Employee.EmployeeNumber, PreviousPayrollMonth.PayMonth) Then
+                ' NewlyHired needs a payroll month before the current one and no monthly payroll
+                ' for the employee in it. With no earlier month the employee is Current.
+                If PreviousPayrollMonth IsNot Nothing AndAlso Not EmployeeHasMonthlyPayroll(Employee.ClusterCode, Employee.PropertyCode, Employee.EmployeeNumber, PreviousPayrollMonth.PayMonth) Then
                     Return EmployeeStateEnum.NewlyHired
                 Else
                     Return EmployeeStateEnum.Current
