@@ -239,4 +239,17 @@ Public Class HRJobsTests
         Assert.Empty(TestData.Stored(Of EmployeeVacation)(ConnStr))
     End Sub
 
+    ''' <summary>With December 2023 stored before the open month, the employee paid in it is current and one hired since is new.</summary>
+    <Fact>
+    Public Sub GetEmployeeState_gives_new_only_to_an_employee_without_a_payroll_in_the_previous_month()
+        TestData.Add(ConnStr, New PayrollMonth With {.ClusterCode = C, .PropertyCode = P, .PayMonth = "12/2023", .Posted = True,
+                                                     .FirstDate = #12/1/2023#, .LastDate = #12/31/2023#, .StartDate = #12/1/2023#, .EndDate = #12/31/2023#},
+                     New MonthlyPayroll With {.ClusterCode = C, .PropertyCode = P, .PayMonth = "12/2023", .EmployeeNumber = E, .CurrencyCode = "USD"},
+                     New Employee With {.ClusterCode = C, .PropertyCode = P, .EmployeeNumber = "000002", .EmployeeStateCode = "C", .GenderCode = "M", .CurrencyCode = "USD",
+                                        .StartDate = #1/10/2024#, .BirthDate = #1/1/1995#})
+        Dim Service As New HRService(ConnStr)
+        Assert.Equal(Constants.EmployeeStateEnum.CurrentEmployee, Service.GetEmployeeState(C, P, E))
+        Assert.Equal(Constants.EmployeeStateEnum.NewEmployee, Service.GetEmployeeState(C, P, "000002"))
+    End Sub
+
 End Class

@@ -15,7 +15,7 @@ Namespace Daltedex.Business.HR
 
         ''' <summary>
         ''' Archived before terminated, then an unposted rehire; otherwise a new employee when the
-        ''' previous payroll month exists and holds his monthly payroll, else a current one.
+        ''' previous payroll month exists and holds no monthly payroll of his, else a current one.
         ''' </summary>
         Public Function GetEmployeeState(ClusterCode As String, PropertyCode As String, EmployeeNumber As String) As EmployeeStateEnum Implements IHR.GetEmployeeState
             Dim Employee As Employee = GetEmployee(ClusterCode, PropertyCode, EmployeeNumber)
@@ -30,7 +30,7 @@ Namespace Daltedex.Business.HR
             End If
             Dim CurrentPayrollMonth As PayrollMonth = GetCurrentPayrollMonth(Employee.ClusterCode, Employee.PropertyCode)
             Dim PreviousPayrollMonth As PayrollMonth = GetST().GetPreviousPayrollMonthByFirstDate(Employee.ClusterCode, Employee.PropertyCode, CurrentPayrollMonth.FirstDate)
-            If PreviousPayrollMonth IsNot Nothing AndAlso EmployeeHasMonthlyPayroll(Employee.ClusterCode, Employee.PropertyCode, Employee.EmployeeNumber, PreviousPayrollMonth.PayMonth) Then
+            If PreviousPayrollMonth IsNot Nothing AndAlso Not EmployeeHasMonthlyPayroll(Employee.ClusterCode, Employee.PropertyCode, Employee.EmployeeNumber, PreviousPayrollMonth.PayMonth) Then
                 Return EmployeeStateEnum.NewEmployee
             End If
             Return EmployeeStateEnum.CurrentEmployee
