@@ -529,4 +529,26 @@ Public Class HRTests
         Assert.Equal(Constants.EmployeeStateEnum.NewlyHired, Service.GetEmployeeState(TestData.Cluster, TestData.Prop, "000003"))
     End Sub
 
+    ''' <summary>
+    ''' An employee with four and a half years of service on 1 January 2024 gets the days of the band
+    ''' of 0 to 4 years, not the next band's from 5 years.
+    ''' </summary>
+    <Fact>
+    Public Sub EntitlementOfAServiceBetweenTwoBandsIsTheLowerBands()
+        TestData.SeedEmployee(ConnStr, "000002")
+        TestData.Add(ConnStr, New VacationType With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .VacationTypeCode = "AN", .VacationTypeName = "Annual", .AutoCredit = True},
+                     New Raldano.Bayan.Entities.VacationEntitlement With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .VacationTypeCode = "AN", .RuleNumber = 1, .ServiceYears = 0, .ToYear = 4, .EntitlementDays = 14D},
+                     New Raldano.Bayan.Entities.VacationEntitlement With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .VacationTypeCode = "AN", .RuleNumber = 2, .ServiceYears = 5, .ToYear = 10, .EntitlementDays = 21D})
+        Using Cxt As New BayanEntities(ConnStr)
+            Cxt.Set(Of Employee)().Single().StartDate = #7/1/2019#
+            Cxt.SaveChanges()
+        End Using
+        Dim Service As New HR(ConnStr)
+        Service.CalculateEmployeeVacationEntitlements(Service.GetEmployee(TestData.Cluster, TestData.Prop, "000002"), Service.GetCurrentPayrollMonth(TestData.Cluster, TestData.Prop), True)
+
+        Using Cxt As New BayanEntities(ConnStr)
+            Assert.Equal(14D, Cxt.Set(Of EmployeeVacationEntitlement)().Single().EntitlementDays)
+        End Using
+    End Sub
+
 End Class

@@ -146,13 +146,13 @@ Partial Public Class HR
             pEmployeeLevelCode = _ST.GetGrade(ClusterCode, PropertyCode, pEmployeeGradeCode).LevelCode
         End If
         ' The bands below are looked up by years in the current level, not by employment or
-        ' corporate service years. CDec converts the function's result to Decimal.
-        Dim pEmployeeServiceYearsInCurrentLevel As Decimal = CDec(CalculateEmployeeServiceYearsInCurrentLevel(ClusterCode, PropertyCode, EmployeeStartDate, pEmployeeGradeCode, LevelStartDate, ServiceYearsCalculationDate))
+        ' corporate service years. CDec converts the function's result to Decimal, and Int keeps
+        ' the completed years only.
+        Dim pEmployeeServiceYearsInCurrentLevel As Decimal = Int(CDec(CalculateEmployeeServiceYearsInCurrentLevel(ClusterCode, PropertyCode, EmployeeStartDate, pEmployeeGradeCode, LevelStartDate, ServiceYearsCalculationDate)))
         Dim EmployeeYearsEntitlements As Decimal = 0
-        ' Bands match on both ends inclusive, against fractional years in the current level. The
-        ' first band in FromYear order wins. A value that falls between one band's ToYear and the
-        ' next band's FromYear matches nothing and adds 0. For example, 4.5 years with bands 0–4
-        ' and 5–10 matches neither band.
+        ' Bands match on both ends inclusive, against completed years in the current level. The
+        ' first band in FromYear order wins. For example, 4.5 years with bands 0–4 and 5–10 counts
+        ' as 4 and matches the band 0–4.
         Dim _VacationEntitlement = (From VE In _VacationEntitlements Where VE.FromYear <= pEmployeeServiceYearsInCurrentLevel And VE.ToYear >= pEmployeeServiceYearsInCurrentLevel).FirstOrDefault
         If Not _VacationEntitlement Is Nothing Then
             EmployeeYearsEntitlements = _VacationEntitlement.EntitlementDays
