@@ -486,4 +486,69 @@ Public Class HRTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' A language and a nationality dropped from the personal information view are no longer
+    ''' linked to the employee once it is saved; the ones kept stay.
+    ''' </summary>
+    <Fact>
+    Public Sub LanguageAndNationalityDroppedFromThePersonalInformationAreRemoved()
+        TestData.SeedEmployee(ConnStr, "000002")
+        TestData.Add(ConnStr, New Language With {.ClusterCode = TestData.Cluster, .LanguageCode = "EN", .LanguageName = "English"},
+                     New Language With {.ClusterCode = TestData.Cluster, .LanguageCode = "FR", .LanguageName = "French"},
+                     New Country With {.ClusterCode = TestData.Cluster, .CountryCode = "LB", .CountryName = "Lebanon"},
+                     New Country With {.ClusterCode = TestData.Cluster, .CountryCode = "FR", .CountryName = "France"},
+                     New EmployeeLanguage With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .EmployeeNumber = "000002", .LanguageCode = "EN"},
+                     New EmployeeLanguage With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .EmployeeNumber = "000002", .LanguageCode = "FR"},
+                     New EmployeeNationality With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .EmployeeNumber = "000002", .NationalityCode = "LB"},
+                     New EmployeeNationality With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .EmployeeNumber = "000002", .NationalityCode = "FR"})
+        Dim View = New HR(ConnStr).GetEmployeePersonalInformationView(TestData.Cluster, TestData.Prop, "000002")
+        View.Languages.RemoveAll(Function(L) L.LanguageCode = "FR")
+        View.OtherNationalities.RemoveAll(Function(C) C.CountryCode = "FR")
+        Call New HR(ConnStr).UpdateEmployeePersonalInformation(View)
+
+        Using Cxt As New BayanEntities(ConnStr)
+            Assert.Equal("EN", Cxt.Set(Of EmployeeLanguage)().Single().LanguageCode)
+            Assert.Equal("LB", Cxt.Set(Of EmployeeNationality)().Single().NationalityCode)
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' With December 2023 posted, the employee paid in it is current and the one who was not is
+    ''' newly hired.
+    ''' </summary>
+    <Fact>
+    Public Sub EmployeePaidInThePreviousMonthIsCurrentAndOneNotPaidIsNewlyHired()
+        TestData.SeedEmployee(ConnStr, "000002")
+        TestData.SeedEmployee(ConnStr, "000003")
+        TestData.Add(ConnStr, New PayrollMonth With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .PayMonth = "12/2023", .Posted = True,
+                                                     .FirstDate = #12/1/2023#, .LastDate = #12/31/2023#, .StartDate = #12/1/2023#, .EndDate = #12/31/2023#},
+                     New MonthlyPayroll With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .PayMonth = "12/2023", .EmployeeNumber = "000002",
+                                              .UnitID = 1, .PayrollUnitID = 1, .EmployeeTypeCode = "E", .CurrencyCode = "USD"})
+        Dim Service As New HR(ConnStr)
+        Assert.Equal(Constants.EmployeeStateEnum.Current, Service.GetEmployeeState(TestData.Cluster, TestData.Prop, "000002"))
+        Assert.Equal(Constants.EmployeeStateEnum.NewlyHired, Service.GetEmployeeState(TestData.Cluster, TestData.Prop, "000003"))
+    End Sub
+
+    ''' <summary>
+    ''' An employee with four and a half years of service on 1 January 2024 gets the days of the band
+    ''' of 0 to 4 years, not the next band's from 5 years.
+    ''' </summary>
+    <Fact>
+    Public Sub EntitlementOfAServiceBetweenTwoBandsIsTheLowerBands()
+        TestData.SeedEmployee(ConnStr, "000002")
+        TestData.Add(ConnStr, New VacationType With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .VacationTypeCode = "AN", .VacationTypeName = "Annual", .AutoCredit = True},
+                     New Raldano.Bayan.Entities.VacationEntitlement With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .VacationTypeCode = "AN", .RuleNumber = 1, .ServiceYears = 0, .ToYear = 4, .EntitlementDays = 14D},
+                     New Raldano.Bayan.Entities.VacationEntitlement With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .VacationTypeCode = "AN", .RuleNumber = 2, .ServiceYears = 5, .ToYear = 10, .EntitlementDays = 21D})
+        Using Cxt As New BayanEntities(ConnStr)
+            Cxt.Set(Of Employee)().Single().StartDate = #7/1/2019#
+            Cxt.SaveChanges()
+        End Using
+        Dim Service As New HR(ConnStr)
+        Service.CalculateEmployeeVacationEntitlements(Service.GetEmployee(TestData.Cluster, TestData.Prop, "000002"), Service.GetCurrentPayrollMonth(TestData.Cluster, TestData.Prop), True)
+
+        Using Cxt As New BayanEntities(ConnStr)
+            Assert.Equal(14D, Cxt.Set(Of EmployeeVacationEntitlement)().Single().EntitlementDays)
+        End Using
+    End Sub
+
 End Class
