@@ -4,6 +4,7 @@ Imports Xunit
 Imports Raldano.Bayan.Entities.Extensions
 Imports Raldano.Bayan.Entities.Extensions.SystemViews.Rights
 Imports Monitor = Raldano.Bayan.Entities.Extensions.Views.Attendance.Monitor
+Imports Profile = Raldano.Bayan.Entities.Extensions.Views.HR.EmployeeProfile
 
 ' Bayan: the computed members of the attendance monitor view and the rights bit-string rules.
 Public Class BayanViewsTests
@@ -59,6 +60,17 @@ Public Class BayanViewsTests
         Finally
             Thread.CurrentThread.CurrentCulture = Culture
         End Try
+    End Sub
+
+    <Fact>
+    Public Sub GraphVertexThatDependsOnItselfIsACycle()
+        Dim Nodes As New Graph.Graph(Of Profile.MainDetails)("EmployeeNumber")
+        Dim Self As New Profile.MainDetails With {.EmployeeNumber = "1"}, Other As New Profile.MainDetails With {.EmployeeNumber = "2"}
+        Nodes.AddNodes(New List(Of Profile.MainDetails) From {Self, Other})
+        Nodes.AddArc(Self, Self)
+        Dim Components = New Graph.StronglyConnectedComponentFinder(Of Profile.MainDetails)().DetectCycle(Nodes.Vertices)
+        Assert.Equal("1", Components.Cycles().Single().Single().ID)
+        Assert.Equal("2", Components.IndependentComponents().Single().Single().ID)
     End Sub
 
 End Class

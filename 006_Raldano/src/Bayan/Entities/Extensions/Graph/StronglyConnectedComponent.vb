@@ -30,7 +30,7 @@ Public Class StronglyConnectedComponent(Of T)
 
     Public ReadOnly Property IsCycle() As Boolean
         Get
-            Return list.Count > 1
+            Return list.Count > 1 OrElse list.Any(Function(v) v.Dependencies.Contains(v))
         End Get
     End Property
 
