@@ -85,4 +85,21 @@ Public Class DaltedexPersistenceTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub DeletedLeaveTypeIsTheOneGivenAmongItsCluster()
+        Using Cxt As New DaltedexEntities(ConnStr)
+            Dim Prst As New ScouterLeaveTypePrst(Cxt)
+            Prst.Insert(New ScouterLeaveType With {.ClusterCode = "C1", .LeaveTypeID = 1, .LeaveTypeName = "Sick"}, True)
+            Prst.Insert(New ScouterLeaveType With {.ClusterCode = "C1", .LeaveTypeID = 2, .LeaveTypeName = "Annual"}, True)
+        End Using
+
+        Using Cxt As New DaltedexEntities(ConnStr)
+            Call New ScouterLeaveTypePrst(Cxt).Delete(New ScouterLeaveType With {.ClusterCode = "C1", .LeaveTypeID = 2}, True)
+        End Using
+
+        Using Cxt As New DaltedexEntities(ConnStr)
+            Assert.Equal("Sick", New ScouterLeaveTypePrst(Cxt).GetAll().Single().LeaveTypeName)
+        End Using
+    End Sub
+
 End Class

@@ -3,7 +3,7 @@ Imports Raldano.Daltedex.EntityFramework
 
 Namespace Daltedex.Persistence.DBContext
     ''' <summary>
-    ''' Data access for ScouterLeaveTypes. A record matches on ClusterCode alone.
+    ''' Data access for ScouterLeaveTypes. A record matches on ClusterCode and LeaveTypeID.
     ''' </summary>
     Public Class ScouterLeaveTypePrst
         Inherits PersistenceBase(Of Entities.ScouterLeaveType)
@@ -24,10 +24,10 @@ Namespace Daltedex.Persistence.DBContext
         End Property
 
         Protected Overrides Function FindMatchedEntity(Entity As Entities.ScouterLeaveType) As Entities.ScouterLeaveType
-            ' Only ClusterCode is compared, so several leave types in one cluster all match. First
-            ' takes one of them, and with no order set the pick is not fixed.
+            ' Both key fields are compared, so only the given leave type of the cluster matches.
             FindMatchedEntity = (From X In EntitySet.DefaultIfEmpty()
                                  Where X.ClusterCode = Entity.ClusterCode _
+                                 AndAlso X.LeaveTypeID = Entity.LeaveTypeID _
                                  Select X).First
             Return FindMatchedEntity
         End Function
