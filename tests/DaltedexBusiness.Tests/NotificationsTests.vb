@@ -75,4 +75,18 @@ Public Class NotificationsTests
         Assert.Empty(TestData.Stored(Of WFRequestEvent)(ConnStr))
     End Sub
 
+    <Fact>
+    Public Sub GetPossibleAgeEvents_lists_only_the_employees_of_the_rule_gender_turning_its_age()
+        Using Cxt As New Raldano.Daltedex.EntityFramework.DaltedexEntities(ConnStr)
+            Cxt.Set(Of Employee)().Single(Function(X) X.EmployeeNumber = E).BirthDate = Today.AddDays(10).AddYears(-30)
+            Cxt.Set(Of Employee)().Single(Function(X) X.EmployeeNumber = "000002").BirthDate = Today.AddDays(10).AddYears(-30)
+            Cxt.SaveChanges()
+        End Using
+        TestData.Add(ConnStr, New Employee With {.ClusterCode = C, .PropertyCode = P, .EmployeeNumber = "000003", .EmployeeStateCode = "C", .GenderCode = "M",
+                                                 .CurrencyCode = "USD", .StartDate = #1/1/2020#, .BirthDate = Today.AddDays(10).AddYears(-31)},
+                     New EventType With {.ClusterCode = C, .PropertyCode = P, .EventTypeID = 1, .EventCategoryID = 1},
+                     New EventRule With {.ClusterCode = C, .PropertyCode = P, .EventCategoryID = 1, .RuleID = 1, .RuleNumber = 1, .EventDays = 30, .Age = 30, .GenderCode = "M"})
+        Assert.Equal(E, New HRService(ConnStr).GetPossibleAgeEvents(C, P).Single().EmployeeNumber)
+    End Sub
+
 End Class

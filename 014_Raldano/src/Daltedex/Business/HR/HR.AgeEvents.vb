@@ -65,14 +65,15 @@ Partial Public Class HR
         ' Picks the birthday in the current year, or the next year if its month has passed. For
         ' someone born in March, when today is in May, the code adds (current year - birth year +
         ' 1) years. Both ends of the window are exclusive: a birthday today or exactly EventDays
-        ' ahead is left out.
+        ' ahead is left out. A rule with an age keeps only the birthday on which that age is
+        ' reached, and a rule with a gender code only employees of that gender.
         Dim UpcomingBirthdayEvents = (From E In EmployeeCollection
         Join ER In RuleCollection
         On E.ClusterCode Equals ER.ClusterCode And E.PropertyCode Equals ER.PropertyCode
         Select E, ER, EventDate = DbFunctions.AddDays(Today, ER.EventDays)).Select(Function(x) New With {x.E, _
                                                                                                              x.ER, _
                                                                                                              x.EventDate,
-            .NextBirthday = If(x.E.BirthDate.Month < Today.Month, DbFunctions.AddYears(x.E.BirthDate, Today.Year - x.E.BirthDate.Year + 1), DbFunctions.AddYears(x.E.BirthDate, Today.Year - x.E.BirthDate.Year))}).Where(Function(x) (x.NextBirthday > Today And x.NextBirthday < x.EventDate)).Select(Function(x) New Entities.Extensions.Views.HR.Event.Event With {.ClusterCode = x.E.ClusterCode,
+            .NextBirthday = If(x.E.BirthDate.Month < Today.Month, DbFunctions.AddYears(x.E.BirthDate, Today.Year - x.E.BirthDate.Year + 1), DbFunctions.AddYears(x.E.BirthDate, Today.Year - x.E.BirthDate.Year))}).Where(Function(x) (x.NextBirthday > Today And x.NextBirthday < x.EventDate) And (x.ER.Age Is Nothing Or DbFunctions.AddYears(x.E.BirthDate, x.ER.Age) = x.NextBirthday) And (String.IsNullOrEmpty(x.ER.GenderCode) Or x.E.GenderCode = x.ER.GenderCode)).Select(Function(x) New Entities.Extensions.Views.HR.Event.Event With {.ClusterCode = x.E.ClusterCode,
                 .PropertyCode = x.E.PropertyCode,
                 .EventTypeID = x.ER.EventTypeID,
                 .EmployeeNumber = x.E.EmployeeNumber,
