@@ -84,4 +84,21 @@ Public Class BayanPersistenceTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub DeletedOvertimeIsTheOneOfTheGivenDocument()
+        Using Cxt As New BayanEntities(ConnStr)
+            Dim Prst As New OvertimePrst(Cxt)
+            Prst.Insert(New Overtime With {.ClusterCode = "C1", .PropertyCode = "P1", .EmployeeNumber = "E1", .OTDate = #1/2/2024#, .OTTypeCode = "N", .DocumentNumber = "D1"}, False)
+            Prst.Insert(New Overtime With {.ClusterCode = "C1", .PropertyCode = "P1", .EmployeeNumber = "E1", .OTDate = #1/2/2024#, .OTTypeCode = "N", .DocumentNumber = "D2"}, True)
+        End Using
+
+        Using Cxt As New BayanEntities(ConnStr)
+            Call New OvertimePrst(Cxt).Delete(New Overtime With {.ClusterCode = "C1", .PropertyCode = "P1", .EmployeeNumber = "E1", .OTDate = #1/2/2024#, .OTTypeCode = "N", .DocumentNumber = "D2"}, True)
+        End Using
+
+        Using Cxt As New BayanEntities(ConnStr)
+            Assert.Equal("D1", New OvertimePrst(Cxt).GetAll().Single().DocumentNumber)
+        End Using
+    End Sub
+
 End Class

@@ -102,4 +102,34 @@ Public Class DaltedexPersistenceTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub DeletedRowIsTheOneGivenAmongRowsOfTheSameEmployeeOrTable()
+        Assert.Equal("D1", LeftAfterDeletingTheSecond(Function(Cxt) New OvertimePrst(Cxt),
+            New Overtime With {.ClusterCode = "C1", .PropertyCode = "P1", .EmployeeNumber = "E1", .OTDate = #1/2/2024#, .DocumentNumber = "D1"},
+            Function() New Overtime With {.ClusterCode = "C1", .PropertyCode = "P1", .EmployeeNumber = "E1", .OTDate = #1/2/2024#, .DocumentNumber = "D2"}).Single().DocumentNumber)
+        Assert.Equal(#1/2/2024#, LeftAfterDeletingTheSecond(Function(Cxt) New TKDailySheetPrst(Cxt),
+            New TKDailySheet With {.ClusterCode = "C1", .PropertyCode = "P1", .EmployeeNumber = "E1", .TKDate = #1/2/2024#},
+            Function() New TKDailySheet With {.ClusterCode = "C1", .PropertyCode = "P1", .EmployeeNumber = "E1", .TKDate = #1/3/2024#}).Single().TKDate)
+        Assert.Equal(#1/2/2024#, LeftAfterDeletingTheSecond(Function(Cxt) New CareerTerminationPrst(Cxt),
+            New CareerTermination With {.ClusterCode = "C1", .PropertyCode = "P1", .EmployeeNumber = "E1", .MovementDate = #1/2/2024#},
+            Function() New CareerTermination With {.ClusterCode = "C1", .PropertyCode = "P1", .EmployeeNumber = "E1", .MovementDate = #2/2/2024#}).Single().MovementDate)
+        Assert.Equal("S1", LeftAfterDeletingTheSecond(Function(Cxt) New AuditLogTablesArrayPrst(Cxt),
+            New AuditLogTablesArray With {.ClusterCode = "C1", .TableName = "Banks", .SessionID = "S1"},
+            Function() New AuditLogTablesArray With {.ClusterCode = "C1", .TableName = "Banks", .SessionID = "S2"}).Single().SessionID)
+    End Sub
+
+    ''' <summary>Stores both rows, deletes a copy of the second through a new context and gives the rows left.</summary>
+    Private Function LeftAfterDeletingTheSecond(Of T As Class)(NewPrst As Func(Of DaltedexEntities, Raldano.Core.Framework.Persistence.DbCxt.PersistenceBase(Of T)), First As T, Second As Func(Of T)) As List(Of T)
+        Using Cxt As New DaltedexEntities(ConnStr)
+            NewPrst(Cxt).Insert(First, False)
+            NewPrst(Cxt).Insert(Second(), True)
+        End Using
+        Using Cxt As New DaltedexEntities(ConnStr)
+            NewPrst(Cxt).Delete(Second(), True)
+        End Using
+        Using Cxt As New DaltedexEntities(ConnStr)
+            Return NewPrst(Cxt).GetAll().ToList()
+        End Using
+    End Function
+
 End Class

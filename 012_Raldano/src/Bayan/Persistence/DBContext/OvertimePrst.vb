@@ -22,15 +22,16 @@ Public Class OvertimePrst
     End Property
 
     ''' <summary>
-    ''' A stored record matches when ClusterCode, PropertyCode, EmployeeNumber, OTDate and OTTypeCode
-    ''' all equal the given entity's; returns Nothing if none does.
+    ''' A stored record matches when ClusterCode, PropertyCode, EmployeeNumber, OTDate, OTTypeCode and
+    ''' DocumentNumber all equal the given entity's; returns Nothing if none does.
     ''' </summary>
     Protected Overrides Function FindMatchedEntity(Entity As Overtime) As Overtime
         Return EntitySet.DefaultIfEmpty.FirstOrDefault(Function(X) X.ClusterCode = Entity.ClusterCode AndAlso
                                                                X.PropertyCode = Entity.PropertyCode AndAlso
                                                                X.EmployeeNumber = Entity.EmployeeNumber AndAlso
                                                                X.OTDate = Entity.OTDate AndAlso
-                                                               X.OTTypeCode = Entity.OTTypeCode)
+                                                               X.OTTypeCode = Entity.OTTypeCode AndAlso
+                                                               X.DocumentNumber = Entity.DocumentNumber)
     End Function
 
     Protected Overrides Sub ValidateDelete(ByRef Entity As Overtime)

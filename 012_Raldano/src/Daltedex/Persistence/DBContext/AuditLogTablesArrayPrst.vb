@@ -22,12 +22,13 @@ Public Class AuditLogTablesArrayPrst
     End Property
 
     ''' <summary>
-    ''' A stored record matches when ClusterCode and TableName all equal the given entity's; returns
-    ''' Nothing if none does.
+    ''' A stored record matches when ClusterCode, TableName and SessionID all equal the given entity's;
+    ''' returns Nothing if none does.
     ''' </summary>
     Protected Overrides Function FindMatchedEntity(Entity As AuditLogTablesArray) As AuditLogTablesArray
         Return EntitySet.DefaultIfEmpty.FirstOrDefault(Function(X) X.ClusterCode = Entity.ClusterCode AndAlso
-                                                               X.TableName = Entity.TableName)
+                                                               X.TableName = Entity.TableName AndAlso
+                                                               X.SessionID = Entity.SessionID)
     End Function
 
     Protected Overrides Sub ValidateDelete(ByRef Entity As AuditLogTablesArray)

@@ -22,13 +22,14 @@ Public Class CareerTerminationPrst
     End Property
 
     ''' <summary>
-    ''' A stored record matches when ClusterCode, PropertyCode and EmployeeNumber all equal the given
-    ''' entity's; returns Nothing if none does.
+    ''' A stored record matches when ClusterCode, PropertyCode, EmployeeNumber and MovementDate all
+    ''' equal the given entity's; returns Nothing if none does.
     ''' </summary>
     Protected Overrides Function FindMatchedEntity(Entity As CareerTermination) As CareerTermination
         Return EntitySet.DefaultIfEmpty.FirstOrDefault(Function(X) X.ClusterCode = Entity.ClusterCode AndAlso
                                                                X.PropertyCode = Entity.PropertyCode AndAlso
-                                                               X.EmployeeNumber = Entity.EmployeeNumber)
+                                                               X.EmployeeNumber = Entity.EmployeeNumber AndAlso
+                                                               X.MovementDate = Entity.MovementDate)
     End Function
 
     Protected Overrides Sub ValidateDelete(ByRef Entity As CareerTermination)

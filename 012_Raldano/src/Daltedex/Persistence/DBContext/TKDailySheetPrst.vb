@@ -22,13 +22,14 @@ Public Class TKDailySheetPrst
     End Property
 
     ''' <summary>
-    ''' A stored record matches when ClusterCode, PropertyCode and EmployeeNumber all equal the given
-    ''' entity's; returns Nothing if none does.
+    ''' A stored record matches when ClusterCode, PropertyCode, EmployeeNumber and TKDate all equal
+    ''' the given entity's; returns Nothing if none does.
     ''' </summary>
     Protected Overrides Function FindMatchedEntity(Entity As TKDailySheet) As TKDailySheet
         Return EntitySet.DefaultIfEmpty.FirstOrDefault(Function(X) X.ClusterCode = Entity.ClusterCode AndAlso
                                                                X.PropertyCode = Entity.PropertyCode AndAlso
-                                                               X.EmployeeNumber = Entity.EmployeeNumber)
+                                                               X.EmployeeNumber = Entity.EmployeeNumber AndAlso
+                                                               X.TKDate = Entity.TKDate)
     End Function
 
     Protected Overrides Sub ValidateDelete(ByRef Entity As TKDailySheet)
