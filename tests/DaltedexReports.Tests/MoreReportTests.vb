@@ -147,6 +147,24 @@ Public Class MoreReportTests
         Assert.Equal(String.Format("{0:P1}", 1), Band.MarchPercent)
     End Sub
 
+    ' Key HR statistics: an employee who started in a later month of an earlier year (November 2010) is
+    ' counted by his service in an earlier month of the year (13.4 years in March 2024).
+    <Fact>
+    Public Sub Key_statistics_count_by_service_one_who_started_in_a_later_month_of_an_earlier_year()
+        Dim ConnStr = NewConnectionString()
+        Seed(ConnStr, "000001:S")
+        SetStart(ConnStr, "000001", #11/5/2010#, Nothing)
+        Add(ConnStr, Master())
+        Add(ConnStr, Month("03/2024"), Payroll("03/2024", "000001", 1000D, 900D))
+        Dim Report = Prepare(New KeyHumanResourcesStatisticsReport(ConnStr, SourceEnum.Payroll))
+        SetPayMonth(Report, "03/2024")
+
+        Dim Band = EngineRows(Report, "KeyHumanResourcesStatisticsView").Cast(Of KeyHumanResourcesStatisticsView)().
+                   Single(Function(R) R.Key = KeyHumanResourcesStatisticsReport.KeyName.TenToFourteenYearsOfService)
+
+        Assert.Equal("1", Band.MarchValue)
+    End Sub
+
     Private Sub SetStart(ConnStr As String, Number As String, StartDate As Date, CorporateStartDate As Date?)
         Using Cxt As New Raldano.Daltedex.EntityFramework.DaltedexEntities(ConnStr)
             Dim Employee = Cxt.Set(Of Employee)().Single(Function(E) E.EmployeeNumber = Number)

@@ -107,15 +107,16 @@ Partial Public Class KeyHumanResourcesStatisticsReport
         ' its Value and Percent fields on every band record exactly as the record was constructed.
         For Each month In Monthlist.Where(Function(d) d.Month).ToList()
 
-            ' A profile is counted for this month when its StartWorkDate month is at or before
-            ' MonthNumber, and either it has no EndWorkDate or that end month is after
-            ' MonthNumber. For example, with an EndWorkDate in month 3, the employee is counted
-            ' for months 1 and 2 but not for month 3. StartWorkDate must have a value on every
+            ' A profile is counted for this month when its StartWorkDate is before the next month
+            ' of the month's year, and either it has no EndWorkDate or that end date is in a later
+            ' month. For example, with an EndWorkDate in month 3 of the year, the employee is
+            ' counted for months 1 and 2 but not for month 3. StartWorkDate must have a value on every
             ' profile, because .Value on an empty Nullable throws InvalidOperationException. The
             ' result is a deferred query of service lengths and is not materialised. Every Count
             ' in the Case below runs the filter and ComputeEmployeeService again, so each visited
             ' month evaluates it eight times.
-            Dim EmployeesHeadCount = EmployeeProfiles.Where(Function(d) d.StartWorkDate.Value.Month <= CInt(month.MonthNumber) AndAlso (Not d.EndWorkDate.HasValue OrElse d.EndWorkDate.Value.Month > CInt(month.MonthNumber))).Select(Function(d) ComputeEmployeeService(d.StartWorkDate, d.EndWorkDate))
+            Dim NextMonthStart = New Date(CInt(month.Year), CInt(month.MonthNumber), 1).AddMonths(1)
+            Dim EmployeesHeadCount = EmployeeProfiles.Where(Function(d) d.StartWorkDate.Value < NextMonthStart AndAlso (Not d.EndWorkDate.HasValue OrElse d.EndWorkDate.Value >= NextMonthStart)).Select(Function(d) ComputeEmployeeService(d.StartWorkDate, d.EndWorkDate))
             ' Each Case writes only the fields named after its month. There is no Case Else, so a
             ' MonthNumber that matches none of the month constants leaves all eight records
             ' untouched for that pass. If the same month appears twice in the list, the second
