@@ -28,6 +28,20 @@ Public Class OptionTests
         Assert.Equal(250D, Row.AllowanceAmount)
     End Sub
 
+    ' Employees eligible for an allowance: each row names the chosen allowance.
+    <Fact>
+    Public Sub Eligible_for_allowance_names_the_allowance_on_each_row()
+        Dim ConnStr = NewConnectionString()
+        Seed(ConnStr, "000001:S")
+        Add(ConnStr, New Allowance With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .AllowanceCode = "HA", .AllowanceName = "Housing"}, Holds("000001", "HA", 250D))
+        Dim Report = Prepare(New EmployeesEligibleForAllowanceReport(ConnStr, SourceEnum.HumanResources))
+        Choose(Report, "Allowance", "HA")
+
+        Dim Row = DirectCast(Assert.Single(EngineRows(Report, "EmployeesEligibleForAllowanceView")), EmployeesEligibleForAllowanceView)
+
+        Assert.Equal("Housing", Row.AllowanceName)
+    End Sub
+
     ' End-of-month vacation cost by month: the year is the one chosen in the report's own Year choice;
     ' the months of other years are left out. Cost = closing balance x basic salary / payroll days.
     <Fact>

@@ -49,7 +49,7 @@ Public Class EmployeesEligibleForAllowanceReport
         Dim FinalDS = (From tmp In EmployeesDS
                           Join allowance In AllowanceDS On tmp.E.ClusterCode Equals allowance.ClusterCode And tmp.E.PropertyCode Equals allowance.PropertyCode And tmp.E.EmployeeNumber Equals allowance.EmployeeNumber
                           Select New EmployeesEligibleForAllowanceView With {.ClusterCode = tmp.E.ClusterCode, .PropertyCode = tmp.E.PropertyCode, .EmployeeNumber = tmp.E.EmployeeNumber,
-                                                                              .CurrencyCode = tmp.E.CurrencyCode, .AllowanceCode = allowance.AllowanceCode, .AllowanceAmount = allowance.AllowanceAmount,
+                                                                              .CurrencyCode = tmp.E.CurrencyCode, .AllowanceCode = allowance.AllowanceCode, .AllowanceName = If(DisplayAlternateNames, allowance.Allowance.AllowanceNameAlternate, allowance.Allowance.AllowanceName), .AllowanceAmount = allowance.AllowanceAmount,
                                                                               .StartDate = allowance.StartDate, .EndDate = allowance.EndDate}).ToList
 
         ' A second inner join: employees missing from EmployeesInThreeLevelAdminUnits are left out
