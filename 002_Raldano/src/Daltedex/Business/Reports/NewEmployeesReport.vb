@@ -170,10 +170,10 @@ Namespace Daltedex.Business.Reports
             If ShowOnlyForThisMonth Then
                 Dim Months = GenericRepository.GetQuery(Of Raldano.Daltedex.Entities.PayrollMonth)().Where(Function(i) i.ClusterCode = ClusterCode And i.PropertyCode = PropertyCode And
                                          i.PayMonth = PayMonth).ToList()
-                ' Several PayrollMonth rows can match the pay month, and the earliest FirstDate
-                ' among them is used.
+                ' Several PayrollMonth rows can match the pay month, and the range runs from the
+                ' earliest FirstDate to the latest LastDate among them.
                 Dim firstdate = Months.Min(Function(i) i.FirstDate)
-                Dim lastDate = firstdate
+                Dim lastDate = Months.Max(Function(i) i.LastDate)
                 Dim WorkingEmployes = GetEmployeesView(DirectCast(Me.FilterCriteiraObj, FilterCriteira), True)
                 Dim currencies = EmployeeController.GetInstance.GetEmployeesCurrencies(WorkingEmployes, ClusterCode)
 
