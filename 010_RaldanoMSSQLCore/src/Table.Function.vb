@@ -184,7 +184,7 @@ Partial Public Class Table
         Dim SQLCommandText As String = ""
         Dim SQLCommandTexts As New List(Of String)
 
-        ' When the old table is absent the command list stays empty and nothing runs.
+        ' When the old table is absent the command list stays empty and nothing changes.
         If TableExists(SQLConnection, OldTableName) Then
 
             'Step 1: Drop all Primary Key and ForeignKey that Related to Old Table Name
@@ -269,11 +269,18 @@ Partial Public Class Table
         End If 'If table exists or not exists
 
         'Execute the collected commands
-        For Each SQLCommandTextItem As String In SQLCommandTexts
-            ' Commands run one at a time with no transaction. A failure partway leaves the
-            ' earlier drops and the rename applied.
-            Command.ExecuteNonQueryCommand(SQLConnection, SQLCommandTextItem)
-        Next
+        ' Commands run one at a time in one transaction. A failure partway rolls back the
+        ' earlier drops and the rename, so the foreign keys stay as they were.
+        Command.ExecuteNonQueryCommand(SQLConnection, "Begin Transaction")
+        Try
+            For Each SQLCommandTextItem As String In SQLCommandTexts
+                Command.ExecuteNonQueryCommand(SQLConnection, SQLCommandTextItem)
+            Next
+            Command.ExecuteNonQueryCommand(SQLConnection, "Commit Transaction")
+        Catch
+            Command.ExecuteNonQueryCommand(SQLConnection, "If @@TranCount > 0 Rollback Transaction")
+            Throw
+        End Try
 
     End Sub
 
