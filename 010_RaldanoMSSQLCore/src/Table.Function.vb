@@ -244,13 +244,13 @@ Partial Public Class Table
                     PrimaryTableName = ForignKeyConstraints(i).PrimaryTableName
                 End If
 
-                ' Constraints are re-created as FK_child_parent. For example, Orders
-                ' referencing Customers renamed to Clients gives FK_Orders_Clients. Two
-                ' constraints between the same pair get the same name, so the second add
-                ' fails.
+                ' Constraints are re-created under their own names with the old table name
+                ' replaced by the new one. For example, FK_Orders_Customers with Customers
+                ' renamed to Clients gives FK_Orders_Clients. Two constraints between the same
+                ' pair keep distinct names, so both are added back.
                 SQLCommandText = ForeignKeyConstraint.GetAddForeignKeyConstraintCommandText _
-                (ForeignKeyTableName, PrimaryTableName, "FK_" & ForeignKeyTableName & "_" & _
-                PrimaryTableName, ForeignKeys, PrimaryKeys, True, ForignKeyConstraints(i).CascadeUpdate, _
+                (ForeignKeyTableName, PrimaryTableName, Replace(ForignKeyConstraints(i).ForeignKeyName, _
+                OldTableName, NewTableName), ForeignKeys, PrimaryKeys, True, ForignKeyConstraints(i).CascadeUpdate, _
                 ForignKeyConstraints(i).CascadeDelete)
                 SQLCommandTexts.Add(SQLCommandText)
             Next
