@@ -138,6 +138,24 @@ Public Class TKMonitoringTests
         Assert.Equal("Un", Rows.Single().GradeNameAlternate)
     End Sub
 
+    ''' <summary>
+    ''' The first arrival ends at 16:00: the kitchen employee's departure fingerprint at 16:00 leaves
+    ''' the employee listed; his own departure fingerprint at 16:00 takes him off.
+    ''' </summary>
+    <Fact>
+    Public Sub GetImmediateLeave_matches_the_departure_fingerprint_of_the_employee_only()
+        AddKitchenEmployee()
+        AddDay(E, 1, "C01", "A", #1/10/2024 8:20:00 AM#)
+        Using Cxt As New Raldano.Daltedex.EntityFramework.DaltedexEntities(ConnStr)
+            Cxt.Set(Of TKRecord)().Single().EndDate = #1/10/2024 4:00:00 PM#
+            Cxt.SaveChanges()
+        End Using
+        TestData.Add(ConnStr, New TKRecord With {.ClusterCode = C, .PropertyCode = P, .EmployeeNumber = "000002", .TransTypeCode = "L", .StartDate = #1/10/2024 4:00:00 PM#, .RecordNumber = 2})
+        Assert.Equal({E}, New TKService(ConnStr).GetImmediateLeave(#1/10/2024#, True, UserID, Nothing, Nothing, Nothing, Nothing, False, 0, 0).Rows.Select(Function(R) R.EmployeeBasicDetails.EmployeeNumber).ToArray())
+        TestData.Add(ConnStr, New TKRecord With {.ClusterCode = C, .PropertyCode = P, .EmployeeNumber = E, .TransTypeCode = "L", .StartDate = #1/10/2024 4:00:00 PM#, .RecordNumber = 3})
+        Assert.Empty(New TKService(ConnStr).GetImmediateLeave(#1/10/2024#, True, UserID, Nothing, Nothing, Nothing, Nothing, False, 0, 0).Rows)
+    End Sub
+
     <Fact>
     Public Sub GetIncludedInTodaysVacation_gives_the_leave_name_of_the_first_arrivals_vacation_type()
         TestData.Add(ConnStr, New VacationType With {.ClusterCode = C, .PropertyCode = P, .VacationTypeCode = "S", .LeaveName = "Sick", .LeaveNameAlternate = "Malade"})

@@ -249,15 +249,14 @@ Namespace Daltedex.Business.TK
                                       Return New With {row.employee, row.dailySheets, row.ShiftCode, shift}
                                   End Function) _
                             .GroupJoin(ContextManager.GetTKRecordsData.Where(Function(record) record.TransTypeCode = PublicConstants.DepartureFingerCode),
-                                       Function(e) e.dailySheets.FirstOrDefault().FirstArrival.EndDateTime,
-                                       Function(t) t.EffectiveDate + CTimeSpan(t.EffectiveTime),
+                                       Function(e) New With {Key e.employee.Employee.EmployeeNumber, Key e.dailySheets.FirstOrDefault().FirstArrival.EndDateTime},
+                                       Function(t) New With {Key t.EmployeeNumber, Key .EndDateTime = CType(t.EffectiveDate + CTimeSpan(t.EffectiveTime), Date?)},
                                        Function(e, immediateLeaves)
-                                           ' Departure records are matched by timestamp alone. A
-                                           ' record counts when its date plus its converted time
-                                           ' equals the first arrival's EndDateTime exactly, and
-                                           ' card number plays no part in the match. The Where
-                                           ' that follows keeps only employees for whom no such
-                                           ' record exists.
+                                           ' Departure records are matched by employee and
+                                           ' timestamp. A record of the employee counts when its
+                                           ' date plus its converted time equals the first
+                                           ' arrival's EndDateTime exactly. The Where that follows
+                                           ' keeps only employees for whom no such record exists.
                                            Return New With {e.employee, e.dailySheets, e.shift, immediateLeaves}
                                        End Function) _
                             .Where(Function(row) row.immediateLeaves.Count = 0) _
