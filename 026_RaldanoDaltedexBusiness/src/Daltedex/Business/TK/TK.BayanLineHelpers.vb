@@ -777,9 +777,10 @@ Namespace Daltedex.Business.TK
                     Return False
                 End If
             End If
-            ' A single punch is never a full record. EndDate, EndDeviceNumber and the leave list
-            ' are left as Nothing.
-            ProcessTKRecord(TKRecordsList, PropertyCode, TKNumber, TKEmpNumber, RecordDate, Nothing, DeviceNumber, Nothing, ClusterCode, RecordType, False, InRecordCode, OutRecordCode, Nothing, False, TKSummaryList, TKRecordString)
+            ' A single punch is never a full record. EndDate and EndDeviceNumber are left as
+            ' Nothing, and the leave list is empty, so a punch that is neither in nor out adds no
+            ' record.
+            ProcessTKRecord(TKRecordsList, PropertyCode, TKNumber, TKEmpNumber, RecordDate, Nothing, DeviceNumber, Nothing, ClusterCode, RecordType, False, InRecordCode, OutRecordCode, New List(Of TKInterfaceLeaf), False, TKSummaryList, TKRecordString)
             Log.WriteEntry("End")
             Return True
         End Function
