@@ -315,6 +315,31 @@ Public Class PRTests
         Assert.Equal({"Annual", "15/01/2024", "16/01/2024"}, {Vacation.VacationName, Vacation.StartDate, Vacation.EndDate})
     End Sub
 
+    ''' <summary>
+    ''' An employee eligible for indemnity, 31 days in service at the end of January, on 365 days a
+    ''' year with no maximum payment set: the indemnity is paid on a line of his 31 service days, and the
+    ''' caller gets the indemnity days, the service days and the days the indemnity line holds.
+    ''' </summary>
+    <Fact>
+    Public Sub IndemnityIsPaidAndGivesItsCallerTheDaysItWorkedOut()
+        TestData.Add(ConnStr, New MonthDaysMode With {.ClusterCode = TestData.Cluster, .MonthDaysModeCode = "1", .MonthDaysModeName = "Calendar days"},
+                     New IndemnityRule With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .RuleNumber = 1, .ServiceYears = 5D, .IndemnityDaysPerYear = 365, .VoluntaryTerminationFactor = 1D},
+                     New Allowance With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .AllowanceCode = "IN", .AllowanceName = "Indemnity"})
+        Calculate()
+        Dim Days, PeriodDays, DaysAffectingIndemnity As Decimal
+
+        Using Cxt As New BayanEntities(ConnStr)
+            Dim Employee As Employee = Cxt.Employees.Single()
+            Employee.EligibleForIndemnity = True
+            Dim Payroll As MonthlyPayroll = Cxt.MonthlyPayrolls.Single()
+            Call New PR(ConnStr).CalculateIndemnity(Employee, Payroll, Cxt.PayrollMonths.Single(Function(M) M.PayMonth = TestData.Month), Cxt.Set(Of IndemnityRule)(),
+                                                    Cxt.Set(Of IndemnitySetup)().Single(), Cxt.Set(Of Allowance)().Single(Function(A) A.AllowanceCode = "IN"), True, Days, PeriodDays, DaysAffectingIndemnity, False)
+            Assert.Equal(31D, Payroll.MonthlyPayrollAllowances.Single(Function(A) A.AllowanceCode = "IN").AllowanceDays)
+        End Using
+
+        Assert.Equal({31D, 31D, 31D}, {Math.Round(Days, 2), PeriodDays, DaysAffectingIndemnity})
+    End Sub
+
     <Fact>
     Public Sub ClosingTheMonthPostsItAndOpensTheNext()
         Calculate()
