@@ -316,6 +316,27 @@ Public Class PRTests
     End Sub
 
     ''' <summary>
+    ''' A fund of the employee's type, with fixed shares a month and no minimum days.
+    ''' </summary>
+    Private Sub AddFund(Code As String, EmployeeShare As Decimal, EmployerShare As Decimal)
+        TestData.Add(ConnStr, New Deduction With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .DeductionCode = Code, .DeductionName = "Fund " & Code},
+                     New Fund With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .FundCode = Code, .FundName = "Fund " & Code, .DeductionCode = Code, .EmployeeShare = EmployeeShare, .EmployerShare = EmployerShare},
+                     New FundEmployeeType With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .FundCode = Code, .EmployeeTypeCode = "E"})
+    End Sub
+
+    ''' <summary>
+    ''' A fund with no minimum days is taken with the employee's deduction days, his 31 days of January.
+    ''' </summary>
+    <Fact>
+    Public Sub FundWithoutMinimumDaysIsTakenForTheEmployeesDeductionDays()
+        AddFund("F1", 10D, 20D)
+
+        Dim Line = Calculate().MonthlyPayrollDeductions.Single(Function(D) D.DeductionCode = "F1")
+
+        Assert.Equal({10D, 20D, 31D}, {Line.TotalAmount.Value, Line.EmployerShareAmount.Value, Line.DeductionDays.Value})
+    End Sub
+
+    ''' <summary>
     ''' An employee eligible for indemnity, 31 days in service at the end of January, on 365 days a
     ''' year with no maximum payment set: the indemnity is paid on a line of his 31 service days, and the
     ''' caller gets the indemnity days, the service days and the days the indemnity line holds.
