@@ -337,6 +337,29 @@ Public Class PRTests
     End Sub
 
     ''' <summary>
+    ''' Two funds with employer shares of 20 and 30, each deduction's employer share mapped: each share
+    ''' is booked under its own deduction.
+    ''' </summary>
+    <Fact>
+    Public Sub PayrollVoucherBooksEachDeductionsOwnEmployerShare()
+        AddFund("F1", 10D, 20D)
+        AddFund("F2", 15D, 30D)
+        CreateVoucher(Sub(Setup)
+                          Setup.NetSalaryAccountNumber = "4100"
+                          Setup.VouchDifferenceAccountNumber = "9900"
+                      End Sub,
+                      {"F1", "F2"}.Select(Function(Code, i) New BODeductionMapping With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .RuleID = i + 1, .RuleNumber = i + 1, .DeductionCode = Code, .DeductionCollectionID = 0,
+                                                    .CRAccountNumber = "2100", .EmployerCRAccountNumber = "2500", .EmployerDBAccountNumber = "6500",
+                                                    .UnitID = 1, .UnitCollectionID = 0, .EmployeeTypeCode = "E", .EmployeeTypeCollectionID = 0, .GradeCode = "G1", .GradeCollectionID = 0, .OccupationCode = "OC", .OccupationCollectionID = 0, .EmployeeNumber = "000002"}).ToArray())
+
+        Using Cxt As New BayanEntities(ConnStr)
+            Dim Lines = Cxt.Set(Of BOVoucherDetail)().Where(Function(D) D.AccountNumber = "2500").OrderBy(Function(D) D.CRAmount).ToList()
+            Assert.Equal({"F1", "F2"}, Lines.Select(Function(D) D.DeductionCode).ToArray())
+            Assert.Equal({20D, 30D}, Lines.Select(Function(D) D.CRAmount).ToArray())
+        End Using
+    End Sub
+
+    ''' <summary>
     ''' An employee eligible for indemnity, 31 days in service at the end of January, on 365 days a
     ''' year with no maximum payment set: the indemnity is paid on a line of his 31 service days, and the
     ''' caller gets the indemnity days, the service days and the days the indemnity line holds.

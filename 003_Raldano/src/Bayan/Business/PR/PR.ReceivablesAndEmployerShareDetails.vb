@@ -69,9 +69,8 @@ Namespace Bayan.Business.PR
             ' ToList evaluates the filter once rather than on every loop pass.
             Dim EligibleMonthlyPayrollDeductions = MonthlyPayrollDeductions.Where(Function(M) M.EmployerShareAmount > Decimal.Zero).ToList
             For Each EligibleMonthlyPayroll In EligibleMonthlyPayrolls
-                ' Only the first deduction with a positive employer share is used for each
-                ' employee.
-                Dim CurrentMonthlyPayrollDeduction = EligibleMonthlyPayrollDeductions.Where(Function(M) M.EmployeeNumber = EligibleMonthlyPayroll.EmployeeNumber).FirstOrDefault
+                ' Each matched entry books the employee's deduction of its own code.
+                Dim CurrentMonthlyPayrollDeduction = EligibleMonthlyPayrollDeductions.Where(Function(M) M.EmployeeNumber = EligibleMonthlyPayroll.EmployeeNumber AndAlso M.DeductionCode = EligibleMonthlyPayroll.DeductionCode).FirstOrDefault
                 Dim CurrentAmount = Decimal.Zero
                 ' The same amount feeds both the payable and expense sides, so a fully mapped
                 ' employee yields a balanced pair.
