@@ -219,6 +219,18 @@ Public Class PRTests
     End Sub
 
     <Fact>
+    Public Sub StartEmployeeTerminationCalculation_takes_a_fund_without_minimum_days_for_the_employees_deduction_days()
+        ' A provident fund of 25 a month from the employee and 40 from the employer, with no minimum
+        ' days: its deduction carries the employee's 31 days of January.
+        TestData.Add(ConnStr, New Deduction With {.ClusterCode = C, .PropertyCode = P, .DeductionCode = "PF", .DeductionName = "Provident fund"},
+                     New Fund With {.ClusterCode = C, .PropertyCode = P, .FundCode = "PF", .FundName = "Provident fund", .DeductionCode = "PF", .EmployeeShare = 25D, .EmployerShare = 40D},
+                     New FundEmployeeType With {.ClusterCode = C, .PropertyCode = P, .FundCode = "PF", .EmployeeTypeCode = "M"})
+        Calculate()
+        Dim Line = TestData.Stored(Of MonthlyPayrollDeduction)(ConnStr).Single(Function(D) D.DeductionCode = "PF")
+        Assert.Equal({25D, 40D, 31D}, {Line.TotalAmount.Value, Line.EmployerShareAmount.Value, Line.DeductionDays.Value})
+    End Sub
+
+    <Fact>
     Public Sub StartEmployeeTerminationCalculation_of_an_employee_without_a_basic_salary_pays_his_allowances()
         Using Cxt As New Raldano.Daltedex.EntityFramework.DaltedexEntities(ConnStr)
             Cxt.Set(Of Employee)().Single().CurrentBasicSalary = Nothing

@@ -625,10 +625,10 @@ Namespace Daltedex.Business.PR
                 ' The fund starts only FundMonths after the start date. Example: start 15 Jan with
                 ' 3 months gives 15 Apr. A month starting 1 Apr is skipped and 1 May is included.
                 If Fund.FundMonths.HasValue AndAlso Fund.FundMonths > 0 Then If DateAdd(DateInterval.Month, Fund.FundMonths.Value, Employee.StartDate) > PayrollMonth.StartDate Then Continue For
-                ' When no minimum is set, DeductionDays is not recomputed. The days passed on
-                ' below are those left from an earlier fund in this loop, or zero.
+                ' Every fund is posted with the employee's deduction days; a fund with a minimum is
+                ' skipped when they fall short of it.
+                DeductionDays = GetEmployeeDeductionDays(MonthlyPayroll, FutureTerminationEmployeeExtraDays)
                 If Fund.FundMinimumDays.HasValue AndAlso Fund.FundMinimumDays > 0 Then
-                    DeductionDays = GetEmployeeDeductionDays(MonthlyPayroll, FutureTerminationEmployeeExtraDays)
                     If DeductionDays < Fund.FundMinimumDays.Value Then Continue For
                 End If
 
