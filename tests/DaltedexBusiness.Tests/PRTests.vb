@@ -231,6 +231,23 @@ Public Class PRTests
     End Sub
 
     <Fact>
+    Public Sub StartEmployeeTerminationCalculation_pays_the_indemnity_of_a_setup_without_a_maximum_payment()
+        ' 30 days a year for an eligible employee, in service from 1/1/2020 to 31/1/2024 (1492 days).
+        TestData.Add(ConnStr, New MonthDaysMode With {.ClusterCode = C, .MonthDaysModeCode = "1", .MonthDaysModeName = "Calendar days"},
+                     New IndemnityRule With {.ClusterCode = C, .PropertyCode = P, .RuleNumber = 1, .ServiceYears = 5D, .IndemnityDaysPerYear = 30, .VoluntaryTerminationFactor = 1D},
+                     New Allowance With {.ClusterCode = C, .PropertyCode = P, .AllowanceCode = "IND", .AllowanceName = "Indemnity"},
+                     New PropertySignificantAllowance With {.ClusterCode = C, .PropertyCode = P, .AllowanceKey = "IND", .AllowanceCode = "IND"})
+        Using Cxt As New Raldano.Daltedex.EntityFramework.DaltedexEntities(ConnStr)
+            Cxt.Set(Of Employee)().Single().EligibleForIndemnity = True
+            Cxt.SaveChanges()
+        End Using
+        Calculate()
+        Dim Line = TestData.Stored(Of MonthlyPayrollAllowance)(ConnStr).Single(Function(A) A.AllowanceCode = "IND")
+        Assert.Equal(1492D, Line.AllowanceDays)
+        Assert.True(Line.CalculatedAmount > 0D)
+    End Sub
+
+    <Fact>
     Public Sub StartEmployeeTerminationCalculation_of_an_employee_without_a_basic_salary_pays_his_allowances()
         Using Cxt As New Raldano.Daltedex.EntityFramework.DaltedexEntities(ConnStr)
             Cxt.Set(Of Employee)().Single().CurrentBasicSalary = Nothing

@@ -704,9 +704,9 @@ Namespace Daltedex.Business.PR
                 ' 1500. This Round uses the default midpoint rounding (to even), unlike the
                 ' vacation deduction.
                 IndemnityAmount = Math.Round((IndemnityDays * RemunerativeSalary) / IndemnityMonthDays, NumberOfDecimalInCurrency)
-                MaxpaymentAmount = IndemnitySetup.MaximumPaymentInMonths
-                ' A maximum of 0 or less means no cap. Otherwise the cap is that many months of
-                ' remunerative salary, for example 24 * 2600 = 62400.
+                MaxpaymentAmount = IndemnitySetup.MaximumPaymentInMonths.GetValueOrDefault
+                ' A maximum not set, or of 0 or less, means no cap. Otherwise the cap is that many
+                ' months of remunerative salary, for example 24 * 2600 = 62400.
                 If MaxpaymentAmount > 0 Then
                     Dim IndemnityMaxpaymentAmount As Decimal = MaxpaymentAmount * RemunerativeSalary
                     If IndemnityAmount > IndemnityMaxpaymentAmount Then
