@@ -230,9 +230,8 @@ Public Class PRTests
         Assert.Equal({25D, 40D, 31D}, {Line.TotalAmount.Value, Line.EmployerShareAmount.Value, Line.DeductionDays.Value})
     End Sub
 
-    <Fact>
-    Public Sub StartEmployeeTerminationCalculation_pays_the_indemnity_of_a_setup_without_a_maximum_payment()
-        ' 30 days a year for an eligible employee, in service from 1/1/2020 to 31/1/2024 (1492 days).
+    ''' <summary>30 days a year for an eligible employee, in service from 1/1/2020 to 31/1/2024 (1492 days).</summary>
+    Private Sub SeedIndemnity()
         TestData.Add(ConnStr, New MonthDaysMode With {.ClusterCode = C, .MonthDaysModeCode = "1", .MonthDaysModeName = "Calendar days"},
                      New IndemnityRule With {.ClusterCode = C, .PropertyCode = P, .RuleNumber = 1, .ServiceYears = 5D, .IndemnityDaysPerYear = 30, .VoluntaryTerminationFactor = 1D},
                      New Allowance With {.ClusterCode = C, .PropertyCode = P, .AllowanceCode = "IND", .AllowanceName = "Indemnity"},
@@ -241,10 +240,27 @@ Public Class PRTests
             Cxt.Set(Of Employee)().Single().EligibleForIndemnity = True
             Cxt.SaveChanges()
         End Using
+    End Sub
+
+    <Fact>
+    Public Sub StartEmployeeTerminationCalculation_pays_the_indemnity_of_a_setup_without_a_maximum_payment()
+        SeedIndemnity()
         Calculate()
         Dim Line = TestData.Stored(Of MonthlyPayrollAllowance)(ConnStr).Single(Function(A) A.AllowanceCode = "IND")
         Assert.Equal(1492D, Line.AllowanceDays)
         Assert.True(Line.CalculatedAmount > 0D)
+    End Sub
+
+    <Fact>
+    Public Sub CalculateIndemnity_gives_its_caller_the_indemnity_days_the_service_days_and_the_days_of_the_indemnity_line()
+        SeedIndemnity()
+        Calculate()
+        Dim Days, PeriodDays, DaysAffectingIndemnity As Decimal
+        Using Cxt As New Raldano.Daltedex.EntityFramework.DaltedexEntities(ConnStr)
+            Call New PRService(ConnStr).CalculateIndemnity(Cxt.Set(Of Employee)().Single(), Cxt.Set(Of MonthlyPayroll)().Single(), Cxt.Set(Of PayrollMonth)().Single(), Cxt.Set(Of IndemnityRule)(),
+                                                           Cxt.Set(Of IndemnitySetup)().Single(), Cxt.Set(Of Allowance)().Single(Function(A) A.AllowanceCode = "IND"), True, Days, PeriodDays, DaysAffectingIndemnity, False)
+        End Using
+        Assert.Equal({122.63D, 1492D, 1492D}, {Math.Round(Days, 2), PeriodDays, DaysAffectingIndemnity})
     End Sub
 
     <Fact>

@@ -682,6 +682,7 @@ Namespace Daltedex.Business.PR
                 IndemnityAmount = 0
                 IndemnityDays = 0
                 IndemnityRemunerating = 0
+                TheIndemnityDays = 0 : TheIndemnityPeriodInDays = 0 : DaysAffectIndemnity = 0
                 Dim CurrencyCode As String = MonthlyPayroll.CurrencyCode
                 Dim NumberOfDecimalInCurrency As Integer = GetST.GetCurrency(CurrencyCode).CurrencyDecimals
                 EmployeeProperty = GetST.GetProperty(Employee.ClusterCode, Employee.PropertyCode)
@@ -690,6 +691,9 @@ Namespace Daltedex.Business.PR
                 ' run.
                 If Not Employee.EligibleForIndemnity Then Exit Sub
                 CalculateIndemnityForEmployee(Employee, PayrollMonth, IndemnityRules, IndemnitySetup, IndemnityAllowance, IgnoreIndemnityMinimumServiceYears, IndemnityDays, IndemnityRemunerating, 0)
+                ' The caller gets the indemnity days, the service days, and the days the indemnity line
+                ' is posted with (the service days).
+                TheIndemnityDays = IndemnityDays : TheIndemnityPeriodInDays = IndemnityRemunerating : DaysAffectIndemnity = IndemnityRemunerating
                 Dim IndemnityRemunerationSalary As Decimal = GetEmployeeSalary(Employee, PayrollMonth.PayMonth, "IND")
                 ' Indemnity is paid on the basic salary plus the salary obtained with code "IND".
                 Dim RemunerativeSalary As Decimal = MonthlyPayroll.BasicSalary + IndemnityRemunerationSalary
