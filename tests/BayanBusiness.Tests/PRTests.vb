@@ -315,6 +315,75 @@ Public Class PRTests
         Assert.Equal({"Annual", "15/01/2024", "16/01/2024"}, {Vacation.VacationName, Vacation.StartDate, Vacation.EndDate})
     End Sub
 
+    ''' <summary>
+    ''' A fund of the employee's type, with fixed shares a month and no minimum days.
+    ''' </summary>
+    Private Sub AddFund(Code As String, EmployeeShare As Decimal, EmployerShare As Decimal)
+        TestData.Add(ConnStr, New Deduction With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .DeductionCode = Code, .DeductionName = "Fund " & Code},
+                     New Fund With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .FundCode = Code, .FundName = "Fund " & Code, .DeductionCode = Code, .EmployeeShare = EmployeeShare, .EmployerShare = EmployerShare},
+                     New FundEmployeeType With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .FundCode = Code, .EmployeeTypeCode = "E"})
+    End Sub
+
+    ''' <summary>
+    ''' A fund with no minimum days is taken with the employee's deduction days, his 31 days of January.
+    ''' </summary>
+    <Fact>
+    Public Sub FundWithoutMinimumDaysIsTakenForTheEmployeesDeductionDays()
+        AddFund("F1", 10D, 20D)
+
+        Dim Line = Calculate().MonthlyPayrollDeductions.Single(Function(D) D.DeductionCode = "F1")
+
+        Assert.Equal({10D, 20D, 31D}, {Line.TotalAmount.Value, Line.EmployerShareAmount.Value, Line.DeductionDays.Value})
+    End Sub
+
+    ''' <summary>
+    ''' Two funds with employer shares of 20 and 30, each deduction's employer share mapped: each share
+    ''' is booked under its own deduction.
+    ''' </summary>
+    <Fact>
+    Public Sub PayrollVoucherBooksEachDeductionsOwnEmployerShare()
+        AddFund("F1", 10D, 20D)
+        AddFund("F2", 15D, 30D)
+        CreateVoucher(Sub(Setup)
+                          Setup.NetSalaryAccountNumber = "4100"
+                          Setup.VouchDifferenceAccountNumber = "9900"
+                      End Sub,
+                      {"F1", "F2"}.Select(Function(Code, i) New BODeductionMapping With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .RuleID = i + 1, .RuleNumber = i + 1, .DeductionCode = Code, .DeductionCollectionID = 0,
+                                                    .CRAccountNumber = "2100", .EmployerCRAccountNumber = "2500", .EmployerDBAccountNumber = "6500",
+                                                    .UnitID = 1, .UnitCollectionID = 0, .EmployeeTypeCode = "E", .EmployeeTypeCollectionID = 0, .GradeCode = "G1", .GradeCollectionID = 0, .OccupationCode = "OC", .OccupationCollectionID = 0, .EmployeeNumber = "000002"}).ToArray())
+
+        Using Cxt As New BayanEntities(ConnStr)
+            Dim Lines = Cxt.Set(Of BOVoucherDetail)().Where(Function(D) D.AccountNumber = "2500").OrderBy(Function(D) D.CRAmount).ToList()
+            Assert.Equal({"F1", "F2"}, Lines.Select(Function(D) D.DeductionCode).ToArray())
+            Assert.Equal({20D, 30D}, Lines.Select(Function(D) D.CRAmount).ToArray())
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' An employee eligible for indemnity, 31 days in service at the end of January, on 365 days a
+    ''' year with no maximum payment set: the indemnity is paid on a line of his 31 service days, and the
+    ''' caller gets the indemnity days, the service days and the days the indemnity line holds.
+    ''' </summary>
+    <Fact>
+    Public Sub IndemnityIsPaidAndGivesItsCallerTheDaysItWorkedOut()
+        TestData.Add(ConnStr, New MonthDaysMode With {.ClusterCode = TestData.Cluster, .MonthDaysModeCode = "1", .MonthDaysModeName = "Calendar days"},
+                     New IndemnityRule With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .RuleNumber = 1, .ServiceYears = 5D, .IndemnityDaysPerYear = 365, .VoluntaryTerminationFactor = 1D},
+                     New Allowance With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .AllowanceCode = "IN", .AllowanceName = "Indemnity"})
+        Calculate()
+        Dim Days, PeriodDays, DaysAffectingIndemnity As Decimal
+
+        Using Cxt As New BayanEntities(ConnStr)
+            Dim Employee As Employee = Cxt.Employees.Single()
+            Employee.EligibleForIndemnity = True
+            Dim Payroll As MonthlyPayroll = Cxt.MonthlyPayrolls.Single()
+            Call New PR(ConnStr).CalculateIndemnity(Employee, Payroll, Cxt.PayrollMonths.Single(Function(M) M.PayMonth = TestData.Month), Cxt.Set(Of IndemnityRule)(),
+                                                    Cxt.Set(Of IndemnitySetup)().Single(), Cxt.Set(Of Allowance)().Single(Function(A) A.AllowanceCode = "IN"), True, Days, PeriodDays, DaysAffectingIndemnity, False)
+            Assert.Equal(31D, Payroll.MonthlyPayrollAllowances.Single(Function(A) A.AllowanceCode = "IN").AllowanceDays)
+        End Using
+
+        Assert.Equal({31D, 31D, 31D}, {Math.Round(Days, 2), PeriodDays, DaysAffectingIndemnity})
+    End Sub
+
     <Fact>
     Public Sub ClosingTheMonthPostsItAndOpensTheNext()
         Calculate()
