@@ -130,11 +130,11 @@ Partial Public Class PR
             ' allowances and deductions are known.
             If SocialSecuritySetup.UseSocialSecurity AndAlso Not SocialSecuritySetup.SalaryCalculationBasedOnMonthlyPayrollCalculation Then
                 ' A full recalculation takes precedence. The new-hires option only recalculates
-                ' employees whose state is Current.
+                ' employees whose state is NewlyHired.
                 If CalculateSocialSecuritySalary Then
                     RecalculateEmployeeSocialSecuritySalary(Employee, PayrollMonth, CurrentEmployeeMonthlyPayroll, SocialSecuritySetup, PayrollSetup, ServiceChargeSetup, BonuSalarySetup, AutoCreditDays)
                 ElseIf CalculateSocialSecuritySalaryForNewHires Then
-                    If GetHR().GetEmployeeState(Employee.ClusterCode, Employee.PropertyCode, Employee.EmployeeNumber) = EmployeeStateEnum.Current Then
+                    If GetHR().GetEmployeeState(Employee.ClusterCode, Employee.PropertyCode, Employee.EmployeeNumber) = EmployeeStateEnum.NewlyHired Then
                         RecalculateEmployeeSocialSecuritySalary(Employee, PayrollMonth, CurrentEmployeeMonthlyPayroll, SocialSecuritySetup, PayrollSetup, ServiceChargeSetup, BonuSalarySetup, AutoCreditDays)
                     End If
                 End If
@@ -210,7 +210,7 @@ Partial Public Class PR
                     If CalculateSocialSecuritySalary Then
                         RecalculateEmployeeSocialSecuritySalary(Employee, PayrollMonth, CurrentEmployeeMonthlyPayroll, SocialSecuritySetup, PayrollSetup, ServiceChargeSetup, BonuSalarySetup, AutoCreditDays)
                     ElseIf CalculateSocialSecuritySalaryForNewHires Then
-                        If GetHR().GetEmployeeState(Employee.ClusterCode, Employee.PropertyCode, Employee.EmployeeNumber) = EmployeeStateEnum.Current Then
+                        If GetHR().GetEmployeeState(Employee.ClusterCode, Employee.PropertyCode, Employee.EmployeeNumber) = EmployeeStateEnum.NewlyHired Then
                             RecalculateEmployeeSocialSecuritySalary(Employee, PayrollMonth, CurrentEmployeeMonthlyPayroll, SocialSecuritySetup, PayrollSetup, ServiceChargeSetup, BonuSalarySetup, False)
                         End If
                     End If
