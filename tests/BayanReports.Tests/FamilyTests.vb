@@ -48,6 +48,31 @@ Public Class FamilyTests
         Assert.Equal("2500", Lines.Single(Function(L) L.BandName = "MainFooterBand").Texts(2).Value)
     End Sub
 
+    ' Payroll free selection: the allowances chosen on the filter page each get a column under their
+    ' name, the cash one with the cash allowance's amount and the in-kind one with the in-kind amount.
+    <Fact>
+    Public Sub Payroll_free_selection_gives_the_chosen_cash_and_in_kind_allowances()
+        Dim ConnStr = NewConnectionString()
+        Seed(ConnStr, "000001")
+        Add(ConnStr,
+            New Allowance With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .AllowanceCode = "HOU", .AllowanceName = "Housing"},
+            New Allowance With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .AllowanceCode = "CAR", .AllowanceName = "Car", .Inkind = True},
+            PayrollRow("000001", "03/2024", "USD", 1000D),
+            New Raldano.Bayan.Entities.MonthlyPayrollAllowance With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .PayMonth = "03/2024", .EmployeeNumber = "000001", .ForMonth = "03/2024", .AllowanceCode = "HOU", .AllowanceAmount = 200D, .TotalAmount = 200D},
+            New Raldano.Bayan.Entities.MonthlyPayrollAllowance With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .PayMonth = "03/2024", .EmployeeNumber = "000001", .ForMonth = "03/2024", .AllowanceCode = "CAR", .AllowanceAmount = 75D, .TotalAmount = 75D})
+        ' The page posts the filter with the codes chosen, and the report registers its columns from them.
+        Dim Report = New PREmployeeFreeSelectionReport(ConnStr)
+        OfferList(Report, "CashAllowane", "HOU:Housing")
+        OfferList(Report, "InkindAllowance", "CAR:Car")
+        Prepare(Report)
+        SetDate(Report, DateSelectionEnum.PayMonth, "03/2024")
+
+        Dim Lines = Rendered(Report).RenderedLines
+        Dim Columns = Lines.First(Function(L) L.BandName = "MainHeaderBand").Texts.Zip(Lines.Single(Function(L) L.BandName = "MainDataBand").Texts, Function(H, D) H.Value & "=" & D.Value)
+
+        Assert.Equal("Housing=200 Car=75", String.Join(" ", Columns.Where(Function(C) C.StartsWith("Housing=") OrElse C.StartsWith("Car="))))
+    End Sub
+
     ' CPA lists: the deductions by section list the CPA's own deduction codes one by one and fold
     ' every other deduction of the employee's month into one "Others" line.
     <Fact>

@@ -217,7 +217,7 @@ Partial Public Class PREmployeeFreeSelectionReport
         If Not String.IsNullOrEmpty(CashAllowaneCode) Then FillDynamicFields.Add(New EmployeeCashAllowanceRunTimeDataCell(CType(IIf(DisplayAlternateNames, ST.GetAllowance(ClusterCode, PropertyCode, CashAllowaneCode).AllowanceNameAlternate, ST.GetAllowance(ClusterCode, PropertyCode, CashAllowaneCode).AllowanceName), String)) With {.Selected = True, .SummaryType = 13})
         ' Same lookup for the chosen in-kind allowance code, placed right after the cash allowance
         ' column.
-        If Not String.IsNullOrEmpty(InkindAllowanceCode) Then FillDynamicFields.Add(New EmployeeCashAllowanceRunTimeDataCell(CType(IIf(DisplayAlternateNames, ST.GetAllowance(ClusterCode, PropertyCode, InkindAllowanceCode).AllowanceNameAlternate, ST.GetAllowance(ClusterCode, PropertyCode, InkindAllowanceCode).AllowanceName), String)) With {.Selected = True, .SummaryType = 13})
+        If Not String.IsNullOrEmpty(InkindAllowanceCode) Then FillDynamicFields.Add(New EmployeeInkindAllowanceRunTimeDataCell(CType(IIf(DisplayAlternateNames, ST.GetAllowance(ClusterCode, PropertyCode, InkindAllowanceCode).AllowanceNameAlternate, ST.GetAllowance(ClusterCode, PropertyCode, InkindAllowanceCode).AllowanceName), String)) With {.Selected = True, .SummaryType = 13})
         FillDynamicFields.Add(New EmployeeTotalAllowancesRunTimeDataCell() With {.Selected = True, .SummaryType = 13})
         FillDynamicFields.Add(New EmployeeTotalInKindAllowancesRunTimeDataCell())
         FillDynamicFields.Add(New EmployeeGrossSalaryRunTimeDataCell() With {.Selected = True, .SummaryType = 13})
