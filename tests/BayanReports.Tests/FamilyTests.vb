@@ -665,4 +665,23 @@ Public Class FamilyTests
         Assert.Equal("1200|120", CDec(Row.GrossSalary).ToString("0") & "|" & CDec(Row.IncomeTax).ToString("0"))
     End Sub
 
+    ' Monthly working days: the date the filter page offers, filled in, gives each payroll of that pay
+    ' month with its working days and actual basic salary, and their sums over the year to that month.
+    <Fact>
+    Public Sub Monthly_working_days_give_the_months_and_the_years_days()
+        Dim ConnStr = NewConnectionString()
+        Seed(ConnStr, "000001")
+        Dim January = PayrollRow("000001", "01/2024", "USD", 1000D)
+        January.ActualBasicSalary = 1000D : January.WorkingDays = 31D
+        Dim March = PayrollRow("000001", "03/2024", "USD", 1000D)
+        March.ActualBasicSalary = 900D : March.WorkingDays = 27D
+        Add(ConnStr, January, March)
+        Dim Report = Prepare(New MonthlyWorkingDaysReport(ConnStr, SourceEnum.None))
+        Report.FilterCriteiraObj.DateSelectionList.Single().Value = "03/2024"
+
+        Dim Row = Assert.Single(RenderedRows(Of MonthlyWorkingDaysView)(Report, "MonthlyWorkingDaysView"))
+
+        Assert.Equal("27|900|58|1900", Row.WorkingDays.ToString("0") & "|" & Row.ActualBasicSalary.ToString("0") & "|" & Row.YearWoringDays.ToString("0") & "|" & Row.YearActualBasicSalary.ToString("0"))
+    End Sub
+
 End Class

@@ -97,9 +97,9 @@ Namespace Bayan.Business.Reports
 
         Public Overrides Sub RegisterDateOptions()
 
-            ' The time period may take dates outside the pay period, so a YTD range can start
-            ' before the chosen month.
-            FilterCriteiraObj.DateSelectionList.Add(New FilterSelection(Of DateSelectionEnum)(DateSelectionEnum.TimePeriod, Nothing, _
+            ' The pay month may lie outside the current pay period; the YTD sums run from January
+            ' of its year up to it.
+            FilterCriteiraObj.DateSelectionList.Add(New FilterSelection(Of DateSelectionEnum)(DateSelectionEnum.PayMonth, Nothing, _
                                                 New ReportAttributes With {.AcceptDateOutsidePeriod = True, .Enable = True}))
         End Sub
 
