@@ -73,6 +73,20 @@ Public Class FamilyTests
         Assert.Equal("Housing=200 Car=75", String.Join(" ", Columns.Where(Function(C) C.StartsWith("Housing=") OrElse C.StartsWith("Car="))))
     End Sub
 
+    ' Payroll free selection: the date the filter page offers, filled in, is the pay month listed.
+    <Fact>
+    Public Sub Payroll_free_selection_lists_the_pay_month_filled_in_on_the_filter_page()
+        Dim ConnStr = NewConnectionString()
+        Seed(ConnStr, "000001")
+        Add(ConnStr, PayrollRow("000001", "02/2024", "USD", 900D), PayrollRow("000001", "03/2024", "USD", 1000D))
+        Dim Report = Prepare(New PREmployeeFreeSelectionReport(ConnStr))
+        Report.FilterCriteiraObj.DateSelectionList.Single().Value = "03/2024"
+
+        Dim Line = Rendered(Report).RenderedLines.Single(Function(L) L.BandName = "MainDataBand")
+
+        Assert.Equal("000001|1000", Line.Texts(0).Value & "|" & Line.Texts(2).Value)
+    End Sub
+
     ' CPA lists: the deductions by section list the CPA's own deduction codes one by one and fold
     ' every other deduction of the employee's month into one "Others" line.
     <Fact>

@@ -125,7 +125,7 @@ Partial Public Class PREmployeeFreeSelectionReport
     End Property
 
     Public Overrides Sub RegisterDateOptions()
-        FilterCriteiraObj.DateSelectionList.Add(New FilterSelection(Of DateSelectionEnum)(DateSelectionEnum.Last5FiscalYears, Nothing, New ReportAttributes With {.AcceptDateOutsidePeriod = True, .Enable = True}))
+        FilterCriteiraObj.DateSelectionList.Add(New FilterSelection(Of DateSelectionEnum)(DateSelectionEnum.PayMonth, Nothing, New ReportAttributes With {.AcceptDateOutsidePeriod = True, .Enable = True}))
     End Sub
 
     Public Overrides Sub RegisterGroupingOptions()
