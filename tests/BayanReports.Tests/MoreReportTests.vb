@@ -204,4 +204,23 @@ Public Class MoreReportTests
                 New PayrollMonth With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .PayMonth = "03/2024", .FirstDate = #3/1/2024#, .LastDate = #3/31/2024#, .StartDate = #3/1/2024#, .EndDate = #3/31/2024#, .MonthPayrollDays = 30D}}
     End Function
 
+    ' Post payroll calculation: the date the filter page offers, filled in, is the pay month whose
+    ' changes since its last trial calculation are listed.
+    <Fact>
+    Public Sub Post_payroll_calculation_lists_the_changes_of_the_pay_month_filled_in()
+        Dim ConnStr = NewConnectionString()
+        Seed(ConnStr, "000001")
+        Dim March = PayMonthRow("03/2024", Posted:=False)
+        March.LastTrialDate = #3/20/2024#
+        Add(ConnStr, March,
+            New AuditLogTable With {.ClusterCode = Cluster, .TableName = "Employee", .TableDescription = "Employees", .AffectsPayrollCalculation = True},
+            New AuditLog With {.LogID = 1, .ClusterCode = Cluster, .PropertyCode = PropertyCode, .TableName = "Employee", .LogTime = #3/25/2024#, .ActionTypeCode = "U", .LoginName = "admin", .EmployeeNumber = "000001"})
+        Dim Report = Prepare(New PostPayrollCalculationReport(ConnStr, SourceEnum.None))
+        Report.FilterCriteiraObj.DateSelectionList.Single().Value = "03/2024"
+
+        Dim Row = Assert.Single(RenderedRows(Of Raldano.Bayan.Entities.Extensions.Views.Setup.General.AuditLog)(Report, "AuditLog"))
+
+        Assert.Equal("1|Employees|000001", Row.LogID & "|" & Row.TableDescription & "|" & Row.EmployeeNumber)
+    End Sub
+
 End Class

@@ -66,9 +66,9 @@ Public Class PostPayrollCalculationReport
         Return Nothing
     End Function
     Public Overrides Sub RegisterDateOptions()
-        ' The date selection offers the last five fiscal years option. It is enabled and also
-        ' accepts a date outside the current period.
-        FilterCriteiraObj.DateSelectionList.Add(New FilterSelection(Of DateSelectionEnum)(DateSelectionEnum.Last5FiscalYears, Nothing, New ReportAttributes With {.AcceptDateOutsidePeriod = True, .Enable = True}))
+        ' The date selection offers the pay month. It is enabled and also accepts a date outside
+        ' the current period.
+        FilterCriteiraObj.DateSelectionList.Add(New FilterSelection(Of DateSelectionEnum)(DateSelectionEnum.PayMonth, Nothing, New ReportAttributes With {.AcceptDateOutsidePeriod = True, .Enable = True}))
     End Sub
 
     Public Overrides Sub RegisterGroupingOptions()
