@@ -223,4 +223,54 @@ Public Class MoreReportTests
         Assert.Equal("1|Employees|000001", Row.LogID & "|" & Row.TableDescription & "|" & Row.EmployeeNumber)
     End Sub
 
+    ' Reports of one pay month: the date choices the filter page offers, filled in (the month, and the
+    ' from and to dates where offered), are what the report reads, so it runs for that month (with
+    ' the list the page offers chosen, where the report needs one).
+    <Theory>
+    <InlineData("AR1Report")>
+    <InlineData("AttendanceSheetReport")>
+    <InlineData("BankPayrollListReport")>
+    <InlineData("BasicSalaryVarianceReport")>
+    <InlineData("BudgetReport")>
+    <InlineData("CPABankPayrollList")>
+    <InlineData("CPACashBankList")>
+    <InlineData("EOMAccruedVacationBalancesReport")>
+    <InlineData("EOMVacationCostReport")>
+    <InlineData("EmployeeChangeOfStatusReport", "MovementType")>
+    <InlineData("EmployeesWithNoSocialSecurityDeductionReport")>
+    <InlineData("FTEByEmployeeTypeReport")>
+    <InlineData("FTEByGradeReport")>
+    <InlineData("FTEByHourReport")>
+    <InlineData("JournalVoucherByAccountReport", "VouchType=1:Payroll")>
+    <InlineData("MonthlyAccruedVacationsReport")>
+    <InlineData("MonthlyDeductionsReport")>
+    <InlineData("MonthlyEmployeeLogReport")>
+    <InlineData("MonthlyLeaves")>
+    <InlineData("SocialSecurityMembersListReport")>
+    <InlineData("TerminatedMonthlySupplementReport")>
+    <InlineData("TurnOverReport")>
+    <InlineData("UnifiedSocialSecurityReport")>
+    <InlineData("VacationConsumptionSummaryReport")>
+    <InlineData("YTDDeductionReport", "Deduction=SSD:Social security")>
+    Public Sub Pay_month_reports_run_for_the_dates_filled_in_on_the_filter_page(Name As String, Optional List As String = Nothing)
+        Dim ConnStr = NewConnectionString()
+        Seed(ConnStr, "000001")
+        Add(ConnStr, EOMVacationCostSetup())
+        Add(ConnStr, PayrollRow("000001", "03/2024", "USD", 1000D), New SignificantDeduction With {.ClusterCode = Cluster, .DeductionKey = "SSD", .DeductionDescription = "Social security"},
+            New PropertySignificantDeduction With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .DeductionKey = "SSD", .DeductionCode = "SSD"})
+        Dim Report = Prepare(CType(Activator.CreateInstance(GetType(ReportBaseNew).Assembly.GetType("Raldano.Bayan.Business.Reports." & Name, True), ConnStr, SourceEnum.None), ReportBaseNew))
+        If List = "MovementType" Then
+            ' Movement types are offered by number.
+            Helper.AddOtherOptionsToFilterCriteiraObj(Report.FilterCriteiraObj, New List(Of FilterSource(Of Integer, String)) From {New FilterSource(Of Integer, String) With {.Key = 1, .Value = "Promotion"}}, OtherOptionsEnum.ComboBox, New Lexicon().GetLexiconText(List))
+            Helper.SetDefaultOptionsValue(Report.FilterCriteiraObj, New Lexicon())
+        ElseIf List IsNot Nothing Then
+            OfferList(Report, List.Split("="c)(0), List.Split("="c)(1))
+        End If
+        For Each Choice In Report.FilterCriteiraObj.DateSelectionList.Where(Function(D) D.Key <> DateSelectionEnum.ShowOnlyInThisMonth)
+            Choice.Value = If(Choice.Key = DateSelectionEnum.FromDate, #3/1/2024#, If(Choice.Key = DateSelectionEnum.ToDate, CObj(#3/31/2024#), "03/2024"))
+        Next
+
+        Assert.NotNull(Report.GenerateReport())
+    End Sub
+
 End Class

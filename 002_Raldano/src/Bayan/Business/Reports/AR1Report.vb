@@ -13,7 +13,7 @@ Partial Public Class AR1Report
         End Get
     End Property
     ''' <summary>
-    ''' Year-to-date behaviour is on, matching the payroll-year date selection.
+    ''' Year-to-date behaviour is on, up to the pay month of the date selection.
     ''' </summary>
     Public Overrides ReadOnly Property YTDBehavior As Boolean
         Get
@@ -130,12 +130,12 @@ Partial Public Class AR1Report
     End Function
 
     ''' <summary>
-    ''' Only a payroll-year selection is offered, and AcceptDateOutsidePeriod lets that year fall
+    ''' Only a pay-month selection is offered, and AcceptDateOutsidePeriod lets that month fall
     ''' outside the current period.
     ''' </summary>
     Public Overrides Sub RegisterDateOptions()
-        'ADD Payroll Year
-        FilterCriteiraObj.DateSelectionList.Add(New FilterSelection(Of DateSelectionEnum)(DateSelectionEnum.PayrollYear, Nothing, New ReportAttributes With {.AcceptDateOutsidePeriod = True, .Enable = True}))
+        'ADD Pay Month
+        FilterCriteiraObj.DateSelectionList.Add(New FilterSelection(Of DateSelectionEnum)(DateSelectionEnum.PayMonth, Nothing, New ReportAttributes With {.AcceptDateOutsidePeriod = True, .Enable = True}))
 
     End Sub
 

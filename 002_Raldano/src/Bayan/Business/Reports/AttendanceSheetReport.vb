@@ -369,10 +369,10 @@ Partial Public Class AttendanceSheetReport
 
 #Region "Register Reports Options"
     Public Overrides Sub RegisterDateOptions()
-        ' All three date modes accept dates outside the period.
-        FilterCriteiraObj.DateSelectionList.Add(New FilterSelection(Of DateSelectionEnum)(DateSelectionEnum.FromToDate, Nothing, New ReportAttributes With {.AcceptDateOutsidePeriod = True, .Enable = True}))
-        FilterCriteiraObj.DateSelectionList.Add(New FilterSelection(Of DateSelectionEnum)(DateSelectionEnum.Day, Nothing, New ReportAttributes With {.AcceptDateOutsidePeriod = True, .Enable = True}))
-        FilterCriteiraObj.DateSelectionList.Add(New FilterSelection(Of DateSelectionEnum)(DateSelectionEnum.Month, Nothing, New ReportAttributes With {.AcceptDateOutsidePeriod = True, .Enable = True}))
+        ' The from and to dates and the pay month all accept dates outside the period.
+        FilterCriteiraObj.DateSelectionList.Add(New FilterSelection(Of DateSelectionEnum)(DateSelectionEnum.FromDate, Nothing, New ReportAttributes With {.AcceptDateOutsidePeriod = True, .Enable = True}))
+        FilterCriteiraObj.DateSelectionList.Add(New FilterSelection(Of DateSelectionEnum)(DateSelectionEnum.ToDate, Nothing, New ReportAttributes With {.AcceptDateOutsidePeriod = True, .Enable = True}))
+        FilterCriteiraObj.DateSelectionList.Add(New FilterSelection(Of DateSelectionEnum)(DateSelectionEnum.PayMonth, Nothing, New ReportAttributes With {.AcceptDateOutsidePeriod = True, .Enable = True}))
     End Sub
     Public Overrides Sub RegisterGroupingOptions()
         ' The group options are combined with Or, so they act as bit flags for

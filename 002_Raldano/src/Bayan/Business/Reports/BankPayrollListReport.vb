@@ -99,9 +99,9 @@ Namespace Bayan.Business.Reports
 
         Public Overrides Sub RegisterDateOptions()
             With FilterCriteiraObj.DateSelectionList
-                ' Only months-in-period selection is offered, and it accepts dates outside the
+                ' Only the pay month selection is offered, and it accepts months outside the
                 ' period.
-                .Add(New FilterSelection(Of DateSelectionEnum)(DateSelectionEnum.MonthsInPeriod, Nothing, New ReportAttributes With {.AcceptDateOutsidePeriod = True, .Enable = True}))
+                .Add(New FilterSelection(Of DateSelectionEnum)(DateSelectionEnum.PayMonth, Nothing, New ReportAttributes With {.AcceptDateOutsidePeriod = True, .Enable = True}))
             End With
         End Sub
 

@@ -104,8 +104,8 @@ Namespace Bayan.Business.Reports
 #Region "Initializations"
 
         Public Overrides Sub RegisterDateOptions()
-            ' As Of is the only date choice, and it may fall outside the payroll period.
-            FilterCriteiraObj.DateSelectionList.Add(New FilterSelection(Of DateSelectionEnum)(DateSelectionEnum.AsOf, Nothing,
+            ' The pay month is the only date choice, and it may fall outside the payroll period.
+            FilterCriteiraObj.DateSelectionList.Add(New FilterSelection(Of DateSelectionEnum)(DateSelectionEnum.PayMonth, Nothing,
                                                                                              New ReportAttributes() With {.AcceptDateOutsidePeriod = True, .Enable = True}))
         End Sub
 

@@ -100,8 +100,8 @@ Namespace Bayan.Business.Reports
         End Property
 
         Public Overrides Sub RegisterDateOptions()
-            ' The period selector is enabled and accepts dates outside the period.
-            FilterCriteiraObj.DateSelectionList.Add(New FilterSelection(Of DateSelectionEnum)(DateSelectionEnum.Period, Nothing,
+            ' The pay month selector is enabled and accepts months outside the period.
+            FilterCriteiraObj.DateSelectionList.Add(New FilterSelection(Of DateSelectionEnum)(DateSelectionEnum.PayMonth, Nothing,
                                                                   New ReportAttributes With {
                                                                       .AcceptDateOutsidePeriod = True,
                                                                       .Enable = True

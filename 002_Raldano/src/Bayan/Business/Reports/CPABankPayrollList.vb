@@ -74,8 +74,8 @@ Partial Public Class CPABankPayrollList
   End Property
 
   Public Overrides Sub RegisterDateOptions()
-    ' The pay period selector is enabled and also accepts dates outside the period.
-    FilterCriteiraObj.DateSelectionList.Add(New FilterSelection(Of DateSelectionEnum)(DateSelectionEnum.PayPeriod, Nothing, New ReportAttributes With {.AcceptDateOutsidePeriod = True, .Enable = True}))
+    ' The pay month selector is enabled and also accepts months outside the period.
+    FilterCriteiraObj.DateSelectionList.Add(New FilterSelection(Of DateSelectionEnum)(DateSelectionEnum.PayMonth, Nothing, New ReportAttributes With {.AcceptDateOutsidePeriod = True, .Enable = True}))
   End Sub
 
   Public Overrides Sub RegisterGroupingOptions()

@@ -59,9 +59,9 @@ Partial Public Class CPACashBankList
         Return Nothing
     End Function
     Public Overrides Sub RegisterDateOptions()
-        ' Only the current-month choice is offered, and AcceptDateOutsidePeriod lets a date
+        ' Only the pay month choice is offered, and AcceptDateOutsidePeriod lets a month
         ' outside the period through.
-        FilterCriteiraObj.DateSelectionList.Add(New FilterSelection(Of FilterCriteiraModule.DateSelectionEnum)(FilterCriteiraModule.DateSelectionEnum.CurrentMonth, Nothing, New ReportAttributes With {.AcceptDateOutsidePeriod = True, .Enable = True}))
+        FilterCriteiraObj.DateSelectionList.Add(New FilterSelection(Of FilterCriteiraModule.DateSelectionEnum)(FilterCriteiraModule.DateSelectionEnum.PayMonth, Nothing, New ReportAttributes With {.AcceptDateOutsidePeriod = True, .Enable = True}))
     End Sub
     Public Overrides Sub RegisterGroupingOptions()
     End Sub

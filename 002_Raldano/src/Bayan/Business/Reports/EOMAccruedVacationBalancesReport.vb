@@ -101,8 +101,8 @@ End Function
 #Region "Regsitering Filter Controls"
 
 Public Overrides Sub RegisterDateOptions()
-    ' Dates outside the period are accepted for the first and last date selection.
-    FilterCriteiraObj.DateSelectionList.Add(New FilterSelection(Of DateSelectionEnum)(DateSelectionEnum.FirstLastDate, Nothing, New ReportAttributes() With {.AcceptDateOutsidePeriod = True, .Enable = True}))
+    ' Months outside the period are accepted for the pay month selection.
+    FilterCriteiraObj.DateSelectionList.Add(New FilterSelection(Of DateSelectionEnum)(DateSelectionEnum.PayMonth, Nothing, New ReportAttributes() With {.AcceptDateOutsidePeriod = True, .Enable = True}))
 End Sub
 
 Public Overrides Sub RegisterGroupingOptions()

@@ -842,7 +842,7 @@ Namespace Bayan.Business.Reports
         End Function
 
         Public Overrides Sub RegisterDateOptions()
-            FilterCriteiraObj.DateSelectionList.Add(New FilterSelection(Of DateSelectionEnum)(DateSelectionEnum.ByYearMonth _
+            FilterCriteiraObj.DateSelectionList.Add(New FilterSelection(Of DateSelectionEnum)(DateSelectionEnum.PayMonth _
                                                                                               , Nothing, New ReportAttributes() With {.AcceptDateOutsidePeriod = True, .Enable = True}))
 
         End Sub

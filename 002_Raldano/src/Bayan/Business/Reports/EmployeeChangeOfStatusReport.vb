@@ -100,9 +100,9 @@ Partial Public Class EmployeeChangeOfStatusReport
 
         ' AcceptDateOutsidePeriod lets these dates fall outside the current period. All three
         ' dates start empty.
-        FilterCriteiraObj.DateSelectionList.Add(New FilterSelection(Of DateSelectionEnum)(DateSelectionEnum.StartDateFrom, Nothing, New ReportAttributes() With {.AcceptDateOutsidePeriod = True, .Enable = True}))
-        FilterCriteiraObj.DateSelectionList.Add(New FilterSelection(Of DateSelectionEnum)(DateSelectionEnum.StartDateTo, Nothing, New ReportAttributes() With {.AcceptDateOutsidePeriod = True, .Enable = True}))
-        FilterCriteiraObj.DateSelectionList.Add(New FilterSelection(Of DateSelectionEnum)(DateSelectionEnum.CheckDate, Nothing, New ReportAttributes() With {.AcceptDateOutsidePeriod = True, .Enable = True}))
+        FilterCriteiraObj.DateSelectionList.Add(New FilterSelection(Of DateSelectionEnum)(DateSelectionEnum.FromDate, Nothing, New ReportAttributes() With {.AcceptDateOutsidePeriod = True, .Enable = True}))
+        FilterCriteiraObj.DateSelectionList.Add(New FilterSelection(Of DateSelectionEnum)(DateSelectionEnum.ToDate, Nothing, New ReportAttributes() With {.AcceptDateOutsidePeriod = True, .Enable = True}))
+        FilterCriteiraObj.DateSelectionList.Add(New FilterSelection(Of DateSelectionEnum)(DateSelectionEnum.PayMonth, Nothing, New ReportAttributes() With {.AcceptDateOutsidePeriod = True, .Enable = True}))
         ' Defaults to the pay-month mode. ReportMainTitle reads this same setting to choose
         ' between a pay-month title and a from-to title.
         FilterCriteiraObj.DateSelectionList.Add(New FilterSelection(Of DateSelectionEnum)(DateSelectionEnum.ShowOnlyInThisMonth, True))

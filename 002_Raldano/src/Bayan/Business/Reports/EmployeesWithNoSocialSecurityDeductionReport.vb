@@ -88,9 +88,9 @@ Namespace Bayan.Business.Reports
         End Function
 
         Public Overrides Sub RegisterDateOptions()
-            ' AcceptDateOutsidePeriod lets the current date be chosen even when it falls outside
-            ' the selected pay period.
-            FilterCriteiraObj.DateSelectionList.Add(New FilterSelection(Of DateSelectionEnum)(DateSelectionEnum.CurrentDate,
+            ' AcceptDateOutsidePeriod lets the pay month be chosen even when it falls outside
+            ' the current pay period.
+            FilterCriteiraObj.DateSelectionList.Add(New FilterSelection(Of DateSelectionEnum)(DateSelectionEnum.PayMonth,
                 Nothing,
                 New ReportAttributes With {.AcceptDateOutsidePeriod = True, .Enable = True}))
         End Sub

@@ -138,7 +138,7 @@ Namespace Bayan.Business.Reports
 
         Public Overrides Sub RegisterDateOptions()
             ' Pay month is the only date choice, and it may fall outside the current period.
-            FilterCriteiraObj.DateSelectionList.Add(New FilterSelection(Of DateSelectionEnum)(DateSelectionEnum.ByPayMonth, Nothing, New ReportAttributes With {.AcceptDateOutsidePeriod = True, .Enable = True}))
+            FilterCriteiraObj.DateSelectionList.Add(New FilterSelection(Of DateSelectionEnum)(DateSelectionEnum.PayMonth, Nothing, New ReportAttributes With {.AcceptDateOutsidePeriod = True, .Enable = True}))
         End Sub
 
         Public Overrides Sub RegisterGroupingOptions()

@@ -68,7 +68,7 @@ Partial Public Class FTEByGradeReport
     End Function
 
     Public Overrides Sub RegisterDateOptions()
-        FilterCriteiraObj.DateSelectionList.Add(New FilterSelection(Of DateSelectionEnum)(DateSelectionEnum.Chronologic, Nothing, New ReportAttributes With {.AcceptDateOutsidePeriod = True, .Enable = True}))
+        FilterCriteiraObj.DateSelectionList.Add(New FilterSelection(Of DateSelectionEnum)(DateSelectionEnum.PayMonth, Nothing, New ReportAttributes With {.AcceptDateOutsidePeriod = True, .Enable = True}))
     End Sub
 
     Public Overrides Sub RegisterGroupingOptions()

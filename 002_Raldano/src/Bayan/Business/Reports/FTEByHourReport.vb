@@ -46,8 +46,8 @@ Partial Public Class FTEByHourReport
     End Property
 
     Public Overrides Sub RegisterDateOptions()
-        ' A single any-day date option that also accepts dates outside the period.
-        FilterCriteiraObj.DateSelectionList.Add(New FilterSelection(Of DateSelectionEnum)(DateSelectionEnum.ANYDay, Nothing, New ReportAttributes With {.AcceptDateOutsidePeriod = True, .Enable = True}))
+        ' A single pay month option that also accepts months outside the period.
+        FilterCriteiraObj.DateSelectionList.Add(New FilterSelection(Of DateSelectionEnum)(DateSelectionEnum.PayMonth, Nothing, New ReportAttributes With {.AcceptDateOutsidePeriod = True, .Enable = True}))
 
     End Sub
 

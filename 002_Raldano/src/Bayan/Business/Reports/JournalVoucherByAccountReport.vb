@@ -88,8 +88,8 @@ Partial Public Class JournalVoucherByAccountReport : Inherits BayanReportBase
 
     Public Overrides Sub RegisterDateOptions()
         With FilterCriteiraObj.DateSelectionList
-            ' AllDates is the only date choice offered, and it accepts dates outside the period.
-            .Add(New FilterSelection(Of DateSelectionEnum)(DateSelectionEnum.AllDates, Nothing, New ReportAttributes() With {.Enable = True, .AcceptDateOutsidePeriod = True}))
+            ' The pay month is the only date choice offered, and it accepts months outside the period.
+            .Add(New FilterSelection(Of DateSelectionEnum)(DateSelectionEnum.PayMonth, Nothing, New ReportAttributes() With {.Enable = True, .AcceptDateOutsidePeriod = True}))
         End With
     End Sub
 

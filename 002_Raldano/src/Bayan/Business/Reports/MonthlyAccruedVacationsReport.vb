@@ -101,9 +101,9 @@ Namespace Bayan.Business.Reports
 #Region "User Interface"
 
         Public Overrides Sub RegisterDateOptions()
-            ' This is the only date selection, a month period that is enabled and accepts dates
+            ' This is the only date selection, the pay month, enabled and accepting months
             ' outside the period.
-            FilterCriteiraObj.DateSelectionList.Add(New Framework.FilterSelection(Of DateSelectionEnum)(DateSelectionEnum.MonthPeriod, Nothing, New ReportAttributes With {.AcceptDateOutsidePeriod = True, .Enable = True}))
+            FilterCriteiraObj.DateSelectionList.Add(New Framework.FilterSelection(Of DateSelectionEnum)(DateSelectionEnum.PayMonth, Nothing, New ReportAttributes With {.AcceptDateOutsidePeriod = True, .Enable = True}))
         End Sub
 
         Public Overrides Sub RegisterGroupingOptions()

@@ -216,12 +216,12 @@ Namespace Bayan.Business.Reports
 
 #Region "Date Option"
         ''' <summary>
-        ''' Only the Nothing date selection is registered; the data is chosen by PayMonth, not by a
+        ''' Only the pay month date selection is registered; the data is chosen by PayMonth, not by a
         ''' date range.
         ''' </summary>
         Public Overrides Sub RegisterDateOptions()
             FilterCriteiraObj.DateSelectionList.Add(
-            New FilterSelection(Of DateSelectionEnum)(DateSelectionEnum.Nothing, Nothing, New ReportAttributes() With {.AcceptDateOutsidePeriod = True, .Enable = True}))
+            New FilterSelection(Of DateSelectionEnum)(DateSelectionEnum.PayMonth, Nothing, New ReportAttributes() With {.AcceptDateOutsidePeriod = True, .Enable = True}))
         End Sub
 
 #End Region

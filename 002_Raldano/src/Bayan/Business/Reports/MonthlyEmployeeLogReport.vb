@@ -104,12 +104,12 @@ Namespace Bayan.Business.Reports
         End Function
 
         ''' <summary>
-        ''' Like the deductions report, only the Nothing date selection is registered, because the
+        ''' Like the deductions report, only the pay month date selection is registered, because the
         ''' log range comes from the postings.
         ''' </summary>
         Public Overrides Sub RegisterDateOptions()
             FilterCriteiraObj.DateSelectionList.Add(
-            New FilterSelection(Of DateSelectionEnum)(DateSelectionEnum.Nothing, Nothing, New ReportAttributes() With {.AcceptDateOutsidePeriod = True, .Enable = True}))
+            New FilterSelection(Of DateSelectionEnum)(DateSelectionEnum.PayMonth, Nothing, New ReportAttributes() With {.AcceptDateOutsidePeriod = True, .Enable = True}))
         End Sub
         Public Overrides Sub RegisterGroupingOptions()
 

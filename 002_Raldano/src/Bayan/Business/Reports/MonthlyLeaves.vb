@@ -102,8 +102,8 @@ Namespace Bayan.Business.Reports
         End Function
 
         Public Overrides Sub RegisterDateOptions()
-            ' Only a date range is offered, and it may fall outside the current period.
-            FilterCriteiraObj.DateSelectionList.Add(New Raldano.Bayan.Business.Reports.FilterSelection(Of DateSelectionEnum)(DateSelectionEnum.DateRange, Nothing, New ReportAttributes With {.AcceptDateOutsidePeriod = True, .Enable = True}))
+            ' Only the pay month is offered, and it may fall outside the current period.
+            FilterCriteiraObj.DateSelectionList.Add(New Raldano.Bayan.Business.Reports.FilterSelection(Of DateSelectionEnum)(DateSelectionEnum.PayMonth, Nothing, New ReportAttributes With {.AcceptDateOutsidePeriod = True, .Enable = True}))
         End Sub
 
         Public Overrides Sub RegisterGroupingOptions()

@@ -77,7 +77,7 @@ Partial Public Class TerminatedMonthlySupplementReport
     Public Overrides Sub RegisterDateOptions()
 
         ' The payroll month is the only date selection offered, and it is enabled.
-        FilterCriteiraObj.DateSelectionList.Add(New FilterSelection(Of DateSelectionEnum)(DateSelectionEnum.PayrollMonth, Nothing, New ReportAttributes() With {.AcceptDateOutsidePeriod = True, .Enable = True}))
+        FilterCriteiraObj.DateSelectionList.Add(New FilterSelection(Of DateSelectionEnum)(DateSelectionEnum.PayMonth, Nothing, New ReportAttributes() With {.AcceptDateOutsidePeriod = True, .Enable = True}))
 
     End Sub
     Public Overrides Sub RegisterGroupingOptions()

@@ -65,8 +65,8 @@ Namespace Bayan.Business.Reports
 
 
         Public Overrides Sub RegisterDateOptions()
-            ' The report month may fall outside the period.
-            FilterCriteiraObj.DateSelectionList.Add(New FilterSelection(Of DateSelectionEnum)(DateSelectionEnum.ReportMonth, Nothing, New ReportAttributes With {.AcceptDateOutsidePeriod = True, .Enable = True}))
+            ' The pay month may fall outside the period.
+            FilterCriteiraObj.DateSelectionList.Add(New FilterSelection(Of DateSelectionEnum)(DateSelectionEnum.PayMonth, Nothing, New ReportAttributes With {.AcceptDateOutsidePeriod = True, .Enable = True}))
         End Sub
 
         Public Overrides Sub RegisterGroupingOptions()

@@ -91,8 +91,8 @@ Partial Public Class UnifiedSocialSecurityReport
     End Function
 
     Public Overrides Sub RegisterDateOptions()
-        ' Only the current period is offered, but dates outside it are still accepted.
-        FilterCriteiraObj.DateSelectionList.Add(New FilterSelection(Of BayanReportsEnum.DateSelectionEnum)(BayanReportsEnum.DateSelectionEnum.CurrentPeriod, Nothing, New ReportAttributes() With {.AcceptDateOutsidePeriod = True, .Enable = True}))
+        ' Only the pay month is offered, and months outside the current period are still accepted.
+        FilterCriteiraObj.DateSelectionList.Add(New FilterSelection(Of BayanReportsEnum.DateSelectionEnum)(BayanReportsEnum.DateSelectionEnum.PayMonth, Nothing, New ReportAttributes() With {.AcceptDateOutsidePeriod = True, .Enable = True}))
     End Sub
 
     Public Overrides Sub RegisterGroupingOptions()

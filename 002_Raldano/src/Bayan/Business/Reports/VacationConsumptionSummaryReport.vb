@@ -214,7 +214,7 @@ Namespace Bayan.Business.Reports
         Public Overrides Sub RegisterDateOptions()
             FilterCriteiraObj.DateSelectionList _
                 .Add(New FilterSelection(Of DateSelectionEnum) _
-                (DateSelectionEnum.Period, Nothing, New ReportAttributes With {.AcceptDateOutsidePeriod = True,
+                (DateSelectionEnum.PayMonth, Nothing, New ReportAttributes With {.AcceptDateOutsidePeriod = True,
                                                                                       .Enable = True}))
         End Sub
 

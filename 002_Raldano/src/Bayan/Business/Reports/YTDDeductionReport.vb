@@ -198,7 +198,7 @@ Namespace Bayan.Business.Reports
         Public Overrides Sub RegisterDateOptions()
             ' Dates outside the current period are accepted, so earlier pay months can be
             ' reported.
-            FilterCriteiraObj.DateSelectionList.Add(New FilterSelection(Of DateSelectionEnum)(DateSelectionEnum.PayrollProcessDate, Nothing, New ReportAttributes With {.AcceptDateOutsidePeriod = True, .Enable = True}))
+            FilterCriteiraObj.DateSelectionList.Add(New FilterSelection(Of DateSelectionEnum)(DateSelectionEnum.PayMonth, Nothing, New ReportAttributes With {.AcceptDateOutsidePeriod = True, .Enable = True}))
         End Sub
 
         Public Overrides Sub RegisterGroupingOptions()
