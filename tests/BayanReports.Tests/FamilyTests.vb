@@ -48,6 +48,45 @@ Public Class FamilyTests
         Assert.Equal("2500", Lines.Single(Function(L) L.BandName = "MainFooterBand").Texts(2).Value)
     End Sub
 
+    ' Payroll free selection: the allowances chosen on the filter page each get a column under their
+    ' name, the cash one with the cash allowance's amount and the in-kind one with the in-kind amount.
+    <Fact>
+    Public Sub Payroll_free_selection_gives_the_chosen_cash_and_in_kind_allowances()
+        Dim ConnStr = NewConnectionString()
+        Seed(ConnStr, "000001")
+        Add(ConnStr,
+            New Allowance With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .AllowanceCode = "HOU", .AllowanceName = "Housing"},
+            New Allowance With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .AllowanceCode = "CAR", .AllowanceName = "Car", .Inkind = True},
+            PayrollRow("000001", "03/2024", "USD", 1000D),
+            New Raldano.Bayan.Entities.MonthlyPayrollAllowance With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .PayMonth = "03/2024", .EmployeeNumber = "000001", .ForMonth = "03/2024", .AllowanceCode = "HOU", .AllowanceAmount = 200D, .TotalAmount = 200D},
+            New Raldano.Bayan.Entities.MonthlyPayrollAllowance With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .PayMonth = "03/2024", .EmployeeNumber = "000001", .ForMonth = "03/2024", .AllowanceCode = "CAR", .AllowanceAmount = 75D, .TotalAmount = 75D})
+        ' The page posts the filter with the codes chosen, and the report registers its columns from them.
+        Dim Report = New PREmployeeFreeSelectionReport(ConnStr)
+        OfferList(Report, "CashAllowane", "HOU:Housing")
+        OfferList(Report, "InkindAllowance", "CAR:Car")
+        Prepare(Report)
+        SetDate(Report, DateSelectionEnum.PayMonth, "03/2024")
+
+        Dim Lines = Rendered(Report).RenderedLines
+        Dim Columns = Lines.First(Function(L) L.BandName = "MainHeaderBand").Texts.Zip(Lines.Single(Function(L) L.BandName = "MainDataBand").Texts, Function(H, D) H.Value & "=" & D.Value)
+
+        Assert.Equal("Housing=200 Car=75", String.Join(" ", Columns.Where(Function(C) C.StartsWith("Housing=") OrElse C.StartsWith("Car="))))
+    End Sub
+
+    ' Payroll free selection: the date the filter page offers, filled in, is the pay month listed.
+    <Fact>
+    Public Sub Payroll_free_selection_lists_the_pay_month_filled_in_on_the_filter_page()
+        Dim ConnStr = NewConnectionString()
+        Seed(ConnStr, "000001")
+        Add(ConnStr, PayrollRow("000001", "02/2024", "USD", 900D), PayrollRow("000001", "03/2024", "USD", 1000D))
+        Dim Report = Prepare(New PREmployeeFreeSelectionReport(ConnStr))
+        Report.FilterCriteiraObj.DateSelectionList.Single().Value = "03/2024"
+
+        Dim Line = Rendered(Report).RenderedLines.Single(Function(L) L.BandName = "MainDataBand")
+
+        Assert.Equal("000001|1000", Line.Texts(0).Value & "|" & Line.Texts(2).Value)
+    End Sub
+
     ' CPA lists: the deductions by section list the CPA's own deduction codes one by one and fold
     ' every other deduction of the employee's month into one "Others" line.
     <Fact>
@@ -638,6 +677,25 @@ Public Class FamilyTests
         Dim Row = Assert.Single(RenderedRows(Of PNAIncomTaxView)(Report, "PNAIncomTaxView"))
 
         Assert.Equal("1200|120", CDec(Row.GrossSalary).ToString("0") & "|" & CDec(Row.IncomeTax).ToString("0"))
+    End Sub
+
+    ' Monthly working days: the date the filter page offers, filled in, gives each payroll of that pay
+    ' month with its working days and actual basic salary, and their sums over the year to that month.
+    <Fact>
+    Public Sub Monthly_working_days_give_the_months_and_the_years_days()
+        Dim ConnStr = NewConnectionString()
+        Seed(ConnStr, "000001")
+        Dim January = PayrollRow("000001", "01/2024", "USD", 1000D)
+        January.ActualBasicSalary = 1000D : January.WorkingDays = 31D
+        Dim March = PayrollRow("000001", "03/2024", "USD", 1000D)
+        March.ActualBasicSalary = 900D : March.WorkingDays = 27D
+        Add(ConnStr, January, March)
+        Dim Report = Prepare(New MonthlyWorkingDaysReport(ConnStr, SourceEnum.None))
+        Report.FilterCriteiraObj.DateSelectionList.Single().Value = "03/2024"
+
+        Dim Row = Assert.Single(RenderedRows(Of MonthlyWorkingDaysView)(Report, "MonthlyWorkingDaysView"))
+
+        Assert.Equal("27|900|58|1900", Row.WorkingDays.ToString("0") & "|" & Row.ActualBasicSalary.ToString("0") & "|" & Row.YearWoringDays.ToString("0") & "|" & Row.YearActualBasicSalary.ToString("0"))
     End Sub
 
 End Class
