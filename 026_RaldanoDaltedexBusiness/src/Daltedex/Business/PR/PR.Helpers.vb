@@ -625,10 +625,10 @@ Namespace Daltedex.Business.PR
                 ' The fund starts only FundMonths after the start date. Example: start 15 Jan with
                 ' 3 months gives 15 Apr. A month starting 1 Apr is skipped and 1 May is included.
                 If Fund.FundMonths.HasValue AndAlso Fund.FundMonths > 0 Then If DateAdd(DateInterval.Month, Fund.FundMonths.Value, Employee.StartDate) > PayrollMonth.StartDate Then Continue For
-                ' When no minimum is set, DeductionDays is not recomputed. The days passed on
-                ' below are those left from an earlier fund in this loop, or zero.
+                ' Every fund is posted with the employee's deduction days; a fund with a minimum is
+                ' skipped when they fall short of it.
+                DeductionDays = GetEmployeeDeductionDays(MonthlyPayroll, FutureTerminationEmployeeExtraDays)
                 If Fund.FundMinimumDays.HasValue AndAlso Fund.FundMinimumDays > 0 Then
-                    DeductionDays = GetEmployeeDeductionDays(MonthlyPayroll, FutureTerminationEmployeeExtraDays)
                     If DeductionDays < Fund.FundMinimumDays.Value Then Continue For
                 End If
 
@@ -682,6 +682,7 @@ Namespace Daltedex.Business.PR
                 IndemnityAmount = 0
                 IndemnityDays = 0
                 IndemnityRemunerating = 0
+                TheIndemnityDays = 0 : TheIndemnityPeriodInDays = 0 : DaysAffectIndemnity = 0
                 Dim CurrencyCode As String = MonthlyPayroll.CurrencyCode
                 Dim NumberOfDecimalInCurrency As Integer = GetST.GetCurrency(CurrencyCode).CurrencyDecimals
                 EmployeeProperty = GetST.GetProperty(Employee.ClusterCode, Employee.PropertyCode)
@@ -690,6 +691,9 @@ Namespace Daltedex.Business.PR
                 ' run.
                 If Not Employee.EligibleForIndemnity Then Exit Sub
                 CalculateIndemnityForEmployee(Employee, PayrollMonth, IndemnityRules, IndemnitySetup, IndemnityAllowance, IgnoreIndemnityMinimumServiceYears, IndemnityDays, IndemnityRemunerating, 0)
+                ' The caller gets the indemnity days, the service days, and the days the indemnity line
+                ' is posted with (the service days).
+                TheIndemnityDays = IndemnityDays : TheIndemnityPeriodInDays = IndemnityRemunerating : DaysAffectIndemnity = IndemnityRemunerating
                 Dim IndemnityRemunerationSalary As Decimal = GetEmployeeSalary(Employee, PayrollMonth.PayMonth, "IND")
                 ' Indemnity is paid on the basic salary plus the salary obtained with code "IND".
                 Dim RemunerativeSalary As Decimal = MonthlyPayroll.BasicSalary + IndemnityRemunerationSalary
@@ -704,9 +708,9 @@ Namespace Daltedex.Business.PR
                 ' 1500. This Round uses the default midpoint rounding (to even), unlike the
                 ' vacation deduction.
                 IndemnityAmount = Math.Round((IndemnityDays * RemunerativeSalary) / IndemnityMonthDays, NumberOfDecimalInCurrency)
-                MaxpaymentAmount = IndemnitySetup.MaximumPaymentInMonths
-                ' A maximum of 0 or less means no cap. Otherwise the cap is that many months of
-                ' remunerative salary, for example 24 * 2600 = 62400.
+                MaxpaymentAmount = IndemnitySetup.MaximumPaymentInMonths.GetValueOrDefault
+                ' A maximum not set, or of 0 or less, means no cap. Otherwise the cap is that many
+                ' months of remunerative salary, for example 24 * 2600 = 62400.
                 If MaxpaymentAmount > 0 Then
                     Dim IndemnityMaxpaymentAmount As Decimal = MaxpaymentAmount * RemunerativeSalary
                     If IndemnityAmount > IndemnityMaxpaymentAmount Then
