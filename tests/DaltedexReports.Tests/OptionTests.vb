@@ -149,4 +149,10 @@ Public Class OptionTests
         Return New MonthlyPayrollVacation With {.ClusterCode = Cluster, .PropertyCode = PropertyCode, .PayMonth = PayMonth, .EmployeeNumber = "000001", .VacationTypeCode = "AL", .CloseBalance = CloseBalance}
     End Function
 
+    ' Cloning an empty list gives an empty clone list.
+    <Fact>
+    Public Sub ListClone_of_an_empty_list_gives_an_empty_list()
+        Assert.Empty(Helper.ListClone(New List(Of String)(), New Dictionary(Of String, Object)()))
+    End Sub
+
 End Class
