@@ -82,4 +82,10 @@ Public Class OptionTests
         Assert.Equal({"AL|14"}, Rows.Select(Function(R) R.VacationTypeCode & "|" & R.EntitlementDays.Value.ToString("0")).ToArray())
     End Sub
 
+    ' Cloning an empty list gives an empty clone list.
+    <Fact>
+    Public Sub ListClone_of_an_empty_list_gives_an_empty_list()
+        Assert.Empty(Helper.ListClone(New List(Of String)(), New Dictionary(Of String, Object)()))
+    End Sub
+
 End Class

@@ -230,7 +230,8 @@ Partial Public Module Helper
     End Function
 
     Public Function ListClone(Of T)(ByRef OrginalList As List(Of T), ByRef PropertyModificationDic As Dictionary(Of String, Object)) As List(Of T)
-        ' First throws on an empty list. Only the first item's type is checked for ICloneable.
+        ' An empty list gives an empty clone list. Only the first item's type is checked for ICloneable.
+        If OrginalList.Count = 0 Then Return New List(Of T)()
         Dim CheckInterface As T = OrginalList.First
         If CheckInterface.GetType().GetInterfaces().Contains(GetType(ICloneable)) = False Then
             Throw New Exception("This Class dosen't implements ICloneable interface")
