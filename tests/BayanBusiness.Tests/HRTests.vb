@@ -551,4 +551,12 @@ Public Class HRTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub DocumentWithoutTheExpiryDateItsTypeRequiresIsRefused()
+        TestData.SeedEmployee(ConnStr, "000002")
+        TestData.Add(ConnStr, New OfficialDocumentType With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .DocumentTypeCode = 1, .DocumentTypeName = "Passport", .ExpiryDateRequired = True})
+        Dim Document As New EmployeeOfficialDocument With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .EmployeeNumber = "000002", .DocumentTypeCode = 1, .DocumentNumber = "P123"}
+        Assert.Throws(Of RequiredFieldException)(Sub() Call New HR(ConnStr).InsertEmployeeOfficialDocument(Document))
+    End Sub
+
 End Class

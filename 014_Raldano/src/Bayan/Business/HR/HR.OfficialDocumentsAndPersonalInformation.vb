@@ -69,10 +69,10 @@ Namespace Bayan.Business.HR
                 Throw New RequiredFieldException(MainHelper.GetPropertyName(Of EmployeeOfficialDocument, String)(Function(T As EmployeeOfficialDocument) T.DocumentNumber))
             End If
 
-            ' dknull is the default DateTime, 01/01/0001 00:00. An expiry date equal to it counts
-            ' as not entered.
+            ' dknull is the default DateTime, 01/01/0001 00:00. An expiry date that is empty or
+            ' equal to it counts as not entered.
             Dim dknull As New DateTime
-            If pmOfficialDocument.ExpiryDate = dknull AndAlso OfficialDocumentType.ExpiryDateRequired Then
+            If pmOfficialDocument.ExpiryDate.GetValueOrDefault = dknull AndAlso OfficialDocumentType.ExpiryDateRequired Then
                 Throw New RequiredFieldException(MainHelper.GetPropertyName(Of EmployeeOfficialDocument, DateTime?)(Function(T As EmployeeOfficialDocument) T.ExpiryDate))
             End If
 
