@@ -559,4 +559,13 @@ Public Class HRTests
         Assert.Throws(Of RequiredFieldException)(Sub() Call New HR(ConnStr).InsertEmployeeOfficialDocument(Document))
     End Sub
 
+    <Fact>
+    Public Sub DependantDocumentWithoutTheExpiryDateItsTypeRequiresIsRefused()
+        TestData.SeedEmployee(ConnStr, "000002")
+        TestData.Add(ConnStr, New OfficialDocumentType With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .DocumentTypeCode = 1, .DocumentTypeName = "Passport", .ExpiryDateRequired = True},
+                     New EmployeeDependant With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .EmployeeNumber = "000002", .DependantNumber = 1, .DependantTypeCode = "S", .DependantName = "Lina", .BirthDate = #2/2/2015#})
+        Dim Document As New EmployeeDependantOfficialDocument With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .EmployeeNumber = "000002", .DependantNumber = 1, .DocumentTypeCode = 1, .DocumentNumber = "P123"}
+        Assert.Throws(Of RequiredFieldException)(Sub() Call New HR(ConnStr).InsertEmployeeDependantOfficialDocument(Document))
+    End Sub
+
 End Class

@@ -116,7 +116,7 @@ Namespace Bayan.Business.HR
 
             Dim dknull As New DateTime
             ' The expiry check applies only when the looked-up type requires it.
-            If pmOfficialDocument.ExpiryDate = dknull AndAlso OfficialDocumentType.ExpiryDateRequired Then
+            If pmOfficialDocument.ExpiryDate.GetValueOrDefault = dknull AndAlso OfficialDocumentType.ExpiryDateRequired Then
                 Throw New RequiredFieldException(MainHelper.GetPropertyName(Of EmployeeDependantOfficialDocument, DateTime?)(Function(T As EmployeeDependantOfficialDocument) T.ExpiryDate))
             End If
         End Sub
