@@ -754,7 +754,7 @@ Public Interface IST
     <OperationContract>
     Sub UpdateSocialSecurityShareType(ByVal SocialSecurityShareType As SSShareType)
 
-    <OperationBehavior()>
+    <OperationContract()>
     Sub DeleteSocialSecurityShareType(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal ShareTypeCode As String)
 
     <OperationContract()>

@@ -114,4 +114,15 @@ Public Class ServicesHostTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' Members of the Bayan IST contract that WCF takes as its operations, so clients can call them.
+    ''' </summary>
+    <Theory>
+    <InlineData("DeleteSocialSecurityShareType")>
+    Public Sub Bayan_ST_contract_offers_the_operation(ParamArray Names As String())
+        Dim Operations = System.ServiceModel.Description.ContractDescription.GetContract(GetType(Raldano.Bayan.Interfaces.ST.IST)).Operations
+
+        Assert.All(Names, Sub(Name) Assert.NotNull(Operations.Find(Name)))
+    End Sub
+
 End Class
