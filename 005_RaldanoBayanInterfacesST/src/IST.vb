@@ -776,7 +776,7 @@ Public Interface IST
     <OperationContract>
     Sub UpdateSocialSecurityShareRule(ByVal SocialSecurityShareRule As SSShareRule, ByVal OriginalRuleNumber As Integer)
 
-    <OperationBehavior()>
+    <OperationContract()>
     Sub DeleteSocialSecurityShareRule(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal RuleNumber As Integer)
 
     <OperationContract()>
