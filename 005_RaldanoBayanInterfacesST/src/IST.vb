@@ -1056,7 +1056,7 @@ Public Interface IST
     <OperationContract>
     Function GetIncomeTaxSpecialExemption(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal ExemptionID As Integer) As IncomeTaxSpecialExemption
 
-    <OperationBehavior()>
+    <OperationContract()>
     Function GetNewIncomeTaxSpecialExemptionID(ByVal ClusterCode As String, ByVal PropertyCode As String) As Integer
 
     <OperationContract>

@@ -120,6 +120,7 @@ Public Class ServicesHostTests
     <Theory>
     <InlineData("DeleteSocialSecurityShareType")>
     <InlineData("DeleteSocialSecurityShareRule")>
+    <InlineData("GetNewIncomeTaxSpecialExemptionID")>
     Public Sub Bayan_ST_contract_offers_the_operation(ParamArray Names As String())
         Dim Operations = System.ServiceModel.Description.ContractDescription.GetContract(GetType(Raldano.Bayan.Interfaces.ST.IST)).Operations
 
