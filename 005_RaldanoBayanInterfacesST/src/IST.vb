@@ -2175,7 +2175,7 @@ Public Interface IST
 
 #Region "Request Type Setup"
 
-    <OperationBehavior()>
+    <OperationContract()>
     Function GetWorkFlowRequestSetups(ByVal ClusterCode As String, ByVal PropertyCode As String) As IQueryable(Of WFRequestTypeSetup)
 
 

@@ -121,6 +121,7 @@ Public Class ServicesHostTests
     <InlineData("DeleteSocialSecurityShareType")>
     <InlineData("DeleteSocialSecurityShareRule")>
     <InlineData("GetNewIncomeTaxSpecialExemptionID")>
+    <InlineData("GetWorkFlowRequestSetups")>
     Public Sub Bayan_ST_contract_offers_the_operation(ParamArray Names As String())
         Dim Operations = System.ServiceModel.Description.ContractDescription.GetContract(GetType(Raldano.Bayan.Interfaces.ST.IST)).Operations
 
