@@ -2194,19 +2194,19 @@ Public Interface IST
 
 #Region "Request Type Rule"
 
-    <OperationBehavior()>
+    <OperationContract()>
     Function GetWFRequestTypeRulesView(ByVal ClusterCode As String, ByVal PropertyCode As String) As List(Of RequestTypeRule)
 
-    <OperationBehavior()>
+    <OperationContract()>
     Function GetNewWFRequestTypeRuleNumber(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal RequestTypeID As Integer) As Integer
 
-    <OperationBehavior()>
+    <OperationContract()>
     Sub InsertWFRequestTypeRule(ByVal WFRequestTypeRule As WFRequestTypeRule)
 
-    <OperationBehavior()>
+    <OperationContract()>
     Sub UpdateWFRequestTypeRule(ByVal WFRequestTypeRule As WFRequestTypeRule)
 
-    <OperationBehavior()>
+    <OperationContract()>
     Sub DeleteWFRequestTypeRule(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal RequestTypeID As Integer, ByVal RuleNumber As Integer)
 
 #End Region

@@ -122,6 +122,7 @@ Public Class ServicesHostTests
     <InlineData("DeleteSocialSecurityShareRule")>
     <InlineData("GetNewIncomeTaxSpecialExemptionID")>
     <InlineData("GetWorkFlowRequestSetups")>
+    <InlineData("GetWFRequestTypeRulesView", "GetNewWFRequestTypeRuleNumber", "InsertWFRequestTypeRule", "UpdateWFRequestTypeRule", "DeleteWFRequestTypeRule")>
     Public Sub Bayan_ST_contract_offers_the_operation(ParamArray Names As String())
         Dim Operations = System.ServiceModel.Description.ContractDescription.GetContract(GetType(Raldano.Bayan.Interfaces.ST.IST)).Operations
 
