@@ -2726,7 +2726,7 @@ Public Interface IST
     <OperationContract()>
     Function GetDesignation(ByVal ClusterCode As String, ByVal DesignationID As Integer) As Designation
 
-    <OperationBehavior()>
+    <OperationContract()>
     Function GetNotificationMethods(ByVal ClusterCode As String) As IQueryable(Of NotificationMethod)
 
     <OperationContract()>

@@ -123,6 +123,7 @@ Public Class ServicesHostTests
     <InlineData("GetNewIncomeTaxSpecialExemptionID")>
     <InlineData("GetWorkFlowRequestSetups")>
     <InlineData("GetWFRequestTypeRulesView", "GetNewWFRequestTypeRuleNumber", "InsertWFRequestTypeRule", "UpdateWFRequestTypeRule", "DeleteWFRequestTypeRule")>
+    <InlineData("GetNotificationMethods")>
     Public Sub Bayan_ST_contract_offers_the_operation(ParamArray Names As String())
         Dim Operations = System.ServiceModel.Description.ContractDescription.GetContract(GetType(Raldano.Bayan.Interfaces.ST.IST)).Operations
 
