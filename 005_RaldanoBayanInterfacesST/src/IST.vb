@@ -3255,7 +3255,7 @@ Public Interface IST
     <OperationContract()>
     Function EmployeeHasMonthlyPayrollInClosedMonth(ByVal Employee As Employee) As Boolean
 
-    <OperationBehavior()>
+    <OperationContract()>
     Function GetCalculatedAmount(ByVal PayrollCalculationMode As Constants.PayrollCalculationModes, ByVal EntitledDays As Decimal, ByVal OriginalAmount As Decimal, ByVal MonthCalendarDays As Integer, ByVal MonthPayrollDays As Decimal, ByVal ApplyRounding As Boolean, ByVal RoundingDecimals As Integer) As Decimal
 
     ''' <summary>

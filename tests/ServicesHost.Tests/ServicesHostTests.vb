@@ -124,6 +124,7 @@ Public Class ServicesHostTests
     <InlineData("GetWorkFlowRequestSetups")>
     <InlineData("GetWFRequestTypeRulesView", "GetNewWFRequestTypeRuleNumber", "InsertWFRequestTypeRule", "UpdateWFRequestTypeRule", "DeleteWFRequestTypeRule")>
     <InlineData("GetNotificationMethods")>
+    <InlineData("GetCalculatedAmount")>
     Public Sub Bayan_ST_contract_offers_the_operation(ParamArray Names As String())
         Dim Operations = System.ServiceModel.Description.ContractDescription.GetContract(GetType(Raldano.Bayan.Interfaces.ST.IST)).Operations
 
