@@ -31,6 +31,7 @@ Public MustInherit Class PersistenceBase(Of T)
 
     Public Sub Delete(ByRef Entity As T,
                       ByVal Commit As Boolean) Implements IPersistence(Of T).Delete
+        ValidateDelete(Entity)
         DeleteObject(Entity, Commit)
     End Sub
 
@@ -40,6 +41,7 @@ Public MustInherit Class PersistenceBase(Of T)
 
     Public Sub Insert(ByRef Entity As T,
                       ByVal Commit As Boolean) Implements IPersistence(Of T).Insert
+        ValidateInsert(Entity)
         InsertObject(Entity, Commit)
     End Sub
 
@@ -52,6 +54,7 @@ Public MustInherit Class PersistenceBase(Of T)
 
     Public Sub Update(ByRef Entity As T,
                       ByVal Commit As Boolean) Implements IPersistence(Of T).Update
+        ValidateUpdate(Entity)
         UpdateObject(Entity, Commit)
     End Sub
 
