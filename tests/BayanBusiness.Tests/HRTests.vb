@@ -551,4 +551,29 @@ Public Class HRTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' December 2023's system overtime credit of 1 day, then accrued overtime entered in January:
+    ''' January's credit is added beside December's, which stays.
+    ''' </summary>
+    <Fact>
+    Public Sub OvertimeEnteredInAMonthKeepsTheEarlierMonthsOvertimeCredit()
+        TestData.SeedEmployee(ConnStr, "000002")
+        TestData.SeedPayrollSetup(ConnStr)
+        TestData.Add(ConnStr, New OvertimeType With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .OTTypeCode = "N", .OTTypeName = "Normal", .OTRate = 1.5D},
+                     New OvertimeSetup With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop},
+                     New VacationType With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .VacationTypeCode = "OV", .VacationTypeName = "Overtime"},
+                     New EmployeeVacation With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .EmployeeNumber = "000002", .VacationTypeCode = "OV", .AdjustmentFlag = "T",
+                                                .StartDate = #12/31/2023#, .VacationDays = 1D, .Credit = True, .AddedBySystem = True})
+        Using Cxt As New BayanEntities(ConnStr)
+            Cxt.Set(Of AttendanceSetup)().Single().OvertimeVacationTypeCode = "OV"
+            Cxt.Set(Of TKShift)().Single().OTRateHours = 8D
+            Cxt.SaveChanges()
+        End Using
+        Call New HR(ConnStr).InsertOvertime(TestData.Cluster, TestData.Prop, TestData.Month, #1/17/2024#, "D1", "000002", "N", 1.5D, 4D, True, 1, True)
+
+        Using Cxt As New BayanEntities(ConnStr)
+            Assert.Equal({1D, 0.5D}, Cxt.EmployeeVacations.OrderBy(Function(V) V.StartDate).Select(Function(V) V.VacationDays).ToArray())
+        End Using
+    End Sub
+
 End Class

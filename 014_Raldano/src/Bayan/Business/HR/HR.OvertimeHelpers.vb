@@ -104,18 +104,18 @@ Namespace Bayan.Business.HR
     ''' Removes only the vacations this class creates. Manual vacations and vacations posted from
     ''' timekeeping stay untouched.
     ''' </summary>
-    Private Sub DeleteOvertimeEmployeeVacations(Employee As Employee, UserID As Integer, Commit As Boolean)
+    Private Sub DeleteOvertimeEmployeeVacations(Employee As Employee, StartDate As Date, UserID As Integer, Commit As Boolean)
       Dim OverimeEmployeeVacations As List(Of EmployeeVacation)
       Dim Property_ As [Property]
 
       Property_ = GetST.GetProperty(Employee.ClusterCode, Employee.PropertyCode)
       With Employee
         ' These flags match the ones set in InsertOvertimeEmployeeVacation. If either side
-        ' changes, old credits are no longer found and they pile up. The filter covers all of the
-        ' employee's vacations, not just one pay month.
+        ' changes, old credits are no longer found and they pile up. Only the credit dated StartDate,
+        ' the last day of the pay month being rebuilt, is taken; earlier months' credits stay.
         OverimeEmployeeVacations = .EmployeeVacations.Where(Function(EmployeeVac) EmployeeVac.AddedBySystem = True And Not EmployeeVac.Accrued And _
                                                          EmployeeVac.TimeKeepingPostingID Is Nothing And _
-                                                         EmployeeVac.AdjustmentFlag = "T").ToList
+                                                         EmployeeVac.AdjustmentFlag = "T" And EmployeeVac.StartDate = StartDate).ToList
         For Each EmployeeVacation In OverimeEmployeeVacations
           DeleteEmployeeVacation(EmployeeVacation, UserID, False, Commit)
         Next
@@ -284,8 +284,8 @@ Namespace Bayan.Business.HR
     End Sub
 
     ''' <summary>
-    ''' Rebuilds the employee's overtime vacation credit. Only employees paid monthly ("M") get a
-    ''' new credit, while all others just lose any existing one.
+    ''' Rebuilds the employee's overtime vacation credit of the pay month. Only employees paid monthly
+    ''' ("M") get a new credit, while all others just lose the month's existing one.
     ''' </summary>
     Private Sub ConvertAccruedOvertime(ClusterCode As String, PropertyCode As String, PayMonth As String, EmployeeNumber As String, DifferenceOvertimedays As Decimal, UserID As Integer, Commit As Boolean)
       Dim PayrollMonth As PayrollMonth
@@ -295,13 +295,13 @@ Namespace Bayan.Business.HR
       Employee = GetEmployee(ClusterCode, PropertyCode, EmployeeNumber)
       If Employee.EmployeeType.PaymentDurationCode <> "M" Then
 
-        DeleteOvertimeEmployeeVacations(Employee, UserID, Commit)
+        DeleteOvertimeEmployeeVacations(Employee, GetST.GetPayrollMonth(ClusterCode, PropertyCode, PayMonth).EndDate, UserID, Commit)
       Else
         Property_ = GetST.GetProperty(ClusterCode, PropertyCode)
         PayrollMonth = GetST.GetPayrollMonth(ClusterCode, PropertyCode, PayMonth)
         ' The delete must come before the insert. Otherwise a rerun would add a second credit
         ' instead of replacing the first.
-        DeleteOvertimeEmployeeVacations(Employee, UserID, Commit)
+        DeleteOvertimeEmployeeVacations(Employee, PayrollMonth.EndDate, UserID, Commit)
         ' The credit is dated on the last day of the payroll month.
         InsertOvertimeEmployeeVacation(ClusterCode, PropertyCode, EmployeeNumber, Property_.AttendanceSetup.OvertimeVacationTypeCode, PayrollMonth.EndDate, PayMonth, DifferenceOvertimedays, UserID, Commit)
       End If
