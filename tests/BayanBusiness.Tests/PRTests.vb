@@ -414,4 +414,26 @@ Public Class PRTests
         Assert.Throws(Of Raldano.Bayan.Entities.Extensions.UnMappedSignificantData)(Sub() Call New PR(ConnStr).PrepareForPayrollCalculation(TestData.Cluster, TestData.Prop, TestData.Month))
     End Sub
 
+    ''' <summary>
+    ''' December 2023's system overtime credit of 1 day, then January's calculation, which rebuilds
+    ''' January's overtime credit: December's credit stays.
+    ''' </summary>
+    <Fact>
+    Public Sub CalculationKeepsTheEarlierMonthsOvertimeCredit()
+        TestData.Add(ConnStr, New VacationType With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .VacationTypeCode = "OV", .VacationTypeName = "Overtime"},
+                     New EmployeeVacation With {.ClusterCode = TestData.Cluster, .PropertyCode = TestData.Prop, .EmployeeNumber = "000002", .VacationTypeCode = "OV", .AdjustmentFlag = "T",
+                                                .StartDate = #12/31/2023#, .VacationDays = 1D, .Credit = True, .AddedBySystem = True})
+        Using Cxt As New BayanEntities(ConnStr)
+            Cxt.Set(Of AttendanceSetup)().Single().OvertimeVacationTypeCode = "OV"
+            Cxt.Set(Of AttendanceSetup)().Single().AccruedMultipleVacationTypeCode = "OV"
+            Cxt.SaveChanges()
+        End Using
+
+        Calculate()
+
+        Using Cxt As New BayanEntities(ConnStr)
+            Assert.Equal(1D, Cxt.EmployeeVacations.Single(Function(V) V.StartDate = #12/31/2023#).VacationDays)
+        End Using
+    End Sub
+
 End Class
