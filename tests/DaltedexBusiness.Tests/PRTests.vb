@@ -276,4 +276,19 @@ Public Class PRTests
         Assert.Equal(300D, TestData.Stored(Of MonthlyPayrollAllowance)(ConnStr).Single(Function(A) A.AllowanceCode = "HSG").TotalAmount)
     End Sub
 
+    ''' <summary>December 2023's system overtime credit of 1 day stays when January's calculation rebuilds January's.</summary>
+    <Fact>
+    Public Sub StartEmployeeTerminationCalculation_keeps_the_earlier_months_overtime_credit()
+        Using Cxt As New Raldano.Daltedex.EntityFramework.DaltedexEntities(ConnStr)
+            Cxt.Set(Of AttendanceSetup)().Single().OvertimeVacationTypeCode = "OT"
+            Cxt.Set(Of AttendanceSetup)().Single().AccruedMultipleVacationTypeCode = "OT"
+            Cxt.SaveChanges()
+        End Using
+        TestData.Add(ConnStr, New VacationType With {.ClusterCode = C, .PropertyCode = P, .VacationTypeCode = "OT", .VacationTypeName = "Overtime days"},
+                     New EmployeeVacation With {.ClusterCode = C, .PropertyCode = P, .EmployeeNumber = E, .VacationTypeCode = "OT", .AdjustmentFlag = "T",
+                                                .StartDate = #12/31/2023#, .VacationDays = 1D, .Credit = True, .AddedBySystem = True})
+        Calculate()
+        Assert.Equal(1D, TestData.Stored(Of EmployeeVacation)(ConnStr).Single(Function(V) V.AdjustmentFlag = "T" AndAlso V.StartDate = #12/31/2023#).VacationDays)
+    End Sub
+
 End Class

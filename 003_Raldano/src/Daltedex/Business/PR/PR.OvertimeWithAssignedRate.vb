@@ -44,8 +44,8 @@ Partial Public Class PR
     End Sub
 
     ''' <summary>
-    ''' Existing overtime vacations are always deleted first, so running this again for the same
-    ''' month replaces the entry rather than adding a second one.
+    ''' The month's existing overtime vacations are always deleted first, so running this again
+    ''' for the same month replaces the entry rather than adding a second one.
     ''' </summary>
     Private Sub ConvertAccruedOvertime(ClusterCode As String, PropertyCode As String, PayMonth As String,
                             EmployeeNumber As String, DifferenceOvertimedays As Decimal, Commit As Boolean)
@@ -55,14 +55,14 @@ Partial Public Class PR
         ' others the cleanup is the whole job.
         If Employee.EmployeeType.PaymentDurationCode <> "M" Then
             'Remove Accrued Overtime vacations
-            DeleteOvertimeEmployeeVacations(Employee, Commit)
+            DeleteOvertimeEmployeeVacations(Employee, GetPayrollMonth(ClusterCode, PropertyCode, PayMonth).EndDate, Commit)
             Return
         End If
         Dim ST = GetST()
         Dim Property1 = ST.GetProperty(ClusterCode, PropertyCode)
         Dim PayrollMonth = GetPayrollMonth(ClusterCode, PropertyCode, PayMonth)
         'Remove Accrued Overtime vacations
-        DeleteOvertimeEmployeeVacations(Employee, Commit)
+        DeleteOvertimeEmployeeVacations(Employee, PayrollMonth.EndDate, Commit)
         'CalculateAccrualOvertime
         InsertOvertimeEmployeeVacation(ClusterCode, PropertyCode, EmployeeNumber, Property1.AttendanceSetup.OvertimeVacationTypeCode, PayrollMonth.EndDate, PayMonth, DifferenceOvertimedays, Commit)
         End Sub

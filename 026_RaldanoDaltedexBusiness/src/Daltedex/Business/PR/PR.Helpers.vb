@@ -1295,13 +1295,14 @@ Namespace Daltedex.Business.PR
 
 
         ' DeleteOvertimeEmployeeVacations: as in the Bayan line (003_Raldano/src/Bayan/Business/PR/PR.Overtime.vb).
-        Private Sub DeleteOvertimeEmployeeVacations(ByVal Employee As Employee, ByVal Commit As Boolean)
+        Private Sub DeleteOvertimeEmployeeVacations(ByVal Employee As Employee, ByVal StartDate As Date, ByVal Commit As Boolean)
 
             Dim AttendanceSetupEntity = GetST().GetAttendanceSetup(Employee.ClusterCode, Employee.PropertyCode)
             ' The matching vacations are copied to a list first, so the loop does not enumerate
-            ' Employee.EmployeeVacations directly while entries are deleted.
+            ' Employee.EmployeeVacations directly while entries are deleted. Only the vacation dated
+            ' StartDate, the last day of the pay month being rebuilt, is taken; earlier months' stay.
             Dim AccruedMultipleTypes = (From T As EmployeeVacation In Employee.EmployeeVacations _
-                                                     Where T.VacationTypeCode = AttendanceSetupEntity.AccruedMultipleVacationTypeCode).ToList
+                                                     Where T.VacationTypeCode = AttendanceSetupEntity.AccruedMultipleVacationTypeCode AndAlso T.StartDate = StartDate).ToList
 
             For Each EmployeeVacation As EmployeeVacation In AccruedMultipleTypes
                 GetHR().DeleteEmployeeVacation(EmployeeVacation, Nothing, False, Commit)
