@@ -754,7 +754,7 @@ Public Interface IST
     <OperationContract>
     Sub UpdateSocialSecurityShareType(ByVal SocialSecurityShareType As SSShareType)
 
-    <OperationBehavior()>
+    <OperationContract()>
     Sub DeleteSocialSecurityShareType(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal ShareTypeCode As String)
 
     <OperationContract()>
@@ -776,7 +776,7 @@ Public Interface IST
     <OperationContract>
     Sub UpdateSocialSecurityShareRule(ByVal SocialSecurityShareRule As SSShareRule, ByVal OriginalRuleNumber As Integer)
 
-    <OperationBehavior()>
+    <OperationContract()>
     Sub DeleteSocialSecurityShareRule(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal RuleNumber As Integer)
 
     <OperationContract()>
@@ -1056,7 +1056,7 @@ Public Interface IST
     <OperationContract>
     Function GetIncomeTaxSpecialExemption(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal ExemptionID As Integer) As IncomeTaxSpecialExemption
 
-    <OperationBehavior()>
+    <OperationContract()>
     Function GetNewIncomeTaxSpecialExemptionID(ByVal ClusterCode As String, ByVal PropertyCode As String) As Integer
 
     <OperationContract>
@@ -2175,7 +2175,7 @@ Public Interface IST
 
 #Region "Request Type Setup"
 
-    <OperationBehavior()>
+    <OperationContract()>
     Function GetWorkFlowRequestSetups(ByVal ClusterCode As String, ByVal PropertyCode As String) As IQueryable(Of WFRequestTypeSetup)
 
 
@@ -2194,19 +2194,19 @@ Public Interface IST
 
 #Region "Request Type Rule"
 
-    <OperationBehavior()>
+    <OperationContract()>
     Function GetWFRequestTypeRulesView(ByVal ClusterCode As String, ByVal PropertyCode As String) As List(Of RequestTypeRule)
 
-    <OperationBehavior()>
+    <OperationContract()>
     Function GetNewWFRequestTypeRuleNumber(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal RequestTypeID As Integer) As Integer
 
-    <OperationBehavior()>
+    <OperationContract()>
     Sub InsertWFRequestTypeRule(ByVal WFRequestTypeRule As WFRequestTypeRule)
 
-    <OperationBehavior()>
+    <OperationContract()>
     Sub UpdateWFRequestTypeRule(ByVal WFRequestTypeRule As WFRequestTypeRule)
 
-    <OperationBehavior()>
+    <OperationContract()>
     Sub DeleteWFRequestTypeRule(ByVal ClusterCode As String, ByVal PropertyCode As String, ByVal RequestTypeID As Integer, ByVal RuleNumber As Integer)
 
 #End Region
@@ -2726,7 +2726,7 @@ Public Interface IST
     <OperationContract()>
     Function GetDesignation(ByVal ClusterCode As String, ByVal DesignationID As Integer) As Designation
 
-    <OperationBehavior()>
+    <OperationContract()>
     Function GetNotificationMethods(ByVal ClusterCode As String) As IQueryable(Of NotificationMethod)
 
     <OperationContract()>
@@ -3255,7 +3255,7 @@ Public Interface IST
     <OperationContract()>
     Function EmployeeHasMonthlyPayrollInClosedMonth(ByVal Employee As Employee) As Boolean
 
-    <OperationBehavior()>
+    <OperationContract()>
     Function GetCalculatedAmount(ByVal PayrollCalculationMode As Constants.PayrollCalculationModes, ByVal EntitledDays As Decimal, ByVal OriginalAmount As Decimal, ByVal MonthCalendarDays As Integer, ByVal MonthPayrollDays As Decimal, ByVal ApplyRounding As Boolean, ByVal RoundingDecimals As Integer) As Decimal
 
     ''' <summary>
