@@ -617,7 +617,9 @@ Namespace Daltedex.Business.PR
             If SuspnededEmployee Or Employee.EmployeeType.PaymentDuration.PaymentDurationCode = "H" Then Exit Sub
             Dim EmployeeFunds As IQueryable(Of Entities.Fund) = GetST().GetFunds(Employee.ClusterCode, Employee.PropertyCode)
 
-            Dim DeductionDays As Decimal
+            ' Every fund is posted with the employee's deduction days; a fund with a minimum is
+            ' skipped when they fall short of it.
+            Dim DeductionDays As Decimal = GetEmployeeDeductionDays(MonthlyPayroll, FutureTerminationEmployeeExtraDays)
             For Each Fund As Entities.Fund In EmployeeFunds
                 If Not Fund.FundEmployeeTypes.Any(Function(FundEmployeeType) FundEmployeeType.EmployeeTypeCode = Employee.EmployeeTypeCode) Then Continue For
                 If Fund.FundExclusions.Any(Function(FundExclusion) FundExclusion.EmployeeNumber = Employee.EmployeeNumber) Then Continue For
@@ -625,9 +627,6 @@ Namespace Daltedex.Business.PR
                 ' The fund starts only FundMonths after the start date. Example: start 15 Jan with
                 ' 3 months gives 15 Apr. A month starting 1 Apr is skipped and 1 May is included.
                 If Fund.FundMonths.HasValue AndAlso Fund.FundMonths > 0 Then If DateAdd(DateInterval.Month, Fund.FundMonths.Value, Employee.StartDate) > PayrollMonth.StartDate Then Continue For
-                ' Every fund is posted with the employee's deduction days; a fund with a minimum is
-                ' skipped when they fall short of it.
-                DeductionDays = GetEmployeeDeductionDays(MonthlyPayroll, FutureTerminationEmployeeExtraDays)
                 If Fund.FundMinimumDays.HasValue AndAlso Fund.FundMinimumDays > 0 Then
                     If DeductionDays < Fund.FundMinimumDays.Value Then Continue For
                 End If
